@@ -1,0 +1,53 @@
+Partial Class FlowDiagram
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents btn_FT As FormContCS.vButton
+    Friend WithEvents Btn_XML As FormContCS.vButton
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents OrganisationBackupAndRestoreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CompanyBackupAndRestoreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Btn_Exit As FormContCS.vButton
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuStrip4 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ContextMenuStrip5 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents btn_FixedAssets As FormContCS.vSplitButton
+    Friend WithEvents btn_Masters As FormContCS.vSplitButton
+    Friend WithEvents btn_shareCapital As FormContCS.vSplitButton
+    Friend WithEvents btn_Director As FormContCS.vSplitButton
+    Friend WithEvents VButton1 As FormContCS.vSplitButton
+    Friend WithEvents VButton3 As FormContCS.vButton
+    Friend WithEvents btn_NT As FormContCS.vButton
+    Friend WithEvents VSplitButton3 As FormContCS.vButton
+    Friend WithEvents VSplitButton4 As FormContCS.vButton
+    Friend WithEvents VSplitButton5 As FormContCS.vButton
+    Friend WithEvents AuditorMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailsOfChangeInPromotersShareholdingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DetailsOfShareCapitalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReconcilationToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShareHolderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ApplicationMoneyToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FinancialTaggingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IntangibleAssetsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VButton4 As FormContCS.vButton
+    Friend WithEvents VButton5 As FormContCS.vButton
+    Friend WithEvents VButton6 As FormContCS.vButton
+    Public WithEvents AdditionalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents AdditionalDetailsOfIntangibleAssetsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excel As FormContCS.vButton
+    Friend WithEvents btn_Word As FormContCS.vButton
+    Friend WithEvents btn_teamviewer As FormContCS.vButton
+    Friend WithEvents btn_Calc As FormContCS.vButton
+    Friend WithEvents btn_OpnTkt As FormContCS.vButton
+    Friend WithEvents btn_WhatsNew As FormContCS.vButton
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents PictureBox3 As PictureBox
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents PictureBox20 As PictureBox
+    Friend WithEvents PictureBox16 As PictureBox
+End Class

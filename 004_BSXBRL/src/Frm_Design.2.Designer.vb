@@ -1,0 +1,56 @@
+Partial Class Frm_Design
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SetPageBreakToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HideLabelInPrintingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowLabelInPrintingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HideInPrintingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowInPrintingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents btn_Print As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents cmb_Details As WebControl.WebCombo
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents cmb_ReprtType As WebControl.WebCombo
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents cmb_LvlOfRounding As WebControl.WebCombo
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents cmb_Roundingoff As WebControl.WebCombo
+    Friend WithEvents SetParticularHeaderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveParticularHeaderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetDirectorDetailsFooterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveDireToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents btn_Search As System.Windows.Forms.Button
+    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Friend WithEvents btn_Excel As System.Windows.Forms.Button
+    Friend WithEvents clm_Particulars As AdvancedDataGridView.TreeGridColumn
+    Friend WithEvents clm_DataType1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Clm_CurrYr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clm_PrvYr As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clm_LblNme As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Clm_DisplayName1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents clm_Status As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PrintPreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditDataToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents cmb_Font As WebControl.WebCombo
+    Public WithEvents chk_Var As System.Windows.Forms.CheckBox
+    Friend WithEvents RenameToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LineSpacingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class Frm_Design
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents clm_LabelName As DataGridViewTextBoxColumn
+    Friend WithEvents clm_DataType As DataGridViewTextBoxColumn
+    Friend WithEvents Clm_CurentYear As DataGridViewTextBoxColumn
+    Friend WithEvents Clm_PreviousYear As DataGridViewTextBoxColumn
+    Friend WithEvents Clm_origName As DataGridViewTextBoxColumn
+    Friend WithEvents clm_displayName As DataGridViewTextBoxColumn
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents tgv_Taxonomy As AdvancedDataGridView.TreeGridView
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents BoldToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ItalicToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UnderLineToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BottomBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TopBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LeftBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RightBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NoBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AllBorderToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BorderWidthToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NormalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BoldToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ExtraThickToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TopBorderToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents DoubleBottomToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TopDoubleBottomToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Picture_bold As PictureBox
+    Friend WithEvents Picture_Italic As PictureBox
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents ContextMenuStrip2 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As ToolStripMenuItem
+    Friend WithEvents ShowDetailsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HideDetailsToolStripMenuItem As ToolStripMenuItem
+    Public WithEvents WebCombo1 As WebControl.WebCombo
+    Friend WithEvents bkw_FillTree As System.ComponentModel.BackgroundWorker
+    Friend WithEvents RemovePageBreakToolStripMenuItem As ToolStripMenuItem
+End Class

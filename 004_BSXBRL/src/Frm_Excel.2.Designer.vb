@@ -1,0 +1,49 @@
+Partial Class Frm_Excel
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tgv_Taxonomy As AdvancedDataGridView.TreeGridView
+    Friend WithEvents btn_Gen As System.Windows.Forms.Button
+    Friend WithEvents btn_AutoTag As System.Windows.Forms.Button
+    Friend WithEvents btn_UpdteLblName As System.Windows.Forms.Button
+    Public WithEvents WebCombo1 As WebControl.WebCombo
+    Friend WithEvents bkw_FillTree As System.ComponentModel.BackgroundWorker
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents RemoveTaggingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ExcelControl As AxOWC11.AxSpreadsheet
+    Friend WithEvents ContextMenuStrip2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AddToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReplaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkScheduleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveScheduleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents AddNoteNoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveNoteNoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Message As System.Windows.Forms.Label
+    Friend WithEvents GoToLinkedCellToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditFootNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CurrentYearToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousYearToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveFootNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoToNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GoToParentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewDetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PropertiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents ExpandAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_Search As System.Windows.Forms.Button
+    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Friend WithEvents AddFootNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CurrentYearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousYearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangeSignToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chk_AutoTag As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btn_Switch As System.Windows.Forms.Button
+End Class

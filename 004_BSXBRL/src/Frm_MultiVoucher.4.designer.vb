@@ -1,0 +1,59 @@
+Partial Class Frm_MultiVoucher
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_CrorDr16 As WebControl.WebCombo
+    Friend WithEvents txt_Debit18 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc18 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit16 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit17 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc16 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc17 As WebControl.WebTextBox
+    Friend WithEvents txt_Description As WebControl.WebTextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_CreTotal As WebControl.WebTextBox
+    Friend WithEvents txt_DebTotal As WebControl.WebTextBox
+    Friend WithEvents grp_button As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_Purchase As System.Windows.Forms.Button
+    Friend WithEvents btn_Sales As System.Windows.Forms.Button
+    Friend WithEvents btn_Journal As System.Windows.Forms.Button
+    Friend WithEvents btn_Receipt As System.Windows.Forms.Button
+    Friend WithEvents btn_Payment As System.Windows.Forms.Button
+    Public WithEvents GradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Ledger As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents btn_GroupMaster As System.Windows.Forms.Button
+    Friend WithEvents btn_LdgrMaster As System.Windows.Forms.Button
+    Friend WithEvents btn_TrialBal As System.Windows.Forms.Button
+    Friend WithEvents btn_BalanceSheet As System.Windows.Forms.Button
+    Friend WithEvents btn_ProfitLoss As System.Windows.Forms.Button
+    Friend WithEvents btn_CompantMaster As System.Windows.Forms.Button
+    Friend WithEvents lbl_CurrBal16 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal18 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal17 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal15 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal14 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal13 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal12 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal11 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal10 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal09 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal08 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal07 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal06 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal05 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal04 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal03 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal02 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CurrBal01 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt16 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt18 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt17 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt15 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt14 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt13 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt12 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Amnt11 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class Frm_MultiVoucher
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grp_Voucher As System.Windows.Forms.GroupBox
+    Friend WithEvents dtp_JournalDate As WebControl.WebDateTimePicker
+    Friend WithEvents txt_Debit01 As WebControl.WebTextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_CrorDbAcc01 As WebControl.WebTextBox
+    Friend WithEvents lblmessage2 As System.Windows.Forms.Label
+    Friend WithEvents lst_Ledger6 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader17 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader18 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader19 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lst_Ledger5 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader14 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader15 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader16 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lst_Ledger3 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lst_Ledger1 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader13 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lst_Ledger4 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader10 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader11 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader12 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lst_Ledger2 As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btn_Clear As System.Windows.Forms.Button
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents btn_Save As System.Windows.Forms.Button
+    Friend WithEvents txt_Debit06 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc06 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit05 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc05 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit04 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc04 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit03 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc03 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit02 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc02 As WebControl.WebTextBox
+End Class

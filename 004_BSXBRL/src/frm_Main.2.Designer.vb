@@ -1,0 +1,54 @@
+Partial Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Tmr_PatchUpdate As System.Windows.Forms.Timer
+    Friend WithEvents bkw_PatchUpdate As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ReportDesigningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FooterMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PeriodMasterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportXmlToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MsgToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DockPanel1 As WebDock.DockPanel
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FinancialTaggingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotesTaggingToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DirectorsReportToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As ToolStripMenuItem
+    Friend WithEvents DetailsOfChangeInPromotersShareholdingToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AdditionalDetailsOfTangibleAssetsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AdditionalDetailsOfIntangibleAssetsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents WebeMCAToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LoadSchemaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents WhetherTagsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NarrationMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContextMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PendingIssuesMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FlowDiagram1 As FlowDiagram
+    Friend WithEvents tmr_Start As System.Windows.Forms.Timer
+    Friend WithEvents WebGradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
+    Friend WithEvents BSPLToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GRoupMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LedgerMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BSToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PLToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DownloadPatchToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SwitchTaxonomyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExTables As ToolStripMenuItem
+    Friend WithEvents DefinitionMasterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FlowDiagram21 As FlowDiagram3
+    Friend WithEvents IXBRLToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UpdateFlash1 As UpdateFlash
+    Friend WithEvents QuickLinksToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MCAToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ICAIToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class frm_TagTrial
+    Inherits System.Windows.Forms.Form
+
+End Class
