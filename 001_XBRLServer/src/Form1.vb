@@ -295,46 +295,7 @@ Public Class Form1
                 End If
             End If
             WriteLog("Shared Folders Created.")
-            WriteLog("Registring Channels.")
-            Dim flgChnnl As Boolean = True
-            Try
-                Dim uri As String = "RmtClss"
-                channelport = getChannelport(strSettingFilePath)
-
-
-                Dim ChnType As Integer = 0
-
-                If File.Exists(Application.StartupPath & "\Settings\Channel.xml") Then
-                    Dim ReadChannelType As String = File.ReadAllText(Application.StartupPath & "\Settings\Channel.xml")
-                    If ReadChannelType.ToLower().Contains(">tcp<") Then
-                        ChnType = 1
-                    Else
-                        ChnType = 0
-                    End If
-                Else
-                    ChnType = 0
-                End If
-                If ChnType = 0 Then
-
-                    ChannelServices.RegisterChannel(New HttpChannel(channelport), False)
-                    WriteLog("HttpChannel Registration Successfull " & channelport)
-                    RemotingConfiguration.CustomErrorsMode = CustomErrorsModes.Off
-                    RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteClass.RemoteServer), uri, WellKnownObjectMode.Singleton)
-                Else
-
-                    ChannelServices.RegisterChannel(New TcpChannel(channelport), False)
-                    WriteLog("TcpChannel Registration Successfull " & channelport)
-                    RemotingConfiguration.CustomErrorsMode = CustomErrorsModes.Off
-                    RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteClass.RemoteServer), uri, WellKnownObjectMode.Singleton)
-                End If
-
-            Catch ex As Exception
-                flgChnnl = False
-                WriteLog("Chennel Reistration Error is : " & ex.Message)
-            End Try
-            If flgChnnl = True Then
-                WriteLog("Channels Registered.")
-            End If
+            RegisterChannels(strSettingFilePath)
 
             If (glb_Reg2011 = True Or XBRL.MaxYearAllowed >= 2011) Then
                 Label3.Visible = False
@@ -353,6 +314,7 @@ Public Class Form1
             FillClientList()
 
             WriteLog("Moving Files...")
+            Call MakeShippedTemplates()
             Call MoveFiles()
             WriteLog("Moving Files Finished...")
             Label1.Visible = False
@@ -371,6 +333,67 @@ Public Class Form1
         End Try
     End Sub
 
+    Private Sub RegisterChannels(ByVal strSettingFilePath As String)
+        WriteLog("Registring Channels.")
+        Dim flgChnnl As Boolean = True
+        Try
+            Dim uri As String = "RmtClss"
+            channelport = getChannelport(strSettingFilePath)
+
+
+            Dim ChnType As Integer = 0
+
+            If File.Exists(Application.StartupPath & "\Settings\Channel.xml") Then
+                Dim ReadChannelType As String = File.ReadAllText(Application.StartupPath & "\Settings\Channel.xml")
+                If ReadChannelType.ToLower().Contains(">tcp<") Then
+                    ChnType = 1
+                Else
+                    ChnType = 0
+                End If
+            Else
+                ChnType = 0
+            End If
+            If ChnType = 0 Then
+
+                ChannelServices.RegisterChannel(New HttpChannel(New Hashtable From {{"port", channelport}, {"bindTo", My.Settings.RemotingBindTo}}, Nothing, Nothing), False)
+                WriteLog("HttpChannel Registration Successfull " & channelport)
+                RemotingConfiguration.CustomErrorsMode = CustomErrorsModes.Off
+                RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteClass.RemoteServer), uri, WellKnownObjectMode.Singleton)
+            Else
+
+                ChannelServices.RegisterChannel(New TcpChannel(New Hashtable From {{"port", channelport}, {"bindTo", My.Settings.RemotingBindTo}}, Nothing, Nothing), False)
+                WriteLog("TcpChannel Registration Successfull " & channelport)
+                RemotingConfiguration.CustomErrorsMode = CustomErrorsModes.Off
+                RemotingConfiguration.RegisterWellKnownServiceType(GetType(RemoteClass.RemoteServer), uri, WellKnownObjectMode.Singleton)
+            End If
+
+        Catch ex As Exception
+            flgChnnl = False
+            WriteLog("Chennel Reistration Error is : " & ex.Message)
+        End Try
+        If flgChnnl = True Then
+            WriteLog("Channels Registered.")
+        End If
+    End Sub
+    ''' <summary>
+    ''' Makes from the schema SQL the template files the installer shipped beside the program (db, db(2012) to
+    ''' db(2026), default …) where Database\ has no copy yet, so that MoveFiles puts them into Database\.
+    ''' </summary>
+    Sub MakeShippedTemplates()
+        Try
+            Directory.CreateDirectory(Application.StartupPath & "\Database")
+            Dim yr As Integer
+            For yr = 2011 To 2026
+                Dim name As String = IIf(yr = 2011, "", "(" & yr & ")")
+                If Not File.Exists(Application.StartupPath & "\Database\Template" & name & ".mdb") Then MakeDatabase("Template.sql", Application.StartupPath & "\db" & name)
+            Next
+            For Each name As String In New String() {"", "(2015)", "(2016)", "(2015)New", "(2016)New", "(2017)", "(2017)indas", "(2017)newci"}
+                If Not File.Exists(Application.StartupPath & "\Database\Default" & name & ".mdb") Then MakeDatabase("Default.sql", Application.StartupPath & "\default" & name)
+            Next
+        Catch ex As Exception
+            WriteLog("MakeShippedTemplates : " & ex.Message)
+        End Try
+    End Sub
     Sub MoveFiles()
         Try
             If File.Exists(Application.StartupPath & "\Viewer.exe") Then
@@ -968,7 +991,9 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_InstallClient.Click
-
+        mdl_frm_Database_Setup = New frm_Database_Setup
+        mdl_frm_Database_Setup.SetSetting()
+        mdl_frm_Database_Setup.ShowDialog()
     End Sub
     Private Sub InstallTaxSrv()
         If CheckService("XBRLServer") = False Then

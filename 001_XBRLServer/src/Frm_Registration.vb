@@ -923,6 +923,24 @@ Public Class Frm_Registration
         End If
     End Sub
     ''' <summary>
+    ''' Shows the client details the web service holds for the product found on this machine, after
+    ''' closing the wait form that LinkLabel1_LinkClicked opened.
+    ''' </summary>
+    Private Sub Registered(ByVal doc As XmlDocument)
+        For Each frm As Frm_Wait In Application.OpenForms.OfType(Of Frm_Wait)().ToList()
+            frm.Close()
+        Next
+        If doc.DocumentElement Is Nothing Then
+            MsgBox("No registration details found for this computer.", MsgBoxStyle.Information, "WEB-e-TAX")
+        Else
+            Dim details As String = ""
+            For Each node As XmlNode In doc.DocumentElement.ChildNodes
+                details = details & node.Name & " : " & node.InnerText & vbCrLf
+            Next
+            MsgBox(details, MsgBoxStyle.Information, "WEB-e-TAX")
+        End If
+    End Sub
+    ''' <summary>
     ''' Tries the settings readers in a fixed order and returns the first value that is at least 5
     ''' characters long after trimming.
     ''' </summary>

@@ -66,6 +66,15 @@ Public Class frm_Database_Setup
     Private Sub Btn_TestConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_TestConnection.Click
         Dim XMLStr As String = ""
         Dim index As Integer = 0
+        If Btn_TestConnection.Text = "&Install" Then
+            Dim AL As New ArrayList
+            For index = 0 To lvw_databases.CheckedItems.Count - 1 Step 1
+                AL.Add(lvw_databases.CheckedItems.Item(index).Text)
+            Next
+            Me.Close()
+            Cli_Install(AL)
+            Exit Sub
+        End If
         ' Only checked items go in, one uln element per line.
         For index = 0 To lvw_databases.CheckedItems.Count - 1 Step 1
             XMLStr = XMLStr & "<uln>" & lvw_databases.CheckedItems.Item(index).Text & "</uln>" & vbCrLf

@@ -134,9 +134,9 @@ Module mdl_ClientInstall
             ' Uses only the drive letter of the Programs folder and appends the fixed All Users
             ' Startup path beneath it.
             uploadFolder = Left(Environment.GetFolderPath(Environment.SpecialFolder.Programs), 1) & ":\Documents and Settings\All Users\Start Menu\Programs\Startup"
-            If File.Exists(uploadFolder & "\XBRLServer.lnk") Then
+            If System.IO.File.Exists(uploadFolder & "\XBRLServer.lnk") Then
                 Try
-                    File.Delete(uploadFolder & "\XBRLServer.lnk")
+                    System.IO.File.Delete(uploadFolder & "\XBRLServer.lnk")
                 Catch ex As Exception
 
                 End Try
@@ -169,7 +169,7 @@ Module mdl_ClientInstall
 
             ' The shortcut is created only when it is absent, so an existing startup shortcut is
             ' left unchanged.
-            If File.Exists(uploadFolder & "\XBRLServer.lnk") = False Then
+            If System.IO.File.Exists(uploadFolder & "\XBRLServer.lnk") = False Then
                 Try
                     strServerName = objShell.SpecialFolders("Programs")
                     objShortCut = objShell.CreateShortcut(uploadFolder & "\XBRLServer.lnk")
@@ -214,7 +214,7 @@ Module mdl_ClientInstall
 
             ' The whole block runs only when the desktop has no XBRLServer.lnk. It removes older
             ' shortcut names and then creates the current shortcut with a Ctrl+W hotkey.
-            If File.Exists(uploadFolder & "\XBRLServer.lnk") = False Then
+            If System.IO.File.Exists(uploadFolder & "\XBRLServer.lnk") = False Then
 
                 'Code for deleting the shortcut in diffrent format
                 'which is available on desktop and this code may vary with different systems
@@ -230,14 +230,14 @@ Module mdl_ClientInstall
                 Catch
                 End Try
                 Try
-                    If File.Exists(uploadFolder & "\XBRLServer.lnk") Then
+                    If System.IO.File.Exists(uploadFolder & "\XBRLServer.lnk") Then
                         Exit Sub
                     End If
                     fsoDeleteShorCut.DeleteFile(uploadFolder & "\XBRLServer.lnk.lnk", True)
                 Catch ex As Exception
                     Try
                         uploadFolder = Left(uploadFolder, 26)
-                        If File.Exists(uploadFolder & "\XBRLServer.lnk") Then
+                        If System.IO.File.Exists(uploadFolder & "\XBRLServer.lnk") Then
                             Exit Sub
                         End If
                         fsoDeleteShorCut.DeleteFile(uploadFolder & "All Users\Desktop\XBRLServer.lnk", True)
@@ -302,7 +302,7 @@ Module mdl_ClientInstall
                 Catch
                 End Try
             End Try
-            EncryptFile(sFilePath & "\BackUP.dll", sFilePath & "\BackUp.enc", DecCode)
+            EncryptFile(sFilePath & "\BackUP.dll", sFilePath & "\BackUP.enc", DecCode)
             Try
                 Dim objFile1 As New System.IO.FileInfo(sFilePath & "\BackUP.dll")
                 If objFile1.Exists Then

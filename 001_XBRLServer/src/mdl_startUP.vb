@@ -208,14 +208,14 @@ Module mdl_startUP
             openfile.Close()
             openfile.Dispose()
 
-            If System.IO.File.Exists(Application.StartupPath + "\BackUp.enc") Then
+            If System.IO.File.Exists(Application.StartupPath + "\BackUP.enc") Then
                 Try
-                    System.IO.File.Delete(Application.StartupPath + "\BackUp.enc")
+                    System.IO.File.Delete(Application.StartupPath + "\BackUP.enc")
                 Catch ex As Exception
                     MessageBox.Show("Error in saving settings")
                 End Try
             End If
-            EncryptFile(Application.StartupPath + "\BackUp.dll", Application.StartupPath + "\BackUp.enc", DecCode)
+            EncryptFile(Application.StartupPath + "\BackUp.dll", Application.StartupPath + "\BackUP.enc", DecCode)
 
             System.IO.File.Delete(Application.StartupPath + "\BackUp.dll")
         Catch ex As Exception
@@ -266,7 +266,7 @@ Module mdl_startUP
                     End
                 ElseIf XBRLType_No = "qfzqj76me23bp" Then
                     XBRLType = "MultiUser"
-                    XBRL.Type = XBRL.XBRLType.MultiUser
+                    XBRL.Type = XBRL.XBRLType.MultiuserNew
                 Else
                     If RunFlag = False Then
                         MsgBox("Unable to Load Configuration Setting." + vbNewLine + "Please Contact to Vendor or Reinstall Product." + vbNewLine + vbNewLine + "Application Terminated.", MsgBoxStyle.Critical, "Configuration Error # 00UW349")
@@ -1181,7 +1181,7 @@ Module mdl_startUP
                 End Try
 
             End Try
-            EncryptFile(appStartupPath + "\BackUP.dll", appStartupPath + "\BackUp.enc", DecCode)
+            EncryptFile(appStartupPath + "\BackUP.dll", appStartupPath + "\BackUP.enc", DecCode)
             Try
                 Dim fi As New FileInfo(appStartupPath + "\BackUP.dll")
                 If fi.Exists Then

@@ -35,7 +35,7 @@ Partial Public Class RemoteServer
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
             ' ConP is never opened here. Fill opens and closes it for each call, so each query
             ' against the default database uses its own open and close.
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             da = New OleDbDataAdapter("", ConP)
             da.SelectCommand.CommandText = "Select * from PresentationOld"
             ' PresentationOld is returned under the name "Presentation" and SchedulesIndas under
@@ -193,7 +193,7 @@ Partial Public Class RemoteServer
             End If
             Dim db_ConnectionString As String
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             da = New OleDbDataAdapter("", ConP)
             da.SelectCommand.CommandText = "Select * from PresentationOld"
             da.Fill(ds, "Presentation")
@@ -277,7 +277,7 @@ Partial Public Class RemoteServer
         Try
             Dim db_ConnectionString As String
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             da = New OleDbDataAdapter("", ConP)
             ' ToLower makes the file-name test case-insensitive. Both branches give "Table" the
             ' same columns in the same order, so clients can read it alike.
@@ -331,7 +331,7 @@ Partial Public Class RemoteServer
             End If
             Dim db_ConnectionString As String
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             Dim da As New OleDbDataAdapter("", ConP)
             da.SelectCommand.CommandText = "Select Id,Pid,DisplayName,LabelName,Rolename,DataType,ItemType,Flag_S2,flag_N2," & _
                                             "TableName,IsAbstract,OrderNo from PresentationOld"
@@ -375,7 +375,7 @@ Partial Public Class RemoteServer
             End If
             Dim db_ConnectionString As String
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             da = New OleDbDataAdapter("", ConP)
             da.SelectCommand.CommandText = "Select * from Presentation"
             da.Fill(ds, "Presentation")
@@ -483,7 +483,7 @@ Partial Public Class RemoteServer
             End If
             Dim db_ConnectionString As String
             db_ConnectionString = GetDefaultDatabaseConnString(NewConstr)
-            Dim ConP As New OleDb.OleDbConnection(db_ConnectionString)
+            Dim ConP As New OleDbConnection(db_ConnectionString)
             da = New OleDbDataAdapter("", ConP)
             da.SelectCommand.CommandText = "Select * from Presentation"
             da.Fill(ds, "Presentation")

@@ -18,7 +18,6 @@ Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.CrystalReports
 Imports CrystalDecisions.Shared
 Imports Crystal = CrystalDecisions.CrystalReports.Engine
-Imports System.Web.UI.Page
 Imports System.Data.Odbc
 Imports ionic.Zip
 Imports System.Xml.Serialization

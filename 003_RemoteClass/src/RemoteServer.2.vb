@@ -80,7 +80,7 @@ Partial Public Class RemoteServer
         Try
             Dim SqlCon As OleDbConnection
             Dim AccessTbl As DataTable
-            SqlCon = New Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database\WCORG.mdb")
+            SqlCon = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database\WCORG.mdb")
 
             SqlCon.Open()
             AccessTbl = SqlCon.GetSchema("Tables")
@@ -100,7 +100,7 @@ Partial Public Class RemoteServer
     Private Sub CreateSettingTable()
         Dim tCon As OleDbConnection
         Dim tCmd As OleDbCommand
-        tCon = New Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database\WCORG.mdb")
+        tCon = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database\WCORG.mdb")
         tCmd = New OleDbCommand("CREATE TABLE RegistrationInfo([ID] AUTOINCREMENT,[RegDate] DECIMAL(18),[tmr] DECIMAL(18),[RegKey] TEXT(255),[Cdkey] TEXT(255),[ActKey] TEXT(255), [FlagN1] DECIMAL(18) , [FlagN2] DECIMAL(18) ,[FlagC1] TEXT(255) ,[FlagC2] TEXT(255))", tCon)
         tCon.Open()
         tCmd.ExecuteNonQuery()
@@ -189,8 +189,8 @@ Partial Public Class RemoteServer
                         Dim Filename As String = Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb"
 
                         If System.IO.File.Exists(Filename) = True Then
-                            Dim conncomp As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb")
-                            Dim da As New OleDb.OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
+                            Dim conncomp As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb")
+                            Dim da As New OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
                             da.Fill(tblUnit)
                             For Each dr As DataRow In tblUnit.Rows
                                 Dim Unitfn As String = ""
@@ -219,8 +219,8 @@ Partial Public Class RemoteServer
                     Dim TmpYear As String = CurrYear.ToString
                     Dim Filename As String = Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb"
                     If System.IO.File.Exists(Filename) = True Then
-                        Dim conncomp As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb")
-                        Dim da As New OleDb.OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
+                        Dim conncomp As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId.ToString.Trim & ".mdb")
+                        Dim da As New OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
                         da.Fill(tblUnit)
                         For Each dr As DataRow In tblUnit.Rows
                             Dim Unitfn As String = ""
@@ -308,8 +308,8 @@ Partial Public Class RemoteServer
                     Dim TmpYear As String = CurrntYr.ToString
                     Dim Filename As String = Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb"
                     If System.IO.File.Exists(Filename) = True Then
-                        Dim conncomp As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb")
-                        Dim da As New OleDb.OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
+                        Dim conncomp As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb")
+                        Dim da As New OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
                         da.Fill(tblUnit)
                         For Each dr As DataRow In tblUnit.Rows
                             Dim Unitfn As String = ""
@@ -326,8 +326,8 @@ Partial Public Class RemoteServer
                 Dim TmpYear As String = CurrYear.ToString
                 Dim Filename As String = Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb"
                 If System.IO.File.Exists(Filename) = True Then
-                    Dim conncomp As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb")
-                    Dim da As New OleDb.OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
+                    Dim conncomp As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" & Application.StartupPath & "\Database(" & TmpYear.ToString & ")\Comp" & CompId & ".mdb")
+                    Dim da As New OleDbDataAdapter("Select * From UnitMaster where DelFlag='0'", conncomp)
                     da.Fill(tblUnit)
                     For Each dr As DataRow In tblUnit.Rows
                         Dim Unitfn As String = ""

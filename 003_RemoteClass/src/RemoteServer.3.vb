@@ -18,7 +18,7 @@ Partial Public Class RemoteServer
         Dim compId As Integer
         Dim fs As StreamWriter
         Dim sDisplay As String
-        Dim Cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
+        Dim Cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
 
         Try
             If Cn.State = ConnectionState.Closed Then Cn.Open()
@@ -31,7 +31,7 @@ Partial Public Class RemoteServer
                 sql = sql & ""
 
 
-                Dim cmd As New OleDb.OleDbCommand()
+                Dim cmd As New OleDbCommand()
                 cmd.CommandText = sql
                 cmd.CommandTimeout = 120
                 cmd.Connection = Cn
@@ -67,7 +67,7 @@ Partial Public Class RemoteServer
         Dim DsWord As New DataSet
         Dim DsChk As DataSet
         Dim fs As StreamWriter
-        Dim Cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
+        Dim Cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
 
         Try
             Cn.Open()
@@ -77,7 +77,7 @@ Partial Public Class RemoteServer
             sql = sql & ""
 
 
-            Dim cmd As New OleDb.OleDbCommand()
+            Dim cmd As New OleDbCommand()
             cmd.CommandText = sql
             cmd.CommandTimeout = 120
             cmd.Connection = Cn
@@ -131,9 +131,9 @@ Partial Public Class RemoteServer
     Public Function CheckIfCanCreate() As Boolean
         Try
             Dim DsCheck As New DataTable
-            Dim MyOleDbConn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
+            Dim MyOleDbConn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb")
             MyOleDbConn.Open()
-            Dim MyOleDbDataAdapter As New System.Data.OleDb.OleDbDataAdapter("Select * from organisation", MyOleDbConn)
+            Dim MyOleDbDataAdapter As New OleDbDataAdapter("Select * from organisation", MyOleDbConn)
             MyOleDbDataAdapter.Fill(DsCheck)
             MyOleDbConn.Close()
 

@@ -211,12 +211,12 @@ Partial Public Class RemoteServer
             Dim arrList As ArrayList = ConvertinByte.GetByteArrList(_cmd)
             Dim pName As String = ""
             Dim pValue As Object
-            Dim pType As OleDb.OleDbType
+            Dim pType As OleDbType
             Dim pSize As Integer
             Dim cnt As Integer = 0
             For Each pName In CType(arrList(0), ArrayList)
                 pValue = CType(arrList(1), ArrayList).Item(cnt)
-                pType = CType(CType(arrList(2), ArrayList).Item(cnt), OleDb.OleDbType)
+                pType = CType(CType(arrList(2), ArrayList).Item(cnt), OleDbType)
                 pSize = CInt(CType(arrList(3), ArrayList).Item(cnt))
                 cmd.Parameters.Add(pName, pType, pSize)
                 cmd.Parameters(pName).Value = pValue

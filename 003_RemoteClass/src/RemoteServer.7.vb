@@ -18,8 +18,8 @@ Partial Public Class RemoteServer
     ''' exception to the log. msg is set only when no connection is registered.
     ''' </summary>
     Public Sub UpdateDatabaseCommon(ByVal NewConstr As String, ByRef msg As String, ByVal CYyear As String)
-        Dim oldCon As System.Data.OleDb.OleDbConnection = Nothing
-        Dim NewCon As System.Data.OleDb.OleDbConnection = Nothing
+        Dim oldCon As OleDbConnection = Nothing
+        Dim NewCon As OleDbConnection = Nothing
         Dim CmdNew As OleDbCommand
         ' The text after the last backslash, e.g. "C:\Data\Sample.mdb" gives "Sample.mdb". With no
         ' backslash, LastIndexOf returns -1 and the whole string is used.
@@ -89,10 +89,10 @@ Partial Public Class RemoteServer
 
         Try
 
-            Dim cmday As OleDb.OleDbDataAdapter
+            Dim cmday As OleDbDataAdapter
             ' TOP 1 is enough because only the column list is needed. Fill builds the columns from
             ' the schema even when the table has no rows.
-            cmday = New OleDb.OleDbDataAdapter("Select top 1 * from companyMas", oldCon)
+            cmday = New OleDbDataAdapter("Select top 1 * from companyMas", oldCon)
 
             Dim CompmasManula As DataTable = New DataTable()
             cmday.Fill(CompmasManula)
@@ -110,8 +110,8 @@ Partial Public Class RemoteServer
 
         Try
 
-            Dim cmday1 As OleDb.OleDbDataAdapter
-            cmday1 = New OleDb.OleDbDataAdapter("Select top 1 * from TagData", oldCon)
+            Dim cmday1 As OleDbDataAdapter
+            cmday1 = New OleDbDataAdapter("Select top 1 * from TagData", oldCon)
 
             Dim TagMasdt As DataTable = New DataTable()
             cmday1.Fill(TagMasdt)
@@ -173,8 +173,8 @@ Partial Public Class RemoteServer
         ' steps fail silently.
         Try
             WriteLog("TypedData update started...")
-            Dim cmdytdTagdata As OleDb.OleDbDataAdapter
-            cmdytdTagdata = New OleDb.OleDbDataAdapter("Select top 1 * from TypedData", oldCon)
+            Dim cmdytdTagdata As OleDbDataAdapter
+            cmdytdTagdata = New OleDbDataAdapter("Select top 1 * from TypedData", oldCon)
 
             Dim TagTPdata As DataTable = New DataTable()
             cmdytdTagdata.Fill(TagTPdata)
@@ -191,8 +191,8 @@ Partial Public Class RemoteServer
         End Try
         Try
             WriteLog("AutoFill update started...")
-            Dim oledbAfAda As OleDb.OleDbDataAdapter
-            oledbAfAda = New OleDb.OleDbDataAdapter("Select top 1 * from AutoFill", oldCon)
+            Dim oledbAfAda As OleDbDataAdapter
+            oledbAfAda = New OleDbDataAdapter("Select top 1 * from AutoFill", oldCon)
 
             Dim dtAF As DataTable = New DataTable()
             oledbAfAda.Fill(dtAF)
@@ -209,8 +209,8 @@ Partial Public Class RemoteServer
         End Try
         Try
             WriteLog("TangibleAssets update started...")
-            Dim OTAdt As OleDb.OleDbDataAdapter
-            OTAdt = New OleDb.OleDbDataAdapter("Select top 1 * from TangibleAssets", oldCon)
+            Dim OTAdt As OleDbDataAdapter
+            OTAdt = New OleDbDataAdapter("Select top 1 * from TangibleAssets", oldCon)
 
             Dim tabDt As DataTable = New DataTable()
             OTAdt.Fill(tabDt)
@@ -230,8 +230,8 @@ Partial Public Class RemoteServer
         End Try
 
         Try
-            Dim OTAdt As OleDb.OleDbDataAdapter
-            OTAdt = New OleDb.OleDbDataAdapter("Select top 1 * from InTangibleAssets", oldCon)
+            Dim OTAdt As OleDbDataAdapter
+            OTAdt = New OleDbDataAdapter("Select top 1 * from InTangibleAssets", oldCon)
 
             Dim tabDt As DataTable = New DataTable()
             OTAdt.Fill(tabDt)
@@ -246,8 +246,8 @@ Partial Public Class RemoteServer
         Catch ex As Exception
         End Try
         Try
-            Dim OTAdtNew As OleDb.OleDbDataAdapter
-            OTAdtNew = New OleDb.OleDbDataAdapter("Select top 1 * from NewNotesTagging", oldCon)
+            Dim OTAdtNew As OleDbDataAdapter
+            OTAdtNew = New OleDbDataAdapter("Select top 1 * from NewNotesTagging", oldCon)
 
             Dim TagTPdata As DataTable = New DataTable()
             OTAdtNew.Fill(TagTPdata)
@@ -265,8 +265,8 @@ Partial Public Class RemoteServer
         ' earlier years refresh ParticularsNew instead.
         If Val(CYyear) >= 2015 Then
             Try
-                Dim dim1 As OleDb.OleDbDataAdapter
-                dim1 = New OleDb.OleDbDataAdapter("Select count(Id) from DesignationMas where DesignationCode =15 and Designation='Director appointed in casual vacancy'", oldCon)
+                Dim dim1 As OleDbDataAdapter
+                dim1 = New OleDbDataAdapter("Select count(Id) from DesignationMas where DesignationCode =15 and Designation='Director appointed in casual vacancy'", oldCon)
                 Dim d1 As DataTable = New DataTable()
                 dim1.Fill(d1)
 
@@ -303,8 +303,8 @@ Partial Public Class RemoteServer
         Else
 
             Try
-                Dim mydata As OleDb.OleDbDataAdapter
-                mydata = New OleDb.OleDbDataAdapter("Select * from ParticularsNew", oldCon)
+                Dim mydata As OleDbDataAdapter
+                mydata = New OleDbDataAdapter("Select * from ParticularsNew", oldCon)
                 Dim t As DataTable = New DataTable()
                 mydata.Fill(t)
 
@@ -335,8 +335,8 @@ Partial Public Class RemoteServer
         End If
         Try
             WriteLog("InTangibleAssets1 update started...")
-            Dim OTAdt As OleDb.OleDbDataAdapter
-            OTAdt = New OleDb.OleDbDataAdapter("Select top 1 * from InTangibleAssets1", oldCon)
+            Dim OTAdt As OleDbDataAdapter
+            OTAdt = New OleDbDataAdapter("Select top 1 * from InTangibleAssets1", oldCon)
 
             Dim tabDt As DataTable = New DataTable()
             ' Fill also opens a closed connection itself and closes it again afterwards. Opening
@@ -388,8 +388,8 @@ Partial Public Class RemoteServer
         End Try
         Try
             WriteLog("Reconcilation update started...")
-            Dim OTAdt As OleDb.OleDbDataAdapter
-            OTAdt = New OleDb.OleDbDataAdapter("Select top 1 * from Reconcilation", oldCon)
+            Dim OTAdt As OleDbDataAdapter
+            OTAdt = New OleDbDataAdapter("Select top 1 * from Reconcilation", oldCon)
 
             Dim tabDt As DataTable = New DataTable()
             If oldCon.State <> ConnectionState.Open Then
@@ -501,8 +501,8 @@ Partial Public Class RemoteServer
                 Try
 
 
-                    Dim cmdyTag1 As OleDb.OleDbDataAdapter
-                    cmdyTag1 = New OleDb.OleDbDataAdapter("Select id,elementname from tagdata where tbname='Disclosure of impairment loss recognised or reversed [Table]' order by id", oldCon)
+                    Dim cmdyTag1 As OleDbDataAdapter
+                    cmdyTag1 = New OleDbDataAdapter("Select id,elementname from tagdata where tbname='Disclosure of impairment loss recognised or reversed [Table]' order by id", oldCon)
                     Dim Tagdt1 As DataTable = New DataTable()
                     Dim elname As String = ""
                     cmdyTag1.Fill(Tagdt1)
@@ -566,8 +566,8 @@ Partial Public Class RemoteServer
 
         End Try
         Try
-            Dim cmday As OleDb.OleDbDataAdapter
-            cmday = New OleDb.OleDbDataAdapter("Select top 1 * from CompanyMas", oldCon)
+            Dim cmday As OleDbDataAdapter
+            cmday = New OleDbDataAdapter("Select top 1 * from CompanyMas", oldCon)
 
             Dim CompmasManula As DataTable = New DataTable()
             cmday.Fill(CompmasManula)

@@ -518,15 +518,15 @@ Partial Public Class RemoteServer
             sw.Close()
             sw.Dispose()
             WriteLog("Create user : " & MaxUsersAllowed)
-            If (System.IO.File.Exists(Application.StartupPath & "\BackUp.enc")) Then
+            If (System.IO.File.Exists(Application.StartupPath & "\BackUP.enc")) Then
                 Try
-                    System.IO.File.Delete(Application.StartupPath & "\BackUp.enc")
+                    System.IO.File.Delete(Application.StartupPath & "\BackUP.enc")
                 Catch ex As Exception
                     MessageBox.Show("Error in saving settings 1")
                     WriteLog("Error Occurs in CreateUserFile 1 : " & ex.Message)
                 End Try
             End If
-            EncryptFile(Application.StartupPath & "\BackUp.dll", Application.StartupPath & "\BackUp.enc", GenrateDecryptCode)
+            EncryptFile(Application.StartupPath & "\BackUp.dll", Application.StartupPath & "\BackUP.enc", GenrateDecryptCode)
             System.IO.File.Delete(Application.StartupPath & "\BackUp.dll")
         Catch ex As Exception
             MessageBox.Show("Error in saving settings 2")

@@ -10,10 +10,12 @@ Public Class XBRL
     Private Shared _XBRLType As XBRLType
     Private Shared _ProductType As PType
     ''' <summary>
-    ''' Unlike the other string fields, Key has no initializer and stays Nothing until it is
+    ''' Unlike the other string fields, Ky has no initializer and stays Nothing until it is
     ''' assigned.
     ''' </summary>
-    Public Shared Property Key As String
+    Public Shared Property Ky As String
+    Public Shared Property IsBranch As Boolean
+    Public Shared objLog As New Logger
     Private Shared _IsCombo As Boolean = False
     Private Shared _Version As String = ""
     Private Shared _CDKey As String = ""
@@ -86,6 +88,17 @@ Public Class XBRL
         None
         SingleUser
         MultiUser
+        MultiuserNew
+        XBRLEmpty
+        Normal = SingleUser
+        Multi = MultiUser
+        TEXTFILE = MultiUser
+    End Enum
+
+    ''' <summary>The client's install kind, held in Type: LocalServer is Normal, RemoteServer is Multi.</summary>
+    Public Enum ServerType
+        LocalServer = XBRLType.Normal
+        RemoteServer = XBRLType.Multi
     End Enum
 
     ''' <summary>
@@ -97,6 +110,26 @@ Public Class XBRL
         RS
         XBRLRS
         XBRLMCA
+        Base
+        Standard
+        Advance
+        Professional
+        Enterprise
+        Review
+        PremiumPre
+        Lorraria
+        Standard_2015
+        Advance_2015
+        Professional_2015
+        Enterprise_2015
+        PremiumPre_2015
+        Lorraria_2015
+        Standard_2019
+        Advance_2019
+        Enterprise_2019
+        eXBRL = XBRL
+        eBS = RS
+        eBSXBRL = XBRLRS
     End Enum
 
     Public Shared Property Type() As XBRLType
@@ -238,5 +271,45 @@ Public Class XBRL
     End Property
 
     Private Shared _DecCode As String = ""
+
+    ''' <summary>A loop bound read from a late-bound count.</summary>
+    Public Shared Function chklnt(ByVal value As Object) As Integer
+        Return CInt(value)
+    End Function
+
+    ''' <summary>The server's address for the log: name=value pairs joined with "; ".</summary>
+    Public Shared Function RemoteServerAddress(ByVal ParamArray nameValues() As String) As String
+        Dim parts As New List(Of String)
+        For i As Integer = 0 To nameValues.Length - 2 Step 2
+            parts.Add(nameValues(i) & "=" & nameValues(i + 1))
+        Next
+        Return String.Join("; ", parts)
+    End Function
+
+    ''' <summary>The client's log: one dated line a message in BsXbrlLog.txt beside the program.</summary>
+    Public Class Logger
+        Public Sub Info(ByVal msg As String)
+            Write("INFO", msg)
+        End Sub
+
+        Public Sub InfoFormat(ByVal format As String, ByVal ParamArray args() As Object)
+            Write("INFO", String.Format(format, args))
+        End Sub
+
+        Public Sub [Error](ByVal msg As String)
+            Write("ERROR", msg)
+        End Sub
+
+        Public Sub MethodEntering(ByVal method As String)
+            Write("INFO", "Entering " & method)
+        End Sub
+
+        Private Sub Write(ByVal level As String, ByVal msg As String)
+            Try
+                IO.File.AppendAllText(Application.StartupPath & "\BsXbrlLog.txt", Date.Now.ToString() & " : " & level & " " & msg & vbCrLf)
+            Catch ex As Exception
+            End Try
+        End Sub
+    End Class
 
 End Class

@@ -46,7 +46,7 @@ Partial Public Class BalanceSheetForm
         Dim currentNode As TreeGridNode = CType(sender, TreeGridView).CurrentNode
         AccumulateNodeTotals(currentNode)
     End Sub
-    Private Sub ValidateInputText(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ValidateInputText(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Ledger.TextChanged
 
         ' Any exception ends the check without any message and leaves _selectionKey unchanged.
         Try

@@ -1,5 +1,5 @@
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class BalanceSheetForm
     Inherits Form
@@ -150,7 +150,7 @@ Partial Public Class BalanceSheetForm
         lbl_Final_Total_Status.Text = _statusText & Math.Abs(Val(difference)).ToString(ManifestDataHolder.GetString2(58274))
     End Sub
 
-    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs) Handles MyBase.Load
         TreeGridView1.DefaultCellStyle.Font = New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(159116), CType(EnumLookup.GetInt(159120), FontStyle))
         GetData()
         ReloadTrees()
@@ -277,7 +277,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub OnLedgerKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnLedgerKeyDown(sender As Object, e As KeyEventArgs) Handles txt_Ledger.KeyDown
         If CInt(e.KeyCode) = EnumLookup.GetInt(159288) Then
             If lst_ledger.Items.Count > EnumLookup.GetInt(159292) Then
                 lst_ledger.Items(EnumLookup.GetInt(159296)).Selected = EnumLookup.GetInt(159300) <> 0
@@ -312,13 +312,13 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub HandleKeyRefresh(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyRefresh(sender As Object, e As KeyEventArgs) Handles lst_ledger.KeyDown
         If CInt(e.KeyCode) = EnumLookup.GetInt(159332) Then
             ApplySearch()
         End If
     End Sub
 
-    Private Sub HandleMouseRefresh(sender As Object, e As MouseEventArgs)
+    Private Sub HandleMouseRefresh(sender As Object, e As MouseEventArgs) Handles lst_ledger.MouseDoubleClick
         ApplySearch()
     End Sub
 
@@ -442,11 +442,11 @@ Partial Public Class BalanceSheetForm
         grid.Focus()
     End Sub
 
-    Private Sub OnActivated(sender As Object, e As EventArgs)
+    Private Sub OnActivated(sender As Object, e As EventArgs) Handles btn_close.Click
         Me.Close()
     End Sub
 
-    Private Sub OnCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles TreeGridView1.CellClick, TreeGridView2.CellClick
         ' This flag suppresses exactly one click and resets itself.
         If _isSyncing Then
             _isSyncing = EnumLookup.GetInt(159484) <> 0
@@ -478,7 +478,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub OnSaveClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles btn_Save.Click
         SaveTreesToDataSet()
         Dim result As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(265497))
     End Sub

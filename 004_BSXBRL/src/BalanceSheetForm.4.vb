@@ -118,7 +118,7 @@ Partial Public Class BalanceSheetForm
         Next
     End Sub
 
-    Private Sub OnGroupMasterClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnGroupMasterClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GroupMaster.Click
         Dim frm As New frm_GroupMaster
         AddHandler frm.FormClosing, AddressOf OnFormClosingRefresh
         frm.MdiParent = MainForm
@@ -133,7 +133,7 @@ Partial Public Class BalanceSheetForm
             GetData()
         End If
     End Sub
-    Private Sub LedgerMasterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LedgerMasterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_LedgerMaster.Click
         ' Marks that a reload is needed, because RefreshIfNeeded checks this flag.
         IsHighlighted = True
         Dim frm As New frm_LedgerMaster
@@ -147,7 +147,7 @@ Partial Public Class BalanceSheetForm
     ''' _openType 1 sends the OptGridLi option and any other value sends OptGridTSA. Both trees are
     ''' then reloaded.
     ''' </summary>
-    Private Sub OnFormChangeClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormChangeClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_FormChange.Click
         If _openType = 1 Then
             SendOption(OptGridLi.ID)
         Else
@@ -156,7 +156,7 @@ Partial Public Class BalanceSheetForm
         ReloadTrees()
     End Sub
 
-    Private Sub ExportToExcel1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ExportToExcel1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Export_To_Excel.Click
         Try
             Dim file As New SaveFileDialog
             file.DefaultExt = ".xls"

@@ -80,7 +80,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub HookTextBoxKeyPress(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub HookTextBoxKeyPress(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles TreeGridView1.EditingControlShowing, TreeGridView2.EditingControlShowing
         Dim tbBox As TextBox = CType(e.Control, TextBox)
         Try
             ' The editing TextBox can be reused for later edits. Removing the handler first keeps
@@ -91,10 +91,10 @@ Partial Public Class BalanceSheetForm
         End Try
     End Sub
 
-    Private Sub OnKeyPressNoop(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub HandleTextBoxKeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
     End Sub
 
-    Private Sub EditSelectedAccount(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EditSelectedAccount(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModifyToolStripMenuItem.Click
         If TreeGridView1.Focused Then
             _liabilityRootNode = TreeGridView1.CurrentNode
         ElseIf TreeGridView2.Focused Then
@@ -119,7 +119,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub ShowNodeContextMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub ShowNodeContextMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles TreeGridView1.CellMouseClick, TreeGridView2.CellMouseClick
         If CInt(e.Button) = GetInt(161028) Then
             Dim mouseNode As TreeGridNode = CType(sender, TreeGridView).GetNodeForRow(e.RowIndex)
             CType(sender, TreeGridView).CurrentCell = mouseNode.Cells(GetInt(161032))
@@ -137,7 +137,7 @@ Partial Public Class BalanceSheetForm
     Private Sub OnPreviewCancel(ByVal sender As Object, ByVal e As CancelEventArgs)
     End Sub
 
-    Private Sub HandleNodeDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub HandleNodeDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeGridView1.DragDrop, TreeGridView2.DragDrop
         Try
             Dim pt As Point = CType(sender, TreeGridView).PointToClient(New Point(e.X, e.Y))
             _dragLevel = CType(sender, TreeGridView).HitTest(pt.X, pt.Y).RowIndex
@@ -172,7 +172,7 @@ Partial Public Class BalanceSheetForm
         End Try
     End Sub
 
-    Private Sub OnDragDropAction(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub OnDragDropAction(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TreeGridView1.DragOver, TreeGridView2.DragOver
         e.Effect = CType(GetInt(161068), DragDropEffects)
         If _dragSourceNode IsNot Nothing Then
             ' Keeping the dragged node collapsed moves it as one row, with its subtree hidden.
@@ -180,7 +180,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub OnMouseDownRecordNode(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseDownRecordNode(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeGridView1.MouseDown, TreeGridView2.MouseDown
         Try
             _dragSourceNode = CType(sender, TreeGridView).GetNodeForRow(CType(sender, TreeGridView).HitTest(e.X, e.Y).RowIndex)
             If _dragSourceNode IsNot Nothing Then
@@ -202,7 +202,7 @@ Partial Public Class BalanceSheetForm
         End Try
     End Sub
 
-    Private Sub OnMouseMoveDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseMoveDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeGridView1.MouseMove, TreeGridView2.MouseMove
         If (CInt(e.Button) And GetInt(161096)) = GetInt(161100) Then
             If _dragBox <> Rectangle.Empty Then
                 If Not _dragBox.Contains(e.X, e.Y) Then
@@ -280,7 +280,7 @@ Partial Public Class BalanceSheetForm
         Return result
     End Function
 
-    Private Sub AddAccount(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddAccount(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddAccountToolStripMenuItem.Click
         Dim accountPosition As String = Nothing
         If TreeGridView1.Focused Then
             _keyMode = GetInt(161168)
@@ -333,7 +333,7 @@ Partial Public Class BalanceSheetForm
         End If
     End Sub
 
-    Private Sub OnMouseDownCapture(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseDownCapture(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeGridView1.MouseDown, TreeGridView2.MouseDown
         _mouseDownX = e.X
         _mouseDownY = e.Y
     End Sub

@@ -3,7 +3,7 @@ Imports System.Security.Cryptography
 
 Public Class CODEC
 
-    Public Shared Function Encrypt2(ByVal strText As String, ByVal strEncrKey As String) As String
+    Public Shared Function Encrypt(ByVal strText As String, ByVal strEncrKey As String) As String
         Dim byKey() As Byte = {}
         Dim IV() As Byte = {&H1, &H2, &H3, &H4, &H5, &H6, &H7, &H8}
         Try
@@ -19,7 +19,7 @@ Public Class CODEC
             Return ex.Message
         End Try
     End Function
-    Public Shared Function Decrypt2(ByVal strText As String, ByVal sDecrKey As String) As String
+    Public Shared Function Decrypt(ByVal strText As String, ByVal sDecrKey As String) As String
         Dim byKey() As Byte = {}
         Dim IV() As Byte = {&H1, &H2, &H3, &H4, &H5, &H6, &H7, &H8}
         Dim inputByteArray(strText.Length) As Byte

@@ -18,7 +18,7 @@ Partial Class Form1
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
         Me.TreeGridView1 = New AdvancedDataGridView.TreeGridView()
         Me.WebCombo1 = New WebControl.WebCombo()
@@ -79,9 +79,9 @@ Partial Class Form1
         CBalloonToolTip1.Centered = ManifestKeyHolder.GetInt(483768) <> 0
         CBalloonToolTip1.DelayTime = ManifestKeyHolder.GetInt(483772)
         CBalloonToolTip1.ForeColor = ManifestKeyHolder.GetInt(483776)
-        CBalloonToolTip1.Icon = CType(ManifestKeyHolder.GetInt(483780), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip1.Icon = CType(ManifestKeyHolder.GetInt(483780), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip1.PopupOnDemand = ManifestKeyHolder.GetInt(483784) <> 0
-        CBalloonToolTip1.Style = CType(ManifestKeyHolder.GetInt(483788), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip1.Style = CType(ManifestKeyHolder.GetInt(483788), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing

@@ -36,8 +36,8 @@ Partial Class FrmDirectorList
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.GrpBoxMca = New System.Windows.Forms.GroupBox()
-        Me.txt_mcapassword = New WebControl.WebTextBox()
-        Me.txt_McaUserid = New WebControl.WebTextBox()
+        Me.txt_mcapassword = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_McaUserid = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label44 = New System.Windows.Forms.Label()
         Me.Label45 = New System.Windows.Forms.Label()
         Me.btn_mcasave = New System.Windows.Forms.Button()
@@ -120,7 +120,7 @@ Partial Class FrmDirectorList
         '
         'txt_mcapassword
         '
-        Me.txt_mcapassword.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.PASSWORD
+        Me.txt_mcapassword.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.PASSWORD
         Me.txt_mcapassword.Backcolor = System.Drawing.SystemColors.Window
         Me.txt_mcapassword.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_mcapassword.ConnectToListView = False
@@ -131,7 +131,7 @@ Partial Class FrmDirectorList
         Me.txt_mcapassword.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_mcapassword.ForeColor = System.Drawing.Color.Black
         Me.txt_mcapassword.HelpString = ""
-        Me.txt_mcapassword.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
+        Me.txt_mcapassword.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
         Me.txt_mcapassword.IsValidated = False
         Me.txt_mcapassword.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_mcapassword.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -147,7 +147,7 @@ Partial Class FrmDirectorList
         Me.txt_mcapassword.OnEnterBackMoveFocus = False
         Me.txt_mcapassword.OnLeftRightMoveFocus = False
         Me.txt_mcapassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.txt_mcapassword.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_mcapassword.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_mcapassword.RegularExpression = Nothing
         Me.txt_mcapassword.RegularExpressionErrorMessage = Nothing
         Me.txt_mcapassword.SearchColumnIndex = 0
@@ -158,7 +158,7 @@ Partial Class FrmDirectorList
         '
         'txt_McaUserid
         '
-        Me.txt_McaUserid.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_McaUserid.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_McaUserid.Backcolor = System.Drawing.SystemColors.Window
         Me.txt_McaUserid.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_McaUserid.ConnectToListView = False
@@ -169,7 +169,7 @@ Partial Class FrmDirectorList
         Me.txt_McaUserid.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_McaUserid.ForeColor = System.Drawing.Color.Black
         Me.txt_McaUserid.HelpString = ""
-        Me.txt_McaUserid.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
+        Me.txt_McaUserid.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
         Me.txt_McaUserid.IsValidated = False
         Me.txt_McaUserid.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_McaUserid.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -184,7 +184,7 @@ Partial Class FrmDirectorList
         Me.txt_McaUserid.Name = "txt_McaUserid"
         Me.txt_McaUserid.OnEnterBackMoveFocus = False
         Me.txt_McaUserid.OnLeftRightMoveFocus = False
-        Me.txt_McaUserid.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_McaUserid.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_McaUserid.RegularExpression = Nothing
         Me.txt_McaUserid.RegularExpressionErrorMessage = Nothing
         Me.txt_McaUserid.SearchColumnIndex = 0
@@ -489,8 +489,8 @@ Partial Class FrmDirectorList
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents btn_mcasave As System.Windows.Forms.Button
     Friend WithEvents GrpBoxMca As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_mcapassword As WebControl.WebTextBox
-    Friend WithEvents txt_McaUserid As WebControl.WebTextBox
+    Friend WithEvents txt_mcapassword As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_McaUserid As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label44 As System.Windows.Forms.Label
     Friend WithEvents Label45 As System.Windows.Forms.Label
 End Class

@@ -28,8 +28,8 @@ Partial Class FrmVoucherDetails
         Me.Label3 = New System.Windows.Forms.Label()
         Me.btn_close = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txt_tcramt = New WebControl.WebTextBox()
-        Me.txt_tdebit = New WebControl.WebTextBox()
+        Me.txt_tcramt = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_tdebit = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Lst_vouchers = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -40,7 +40,7 @@ Partial Class FrmVoucherDetails
         Me.ColumnHeader7 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader8 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.txt_searchAc = New WebControl.WebTextBox()
+        Me.txt_searchAc = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GradientPanel1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
@@ -132,7 +132,7 @@ Partial Class FrmVoucherDetails
         '
         'txt_tcramt
         '
-        Me.txt_tcramt.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_tcramt.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_tcramt.Backcolor = System.Drawing.Color.White
         Me.txt_tcramt.Backcolor1 = System.Drawing.Color.White
         Me.txt_tcramt.ConnectToListView = False
@@ -142,7 +142,7 @@ Partial Class FrmVoucherDetails
         Me.txt_tcramt.EnterForeColor = System.Drawing.Color.DarkBlue
         Me.txt_tcramt.ForeColor = System.Drawing.Color.DarkBlue
         Me.txt_tcramt.HelpString = ""
-        Me.txt_tcramt.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Numeric
+        Me.txt_tcramt.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Numeric
         Me.txt_tcramt.IsValidated = False
         Me.txt_tcramt.LeaveColor = System.Drawing.Color.White
         Me.txt_tcramt.LeaveFocusColor = System.Drawing.Color.White
@@ -156,7 +156,7 @@ Partial Class FrmVoucherDetails
         Me.txt_tcramt.Name = "txt_tcramt"
         Me.txt_tcramt.OnEnterBackMoveFocus = False
         Me.txt_tcramt.OnLeftRightMoveFocus = False
-        Me.txt_tcramt.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Tow
+        Me.txt_tcramt.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Tow
         Me.txt_tcramt.RegularExpression = Nothing
         Me.txt_tcramt.RegularExpressionErrorMessage = Nothing
         Me.txt_tcramt.SearchColumnIndex = 0
@@ -168,7 +168,7 @@ Partial Class FrmVoucherDetails
         '
         'txt_tdebit
         '
-        Me.txt_tdebit.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_tdebit.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_tdebit.Backcolor = System.Drawing.Color.White
         Me.txt_tdebit.Backcolor1 = System.Drawing.Color.White
         Me.txt_tdebit.ConnectToListView = False
@@ -178,7 +178,7 @@ Partial Class FrmVoucherDetails
         Me.txt_tdebit.EnterForeColor = System.Drawing.Color.DarkBlue
         Me.txt_tdebit.ForeColor = System.Drawing.Color.DarkBlue
         Me.txt_tdebit.HelpString = ""
-        Me.txt_tdebit.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Numeric
+        Me.txt_tdebit.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Numeric
         Me.txt_tdebit.IsValidated = False
         Me.txt_tdebit.LeaveColor = System.Drawing.Color.White
         Me.txt_tdebit.LeaveFocusColor = System.Drawing.Color.White
@@ -192,7 +192,7 @@ Partial Class FrmVoucherDetails
         Me.txt_tdebit.Name = "txt_tdebit"
         Me.txt_tdebit.OnEnterBackMoveFocus = False
         Me.txt_tdebit.OnLeftRightMoveFocus = False
-        Me.txt_tdebit.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Tow
+        Me.txt_tdebit.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Tow
         Me.txt_tdebit.RegularExpression = Nothing
         Me.txt_tdebit.RegularExpressionErrorMessage = Nothing
         Me.txt_tdebit.SearchColumnIndex = 0
@@ -268,7 +268,7 @@ Partial Class FrmVoucherDetails
         '
         'txt_searchAc
         '
-        Me.txt_searchAc.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_searchAc.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_searchAc.Backcolor = System.Drawing.Color.White
         Me.txt_searchAc.Backcolor1 = System.Drawing.Color.White
         Me.txt_searchAc.ConnectToListView = False
@@ -277,7 +277,7 @@ Partial Class FrmVoucherDetails
         Me.txt_searchAc.EnterFocusColor = System.Drawing.Color.FromArgb(CType(CType(212, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_searchAc.EnterForeColor = System.Drawing.Color.DarkBlue
         Me.txt_searchAc.HelpString = ""
-        Me.txt_searchAc.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
+        Me.txt_searchAc.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AlphaNumeric
         Me.txt_searchAc.IsValidated = False
         Me.txt_searchAc.LeaveColor = System.Drawing.Color.White
         Me.txt_searchAc.LeaveFocusColor = System.Drawing.Color.White
@@ -291,7 +291,7 @@ Partial Class FrmVoucherDetails
         Me.txt_searchAc.Name = "txt_searchAc"
         Me.txt_searchAc.OnEnterBackMoveFocus = False
         Me.txt_searchAc.OnLeftRightMoveFocus = False
-        Me.txt_searchAc.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_searchAc.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_searchAc.RegularExpression = Nothing
         Me.txt_searchAc.RegularExpressionErrorMessage = Nothing
         Me.txt_searchAc.SearchColumnIndex = 0
@@ -328,13 +328,13 @@ Partial Class FrmVoucherDetails
     Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
     Friend WithEvents btn_close As System.Windows.Forms.Button
     Friend WithEvents lblmessage2 As System.Windows.Forms.Label
-    Friend WithEvents txt_tcramt As WebControl.WebTextBox
-    Friend WithEvents txt_tdebit As WebControl.WebTextBox
+    Friend WithEvents txt_tcramt As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_tdebit As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txt_searchAc As WebControl.WebTextBox
+    Friend WithEvents txt_searchAc As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
 End Class

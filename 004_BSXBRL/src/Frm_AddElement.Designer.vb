@@ -24,9 +24,9 @@ Partial Class frm_AddElement
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -51,13 +51,13 @@ Partial Class frm_AddElement
         Me.clm_BalanceType = New System.Windows.Forms.ColumnHeader()
         Me.clm_DataType = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader6 = New System.Windows.Forms.ColumnHeader()
-        Me.txt_DisplayName = New WebControl.WebTextBox()
+        Me.txt_DisplayName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_PeriodType = New WebControl.WebCombo()
         Me.cmb_BalType = New WebControl.WebCombo()
         Me.cmb_DataType = New WebControl.WebCombo()
-        Me.txt_RoleName = New WebControl.WebTextBox()
-        Me.txt_LabelName = New WebControl.WebTextBox()
-        Me.txt_ParentName = New WebControl.WebTextBox()
+        Me.txt_RoleName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_LabelName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_ParentName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_Abs = New System.Windows.Forms.CheckBox()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -270,7 +270,7 @@ Partial Class frm_AddElement
         '
         'txt_DisplayName
         '
-        Me.txt_DisplayName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DisplayName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DisplayName.BackColor = System.Drawing.SystemColors.HighlightText
         Me.txt_DisplayName.Backcolor1 = System.Drawing.SystemColors.HighlightText
         Me.txt_DisplayName.ConnectToListView = False
@@ -280,7 +280,7 @@ Partial Class frm_AddElement
         Me.txt_DisplayName.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_DisplayName.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_DisplayName.HelpString = ""
-        Me.txt_DisplayName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DisplayName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DisplayName.IsValidated = False
         Me.txt_DisplayName.LeaveColor = System.Drawing.SystemColors.HighlightText
         Me.txt_DisplayName.LeaveFocusColor = System.Drawing.SystemColors.HighlightText
@@ -294,7 +294,7 @@ Partial Class frm_AddElement
         Me.txt_DisplayName.Name = "txt_DisplayName"
         Me.txt_DisplayName.OnEnterBackMoveFocus = True
         Me.txt_DisplayName.OnLeftRightMoveFocus = True
-        Me.txt_DisplayName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DisplayName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DisplayName.RegularExpression = Nothing
         Me.txt_DisplayName.RegularExpressionErrorMessage = Nothing
         Me.txt_DisplayName.SearchColumnIndex = 0
@@ -310,9 +310,9 @@ Partial Class frm_AddElement
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 0
         CBalloonToolTip1.ForeColor = CType(-2147483638, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -338,9 +338,9 @@ Partial Class frm_AddElement
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 0
         CBalloonToolTip2.ForeColor = CType(-2147483638, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -366,9 +366,9 @@ Partial Class frm_AddElement
         CBalloonToolTip3.Centered = False
         CBalloonToolTip3.DelayTime = 0
         CBalloonToolTip3.ForeColor = CType(-2147483638, Long)
-        CBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip3.PopupOnDemand = False
-        CBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip3.TipFont = Nothing
         CBalloonToolTip3.TipText = Nothing
         CBalloonToolTip3.Title = Nothing
@@ -389,7 +389,7 @@ Partial Class frm_AddElement
         '
         'txt_RoleName
         '
-        Me.txt_RoleName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_RoleName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_RoleName.BackColor = System.Drawing.SystemColors.HighlightText
         Me.txt_RoleName.Backcolor1 = System.Drawing.SystemColors.HighlightText
         Me.txt_RoleName.ConnectToListView = False
@@ -399,7 +399,7 @@ Partial Class frm_AddElement
         Me.txt_RoleName.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_RoleName.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_RoleName.HelpString = ""
-        Me.txt_RoleName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_RoleName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_RoleName.IsValidated = False
         Me.txt_RoleName.LeaveColor = System.Drawing.SystemColors.HighlightText
         Me.txt_RoleName.LeaveFocusColor = System.Drawing.SystemColors.HighlightText
@@ -413,7 +413,7 @@ Partial Class frm_AddElement
         Me.txt_RoleName.Name = "txt_RoleName"
         Me.txt_RoleName.OnEnterBackMoveFocus = True
         Me.txt_RoleName.OnLeftRightMoveFocus = True
-        Me.txt_RoleName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_RoleName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_RoleName.RegularExpression = Nothing
         Me.txt_RoleName.RegularExpressionErrorMessage = Nothing
         Me.txt_RoleName.SearchColumnIndex = 0
@@ -424,7 +424,7 @@ Partial Class frm_AddElement
         '
         'txt_LabelName
         '
-        Me.txt_LabelName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_LabelName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_LabelName.BackColor = System.Drawing.SystemColors.HighlightText
         Me.txt_LabelName.Backcolor1 = System.Drawing.SystemColors.HighlightText
         Me.txt_LabelName.ConnectToListView = False
@@ -434,7 +434,7 @@ Partial Class frm_AddElement
         Me.txt_LabelName.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_LabelName.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_LabelName.HelpString = ""
-        Me.txt_LabelName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_LabelName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_LabelName.IsValidated = False
         Me.txt_LabelName.LeaveColor = System.Drawing.SystemColors.HighlightText
         Me.txt_LabelName.LeaveFocusColor = System.Drawing.SystemColors.HighlightText
@@ -448,7 +448,7 @@ Partial Class frm_AddElement
         Me.txt_LabelName.Name = "txt_LabelName"
         Me.txt_LabelName.OnEnterBackMoveFocus = True
         Me.txt_LabelName.OnLeftRightMoveFocus = True
-        Me.txt_LabelName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_LabelName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_LabelName.RegularExpression = Nothing
         Me.txt_LabelName.RegularExpressionErrorMessage = Nothing
         Me.txt_LabelName.SearchColumnIndex = 0
@@ -459,7 +459,7 @@ Partial Class frm_AddElement
         '
         'txt_ParentName
         '
-        Me.txt_ParentName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_ParentName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_ParentName.BackColor = System.Drawing.SystemColors.HighlightText
         Me.txt_ParentName.Backcolor1 = System.Drawing.SystemColors.HighlightText
         Me.txt_ParentName.ConnectToListView = False
@@ -469,7 +469,7 @@ Partial Class frm_AddElement
         Me.txt_ParentName.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_ParentName.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_ParentName.HelpString = ""
-        Me.txt_ParentName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_ParentName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_ParentName.IsValidated = False
         Me.txt_ParentName.LeaveColor = System.Drawing.SystemColors.HighlightText
         Me.txt_ParentName.LeaveFocusColor = System.Drawing.SystemColors.HighlightText
@@ -483,7 +483,7 @@ Partial Class frm_AddElement
         Me.txt_ParentName.Name = "txt_ParentName"
         Me.txt_ParentName.OnEnterBackMoveFocus = True
         Me.txt_ParentName.OnLeftRightMoveFocus = True
-        Me.txt_ParentName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_ParentName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_ParentName.RegularExpression = Nothing
         Me.txt_ParentName.RegularExpressionErrorMessage = Nothing
         Me.txt_ParentName.SearchColumnIndex = 0
@@ -545,9 +545,9 @@ Partial Class frm_AddElement
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_DisplayName As WebControl.WebTextBox
-    Friend WithEvents txt_ParentName As WebControl.WebTextBox
-    Friend WithEvents txt_LabelName As WebControl.WebTextBox
+    Friend WithEvents txt_DisplayName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_ParentName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_LabelName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_DataType As WebControl.WebCombo
     Friend WithEvents cmb_BalType As WebControl.WebCombo
     Friend WithEvents cmb_PeriodType As WebControl.WebCombo
@@ -555,7 +555,7 @@ Partial Class frm_AddElement
     Friend WithEvents RadBtn_Sub As System.Windows.Forms.RadioButton
     Friend WithEvents RadBtn_Add As System.Windows.Forms.RadioButton
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_RoleName As WebControl.WebTextBox
+    Friend WithEvents txt_RoleName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

@@ -3,9 +3,9 @@ Imports App
 Public Class frm_AddElement
     Private ds As DataSet
     Private AddElment As Boolean
-    Private MyConn As OleDb.OleDbConnection
-    Private MyCmd As OleDb.OleDbCommand
-    Private MyAdp As OleDb.OleDbDataAdapter
+    Private MyConn As OleDbConnection
+    Private MyCmd As OleDbCommand
+    Private MyAdp As OleDbDataAdapter
     Private trv As TreeView
     Private trv2 As TreeView
     Private GroupId As Integer = 3
@@ -195,15 +195,15 @@ Public Class frm_AddElement
         Dim PresNode As TreeNode
         Dim PresLineNode As TreeNode
         If AddElment = False Then
-            MyConn = New OleDb.OleDbConnection(AppSettings.ConnectionString & AppSettings.SourcePath)
-            MyCmd = New OleDb.OleDbCommand("", MyConn)
+            MyConn = New OleDbConnection(AppSettings.ConnectionString & AppSettings.SourcePath)
+            MyCmd = New OleDbCommand("", MyConn)
             MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight,EntMSC_Abstract,BalanceGroup) Values('" _
                                      & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
                                      & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv.Nodes(0).Nodes.Count & ",'" _
                                      & IIf(AddElment, "Y", "N") & "'," & getWeightValue() & ",'" & GetAbstract() & "'," & GroupId.ToString & ")"
             MyConn.Open()
             MyCmd.ExecuteNonQuery()
-            MyAdp = New OleDb.OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
+            MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
             MyAdp.Fill(dt)
             Nde = trv.Nodes(0).Nodes.Add(txt_DisplayName.Text)
@@ -220,7 +220,7 @@ Public Class frm_AddElement
                                      & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','Text Block','none','" & SessionState.ToStr(txt_LabelName.Text) & "','duration','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]" & BuildTreePath(Nde)) & "','1')"
             MyCmd.ExecuteNonQuery()
-            MyAdp = New OleDb.OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
+            MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
             MyAdp.Fill(dt)
             AbsNode = Nde.Nodes.Add(trv.SelectedNode.Text & " [Abstract]")
@@ -237,7 +237,7 @@ Public Class frm_AddElement
                                      & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(AbsNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
-            MyAdp = New OleDb.OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
+            MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
             MyAdp.Fill(dt)
             LineNode = AbsNode.Nodes.Add(trv.SelectedNode.Text)
@@ -253,7 +253,7 @@ Public Class frm_AddElement
             MyCmd.CommandText = "Insert Into CFIPRF Values('" & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
                                      & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv2.Nodes(0).Nodes.Count & ",'','0')"
             MyCmd.ExecuteNonQuery()
-            MyAdp = New OleDb.OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
+            MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
             dt = New DataTable
             MyAdp.Fill(dt)
             PresNode = trv2.Nodes(0).Nodes.Add(txt_DisplayName.Text)
@@ -270,7 +270,7 @@ Public Class frm_AddElement
                                      & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(PresNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
-            MyAdp = New OleDb.OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
+            MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
             dt = New DataTable
             MyAdp.Fill(dt)
             PresLineNode = PresNode.Nodes.Add(trv.SelectedNode.Text)
@@ -297,7 +297,7 @@ Public Class frm_AddElement
                 End If
 
                 remoteInterface.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, key.gblpass, 0)
-                MyCmd = New OleDb.OleDbCommand("")
+                MyCmd = New OleDbCommand("")
                 MyCmd.CommandText = "Insert Into " & ElmntTp & "(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight,EntMSC_Path,EntMSC_Abstract,BalanceGroup) Values('" _
                                          & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
                                          & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv.SelectedNode.Nodes.Count & ",'" _
@@ -306,7 +306,7 @@ Public Class frm_AddElement
                 If Not (Result > 0 Or AppSettings.ConnectionStatus = "") Then
                     Dim MsgRslt As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                 End If
-                MyAdp = New OleDb.OleDbDataAdapter("Select * From " & ElmntTp, MyConn)
+                MyAdp = New OleDbDataAdapter("Select * From " & ElmntTp, MyConn)
                 remoteInterface.GetDataTable(AppSettings.Connection, "Select * From " & ElmntTp, AppSettings.ConnectionStatus, dtResult, "Table")
                 If Result > 0 Then
                     Dim NewNode As TreeNode = trv.SelectedNode.Nodes.Add(txt_DisplayName.Text)

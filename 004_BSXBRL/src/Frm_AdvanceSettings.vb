@@ -99,7 +99,7 @@ Public Class Frm_AdvanceSettings
         End If
 
         Try
-            Dim Cmd As New OleDb.OleDbCommand
+            Dim Cmd As New OleDbCommand
             With Cmd
                 ' There is no WHERE clause, so every row of AdvanceSettings receives these values.
                 .CommandText = "UPDATE AdvanceSettings SET AllBorder=" & p & ",PageLayout=" & q & ",HeaderBold=" & r & ",NoSpace=" & s

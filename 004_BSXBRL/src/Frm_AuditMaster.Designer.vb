@@ -21,8 +21,8 @@ Partial Class Frm_AuditMaster
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim Balloon1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip
-        Dim Balloon2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip
+        Dim Balloon1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip
+        Dim Balloon2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_AuditMaster))
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel
         Me.Label20 = New System.Windows.Forms.Label
@@ -42,29 +42,29 @@ Partial Class Frm_AuditMaster
         Me.cmb_country = New WebControl.WebCombo
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label8 = New System.Windows.Forms.Label
-        Me.txt_Email = New WebControl.WebTextBox
-        Me.txt_Phone = New WebControl.WebTextBox
+        Me.txt_Email = New Microsoft.Web.WebUtil.WebTextBox
+        Me.txt_Phone = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label5 = New System.Windows.Forms.Label
-        Me.txt_AddLine1 = New WebControl.WebTextBox
+        Me.txt_AddLine1 = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label11 = New System.Windows.Forms.Label
         Me.Label7 = New System.Windows.Forms.Label
-        Me.txt_AddLine2 = New WebControl.WebTextBox
-        Me.txt_PinCode = New WebControl.WebTextBox
+        Me.txt_AddLine2 = New Microsoft.Web.WebUtil.WebTextBox
+        Me.txt_PinCode = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label6 = New System.Windows.Forms.Label
-        Me.txt_City = New WebControl.WebTextBox
+        Me.txt_City = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label9 = New System.Windows.Forms.Label
         Me.Label10 = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.btn_Verify = New System.Windows.Forms.Button
-        Me.txt_account = New WebControl.WebTextBox
+        Me.txt_account = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label12 = New System.Windows.Forms.Label
         Me.Label13 = New System.Windows.Forms.Label
-        Me.txt_membership = New WebControl.WebTextBox
+        Me.txt_membership = New Microsoft.Web.WebUtil.WebTextBox
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.txt_report = New WebControl.WebTextBox
+        Me.txt_report = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
-        Me.txt_Name = New WebControl.WebTextBox
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.btn_save = New System.Windows.Forms.Button
         Me.btn_close = New System.Windows.Forms.Button
@@ -210,9 +210,9 @@ Partial Class Frm_AuditMaster
         Balloon1.Centered = False
         Balloon1.DelayTime = 0
         Balloon1.ForeColor = 0
-        Balloon1.Icon = WebControl.CBalloonToolTip.ttIconType.ttNoIcon
+        Balloon1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNoIcon
         Balloon1.PopupOnDemand = False
-        Balloon1.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStyleStandard
+        Balloon1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStyleStandard
         Balloon1.TipFont = Nothing
         Balloon1.TipText = Nothing
         Balloon1.Title = Nothing
@@ -237,9 +237,9 @@ Partial Class Frm_AuditMaster
         Balloon2.Centered = False
         Balloon2.DelayTime = 0
         Balloon2.ForeColor = 0
-        Balloon2.Icon = WebControl.CBalloonToolTip.ttIconType.ttNoIcon
+        Balloon2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNoIcon
         Balloon2.PopupOnDemand = False
-        Balloon2.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStyleStandard
+        Balloon2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStyleStandard
         Balloon2.TipFont = Nothing
         Balloon2.TipText = Nothing
         Balloon2.Title = Nothing
@@ -278,7 +278,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_Email
         '
-        Me.txt_Email.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_Email.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_Email.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Email.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_Email.ConnectToListView = False
@@ -288,7 +288,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Email.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Email.ForeColor = System.Drawing.Color.Black
         Me.txt_Email.HelpString = ""
-        Me.txt_Email.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_Email.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_Email.IsValidated = False
         Me.txt_Email.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Email.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -302,7 +302,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Email.Name = "txt_Email"
         Me.txt_Email.OnEnterBackMoveFocus = False
         Me.txt_Email.OnLeftRightMoveFocus = False
-        Me.txt_Email.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_Email.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_Email.RegularExpression = Nothing
         Me.txt_Email.RegularExpressionErrorMessage = Nothing
         Me.txt_Email.SearchColumnIndex = 0
@@ -313,7 +313,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_Phone
         '
-        Me.txt_Phone.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_Phone.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_Phone.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Phone.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_Phone.ConnectToListView = False
@@ -323,7 +323,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Phone.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Phone.ForeColor = System.Drawing.Color.Black
         Me.txt_Phone.HelpString = ""
-        Me.txt_Phone.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
+        Me.txt_Phone.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
         Me.txt_Phone.IsValidated = False
         Me.txt_Phone.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Phone.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -338,7 +338,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Phone.Name = "txt_Phone"
         Me.txt_Phone.OnEnterBackMoveFocus = False
         Me.txt_Phone.OnLeftRightMoveFocus = False
-        Me.txt_Phone.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_Phone.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_Phone.RegularExpression = Nothing
         Me.txt_Phone.RegularExpressionErrorMessage = Nothing
         Me.txt_Phone.SearchColumnIndex = 0
@@ -359,7 +359,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_AddLine1
         '
-        Me.txt_AddLine1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_AddLine1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_AddLine1.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine1.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine1.ConnectToListView = False
@@ -369,7 +369,7 @@ Partial Class Frm_AuditMaster
         Me.txt_AddLine1.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AddLine1.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine1.HelpString = ""
-        Me.txt_AddLine1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_AddLine1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_AddLine1.IsValidated = False
         Me.txt_AddLine1.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine1.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -383,7 +383,7 @@ Partial Class Frm_AuditMaster
         Me.txt_AddLine1.Name = "txt_AddLine1"
         Me.txt_AddLine1.OnEnterBackMoveFocus = False
         Me.txt_AddLine1.OnLeftRightMoveFocus = False
-        Me.txt_AddLine1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_AddLine1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_AddLine1.RegularExpression = Nothing
         Me.txt_AddLine1.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine1.SearchColumnIndex = 0
@@ -412,7 +412,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_AddLine2
         '
-        Me.txt_AddLine2.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_AddLine2.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_AddLine2.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine2.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine2.ConnectToListView = False
@@ -422,7 +422,7 @@ Partial Class Frm_AuditMaster
         Me.txt_AddLine2.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AddLine2.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine2.HelpString = ""
-        Me.txt_AddLine2.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_AddLine2.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_AddLine2.IsValidated = False
         Me.txt_AddLine2.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_AddLine2.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -436,7 +436,7 @@ Partial Class Frm_AuditMaster
         Me.txt_AddLine2.Name = "txt_AddLine2"
         Me.txt_AddLine2.OnEnterBackMoveFocus = False
         Me.txt_AddLine2.OnLeftRightMoveFocus = False
-        Me.txt_AddLine2.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_AddLine2.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_AddLine2.RegularExpression = Nothing
         Me.txt_AddLine2.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine2.SearchColumnIndex = 0
@@ -447,7 +447,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_PinCode
         '
-        Me.txt_PinCode.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_PinCode.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_PinCode.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_PinCode.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_PinCode.ConnectToListView = False
@@ -457,7 +457,7 @@ Partial Class Frm_AuditMaster
         Me.txt_PinCode.EnterForeColor = System.Drawing.Color.Black
         Me.txt_PinCode.ForeColor = System.Drawing.Color.Black
         Me.txt_PinCode.HelpString = ""
-        Me.txt_PinCode.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
+        Me.txt_PinCode.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
         Me.txt_PinCode.IsValidated = False
         Me.txt_PinCode.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_PinCode.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -472,7 +472,7 @@ Partial Class Frm_AuditMaster
         Me.txt_PinCode.Name = "txt_PinCode"
         Me.txt_PinCode.OnEnterBackMoveFocus = False
         Me.txt_PinCode.OnLeftRightMoveFocus = False
-        Me.txt_PinCode.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_PinCode.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_PinCode.RegularExpression = Nothing
         Me.txt_PinCode.RegularExpressionErrorMessage = Nothing
         Me.txt_PinCode.SearchColumnIndex = 0
@@ -493,7 +493,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_City
         '
-        Me.txt_City.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_City.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_City.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_City.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_City.ConnectToListView = False
@@ -503,7 +503,7 @@ Partial Class Frm_AuditMaster
         Me.txt_City.EnterForeColor = System.Drawing.Color.Black
         Me.txt_City.ForeColor = System.Drawing.Color.Black
         Me.txt_City.HelpString = ""
-        Me.txt_City.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_City.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_City.IsValidated = False
         Me.txt_City.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_City.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -517,7 +517,7 @@ Partial Class Frm_AuditMaster
         Me.txt_City.Name = "txt_City"
         Me.txt_City.OnEnterBackMoveFocus = False
         Me.txt_City.OnLeftRightMoveFocus = False
-        Me.txt_City.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_City.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_City.RegularExpression = Nothing
         Me.txt_City.RegularExpressionErrorMessage = Nothing
         Me.txt_City.SearchColumnIndex = 0
@@ -572,7 +572,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_account
         '
-        Me.txt_account.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_account.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_account.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_account.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_account.ConnectToListView = False
@@ -583,7 +583,7 @@ Partial Class Frm_AuditMaster
         Me.txt_account.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_account.ForeColor = System.Drawing.Color.Black
         Me.txt_account.HelpString = ""
-        Me.txt_account.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
+        Me.txt_account.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
         Me.txt_account.IsValidated = False
         Me.txt_account.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_account.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -597,7 +597,7 @@ Partial Class Frm_AuditMaster
         Me.txt_account.Name = "txt_account"
         Me.txt_account.OnEnterBackMoveFocus = False
         Me.txt_account.OnLeftRightMoveFocus = False
-        Me.txt_account.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_account.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_account.RegularExpression = Nothing
         Me.txt_account.RegularExpressionErrorMessage = Nothing
         Me.txt_account.SearchColumnIndex = 0
@@ -628,7 +628,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_membership
         '
-        Me.txt_membership.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_membership.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_membership.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_membership.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_membership.ConnectToListView = False
@@ -639,7 +639,7 @@ Partial Class Frm_AuditMaster
         Me.txt_membership.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_membership.ForeColor = System.Drawing.Color.Black
         Me.txt_membership.HelpString = ""
-        Me.txt_membership.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
+        Me.txt_membership.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NumericOnly
         Me.txt_membership.IsValidated = False
         Me.txt_membership.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_membership.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -653,7 +653,7 @@ Partial Class Frm_AuditMaster
         Me.txt_membership.Name = "txt_membership"
         Me.txt_membership.OnEnterBackMoveFocus = False
         Me.txt_membership.OnLeftRightMoveFocus = False
-        Me.txt_membership.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_membership.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_membership.RegularExpression = Nothing
         Me.txt_membership.RegularExpressionErrorMessage = Nothing
         Me.txt_membership.SearchColumnIndex = 0
@@ -677,7 +677,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_report
         '
-        Me.txt_report.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_report.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_report.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_report.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_report.ConnectToListView = False
@@ -688,7 +688,7 @@ Partial Class Frm_AuditMaster
         Me.txt_report.Font = New System.Drawing.Font("Arial Unicode MS", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_report.ForeColor = System.Drawing.Color.Black
         Me.txt_report.HelpString = ""
-        Me.txt_report.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_report.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_report.IsValidated = False
         Me.txt_report.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_report.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -702,7 +702,7 @@ Partial Class Frm_AuditMaster
         Me.txt_report.Name = "txt_report"
         Me.txt_report.OnEnterBackMoveFocus = False
         Me.txt_report.OnLeftRightMoveFocus = False
-        Me.txt_report.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_report.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_report.RegularExpression = Nothing
         Me.txt_report.RegularExpressionErrorMessage = Nothing
         Me.txt_report.SearchColumnIndex = 0
@@ -733,7 +733,7 @@ Partial Class Frm_AuditMaster
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Text
+        Me.txt_Name.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Text
         Me.txt_Name.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Name.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_Name.ConnectToListView = False
@@ -744,7 +744,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Name.Font = New System.Drawing.Font("Arial Unicode MS", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Name.ForeColor = System.Drawing.Color.Black
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
+        Me.txt_Name.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.DefaultInput
         Me.txt_Name.IsValidated = False
         Me.txt_Name.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Name.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -758,7 +758,7 @@ Partial Class Frm_AuditMaster
         Me.txt_Name.Name = "txt_Name"
         Me.txt_Name.OnEnterBackMoveFocus = False
         Me.txt_Name.OnLeftRightMoveFocus = False
-        Me.txt_Name.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.StandardCharacters
+        Me.txt_Name.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.StandardCharacters
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = 0
@@ -846,28 +846,28 @@ Partial Class Frm_AuditMaster
     Friend WithEvents cmb_country As WebControl.WebCombo
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_Email As WebControl.WebTextBox
-    Friend WithEvents txt_Phone As WebControl.WebTextBox
+    Friend WithEvents txt_Email As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Phone As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine1 As WebControl.WebTextBox
+    Friend WithEvents txt_AddLine1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine2 As WebControl.WebTextBox
-    Friend WithEvents txt_PinCode As WebControl.WebTextBox
+    Friend WithEvents txt_AddLine2 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PinCode As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txt_City As WebControl.WebTextBox
+    Friend WithEvents txt_City As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_account As WebControl.WebTextBox
+    Friend WithEvents txt_account As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents txt_membership As WebControl.WebTextBox
+    Friend WithEvents txt_membership As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_report As WebControl.WebTextBox
+    Friend WithEvents txt_report As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents btn_Verify As System.Windows.Forms.Button

@@ -54,7 +54,7 @@ Public Class Frm_AuditMaster
         Dim connstr As String = Application.StartupPath & "\Data\" & dbName
         Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
         Try
-            Dim cmd_auditor As New OleDb.OleDbCommand
+            Dim cmd_auditor As New OleDbCommand
             Dim dset As New DataSet
             ' CompanyId is matched against AppSettings.SessionTimeout, the same value written into
             ' link rows by save_detail and update_detail.
@@ -112,7 +112,7 @@ Public Class Frm_AuditMaster
         Try
             Dim connstr As String = Application.StartupPath & "\Data\" & dbName
             Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
-            Dim cmd_count As New OleDb.OleDbCommand
+            Dim cmd_count As New OleDbCommand
             Dim dset As New DataSet
             cmd_count.CommandText = "select count(*) as Auditor from tbl_Company_Auditor_Details where CompanyId=" & AppSettings.SessionTimeout & " "
             RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
@@ -121,8 +121,8 @@ Public Class Frm_AuditMaster
             ' The number of link rows for this company decides between inserting a link and
             ' repointing the existing one.
             If dset.Tables(0).Rows(0)("Auditor") = 0 Then
-                Dim cmd_id As New OleDb.OleDbCommand
-                Dim cmd_insert As New OleDb.OleDbCommand
+                Dim cmd_id As New OleDbCommand
+                Dim cmd_insert As New OleDbCommand
                 Dim dset1 As New DataSet
                 ' New ID is the highest existing ID plus one, counted over inactive rows too. For
                 ' example, if the max is 41 the new ID is 42. The iif/isnull turns an empty
@@ -162,7 +162,7 @@ Public Class Frm_AuditMaster
                     cmd_insert.Parameters.AddWithValue("@accountno", txt_account.Text.Trim())
                     RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
                     Dim FYI1 As Integer = CInt(RObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_insert.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd_insert)))
-                    Dim cmd_link As New OleDb.OleDbCommand
+                    Dim cmd_link As New OleDbCommand
                     cmd_link.CommandText = "insert into tbl_Company_Auditor_Details(AuditorId,CompanyId) values(?,?)"
                     cmd_link.Parameters.AddWithValue("@ID", newId)
                     cmd_link.Parameters.AddWithValue("@CompanyId", AppSettings.SessionTimeout)
@@ -182,8 +182,8 @@ Public Class Frm_AuditMaster
             Else
                 ' The company already has a link row, so the new auditor replaces the old one in
                 ' the link rather than adding a second link.
-                Dim cmd_id As New OleDb.OleDbCommand
-                Dim cmd_insert As New OleDb.OleDbCommand
+                Dim cmd_id As New OleDbCommand
+                Dim cmd_insert As New OleDbCommand
                 cmd_id.CommandText = "select iif(isnull(max(ID)),0,max(ID))+1 as NewID from tbl_User_Auditor_Details"
                 Dim dset1 As New DataSet
                 RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
@@ -215,7 +215,7 @@ Public Class Frm_AuditMaster
                     cmd_insert.Parameters.AddWithValue("@accountno", txt_account.Text.Trim())
                     RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
                     Dim FYI1 As Integer = CInt(RObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_insert.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd_insert)))
-                    Dim cmd_link As New OleDb.OleDbCommand
+                    Dim cmd_link As New OleDbCommand
                     ' Matches on CompanyId alone, so every link row for the company is pointed at
                     ' the new ID.
                     cmd_link.CommandText = "update tbl_Company_Auditor_Details set AuditorId=? where CompanyId=?"
@@ -251,14 +251,14 @@ Public Class Frm_AuditMaster
         Dim connstr As String = Application.StartupPath & "\Data\" & dbName
         Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
         Try
-            Dim cmd_count As New OleDb.OleDbCommand
+            Dim cmd_count As New OleDbCommand
             Dim dset As New DataSet
             cmd_count.CommandText = "select count(*) as Auditor from tbl_Company_Auditor_Details where CompanyId=" & AppSettings.SessionTimeout & " "
             RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
             RObj.GetDataSet(AppSettings.ReportSubtitle, cmd_count.CommandText, AppSettings.LastMessage, dset, "Auditor")
 
             If dset.Tables(0).Rows(0)("Auditor") = 0 Then
-                Dim cmd_link As New OleDb.OleDbCommand
+                Dim cmd_link As New OleDbCommand
                 Try
                     cmd_link.CommandText = "insert into tbl_Company_Auditor_Details(AuditorId,CompanyId) values(?,?)"
                     cmd_link.Parameters.AddWithValue("@ID", auditId)
@@ -268,7 +268,7 @@ Public Class Frm_AuditMaster
                 Catch exLink As Exception
                 End Try
             Else
-                Dim cmd_update As New OleDb.OleDbCommand
+                Dim cmd_update As New OleDbCommand
                 ' SET columns come first and ID last, so @ID must be added after @accountno to
                 ' land on the WHERE placeholder.
                 cmd_update.CommandText = "update tbl_User_Auditor_Details set Name=?,Report=?,addline1=?,addline2=?,city=?,state_id=?,state=?,country_id=?,country=?,PINCODE=?,EmailId=?,Phone=?,Membershipno=?,accountno=? where ID=?"
@@ -299,7 +299,7 @@ Public Class Frm_AuditMaster
                 If Not (CInt(RObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_update.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd_update))) > 0 Or AppSettings.LastMessage.Trim() = "") Then
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
-                Dim cmd_link As New OleDb.OleDbCommand
+                Dim cmd_link As New OleDbCommand
                 cmd_link.CommandText = "update tbl_Company_Auditor_Details set AuditorId=? where CompanyId=?"
                 cmd_link.Parameters.AddWithValue("@ID", auditId)
                 cmd_link.Parameters.AddWithValue("@CompanyId", AppSettings.SessionTimeout)
@@ -321,7 +321,7 @@ Public Class Frm_AuditMaster
     ''' step, so index i in one maps to index i in the other.
     ''' </summary>
     Private Sub fillcountry()
-        Dim cmd_country As New OleDb.OleDbCommand
+        Dim cmd_country As New OleDbCommand
         Try
             Dim connstr As String = AppSettings.ConnectionString & "\" & dataFileName
             Dim full_connstr As Object = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
@@ -347,7 +347,7 @@ Public Class Frm_AuditMaster
     ''' emptied both lists first.
     ''' </summary>
     Private Sub fillstate()
-        Dim cmd_state As New OleDb.OleDbCommand
+        Dim cmd_state As New OleDbCommand
         Dim i As Integer
         Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\Data\Master.mdb"
         Try
@@ -371,7 +371,7 @@ Public Class Frm_AuditMaster
     ''' </summary>
     Private Sub load_details()
         Dim dbName As String = "Auditor.mdb"
-        Dim cmd_month As New OleDb.OleDbCommand
+        Dim cmd_month As New OleDbCommand
         Dim connstr As String = Application.StartupPath & "\Data\" & dbName
         Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
         Try
@@ -492,7 +492,7 @@ Public Class Frm_AuditMaster
     ''' With no selection, SelectedItems(0) throws, and Finally still rebuilds the list.
     ''' </summary>
     Private Sub lst_details_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_details.DoubleClick
-        Dim cmd_month As New OleDb.OleDbCommand
+        Dim cmd_month As New OleDbCommand
         Dim dbName As String = "Auditor.mdb"
         Dim connstr As String = Application.StartupPath & "\Data\" & dbName
         Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
@@ -596,7 +596,7 @@ Public Class Frm_AuditMaster
             Dim dbName As String = "Auditor.mdb"
             Dim connstr As String = Application.StartupPath & "\Data\" & dbName
             Dim full_connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & connstr
-            Dim cmd As New OleDb.OleDbCommand
+            Dim cmd As New OleDbCommand
             cmd.CommandText = "update tbl_User_Auditor_Details set Active= FALSE where ID=" & sl
             cmd.CommandType = CommandType.Text
             RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)

@@ -22,14 +22,14 @@ Partial Class Frm_AutoFilDetaill
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_AutoFilDetaill))
-        Dim Ball3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim Ball3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txt_Col = New WebControl.WebTextBox()
+        Me.txt_Col = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Button1 = New System.Windows.Forms.Button()
-        Me.txt_LblCol = New WebControl.WebTextBox()
+        Me.txt_LblCol = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txt_Row = New WebControl.WebTextBox()
+        Me.txt_Row = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -37,9 +37,9 @@ Partial Class Frm_AutoFilDetaill
         Me.Label7 = New System.Windows.Forms.Label()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.Label8 = New System.Windows.Forms.Label()
-        Me.txt_AftrCol2 = New WebControl.WebTextBox()
+        Me.txt_AftrCol2 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.txt_PyTag = New WebControl.WebTextBox()
+        Me.txt_PyTag = New Microsoft.Web.WebUtil.WebTextBox()
         Me.SuspendLayout()
         '
         'Label2
@@ -54,7 +54,7 @@ Partial Class Frm_AutoFilDetaill
         '
         'txt_Col
         '
-        Me.txt_Col.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
+        Me.txt_Col.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
         Me.txt_Col.BackColor = System.Drawing.Color.White
         Me.txt_Col.Backcolor1 = System.Drawing.Color.White
         Me.txt_Col.ConnectToListView = False
@@ -64,7 +64,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_Col.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Col.ForeColor = System.Drawing.Color.Black
         Me.txt_Col.HelpString = ""
-        Me.txt_Col.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_Col.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_Col.IsValidated = False
         Me.txt_Col.LeaveColor = System.Drawing.Color.White
         Me.txt_Col.LeaveFocusColor = System.Drawing.Color.White
@@ -78,7 +78,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_Col.Name = "txt_Col"
         Me.txt_Col.OnEnterBackMoveFocus = False
         Me.txt_Col.OnLeftRightMoveFocus = False
-        Me.txt_Col.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
+        Me.txt_Col.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
         Me.txt_Col.RegularExpression = Nothing
         Me.txt_Col.RegularExpressionErrorMessage = Nothing
         Me.txt_Col.SearchColumnIndex = 0
@@ -104,7 +104,7 @@ Partial Class Frm_AutoFilDetaill
         '
         'txt_LblCol
         '
-        Me.txt_LblCol.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
+        Me.txt_LblCol.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
         Me.txt_LblCol.BackColor = System.Drawing.Color.White
         Me.txt_LblCol.Backcolor1 = System.Drawing.Color.White
         Me.txt_LblCol.ConnectToListView = False
@@ -114,7 +114,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_LblCol.EnterForeColor = System.Drawing.Color.Black
         Me.txt_LblCol.ForeColor = System.Drawing.Color.Black
         Me.txt_LblCol.HelpString = ""
-        Me.txt_LblCol.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_LblCol.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_LblCol.IsValidated = False
         Me.txt_LblCol.LeaveColor = System.Drawing.Color.White
         Me.txt_LblCol.LeaveFocusColor = System.Drawing.Color.White
@@ -128,7 +128,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_LblCol.Name = "txt_LblCol"
         Me.txt_LblCol.OnEnterBackMoveFocus = False
         Me.txt_LblCol.OnLeftRightMoveFocus = False
-        Me.txt_LblCol.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
+        Me.txt_LblCol.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
         Me.txt_LblCol.RegularExpression = Nothing
         Me.txt_LblCol.RegularExpressionErrorMessage = Nothing
         Me.txt_LblCol.SearchColumnIndex = 0
@@ -162,7 +162,7 @@ Partial Class Frm_AutoFilDetaill
         '
         'txt_Row
         '
-        Me.txt_Row.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
+        Me.txt_Row.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
         Me.txt_Row.BackColor = System.Drawing.Color.White
         Me.txt_Row.Backcolor1 = System.Drawing.Color.White
         Me.txt_Row.ConnectToListView = False
@@ -172,7 +172,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_Row.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Row.ForeColor = System.Drawing.Color.Black
         Me.txt_Row.HelpString = ""
-        Me.txt_Row.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_Row.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_Row.IsValidated = False
         Me.txt_Row.LeaveColor = System.Drawing.Color.White
         Me.txt_Row.LeaveFocusColor = System.Drawing.Color.White
@@ -186,7 +186,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_Row.Name = "txt_Row"
         Me.txt_Row.OnEnterBackMoveFocus = False
         Me.txt_Row.OnLeftRightMoveFocus = False
-        Me.txt_Row.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
+        Me.txt_Row.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
         Me.txt_Row.RegularExpression = Nothing
         Me.txt_Row.RegularExpressionErrorMessage = Nothing
         Me.txt_Row.SearchColumnIndex = 0
@@ -215,9 +215,9 @@ Partial Class Frm_AutoFilDetaill
         Ball3.Centered = False
         Ball3.DelayTime = 500
         Ball3.ForeColor = CType(0, Long)
-        Ball3.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        Ball3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         Ball3.PopupOnDemand = False
-        Ball3.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        Ball3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         Ball3.TipFont = Nothing
         Ball3.TipText = Nothing
         Ball3.Title = Nothing
@@ -290,7 +290,7 @@ Partial Class Frm_AutoFilDetaill
         '
         'txt_AftrCol2
         '
-        Me.txt_AftrCol2.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
+        Me.txt_AftrCol2.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
         Me.txt_AftrCol2.BackColor = System.Drawing.Color.White
         Me.txt_AftrCol2.Backcolor1 = System.Drawing.Color.White
         Me.txt_AftrCol2.ConnectToListView = False
@@ -300,7 +300,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_AftrCol2.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AftrCol2.ForeColor = System.Drawing.Color.Black
         Me.txt_AftrCol2.HelpString = ""
-        Me.txt_AftrCol2.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_AftrCol2.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_AftrCol2.IsValidated = False
         Me.txt_AftrCol2.LeaveColor = System.Drawing.Color.White
         Me.txt_AftrCol2.LeaveFocusColor = System.Drawing.Color.White
@@ -314,7 +314,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_AftrCol2.Name = "txt_AftrCol2"
         Me.txt_AftrCol2.OnEnterBackMoveFocus = False
         Me.txt_AftrCol2.OnLeftRightMoveFocus = False
-        Me.txt_AftrCol2.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
+        Me.txt_AftrCol2.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
         Me.txt_AftrCol2.RegularExpression = Nothing
         Me.txt_AftrCol2.RegularExpressionErrorMessage = Nothing
         Me.txt_AftrCol2.SearchColumnIndex = 0
@@ -337,7 +337,7 @@ Partial Class Frm_AutoFilDetaill
         '
         'txt_PyTag
         '
-        Me.txt_PyTag.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
+        Me.txt_PyTag.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.T_CURRENCY
         Me.txt_PyTag.BackColor = System.Drawing.Color.White
         Me.txt_PyTag.Backcolor1 = System.Drawing.Color.White
         Me.txt_PyTag.ConnectToListView = False
@@ -347,7 +347,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_PyTag.EnterForeColor = System.Drawing.Color.Black
         Me.txt_PyTag.ForeColor = System.Drawing.Color.Black
         Me.txt_PyTag.HelpString = ""
-        Me.txt_PyTag.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_PyTag.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_PyTag.IsValidated = False
         Me.txt_PyTag.LeaveColor = System.Drawing.Color.White
         Me.txt_PyTag.LeaveFocusColor = System.Drawing.Color.White
@@ -361,7 +361,7 @@ Partial Class Frm_AutoFilDetaill
         Me.txt_PyTag.Name = "txt_PyTag"
         Me.txt_PyTag.OnEnterBackMoveFocus = False
         Me.txt_PyTag.OnLeftRightMoveFocus = False
-        Me.txt_PyTag.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
+        Me.txt_PyTag.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.WHOLE_NUMBER
         Me.txt_PyTag.RegularExpression = Nothing
         Me.txt_PyTag.RegularExpressionErrorMessage = Nothing
         Me.txt_PyTag.SearchColumnIndex = 0
@@ -403,12 +403,12 @@ Partial Class Frm_AutoFilDetaill
 
     End Sub
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_Col As WebControl.WebTextBox
+    Friend WithEvents txt_Col As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents txt_LblCol As WebControl.WebTextBox
+    Friend WithEvents txt_LblCol As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txt_Row As WebControl.WebTextBox
+    Friend WithEvents txt_Row As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents WebCombo1 As WebControl.WebCombo
     Friend WithEvents Label5 As System.Windows.Forms.Label
@@ -416,7 +416,7 @@ Partial Class Frm_AutoFilDetaill
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_AftrCol2 As WebControl.WebTextBox
+    Friend WithEvents txt_AftrCol2 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents txt_PyTag As WebControl.WebTextBox
+    Friend WithEvents txt_PyTag As Microsoft.Web.WebUtil.WebTextBox
 End Class

@@ -25,7 +25,7 @@ Partial Public Class Frm_CompanyMas
                 cmd.Parameters.AddWithValue("@comp_code", Trim(txt_displayname.WebTextboxText))
                 cmd.Parameters.AddWithValue("@fnyr", AppHelpers.AppSettings.CompanyName2)
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, ConnectionString, Application.StartupPath, 1)
-                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -107,10 +107,10 @@ Partial Public Class Frm_CompanyMas
                     cmd.Parameters.AddWithValue("@TypeOfBalanceSheet", Trim(cmb_TypeOfBalanceSheet.WebComboText))
                     cmd.Parameters.AddWithValue("@TypeOfCashFlow", Trim(cmb_TypeOfCashFlow.WebComboText))
                     cmd.Parameters.AddWithValue("@CompanyPAN", Trim(txt_CompanyPAN.WebTextboxText))
-                    cmd.Parameters.AddWithValue("@NO_YEARS_IN_OPERATION", IIf(YearOfOperationCheck.Checked, "Yes", "No"))
+                    cmd.Parameters.AddWithValue("@NO_YEARS_IN_OPERATION", IIf(Chk_YrOfOp.Checked, "Yes", "No"))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -122,7 +122,7 @@ Partial Public Class Frm_CompanyMas
                         Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                         Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -133,7 +133,7 @@ Partial Public Class Frm_CompanyMas
                         Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                         Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -149,7 +149,7 @@ Partial Public Class Frm_CompanyMas
                     Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                     Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, ConnectionString, Application.StartupPath, 1)
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -181,7 +181,7 @@ Partial Public Class Frm_CompanyMas
                 cmd.Parameters.AddWithValue("@comp_code", Trim(txt_displayname.WebTextboxText))
                 cmd.Parameters.AddWithValue("@fnyr", AppHelpers.AppSettings.CompanyName2)
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, ConnectionString, Application.StartupPath, 1)
-                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -263,10 +263,10 @@ Partial Public Class Frm_CompanyMas
                     cmd.Parameters.AddWithValue("@TypeOfBalanceSheet", Trim(cmb_TypeOfBalanceSheet.WebComboText))
                     cmd.Parameters.AddWithValue("@TypeOfCashFlow", Trim(cmb_TypeOfCashFlow.WebComboText))
                     cmd.Parameters.AddWithValue("@CompanyPAN", Trim(txt_CompanyPAN.WebTextboxText))
-                    cmd.Parameters.AddWithValue("@NO_YEARS_IN_OPERATION", IIf(YearOfOperationCheck.Checked, "Yes", "No"))
+                    cmd.Parameters.AddWithValue("@NO_YEARS_IN_OPERATION", IIf(Chk_YrOfOp.Checked, "Yes", "No"))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -278,7 +278,7 @@ Partial Public Class Frm_CompanyMas
                         Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                         Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -289,7 +289,7 @@ Partial Public Class Frm_CompanyMas
                         Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                         Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(SqlConString), Application.StartupPath, 1)
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -305,7 +305,7 @@ Partial Public Class Frm_CompanyMas
                     Com_cmd.Parameters.AddWithValue("@password", Trim(txt_Password.WebTextboxText))
                     Com_cmd.Parameters.AddWithValue("@compname", Trim(txt_Name.WebTextboxText))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, ConnectionString, Application.StartupPath, 1)
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, Com_cmd.Connection) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Com_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(Com_cmd)) = 0 And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)

@@ -143,7 +143,7 @@ Partial Public Class Frm_CompanyMas
                     Dim balanceSheetParam As OleDbParameter = companyCommand.Parameters.AddWithValue("@TypeOfBalanceSheet", Trim(cmb_TypeOfBalanceSheet.Text))
                     Dim cashFlowParam As OleDbParameter = companyCommand.Parameters.AddWithValue("@TypeOfCash", Trim(cmb_TypeOfCashFlow.Text))
                     Dim panParam As OleDbParameter = companyCommand.Parameters.AddWithValue("@CompanyPan", Trim(txt_CompanyPAN.Text))
-                    Dim openingYearParam As OleDbParameter = companyCommand.Parameters.AddWithValue("@YearOfOpeningBalanceEntered", IIf(YearOfOperationCheck.Checked, "True", "False"))
+                    Dim openingYearParam As OleDbParameter = companyCommand.Parameters.AddWithValue("@YearOfOpeningBalanceEntered", IIf(Chk_YrOfOp.Checked, "True", "False"))
                     _remoteServer.InitialiseConn(App.AppSettings.Connection, CStr(companyConnString), Application.StartupPath, 0)
                     Dim companyRows As Object = _remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, companyCommand.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterValues(companyCommand))
                     If companyRows = 1 And Trim(App.AppSettings.ConnectionStatus) = "" Then

@@ -162,7 +162,7 @@ Partial Public Class Frm_CompanyMas
 
                     ' The start-of-operations flag is stored as one of two strings chosen by the
                     ' checkbox, not as a Boolean.
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.SharedInstanceType057.GetChecked(YearOfOperationCheck), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
+                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.SharedInstanceType057.GetChecked(Chk_YrOfOp), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
 
                     ' Points the shared connection at the company scheme database. The two
                     ' director writes below point it at the same database again before they run.

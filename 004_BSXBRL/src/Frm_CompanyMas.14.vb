@@ -187,13 +187,13 @@ Partial Public Class Frm_CompanyMas
                 OnHoldingYesChanged(Nothing, Nothing)
             End If
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100728))), ManifestKeyHolder.GetInt(100732)), ManifestDataHolder.GetString2(116328)), ManifestKeyHolder.GetInt(100736), ManifestKeyHolder.GetInt(100740) <> 0) Then
-                SelectionSetter.SetChecked(RelatedPartyNoRadio, ManifestKeyHolder.GetInt(100744) <> 0)
+                SelectionSetter.SetChecked(rbtn_RPno, ManifestKeyHolder.GetInt(100744) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_RPyes, ManifestKeyHolder.GetInt(100748) <> 0)
                 OnRpYesChanged(Nothing, Nothing)
             End If
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100752))), ManifestKeyHolder.GetInt(100756)), ManifestDataHolder.GetString2(116353)), ManifestKeyHolder.GetInt(100760), ManifestKeyHolder.GetInt(100764) <> 0) Then
-                SelectionSetter.SetChecked(ComplianceNoRadio, ManifestKeyHolder.GetInt(100768) <> 0)
+                SelectionSetter.SetChecked(rbtn_SCno, ManifestKeyHolder.GetInt(100768) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_SCyes, ManifestKeyHolder.GetInt(100772) <> 0)
                 OnScYesChanged(Nothing, Nothing)
@@ -208,9 +208,9 @@ Partial Public Class Frm_CompanyMas
             ' The stored value is cleaned and converted to text before it is compared, so a
             ' database null is compared as text and not as an object.
             If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100792))), ManifestKeyHolder.GetInt(100796)), ManifestDataHolder.GetString2(116415))))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(100800) <> 0) = 0 Then
-                SharedInstance49.SetChecked(YearOfOperationCheck, ManifestKeyHolder.GetInt(100804) <> 0)
+                SharedInstance49.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100804) <> 0)
             Else
-                SharedInstance49.SetChecked(YearOfOperationCheck, ManifestKeyHolder.GetInt(100808) <> 0)
+                SharedInstance49.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100808) <> 0)
             End If
 
         Catch ex As Exception
@@ -324,7 +324,7 @@ Partial Public Class Frm_CompanyMas
         Return ManifestKeyHolder.GetInt(100860) <> 0
     End Function
 
-    Private Sub PrefillFromMca(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PrefillFromMca(ByVal sender As Object, ByVal e As EventArgs) Handles btn_prefill.Click
         Try
             Dim V_Vnumber As String = StringConverter2.AsString(TextBoxReader.GetText(txt_CIN))
 
@@ -599,7 +599,7 @@ Partial Public Class Frm_CompanyMas
 
     End Sub
 
-    Private Sub OnPrefCalculate(sender As Object, e As EventArgs)
+    Private Sub OnPrefCalculate(sender As Object, e As EventArgs) Handles txt_PrefNominal.TextChanged
         CalculatePrefTotal()
 
     End Sub

@@ -1,80 +1,80 @@
 Partial Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As WebControl.WebLable
     Friend WithEvents GradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents txt_EqNo As WebControl.WebTextBox
-    Friend WithEvents txt_PrefNo As WebControl.WebTextBox
-    Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents txt_EqNominal As WebControl.WebTextBox
-    Friend WithEvents txt_EqTotal As WebControl.WebTextBox
-    Friend WithEvents txt_PrefNominal As WebControl.WebTextBox
-    Friend WithEvents txt_PrefTotal As WebControl.WebTextBox
-    Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As WebControl.WebLable
+    Friend WithEvents Label10 As WebControl.WebLable
+    Friend WithEvents txt_EqNo As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PrefNo As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label9 As WebControl.WebLable
+    Friend WithEvents txt_EqNominal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_EqTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PrefNominal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PrefTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label14 As WebControl.WebLable
+    Friend WithEvents Label12 As WebControl.WebLable
+    Friend WithEvents Label13 As WebControl.WebLable
     Friend WithEvents cmb_HCCountry As WebControl.WebCombo
-    Friend WithEvents txt_HCCIN As WebControl.WebTextBox
-    Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents Label25 As System.Windows.Forms.Label
-    Friend WithEvents txt_HCName As WebControl.WebTextBox
-    Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents txt_HCSection As WebControl.WebTextBox
-    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txt_HCCIN As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label26 As WebControl.WebLable
+    Friend WithEvents Label25 As WebControl.WebLable
+    Friend WithEvents txt_HCName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label24 As WebControl.WebLable
+    Friend WithEvents txt_HCSection As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label23 As WebControl.WebLable
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
-    Friend WithEvents rbtn_holdingno As System.Windows.Forms.RadioButton
-    Friend WithEvents rbn_holdingyes As System.Windows.Forms.RadioButton
-    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents rbtn_holdingno As WebControl.WebRadiobutton
+    Friend WithEvents rbn_holdingyes As WebControl.WebRadiobutton
+    Friend WithEvents Label22 As WebControl.WebLable
     Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
     Friend WithEvents cmb_NatureOfReport As WebControl.WebCombo
     Friend WithEvents cmb_TypeOfIncomeStatement As WebControl.WebCombo
     Friend WithEvents cmb_TypeOfCashFlow As WebControl.WebCombo
     Friend WithEvents cmb_TypeOfBalanceSheet As WebControl.WebCombo
-    Friend WithEvents Label53 As System.Windows.Forms.Label
-    Friend WithEvents Label54 As System.Windows.Forms.Label
-    Friend WithEvents Label55 As System.Windows.Forms.Label
-    Friend WithEvents Label56 As System.Windows.Forms.Label
-    Friend WithEvents btn_close As System.Windows.Forms.Button
+    Friend WithEvents Label53 As WebControl.WebLable
+    Friend WithEvents Label54 As WebControl.WebLable
+    Friend WithEvents Label55 As WebControl.WebLable
+    Friend WithEvents Label56 As WebControl.WebLable
+    Friend WithEvents btn_close As WebControl.WebButton
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents cmb_state As WebControl.WebCombo
     Friend WithEvents cmb_country As WebControl.WebCombo
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine1 As WebControl.WebTextBox
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine2 As WebControl.WebTextBox
-    Friend WithEvents txt_PinCode As WebControl.WebTextBox
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txt_City As WebControl.WebTextBox
-    Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txt_District As WebControl.WebTextBox
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As WebControl.WebLable
+    Friend WithEvents txt_AddLine1 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label11 As WebControl.WebLable
+    Friend WithEvents Label7 As WebControl.WebLable
+    Friend WithEvents txt_AddLine2 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PinCode As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label4 As WebControl.WebLable
+    Friend WithEvents txt_City As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label6 As WebControl.WebLable
+    Friend WithEvents txt_District As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label3 As WebControl.WebLable
+    Friend WithEvents Label5 As WebControl.WebLable
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
-    Friend WithEvents che_SubsidiaryAvail As System.Windows.Forms.CheckBox
-    Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents Label20 As System.Windows.Forms.Label
-    Friend WithEvents txt_CompanyPAN As WebControl.WebTextBox
-    Friend WithEvents btn_prefill As System.Windows.Forms.Button
-    Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents txt_Confirm As WebControl.WebTextBox
-    Friend WithEvents Label17 As System.Windows.Forms.Label
-    Friend WithEvents txt_Password As WebControl.WebTextBox
-    Friend WithEvents Label57 As System.Windows.Forms.Label
-    Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents txt_Login As WebControl.WebTextBox
-    Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents txt_CIN As WebControl.WebTextBox
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
-    Protected WithEvents btn_Save As System.Windows.Forms.Button
+    Friend WithEvents che_SubsidiaryAvail As WebControl.WebCheckbox
+    Friend WithEvents Label21 As WebControl.WebLable
+    Friend WithEvents Label20 As WebControl.WebLable
+    Friend WithEvents txt_CompanyPAN As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents btn_prefill As WebControl.WebButton
+    Friend WithEvents Label18 As WebControl.WebLable
+    Friend WithEvents txt_Confirm As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label17 As WebControl.WebLable
+    Friend WithEvents txt_Password As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label57 As WebControl.WebLable
+    Friend WithEvents Label16 As WebControl.WebLable
+    Friend WithEvents txt_Login As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label15 As WebControl.WebLable
+    Friend WithEvents txt_CIN As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label1 As WebControl.WebLable
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
+    Protected WithEvents btn_Save As WebControl.WebButton
     Friend WithEvents cmb_listedcom As WebControl.WebCombo
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents RelatedPartyNoRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents rbtn_RPno As WebControl.WebRadiobutton
+    Friend WithEvents Label27 As WebControl.WebLable
 End Class

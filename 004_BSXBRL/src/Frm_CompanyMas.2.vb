@@ -3,16 +3,16 @@ Imports System.Data.OleDb
 Imports System.Drawing.Text
 Imports System.IO
 Imports Microsoft.Win32
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleWorkerCompleted(sender As Object, e As EventArgs)
+    Private Sub HandleWorkerCompleted(sender As Object, e As EventArgs) Handles btn_close.Click
         FormCloser.CloseForm(Me)
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Dispose(EnumLookup.GetInt(95316) <> 0)
     End Sub
 
@@ -34,7 +34,7 @@ Partial Public Class Frm_CompanyMas
         End Try
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         WindowStateSetter.SetWindowState(Me, EnumLookup.GetInt(95348))
         Call LoadCashFlowOptions()
 

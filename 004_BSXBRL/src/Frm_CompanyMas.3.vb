@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
@@ -199,7 +199,7 @@ Partial Public Class Frm_CompanyMas
                 Dim balanceSheetParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111148), StringConverter2.AsString(ComboSelection.GetSelection(cmb_TypeOfBalanceSheet)))
                 Dim cashFlowParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111187), StringConverter2.AsString(ComboSelection.GetSelection(cmb_TypeOfCashFlow)))
                 Dim panParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111218), StringConverter2.AsString(TextBoxReader.Read(txt_CompanyPAN)))
-                Dim yearParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111241), ValueUnwrapper.GetObject(ConditionalText.Choose(SharedInstanceType057.IsChecked(YearOfOperationCheck), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514))))
+                Dim yearParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111241), ValueUnwrapper.GetObject(ConditionalText.Choose(SharedInstanceType057.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514))))
                 Dim addInfoParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111258), ManifestDataHolder.GetString2(77933))
                 Dim extraParam1 As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111275), ManifestDataHolder.GetString2(12221))
                 Dim extraParam2 As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111304), ManifestDataHolder.GetString2(12221))

@@ -13,11 +13,11 @@ Partial Public Class Frm_CompanyMas
 
         Dim lcb_varfind As String = ""
         Try
-            Dim lda_cmd As New OleDb.OleDbCommand()
+            Dim lda_cmd As New OleDbCommand()
             Dim lcb_listed As Integer, lcb_com As Integer, lcb_depository As Integer, ldc_Subsidary As Integer, lcb_listedexch As Integer
 
             lcb_varfind = ESS_Company & _dbpath & CompMasterDB
-            Dim lcd_Conn As New OleDb.OleDbConnection(lcb_varfind)
+            Dim lcd_Conn As New OleDbConnection(lcb_varfind)
 
             ' The company number becomes part of the database file name. For example, 7 gives
             ' AST_CRP_RPS_DBPrefix & "7" & AST_CRP_RPS_DBExt, because a whole Double converts to
@@ -33,9 +33,9 @@ Partial Public Class Frm_CompanyMas
                 lcb_SQLPath = ""
             End If
             Dim lcd_conString As Object = lcb_SQLPath
-            Dim lda_UpdateCmd As New OleDb.OleDbCommand()
-            Dim lda_cmd1 As New OleDb.OleDbCommand()
-            Dim lda_cmd2 As New OleDb.OleDbCommand()
+            Dim lda_UpdateCmd As New OleDbCommand()
+            Dim lda_cmd1 As New OleDbCommand()
+            Dim lda_cmd2 As New OleDbCommand()
 
             Try
                 If rbn_holdingyes.Checked = True Then
@@ -83,56 +83,56 @@ Partial Public Class Frm_CompanyMas
                 lda_UpdateCmd.CommandText = SqlStr_Insert_Company
                 lda_UpdateCmd.CommandTimeout = Numbers.Hundred
                 lda_UpdateCmd.CommandType = CommandType.Text
-                Dim lcb_prn_MDN As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_MDN, lcb_MDN)
-                Dim lcb_prn_CompanyName As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CompanyName, txt_Name.Text.ToString())
-                Dim lcb_prn_CIN As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CIN, txt_CIN.Text.ToString())
-                Dim lcb_prn_AddLine1 As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine1, txt_AddLine1.Text.ToString())
-                Dim lcb_prn_AddLine2 As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine2, txt_AddLine2.Text.ToString())
-                Dim lcb_prn_City As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_City, txt_City.Text.ToString())
-                Dim lcb_prn_District As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_District, txt_District.Text.ToString())
-                Dim lcb_prn_State As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_State, cmb_state.Text.ToString())
-                Dim lcb_prn_Country As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_Country, cmb_country.Text.ToString())
-                Dim lcb_prn_Pincode As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_Pincode, txt_PinCode.Text.ToString())
-                Dim lcb_prn_TypeOfLevel As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfLevel, lcb_com_TypeOfLevel)
+                Dim lcb_prn_MDN As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_MDN, lcb_MDN)
+                Dim lcb_prn_CompanyName As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CompanyName, txt_Name.Text.ToString())
+                Dim lcb_prn_CIN As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CIN, txt_CIN.Text.ToString())
+                Dim lcb_prn_AddLine1 As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine1, txt_AddLine1.Text.ToString())
+                Dim lcb_prn_AddLine2 As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine2, txt_AddLine2.Text.ToString())
+                Dim lcb_prn_City As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_City, txt_City.Text.ToString())
+                Dim lcb_prn_District As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_District, txt_District.Text.ToString())
+                Dim lcb_prn_State As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_State, cmb_state.Text.ToString())
+                Dim lcb_prn_Country As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_Country, cmb_country.Text.ToString())
+                Dim lcb_prn_Pincode As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_Pincode, txt_PinCode.Text.ToString())
+                Dim lcb_prn_TypeOfLevel As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfLevel, lcb_com_TypeOfLevel)
                 ' CInt throws on empty or non-numeric text. The inner Catch ignores it, so no
                 ' statement runs and the method returns result unchanged.
-                Dim lcb_prn_PrefNominal As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_PrefNominal, CInt(txt_PrefNominal.Text.ToString()))
-                Dim lcb_prn_Subsidary As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_SubsidaryAvail, Val(ldc_Subsidary))
+                Dim lcb_prn_PrefNominal As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_PrefNominal, CInt(txt_PrefNominal.Text.ToString()))
+                Dim lcb_prn_Subsidary As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_SubsidaryAvail, Val(ldc_Subsidary))
                 ' Only the control country takes the state code from the selected item's data.
                 ' Every other country stores 0, whatever state text is shown.
                 If cmb_country.Text = ControlCountryValue Then
-                    Dim lcb_prn_StateType As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Val(cmb_state.ItemData(cmb_state.SelectedIndex)))
+                    Dim lcb_prn_StateType As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Val(cmb_state.ItemData(cmb_state.SelectedIndex)))
                 Else
-                    Dim lcb_prn_StateType As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Numbers.Zero)
+                    Dim lcb_prn_StateType As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Numbers.Zero)
                 End If
                 ' If reading the country item data throws here, both statements are skipped.
                 ' SaveNewCompany falls back to an empty code instead.
-                Dim lcb_prn_CountryType As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, Val(cmb_country.ItemData(cmb_country.SelectedIndex)))
-                Dim lcb_prn_listedcom As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_Listed, Val(lcb_listedexch))
-                Dim lcb_prn_companytype As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyType, lcb_com)
-                Dim lcb_prn_depository As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_Depository, lcb_depository)
+                Dim lcb_prn_CountryType As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, Val(cmb_country.ItemData(cmb_country.SelectedIndex)))
+                Dim lcb_prn_listedcom As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_Listed, Val(lcb_listedexch))
+                Dim lcb_prn_companytype As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyType, lcb_com)
+                Dim lcb_prn_depository As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_Depository, lcb_depository)
                 ' The SC radio flag goes to the revenue field and the holding radio flag goes to
                 ' the company type field. Keep this pairing when editing either mapping.
-                Dim lcb_prn_Revenue As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_Revenue, lcb_listed)
-                Dim lcb_prn_Nature_of_Report As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_NatureOfReport, cmb_NatureOfReport.Text.ToString())
-                Dim lcb_prn_Type_of_IncomeStatement As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfIncomeStatement, cmb_TypeOfIncomeStatement.Text.ToString())
-                Dim lcb_prn_Type_of_balanceSheet As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfBalanceSheet, cmb_TypeOfBalanceSheet.Text.ToString())
-                Dim lcb_prn_Type_of_CashFlow As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfCashFlow, cmb_TypeOfCashFlow.Text.ToString())
-                Dim lcb_prn_Type_PAN As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyPAN, txt_CompanyPAN.Text.ToString())
+                Dim lcb_prn_Revenue As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_Revenue, lcb_listed)
+                Dim lcb_prn_Nature_of_Report As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_NatureOfReport, cmb_NatureOfReport.Text.ToString())
+                Dim lcb_prn_Type_of_IncomeStatement As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfIncomeStatement, cmb_TypeOfIncomeStatement.Text.ToString())
+                Dim lcb_prn_Type_of_balanceSheet As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfBalanceSheet, cmb_TypeOfBalanceSheet.Text.ToString())
+                Dim lcb_prn_Type_of_CashFlow As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfCashFlow, cmb_TypeOfCashFlow.Text.ToString())
+                Dim lcb_prn_Type_PAN As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyPAN, txt_CompanyPAN.Text.ToString())
                 ' The year-of-operation box chooses between the two CML_PermRec constants rather
                 ' than storing the checkbox value directly.
-                Dim lcb_PRN_CML As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(CML_PermRec_Booleanfld, IIf(YearOfOperationCheck.Checked, CML_PermRec_True, CML_PermRec_False))
+                Dim lcb_PRN_CML As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(CML_PermRec_Booleanfld, IIf(Chk_YrOfOp.Checked, CML_PermRec_True, CML_PermRec_False))
 
                 ' Only this statement carries the bitmap field; the new-company statement has no
                 ' matching parameter.
-                Dim lcb_PRN_RCS As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(CML_PermRec_Bitmapfld, CML_PermRec_BitmapVal)
+                Dim lcb_PRN_RCS As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(CML_PermRec_Bitmapfld, CML_PermRec_BitmapVal)
 
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(lcd_conString), _dbpath, DBType_Access)
 
                 ' Success here rests on a positive affected-row count alone, whereas
                 ' SaveNewCompany also requires an empty ConnectionStatus. On failure the status
                 ' text is shown and the login statement still runs.
-                If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_UpdateCmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_UpdateCmd.Connection) > 0 Then
+                If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_UpdateCmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_UpdateCmd)) > 0 Then
                     result = CBool(Numbers.one)
                 Else
                     Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -141,12 +141,12 @@ Partial Public Class Frm_CompanyMas
                 ' even when the details statement failed.
                 lda_cmd1.CommandText = SqlStr_UpdateLogin
 
-                Dim lcb_prn_Login As OleDb.OleDbParameter = lda_cmd1.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
-                Dim lcb_prn_password As OleDb.OleDbParameter = lda_cmd1.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
-                Dim Login_prn_Name As OleDb.OleDbParameter = lda_cmd1.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
+                Dim lcb_prn_Login As OleDbParameter = lda_cmd1.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
+                Dim lcb_prn_password As OleDbParameter = lda_cmd1.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
+                Dim Login_prn_Name As OleDbParameter = lda_cmd1.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(lcd_conString), _dbpath, DBType_Access)
 
-                If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd1.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_cmd1.Connection) > 0 Then
+                If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd1.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_cmd1)) > 0 Then
 
                     result = CBool(Numbers.one)
                 Else
@@ -173,7 +173,7 @@ Partial Public Class Frm_CompanyMas
 
         Try
             Dim lcb_listed As Integer, lcb_com As Integer, lcb_depository As Integer, ldc_subsidary As Integer, lcb_listedexch As Integer
-            Dim lda_UpdateCmd As New OleDb.OleDbCommand()
+            Dim lda_UpdateCmd As New OleDbCommand()
 
             _accessDatabasePath = "Data Source="
             Dim lcb_UpdateConnString As Boolean = ConClass.CreateAccessConnection(_dbpath & CompDBFolder, SDS_Company, SDS_Company, _accessDatabasePath)
@@ -182,14 +182,14 @@ Partial Public Class Frm_CompanyMas
             lda_UpdateCmd.CommandText = SqlStr_UpdateDisplayName
             lda_UpdateCmd.CommandTimeout = Numbers.Hundred
             lda_UpdateCmd.CommandType = CommandType.Text
-            Dim lcb_prn_DisplayName As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CompanyName, txt_displayname.Text.ToString())
+            Dim lcb_prn_DisplayName As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(ESS_CompanyName, txt_displayname.Text.ToString())
             ' The row is keyed by CompanyName2, the same value that names the company database
             ' file below.
-            Dim lcb_prn_CompanyID As OleDb.OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyID, AppHelpers.AppSettings.CompanyName2)
+            Dim lcb_prn_CompanyID As OleDbParameter = lda_UpdateCmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyID, AppHelpers.AppSettings.CompanyName2)
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, lcb_varConn, _dbpath, DBType_Access)
             ' Both the affected-row count and an empty ConnectionStatus are required. A failure
             ' only shows the status text, and the company update below still runs.
-            If Not CBool((_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_UpdateCmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_UpdateCmd.Connection) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "")) Then
+            If Not CBool((_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_UpdateCmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_UpdateCmd)) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "")) Then
                 Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
 
@@ -199,8 +199,8 @@ Partial Public Class Frm_CompanyMas
 
             Dim lcb_eins As String = _companyDbPath & CompSQLPath & _accessDatabasePath
             Dim lcd_conString As Object = If(ESS_Company & lcb_eins, "")
-            Dim lda_cmd As New OleDb.OleDbCommand()
-            Dim lda_cmd2 As New OleDb.OleDbCommand()
+            Dim lda_cmd As New OleDbCommand()
+            Dim lda_cmd2 As New OleDbCommand()
             Dim lcb_cngpath As String
                 Try
                     If rbn_holdingyes.Checked = True Then
@@ -241,47 +241,47 @@ Partial Public Class Frm_CompanyMas
                     lda_cmd.CommandText = SqlStr_Update_Company2
                     lda_cmd.CommandTimeout = Numbers.Hundred
                     lda_cmd.CommandType = CommandType.Text
-                    Dim lcb_prn_CompanyName As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_CompanyName, txt_Name.Text.ToString())
-                    Dim lcb_prn_CIN As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_CIN, txt_CIN.Text.ToString())
-                    Dim lcb_prn_AddLine1 As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine1, txt_AddLine1.Text.ToString())
-                    Dim lcb_prn_AddLine2 As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine2, txt_AddLine2.Text.ToString())
-                    Dim lcb_prn_City As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_City, txt_City.Text.ToString())
-                    Dim lcb_prn_District As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_District, txt_District.Text.ToString())
-                    Dim lcb_prn_State As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_State, cmb_state.Text.ToString())
-                    Dim lcb_prn_Country As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_Country, cmb_country.Text.ToString())
-                    Dim lcb_prn_Pincode As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_Pincode, txt_PinCode.Text.ToString())
-                    Dim lcb_prn_TypeOfLevel As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfLevel, lcb_com_TypeOfLevel)
-                    Dim lcb_prn_PrefNominal As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_PrefNominal, CInt(txt_PrefNominal.Text.ToString()))
-                    Dim lcb_prn_Subsidary As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_SubsidaryAvail, ldc_subsidary)
+                    Dim lcb_prn_CompanyName As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_CompanyName, txt_Name.Text.ToString())
+                    Dim lcb_prn_CIN As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_CIN, txt_CIN.Text.ToString())
+                    Dim lcb_prn_AddLine1 As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine1, txt_AddLine1.Text.ToString())
+                    Dim lcb_prn_AddLine2 As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_AddLine2, txt_AddLine2.Text.ToString())
+                    Dim lcb_prn_City As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_City, txt_City.Text.ToString())
+                    Dim lcb_prn_District As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_District, txt_District.Text.ToString())
+                    Dim lcb_prn_State As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_State, cmb_state.Text.ToString())
+                    Dim lcb_prn_Country As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_Country, cmb_country.Text.ToString())
+                    Dim lcb_prn_Pincode As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_Pincode, txt_PinCode.Text.ToString())
+                    Dim lcb_prn_TypeOfLevel As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfLevel, lcb_com_TypeOfLevel)
+                    Dim lcb_prn_PrefNominal As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_PrefNominal, CInt(txt_PrefNominal.Text.ToString()))
+                    Dim lcb_prn_Subsidary As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_SubsidaryAvail, ldc_subsidary)
                     If cmb_country.Text = ControlCountryValue Then
-                        Dim lcb_prn_StateType As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, cmb_state.ItemData(cmb_state.SelectedIndex))
+                        Dim lcb_prn_StateType As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, cmb_state.ItemData(cmb_state.SelectedIndex))
                     Else
-                        Dim lcb_prn_StateType As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Numbers.Zero)
+                        Dim lcb_prn_StateType As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_StateType, Numbers.Zero)
                     End If
                     ' A failure reading the country item data stores an empty string as the
                     ' country code rather than ending the save.
                     Try
-                        Dim lcb_prn_CountryType As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, cmb_country.ItemData(cmb_country.SelectedIndex))
+                        Dim lcb_prn_CountryType As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, cmb_country.ItemData(cmb_country.SelectedIndex))
                     Catch ex As Exception
-                        Dim lcb_prn_CountryType As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, "")
+                        Dim lcb_prn_CountryType As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CountryType, "")
                     End Try
-                    Dim lcb_prn_listedcom As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_Listed, lcb_listedexch)
-                    Dim lcb_prn_companytype As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyType, lcb_com)
-                    Dim lcb_prn_depository As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_Depository, lcb_depository)
-                    Dim lcb_prn_Revenue As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_Revenue, lcb_listed)
-                    Dim lcb_prn_Nature_of_Report As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_NatureOfReport, cmb_NatureOfReport.Text.ToString())
-                    Dim lcb_prn_Type_of_IncomeStatement As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfIncomeStatement, cmb_TypeOfIncomeStatement.Text.ToString())
-                    Dim lcb_prn_Type_of_balanceSheet As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfBalanceSheet, cmb_TypeOfBalanceSheet.Text.ToString())
-                    Dim lcb_prn_Type_of_CashFlow As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfCashFlow, cmb_TypeOfCashFlow.Text.ToString())
-                    Dim lcb_prn_Type_PAN As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyPAN, txt_CompanyPAN.Text.ToString())
-                    Dim lcb_PRN_CML As OleDb.OleDbParameter = lda_cmd.Parameters.AddWithValue(CML_PermRec_Booleanfld, IIf(YearOfOperationCheck.Checked, CML_PermRec_True, CML_PermRec_False))
+                    Dim lcb_prn_listedcom As OleDbParameter = lda_cmd.Parameters.AddWithValue(ESS_Listed, lcb_listedexch)
+                    Dim lcb_prn_companytype As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyType, lcb_com)
+                    Dim lcb_prn_depository As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_Depository, lcb_depository)
+                    Dim lcb_prn_Revenue As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_Revenue, lcb_listed)
+                    Dim lcb_prn_Nature_of_Report As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_NatureOfReport, cmb_NatureOfReport.Text.ToString())
+                    Dim lcb_prn_Type_of_IncomeStatement As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfIncomeStatement, cmb_TypeOfIncomeStatement.Text.ToString())
+                    Dim lcb_prn_Type_of_balanceSheet As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfBalanceSheet, cmb_TypeOfBalanceSheet.Text.ToString())
+                    Dim lcb_prn_Type_of_CashFlow As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_TypeOfCashFlow, cmb_TypeOfCashFlow.Text.ToString())
+                    Dim lcb_prn_Type_PAN As OleDbParameter = lda_cmd.Parameters.AddWithValue(AST_CRP_RPS_CompanyPAN, txt_CompanyPAN.Text.ToString())
+                    Dim lcb_PRN_CML As OleDbParameter = lda_cmd.Parameters.AddWithValue(CML_PermRec_Booleanfld, IIf(Chk_YrOfOp.Checked, CML_PermRec_True, CML_PermRec_False))
 
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(lcd_conString), _dbpath, DBType_Access)
                     ' A positive row count and an empty ConnectionStatus are both needed before
                     ' result is set. Otherwise the status text is shown and the login steps still
                     ' run.
-                    If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_cmd.Connection) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
+                    If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_cmd)) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
                         result = CBool(Numbers.one)
                     Else
                         Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -291,22 +291,22 @@ Partial Public Class Frm_CompanyMas
                     ' Catch ends the save with both login steps skipped.
                     If _dataSet.Tables(0).Rows.Count > Numbers.one Then
                         lda_cmd2.CommandText = SqlStr_UpdateLoginCrp2
-                        Dim lcb_prn_Login As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
-                        Dim lcb_prn_password As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
-                        Dim Login_prn_Name As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
+                        Dim lcb_prn_Login As OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
+                        Dim lcb_prn_password As OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
+                        Dim Login_prn_Name As OleDbParameter = lda_cmd2.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(lcd_conString), _dbpath, DBType_Access)
-                        If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd2.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_cmd2.Connection) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
+                        If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd2.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_cmd2)) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
                             result = CBool(Numbers.one)
                         Else
                             Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     Else
                         lda_cmd2.CommandText = SqlStr_UpdateLogin
-                        Dim lcb_prn_Login As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
-                        Dim lcb_prn_password As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
-                        Dim Login_prn_Name As OleDb.OleDbParameter = lda_cmd2.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
+                        Dim lcb_prn_Login As OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
+                        Dim lcb_prn_password As OleDbParameter = lda_cmd2.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
+                        Dim Login_prn_Name As OleDbParameter = lda_cmd2.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(lcd_conString), _dbpath, DBType_Access)
-                        If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd2.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_cmd2.Connection) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
+                        If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_cmd2.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_cmd2)) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
                             result = CBool(Numbers.one)
                         Else
                             Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -316,15 +316,15 @@ Partial Public Class Frm_CompanyMas
                     ' used for the display-name update.
                     lcb_varfind = _dbpath & CompDBFolder & _accessDatabasePath
                     lcb_cngpath = ESS_Company & lcb_varfind
-                    Dim lda_Cmd3 As New OleDb.OleDbCommand()
+                    Dim lda_Cmd3 As New OleDbCommand()
                     lda_Cmd3.CommandText = SqlStr_UpdateLoginCrp2
-                    Dim lcb_prn_Login3 As OleDb.OleDbParameter = lda_Cmd3.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
-                    Dim lcb_prn_password3 As OleDb.OleDbParameter = lda_Cmd3.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
-                    Dim Login_prn_Name3 As OleDb.OleDbParameter = lda_Cmd3.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
+                    Dim lcb_prn_Login3 As OleDbParameter = lda_Cmd3.Parameters.AddWithValue(CML_prn_AddinID, txt_Login.Text.ToString())
+                    Dim lcb_prn_password3 As OleDbParameter = lda_Cmd3.Parameters.AddWithValue(CML_prn_AddinSettings, txt_Password.Text.ToString())
+                    Dim Login_prn_Name3 As OleDbParameter = lda_Cmd3.Parameters.AddWithValue(ESS_Name, txt_Name.Text.ToString())
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, lcb_cngpath, _dbpath, DBType_Access)
                     ' This login write has its own success check, so a True here can follow a
                     ' failed details or first login update.
-                    If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_Cmd3.CommandText, AppHelpers.AppSettings.ConnectionStatus, lda_Cmd3.Connection) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
+                    If (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, lda_Cmd3.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(lda_Cmd3)) > 0) And (AppHelpers.AppSettings.ConnectionStatus.ToString() = "") Then
                         result = CBool(Numbers.one)
                     Else
                         Dim lcb_Button As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)

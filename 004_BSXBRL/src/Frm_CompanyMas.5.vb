@@ -102,7 +102,7 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm22TypeOFBalanceSheet As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111148), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetValue(cmb_TypeOfBalanceSheet)))
                     Dim Prm23TypeOFCash As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111187), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetValue(cmb_TypeOfCashFlow)))
                     Dim Prm14ComPAN As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111218), AppHelpers.StringConverter2.AsString(txt_CompanyPAN.Text))
-                    Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(YearOfOperationCheck.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
+                    Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96676))
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96680) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
@@ -258,7 +258,7 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm22TypeOFBalanceSheet As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111148), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetValue(cmb_TypeOfBalanceSheet)))
                     Dim Prm23TypeOFCash As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111187), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetValue(cmb_TypeOfCashFlow)))
                     Dim Prm14ComPAN As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111218), AppHelpers.StringConverter2.AsString(txt_CompanyPAN.Text))
-                    Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(YearOfOperationCheck.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
+                    Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96884))
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96888) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then

@@ -27,7 +27,7 @@ Partial Public Class Frm_CompanyMas
 
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, connectionString, Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97000))
 
-                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, companyCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, companyCommand.Connection) = AppHelpers.EnumLookup.GetInt(97004) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, companyCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(companyCommand)) = AppHelpers.EnumLookup.GetInt(97004) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim errorResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -105,11 +105,11 @@ Partial Public Class Frm_CompanyMas
                     Dim balanceTypeParam As OleDbParameter = masterCommand.Parameters.AddWithValue("TYPEOFBALANCE", Trim(cmb_TypeOfBalanceSheet.Text))
                     Dim cashFlowTypeParam As OleDbParameter = masterCommand.Parameters.AddWithValue("TYPEOFCASHFLOW", Trim(cmb_TypeOfCashFlow.Text))
                     Dim panParam As OleDbParameter = masterCommand.Parameters.AddWithValue("COMPANY_PAN", Trim(txt_CompanyPAN.Text))
-                    Dim yearOfOperationParam As OleDbParameter = masterCommand.Parameters.AddWithValue("ISYEARFOROPERATION", IIf(YearOfOperationCheck.Checked, "1=YES", "0=NO"))
+                    Dim yearOfOperationParam As OleDbParameter = masterCommand.Parameters.AddWithValue("ISYEARFOROPERATION", IIf(Chk_YrOfOp.Checked, "1=YES", "0=NO"))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97092))
 
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, masterCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, masterCommand.Connection) = AppHelpers.EnumLookup.GetInt(97096) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, masterCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(masterCommand)) = AppHelpers.EnumLookup.GetInt(97096) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim masterResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -123,7 +123,7 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97124))
 
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, loginCommand.Connection) = AppHelpers.EnumLookup.GetInt(97128) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(loginCommand)) = AppHelpers.EnumLookup.GetInt(97128) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim loginResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -136,7 +136,7 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97148))
 
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, loginCommand.Connection) = AppHelpers.EnumLookup.GetInt(97152) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(loginCommand)) = AppHelpers.EnumLookup.GetInt(97152) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim registerResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -153,7 +153,7 @@ Partial Public Class Frm_CompanyMas
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, loginConnectionString, Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97172))
 
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, userCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, userCommand.Connection) = AppHelpers.EnumLookup.GetInt(97176) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, userCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(userCommand)) = AppHelpers.EnumLookup.GetInt(97176) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim userResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -193,7 +193,7 @@ Partial Public Class Frm_CompanyMas
 
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, connectionString, Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97208))
 
-                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, companyCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, companyCommand.Connection) = AppHelpers.EnumLookup.GetInt(97212) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, companyCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(companyCommand)) = AppHelpers.EnumLookup.GetInt(97212) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim errorResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -271,11 +271,11 @@ Partial Public Class Frm_CompanyMas
                     Dim balanceTypeParam As OleDbParameter = masterCommand.Parameters.AddWithValue("TYPEOFBALANCE", Trim(cmb_TypeOfBalanceSheet.Text))
                     Dim cashFlowTypeParam As OleDbParameter = masterCommand.Parameters.AddWithValue("TYPEOFCASHFLOW", Trim(cmb_TypeOfCashFlow.Text))
                     Dim panParam As OleDbParameter = masterCommand.Parameters.AddWithValue("COMPANY_PAN", Trim(txt_CompanyPAN.Text))
-                    Dim yearOfOperationParam As OleDbParameter = masterCommand.Parameters.AddWithValue("ISYEARFOROPERATION", IIf(YearOfOperationCheck.Checked, "1=YES", "0=NO"))
+                    Dim yearOfOperationParam As OleDbParameter = masterCommand.Parameters.AddWithValue("ISYEARFOROPERATION", IIf(Chk_YrOfOp.Checked, "1=YES", "0=NO"))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97300))
 
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, masterCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, masterCommand.Connection) = AppHelpers.EnumLookup.GetInt(97304) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, masterCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(masterCommand)) = AppHelpers.EnumLookup.GetInt(97304) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim masterResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -289,7 +289,7 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97332))
 
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, loginCommand.Connection) = AppHelpers.EnumLookup.GetInt(97336) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(loginCommand)) = AppHelpers.EnumLookup.GetInt(97336) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim loginResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -302,7 +302,7 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(yearConnectionString), Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97356))
 
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, loginCommand.Connection) = AppHelpers.EnumLookup.GetInt(97360) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, loginCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(loginCommand)) = AppHelpers.EnumLookup.GetInt(97360) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = True
                         Else
                             Dim registerResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -319,7 +319,7 @@ Partial Public Class Frm_CompanyMas
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, loginConnectionString, Cla_CompanyDetails.Companydbpath, AppHelpers.EnumLookup.GetInt(97380))
 
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, userCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, userCommand.Connection) = AppHelpers.EnumLookup.GetInt(97384) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, userCommand.CommandText, AppHelpers.AppSettings.ConnectionStatus, App.SessionState.SerializeParameters(userCommand)) = AppHelpers.EnumLookup.GetInt(97384) And Trim(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = True
                     Else
                         Dim userResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)

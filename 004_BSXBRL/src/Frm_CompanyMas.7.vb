@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
@@ -102,7 +102,7 @@ Partial Public Class Frm_CompanyMas
                     Dim prmBalanceSheet As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfBalanceSheetDesc", Trim(cmb_TypeOfBalanceSheet.Text))
                     Dim prmCashFlow As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfCashFlowDesc", Trim(cmb_TypeOfCashFlow.Text))
                     Dim prmCompanyPAN As OleDbParameter = _cmd2.Parameters.AddWithValue("CompanyPAN", Trim(txt_CompanyPAN.Text))
-                    Dim prmYearOfOperation As OleDbParameter = _cmd2.Parameters.AddWithValue("Camcorder", IIf(YearOfOperationCheck.Checked, "True", "False"))
+                    Dim prmYearOfOperation As OleDbParameter = _cmd2.Parameters.AddWithValue("Camcorder", IIf(Chk_YrOfOp.Checked, "True", "False"))
 
                     _remoteServer.InitialiseConn(AppSettings.Connection, CStr(constr), pub_ConApp, 0)
                     If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, NonQuery(_cmd2), AppSettings.ConnectionStatus, pub_ExecuteScaler(_cmd2)) = 1 And Trim(AppSettings.ConnectionStatus) = "" Then
@@ -261,7 +261,7 @@ Partial Public Class Frm_CompanyMas
                     Dim prmBalanceSheet As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfBalanceSheetDesc", Trim(cmb_TypeOfBalanceSheet.Text))
                     Dim prmCashFlow As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfCashFlowDesc", Trim(cmb_TypeOfCashFlow.Text))
                     Dim prmCompanyPAN As OleDbParameter = _cmd2.Parameters.AddWithValue("CompanyPAN", Trim(txt_CompanyPAN.Text))
-                    Dim prmYearOfOperation As OleDbParameter = _cmd2.Parameters.AddWithValue("Camcorder", IIf(YearOfOperationCheck.Checked, "True", "False"))
+                    Dim prmYearOfOperation As OleDbParameter = _cmd2.Parameters.AddWithValue("Camcorder", IIf(Chk_YrOfOp.Checked, "True", "False"))
 
                     _remoteServer.InitialiseConn(AppSettings.Connection, CStr(constr), pub_ConApp, 0)
                     If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, NonQuery(_cmd2), AppSettings.ConnectionStatus, pub_ExecuteScaler(_cmd2)) = 1 And Trim(AppSettings.ConnectionStatus) = "" Then

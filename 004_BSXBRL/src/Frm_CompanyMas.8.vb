@@ -36,7 +36,7 @@ Partial Public Class Frm_CompanyMas
                 _remoteServer.InitialiseConn(Connection, localConnStr, myDBPath, Constant.BsxBUltimate)
                 ' A failed registration only shows the error. The details and login are still
                 ' written below.
-                If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj), ConnectionStatus, commandObj.Parameters),
+                If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj), ConnectionStatus, App.SessionState.SerializeParameters(commandObj)),
                           RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = False Then
                     Dim dResult As DialogResult = BrasaTiaECP.DisplayError(ConnectionStatus)
                 End If
@@ -136,14 +136,14 @@ Partial Public Class Frm_CompanyMas
                     Dim param2q As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@TypeBalanceSheet", Get_InputValue(cmb_TypeOfBalanceSheet))
                     Dim param2r As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@TypeCashFlow", Get_InputValue(cmb_TypeOfCashFlow))
                     Dim param2s As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@CompPan", Get_InputValue(txt_CompanyPAN))
-                    Dim param2t As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@IsYrOfOp", Get_InputValue(BrasaTiaECP.Convert2Boolean(YearOfOperationCheck.Checked, "Reinitialize", "No")))
+                    Dim param2t As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@IsYrOfOp", Get_InputValue(BrasaTiaECP.Convert2Boolean(Chk_YrOfOp.Checked, "Reinitialize", "No")))
                     ' InitialiseConn runs again before each stage because the shared Connection
                     ' points at a different database for each one.
                     _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
                     ' A stage counts as successful only when CheckError passes on the comparison
                     ' of the response with ResponseCode._46f. On failure the error is shown and
                     ' the login stages still run.
-                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj2), ConnectionStatus, commandObj2.Parameters),
+                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj2), ConnectionStatus, App.SessionState.SerializeParameters(commandObj2)),
                              RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                         result = True
                     Else
@@ -159,7 +159,7 @@ Partial Public Class Frm_CompanyMas
                         Dim param36 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@Password", Get_InputValue(txt_Password))
                         Dim param37 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@name", Get_InputValue(txt_Name))
                         _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
-                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, commandObj4.Parameters),
+                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, App.SessionState.SerializeParameters(commandObj4)),
                               RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                             result = True
                         Else
@@ -171,7 +171,7 @@ Partial Public Class Frm_CompanyMas
                         Dim param36 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@Password", Get_InputValue(txt_Password))
                         Dim param37 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@name", Get_InputValue(txt_Name))
                         _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
-                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, commandObj4.Parameters),
+                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, App.SessionState.SerializeParameters(commandObj4)),
                               RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                             result = True
                         Else
@@ -190,7 +190,7 @@ Partial Public Class Frm_CompanyMas
                     Dim param36b As OleDbParameter = objComFun.Add_InputParameter(commandObj5.Parameters, "@Password", Get_InputValue(txt_Password))
                     Dim param37c As OleDbParameter = objComFun.Add_InputParameter(commandObj5.Parameters, "@name", Get_InputValue(txt_Name))
                     _remoteServer.InitialiseConn(Connection, connectionString2, myDBPath, Constant.BsxBUltimate)
-                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj5), ConnectionStatus, commandObj5.Parameters),
+                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj5), ConnectionStatus, App.SessionState.SerializeParameters(commandObj5)),
                               RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                         result = True
                     Else
@@ -239,7 +239,7 @@ Partial Public Class Frm_CompanyMas
                 Dim param1 As OleDbParameter = objComFun.Add_InputParameter(commandObj.Parameters, "@YearID", CompanyName2)
                 _remoteServer.InitialiseConn(Connection, localConnStr, myDBPath, Constant.BsxBUltimate)
                 ' A failed registration only shows the error. The later stages still run.
-                If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj), ConnectionStatus, commandObj.Parameters),
+                If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj), ConnectionStatus, App.SessionState.SerializeParameters(commandObj)),
                           RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = False Then
                     Dim dResult As DialogResult = BrasaTiaECP.DisplayError(ConnectionStatus)
                 End If
@@ -333,10 +333,10 @@ Partial Public Class Frm_CompanyMas
                     Dim param2q As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@TypeBalanceSheet", Get_InputValue(cmb_TypeOfBalanceSheet))
                     Dim param2r As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@TypeCashFlow", Get_InputValue(cmb_TypeOfCashFlow))
                     Dim param2s As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@CompPan", Get_InputValue(txt_CompanyPAN))
-                    Dim param2t As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@IsYrOfOp", Get_InputValue(BrasaTiaECP.Convert2Boolean(YearOfOperationCheck.Checked, "Reinitialize", "No")))
+                    Dim param2t As OleDbParameter = objComFun.Add_InputParameter(commandObj2.Parameters, "@IsYrOfOp", Get_InputValue(BrasaTiaECP.Convert2Boolean(Chk_YrOfOp.Checked, "Reinitialize", "No")))
                     _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
                     ' A failure here shows the error and the login stages still run.
-                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj2), ConnectionStatus, commandObj2.Parameters),
+                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj2), ConnectionStatus, App.SessionState.SerializeParameters(commandObj2)),
                              RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                         result = True
                     Else
@@ -350,7 +350,7 @@ Partial Public Class Frm_CompanyMas
                         Dim param36 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@Password", Get_InputValue(txt_Password))
                         Dim param37 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@name", Get_InputValue(txt_Name))
                         _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
-                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, commandObj4.Parameters),
+                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, App.SessionState.SerializeParameters(commandObj4)),
                              RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                             result = True
                         Else
@@ -362,7 +362,7 @@ Partial Public Class Frm_CompanyMas
                         Dim param36 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@Password", Get_InputValue(txt_Password))
                         Dim param37 As OleDbParameter = objComFun.Add_InputParameter(commandObj4.Parameters, "@name", Get_InputValue(txt_Name))
                         _remoteServer.InitialiseConn(Connection, CStr(myDBConnectionString), myDBPath, Constant.BsxBUltimate)
-                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, commandObj4.Parameters),
+                        If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj4), ConnectionStatus, App.SessionState.SerializeParameters(commandObj4)),
                              RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                             result = True
                         Else
@@ -379,7 +379,7 @@ Partial Public Class Frm_CompanyMas
                     Dim param36b As OleDbParameter = objComFun.Add_InputParameter(commandObj5.Parameters, "@Password", Get_InputValue(txt_Password))
                     Dim param37c As OleDbParameter = objComFun.Add_InputParameter(commandObj5.Parameters, "@name", Get_InputValue(txt_Name))
                     _remoteServer.InitialiseConn(Connection, connectionString2, myDBPath, Constant.BsxBUltimate)
-                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj5), ConnectionStatus, commandObj5.Parameters),
+                    If CheckError(ConvNull(_remoteServer.ExecuteNonQueryNew(Connection, objComFun.GetCommandString(commandObj5), ConnectionStatus, App.SessionState.SerializeParameters(commandObj5)),
                              RemoteClass.ActionMode.Save, Constant.BsxBUltimate) = ResponseCode._46f) = True Then
                         result = True
                     Else

@@ -50,7 +50,7 @@ Partial Public Class Frm_CompanyMas
                 ' A step counts as successful only when the returned value equals the expected
                 ' key and AppSettings.LastMessage is empty. Here the failure only shows a
                 ' message; it does not stop the steps after it.
-                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, cmd.CommandTimeout) = ManifestKeyHolder.GetInt(98252) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
+                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd)) = ManifestKeyHolder.GetInt(98252) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
 
@@ -146,14 +146,14 @@ Partial Public Class Frm_CompanyMas
                     Dim paFilingCompanyPAN As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111218), StringConverter2.AsString(txt_CompanyPAN.Text))
                     ' IIf evaluates both arms and returns Object. Both arms here are plain
                     ' string lookups, so evaluating both has no side effect.
-                    Dim paYrOfOp As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111241), IIf(YearOfOperationCheck.Checked, ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
+                    Dim paYrOfOp As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
                     ' The second step writes the company details to the company's own file
                     ' through Company_Dirr.
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98340))
                     ' On success, result takes the value of the comparison with zero. Later
                     ' steps may overwrite it, so it ends up reflecting the last step that
                     ' succeeded.
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, AuthCmd.CommandText, AppSettings.LastMessage, AuthCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98344) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, AuthCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(AuthCmd)) = ManifestKeyHolder.GetInt(98344) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                         result = ManifestKeyHolder.GetInt(98360) <> 0
                     Else
                         MessageBox.Show(AppSettings.LastMessage)
@@ -171,7 +171,7 @@ Partial Public Class Frm_CompanyMas
                         ' The login step also writes to Company_Dirr, so the company file
                         ' receives the details first and then the login.
                         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98372))
-                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, DirrCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98376) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(DirrCmd)) = ManifestKeyHolder.GetInt(98376) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                             result = ManifestKeyHolder.GetInt(98392) <> 0
                         Else
                             MessageBox.Show(AppSettings.LastMessage)
@@ -185,7 +185,7 @@ Partial Public Class Frm_CompanyMas
                         Dim ppwd As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111643), StringConverter2.AsString(txt_Password.Text))
                         Dim pname As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111670), StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98396))
-                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, DirrCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98400) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(DirrCmd)) = ManifestKeyHolder.GetInt(98400) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                             result = ManifestKeyHolder.GetInt(98416) <> 0
                         Else
                             MessageBox.Show(AppSettings.LastMessage)
@@ -207,7 +207,7 @@ Partial Public Class Frm_CompanyMas
                     ' This step also relies on the default 30-second timeout, because Command
                     ' never sets CommandTimeout.
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, MainFilePath, Application.StartupPath, ManifestKeyHolder.GetInt(98420))
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Command.CommandText, AppSettings.LastMessage, Command.CommandTimeout) = ManifestKeyHolder.GetInt(98424) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Command.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(Command)) = ManifestKeyHolder.GetInt(98424) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                         result = ManifestKeyHolder.GetInt(98440) <> 0
                     Else
                         MessageBox.Show(AppSettings.LastMessage)
@@ -256,7 +256,7 @@ Partial Public Class Frm_CompanyMas
                 Dim pcomname As OleDbParameter = cmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(100640), StringConverter2.AsString(txt_displayname.Text))
                 Dim pdob As OleDbParameter = cmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(109059), AppSettings.SessionTimeout)
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, ConnString, Application.StartupPath, ManifestKeyHolder.GetInt(98456))
-                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, cmd.CommandTimeout) = ManifestKeyHolder.GetInt(98460) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
+                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd)) = ManifestKeyHolder.GetInt(98460) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
 
@@ -335,9 +335,9 @@ Partial Public Class Frm_CompanyMas
                     Dim paTypeOfBs As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111148), StringConverter2.AsString(cmb_TypeOfBalanceSheet.Text))
                     Dim paTypeCashFlow As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111187), StringConverter2.AsString(cmb_TypeOfCashFlow.Text))
                     Dim paFilingCompanyPAN As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111218), StringConverter2.AsString(txt_CompanyPAN.Text))
-                    Dim paYrOfOp As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111241), IIf(YearOfOperationCheck.Checked, ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
+                    Dim paYrOfOp As OleDbParameter = AuthCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98548))
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, AuthCmd.CommandText, AppSettings.LastMessage, AuthCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98552) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, AuthCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(AuthCmd)) = ManifestKeyHolder.GetInt(98552) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                         result = ManifestKeyHolder.GetInt(98568) <> 0
                     Else
                         MessageBox.Show(AppSettings.LastMessage)
@@ -351,7 +351,7 @@ Partial Public Class Frm_CompanyMas
                         Dim ppwd As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111643), StringConverter2.AsString(txt_Password.Text))
                         Dim pname As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111670), StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98580))
-                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, DirrCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98584) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(DirrCmd)) = ManifestKeyHolder.GetInt(98584) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                             result = ManifestKeyHolder.GetInt(98600) <> 0
                         Else
                             MessageBox.Show(AppSettings.LastMessage)
@@ -362,7 +362,7 @@ Partial Public Class Frm_CompanyMas
                         Dim ppwd As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111643), StringConverter2.AsString(txt_Password.Text))
                         Dim pname As OleDbParameter = DirrCmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(111670), StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, Company_Dirr, Application.StartupPath, ManifestKeyHolder.GetInt(98604))
-                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, DirrCmd.CommandTimeout) = ManifestKeyHolder.GetInt(98608) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DirrCmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(DirrCmd)) = ManifestKeyHolder.GetInt(98608) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                             result = ManifestKeyHolder.GetInt(98624) <> 0
                         Else
                             MessageBox.Show(AppSettings.LastMessage)
@@ -380,7 +380,7 @@ Partial Public Class Frm_CompanyMas
                     Dim ppwd1 As OleDbParameter = Command.Parameters.AddWithValue(ManifestDataHolder.GetString2(111643), StringConverter2.AsString(txt_Password.Text))
                     Dim pname1 As OleDbParameter = Command.Parameters.AddWithValue(ManifestDataHolder.GetString2(111670), StringConverter2.AsString(txt_Name.Text))
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, MainFilePath, Application.StartupPath, ManifestKeyHolder.GetInt(98628))
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Command.CommandText, AppSettings.LastMessage, Command.CommandTimeout) = ManifestKeyHolder.GetInt(98632) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Command.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(Command)) = ManifestKeyHolder.GetInt(98632) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
                         result = ManifestKeyHolder.GetInt(98648) <> 0
                     Else
                         MessageBox.Show(AppSettings.LastMessage)

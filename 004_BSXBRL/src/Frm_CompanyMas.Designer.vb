@@ -6,16 +6,16 @@ Partial Class Frm_CompanyMas
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim WebControlCS1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS4 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS5 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim WebControlCS1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS4 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS5 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_CompanyMas))
-        Dim WebControlCS6 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS7 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS8 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebControlCS9 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim WebControlCS6 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS7 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS8 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebControlCS9 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label8 = New WebControl.WebLable()
         Me.Label10 = New WebControl.WebLable()
         Me.Label9 = New WebControl.WebLable()
@@ -31,8 +31,8 @@ Partial Class Frm_CompanyMas
         Me.TabControl1 = New WebControl.WebTabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.GroupBox8 = New System.Windows.Forms.GroupBox()
-        Me.txt_mcapassword = New WebControl.WebTextBox()
-        Me.txt_McaUserid = New WebControl.WebTextBox()
+        Me.txt_mcapassword = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_McaUserid = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label44 = New WebControl.WebLable()
         Me.Label45 = New WebControl.WebLable()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
@@ -70,15 +70,15 @@ Partial Class Frm_CompanyMas
         Me.cmb_state = New WebControl.WebCombo()
         Me.cmb_country = New WebControl.WebCombo()
         Me.Label2 = New WebControl.WebLable()
-        Me.txt_AddLine1 = New WebControl.WebTextBox()
+        Me.txt_AddLine1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label11 = New WebControl.WebLable()
         Me.Label7 = New WebControl.WebLable()
-        Me.txt_AddLine2 = New WebControl.WebTextBox()
-        Me.txt_PinCode = New WebControl.WebTextBox()
+        Me.txt_AddLine2 = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PinCode = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New WebControl.WebLable()
-        Me.txt_City = New WebControl.WebTextBox()
+        Me.txt_City = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label6 = New WebControl.WebLable()
-        Me.txt_District = New WebControl.WebTextBox()
+        Me.txt_District = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label3 = New WebControl.WebLable()
         Me.Label5 = New WebControl.WebLable()
         Me.Label20 = New WebControl.WebLable()
@@ -92,38 +92,38 @@ Partial Class Frm_CompanyMas
         Me.Label30 = New WebControl.WebLable()
         Me.Label29 = New WebControl.WebLable()
         Me.Label28 = New WebControl.WebLable()
-        Me.txt_displayname = New WebControl.WebTextBox()
-        Me.txt_CompanyPAN = New WebControl.WebTextBox()
+        Me.txt_displayname = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_CompanyPAN = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btn_prefill = New WebControl.WebButton()
         Me.Label18 = New WebControl.WebLable()
-        Me.txt_Confirm = New WebControl.WebTextBox()
+        Me.txt_Confirm = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label17 = New WebControl.WebLable()
-        Me.txt_Password = New WebControl.WebTextBox()
+        Me.txt_Password = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label57 = New WebControl.WebLable()
         Me.Label16 = New WebControl.WebLable()
-        Me.txt_Login = New WebControl.WebTextBox()
+        Me.txt_Login = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New WebControl.WebLable()
-        Me.txt_CIN = New WebControl.WebTextBox()
+        Me.txt_CIN = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label1 = New WebControl.WebLable()
-        Me.txt_Name = New WebControl.WebTextBox()
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btn_Save = New WebControl.WebButton()
         Me.GroupBox6 = New System.Windows.Forms.GroupBox()
-        Me.txt_paidup = New WebControl.WebTextBox()
-        Me.txt_authorized = New WebControl.WebTextBox()
+        Me.txt_paidup = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_authorized = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label43 = New WebControl.WebLable()
         Me.Label38 = New WebControl.WebLable()
         Me.Label19 = New WebControl.WebLable()
         Me.cmb_listedcom = New WebControl.WebCombo()
-        Me.txt_EqNo = New WebControl.WebTextBox()
-        Me.txt_PrefNo = New WebControl.WebTextBox()
-        Me.txt_EqNominal = New WebControl.WebTextBox()
-        Me.txt_EqTotal = New WebControl.WebTextBox()
-        Me.txt_PrefNominal = New WebControl.WebTextBox()
-        Me.txt_PrefTotal = New WebControl.WebTextBox()
+        Me.txt_EqNo = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PrefNo = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_EqNominal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_EqTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PrefNominal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PrefTotal = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_HCCountry = New WebControl.WebCombo()
-        Me.txt_HCCIN = New WebControl.WebTextBox()
-        Me.txt_HCName = New WebControl.WebTextBox()
-        Me.txt_HCSection = New WebControl.WebTextBox()
+        Me.txt_HCCIN = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_HCName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_HCSection = New Microsoft.Web.WebUtil.WebTextBox()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.GradientPanel1.SuspendLayout()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -419,7 +419,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_mcapassword
         '
-        Me.txt_mcapassword.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_mcapassword.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_mcapassword.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_mcapassword.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_mcapassword.ConnectToListView = False
@@ -430,7 +430,7 @@ Partial Class Frm_CompanyMas
         Me.txt_mcapassword.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_mcapassword.ForeColor = System.Drawing.Color.Black
         Me.txt_mcapassword.HelpString = ""
-        Me.txt_mcapassword.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_mcapassword.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_mcapassword.IsValidated = False
         Me.txt_mcapassword.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_mcapassword.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -446,7 +446,7 @@ Partial Class Frm_CompanyMas
         Me.txt_mcapassword.OnEnterBackMoveFocus = False
         Me.txt_mcapassword.OnLeftRightMoveFocus = False
         Me.txt_mcapassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
-        Me.txt_mcapassword.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_mcapassword.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_mcapassword.RegularExpression = Nothing
         Me.txt_mcapassword.RegularExpressionErrorMessage = Nothing
         Me.txt_mcapassword.SearchColumnIndex = 0
@@ -457,7 +457,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_McaUserid
         '
-        Me.txt_McaUserid.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_McaUserid.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_McaUserid.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_McaUserid.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_McaUserid.ConnectToListView = False
@@ -468,7 +468,7 @@ Partial Class Frm_CompanyMas
         Me.txt_McaUserid.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_McaUserid.ForeColor = System.Drawing.Color.Black
         Me.txt_McaUserid.HelpString = ""
-        Me.txt_McaUserid.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_McaUserid.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_McaUserid.IsValidated = False
         Me.txt_McaUserid.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_McaUserid.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -483,7 +483,7 @@ Partial Class Frm_CompanyMas
         Me.txt_McaUserid.Name = "txt_McaUserid"
         Me.txt_McaUserid.OnEnterBackMoveFocus = False
         Me.txt_McaUserid.OnLeftRightMoveFocus = False
-        Me.txt_McaUserid.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_McaUserid.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_McaUserid.RegularExpression = Nothing
         Me.txt_McaUserid.RegularExpressionErrorMessage = Nothing
         Me.txt_McaUserid.SearchColumnIndex = 0
@@ -1211,7 +1211,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_AddLine1
         '
-        Me.txt_AddLine1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_AddLine1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_AddLine1.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_AddLine1.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_AddLine1.ConnectToListView = False
@@ -1222,7 +1222,7 @@ Partial Class Frm_CompanyMas
         Me.txt_AddLine1.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_AddLine1.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine1.HelpString = ""
-        Me.txt_AddLine1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_AddLine1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_AddLine1.IsValidated = False
         Me.txt_AddLine1.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_AddLine1.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1237,7 +1237,7 @@ Partial Class Frm_CompanyMas
         Me.txt_AddLine1.Name = "txt_AddLine1"
         Me.txt_AddLine1.OnEnterBackMoveFocus = False
         Me.txt_AddLine1.OnLeftRightMoveFocus = False
-        Me.txt_AddLine1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_AddLine1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_AddLine1.RegularExpression = Nothing
         Me.txt_AddLine1.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine1.SearchColumnIndex = 0
@@ -1286,7 +1286,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_AddLine2
         '
-        Me.txt_AddLine2.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_AddLine2.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_AddLine2.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_AddLine2.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_AddLine2.ConnectToListView = False
@@ -1297,7 +1297,7 @@ Partial Class Frm_CompanyMas
         Me.txt_AddLine2.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_AddLine2.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine2.HelpString = ""
-        Me.txt_AddLine2.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_AddLine2.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_AddLine2.IsValidated = False
         Me.txt_AddLine2.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_AddLine2.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1312,7 +1312,7 @@ Partial Class Frm_CompanyMas
         Me.txt_AddLine2.Name = "txt_AddLine2"
         Me.txt_AddLine2.OnEnterBackMoveFocus = False
         Me.txt_AddLine2.OnLeftRightMoveFocus = False
-        Me.txt_AddLine2.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_AddLine2.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_AddLine2.RegularExpression = Nothing
         Me.txt_AddLine2.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine2.SearchColumnIndex = 0
@@ -1323,7 +1323,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_PinCode
         '
-        Me.txt_PinCode.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_PinCode.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_PinCode.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_PinCode.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_PinCode.ConnectToListView = False
@@ -1334,7 +1334,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PinCode.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_PinCode.ForeColor = System.Drawing.Color.Black
         Me.txt_PinCode.HelpString = ""
-        Me.txt_PinCode.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_PinCode.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_PinCode.IsValidated = False
         Me.txt_PinCode.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_PinCode.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1350,7 +1350,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PinCode.Name = "txt_PinCode"
         Me.txt_PinCode.OnEnterBackMoveFocus = False
         Me.txt_PinCode.OnLeftRightMoveFocus = False
-        Me.txt_PinCode.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_PinCode.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_PinCode.RegularExpression = Nothing
         Me.txt_PinCode.RegularExpressionErrorMessage = Nothing
         Me.txt_PinCode.SearchColumnIndex = 0
@@ -1382,7 +1382,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_City
         '
-        Me.txt_City.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_City.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_City.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_City.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_City.ConnectToListView = False
@@ -1393,7 +1393,7 @@ Partial Class Frm_CompanyMas
         Me.txt_City.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_City.ForeColor = System.Drawing.Color.Black
         Me.txt_City.HelpString = ""
-        Me.txt_City.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_City.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_City.IsValidated = False
         Me.txt_City.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_City.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1408,7 +1408,7 @@ Partial Class Frm_CompanyMas
         Me.txt_City.Name = "txt_City"
         Me.txt_City.OnEnterBackMoveFocus = False
         Me.txt_City.OnLeftRightMoveFocus = False
-        Me.txt_City.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_City.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_City.RegularExpression = Nothing
         Me.txt_City.RegularExpressionErrorMessage = Nothing
         Me.txt_City.SearchColumnIndex = 0
@@ -1438,7 +1438,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_District
         '
-        Me.txt_District.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_District.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_District.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_District.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_District.ConnectToListView = False
@@ -1449,7 +1449,7 @@ Partial Class Frm_CompanyMas
         Me.txt_District.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_District.ForeColor = System.Drawing.Color.Black
         Me.txt_District.HelpString = ""
-        Me.txt_District.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_District.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_District.IsValidated = False
         Me.txt_District.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_District.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1464,7 +1464,7 @@ Partial Class Frm_CompanyMas
         Me.txt_District.Name = "txt_District"
         Me.txt_District.OnEnterBackMoveFocus = False
         Me.txt_District.OnLeftRightMoveFocus = False
-        Me.txt_District.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_District.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_District.RegularExpression = Nothing
         Me.txt_District.RegularExpressionErrorMessage = Nothing
         Me.txt_District.SearchColumnIndex = 0
@@ -1739,7 +1739,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_displayname
         '
-        Me.txt_displayname.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_displayname.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_displayname.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_displayname.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_displayname.ConnectToListView = False
@@ -1750,7 +1750,7 @@ Partial Class Frm_CompanyMas
         Me.txt_displayname.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_displayname.ForeColor = System.Drawing.Color.Black
         Me.txt_displayname.HelpString = ""
-        Me.txt_displayname.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_displayname.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_displayname.IsValidated = False
         Me.txt_displayname.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_displayname.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1765,7 +1765,7 @@ Partial Class Frm_CompanyMas
         Me.txt_displayname.Name = "txt_displayname"
         Me.txt_displayname.OnEnterBackMoveFocus = False
         Me.txt_displayname.OnLeftRightMoveFocus = False
-        Me.txt_displayname.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_displayname.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_displayname.RegularExpression = Nothing
         Me.txt_displayname.RegularExpressionErrorMessage = Nothing
         Me.txt_displayname.SearchColumnIndex = 0
@@ -1776,7 +1776,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_CompanyPAN
         '
-        Me.txt_CompanyPAN.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_CompanyPAN.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_CompanyPAN.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_CompanyPAN.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_CompanyPAN.ConnectToListView = False
@@ -1787,7 +1787,7 @@ Partial Class Frm_CompanyMas
         Me.txt_CompanyPAN.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_CompanyPAN.ForeColor = System.Drawing.Color.Black
         Me.txt_CompanyPAN.HelpString = ""
-        Me.txt_CompanyPAN.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_CompanyPAN.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_CompanyPAN.IsValidated = False
         Me.txt_CompanyPAN.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_CompanyPAN.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1802,7 +1802,7 @@ Partial Class Frm_CompanyMas
         Me.txt_CompanyPAN.Name = "txt_CompanyPAN"
         Me.txt_CompanyPAN.OnEnterBackMoveFocus = False
         Me.txt_CompanyPAN.OnLeftRightMoveFocus = False
-        Me.txt_CompanyPAN.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_CompanyPAN.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_CompanyPAN.RegularExpression = Nothing
         Me.txt_CompanyPAN.RegularExpressionErrorMessage = Nothing
         Me.txt_CompanyPAN.SearchColumnIndex = 0
@@ -1847,7 +1847,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_Confirm
         '
-        Me.txt_Confirm.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_Confirm.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_Confirm.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_Confirm.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_Confirm.ConnectToListView = False
@@ -1858,7 +1858,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Confirm.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Confirm.ForeColor = System.Drawing.Color.Black
         Me.txt_Confirm.HelpString = ""
-        Me.txt_Confirm.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_Confirm.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_Confirm.IsValidated = False
         Me.txt_Confirm.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_Confirm.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1874,7 +1874,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Confirm.OnEnterBackMoveFocus = False
         Me.txt_Confirm.OnLeftRightMoveFocus = False
         Me.txt_Confirm.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
-        Me.txt_Confirm.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Confirm.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Confirm.RegularExpression = Nothing
         Me.txt_Confirm.RegularExpressionErrorMessage = Nothing
         Me.txt_Confirm.SearchColumnIndex = 0
@@ -1904,7 +1904,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_Password
         '
-        Me.txt_Password.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_Password.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_Password.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_Password.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_Password.ConnectToListView = False
@@ -1915,7 +1915,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Password.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Password.ForeColor = System.Drawing.Color.Black
         Me.txt_Password.HelpString = ""
-        Me.txt_Password.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_Password.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_Password.IsValidated = False
         Me.txt_Password.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_Password.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -1931,7 +1931,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Password.OnEnterBackMoveFocus = False
         Me.txt_Password.OnLeftRightMoveFocus = False
         Me.txt_Password.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
-        Me.txt_Password.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Password.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Password.RegularExpression = Nothing
         Me.txt_Password.RegularExpressionErrorMessage = Nothing
         Me.txt_Password.SearchColumnIndex = 0
@@ -1980,7 +1980,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_Login
         '
-        Me.txt_Login.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_Login.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_Login.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_Login.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_Login.ConnectToListView = False
@@ -1991,7 +1991,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Login.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Login.ForeColor = System.Drawing.Color.Black
         Me.txt_Login.HelpString = ""
-        Me.txt_Login.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_Login.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_Login.IsValidated = False
         Me.txt_Login.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_Login.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2006,7 +2006,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Login.Name = "txt_Login"
         Me.txt_Login.OnEnterBackMoveFocus = False
         Me.txt_Login.OnLeftRightMoveFocus = False
-        Me.txt_Login.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Login.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Login.RegularExpression = Nothing
         Me.txt_Login.RegularExpressionErrorMessage = Nothing
         Me.txt_Login.SearchColumnIndex = 0
@@ -2036,7 +2036,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_CIN
         '
-        Me.txt_CIN.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_CIN.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_CIN.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_CIN.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_CIN.ConnectToListView = False
@@ -2047,7 +2047,7 @@ Partial Class Frm_CompanyMas
         Me.txt_CIN.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_CIN.ForeColor = System.Drawing.Color.Black
         Me.txt_CIN.HelpString = ""
-        Me.txt_CIN.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_CIN.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_CIN.IsValidated = False
         Me.txt_CIN.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_CIN.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2062,7 +2062,7 @@ Partial Class Frm_CompanyMas
         Me.txt_CIN.Name = "txt_CIN"
         Me.txt_CIN.OnEnterBackMoveFocus = False
         Me.txt_CIN.OnLeftRightMoveFocus = False
-        Me.txt_CIN.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_CIN.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_CIN.RegularExpression = Nothing
         Me.txt_CIN.RegularExpressionErrorMessage = Nothing
         Me.txt_CIN.SearchColumnIndex = 0
@@ -2093,7 +2093,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_Name.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_Name.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_Name.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_Name.ConnectToListView = False
@@ -2104,7 +2104,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Name.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Name.ForeColor = System.Drawing.Color.Black
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_Name.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_Name.IsValidated = False
         Me.txt_Name.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_Name.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2119,7 +2119,7 @@ Partial Class Frm_CompanyMas
         Me.txt_Name.Name = "txt_Name"
         Me.txt_Name.OnEnterBackMoveFocus = False
         Me.txt_Name.OnLeftRightMoveFocus = False
-        Me.txt_Name.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Name.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = 0
@@ -2163,7 +2163,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_paidup
         '
-        Me.txt_paidup.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_paidup.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_paidup.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_paidup.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_paidup.ConnectToListView = False
@@ -2174,7 +2174,7 @@ Partial Class Frm_CompanyMas
         Me.txt_paidup.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_paidup.ForeColor = System.Drawing.Color.Black
         Me.txt_paidup.HelpString = ""
-        Me.txt_paidup.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_paidup.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_paidup.IsValidated = False
         Me.txt_paidup.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_paidup.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2189,7 +2189,7 @@ Partial Class Frm_CompanyMas
         Me.txt_paidup.Name = "txt_paidup"
         Me.txt_paidup.OnEnterBackMoveFocus = False
         Me.txt_paidup.OnLeftRightMoveFocus = False
-        Me.txt_paidup.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_paidup.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_paidup.RegularExpression = Nothing
         Me.txt_paidup.RegularExpressionErrorMessage = Nothing
         Me.txt_paidup.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -2202,7 +2202,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_authorized
         '
-        Me.txt_authorized.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_authorized.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_authorized.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_authorized.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_authorized.ConnectToListView = False
@@ -2213,7 +2213,7 @@ Partial Class Frm_CompanyMas
         Me.txt_authorized.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_authorized.ForeColor = System.Drawing.Color.Black
         Me.txt_authorized.HelpString = ""
-        Me.txt_authorized.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_authorized.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_authorized.IsValidated = False
         Me.txt_authorized.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_authorized.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2228,7 +2228,7 @@ Partial Class Frm_CompanyMas
         Me.txt_authorized.Name = "txt_authorized"
         Me.txt_authorized.OnEnterBackMoveFocus = False
         Me.txt_authorized.OnLeftRightMoveFocus = False
-        Me.txt_authorized.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_authorized.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_authorized.RegularExpression = Nothing
         Me.txt_authorized.RegularExpressionErrorMessage = Nothing
         Me.txt_authorized.RightToLeft = System.Windows.Forms.RightToLeft.Yes
@@ -2327,7 +2327,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_EqNo
         '
-        Me.txt_EqNo.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_EqNo.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_EqNo.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_EqNo.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_EqNo.ConnectToListView = False
@@ -2338,7 +2338,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqNo.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_EqNo.ForeColor = System.Drawing.Color.Black
         Me.txt_EqNo.HelpString = ""
-        Me.txt_EqNo.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_EqNo.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_EqNo.IsValidated = False
         Me.txt_EqNo.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_EqNo.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2352,7 +2352,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqNo.Name = "txt_EqNo"
         Me.txt_EqNo.OnEnterBackMoveFocus = False
         Me.txt_EqNo.OnLeftRightMoveFocus = False
-        Me.txt_EqNo.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_EqNo.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_EqNo.RegularExpression = Nothing
         Me.txt_EqNo.RegularExpressionErrorMessage = Nothing
         Me.txt_EqNo.SearchColumnIndex = 0
@@ -2365,7 +2365,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_PrefNo
         '
-        Me.txt_PrefNo.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_PrefNo.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_PrefNo.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_PrefNo.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_PrefNo.ConnectToListView = False
@@ -2376,7 +2376,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefNo.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_PrefNo.ForeColor = System.Drawing.Color.Black
         Me.txt_PrefNo.HelpString = ""
-        Me.txt_PrefNo.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_PrefNo.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_PrefNo.IsValidated = False
         Me.txt_PrefNo.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_PrefNo.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2390,7 +2390,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefNo.Name = "txt_PrefNo"
         Me.txt_PrefNo.OnEnterBackMoveFocus = False
         Me.txt_PrefNo.OnLeftRightMoveFocus = False
-        Me.txt_PrefNo.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_PrefNo.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_PrefNo.RegularExpression = Nothing
         Me.txt_PrefNo.RegularExpressionErrorMessage = Nothing
         Me.txt_PrefNo.SearchColumnIndex = 0
@@ -2403,7 +2403,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_EqNominal
         '
-        Me.txt_EqNominal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_EqNominal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_EqNominal.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_EqNominal.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_EqNominal.ConnectToListView = False
@@ -2414,7 +2414,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqNominal.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_EqNominal.ForeColor = System.Drawing.Color.Black
         Me.txt_EqNominal.HelpString = ""
-        Me.txt_EqNominal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_EqNominal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_EqNominal.IsValidated = False
         Me.txt_EqNominal.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_EqNominal.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2428,7 +2428,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqNominal.Name = "txt_EqNominal"
         Me.txt_EqNominal.OnEnterBackMoveFocus = False
         Me.txt_EqNominal.OnLeftRightMoveFocus = False
-        Me.txt_EqNominal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_EqNominal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_EqNominal.RegularExpression = Nothing
         Me.txt_EqNominal.RegularExpressionErrorMessage = Nothing
         Me.txt_EqNominal.SearchColumnIndex = 0
@@ -2441,7 +2441,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_EqTotal
         '
-        Me.txt_EqTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_EqTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_EqTotal.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_EqTotal.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_EqTotal.ConnectToListView = False
@@ -2452,7 +2452,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqTotal.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_EqTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_EqTotal.HelpString = ""
-        Me.txt_EqTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_EqTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_EqTotal.IsValidated = False
         Me.txt_EqTotal.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_EqTotal.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2466,7 +2466,7 @@ Partial Class Frm_CompanyMas
         Me.txt_EqTotal.Name = "txt_EqTotal"
         Me.txt_EqTotal.OnEnterBackMoveFocus = False
         Me.txt_EqTotal.OnLeftRightMoveFocus = False
-        Me.txt_EqTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_EqTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_EqTotal.RegularExpression = Nothing
         Me.txt_EqTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_EqTotal.SearchColumnIndex = 0
@@ -2479,7 +2479,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_PrefNominal
         '
-        Me.txt_PrefNominal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_PrefNominal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_PrefNominal.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_PrefNominal.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_PrefNominal.ConnectToListView = False
@@ -2490,7 +2490,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefNominal.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_PrefNominal.ForeColor = System.Drawing.Color.Black
         Me.txt_PrefNominal.HelpString = ""
-        Me.txt_PrefNominal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_PrefNominal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_PrefNominal.IsValidated = False
         Me.txt_PrefNominal.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_PrefNominal.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2504,7 +2504,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefNominal.Name = "txt_PrefNominal"
         Me.txt_PrefNominal.OnEnterBackMoveFocus = False
         Me.txt_PrefNominal.OnLeftRightMoveFocus = False
-        Me.txt_PrefNominal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_PrefNominal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_PrefNominal.RegularExpression = Nothing
         Me.txt_PrefNominal.RegularExpressionErrorMessage = Nothing
         Me.txt_PrefNominal.SearchColumnIndex = 0
@@ -2517,7 +2517,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_PrefTotal
         '
-        Me.txt_PrefTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.txt_PrefTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.txt_PrefTotal.Backcolor = System.Drawing.Color.Cornsilk
         Me.txt_PrefTotal.Backcolor1 = System.Drawing.Color.Cornsilk
         Me.txt_PrefTotal.ConnectToListView = False
@@ -2528,7 +2528,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefTotal.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_PrefTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_PrefTotal.HelpString = ""
-        Me.txt_PrefTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_PrefTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_PrefTotal.IsValidated = False
         Me.txt_PrefTotal.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_PrefTotal.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2542,7 +2542,7 @@ Partial Class Frm_CompanyMas
         Me.txt_PrefTotal.Name = "txt_PrefTotal"
         Me.txt_PrefTotal.OnEnterBackMoveFocus = False
         Me.txt_PrefTotal.OnLeftRightMoveFocus = False
-        Me.txt_PrefTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_PrefTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_PrefTotal.RegularExpression = Nothing
         Me.txt_PrefTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_PrefTotal.SearchColumnIndex = 0
@@ -2580,7 +2580,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_HCCIN
         '
-        Me.txt_HCCIN.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
+        Me.txt_HCCIN.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
         Me.txt_HCCIN.Backcolor = System.Drawing.Color.Gainsboro
         Me.txt_HCCIN.Backcolor1 = System.Drawing.Color.Gainsboro
         Me.txt_HCCIN.ConnectToListView = False
@@ -2592,7 +2592,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCCIN.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_HCCIN.ForeColor = System.Drawing.Color.Black
         Me.txt_HCCIN.HelpString = ""
-        Me.txt_HCCIN.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_HCCIN.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_HCCIN.IsValidated = False
         Me.txt_HCCIN.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_HCCIN.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2606,7 +2606,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCCIN.Name = "txt_HCCIN"
         Me.txt_HCCIN.OnEnterBackMoveFocus = False
         Me.txt_HCCIN.OnLeftRightMoveFocus = False
-        Me.txt_HCCIN.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_HCCIN.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_HCCIN.RegularExpression = Nothing
         Me.txt_HCCIN.RegularExpressionErrorMessage = Nothing
         Me.txt_HCCIN.SearchColumnIndex = 0
@@ -2618,7 +2618,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_HCName
         '
-        Me.txt_HCName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
+        Me.txt_HCName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
         Me.txt_HCName.Backcolor = System.Drawing.Color.Gainsboro
         Me.txt_HCName.Backcolor1 = System.Drawing.Color.Gainsboro
         Me.txt_HCName.ConnectToListView = False
@@ -2630,7 +2630,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCName.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_HCName.ForeColor = System.Drawing.Color.Black
         Me.txt_HCName.HelpString = ""
-        Me.txt_HCName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_HCName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_HCName.IsValidated = False
         Me.txt_HCName.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_HCName.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2644,7 +2644,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCName.Name = "txt_HCName"
         Me.txt_HCName.OnEnterBackMoveFocus = False
         Me.txt_HCName.OnLeftRightMoveFocus = False
-        Me.txt_HCName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_HCName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_HCName.RegularExpression = Nothing
         Me.txt_HCName.RegularExpressionErrorMessage = Nothing
         Me.txt_HCName.SearchColumnIndex = 0
@@ -2656,7 +2656,7 @@ Partial Class Frm_CompanyMas
         '
         'txt_HCSection
         '
-        Me.txt_HCSection.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
+        Me.txt_HCSection.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.IAccountCode
         Me.txt_HCSection.Backcolor = System.Drawing.Color.Gainsboro
         Me.txt_HCSection.Backcolor1 = System.Drawing.Color.Gainsboro
         Me.txt_HCSection.ConnectToListView = False
@@ -2668,7 +2668,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCSection.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_HCSection.ForeColor = System.Drawing.Color.Black
         Me.txt_HCSection.HelpString = ""
-        Me.txt_HCSection.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Custom
+        Me.txt_HCSection.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Custom
         Me.txt_HCSection.IsValidated = False
         Me.txt_HCSection.LeaveColor = System.Drawing.Color.Cornsilk
         Me.txt_HCSection.LeaveFocusColor = System.Drawing.Color.Cornsilk
@@ -2682,7 +2682,7 @@ Partial Class Frm_CompanyMas
         Me.txt_HCSection.Name = "txt_HCSection"
         Me.txt_HCSection.OnEnterBackMoveFocus = False
         Me.txt_HCSection.OnLeftRightMoveFocus = False
-        Me.txt_HCSection.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_HCSection.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_HCSection.RegularExpression = Nothing
         Me.txt_HCSection.RegularExpressionErrorMessage = Nothing
         Me.txt_HCSection.SearchColumnIndex = 0

@@ -17,38 +17,38 @@ Partial Public Class Frm_CompanyMas
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents rbtn_RPyes As RadioButton
+    Friend WithEvents rbtn_RPyes As WebControl.WebRadiobutton
     Friend WithEvents GroupBox4 As GroupBox
-    Friend WithEvents ComplianceNoRadio As RadioButton
-    Friend WithEvents rbtn_SCyes As RadioButton
-    Friend WithEvents Label34 As Label
+    Friend WithEvents rbtn_SCno As WebControl.WebRadiobutton
+    Friend WithEvents rbtn_SCyes As WebControl.WebRadiobutton
+    Friend WithEvents Label34 As WebControl.WebLable
     Friend WithEvents cmb_comptype As WebControl.WebCombo
-    Friend WithEvents YearOfOperationCheck As CheckBox
-    Friend WithEvents Label29 As Label
-    Friend WithEvents Label28 As Label
-    Friend WithEvents txt_displayname As WebControl.WebTextBox
+    Friend WithEvents Chk_YrOfOp As WebControl.WebCheckbox
+    Friend WithEvents Label29 As WebControl.WebLable
+    Friend WithEvents Label28 As WebControl.WebLable
+    Friend WithEvents txt_displayname As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents GroupBox5 As GroupBox
-    Friend WithEvents Label41 As Label
-    Friend WithEvents Label40 As Label
-    Friend WithEvents Label42 As Label
-    Friend WithEvents Label39 As Label
-    Friend WithEvents Label37 As Label
-    Friend WithEvents Label36 As Label
-    Friend WithEvents Label35 As Label
-    Friend WithEvents Label33 As Label
-    Friend WithEvents Label32 As Label
-    Friend WithEvents Label31 As Label
-    Friend WithEvents Label30 As Label
+    Friend WithEvents Label41 As WebControl.WebLable
+    Friend WithEvents Label40 As WebControl.WebLable
+    Friend WithEvents Label42 As WebControl.WebLable
+    Friend WithEvents Label39 As WebControl.WebLable
+    Friend WithEvents Label37 As WebControl.WebLable
+    Friend WithEvents Label36 As WebControl.WebLable
+    Friend WithEvents Label35 As WebControl.WebLable
+    Friend WithEvents Label33 As WebControl.WebLable
+    Friend WithEvents Label32 As WebControl.WebLable
+    Friend WithEvents Label31 As WebControl.WebLable
+    Friend WithEvents Label30 As WebControl.WebLable
     Friend WithEvents GroupBox6 As GroupBox
-    Friend WithEvents txt_paidup As WebControl.WebTextBox
-    Friend WithEvents txt_authorized As WebControl.WebTextBox
-    Friend WithEvents Label43 As Label
-    Friend WithEvents Label38 As Label
+    Friend WithEvents txt_paidup As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_authorized As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label43 As WebControl.WebLable
+    Friend WithEvents Label38 As WebControl.WebLable
     Friend WithEvents GroupBox8 As GroupBox
-    Friend WithEvents txt_mcapassword As WebControl.WebTextBox
-    Friend WithEvents txt_McaUserid As WebControl.WebTextBox
-    Friend WithEvents Label44 As Label
-    Friend WithEvents Label45 As Label
+    Friend WithEvents txt_mcapassword As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_McaUserid As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents Label44 As WebControl.WebLable
+    Friend WithEvents Label45 As WebControl.WebLable
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
 
     ''' <summary>

@@ -1,9 +1,9 @@
 Public Class Frm_ConCompSelector
 
     Dim ds1, ds2, ds3 As DataSet
-    Dim sConString As OleDb.OleDbConnection
-    Dim mycmd As OleDb.OleDbCommand
-    Dim sdpAcco As OleDb.OleDbDataAdapter
+    Dim sConString As OleDbConnection
+    Dim mycmd As OleDbCommand
+    Dim sdpAcco As OleDbDataAdapter
     Dim n As Integer = 2
     Dim dsValid As DataSet
 

@@ -6,9 +6,9 @@ Public Class Frm_ConCompSelector2
     Dim ds_Country As System.Data.DataSet
 
     Dim ds_Map As System.Data.DataSet
-    Dim oleDBConn As System.Data.OleDb.OleDbConnection
-    Dim oleDbComm As System.Data.OleDb.OleDbCommand
-    Dim oleDbDataAdp As System.Data.OleDb.OleDbDataAdapter
+    Dim oleDBConn As OleDbConnection
+    Dim oleDbComm As OleDbCommand
+    Dim oleDbDataAdp As OleDbDataAdapter
     Dim fsize As Integer = 11
     Dim ds_TempAdrs As System.Data.DataSet
     Dim bln_AmbigQ As Boolean = False

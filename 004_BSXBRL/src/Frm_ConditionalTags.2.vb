@@ -41,7 +41,7 @@ Partial Public Class Frm_ConditionalTags
     Private Sub SaveConditionalTags()
         Try
 
-            Dim dbCmd As OleDb.OleDbCommand = CmdCreate()
+            Dim dbCmd As OleDbCommand = CmdCreate()
             ' Both rows are deleted and then reinserted, which keeps one row per sheet code,
             ' element and language. Quotes in the name are doubled for the SQL literal.
             dbCmd.CommandText = "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='100' AND  ObjectName ='" & Replace(_elementName, "'", "''") & "'  AND Lan='" & G_STR_LANG & "' "
@@ -66,7 +66,7 @@ Partial Public Class Frm_ConditionalTags
             AddAscParam(dbCmd, "@ObjectName", _elementName)
             AddAscParam(dbCmd, "@Naiyou", CStmt(HtmlEditor2.BodyString))
             ' CInt throws on a non-numeric language code, and the Catch below handles it.
-            AddParam(dbCmd, "@Lan", OleDb.OleDbType.Numeric, CInt(G_STR_LANG))
+            AddParam(dbCmd, "@Lan", OleDbType.Numeric, CInt(G_STR_LANG))
 
             _remoteServer.InitialiseConn(Connection, GlobalConnection.CParam, G_STR_CLIENTNAME, G_STR_CMD_GETYOSHIKI_DAT)
             If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd, ConnectionStatus, CmdParameter(dbCmd)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then

@@ -5,8 +5,8 @@ Imports App
 
 Public Class Frm_Consolidation
     Private ConnFormReg As RemoteClass.RemoteServer
-    Dim GTCOM As OleDb.OleDbCommand
-    Dim DtADPParent As OleDb.OleDbDataAdapter
+    Dim GTCOM As OleDbCommand
+    Dim DtADPParent As OleDbDataAdapter
     Dim DstParent As DataSet
     Dim DTBCLICK As String = ""
     ''' <summary>

@@ -79,7 +79,7 @@ Partial Public Class Frm_CstmTaggingWord
                 ' returning 0 makes Mid throw.
                 Dim str_SourceFileNameNew As String = svRepName & "Temp" & Mid(_currentPath, InStrRev(_currentPath, "\"))
                 Dim ByteStr() As Byte
-                Dim Cmd1 As OleDb.OleDbCommand
+                Dim Cmd1 As OleDbCommand
                 Try
                     ' A failed rename is only reported, and the file is still read from the temp
                     ' name below.
@@ -89,11 +89,11 @@ Partial Public Class Frm_CstmTaggingWord
                     Dim result As DialogResult = LogAndShowMsg("Unable to rename file as " & ex.Message)
                 End Try
                 ByteStr = File_to_Binary(Trim(str_SourceFileNameNew))
-                Cmd1 = New OleDb.OleDbCommand
+                Cmd1 = New OleDbCommand
                 ' OleDb binds "?" by position, so the parameter name is not matched against the
                 ' text.
                 Cmd1.CommandText = "Update WordPlanTextTagAlias Set WordData = ? Where ID = " & CStr(_documentId)
-                Dim param As OleDb.OleDbParameter = Cmd1.Parameters.AddWithValue("@ImageData", ByteStr)
+                Dim param As OleDbParameter = Cmd1.Parameters.AddWithValue("@ImageData", ByteStr)
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, svRepName, 0)
                 ' Any nonzero return is treated as a failure and shows LastMessage.
                 If Not _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Cmd1.CommandText, AppSettings.LastMessage, GetParam(Cmd1)) = 0 Then

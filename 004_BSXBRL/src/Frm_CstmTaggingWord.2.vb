@@ -6,7 +6,7 @@ Imports App
 Partial Public Class Frm_CstmTaggingWord
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Public WithEvents ExcelViewer As AxOWC11.AxSpreadsheet
     Public WithEvents cmb_Name As WebControl.WebCombo
 
@@ -161,12 +161,12 @@ Partial Public Class Frm_CstmTaggingWord
                         ' written to the database.
                         If File.Exists(UCase(filename)) Then
                             Dim chk1 As Boolean = SpreadsheetView.LoadDocument(UCase(filename))
-                            Dim comm As New OleDb.OleDbCommand
+                            Dim comm As New OleDbCommand
                             Dim conFile As Byte()
 
                             conFile = File.ReadAllBytes(UCase(filename))
 
-                            Dim para As OleDb.OleDbParameter
+                            Dim para As OleDbParameter
                             ' OLE DB binds parameters by position, not by name, so these four must
                             ' stay in the order the command text expects.
                             para = comm.Parameters.AddWithValue(ManifestDataHolder.GetString2(358788), UCase(filename))

@@ -7,7 +7,7 @@ Partial Class Frm_CstmTaggingWord
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_CstmTaggingWord))
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.SpreadsheetView = New DevExpress.XtraSpreadsheet.SpreadsheetControl()
         Me.WordEditor = New DevExpress.XtraRichEdit.RichEditControl()
@@ -41,7 +41,7 @@ Partial Class Frm_CstmTaggingWord
         Me.btn_Add = New System.Windows.Forms.Button()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Button5 = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -498,9 +498,9 @@ Partial Class Frm_CstmTaggingWord
         CBalloonToolTip1.Centered = True
         CBalloonToolTip1.DelayTime = 50
         CBalloonToolTip1.ForeColor = CType(-2147483625, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.ttIconNone
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttIconNone
         CBalloonToolTip1.PopupOnDemand = True
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttBallon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttBallon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -555,7 +555,7 @@ Partial Class Frm_CstmTaggingWord
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Custom
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Custom
         Me.WebTextBox1.Backcolor = System.Drawing.SystemColors.Window
         Me.WebTextBox1.Backcolor1 = System.Drawing.SystemColors.Window
         Me.WebTextBox1.ConnectToListView = False
@@ -566,7 +566,7 @@ Partial Class Frm_CstmTaggingWord
         Me.WebTextBox1.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.WebTextBox1.ForeColorTextBox = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.SystemColors.Window
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -580,7 +580,7 @@ Partial Class Frm_CstmTaggingWord
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.All_Precision
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.All_Precision
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

@@ -25,12 +25,12 @@ Partial Class Frm_CurrYearColm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim ToolTip_Popup1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip
+        Dim ToolTip_Popup1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_CurrYearColm))
         Me.GradientPanel2 = New WebControlCS.RegionControl.WebGradientPanel
         Me.FormCaption1 = New WebControlCS.RegionControl.WebCaptionForm
         Me.Button1 = New System.Windows.Forms.Button
-        Me.txt_colnum = New WebControl.WebTextBox
+        Me.txt_colnum = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
@@ -90,9 +90,9 @@ Partial Class Frm_CurrYearColm
         ToolTip_Popup1.Centered = False
         ToolTip_Popup1.DelayTime = 0
         ToolTip_Popup1.ForeColor = CType(0, Long)
-        ToolTip_Popup1.Icon = WebControl.CBalloonToolTip.ttIconType.Info
+        ToolTip_Popup1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.Info
         ToolTip_Popup1.PopupOnDemand = False
-        ToolTip_Popup1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Style_Balloon_Shadow
+        ToolTip_Popup1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Style_Balloon_Shadow
         ToolTip_Popup1.TipFont = New System.Drawing.Font("新細明體", 9.0!)
         ToolTip_Popup1.TipText = Nothing
         ToolTip_Popup1.Title = Nothing
@@ -179,7 +179,7 @@ Partial Class Frm_CurrYearColm
     Friend WithEvents GradientPanel2 As WebControlCS.RegionControl.WebGradientPanel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents txt_colnum As WebControl.WebTextBox
+    Friend WithEvents txt_colnum As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents excelobj As AxOWC11.AxSpreadsheet
     Friend WithEvents Label2 As System.Windows.Forms.Label

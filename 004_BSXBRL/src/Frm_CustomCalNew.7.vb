@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_CustomCalNew
     Inherits System.Windows.Forms.Form
@@ -176,19 +176,19 @@ Partial Public Class Frm_CustomCalNew
                                 ' across rows. OleDb binds parameters by position, not name, so
                                 ' the AddWithValue calls must stay in the same order as the
                                 ' placeholders in the command text.
-                                _oleDbCommand = New OleDb.OleDbCommand()
+                                _oleDbCommand = New OleDbCommand()
                                 _oleDbCommand.CommandText = ManifestDataHolder.GetString2(479752)
-                                Dim pm As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), rw.Cells(EnumLookup.GetInt(439372)).Value)
-                                Dim pm1 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394468), NodeAccessor.GetCells(rw)(EnumLookup.GetInt(439384)))
+                                Dim pm As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), rw.Cells(EnumLookup.GetInt(439372)).Value)
+                                Dim pm1 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394468), NodeAccessor.GetCells(rw)(EnumLookup.GetInt(439384)))
                                 ' This parameter is added only when one of these two cell checks
                                 ' matches, so the parameter count depends on the row's cell value.
                                 If rw.Cells(EnumLookup.GetInt(439388)).Value = CBool(EnumLookup.GetInt(439392)) Then
-                                    Dim pm2 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439400))
+                                    Dim pm2 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439400))
                                 ElseIf rw.Cells(EnumLookup.GetInt(439404)).Value = CBool(EnumLookup.GetInt(439408)) Then
-                                    Dim pm2 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439416))
+                                    Dim pm2 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439416))
                                 End If
 
-                                Dim pm4 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(479735), _voucherId)
+                                Dim pm4 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(479735), _voucherId)
                                 ' The command is serialized and sent to the remote server. The
                                 ' local OleDbCommand is never run against a connection here.
                                 intloc = CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, _oleDbCommand.CommandText, AppSettings.ConnectionStatus, SessionState.SerializeCommand(_oleDbCommand)))
@@ -213,16 +213,16 @@ Partial Public Class Frm_CustomCalNew
             End If
             For Each rw As DataGridViewRow In CalendarGrid.Rows
                 If CBool(BoolConverter.Combine(SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439448)).Value, CBool(EnumLookup.GetInt(439452)), CBool(EnumLookup.GetInt(439456))), SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439460)).Value, CBool(EnumLookup.GetInt(439464)), CBool(EnumLookup.GetInt(439468))))) Then
-                    _oleDbCommand = New OleDb.OleDbCommand()
+                    _oleDbCommand = New OleDbCommand()
                     _oleDbCommand.CommandText = ManifestDataHolder.GetString2(479752)
-                    Dim pm As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), rw.Cells(EnumLookup.GetInt(439472)).Value)
-                    Dim pm1 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394468), NodeAccessor.GetCells(rw)(EnumLookup.GetInt(439484)))
+                    Dim pm As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), rw.Cells(EnumLookup.GetInt(439472)).Value)
+                    Dim pm1 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394468), NodeAccessor.GetCells(rw)(EnumLookup.GetInt(439484)))
                     If rw.Cells(EnumLookup.GetInt(439488)).Value = CBool(EnumLookup.GetInt(439492)) Then
-                        Dim pm2 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439500))
+                        Dim pm2 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439500))
                     ElseIf rw.Cells(EnumLookup.GetInt(439504)).Value = CBool(EnumLookup.GetInt(439508)) Then
-                        Dim pm2 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439516))
+                        Dim pm2 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(394563), EnumLookup.GetInt(439516))
                     End If
-                    Dim pm4 As OleDb.OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(479735), _voucherId)
+                    Dim pm4 As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(479735), _voucherId)
                     intloc = CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, _oleDbCommand.CommandText, AppSettings.ConnectionStatus, SessionState.SerializeCommand(_oleDbCommand)))
                     If Not (intloc > EnumLookup.GetInt(439520) Or AppHelpers.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", CBool(EnumLookup.GetInt(439524))) = EnumLookup.GetInt(439528)) Then
                         Dim ans As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, CType(EnumLookup.GetInt(439532), MsgBoxStyle))

@@ -16,7 +16,7 @@ Public Class Frm_DelCompany
 
     Private Sub getdelcomp()
         Dim strprovider As String = gs_sql2oledbstr
-        Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+        Dim cmd As OleDbCommand = New OleDbCommand
         Dim strCon As String = ConStrClass.ApplicationConStr(strprovider, gs_server)
         Dim _strCon As String = ConStrClass.ApplicationOdbcConStr(Constr.DBConStr.Access, strCon)
         Dim itm As ListViewItem
@@ -34,7 +34,7 @@ Public Class Frm_DelCompany
             lstrow = 0
             Dim ds As New DataSet
             remotecall.InitialiseConn(Connection, _strCon, gs_server)
-            remotecall.GetDataSet(Connection, "getdelcomp", ConnectionStatus, ds)
+            remotecall.GetDataSet(Connection, "getdelcomp", ConnectionStatus, ds, "getdelcomp")
             ' Clearing first keeps a reload from adding the rows a second time. If no table comes
             ' back, the list stays empty.
             lst_comp.Items.Clear()
@@ -56,7 +56,7 @@ Public Class Frm_DelCompany
     End Sub
     Private Sub getdelcomp_list()
         Dim strprovider As String = gs_sql2oledbstr
-        Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+        Dim cmd As OleDbCommand = New OleDbCommand
         Dim strCon As String = ConStrClass.ApplicationConStr(strprovider, gs_server)
         Dim _strCon As String = ConStrClass.ApplicationOdbcConStr(Constr.DBConStr.Access, strCon)
         Dim itm As ListViewItem
@@ -74,7 +74,7 @@ Public Class Frm_DelCompany
             lstrow = 0
             Dim ds As New DataSet
             remotecall.InitialiseConn(Connection, _strCon, gs_server)
-            remotecall.GetDataSet(Connection, "getdelcomp_delc", ConnectionStatus, ds)
+            remotecall.GetDataSet(Connection, "getdelcomp_delc", ConnectionStatus, ds, "getdelcomp_delc")
             ' Same layout as lst_comp, so the restore code can read the id from SubItems(2).
             lst_delcomp.Items.Clear()
             lst_delcomp.CheckBoxes = True
@@ -157,17 +157,17 @@ Public Class Frm_DelCompany
                 Dim strSelcon As String = ConStrClass.ApplicationConStr(strcon, gs_server)
                 Dim _strCon As String = ConStrClass.ApplicationOdbcConStr(Constr.DBConStr.Access, strSelcon)
 
-                Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                Dim cmd As OleDbCommand = New OleDbCommand
                 cmd.CommandText = "delcomp"
                 ' A timeout of 0 makes the call wait with no limit.
                 cmd.CommandTimeout = 0
                 cmd.CommandType = CommandType.StoredProcedure
-                Dim param_comp_id As OleDb.OleDbParameter = cmd.Parameters.Add("@c_comp_id", CType(RightMargin, Integer))
+                Dim param_comp_id As OleDbParameter = cmd.Parameters.Add("@c_comp_id", CType(RightMargin, Integer))
 
                 remotecall.InitialiseConn(Connection, _strCon, gs_server)
                 ' ConnectionStatus is shown only when the call returns 0 or less and the status is
                 ' not empty.
-                If Not (CInt(remotecall.ExecuteNonQueryNew(Connection, cmd.CommandText, ConnectionStatus, cmd.Parameters)) > 0 Or Nz(ConnectionStatus) = "") Then
+                If Not (CInt(remotecall.ExecuteNonQueryNew(Connection, cmd.CommandText, ConnectionStatus, SessionState.SerializeParameters(cmd))) > 0 Or Nz(ConnectionStatus) = "") Then
                     Dim _diaresult As DialogResult
                     _diaresult = MessageBox.Show(ConnectionStatus)
                 End If

@@ -11,10 +11,10 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function SaveNodeRecord(lbl As String, newlbl As String, LabelRole As String) As Boolean
         Try
-            Dim search_qury As OleDb.OleDbCommand
-            Dim search_qury2 As OleDb.OleDbCommand
-            search_qury = New OleDb.OleDbCommand
-            search_qury2 = New OleDb.OleDbCommand
+            Dim search_qury As OleDbCommand
+            Dim search_qury2 As OleDbCommand
+            search_qury = New OleDbCommand
+            search_qury2 = New OleDbCommand
             Try
                 Dim dr As DataRow()
                 ' The role is matched through a DataTable filter expression, so single quotes are
@@ -24,8 +24,8 @@ Partial Public Class Frm_Design
                     search_qury.CommandText = "update label set Lbl=@lbl where roleuri=@roleuri"
                     ' OleDb binds parameters by position, so they are added in the same order as
                     ' the placeholders in the update text.
-                    Dim LabelParam As OleDb.OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
-                    Dim par As OleDb.OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
+                    Dim LabelParam As OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
+                    Dim par As OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
                     ' The connection is initialised on every call before the command runs.
                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, strPassword)
                     If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
@@ -34,9 +34,9 @@ Partial Public Class Frm_Design
                     Return False
                 Else
                     search_qury.CommandText = "insert into label (uid,lbl,roleuri) values (@uid,@lbl,@roleuri)"
-                    Dim array As OleDb.OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
-                    Dim uid As OleDb.OleDbParameter = search_qury.Parameters.AddWithValue("@uid", lbl)
-                    Dim LabelParam As OleDb.OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
+                    Dim array As OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
+                    Dim uid As OleDbParameter = search_qury.Parameters.AddWithValue("@uid", lbl)
+                    Dim LabelParam As OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, strPassword)
                     If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
                         Return True

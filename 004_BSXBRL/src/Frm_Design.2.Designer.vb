@@ -26,7 +26,7 @@ Partial Class Frm_Design
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents btn_Search As System.Windows.Forms.Button
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Excel As System.Windows.Forms.Button
     Friend WithEvents clm_Particulars As AdvancedDataGridView.TreeGridColumn
     Friend WithEvents clm_DataType1 As System.Windows.Forms.DataGridViewTextBoxColumn

@@ -1,5 +1,5 @@
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 Imports Microsoft.VisualBasic.CompilerServices
 Imports Newtonsoft.Json
 Imports RemoteClass

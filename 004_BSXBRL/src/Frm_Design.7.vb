@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_Design
     Inherits Form

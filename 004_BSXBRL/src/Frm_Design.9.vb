@@ -3,11 +3,11 @@ Imports System.Xml.XPath
 Imports System.Web
 Imports WebControlCS.Browser
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
+Imports App
 Partial Public Class Frm_Design
 	Inherits System.Windows.Forms.Form
 
-	Private _command2 As OleDb.OleDbCommand
+	Private _command2 As OleDbCommand
 	Private _remoteServer As RemoteClass.RemoteServer
 
 	''' <summary>
@@ -58,7 +58,7 @@ Partial Public Class Frm_Design
 
 				' A fresh command per cell keeps parameters from the previous cell out of this
 				' one.
-				_command2 = New OleDb.OleDbCommand
+				_command2 = New OleDbCommand
 				Dim nodeKey As String = CStr(tgv_Taxonomy.GetNodeForRow(dc.RowIndex).Tag(0))
 				Dim columnIndex As Integer = dc.ColumnIndex
 				Dim cellText As String = CStr(dc.Value)
@@ -92,9 +92,9 @@ Partial Public Class Frm_Design
 						RefreshTaxonomyData()
 					Else
 						_command2.CommandText = ("update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set S6msb$={{3;q|n}?1~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?")
-						Dim paramKey As OleDb.OleDbParameter
+						Dim paramKey As OleDbParameter
 						paramKey = _command2.Parameters.AddWithValue("S6msb$={*3;q{m>1~bgh/42~", nodeKey)
-						Dim valueParam = New OleDb.OleDbParameter
+						Dim valueParam = New OleDbParameter
 						valueParam = _command2.Parameters.AddWithValue("S6msb$={{3;q|n}?1~bgh/42~", dc.Tag(0))
 						If Not (CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set S6msb$={{3;q|n}?1~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?", AppSettings.ConnectionStatus, SessionState.SerializeCommand(_command2))) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
 							Dim result As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Critical)
@@ -112,9 +112,9 @@ Partial Public Class Frm_Design
 						RefreshTaxonomyData()
 					Else
 						_command2.CommandText = ("update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set HZ{{3;q|n}?1~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?")
-						Dim paramKey As OleDb.OleDbParameter
+						Dim paramKey As OleDbParameter
 						paramKey = _command2.Parameters.AddWithValue("S6msb$={*3;q{m>1~bgh/42~", nodeKey)
-						Dim valueParam = New OleDb.OleDbParameter
+						Dim valueParam = New OleDbParameter
 						valueParam = _command2.Parameters.AddWithValue("HZ{{3;q|n}?1~bgh/42~", dc.Tag(0))
 						If Not (CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set HZ{{3;q|n}?1~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?", AppSettings.ConnectionStatus, SessionState.SerializeCommand(_command2))) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
 							Dim result As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Critical)
@@ -132,9 +132,9 @@ Partial Public Class Frm_Design
 						RefreshTaxonomyData()
 					Else
 						_command2.CommandText = ("update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set HZ{i=<27?:?m}?9~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?")
-						Dim paramKey As OleDb.OleDbParameter
+						Dim paramKey As OleDbParameter
 						paramKey = _command2.Parameters.AddWithValue("S6msb$={*3;q{m>1~bgh/42~", nodeKey)
-						Dim valueParam = New OleDb.OleDbParameter
+						Dim valueParam = New OleDbParameter
 						valueParam = _command2.Parameters.AddWithValue("HZ{i=<27?:?m}?9~bgh/42~", dc.Tag(0))
 						If Not (CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "update 2yb966srjoakjl5?11=8fuo4kinxg@i@}n}~imy~~2zmtb5uk8fuo4kinxg set HZ{i=<27?:?m}?9~bgh/42~ = ? where    S6msb${*3;q{m>1~bgh/42~ = ?", AppSettings.ConnectionStatus, SessionState.SerializeCommand(_command2))) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
 							Dim result As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Critical)

@@ -22,7 +22,7 @@ Partial Class Frm_Designationmas
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_Designationmas))
-        Me.txt_Desiname = New WebControl.WebTextBox()
+        Me.txt_Desiname = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -41,7 +41,7 @@ Partial Class Frm_Designationmas
         '
         'txt_Desiname
         '
-        Me.txt_Desiname.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.ProperCase
+        Me.txt_Desiname.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.ProperCase
         Me.txt_Desiname.Backcolor = System.Drawing.SystemColors.Window
         Me.txt_Desiname.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_Desiname.ConnectToListView = False
@@ -52,7 +52,7 @@ Partial Class Frm_Designationmas
         Me.txt_Desiname.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Desiname.ForeColor = System.Drawing.Color.Black
         Me.txt_Desiname.HelpString = ""
-        Me.txt_Desiname.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.All
+        Me.txt_Desiname.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.All
         Me.txt_Desiname.IsValidated = False
         Me.txt_Desiname.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_Desiname.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -66,7 +66,7 @@ Partial Class Frm_Designationmas
         Me.txt_Desiname.Name = "txt_Desiname"
         Me.txt_Desiname.OnEnterBackMoveFocus = False
         Me.txt_Desiname.OnLeftRightMoveFocus = False
-        Me.txt_Desiname.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Desiname.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Desiname.RegularExpression = Nothing
         Me.txt_Desiname.RegularExpressionErrorMessage = Nothing
         Me.txt_Desiname.SearchColumnIndex = 0
@@ -200,7 +200,7 @@ Partial Class Frm_Designationmas
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents txt_Desiname As WebControl.WebTextBox
+    Friend WithEvents txt_Desiname As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

@@ -10,12 +10,12 @@ Partial Public Class Frm_Detailsofsharecapital
     ''' <summary>
     ''' Bitmaps are cleared from every control before the form disposes itself.
     ''' </summary>
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Call ClearBitmapAll(Me)
         Me.Dispose(False)
     End Sub
 
-    Private Sub HandlePrintKey(sender As Object, e As KeyEventArgs)
+    Private Sub HandlePrintKey(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         If e.Control = True And e.KeyCode = Keys.I Then
             Dim scale As Integer = 0
             ' The year value is _currentYearCode or Original depending on CheckCaroursel.
@@ -87,7 +87,7 @@ Partial Public Class Frm_Detailsofsharecapital
         End Try
     End Function
 
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The preference details field is shown only for Original 2021 or later.
         Me.WindowState = FormWindowState.Maximized
 
@@ -206,7 +206,7 @@ Partial Public Class Frm_Detailsofsharecapital
     ''' <summary>
     ''' Nothing is saved or reloaded unless validation passes.
     ''' </summary>
-    Private Sub HandleSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleSaveClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_save.Click
         If ValidateShareCapital() = True Then
             ' The button caption chooses insert ("Save") or update ("Update"). Either way it
             ' reverts to "Save" afterwards, so the next click inserts unless the caption is

@@ -1,7 +1,7 @@
 Partial Class Frm_Detailsofsharecapital
     Inherits System.Windows.Forms.Form
 
-    Private Sub LoadShareDetails(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub LoadShareDetails(ByVal e As Object, ByVal f As System.EventArgs) Handles lst_sharedetails.SelectedIndexChanged
         Try
             ' Column 1 holds the record number used later for deletion. Zero means no entry is
             ' loaded, and the update shortcut then reports nothing to update.
@@ -122,7 +122,7 @@ Partial Class Frm_Detailsofsharecapital
         Next
     End Sub
 
-    Private Sub SaveShareCapital(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs)
+    Private Sub SaveShareCapital(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs) Handles lst_sharedetails.KeyDown
         Try
             ' Only Ctrl+U acts here. Every other key is ignored.
             If f.Control And f.KeyCode = Keys.U Then
@@ -177,11 +177,11 @@ Partial Class Frm_Detailsofsharecapital
         End Select
     End Sub
 
-    Private Sub CloseForm(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub CloseForm(ByVal e As Object, ByVal f As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 
-    Private Sub RecalcSubpaidTotals(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs)
+    Private Sub RecalcSubpaidTotals(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs) Handles txt_subpaidupShareNum.KeyUp, txt_subpaidupnominal.KeyUp
         Dim aintTotal As Decimal
         ' Val reads only the leading number, so empty or non-numeric text counts as 0. For
         ' example, 1000 shares at 10 gives 10000. ToString("0") rounds to a whole number before
@@ -199,7 +199,7 @@ Partial Class Frm_Detailsofsharecapital
     ''' The same formulas appear in the key handlers and the change handlers. A change must be made
     ''' in all four to keep them consistent.
     ''' </summary>
-    Private Sub RecalcSubnotpaidTotals(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs)
+    Private Sub RecalcSubnotpaidTotals(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs) Handles txt_subnotpaidupShareNum.KeyUp, txt_subnotpaidupnominal.KeyUp
         Dim aintTotal As Decimal
         aintTotal = Val(txt_subnotpaidupShareNum.Text) * Val(txt_subnotpaidupnominal.Text)
         txt_subnotpaiduptotal.Text = ScaleAndFormatAmount(aintTotal.ToString("0"))
@@ -207,7 +207,7 @@ Partial Class Frm_Detailsofsharecapital
         txt_SubscribedTotalvalue.Text = ScaleAndFormatAmount(Val(txt_subpaiduptotal.Text) + Val(txt_subnotpaiduptotal.Text))
     End Sub
 
-    Private Sub ResetFormState(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub ResetFormState(ByVal e As Object, ByVal f As System.EventArgs) Handles btn_ClearAll.Click
         ClearInputFields()
         UpdateMemberId()
         btn_save.Text = "&Save"
@@ -239,18 +239,18 @@ Partial Class Frm_Detailsofsharecapital
         End Try
     End Sub
 
-    Private Sub RecalcPaidupSharesOnLoad(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcPaidupSharesOnLoad(ByVal e As Object, ByVal f As System.EventArgs) Handles cmb_year.SelectedIndexChanged
         UpdateMemberId()
     End Sub
 
-    Private Sub RecalcPaidupSharesOnChange(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcPaidupSharesOnChange(ByVal e As Object, ByVal f As System.EventArgs) Handles cmb_AuthShareType.SelectedIndexChanged
         UpdateMemberId()
     End Sub
 
     Private Sub OnSharesNoteChanged(ByVal e As Object, ByVal f As System.EventArgs)
     End Sub
 
-    Private Sub EditTermsOfSecurity(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub EditTermsOfSecurity(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_termsofsecurity.DoubleClick
         ' A fresh dialog is created each time, so no text carries over from an earlier edit. The
         ' registry keeps only the latest instance.
         AppHelpers.FormRegistry.TextBlockForm = New Frm_txtblock()
@@ -269,19 +269,19 @@ Partial Class Frm_Detailsofsharecapital
     Private Sub OnDetailChanged(ByVal e As Object, ByVal f As System.EventArgs)
     End Sub
 
-    Private Sub RecalcPaidupShares(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcPaidupShares(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_PaidupTotalvalue.TextChanged, txt_unpaidbydirector.TextChanged, txt_unpaidbyother.TextChanged, txt_Forefeitedshare.TextChanged, txt_Forefeitedreissuedshare.TextChanged, txt_CallsUnpaidbyofficer.TextChanged
         ' Forfeited and reissued amounts reduce the deduction, while unpaid calls increase it. For
         ' example, 10000 - (500 + 300 - 200 - 100 + 100) = 9400. The result is not passed through
         ' ScaleAndFormatAmount.
         txt_paidupshares.Text = Val(txt_PaidupTotalvalue.Text) - (Val(txt_unpaidbydirector.Text) + Val(txt_unpaidbyother.Text) - Val(txt_Forefeitedshare.Text) - Val(txt_Forefeitedreissuedshare.Text) + Val(txt_CallsUnpaidbyofficer.Text))
     End Sub
 
-    Private Sub CopySubscribedTotalToPaidup(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub CopySubscribedTotalToPaidup(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_SubscribedTotalvalue.TextChanged
         ' This copies the text as shown, with no recalculation.
         txt_PaidupTotalvalue.Text = txt_SubscribedTotalvalue.Text
     End Sub
 
-    Private Sub RecalcIssuedTotal(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcIssuedTotal(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_IssuedNominalvalue.TextChanged, txt_IssuedShareNum.TextChanged
         Dim aintTotal As Decimal
         ' The issued total is the nominal value times the number of shares, rounded to a whole
         ' number before scaling.
@@ -289,7 +289,7 @@ Partial Class Frm_Detailsofsharecapital
         txt_IssuedTotalvalue.Text = ScaleAndFormatAmount(aintTotal.ToString("0"))
     End Sub
 
-    Private Sub CopySubscribedSharesToPaidup(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub CopySubscribedSharesToPaidup(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_SubscribedShareNum.TextChanged
         ' This copies the text as shown. Later edits to the subscribed count are not followed.
         txt_PaidupShareNum.Text = txt_SubscribedShareNum.Text
     End Sub
@@ -297,7 +297,7 @@ Partial Class Frm_Detailsofsharecapital
     Private Sub OnAuthShareChanged(ByVal e As Object, ByVal f As System.EventArgs)
     End Sub
 
-    Private Sub RecalcAuthTotal(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcAuthTotal(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_AuthNominalvalue.TextChanged, txt_AuthShareNum.TextChanged
         Dim aintTotal As Decimal
         aintTotal = Val(txt_AuthNominalvalue.Text) * Val(txt_AuthShareNum.Text)
         ' The authorised total is the nominal value times the count. For example, 5000 shares at
@@ -305,7 +305,7 @@ Partial Class Frm_Detailsofsharecapital
         txt_AuthTotalvalue.Text = ScaleAndFormatAmount(aintTotal.ToString("0"))
     End Sub
 
-    Private Sub RecalcSubpaidTotalsOnChange(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcSubpaidTotalsOnChange(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_subpaidupShareNum.TextChanged, txt_subpaidupnominal.TextChanged
         Dim aintTotal As Decimal
         aintTotal = Val(txt_subpaidupShareNum.Text) * Val(txt_subpaidupnominal.Text)
         txt_subpaiduptotal.Text = ScaleAndFormatAmount(aintTotal.ToString("0"))
@@ -313,7 +313,7 @@ Partial Class Frm_Detailsofsharecapital
         txt_SubscribedTotalvalue.Text = ScaleAndFormatAmount(Val(txt_subpaiduptotal.Text) + Val(txt_subnotpaiduptotal.Text))
     End Sub
 
-    Private Sub RecalcSubnotpaidTotalsOnChange(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub RecalcSubnotpaidTotalsOnChange(ByVal e As Object, ByVal f As System.EventArgs) Handles txt_subnotpaidupShareNum.TextChanged, txt_subnotpaidupnominal.TextChanged
         Dim aintTotal As Decimal
         aintTotal = Val(txt_subnotpaidupShareNum.Text) * Val(txt_subnotpaidupnominal.Text)
         txt_subnotpaiduptotal.Text = ScaleAndFormatAmount(aintTotal.ToString("0"))
@@ -321,7 +321,7 @@ Partial Class Frm_Detailsofsharecapital
         txt_SubscribedTotalvalue.Text = ScaleAndFormatAmount(Val(txt_subpaiduptotal.Text) + Val(txt_subnotpaiduptotal.Text))
     End Sub
 
-    Private Sub ValidateSharePrefixEntry(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs)
+    Private Sub ValidateSharePrefixEntry(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs) Handles txt_AuthNominalvalue.KeyUp, txt_AuthShareNum.KeyUp, txt_AuthTotalvalue.KeyUp, txt_IssuedNominalvalue.KeyUp, txt_IssuedShareNum.KeyUp, txt_IssuedTotalvalue.KeyUp, txt_SubscribedNominalvalue.KeyUp, txt_SubscribedShareNum.KeyUp, txt_SubscribedTotalvalue.KeyUp, txt_PaidupTotalvalue.KeyUp, txt_PaidupShareNum.KeyUp, txt_Forefeitedshare.KeyUp, txt_unpaidbydirector.KeyUp, txt_unpaidbyother.KeyUp, txt_Forefeitedreissuedshare.KeyUp, txt_sharereserved.KeyUp, txt_amtofshare.KeyUp, txt_despofshare.KeyUp, txt_aggnumoffullypaid.KeyUp, txt_aggnumofbonusshare.KeyUp, txt_aggrnumofsharebouhtup.KeyUp, txt_orgpaidup.KeyUp, txt_termsofsecurity.KeyUp, txt_rightprefandrestriction.KeyUp, txt_detailsofpref.KeyUp, txt_subpaidupShareNum.KeyUp, txt_subpaidupnominal.KeyUp, txt_subpaiduptotal.KeyUp, txt_subnotpaidupShareNum.KeyUp, txt_subnotpaidupnominal.KeyUp, txt_subnotpaiduptotal.KeyUp, txt_CallsUnpaidbyofficer.KeyUp, txt_paidupshares.KeyUp
         _currentKeyText = ""
         ' The sender must be a TextBox. Any other sender throws, and this handler has no Catch.
         Dim g As System.Windows.Forms.TextBox = CType(e, System.Windows.Forms.TextBox)

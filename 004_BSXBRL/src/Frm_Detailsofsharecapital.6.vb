@@ -9,7 +9,7 @@ Partial Public Class Frm_Detailsofsharecapital
     ''' 10000 with the rest blank gives issued, subscribed and paid-up all 10000; with issued
     ''' already 8000, subscribed and paid-up become 8000.
     ''' </summary>
-    Private Sub FillEmptyShareFields(sender As Object, e As EventArgs)
+    Private Sub FillEmptyShareFields(sender As Object, e As EventArgs) Handles txt_AuthShareNum.Leave, txt_AuthNominalvalue.Leave
         Label38.BackColor = Color.FromArgb(AppHelpers.EnumLookup.GetInt(150324), AppHelpers.EnumLookup.GetInt(150328), AppHelpers.EnumLookup.GetInt(150332))
         Label38.Text = ""
         Label38.Visible = (AppHelpers.EnumLookup.GetInt(150336) <> 0)
@@ -35,28 +35,28 @@ Partial Public Class Frm_Detailsofsharecapital
     ''' <summary>
     ''' Visibility is on only when the looked-up value is non-zero.
     ''' </summary>
-    Private Sub ShowPaidUpNotice(sender As Object, e As EventArgs)
+    Private Sub ShowPaidUpNotice(sender As Object, e As EventArgs) Handles txt_PaidupShareNum.Enter
         Label38.BackColor = Color.FromArgb(AppHelpers.EnumLookup.GetInt(150344), AppHelpers.EnumLookup.GetInt(150348), AppHelpers.EnumLookup.GetInt(150352))
         Label38.Text = ""
         Label38.Visible = (AppHelpers.EnumLookup.GetInt(150356) <> 0)
         Label38.Refresh()
     End Sub
 
-    Private Sub ShowSubscribedNotice(sender As Object, e As EventArgs)
+    Private Sub ShowSubscribedNotice(sender As Object, e As EventArgs) Handles txt_SubscribedShareNum.Enter
         Label38.BackColor = Color.FromArgb(AppHelpers.EnumLookup.GetInt(150360), AppHelpers.EnumLookup.GetInt(150364), AppHelpers.EnumLookup.GetInt(150368))
         Label38.Text = ""
         Label38.Visible = (AppHelpers.EnumLookup.GetInt(150372) <> 0)
         Label38.Refresh()
     End Sub
 
-    Private Sub ShowIssuedNotice(sender As Object, e As EventArgs)
+    Private Sub ShowIssuedNotice(sender As Object, e As EventArgs) Handles txt_IssuedShareNum.Enter
         Label38.BackColor = Color.FromArgb(AppHelpers.EnumLookup.GetInt(150376), AppHelpers.EnumLookup.GetInt(150380), AppHelpers.EnumLookup.GetInt(150384))
         Label38.Text = ""
         Label38.Visible = (AppHelpers.EnumLookup.GetInt(150388) <> 0)
         Label38.Refresh()
     End Sub
 
-    Private Sub ShowAuthorisedNotice(sender As Object, e As EventArgs)
+    Private Sub ShowAuthorisedNotice(sender As Object, e As EventArgs) Handles txt_AuthShareNum.Enter
         Label38.BackColor = Color.FromArgb(AppHelpers.EnumLookup.GetInt(150392), AppHelpers.EnumLookup.GetInt(150396), AppHelpers.EnumLookup.GetInt(150400))
         Label38.Text = ""
         Label38.Visible = (AppHelpers.EnumLookup.GetInt(150404) <> 0)

@@ -48,71 +48,71 @@ Partial Class Frm_Detailsofsharecapital
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label38 As System.Windows.Forms.Label
-    Friend WithEvents txt_paidupshares As WebControl.WebTextBox
+    Friend WithEvents txt_paidupshares As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents lbl_memid As System.Windows.Forms.Label
     Friend WithEvents btn_ClearAll As System.Windows.Forms.Button
     Friend WithEvents Label32 As System.Windows.Forms.Label
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_sharereserved As WebControl.WebTextBox
-    Friend WithEvents txt_amtofshare As WebControl.WebTextBox
+    Friend WithEvents txt_sharereserved As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_amtofshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents txt_despofshare As WebControl.WebTextBox
+    Friend WithEvents txt_despofshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents lbl_paidupshares As System.Windows.Forms.Label
-    Friend WithEvents txt_CallsUnpaidbyofficer As WebControl.WebTextBox
+    Friend WithEvents txt_CallsUnpaidbyofficer As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label30 As System.Windows.Forms.Label
     Friend WithEvents Label29 As System.Windows.Forms.Label
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_aggnumofbonusshare As WebControl.WebTextBox
+    Friend WithEvents txt_aggnumofbonusshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents txt_detailsofpref As WebControl.WebTextBox
+    Friend WithEvents txt_detailsofpref As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label27 As System.Windows.Forms.Label
-    Friend WithEvents txt_aggrnumofsharebouhtup As WebControl.WebTextBox
-    Friend WithEvents txt_termsofsecurity As WebControl.WebTextBox
-    Friend WithEvents txt_rightprefandrestriction As WebControl.WebTextBox
+    Friend WithEvents txt_aggrnumofsharebouhtup As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_termsofsecurity As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_rightprefandrestriction As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents txt_aggnumoffullypaid As WebControl.WebTextBox
+    Friend WithEvents txt_aggnumoffullypaid As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents txt_orgpaidup As WebControl.WebTextBox
+    Friend WithEvents txt_orgpaidup As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents txt_subnotpaiduptotal As WebControl.WebTextBox
-    Friend WithEvents txt_subnotpaidupnominal As WebControl.WebTextBox
-    Friend WithEvents txt_subnotpaidupShareNum As WebControl.WebTextBox
+    Friend WithEvents txt_subnotpaiduptotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_subnotpaidupnominal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_subnotpaidupShareNum As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents txt_subpaiduptotal As WebControl.WebTextBox
-    Friend WithEvents txt_subpaidupnominal As WebControl.WebTextBox
-    Friend WithEvents txt_subpaidupShareNum As WebControl.WebTextBox
+    Friend WithEvents txt_subpaiduptotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_subpaidupnominal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_subpaidupShareNum As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents cmb_year As System.Windows.Forms.ComboBox
     Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents txt_SubscribedTotalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_SubscribedNominalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_SubscribedShareNum As WebControl.WebTextBox
+    Friend WithEvents txt_SubscribedTotalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_SubscribedNominalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_SubscribedShareNum As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents btn_save As System.Windows.Forms.Button
-    Friend WithEvents txt_Forefeitedreissuedshare As WebControl.WebTextBox
-    Friend WithEvents txt_Forefeitedshare As WebControl.WebTextBox
-    Friend WithEvents txt_unpaidbyother As WebControl.WebTextBox
-    Friend WithEvents txt_unpaidbydirector As WebControl.WebTextBox
+    Friend WithEvents txt_Forefeitedreissuedshare As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Forefeitedshare As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_unpaidbyother As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_unpaidbydirector As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents cmb_AuthShareType As WebControl.WebCombo
-    Friend WithEvents txt_PaidupTotalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_PaidupShareNum As WebControl.WebTextBox
-    Friend WithEvents txt_IssuedTotalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_IssuedNominalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_IssuedShareNum As WebControl.WebTextBox
-    Friend WithEvents txt_AuthTotalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_AuthNominalvalue As WebControl.WebTextBox
-    Friend WithEvents txt_AuthShareNum As WebControl.WebTextBox
+    Friend WithEvents txt_PaidupTotalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PaidupShareNum As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IssuedTotalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IssuedNominalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IssuedShareNum As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AuthTotalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AuthNominalvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AuthShareNum As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
@@ -125,7 +125,7 @@ Partial Class Frm_Detailsofsharecapital
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = ResourceFactory.CreateManager(TypeResolver.ResolveType(GetType(Frm_Detailsofsharecapital).TypeHandle))
-        Dim balloonToolTip As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim balloonToolTip As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.Label20 = LabelFactory.CreateLabel()
         Me.GroupBox2 = GroupBoxFactory.CreateGroupBox()
@@ -171,71 +171,71 @@ Partial Class Frm_Detailsofsharecapital
         Me.Label1 = LabelFactory.CreateLabel()
         Me.GroupBox1 = GroupBoxFactory.CreateGroupBox()
         Me.Label38 = LabelFactory.CreateLabel()
-        Me.txt_paidupshares = New WebControl.WebTextBox()
+        Me.txt_paidupshares = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label31 = LabelFactory.CreateLabel()
         Me.lbl_memid = LabelFactory.CreateLabel()
         Me.btn_ClearAll = ButtonFactory.CreateButton()
         Me.Label32 = LabelFactory.CreateLabel()
         Me.GroupBox4 = GroupBoxFactory.CreateGroupBox()
-        Me.txt_sharereserved = New WebControl.WebTextBox()
-        Me.txt_amtofshare = New WebControl.WebTextBox()
+        Me.txt_sharereserved = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_amtofshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label22 = LabelFactory.CreateLabel()
         Me.Label21 = LabelFactory.CreateLabel()
-        Me.txt_despofshare = New WebControl.WebTextBox()
+        Me.txt_despofshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label17 = LabelFactory.CreateLabel()
         Me.lbl_paidupshares = LabelFactory.CreateLabel()
-        Me.txt_CallsUnpaidbyofficer = New WebControl.WebTextBox()
+        Me.txt_CallsUnpaidbyofficer = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label30 = LabelFactory.CreateLabel()
         Me.Label29 = LabelFactory.CreateLabel()
         Me.GroupBox3 = GroupBoxFactory.CreateGroupBox()
-        Me.txt_aggnumofbonusshare = New WebControl.WebTextBox()
+        Me.txt_aggnumofbonusshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label28 = LabelFactory.CreateLabel()
-        Me.txt_detailsofpref = New WebControl.WebTextBox()
+        Me.txt_detailsofpref = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label27 = LabelFactory.CreateLabel()
-        Me.txt_aggrnumofsharebouhtup = New WebControl.WebTextBox()
-        Me.txt_termsofsecurity = New WebControl.WebTextBox()
-        Me.txt_rightprefandrestriction = New WebControl.WebTextBox()
+        Me.txt_aggrnumofsharebouhtup = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_termsofsecurity = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_rightprefandrestriction = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label18 = LabelFactory.CreateLabel()
-        Me.txt_aggnumoffullypaid = New WebControl.WebTextBox()
+        Me.txt_aggnumoffullypaid = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label19 = LabelFactory.CreateLabel()
-        Me.txt_orgpaidup = New WebControl.WebTextBox()
+        Me.txt_orgpaidup = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label23 = LabelFactory.CreateLabel()
         Me.Label24 = LabelFactory.CreateLabel()
         Me.Label25 = LabelFactory.CreateLabel()
         Me.Label26 = LabelFactory.CreateLabel()
-        Me.txt_subnotpaiduptotal = New WebControl.WebTextBox()
-        Me.txt_subnotpaidupnominal = New WebControl.WebTextBox()
-        Me.txt_subnotpaidupShareNum = New WebControl.WebTextBox()
+        Me.txt_subnotpaiduptotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_subnotpaidupnominal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_subnotpaidupShareNum = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label16 = LabelFactory.CreateLabel()
-        Me.txt_subpaiduptotal = New WebControl.WebTextBox()
-        Me.txt_subpaidupnominal = New WebControl.WebTextBox()
-        Me.txt_subpaidupShareNum = New WebControl.WebTextBox()
+        Me.txt_subpaiduptotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_subpaidupnominal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_subpaidupShareNum = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = LabelFactory.CreateLabel()
         Me.btn_Close = ButtonFactory.CreateButton()
         Me.cmb_year = ComboBoxFactory.CreateComboBox()
         Me.Label14 = LabelFactory.CreateLabel()
-        Me.txt_SubscribedTotalvalue = New WebControl.WebTextBox()
-        Me.txt_SubscribedNominalvalue = New WebControl.WebTextBox()
-        Me.txt_SubscribedShareNum = New WebControl.WebTextBox()
+        Me.txt_SubscribedTotalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_SubscribedNominalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_SubscribedShareNum = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label13 = LabelFactory.CreateLabel()
         Me.btn_save = ButtonFactory.CreateButton()
-        Me.txt_Forefeitedreissuedshare = New WebControl.WebTextBox()
-        Me.txt_Forefeitedshare = New WebControl.WebTextBox()
-        Me.txt_unpaidbyother = New WebControl.WebTextBox()
-        Me.txt_unpaidbydirector = New WebControl.WebTextBox()
+        Me.txt_Forefeitedreissuedshare = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_Forefeitedshare = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_unpaidbyother = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_unpaidbydirector = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label12 = LabelFactory.CreateLabel()
         Me.Label11 = LabelFactory.CreateLabel()
         Me.Label10 = LabelFactory.CreateLabel()
         Me.Label9 = LabelFactory.CreateLabel()
         Me.cmb_AuthShareType = New WebControl.WebCombo()
-        Me.txt_PaidupTotalvalue = New WebControl.WebTextBox()
-        Me.txt_PaidupShareNum = New WebControl.WebTextBox()
-        Me.txt_IssuedTotalvalue = New WebControl.WebTextBox()
-        Me.txt_IssuedNominalvalue = New WebControl.WebTextBox()
-        Me.txt_IssuedShareNum = New WebControl.WebTextBox()
-        Me.txt_AuthTotalvalue = New WebControl.WebTextBox()
-        Me.txt_AuthNominalvalue = New WebControl.WebTextBox()
-        Me.txt_AuthShareNum = New WebControl.WebTextBox()
+        Me.txt_PaidupTotalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PaidupShareNum = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IssuedTotalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IssuedNominalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IssuedShareNum = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AuthTotalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AuthNominalvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AuthShareNum = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label8 = LabelFactory.CreateLabel()
         Me.Label7 = LabelFactory.CreateLabel()
         Me.Label6 = LabelFactory.CreateLabel()
@@ -559,7 +559,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_paidupshares
         '
-        Me.txt_paidupshares.AutoFormat = CType(ManifestKeyHolder.GetInt(144044), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_paidupshares.AutoFormat = CType(ManifestKeyHolder.GetInt(144044), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_paidupshares, ColorProvider.GetColor())
         Me.txt_paidupshares.Backcolor1 = ColorProvider.GetColor()
         Me.txt_paidupshares.ConnectToListView = ManifestKeyHolder.GetInt(144048) <> 0
@@ -569,7 +569,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_paidupshares.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_paidupshares, ForeColorProvider.GetColor())
         Me.txt_paidupshares.HelpString = ""
-        Me.txt_paidupshares.InputType = CType(ManifestKeyHolder.GetInt(144052), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_paidupshares.InputType = CType(ManifestKeyHolder.GetInt(144052), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_paidupshares.IsValidated = ManifestKeyHolder.GetInt(144056) <> 0
         Me.txt_paidupshares.LeaveColor = ColorProvider.GetColor()
         Me.txt_paidupshares.LeaveFocusColor = ColorProvider.GetColor()
@@ -583,7 +583,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_paidupshares, ManifestDataHolder.GetString2(237825))
         Me.txt_paidupshares.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144088) <> 0
         Me.txt_paidupshares.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144092) <> 0
-        Me.txt_paidupshares.Precision = CType(ManifestKeyHolder.GetInt(144096), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_paidupshares.Precision = CType(ManifestKeyHolder.GetInt(144096), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_paidupshares.RegularExpression = Nothing
         Me.txt_paidupshares.RegularExpressionErrorMessage = Nothing
         Me.txt_paidupshares.SearchColumnIndex = ManifestKeyHolder.GetInt(144100)
@@ -654,7 +654,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_sharereserved
         '
-        Me.txt_sharereserved.AutoFormat = CType(ManifestKeyHolder.GetInt(144312), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_sharereserved.AutoFormat = CType(ManifestKeyHolder.GetInt(144312), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_sharereserved, ColorProvider.GetColor())
         Me.txt_sharereserved.Backcolor1 = ColorProvider.GetColor()
         Me.txt_sharereserved.ConnectToListView = ManifestKeyHolder.GetInt(144316) <> 0
@@ -664,7 +664,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_sharereserved.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_sharereserved, ForeColorProvider.GetColor())
         Me.txt_sharereserved.HelpString = ""
-        Me.txt_sharereserved.InputType = CType(ManifestKeyHolder.GetInt(144320), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_sharereserved.InputType = CType(ManifestKeyHolder.GetInt(144320), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_sharereserved.IsValidated = ManifestKeyHolder.GetInt(144324) <> 0
         Me.txt_sharereserved.LeaveColor = ColorProvider.GetColor()
         Me.txt_sharereserved.LeaveFocusColor = ColorProvider.GetColor()
@@ -678,7 +678,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_sharereserved, ManifestDataHolder.GetString2(238170))
         Me.txt_sharereserved.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144356) <> 0
         Me.txt_sharereserved.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144360) <> 0
-        Me.txt_sharereserved.Precision = CType(ManifestKeyHolder.GetInt(144364), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_sharereserved.Precision = CType(ManifestKeyHolder.GetInt(144364), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_sharereserved.RegularExpression = Nothing
         Me.txt_sharereserved.RegularExpressionErrorMessage = Nothing
         Me.txt_sharereserved.SearchColumnIndex = ManifestKeyHolder.GetInt(144368)
@@ -690,7 +690,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_amtofshare
         '
-        Me.txt_amtofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144396), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_amtofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144396), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_amtofshare, ColorProvider.GetColor())
         Me.txt_amtofshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_amtofshare.ConnectToListView = ManifestKeyHolder.GetInt(144400) <> 0
@@ -700,7 +700,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_amtofshare.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_amtofshare, ForeColorProvider.GetColor())
         Me.txt_amtofshare.HelpString = ""
-        Me.txt_amtofshare.InputType = CType(ManifestKeyHolder.GetInt(144404), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_amtofshare.InputType = CType(ManifestKeyHolder.GetInt(144404), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_amtofshare.IsValidated = ManifestKeyHolder.GetInt(144408) <> 0
         Me.txt_amtofshare.LeaveColor = ColorProvider.GetColor()
         Me.txt_amtofshare.LeaveFocusColor = ColorProvider.GetColor()
@@ -714,7 +714,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_amtofshare, ManifestDataHolder.GetString2(238205))
         Me.txt_amtofshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144440) <> 0
         Me.txt_amtofshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144444) <> 0
-        Me.txt_amtofshare.Precision = CType(ManifestKeyHolder.GetInt(144448), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_amtofshare.Precision = CType(ManifestKeyHolder.GetInt(144448), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_amtofshare.RegularExpression = Nothing
         Me.txt_amtofshare.RegularExpressionErrorMessage = Nothing
         Me.txt_amtofshare.SearchColumnIndex = ManifestKeyHolder.GetInt(144452)
@@ -748,7 +748,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_despofshare
         '
-        Me.txt_despofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144560), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_despofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144560), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_despofshare, ColorProvider.GetColor())
         Me.txt_despofshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_despofshare.ConnectToListView = ManifestKeyHolder.GetInt(144564) <> 0
@@ -758,7 +758,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_despofshare.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_despofshare, ForeColorProvider.GetColor())
         Me.txt_despofshare.HelpString = ""
-        Me.txt_despofshare.InputType = CType(ManifestKeyHolder.GetInt(144568), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_despofshare.InputType = CType(ManifestKeyHolder.GetInt(144568), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_despofshare.IsValidated = ManifestKeyHolder.GetInt(144572) <> 0
         Me.txt_despofshare.LeaveColor = ColorProvider.GetColor()
         Me.txt_despofshare.LeaveFocusColor = ColorProvider.GetColor()
@@ -773,7 +773,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_despofshare, ManifestDataHolder.GetString2(238274))
         Me.txt_despofshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144608) <> 0
         Me.txt_despofshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144612) <> 0
-        Me.txt_despofshare.Precision = CType(ManifestKeyHolder.GetInt(144616), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_despofshare.Precision = CType(ManifestKeyHolder.GetInt(144616), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_despofshare.RegularExpression = Nothing
         Me.txt_despofshare.RegularExpressionErrorMessage = Nothing
         Me.txt_despofshare.SearchColumnIndex = ManifestKeyHolder.GetInt(144620)
@@ -806,7 +806,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_CallsUnpaidbyofficer
         '
-        Me.txt_CallsUnpaidbyofficer.AutoFormat = CType(ManifestKeyHolder.GetInt(144724), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_CallsUnpaidbyofficer.AutoFormat = CType(ManifestKeyHolder.GetInt(144724), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_CallsUnpaidbyofficer, ColorProvider.GetColor())
         Me.txt_CallsUnpaidbyofficer.Backcolor1 = ColorProvider.GetColor()
         Me.txt_CallsUnpaidbyofficer.ConnectToListView = ManifestKeyHolder.GetInt(144728) <> 0
@@ -816,7 +816,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_CallsUnpaidbyofficer.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_CallsUnpaidbyofficer, ForeColorProvider.GetColor())
         Me.txt_CallsUnpaidbyofficer.HelpString = ""
-        Me.txt_CallsUnpaidbyofficer.InputType = CType(ManifestKeyHolder.GetInt(144732), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_CallsUnpaidbyofficer.InputType = CType(ManifestKeyHolder.GetInt(144732), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_CallsUnpaidbyofficer.IsValidated = ManifestKeyHolder.GetInt(144736) <> 0
         Me.txt_CallsUnpaidbyofficer.LeaveColor = ColorProvider.GetColor()
         Me.txt_CallsUnpaidbyofficer.LeaveFocusColor = ColorProvider.GetColor()
@@ -830,7 +830,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238355))
         Me.txt_CallsUnpaidbyofficer.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144768) <> 0
         Me.txt_CallsUnpaidbyofficer.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144772) <> 0
-        Me.txt_CallsUnpaidbyofficer.Precision = CType(ManifestKeyHolder.GetInt(144776), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_CallsUnpaidbyofficer.Precision = CType(ManifestKeyHolder.GetInt(144776), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_CallsUnpaidbyofficer.RegularExpression = Nothing
         Me.txt_CallsUnpaidbyofficer.RegularExpressionErrorMessage = Nothing
         Me.txt_CallsUnpaidbyofficer.SearchColumnIndex = ManifestKeyHolder.GetInt(144780)
@@ -888,7 +888,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_aggnumofbonusshare
         '
-        Me.txt_aggnumofbonusshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144928), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_aggnumofbonusshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144928), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_aggnumofbonusshare, ColorProvider.GetColor())
         Me.txt_aggnumofbonusshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggnumofbonusshare.ConnectToListView = ManifestKeyHolder.GetInt(144932) <> 0
@@ -898,7 +898,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumofbonusshare.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_aggnumofbonusshare, ForeColorProvider.GetColor())
         Me.txt_aggnumofbonusshare.HelpString = ""
-        Me.txt_aggnumofbonusshare.InputType = CType(ManifestKeyHolder.GetInt(144936), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_aggnumofbonusshare.InputType = CType(ManifestKeyHolder.GetInt(144936), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggnumofbonusshare.IsValidated = ManifestKeyHolder.GetInt(144940) <> 0
         Me.txt_aggnumofbonusshare.LeaveColor = ColorProvider.GetColor()
         Me.txt_aggnumofbonusshare.LeaveFocusColor = ColorProvider.GetColor()
@@ -912,7 +912,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_aggnumofbonusshare, ManifestDataHolder.GetString2(238494))
         Me.txt_aggnumofbonusshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144972) <> 0
         Me.txt_aggnumofbonusshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144976) <> 0
-        Me.txt_aggnumofbonusshare.Precision = CType(ManifestKeyHolder.GetInt(144980), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_aggnumofbonusshare.Precision = CType(ManifestKeyHolder.GetInt(144980), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_aggnumofbonusshare.RegularExpression = Nothing
         Me.txt_aggnumofbonusshare.RegularExpressionErrorMessage = Nothing
         Me.txt_aggnumofbonusshare.SearchColumnIndex = ManifestKeyHolder.GetInt(144984)
@@ -935,7 +935,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_detailsofpref
         '
-        Me.txt_detailsofpref.AutoFormat = CType(ManifestKeyHolder.GetInt(145052), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_detailsofpref.AutoFormat = CType(ManifestKeyHolder.GetInt(145052), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_detailsofpref, ColorProvider.GetColor())
         Me.txt_detailsofpref.Backcolor1 = ColorProvider.GetColor()
         Me.txt_detailsofpref.ConnectToListView = ManifestKeyHolder.GetInt(145056) <> 0
@@ -945,7 +945,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_detailsofpref.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_detailsofpref, ForeColorProvider.GetColor())
         Me.txt_detailsofpref.HelpString = ""
-        Me.txt_detailsofpref.InputType = CType(ManifestKeyHolder.GetInt(145060), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_detailsofpref.InputType = CType(ManifestKeyHolder.GetInt(145060), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_detailsofpref.IsValidated = ManifestKeyHolder.GetInt(145064) <> 0
         Me.txt_detailsofpref.LeaveColor = ColorProvider.GetColor()
         Me.txt_detailsofpref.LeaveFocusColor = ColorProvider.GetColor()
@@ -960,7 +960,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_detailsofpref, ManifestDataHolder.GetString2(238608))
         Me.txt_detailsofpref.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145100) <> 0
         Me.txt_detailsofpref.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145104) <> 0
-        Me.txt_detailsofpref.Precision = CType(ManifestKeyHolder.GetInt(145108), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_detailsofpref.Precision = CType(ManifestKeyHolder.GetInt(145108), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_detailsofpref.RegularExpression = Nothing
         Me.txt_detailsofpref.RegularExpressionErrorMessage = Nothing
         Me.txt_detailsofpref.SearchColumnIndex = ManifestKeyHolder.GetInt(145112)
@@ -982,7 +982,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_aggrnumofsharebouhtup
         '
-        Me.txt_aggrnumofsharebouhtup.AutoFormat = CType(ManifestKeyHolder.GetInt(145176), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_aggrnumofsharebouhtup.AutoFormat = CType(ManifestKeyHolder.GetInt(145176), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_aggrnumofsharebouhtup, ColorProvider.GetColor())
         Me.txt_aggrnumofsharebouhtup.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggrnumofsharebouhtup.ConnectToListView = ManifestKeyHolder.GetInt(145180) <> 0
@@ -992,7 +992,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggrnumofsharebouhtup.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_aggrnumofsharebouhtup, ForeColorProvider.GetColor())
         Me.txt_aggrnumofsharebouhtup.HelpString = ""
-        Me.txt_aggrnumofsharebouhtup.InputType = CType(ManifestKeyHolder.GetInt(145184), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_aggrnumofsharebouhtup.InputType = CType(ManifestKeyHolder.GetInt(145184), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggrnumofsharebouhtup.IsValidated = ManifestKeyHolder.GetInt(145188) <> 0
         Me.txt_aggrnumofsharebouhtup.LeaveColor = ColorProvider.GetColor()
         Me.txt_aggrnumofsharebouhtup.LeaveFocusColor = ColorProvider.GetColor()
@@ -1006,7 +1006,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_aggrnumofsharebouhtup, ManifestDataHolder.GetString2(238833))
         Me.txt_aggrnumofsharebouhtup.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145220) <> 0
         Me.txt_aggrnumofsharebouhtup.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145224) <> 0
-        Me.txt_aggrnumofsharebouhtup.Precision = CType(ManifestKeyHolder.GetInt(145228), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_aggrnumofsharebouhtup.Precision = CType(ManifestKeyHolder.GetInt(145228), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_aggrnumofsharebouhtup.RegularExpression = Nothing
         Me.txt_aggrnumofsharebouhtup.RegularExpressionErrorMessage = Nothing
         Me.txt_aggrnumofsharebouhtup.SearchColumnIndex = ManifestKeyHolder.GetInt(145232)
@@ -1018,7 +1018,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_termsofsecurity
         '
-        Me.txt_termsofsecurity.AutoFormat = CType(ManifestKeyHolder.GetInt(145260), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_termsofsecurity.AutoFormat = CType(ManifestKeyHolder.GetInt(145260), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_termsofsecurity, ColorProvider.GetColor())
         Me.txt_termsofsecurity.Backcolor1 = ColorProvider.GetColor()
         Me.txt_termsofsecurity.ConnectToListView = ManifestKeyHolder.GetInt(145264) <> 0
@@ -1028,7 +1028,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_termsofsecurity.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_termsofsecurity, ForeColorProvider.GetColor())
         Me.txt_termsofsecurity.HelpString = ""
-        Me.txt_termsofsecurity.InputType = CType(ManifestKeyHolder.GetInt(145268), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_termsofsecurity.InputType = CType(ManifestKeyHolder.GetInt(145268), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_termsofsecurity.IsValidated = ManifestKeyHolder.GetInt(145272) <> 0
         Me.txt_termsofsecurity.LeaveColor = ColorProvider.GetColor()
         Me.txt_termsofsecurity.LeaveFocusColor = ColorProvider.GetColor()
@@ -1043,7 +1043,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_termsofsecurity, ManifestDataHolder.GetString2(238884))
         Me.txt_termsofsecurity.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145308) <> 0
         Me.txt_termsofsecurity.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145312) <> 0
-        Me.txt_termsofsecurity.Precision = CType(ManifestKeyHolder.GetInt(145316), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_termsofsecurity.Precision = CType(ManifestKeyHolder.GetInt(145316), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_termsofsecurity.RegularExpression = Nothing
         Me.txt_termsofsecurity.RegularExpressionErrorMessage = Nothing
         Me.txt_termsofsecurity.SearchColumnIndex = ManifestKeyHolder.GetInt(145320)
@@ -1054,7 +1054,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_rightprefandrestriction
         '
-        Me.txt_rightprefandrestriction.AutoFormat = CType(ManifestKeyHolder.GetInt(145344), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_rightprefandrestriction.AutoFormat = CType(ManifestKeyHolder.GetInt(145344), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_rightprefandrestriction, ColorProvider.GetColor())
         Me.txt_rightprefandrestriction.Backcolor1 = ColorProvider.GetColor()
         Me.txt_rightprefandrestriction.ConnectToListView = ManifestKeyHolder.GetInt(145348) <> 0
@@ -1064,7 +1064,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_rightprefandrestriction.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_rightprefandrestriction, ForeColorProvider.GetColor())
         Me.txt_rightprefandrestriction.HelpString = ""
-        Me.txt_rightprefandrestriction.InputType = CType(ManifestKeyHolder.GetInt(145352), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_rightprefandrestriction.InputType = CType(ManifestKeyHolder.GetInt(145352), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_rightprefandrestriction.IsValidated = ManifestKeyHolder.GetInt(145356) <> 0
         Me.txt_rightprefandrestriction.LeaveColor = ColorProvider.GetColor()
         Me.txt_rightprefandrestriction.LeaveFocusColor = ColorProvider.GetColor()
@@ -1079,7 +1079,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_rightprefandrestriction, ManifestDataHolder.GetString2(238923))
         Me.txt_rightprefandrestriction.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145392) <> 0
         Me.txt_rightprefandrestriction.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145396) <> 0
-        Me.txt_rightprefandrestriction.Precision = CType(ManifestKeyHolder.GetInt(145400), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_rightprefandrestriction.Precision = CType(ManifestKeyHolder.GetInt(145400), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_rightprefandrestriction.RegularExpression = Nothing
         Me.txt_rightprefandrestriction.RegularExpressionErrorMessage = Nothing
         Me.txt_rightprefandrestriction.SearchColumnIndex = ManifestKeyHolder.GetInt(145404)
@@ -1101,7 +1101,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_aggnumoffullypaid
         '
-        Me.txt_aggnumoffullypaid.AutoFormat = CType(ManifestKeyHolder.GetInt(145468), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_aggnumoffullypaid.AutoFormat = CType(ManifestKeyHolder.GetInt(145468), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_aggnumoffullypaid, ColorProvider.GetColor())
         Me.txt_aggnumoffullypaid.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggnumoffullypaid.ConnectToListView = ManifestKeyHolder.GetInt(145472) <> 0
@@ -1111,7 +1111,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumoffullypaid.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_aggnumoffullypaid, ForeColorProvider.GetColor())
         Me.txt_aggnumoffullypaid.HelpString = ""
-        Me.txt_aggnumoffullypaid.InputType = CType(ManifestKeyHolder.GetInt(145476), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_aggnumoffullypaid.InputType = CType(ManifestKeyHolder.GetInt(145476), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggnumoffullypaid.IsValidated = ManifestKeyHolder.GetInt(145480) <> 0
         Me.txt_aggnumoffullypaid.LeaveColor = ColorProvider.GetColor()
         Me.txt_aggnumoffullypaid.LeaveFocusColor = ColorProvider.GetColor()
@@ -1125,7 +1125,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_aggnumoffullypaid, ManifestDataHolder.GetString2(239108))
         Me.txt_aggnumoffullypaid.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145512) <> 0
         Me.txt_aggnumoffullypaid.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145516) <> 0
-        Me.txt_aggnumoffullypaid.Precision = CType(ManifestKeyHolder.GetInt(145520), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_aggnumoffullypaid.Precision = CType(ManifestKeyHolder.GetInt(145520), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_aggnumoffullypaid.RegularExpression = Nothing
         Me.txt_aggnumoffullypaid.RegularExpressionErrorMessage = Nothing
         Me.txt_aggnumoffullypaid.SearchColumnIndex = ManifestKeyHolder.GetInt(145524)
@@ -1148,7 +1148,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_orgpaidup
         '
-        Me.txt_orgpaidup.AutoFormat = CType(ManifestKeyHolder.GetInt(145592), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_orgpaidup.AutoFormat = CType(ManifestKeyHolder.GetInt(145592), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_orgpaidup, ColorProvider.GetColor())
         Me.txt_orgpaidup.Backcolor1 = ColorProvider.GetColor()
         Me.txt_orgpaidup.ConnectToListView = ManifestKeyHolder.GetInt(145596) <> 0
@@ -1158,7 +1158,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_orgpaidup.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_orgpaidup, ForeColorProvider.GetColor())
         Me.txt_orgpaidup.HelpString = ""
-        Me.txt_orgpaidup.InputType = CType(ManifestKeyHolder.GetInt(145600), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_orgpaidup.InputType = CType(ManifestKeyHolder.GetInt(145600), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_orgpaidup.IsValidated = ManifestKeyHolder.GetInt(145604) <> 0
         Me.txt_orgpaidup.LeaveColor = ColorProvider.GetColor()
         Me.txt_orgpaidup.LeaveFocusColor = ColorProvider.GetColor()
@@ -1172,7 +1172,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_orgpaidup, ManifestDataHolder.GetString2(239236))
         Me.txt_orgpaidup.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145636) <> 0
         Me.txt_orgpaidup.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145640) <> 0
-        Me.txt_orgpaidup.Precision = CType(ManifestKeyHolder.GetInt(145644), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_orgpaidup.Precision = CType(ManifestKeyHolder.GetInt(145644), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_orgpaidup.RegularExpression = Nothing
         Me.txt_orgpaidup.RegularExpressionErrorMessage = Nothing
         Me.txt_orgpaidup.SearchColumnIndex = ManifestKeyHolder.GetInt(145648)
@@ -1227,7 +1227,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subnotpaiduptotal
         '
-        Me.txt_subnotpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(145836), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subnotpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(145836), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subnotpaiduptotal, ColorProvider.GetColor())
         Me.txt_subnotpaiduptotal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaiduptotal.ConnectToListView = ManifestKeyHolder.GetInt(145840) <> 0
@@ -1237,7 +1237,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaiduptotal.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subnotpaiduptotal, ForeColorProvider.GetColor())
         Me.txt_subnotpaiduptotal.HelpString = ""
-        Me.txt_subnotpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(145844), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subnotpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(145844), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaiduptotal.IsValidated = ManifestKeyHolder.GetInt(145848) <> 0
         Me.txt_subnotpaiduptotal.LeaveColor = ColorProvider.GetColor()
         Me.txt_subnotpaiduptotal.LeaveFocusColor = ColorProvider.GetColor()
@@ -1251,7 +1251,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239533))
         Me.txt_subnotpaiduptotal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145880) <> 0
         Me.txt_subnotpaiduptotal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145884) <> 0
-        Me.txt_subnotpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(145888), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subnotpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(145888), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subnotpaiduptotal.RegularExpression = Nothing
         Me.txt_subnotpaiduptotal.RegularExpressionErrorMessage = Nothing
         Me.txt_subnotpaiduptotal.SearchColumnIndex = ManifestKeyHolder.GetInt(145892)
@@ -1264,7 +1264,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subnotpaidupnominal
         '
-        Me.txt_subnotpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(145920), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subnotpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(145920), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subnotpaidupnominal, ColorProvider.GetColor())
         Me.txt_subnotpaidupnominal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaidupnominal.ConnectToListView = ManifestKeyHolder.GetInt(145924) <> 0
@@ -1274,7 +1274,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupnominal.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subnotpaidupnominal, ForeColorProvider.GetColor())
         Me.txt_subnotpaidupnominal.HelpString = ""
-        Me.txt_subnotpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(145928), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subnotpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(145928), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaidupnominal.IsValidated = ManifestKeyHolder.GetInt(145932) <> 0
         Me.txt_subnotpaidupnominal.LeaveColor = ColorProvider.GetColor()
         Me.txt_subnotpaidupnominal.LeaveFocusColor = ColorProvider.GetColor()
@@ -1288,7 +1288,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239653))
         Me.txt_subnotpaidupnominal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145964) <> 0
         Me.txt_subnotpaidupnominal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145968) <> 0
-        Me.txt_subnotpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(145972), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subnotpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(145972), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subnotpaidupnominal.RegularExpression = Nothing
         Me.txt_subnotpaidupnominal.RegularExpressionErrorMessage = Nothing
         Me.txt_subnotpaidupnominal.SearchColumnIndex = ManifestKeyHolder.GetInt(145976)
@@ -1301,7 +1301,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subnotpaidupShareNum
         '
-        Me.txt_subnotpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146004), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subnotpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146004), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subnotpaidupShareNum, ColorProvider.GetColor())
         Me.txt_subnotpaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146008) <> 0
@@ -1311,7 +1311,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subnotpaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_subnotpaidupShareNum.HelpString = ""
-        Me.txt_subnotpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146012), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subnotpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146012), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(146016) <> 0
         Me.txt_subnotpaidupShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_subnotpaidupShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -1325,7 +1325,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239741))
         Me.txt_subnotpaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146048) <> 0
         Me.txt_subnotpaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146052) <> 0
-        Me.txt_subnotpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146056), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subnotpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146056), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subnotpaidupShareNum.RegularExpression = Nothing
         Me.txt_subnotpaidupShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_subnotpaidupShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(146060)
@@ -1349,7 +1349,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subpaiduptotal
         '
-        Me.txt_subpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(146128), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(146128), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subpaiduptotal, ColorProvider.GetColor())
         Me.txt_subpaiduptotal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaiduptotal.ConnectToListView = ManifestKeyHolder.GetInt(146132) <> 0
@@ -1359,7 +1359,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaiduptotal.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subpaiduptotal, ForeColorProvider.GetColor())
         Me.txt_subpaiduptotal.HelpString = ""
-        Me.txt_subpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(146136), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(146136), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaiduptotal.IsValidated = ManifestKeyHolder.GetInt(146140) <> 0
         Me.txt_subpaiduptotal.LeaveColor = ColorProvider.GetColor()
         Me.txt_subpaiduptotal.LeaveFocusColor = ColorProvider.GetColor()
@@ -1373,7 +1373,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239960))
         Me.txt_subpaiduptotal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146172) <> 0
         Me.txt_subpaiduptotal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146176) <> 0
-        Me.txt_subpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(146180), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(146180), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subpaiduptotal.RegularExpression = Nothing
         Me.txt_subpaiduptotal.RegularExpressionErrorMessage = Nothing
         Me.txt_subpaiduptotal.SearchColumnIndex = ManifestKeyHolder.GetInt(146184)
@@ -1386,7 +1386,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subpaidupnominal
         '
-        Me.txt_subpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(146212), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(146212), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subpaidupnominal, ColorProvider.GetColor())
         Me.txt_subpaidupnominal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaidupnominal.ConnectToListView = ManifestKeyHolder.GetInt(146216) <> 0
@@ -1396,7 +1396,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupnominal.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subpaidupnominal, ForeColorProvider.GetColor())
         Me.txt_subpaidupnominal.HelpString = ""
-        Me.txt_subpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(146220), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(146220), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaidupnominal.IsValidated = ManifestKeyHolder.GetInt(146224) <> 0
         Me.txt_subpaidupnominal.LeaveColor = ColorProvider.GetColor()
         Me.txt_subpaidupnominal.LeaveFocusColor = ColorProvider.GetColor()
@@ -1410,7 +1410,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subpaidupnominal, ManifestDataHolder.GetString2(240068))
         Me.txt_subpaidupnominal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146256) <> 0
         Me.txt_subpaidupnominal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146260) <> 0
-        Me.txt_subpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(146264), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(146264), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subpaidupnominal.RegularExpression = Nothing
         Me.txt_subpaidupnominal.RegularExpressionErrorMessage = Nothing
         Me.txt_subpaidupnominal.SearchColumnIndex = ManifestKeyHolder.GetInt(146268)
@@ -1422,7 +1422,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_subpaidupShareNum
         '
-        Me.txt_subpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146296), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_subpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146296), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_subpaidupShareNum, ColorProvider.GetColor())
         Me.txt_subpaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146300) <> 0
@@ -1432,7 +1432,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_subpaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_subpaidupShareNum.HelpString = ""
-        Me.txt_subpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146304), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_subpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146304), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(146308) <> 0
         Me.txt_subpaidupShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_subpaidupShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -1446,7 +1446,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240109))
         Me.txt_subpaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146340) <> 0
         Me.txt_subpaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146344) <> 0
-        Me.txt_subpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146348), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_subpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146348), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_subpaidupShareNum.RegularExpression = Nothing
         Me.txt_subpaidupShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_subpaidupShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(146352)
@@ -1505,7 +1505,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_SubscribedTotalvalue
         '
-        Me.txt_SubscribedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146528), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_SubscribedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146528), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_SubscribedTotalvalue, ColorProvider.GetColor())
         Me.txt_SubscribedTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(146532) <> 0
@@ -1515,7 +1515,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_SubscribedTotalvalue, ForeColorProvider.GetColor())
         Me.txt_SubscribedTotalvalue.HelpString = ""
-        Me.txt_SubscribedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(146536), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_SubscribedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(146536), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedTotalvalue.IsValidated = ManifestKeyHolder.GetInt(146540) <> 0
         Me.txt_SubscribedTotalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_SubscribedTotalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -1529,7 +1529,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240308))
         Me.txt_SubscribedTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146572) <> 0
         Me.txt_SubscribedTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146576) <> 0
-        Me.txt_SubscribedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(146580), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_SubscribedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(146580), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_SubscribedTotalvalue.RegularExpression = Nothing
         Me.txt_SubscribedTotalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_SubscribedTotalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(146584)
@@ -1542,7 +1542,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_SubscribedNominalvalue
         '
-        Me.txt_SubscribedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146612), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_SubscribedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146612), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_SubscribedNominalvalue, ColorProvider.GetColor())
         Me.txt_SubscribedNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(146616) <> 0
@@ -1553,7 +1553,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_SubscribedNominalvalue, ForeColorProvider.GetColor())
         Me.txt_SubscribedNominalvalue.HelpString = ""
-        Me.txt_SubscribedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(146624), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_SubscribedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(146624), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedNominalvalue.IsValidated = ManifestKeyHolder.GetInt(146628) <> 0
         Me.txt_SubscribedNominalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_SubscribedNominalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -1567,7 +1567,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_SubscribedNominalvalue, ManifestDataHolder.GetString2(240404))
         Me.txt_SubscribedNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146660) <> 0
         Me.txt_SubscribedNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146664) <> 0
-        Me.txt_SubscribedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(146668), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_SubscribedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(146668), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_SubscribedNominalvalue.RegularExpression = Nothing
         Me.txt_SubscribedNominalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_SubscribedNominalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(146672)
@@ -1580,7 +1580,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_SubscribedShareNum
         '
-        Me.txt_SubscribedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146704), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_SubscribedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146704), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_SubscribedShareNum, ColorProvider.GetColor())
         Me.txt_SubscribedShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146708) <> 0
@@ -1590,7 +1590,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_SubscribedShareNum, ForeColorProvider.GetColor())
         Me.txt_SubscribedShareNum.HelpString = ""
-        Me.txt_SubscribedShareNum.InputType = CType(ManifestKeyHolder.GetInt(146712), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_SubscribedShareNum.InputType = CType(ManifestKeyHolder.GetInt(146712), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedShareNum.IsValidated = ManifestKeyHolder.GetInt(146716) <> 0
         Me.txt_SubscribedShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_SubscribedShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -1604,7 +1604,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240457))
         Me.txt_SubscribedShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146748) <> 0
         Me.txt_SubscribedShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146752) <> 0
-        Me.txt_SubscribedShareNum.Precision = CType(ManifestKeyHolder.GetInt(146756), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_SubscribedShareNum.Precision = CType(ManifestKeyHolder.GetInt(146756), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         SingletonHolder4022.SetFlag(Me.txt_SubscribedShareNum, ManifestKeyHolder.GetInt(146760) <> 0)
         Me.txt_SubscribedShareNum.RegularExpression = Nothing
         Me.txt_SubscribedShareNum.RegularExpressionErrorMessage = Nothing
@@ -1640,7 +1640,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_Forefeitedreissuedshare
         '
-        Me.txt_Forefeitedreissuedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146860), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Forefeitedreissuedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146860), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_Forefeitedreissuedshare, ColorProvider.GetColor())
         Me.txt_Forefeitedreissuedshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_Forefeitedreissuedshare.ConnectToListView = ManifestKeyHolder.GetInt(146864) <> 0
@@ -1650,7 +1650,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedreissuedshare.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_Forefeitedreissuedshare, ForeColorProvider.GetColor())
         Me.txt_Forefeitedreissuedshare.HelpString = ""
-        Me.txt_Forefeitedreissuedshare.InputType = CType(ManifestKeyHolder.GetInt(146868), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Forefeitedreissuedshare.InputType = CType(ManifestKeyHolder.GetInt(146868), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Forefeitedreissuedshare.IsValidated = ManifestKeyHolder.GetInt(146872) <> 0
         Me.txt_Forefeitedreissuedshare.LeaveColor = ColorProvider.GetColor()
         Me.txt_Forefeitedreissuedshare.LeaveFocusColor = ColorProvider.GetColor()
@@ -1664,7 +1664,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240600))
         Me.txt_Forefeitedreissuedshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146904) <> 0
         Me.txt_Forefeitedreissuedshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146908) <> 0
-        Me.txt_Forefeitedreissuedshare.Precision = CType(ManifestKeyHolder.GetInt(146912), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Forefeitedreissuedshare.Precision = CType(ManifestKeyHolder.GetInt(146912), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Forefeitedreissuedshare.RegularExpression = Nothing
         Me.txt_Forefeitedreissuedshare.RegularExpressionErrorMessage = Nothing
         Me.txt_Forefeitedreissuedshare.SearchColumnIndex = ManifestKeyHolder.GetInt(146916)
@@ -1677,7 +1677,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_Forefeitedshare
         '
-        Me.txt_Forefeitedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146944), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Forefeitedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146944), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_Forefeitedshare, ColorProvider.GetColor())
         Me.txt_Forefeitedshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_Forefeitedshare.ConnectToListView = ManifestKeyHolder.GetInt(146948) <> 0
@@ -1687,7 +1687,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedshare.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_Forefeitedshare, ForeColorProvider.GetColor())
         Me.txt_Forefeitedshare.HelpString = ""
-        Me.txt_Forefeitedshare.InputType = CType(ManifestKeyHolder.GetInt(146952), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Forefeitedshare.InputType = CType(ManifestKeyHolder.GetInt(146952), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Forefeitedshare.IsValidated = ManifestKeyHolder.GetInt(146956) <> 0
         Me.txt_Forefeitedshare.LeaveColor = ColorProvider.GetColor()
         Me.txt_Forefeitedshare.LeaveFocusColor = ColorProvider.GetColor()
@@ -1701,7 +1701,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240702))
         Me.txt_Forefeitedshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146988) <> 0
         Me.txt_Forefeitedshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146992) <> 0
-        Me.txt_Forefeitedshare.Precision = CType(ManifestKeyHolder.GetInt(146996), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Forefeitedshare.Precision = CType(ManifestKeyHolder.GetInt(146996), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Forefeitedshare.RegularExpression = Nothing
         Me.txt_Forefeitedshare.RegularExpressionErrorMessage = Nothing
         Me.txt_Forefeitedshare.SearchColumnIndex = ManifestKeyHolder.GetInt(147000)
@@ -1714,7 +1714,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_unpaidbyother
         '
-        Me.txt_unpaidbyother.AutoFormat = CType(ManifestKeyHolder.GetInt(147028), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_unpaidbyother.AutoFormat = CType(ManifestKeyHolder.GetInt(147028), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_unpaidbyother, ColorProvider.GetColor())
         Me.txt_unpaidbyother.Backcolor1 = ColorProvider.GetColor()
         Me.txt_unpaidbyother.ConnectToListView = ManifestKeyHolder.GetInt(147032) <> 0
@@ -1724,7 +1724,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbyother.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_unpaidbyother, ForeColorProvider.GetColor())
         Me.txt_unpaidbyother.HelpString = ""
-        Me.txt_unpaidbyother.InputType = CType(ManifestKeyHolder.GetInt(147036), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_unpaidbyother.InputType = CType(ManifestKeyHolder.GetInt(147036), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_unpaidbyother.IsValidated = ManifestKeyHolder.GetInt(147040) <> 0
         Me.txt_unpaidbyother.LeaveColor = ColorProvider.GetColor()
         Me.txt_unpaidbyother.LeaveFocusColor = ColorProvider.GetColor()
@@ -1738,7 +1738,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240772))
         Me.txt_unpaidbyother.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147072) <> 0
         Me.txt_unpaidbyother.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147076) <> 0
-        Me.txt_unpaidbyother.Precision = CType(ManifestKeyHolder.GetInt(147080), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_unpaidbyother.Precision = CType(ManifestKeyHolder.GetInt(147080), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_unpaidbyother.RegularExpression = Nothing
         Me.txt_unpaidbyother.RegularExpressionErrorMessage = Nothing
         Me.txt_unpaidbyother.SearchColumnIndex = ManifestKeyHolder.GetInt(147084)
@@ -1751,7 +1751,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_unpaidbydirector
         '
-        Me.txt_unpaidbydirector.AutoFormat = CType(ManifestKeyHolder.GetInt(147112), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_unpaidbydirector.AutoFormat = CType(ManifestKeyHolder.GetInt(147112), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_unpaidbydirector, ColorProvider.GetColor())
         Me.txt_unpaidbydirector.Backcolor1 = ColorProvider.GetColor()
         Me.txt_unpaidbydirector.ConnectToListView = ManifestKeyHolder.GetInt(147116) <> 0
@@ -1761,7 +1761,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbydirector.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_unpaidbydirector, ForeColorProvider.GetColor())
         Me.txt_unpaidbydirector.HelpString = ""
-        Me.txt_unpaidbydirector.InputType = CType(ManifestKeyHolder.GetInt(147120), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_unpaidbydirector.InputType = CType(ManifestKeyHolder.GetInt(147120), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_unpaidbydirector.IsValidated = ManifestKeyHolder.GetInt(147124) <> 0
         Me.txt_unpaidbydirector.LeaveColor = ColorProvider.GetColor()
         Me.txt_unpaidbydirector.LeaveFocusColor = ColorProvider.GetColor()
@@ -1775,7 +1775,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240846))
         Me.txt_unpaidbydirector.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147156) <> 0
         Me.txt_unpaidbydirector.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147160) <> 0
-        Me.txt_unpaidbydirector.Precision = CType(ManifestKeyHolder.GetInt(147164), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_unpaidbydirector.Precision = CType(ManifestKeyHolder.GetInt(147164), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_unpaidbydirector.RegularExpression = Nothing
         Me.txt_unpaidbydirector.RegularExpressionErrorMessage = Nothing
         Me.txt_unpaidbydirector.SearchColumnIndex = ManifestKeyHolder.GetInt(147168)
@@ -1837,9 +1837,9 @@ Partial Class Frm_Detailsofsharecapital
         balloonToolTip.Centered = ManifestKeyHolder.GetInt(147360) <> 0
         balloonToolTip.DelayTime = ManifestKeyHolder.GetInt(147364)
         balloonToolTip.ForeColor = CLng(ManifestKeyHolder.GetInt(147368))
-        balloonToolTip.Icon = CType(ManifestKeyHolder.GetInt(147372), WebControl.CBalloonToolTip.ttIconType)
+        balloonToolTip.Icon = CType(ManifestKeyHolder.GetInt(147372), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         balloonToolTip.PopupOnDemand = ManifestKeyHolder.GetInt(147376) <> 0
-        balloonToolTip.Style = CType(ManifestKeyHolder.GetInt(147380), WebControl.CBalloonToolTip.ttStyleEnum)
+        balloonToolTip.Style = CType(ManifestKeyHolder.GetInt(147380), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         balloonToolTip.TipFont = Nothing
         balloonToolTip.TipText = Nothing
         balloonToolTip.Title = Nothing
@@ -1865,7 +1865,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_PaidupTotalvalue
         '
-        Me.txt_PaidupTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147432), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_PaidupTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147432), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_PaidupTotalvalue, ColorProvider.GetColor())
         Me.txt_PaidupTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_PaidupTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147436) <> 0
@@ -1875,7 +1875,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_PaidupTotalvalue, ForeColorProvider.GetColor())
         Me.txt_PaidupTotalvalue.HelpString = ""
-        Me.txt_PaidupTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147440), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_PaidupTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147440), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_PaidupTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147444) <> 0
         Me.txt_PaidupTotalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_PaidupTotalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -1889,7 +1889,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241097))
         Me.txt_PaidupTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147476) <> 0
         Me.txt_PaidupTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147480) <> 0
-        Me.txt_PaidupTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147484), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_PaidupTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147484), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_PaidupTotalvalue.RegularExpression = Nothing
         Me.txt_PaidupTotalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_PaidupTotalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(147488)
@@ -1902,7 +1902,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_PaidupShareNum
         '
-        Me.txt_PaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147516), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_PaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147516), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_PaidupShareNum, ColorProvider.GetColor())
         Me.txt_PaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_PaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(147520) <> 0
@@ -1912,7 +1912,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_PaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_PaidupShareNum.HelpString = ""
-        Me.txt_PaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(147524), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_PaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(147524), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_PaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(147528) <> 0
         Me.txt_PaidupShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_PaidupShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -1926,7 +1926,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241177))
         Me.txt_PaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147560) <> 0
         Me.txt_PaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147564) <> 0
-        Me.txt_PaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(147568), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_PaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(147568), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_PaidupShareNum.RegularExpression = Nothing
         Me.txt_PaidupShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_PaidupShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(147572)
@@ -1939,7 +1939,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_IssuedTotalvalue
         '
-        Me.txt_IssuedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147600), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IssuedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147600), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_IssuedTotalvalue, ColorProvider.GetColor())
         Me.txt_IssuedTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147604) <> 0
@@ -1949,7 +1949,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_IssuedTotalvalue, ForeColorProvider.GetColor())
         Me.txt_IssuedTotalvalue.HelpString = ""
-        Me.txt_IssuedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147608), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IssuedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147608), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147612) <> 0
         Me.txt_IssuedTotalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_IssuedTotalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -1963,7 +1963,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241255))
         Me.txt_IssuedTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147644) <> 0
         Me.txt_IssuedTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147648) <> 0
-        Me.txt_IssuedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147652), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IssuedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147652), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IssuedTotalvalue.RegularExpression = Nothing
         Me.txt_IssuedTotalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_IssuedTotalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(147656)
@@ -1976,7 +1976,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_IssuedNominalvalue
         '
-        Me.txt_IssuedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147684), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IssuedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147684), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_IssuedNominalvalue, ColorProvider.GetColor())
         Me.txt_IssuedNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147688) <> 0
@@ -1986,7 +1986,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_IssuedNominalvalue, ForeColorProvider.GetColor())
         Me.txt_IssuedNominalvalue.HelpString = ""
-        Me.txt_IssuedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147692), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IssuedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147692), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedNominalvalue.IsValidated = ManifestKeyHolder.GetInt(147696) <> 0
         Me.txt_IssuedNominalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_IssuedNominalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -2000,7 +2000,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_IssuedNominalvalue, ManifestDataHolder.GetString2(241335))
         Me.txt_IssuedNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147728) <> 0
         Me.txt_IssuedNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147732) <> 0
-        Me.txt_IssuedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147736), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IssuedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147736), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IssuedNominalvalue.RegularExpression = Nothing
         Me.txt_IssuedNominalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_IssuedNominalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(147740)
@@ -2012,7 +2012,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_IssuedShareNum
         '
-        Me.txt_IssuedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147768), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IssuedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147768), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_IssuedShareNum, ColorProvider.GetColor())
         Me.txt_IssuedShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedShareNum.ConnectToListView = ManifestKeyHolder.GetInt(147772) <> 0
@@ -2022,7 +2022,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_IssuedShareNum, ForeColorProvider.GetColor())
         Me.txt_IssuedShareNum.HelpString = ""
-        Me.txt_IssuedShareNum.InputType = CType(ManifestKeyHolder.GetInt(147776), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IssuedShareNum.InputType = CType(ManifestKeyHolder.GetInt(147776), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedShareNum.IsValidated = ManifestKeyHolder.GetInt(147780) <> 0
         Me.txt_IssuedShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_IssuedShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -2036,7 +2036,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241380))
         Me.txt_IssuedShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147812) <> 0
         Me.txt_IssuedShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147816) <> 0
-        Me.txt_IssuedShareNum.Precision = CType(ManifestKeyHolder.GetInt(147820), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IssuedShareNum.Precision = CType(ManifestKeyHolder.GetInt(147820), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IssuedShareNum.RegularExpression = Nothing
         Me.txt_IssuedShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_IssuedShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(147824)
@@ -2049,7 +2049,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_AuthTotalvalue
         '
-        Me.txt_AuthTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147852), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AuthTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147852), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_AuthTotalvalue, ColorProvider.GetColor())
         Me.txt_AuthTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147856) <> 0
@@ -2059,7 +2059,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_AuthTotalvalue, ForeColorProvider.GetColor())
         Me.txt_AuthTotalvalue.HelpString = ""
-        Me.txt_AuthTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147860), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AuthTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147860), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147864) <> 0
         Me.txt_AuthTotalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_AuthTotalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -2073,7 +2073,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241458))
         Me.txt_AuthTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147896) <> 0
         Me.txt_AuthTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147900) <> 0
-        Me.txt_AuthTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147904), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AuthTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147904), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AuthTotalvalue.RegularExpression = Nothing
         Me.txt_AuthTotalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_AuthTotalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(147908)
@@ -2086,7 +2086,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_AuthNominalvalue
         '
-        Me.txt_AuthNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147936), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AuthNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147936), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_AuthNominalvalue, ColorProvider.GetColor())
         Me.txt_AuthNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147940) <> 0
@@ -2096,7 +2096,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_AuthNominalvalue, ForeColorProvider.GetColor())
         Me.txt_AuthNominalvalue.HelpString = ""
-        Me.txt_AuthNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147944), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AuthNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147944), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthNominalvalue.IsValidated = ManifestKeyHolder.GetInt(147948) <> 0
         Me.txt_AuthNominalvalue.LeaveColor = ColorProvider.GetColor()
         Me.txt_AuthNominalvalue.LeaveFocusColor = ColorProvider.GetColor()
@@ -2110,7 +2110,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241542))
         Me.txt_AuthNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147980) <> 0
         Me.txt_AuthNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147984) <> 0
-        Me.txt_AuthNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147988), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AuthNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147988), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AuthNominalvalue.RegularExpression = Nothing
         Me.txt_AuthNominalvalue.RegularExpressionErrorMessage = Nothing
         Me.txt_AuthNominalvalue.SearchColumnIndex = ManifestKeyHolder.GetInt(147992)
@@ -2123,7 +2123,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         'txt_AuthShareNum
         '
-        Me.txt_AuthShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(148020), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AuthShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(148020), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         SingletonHolder0972.SetBackColor(Me.txt_AuthShareNum, ColorProvider.GetColor())
         Me.txt_AuthShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthShareNum.ConnectToListView = ManifestKeyHolder.GetInt(148024) <> 0
@@ -2133,7 +2133,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthShareNum.EnterForeColor = ForeColorProvider.GetColor()
         SharedInstanceType014.SetForeColor(Me.txt_AuthShareNum, ForeColorProvider.GetColor())
         Me.txt_AuthShareNum.HelpString = ""
-        Me.txt_AuthShareNum.InputType = CType(ManifestKeyHolder.GetInt(148028), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AuthShareNum.InputType = CType(ManifestKeyHolder.GetInt(148028), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthShareNum.IsValidated = ManifestKeyHolder.GetInt(148032) <> 0
         Me.txt_AuthShareNum.LeaveColor = ColorProvider.GetColor()
         Me.txt_AuthShareNum.LeaveFocusColor = ColorProvider.GetColor()
@@ -2147,7 +2147,7 @@ Partial Class Frm_Detailsofsharecapital
         TextSetter.SetName(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241616))
         Me.txt_AuthShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(148064) <> 0
         Me.txt_AuthShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(148068) <> 0
-        Me.txt_AuthShareNum.Precision = CType(ManifestKeyHolder.GetInt(148072), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AuthShareNum.Precision = CType(ManifestKeyHolder.GetInt(148072), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AuthShareNum.RegularExpression = Nothing
         Me.txt_AuthShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_AuthShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(148076)

@@ -29,28 +29,28 @@ Partial Class Frm_DirectorMas
     Friend WithEvents ColumnHeader17 As System.Windows.Forms.ColumnHeader
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
-    Friend WithEvents txt_Pan As WebControl.WebTextBox
-    Friend WithEvents txt_Passport As WebControl.WebTextBox
+    Friend WithEvents txt_Pan As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Passport As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_Email As WebControl.WebTextBox
-    Friend WithEvents txt_Phone As WebControl.WebTextBox
+    Friend WithEvents txt_Email As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Phone As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine1 As WebControl.WebTextBox
+    Friend WithEvents txt_AddLine1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_AddLine2 As WebControl.WebTextBox
-    Friend WithEvents txt_PinCode As WebControl.WebTextBox
+    Friend WithEvents txt_AddLine2 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_PinCode As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txt_City As WebControl.WebTextBox
+    Friend WithEvents txt_City As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txt_District As WebControl.WebTextBox
+    Friend WithEvents txt_District As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents txt_Din As WebControl.WebTextBox
+    Friend WithEvents txt_Din As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents DobPicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label17 As System.Windows.Forms.Label
@@ -58,11 +58,11 @@ Partial Class Frm_DirectorMas
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents txt_LName As WebControl.WebTextBox
+    Friend WithEvents txt_LName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents txt_MName As WebControl.WebTextBox
+    Friend WithEvents txt_MName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_country As WebControl.WebCombo
     Friend WithEvents cmb_state As WebControl.WebCombo
     Friend WithEvents GradientPanel1 As WebControlCS.RegionControl.WebGradientPanel

@@ -3,11 +3,11 @@ Imports WebControlCS.UtilHelper
 Partial Public Class Frm_DirectorMas
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Dispose(b_Close)
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.WindowState = FormWindowState.Maximized
         ' The connection string must be built before LoadDetailList and the save methods run,
         ' because both append it to ConnectionString.
@@ -65,7 +65,7 @@ Partial Public Class Frm_DirectorMas
     End Sub
 
     Private Sub LoadDetailList()
-        Dim COMMAND As OleDb.OleDbCommand = New OleDb.OleDbCommand
+        Dim COMMAND As OleDbCommand = New OleDbCommand
         Dim sql As String = ConnectionString & _connectionString
         Try
             COMMAND.CommandText = "SELECT *from Master_Director"
@@ -119,11 +119,11 @@ Partial Public Class Frm_DirectorMas
         End Try
     End Sub
 
-    Private Sub OnBackClick(sender As Object, e As EventArgs)
+    Private Sub OnBackClick(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
-    Private Sub HandleSaveClick(sender As Object, e As EventArgs)
+    Private Sub HandleSaveClick(sender As Object, e As EventArgs) Handles btnSave.Click
         If ValidateInput() = True Then
             ' Status False means adding a new director, and True means updating the one being
             ' edited.
@@ -267,7 +267,7 @@ Partial Public Class Frm_DirectorMas
                 cmb_state.Text = App.ManifestDataHolder.GetString2(90415)
             End If
             Dim DS As DataSet = New DataSet
-            Dim COMMAND As OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim COMMAND As OleDbCommand = New OleDbCommand
             ' Single quotes are doubled so the DIN stays inside the SQL literal. For example, O'B
             ' is sent as 'O''B'.
             _remoteServer.GetDataSet(Connection, "Select *from Master_Director where dinno ='" & Replace(CStr(txt_Din.Text), "'", "''") & "'", ConnectionStatus, DS, App.ManifestDataHolder.GetString2(38327))
@@ -282,42 +282,42 @@ Partial Public Class Frm_DirectorMas
                     Dim iResp As MsgBoxResult = MsgBox("DIN already exist", MsgBoxStyle.OkOnly)
                     Exit Function
                 Else
-                    Dim COMMAND1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                    Dim COMMAND1 As OleDbCommand = New OleDbCommand
                     ' Values go in as parameters rather than being spliced into the SQL text.
                     COMMAND1.CommandText = "Insert into Master_Director (dinno,Name,Mname,Lname,designation,Addressline1,Addressline2,Gender,city,state,district,Country,zipcode,Email,Phone,panno,passportno,Dob,systemdate,signeddr_bs) Values (@dinno,@Name,@Mname,@Lname,@designation,@Addressline1,@Addressline2,@Gender,@city,@state,@district,@Country,@zipcode,@Email,@Phone,@panno,@passportno,@DOB,@date,@signeddr_bs)"
                     COMMAND1.CommandTimeout = 0
                     COMMAND1.CommandType = CommandType.Text
 
-                    Dim fdr As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@dinno", CStr(txt_Din.Text))
-                    Dim STR As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Name", CStr(txt_Name.Text))
-                    Dim STr1 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Mname", CStr(txt_MName.Text))
-                    Dim str2 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Lname", CStr(txt_LName.Text))
+                    Dim fdr As OleDbParameter = COMMAND1.Parameters.AddWithValue("@dinno", CStr(txt_Din.Text))
+                    Dim STR As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Name", CStr(txt_Name.Text))
+                    Dim STr1 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Mname", CStr(txt_MName.Text))
+                    Dim str2 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Lname", CStr(txt_LName.Text))
                     ' Designation is saved as the ItemData of the selected entry, not its text.
                     ' ValidateInput has already rejected index 0.
-                    Dim strd As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@designation", cmb_designation.ItemData(cmb_designation.SelectedIndex))
+                    Dim strd As OleDbParameter = COMMAND1.Parameters.AddWithValue("@designation", cmb_designation.ItemData(cmb_designation.SelectedIndex))
 
-                    Dim st3 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline1", CStr(txt_AddLine1.Text))
-                    Dim st4 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline2", CStr(txt_AddLine2.Text))
-                    Dim st5 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Gender", CStr(cmb_Gender.Text))
+                    Dim st3 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline1", CStr(txt_AddLine1.Text))
+                    Dim st4 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline2", CStr(txt_AddLine2.Text))
+                    Dim st5 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Gender", CStr(cmb_Gender.Text))
 
-                    Dim st6 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@city", CStr(txt_City.Text))
-                    Dim st7 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@state", CStr(cmb_state.Text))
-                    Dim st8 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@district", CStr(txt_District.Text))
+                    Dim st6 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@city", CStr(txt_City.Text))
+                    Dim st7 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@state", CStr(cmb_state.Text))
+                    Dim st8 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@district", CStr(txt_District.Text))
 
-                    Dim st9 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Country", CStr(cmb_country.Text))
-                    Dim st10 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@zipcode", CStr(txt_PinCode.Text))
+                    Dim st9 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Country", CStr(cmb_country.Text))
+                    Dim st10 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@zipcode", CStr(txt_PinCode.Text))
 
-                    Dim st11 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Email", CStr(txt_Email.Text))
+                    Dim st11 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Email", CStr(txt_Email.Text))
 
-                    Dim st12 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Phone", CStr(txt_Phone.Text))
-                    Dim st13 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@panno", CStr(txt_Pan.Text))
-                    Dim st14 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@passportno", CStr(txt_Passport.Text))
+                    Dim st12 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Phone", CStr(txt_Phone.Text))
+                    Dim st13 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@panno", CStr(txt_Pan.Text))
+                    Dim st14 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@passportno", CStr(txt_Passport.Text))
 
                     ' DOB is stored as a number. LoadDetailList treats a value that Val reads as
                     ' zero or less as "no date" and shows an empty cell.
-                    Dim st15 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@DOB", DateTimeToNumber(DobPicker.Value))
-                    Dim STtsdate As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@date", 1000)
-                    Dim chk_ue As OleDb.OleDbParameter
+                    Dim st15 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@DOB", DateTimeToNumber(DobPicker.Value))
+                    Dim STtsdate As OleDbParameter = COMMAND1.Parameters.AddWithValue("@date", 1000)
+                    Dim chk_ue As OleDbParameter
                     ' The state's ItemData is sent only for this one country. For any other
                     ' country the value is 0.
                     If cmb_country.Text = App.ManifestDataHolder.GetString2(93647) Then
@@ -325,15 +325,15 @@ Partial Public Class Frm_DirectorMas
                     Else
                         chk_ue = COMMAND1.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(93658), 0)
                     End If
-                    Dim customparam As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline3", 0)
-                    Dim st16 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(93706), cmb_country.ItemData(cmb_country.SelectedIndex))
+                    Dim customparam As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Addressline3", 0)
+                    Dim st16 As OleDbParameter = COMMAND1.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(93706), cmb_country.ItemData(cmb_country.SelectedIndex))
                     ' The signed-balance-sheet flag is stored as 1 or 0.
                     If chk_signedbs.Checked = True Then
-                        Dim st17 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Signeddr_bs", 1)
+                        Dim st17 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Signeddr_bs", 1)
                     Else
-                        Dim st17 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Signeddr_bs", 0)
+                        Dim st17 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Signeddr_bs", 0)
                     End If
-                    Dim st18 As OleDb.OleDbParameter = COMMAND1.Parameters.AddWithValue("@Taxpro_verifiy", 0)
+                    Dim st18 As OleDbParameter = COMMAND1.Parameters.AddWithValue("@Taxpro_verifiy", 0)
                     _remoteServer.InitialiseConn(Connection, Constr, b_integrated, b_USELOGIN)
                     ' result is set only when at least one row is affected. Otherwise
                     ' ConnectionStatus is reported and result is left as it was.

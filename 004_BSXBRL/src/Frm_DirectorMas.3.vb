@@ -63,7 +63,7 @@ Partial Public Class Frm_DirectorMas
                 End If
                 cmd.Parameters.AddWithValue("SDM_ID", DirID)
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & "", Application.StartupPath, 12)
-                If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, cmd.CommandType)) > 0 Or Trim(AppSettings.LastMessage) = "" Then
+                If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd))) > 0 Or Trim(AppSettings.LastMessage) = "" Then
                     result = True
                 End If
             End If
@@ -120,7 +120,7 @@ Partial Public Class Frm_DirectorMas
         End Try
     End Sub
 
-    Private Sub OnPreFillClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnPreFillClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreeFill.Click
         AppSettings.WaitForm = New frm_wait
         Try
             AppSettings.WaitForm.Show()
@@ -213,7 +213,7 @@ Partial Public Class Frm_DirectorMas
         End Try
     End Sub
 
-    Private Sub OnDetailSelected(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnDetailSelected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstDetail.SelectedIndexChanged
         ClearInputs()
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim oleConn As OleDbConnection = New OleDbConnection

@@ -1,12 +1,11 @@
 Imports System.IO
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_DirectorMas
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Dtp_Dob As System.Windows.Forms.DateTimePicker
 
-    Private Sub OnCountryChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnCountryChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_country.SelectedIndexChanged
         If cmb_country.SelectedIndex = EnumLookup.GetInt(107636) Then
             LoadStates()
             cmb_state.DropDownStyle = CType(EnumLookup.GetInt(107640), ComboBoxStyle)
@@ -19,13 +18,13 @@ Partial Public Class Frm_DirectorMas
         End If
     End Sub
 
-    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         If (e.KeyCode = EnumLookup.GetInt(107648)) Then
             Me.Close()
         End If
     End Sub
 
-    Private Sub OnDetailListKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnDetailListKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles LstDetail.KeyDown
         Try
             If (e.Control) And (e.KeyCode = EnumLookup.GetInt(107652)) Then
                 Dim Sno As Integer = EnumLookup.GetInt(107656)
@@ -48,7 +47,7 @@ Partial Public Class Frm_DirectorMas
             Str = MasType
             _remoteServer.InitialiseConn(AppSettings.Connection, CStr(Str), Application.StartupPath, EnumLookup.GetInt(107680))          'INIT PARAMETERS
 
-            Dim objCmd As New OleDb.OleDbCommand()
+            Dim objCmd As New OleDbCommand()
             objCmd.CommandText = ManifestDataHolder.GetString2(96413) & CStr(SNo)
 
             If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, objCmd.CommandText, AppSettings.ConnectionStatus, Nothing)) > EnumLookup.GetInt(107684) Or _
@@ -61,7 +60,7 @@ Partial Public Class Frm_DirectorMas
         End Try
     End Sub
 
-    Private Sub OnDirectorListClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnDirectorListClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Auto.Click
         FormRegistry.DirectorListForm = New FrmDirectorList()
         Dim dr As DialogResult = FormRegistry.DirectorListForm.ShowDialog()
         LoadDetailList()
@@ -128,7 +127,7 @@ Partial Public Class Frm_DirectorMas
                         End If
                         Me.txt_Pan.Text = CStr(x("PAN"))
                         Me.txt_PinCode.Text = CStr(x("PinCode"))
-                        Me.Dtp_Dob.Value = CDate(CStr(x("DOB")))
+                        Me.DobPicker.Value = CDate(CStr(x("DOB")))
                         Exit For
                     End If
                 Next
@@ -142,7 +141,7 @@ Partial Public Class Frm_DirectorMas
         End Try
     End Sub
 
-    Private Sub OnVerifyPanClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnVerifyPanClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_verify.Click
         If (Len(txt_Pan.Text) = 0) Then
             Dim ErrResult As Microsoft.VisualBasic.MsgBoxResult = MsgBox(ManifestDataHolder.GetString2(96569), CType(EnumLookup.GetInt(107768), MsgBoxStyle), ManifestDataHolder.GetString2(5520))
         Else
@@ -153,21 +152,21 @@ Partial Public Class Frm_DirectorMas
         End If
     End Sub
 
-    Private Sub OnWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         Call RunSaveAsync()
     End Sub
 
-    Private Sub DobValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If (Dtp_Dob.Text = ManifestDataHolder.GetString2(4552)) Or (Dtp_Dob.Text = "") Then
-            Dtp_Dob.Format = CType(EnumLookup.GetInt(107792), DateTimePickerFormat)
-            Dtp_Dob.CustomFormat = ManifestDataHolder.GetString2(124384)
+    Private Sub DobValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DobPicker.ValueChanged
+        If (DobPicker.Text = ManifestDataHolder.GetString2(4552)) Or (DobPicker.Text = "") Then
+            DobPicker.Format = CType(EnumLookup.GetInt(107792), DateTimePickerFormat)
+            DobPicker.CustomFormat = ManifestDataHolder.GetString2(124384)
         End If
     End Sub
 
-    Private Sub DobTextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If (Dtp_Dob.Text = ManifestDataHolder.GetString2(4552)) Or (Dtp_Dob.Text = "") Then
-            Dtp_Dob.Format = CType(EnumLookup.GetInt(107812), DateTimePickerFormat)
-            Dtp_Dob.CustomFormat = ManifestDataHolder.GetString2(124384)
+    Private Sub DobTextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DobPicker.TextChanged
+        If (DobPicker.Text = ManifestDataHolder.GetString2(4552)) Or (DobPicker.Text = "") Then
+            DobPicker.Format = CType(EnumLookup.GetInt(107812), DateTimePickerFormat)
+            DobPicker.CustomFormat = ManifestDataHolder.GetString2(124384)
         End If
     End Sub
 End Class

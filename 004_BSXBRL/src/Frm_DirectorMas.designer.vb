@@ -7,9 +7,9 @@ Partial Class Frm_DirectorMas
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_DirectorMas))
-        Dim BalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim BalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim BalloonToolTip5 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim BalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim BalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim BalloonToolTip5 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
@@ -44,33 +44,33 @@ Partial Class Frm_DirectorMas
         Me.btnSave = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.chk_signedbs = New System.Windows.Forms.CheckBox()
-        Me.txt_Passport = New WebControl.WebTextBox()
+        Me.txt_Passport = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.cmb_state = New WebControl.WebCombo()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.cmb_country = New WebControl.WebCombo()
-        Me.txt_Pan = New WebControl.WebTextBox()
+        Me.txt_Pan = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.cmb_Gender = New System.Windows.Forms.ComboBox()
         Me.Label9 = New System.Windows.Forms.Label()
-        Me.txt_Email = New WebControl.WebTextBox()
-        Me.txt_Phone = New WebControl.WebTextBox()
+        Me.txt_Email = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_Phone = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txt_AddLine1 = New WebControl.WebTextBox()
+        Me.txt_AddLine1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.txt_AddLine2 = New WebControl.WebTextBox()
-        Me.txt_PinCode = New WebControl.WebTextBox()
+        Me.txt_AddLine2 = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_PinCode = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.txt_City = New WebControl.WebTextBox()
+        Me.txt_City = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txt_District = New WebControl.WebTextBox()
+        Me.txt_District = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txt_Din = New WebControl.WebTextBox()
+        Me.txt_Din = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.cmb_designation = New WebControl.WebCombo()
         Me.Label26 = New System.Windows.Forms.Label()
@@ -80,11 +80,11 @@ Partial Class Frm_DirectorMas
         Me.Label17 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
         Me.Label13 = New System.Windows.Forms.Label()
-        Me.txt_LName = New WebControl.WebTextBox()
+        Me.txt_LName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label12 = New System.Windows.Forms.Label()
-        Me.txt_MName = New WebControl.WebTextBox()
+        Me.txt_MName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.txt_Name = New WebControl.WebTextBox()
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btnPreeFill = New System.Windows.Forms.Button()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.GradientPanel1.SuspendLayout()
@@ -381,7 +381,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Passport
         '
-        Me.txt_Passport.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Passport.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Passport.Backcolor = System.Drawing.Color.White
         Me.txt_Passport.Backcolor1 = System.Drawing.Color.White
         Me.txt_Passport.ConnectToListView = False
@@ -391,7 +391,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Passport.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Passport.ForeColor = System.Drawing.Color.Black
         Me.txt_Passport.HelpString = ""
-        Me.txt_Passport.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Passport.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Passport.IsValidated = False
         Me.txt_Passport.LeaveColor = System.Drawing.Color.White
         Me.txt_Passport.LeaveFocusColor = System.Drawing.Color.White
@@ -405,7 +405,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Passport.Name = "txt_Passport"
         Me.txt_Passport.OnEnterBackMoveFocus = False
         Me.txt_Passport.OnLeftRightMoveFocus = False
-        Me.txt_Passport.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Passport.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Passport.RegularExpression = Nothing
         Me.txt_Passport.RegularExpressionErrorMessage = Nothing
         Me.txt_Passport.SearchColumnIndex = 0
@@ -462,9 +462,9 @@ Partial Class Frm_DirectorMas
         BalloonToolTip2.Centered = False
         BalloonToolTip2.DelayTime = 500
         BalloonToolTip2.ForeColor = CType(0, Long)
-        BalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        BalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         BalloonToolTip2.PopupOnDemand = False
-        BalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        BalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         BalloonToolTip2.TipFont = Nothing
         BalloonToolTip2.TipText = Nothing
         BalloonToolTip2.Title = Nothing
@@ -500,9 +500,9 @@ Partial Class Frm_DirectorMas
         BalloonToolTip3.Centered = False
         BalloonToolTip3.DelayTime = 500
         BalloonToolTip3.ForeColor = CType(0, Long)
-        BalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        BalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         BalloonToolTip3.PopupOnDemand = False
-        BalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        BalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         BalloonToolTip3.TipFont = Nothing
         BalloonToolTip3.TipText = Nothing
         BalloonToolTip3.Title = Nothing
@@ -524,7 +524,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Pan
         '
-        Me.txt_Pan.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Pan.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Pan.Backcolor = System.Drawing.Color.White
         Me.txt_Pan.Backcolor1 = System.Drawing.Color.White
         Me.txt_Pan.ConnectToListView = False
@@ -534,7 +534,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Pan.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Pan.ForeColor = System.Drawing.Color.Black
         Me.txt_Pan.HelpString = ""
-        Me.txt_Pan.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Pan.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Pan.IsValidated = False
         Me.txt_Pan.LeaveColor = System.Drawing.Color.White
         Me.txt_Pan.LeaveFocusColor = System.Drawing.Color.White
@@ -548,7 +548,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Pan.Name = "txt_Pan"
         Me.txt_Pan.OnEnterBackMoveFocus = False
         Me.txt_Pan.OnLeftRightMoveFocus = False
-        Me.txt_Pan.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Pan.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Pan.RegularExpression = Nothing
         Me.txt_Pan.RegularExpressionErrorMessage = Nothing
         Me.txt_Pan.SearchColumnIndex = 0
@@ -599,7 +599,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Email
         '
-        Me.txt_Email.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Email.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Email.Backcolor = System.Drawing.Color.White
         Me.txt_Email.Backcolor1 = System.Drawing.Color.White
         Me.txt_Email.ConnectToListView = False
@@ -609,7 +609,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Email.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Email.ForeColor = System.Drawing.Color.Black
         Me.txt_Email.HelpString = ""
-        Me.txt_Email.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Email.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Email.IsValidated = False
         Me.txt_Email.LeaveColor = System.Drawing.Color.White
         Me.txt_Email.LeaveFocusColor = System.Drawing.Color.White
@@ -623,7 +623,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Email.Name = "txt_Email"
         Me.txt_Email.OnEnterBackMoveFocus = False
         Me.txt_Email.OnLeftRightMoveFocus = False
-        Me.txt_Email.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Email.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Email.RegularExpression = Nothing
         Me.txt_Email.RegularExpressionErrorMessage = Nothing
         Me.txt_Email.SearchColumnIndex = 0
@@ -634,7 +634,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Phone
         '
-        Me.txt_Phone.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Phone.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Phone.Backcolor = System.Drawing.Color.White
         Me.txt_Phone.Backcolor1 = System.Drawing.Color.White
         Me.txt_Phone.ConnectToListView = False
@@ -644,7 +644,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Phone.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Phone.ForeColor = System.Drawing.Color.Black
         Me.txt_Phone.HelpString = ""
-        Me.txt_Phone.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Phone.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Phone.IsValidated = False
         Me.txt_Phone.LeaveColor = System.Drawing.Color.White
         Me.txt_Phone.LeaveFocusColor = System.Drawing.Color.White
@@ -659,7 +659,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Phone.Name = "txt_Phone"
         Me.txt_Phone.OnEnterBackMoveFocus = False
         Me.txt_Phone.OnLeftRightMoveFocus = False
-        Me.txt_Phone.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Phone.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Phone.RegularExpression = Nothing
         Me.txt_Phone.RegularExpressionErrorMessage = Nothing
         Me.txt_Phone.SearchColumnIndex = 0
@@ -680,7 +680,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_AddLine1
         '
-        Me.txt_AddLine1.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AddLine1.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_AddLine1.Backcolor = System.Drawing.Color.White
         Me.txt_AddLine1.Backcolor1 = System.Drawing.Color.White
         Me.txt_AddLine1.ConnectToListView = False
@@ -690,7 +690,7 @@ Partial Class Frm_DirectorMas
         Me.txt_AddLine1.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AddLine1.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine1.HelpString = ""
-        Me.txt_AddLine1.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AddLine1.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AddLine1.IsValidated = False
         Me.txt_AddLine1.LeaveColor = System.Drawing.Color.White
         Me.txt_AddLine1.LeaveFocusColor = System.Drawing.Color.White
@@ -704,7 +704,7 @@ Partial Class Frm_DirectorMas
         Me.txt_AddLine1.Name = "txt_AddLine1"
         Me.txt_AddLine1.OnEnterBackMoveFocus = False
         Me.txt_AddLine1.OnLeftRightMoveFocus = False
-        Me.txt_AddLine1.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AddLine1.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AddLine1.RegularExpression = Nothing
         Me.txt_AddLine1.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine1.SearchColumnIndex = 0
@@ -733,7 +733,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_AddLine2
         '
-        Me.txt_AddLine2.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AddLine2.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_AddLine2.Backcolor = System.Drawing.Color.White
         Me.txt_AddLine2.Backcolor1 = System.Drawing.Color.White
         Me.txt_AddLine2.ConnectToListView = False
@@ -743,7 +743,7 @@ Partial Class Frm_DirectorMas
         Me.txt_AddLine2.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AddLine2.ForeColor = System.Drawing.Color.Black
         Me.txt_AddLine2.HelpString = ""
-        Me.txt_AddLine2.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AddLine2.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AddLine2.IsValidated = False
         Me.txt_AddLine2.LeaveColor = System.Drawing.Color.White
         Me.txt_AddLine2.LeaveFocusColor = System.Drawing.Color.White
@@ -757,7 +757,7 @@ Partial Class Frm_DirectorMas
         Me.txt_AddLine2.Name = "txt_AddLine2"
         Me.txt_AddLine2.OnEnterBackMoveFocus = False
         Me.txt_AddLine2.OnLeftRightMoveFocus = False
-        Me.txt_AddLine2.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AddLine2.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AddLine2.RegularExpression = Nothing
         Me.txt_AddLine2.RegularExpressionErrorMessage = Nothing
         Me.txt_AddLine2.SearchColumnIndex = 0
@@ -768,7 +768,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_PinCode
         '
-        Me.txt_PinCode.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_PinCode.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_PinCode.Backcolor = System.Drawing.Color.White
         Me.txt_PinCode.Backcolor1 = System.Drawing.Color.White
         Me.txt_PinCode.ConnectToListView = False
@@ -778,7 +778,7 @@ Partial Class Frm_DirectorMas
         Me.txt_PinCode.EnterForeColor = System.Drawing.Color.Black
         Me.txt_PinCode.ForeColor = System.Drawing.Color.Black
         Me.txt_PinCode.HelpString = ""
-        Me.txt_PinCode.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_PinCode.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_PinCode.IsValidated = False
         Me.txt_PinCode.LeaveColor = System.Drawing.Color.White
         Me.txt_PinCode.LeaveFocusColor = System.Drawing.Color.White
@@ -793,7 +793,7 @@ Partial Class Frm_DirectorMas
         Me.txt_PinCode.Name = "txt_PinCode"
         Me.txt_PinCode.OnEnterBackMoveFocus = False
         Me.txt_PinCode.OnLeftRightMoveFocus = False
-        Me.txt_PinCode.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_PinCode.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_PinCode.RegularExpression = Nothing
         Me.txt_PinCode.RegularExpressionErrorMessage = Nothing
         Me.txt_PinCode.SearchColumnIndex = 0
@@ -814,7 +814,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_City
         '
-        Me.txt_City.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_City.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_City.Backcolor = System.Drawing.Color.White
         Me.txt_City.Backcolor1 = System.Drawing.Color.White
         Me.txt_City.ConnectToListView = False
@@ -824,7 +824,7 @@ Partial Class Frm_DirectorMas
         Me.txt_City.EnterForeColor = System.Drawing.Color.Black
         Me.txt_City.ForeColor = System.Drawing.Color.Black
         Me.txt_City.HelpString = ""
-        Me.txt_City.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_City.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_City.IsValidated = False
         Me.txt_City.LeaveColor = System.Drawing.Color.White
         Me.txt_City.LeaveFocusColor = System.Drawing.Color.White
@@ -838,7 +838,7 @@ Partial Class Frm_DirectorMas
         Me.txt_City.Name = "txt_City"
         Me.txt_City.OnEnterBackMoveFocus = False
         Me.txt_City.OnLeftRightMoveFocus = False
-        Me.txt_City.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_City.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_City.RegularExpression = Nothing
         Me.txt_City.RegularExpressionErrorMessage = Nothing
         Me.txt_City.SearchColumnIndex = 0
@@ -858,7 +858,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_District
         '
-        Me.txt_District.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_District.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_District.Backcolor = System.Drawing.Color.White
         Me.txt_District.Backcolor1 = System.Drawing.Color.White
         Me.txt_District.ConnectToListView = False
@@ -868,7 +868,7 @@ Partial Class Frm_DirectorMas
         Me.txt_District.EnterForeColor = System.Drawing.Color.Black
         Me.txt_District.ForeColor = System.Drawing.Color.Black
         Me.txt_District.HelpString = ""
-        Me.txt_District.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_District.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_District.IsValidated = False
         Me.txt_District.LeaveColor = System.Drawing.Color.White
         Me.txt_District.LeaveFocusColor = System.Drawing.Color.White
@@ -882,7 +882,7 @@ Partial Class Frm_DirectorMas
         Me.txt_District.Name = "txt_District"
         Me.txt_District.OnEnterBackMoveFocus = False
         Me.txt_District.OnLeftRightMoveFocus = False
-        Me.txt_District.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_District.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_District.RegularExpression = Nothing
         Me.txt_District.RegularExpressionErrorMessage = Nothing
         Me.txt_District.SearchColumnIndex = 0
@@ -921,7 +921,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Din
         '
-        Me.txt_Din.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Din.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Din.Backcolor = System.Drawing.Color.White
         Me.txt_Din.Backcolor1 = System.Drawing.Color.White
         Me.txt_Din.ConnectToListView = False
@@ -932,7 +932,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Din.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Din.ForeColor = System.Drawing.Color.Black
         Me.txt_Din.HelpString = ""
-        Me.txt_Din.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Din.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Din.IsValidated = False
         Me.txt_Din.LeaveColor = System.Drawing.Color.White
         Me.txt_Din.LeaveFocusColor = System.Drawing.Color.White
@@ -946,7 +946,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Din.Name = "txt_Din"
         Me.txt_Din.OnEnterBackMoveFocus = False
         Me.txt_Din.OnLeftRightMoveFocus = False
-        Me.txt_Din.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Din.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Din.RegularExpression = Nothing
         Me.txt_Din.RegularExpressionErrorMessage = Nothing
         Me.txt_Din.SearchColumnIndex = 0
@@ -987,9 +987,9 @@ Partial Class Frm_DirectorMas
         BalloonToolTip5.Centered = False
         BalloonToolTip5.DelayTime = 500
         BalloonToolTip5.ForeColor = CType(0, Long)
-        BalloonToolTip5.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        BalloonToolTip5.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         BalloonToolTip5.PopupOnDemand = False
-        BalloonToolTip5.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        BalloonToolTip5.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         BalloonToolTip5.TipFont = Nothing
         BalloonToolTip5.TipText = Nothing
         BalloonToolTip5.Title = Nothing
@@ -1082,7 +1082,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_LName
         '
-        Me.txt_LName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_LName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_LName.Backcolor = System.Drawing.Color.White
         Me.txt_LName.Backcolor1 = System.Drawing.Color.White
         Me.txt_LName.ConnectToListView = False
@@ -1093,7 +1093,7 @@ Partial Class Frm_DirectorMas
         Me.txt_LName.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_LName.ForeColor = System.Drawing.Color.Black
         Me.txt_LName.HelpString = ""
-        Me.txt_LName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_LName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_LName.IsValidated = False
         Me.txt_LName.LeaveColor = System.Drawing.Color.White
         Me.txt_LName.LeaveFocusColor = System.Drawing.Color.White
@@ -1107,7 +1107,7 @@ Partial Class Frm_DirectorMas
         Me.txt_LName.Name = "txt_LName"
         Me.txt_LName.OnEnterBackMoveFocus = False
         Me.txt_LName.OnLeftRightMoveFocus = False
-        Me.txt_LName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_LName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_LName.RegularExpression = Nothing
         Me.txt_LName.RegularExpressionErrorMessage = Nothing
         Me.txt_LName.SearchColumnIndex = 0
@@ -1128,7 +1128,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_MName
         '
-        Me.txt_MName.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_MName.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_MName.Backcolor = System.Drawing.Color.White
         Me.txt_MName.Backcolor1 = System.Drawing.Color.White
         Me.txt_MName.ConnectToListView = False
@@ -1139,7 +1139,7 @@ Partial Class Frm_DirectorMas
         Me.txt_MName.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_MName.ForeColor = System.Drawing.Color.Black
         Me.txt_MName.HelpString = ""
-        Me.txt_MName.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_MName.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_MName.IsValidated = False
         Me.txt_MName.LeaveColor = System.Drawing.Color.White
         Me.txt_MName.LeaveFocusColor = System.Drawing.Color.White
@@ -1153,7 +1153,7 @@ Partial Class Frm_DirectorMas
         Me.txt_MName.Name = "txt_MName"
         Me.txt_MName.OnEnterBackMoveFocus = False
         Me.txt_MName.OnLeftRightMoveFocus = False
-        Me.txt_MName.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_MName.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_MName.RegularExpression = Nothing
         Me.txt_MName.RegularExpressionErrorMessage = Nothing
         Me.txt_MName.SearchColumnIndex = 0
@@ -1174,7 +1174,7 @@ Partial Class Frm_DirectorMas
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Name.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Name.Backcolor = System.Drawing.Color.White
         Me.txt_Name.Backcolor1 = System.Drawing.Color.White
         Me.txt_Name.ConnectToListView = False
@@ -1185,7 +1185,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Name.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Name.ForeColor = System.Drawing.Color.Black
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = CType(0, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Name.InputType = CType(0, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Name.IsValidated = False
         Me.txt_Name.LeaveColor = System.Drawing.Color.White
         Me.txt_Name.LeaveFocusColor = System.Drawing.Color.White
@@ -1199,7 +1199,7 @@ Partial Class Frm_DirectorMas
         Me.txt_Name.Name = "txt_Name"
         Me.txt_Name.OnEnterBackMoveFocus = False
         Me.txt_Name.OnLeftRightMoveFocus = False
-        Me.txt_Name.Precision = CType(0, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Name.Precision = CType(0, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = 0

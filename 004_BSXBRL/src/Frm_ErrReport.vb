@@ -1,9 +1,9 @@
 Imports System.Data.OleDb
 Imports System.IO
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
-Imports BSXBRL.AppHelpers.EnumLookup
-Imports BSXBRL.AppHelpers.ManifestDataHolder
+Imports App
+Imports App.EnumLookup
+Imports App.ManifestDataHolder
 
 Public Class Frm_ErrReport
     Private pac As DataTable

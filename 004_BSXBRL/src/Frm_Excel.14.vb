@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_Excel
     Inherits System.Windows.Forms.Form

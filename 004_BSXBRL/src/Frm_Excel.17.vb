@@ -4,21 +4,21 @@ Partial Public Class Frm_Excel
     Inherits Form
 
     Private Sub SaveData()
-        Dim Mycmd As OleDb.OleDbCommand
+        Dim Mycmd As OleDbCommand
         Dim miditem As DataRow
         Try
             Mycmd = App.CommandFactory.Create()
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(dt_SaveData)) > App.ManifestKeyHolder.GetInt(217748) Then
-                Dim ywbs_p As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(217752), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217756))
-                Dim wgcb_p As OleDb.OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901), "")
-                Dim yufb_p As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(217760), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217764))
-                Dim YcJe_p As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(217768), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217772))
-                Dim qdbs_p As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(217776), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217780))
-                Dim rs As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(217784), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217788))
-                Dim qymc As OleDb.OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678), "")
-                Dim ywzw_p As OleDb.OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940), CType(App.ManifestKeyHolder.GetInt(217792), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(217796))
-                Dim yemb_p As OleDb.OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
-                Dim dzay_p As OleDb.OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
+                Dim ywbs_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(217752), OleDbType), App.ManifestKeyHolder.GetInt(217756))
+                Dim wgcb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901), "")
+                Dim yufb_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(217760), OleDbType), App.ManifestKeyHolder.GetInt(217764))
+                Dim YcJe_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(217768), OleDbType), App.ManifestKeyHolder.GetInt(217772))
+                Dim qdbs_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(217776), OleDbType), App.ManifestKeyHolder.GetInt(217780))
+                Dim rs As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(217784), OleDbType), App.ManifestKeyHolder.GetInt(217788))
+                Dim qymc As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678), "")
+                Dim ywzw_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940), CType(App.ManifestKeyHolder.GetInt(217792), OleDbType), App.ManifestKeyHolder.GetInt(217796))
+                Dim yemb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
+                Dim dzay_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
                 For Each miditem In App.RowCollectionProvider.GetRows(dt_SaveData)
                     App.CommandTextSetter.SetText(Mycmd, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(367527), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.FormatValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))))
                     Dim count As Integer = App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, Nothing))
@@ -40,7 +40,7 @@ Partial Public Class Frm_Excel
                 Next
             End If
             App.DataTableClearer.Clear(App.RowCollectionProvider.GetRows(dt_SaveData))
-            Dim conn As OleDb.OleDbConnection = Nothing
+            Dim conn As OleDbConnection = Nothing
             LoadDataTables(conn)
         Catch ex As Exception
             App.DataTableClearer.Clear(App.RowCollectionProvider.GetRows(dt_SaveData))

@@ -165,7 +165,7 @@ Partial Public Class Frm_Excel
 
                     If DirectCast(FileName, String) <> "" Then
                         If FileDat.IsFileExcel(Spreadsheet, DirectCast(FileName, String)) Then
-                            Dim cmd = New OleDb.OleDbCommand
+                            Dim cmd = New OleDbCommand
                             Dim FileData = File.ReadAllBytes(CF.FilePathCheckingNormal(DirectCast(FileName, String)))
                             cmd.Parameters.Add(New OleDbParameter("@Url", DirectCast(FileName, String)))
                             ' fName is stored as the file name with ".xls" appended.

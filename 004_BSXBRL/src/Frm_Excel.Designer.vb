@@ -17,7 +17,7 @@ Partial Class Frm_Excel
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.Button4 = New System.Windows.Forms.Button()
@@ -184,14 +184,14 @@ Partial Class Frm_Excel
         '
         Me.WebCombo1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.WebCombo1.BackColor = System.Drawing.Color.White
-        Dim ttip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim ttip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         ttip2.BackColor = CType(&HFFFFCC, Long)
         ttip2.Centered = False
         ttip2.DelayTime = -1
         ttip2.ForeColor = CType(&H80000008, Long)
-        ttip2.Icon = WebControl.CBalloonToolTip.ttIconType.ttNone
+        ttip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNone
         ttip2.PopupOnDemand = False
-        ttip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttBalloon
+        ttip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttBalloon
         ttip2.TipFont = Nothing
         ttip2.TipText = Nothing
         ttip2.Title = Nothing
@@ -227,7 +227,7 @@ Partial Class Frm_Excel
         'WebTextBox1
         '
         Me.WebTextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.DEFAULT_FORMAT
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.DEFAULT_FORMAT
         Me.WebTextBox1.Backcolor = System.Drawing.Color.White
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox1.ConnectToListView = False
@@ -238,7 +238,7 @@ Partial Class Frm_Excel
         Me.WebTextBox1.Font = New System.Drawing.Font("Calibri", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Text
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Text
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.White
@@ -252,7 +252,7 @@ Partial Class Frm_Excel
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.DecimalPrecision4
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.DecimalPrecision4
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

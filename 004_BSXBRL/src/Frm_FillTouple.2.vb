@@ -11,7 +11,7 @@ Partial Public Class frm_FillTouple
     Private Sub OnIdleEvent(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Dispose()
 
     End Sub
@@ -19,7 +19,7 @@ Partial Public Class frm_FillTouple
     ''' Only acts when isCellempty reports the sheet empty. The layout flags are tested in order
     ''' detail, summary, total, so only the first one set decides the protected columns.
     ''' </summary>
-    Private Sub OnKeyDownFill(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDownFill(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Enter returns before any check, so it never triggers a row cut.
             If e.KeyCode = Keys.Enter Then

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Reflection
 Imports System.Xml
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_FillTypedTable
     Inherits System.Windows.Forms.Form

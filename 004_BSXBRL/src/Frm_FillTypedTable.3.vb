@@ -12,7 +12,7 @@ Imports System.Drawing.Imaging
 Imports System.Web
 Imports System.Web.UI
 Imports BSXBRL.PublicData
-Imports BSXBRL.AppHelpers
+Imports App
 
 
 Partial Public Class Frm_FillTypedTable

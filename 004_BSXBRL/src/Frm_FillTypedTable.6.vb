@@ -78,10 +78,10 @@ Partial Public Class Frm_FillTypedTable
 
 
             yu = ""
-            _insertCommand = New System.Data.OleDb.OleDbCommand()
-            Dim gjk As System.Data.OleDb.OleDbParameter
-            _clearCommand = New System.Data.OleDb.OleDbCommand()
-            Dim cq As System.Data.OleDb.OleDbParameter
+            _insertCommand = New OleDbCommand()
+            Dim gjk As OleDbParameter
+            _clearCommand = New OleDbCommand()
+            Dim cq As OleDbParameter
             ep = 0
             ta = 0
 

@@ -29,7 +29,7 @@ Partial Public Class frm_GenerateXml2017
     Private _components As System.ComponentModel.IContainer
 
     Friend WithEvents btn_Switch As System.Windows.Forms.Button
-    Friend WithEvents txt_Py As WebControl.WebTextBox
+    Friend WithEvents txt_Py As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents bkw_load As System.ComponentModel.BackgroundWorker

@@ -1,6 +1,6 @@
 Imports System.Reflection
 Imports Microsoft.Office.Interop.Excel
-Imports BSXBRL.AppHelpers
+Imports App
 Partial Public Class Frm_InTangibleAsstets
     Inherits System.Windows.Forms.Form
 

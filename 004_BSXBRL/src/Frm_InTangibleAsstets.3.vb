@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports System.Reflection
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_InTangibleAsstets
     Inherits Form

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraRichEdit
 Imports DevExpress.XtraRichEdit.API.Native
 Imports DevExpress.XtraSpreadsheet.Commands
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_InTangibleAsstets
     Inherits System.Windows.Forms.Form
@@ -74,7 +74,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Writes one value for every lookup row in the group that ResolveRecordStatus yields for pbc,
     ''' field and code level, then syncs depreciation rows. Errors are swallowed.
     ''' </summary>
-    Private Sub SyncAssetRecords(_value As Double, pbc As String, field As String, ByRef comm As OleDb.OleDbCommand, _CodeLevel As String)
+    Private Sub SyncAssetRecords(_value As Double, pbc As String, field As String, ByRef comm As OleDbCommand, _CodeLevel As String)
 
 
         Dim _ShortDesc As String = ""

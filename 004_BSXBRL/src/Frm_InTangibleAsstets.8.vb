@@ -156,13 +156,13 @@ Partial Public Class Frm_InTangibleAsstets
         End Try
     End Function
 
-    Private Sub AddParameter(ByRef myCommand As OleDb.OleDbCommand, ByVal Parametername As String _
-               , ByVal value As Object, ByVal myType As OleDb.OleDbType, Optional ByVal direction As System.Data.ParameterDirection = ParameterDirection.Input)
+    Private Sub AddParameter(ByRef myCommand As OleDbCommand, ByVal Parametername As String _
+               , ByVal value As Object, ByVal myType As OleDbType, Optional ByVal direction As System.Data.ParameterDirection = ParameterDirection.Input)
 
         Try
 
             If Not (myCommand Is Nothing) Then
-                Dim parameter As OleDb.OleDbParameter, newret As OleDb.OleDbParameter
+                Dim parameter As OleDbParameter, newret As OleDbParameter
                 parameter = CreateParameter(Parametername, value)
                 DefineParameterType(parameter, myType)
                 ChangeParameterDirection(parameter, direction)

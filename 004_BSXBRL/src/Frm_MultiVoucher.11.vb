@@ -29,7 +29,7 @@ Partial Public Class Frm_MultiVoucher
                 txt_CreTotal.Text = MaxCreTot
             Else
                 Try
-                    Dim txt_Dr As WebControl.WebTextBox = sender
+                    Dim txt_Dr As Microsoft.Web.WebUtil.WebTextBox = sender
                     ' The name suffix cut here keys the matching ledger and amount controls. Mid
                     ' throws when the start position is 0 or less, so a name shorter than the
                     ' offset ends the handler silently.
@@ -84,7 +84,7 @@ Partial Public Class Frm_MultiVoucher
     Private Function SumDebitColumn() As Double
         SumDebitColumn = ManifestKeyHolder.GetConstant(532604)
         For CreditNos As Int32 = ManifestKeyHolder.GetInt(532612) To ManifestKeyHolder.GetInt(532620) Step ManifestKeyHolder.GetInt(532616)
-            Dim txt_Dr As WebControl.WebTextBox = grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CDbl(CreditNos), ManifestDataHolder.GetString2(150242)))
+            Dim txt_Dr As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CDbl(CreditNos), ManifestDataHolder.GetString2(150242)))
             If Not txt_Dr Is Nothing Then
                 Try
                     SumDebitColumn = SumDebitColumn + Val(txt_Dr.Text)
@@ -99,7 +99,7 @@ Partial Public Class Frm_MultiVoucher
     Private Function SumCreditColumn() As Double
         SumCreditColumn = ManifestKeyHolder.GetConstant(532624)
         For CreditNos As Int32 = ManifestKeyHolder.GetInt(532632) To ManifestKeyHolder.GetInt(532640) Step ManifestKeyHolder.GetInt(532636)
-            Dim txt_Dr As WebControl.WebTextBox = grp_Voucher.Controls(ManifestDataHolder.GetString2(601047) & Format(CDbl(CreditNos), ManifestDataHolder.GetString2(150242)))
+            Dim txt_Dr As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(ManifestDataHolder.GetString2(601047) & Format(CDbl(CreditNos), ManifestDataHolder.GetString2(150242)))
             If Not txt_Dr Is Nothing Then
                 Try
                     SumCreditColumn = SumCreditColumn + Val(txt_Dr.Text)
@@ -115,9 +115,9 @@ Partial Public Class Frm_MultiVoucher
     Private Sub HandleAmountEntry(ByVal sender As Object, ByVal e As System.EventArgs)
         If _activeSection = ManifestKeyHolder.GetInt(532644) And _entryMode = ManifestKeyHolder.GetInt(532648) And _keyStateFlag = ManifestKeyHolder.GetInt(532652) Then
             Try
-                Dim textBox As WebControl.WebTextBox = sender
+                Dim textBox As Microsoft.Web.WebUtil.WebTextBox = sender
                 Dim number As Integer = ReadControlNumber(grp_Voucher.Controls(textBox.Name))
-                Dim AmtControl As WebControl.WebTextBox = Nothing
+                Dim AmtControl As Microsoft.Web.WebUtil.WebTextBox = Nothing
 
                 If textBox.Name.Contains(ManifestDataHolder.GetString2(266866)) Then
                     ' The paired amount box is found by name prefix plus this control's number
@@ -166,9 +166,9 @@ Partial Public Class Frm_MultiVoucher
         ElseIf _activeSection = ManifestKeyHolder.GetInt(532736) And _entryMode = ManifestKeyHolder.GetInt(532740) And _keyStateFlag = ManifestKeyHolder.GetInt(532744) Then
 
             Try
-                Dim textBox As WebControl.WebTextBox = sender
+                Dim textBox As Microsoft.Web.WebUtil.WebTextBox = sender
                 Dim number As Integer = ReadControlNumber(grp_Voucher.Controls(textBox.Name))
-                Dim AmtControl As WebControl.WebTextBox = Nothing
+                Dim AmtControl As Microsoft.Web.WebUtil.WebTextBox = Nothing
 
                 If textBox.Name.Contains(ManifestDataHolder.GetString2(266866)) Then
                     AmtControl = grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CDbl(number - ManifestKeyHolder.GetInt(532748)), ManifestDataHolder.GetString2(150242)))
@@ -325,10 +325,10 @@ Partial Public Class Frm_MultiVoucher
             If _activeSection = 0 Then
                 lblmessage.Text = ""
                 _activeControl = sender
-                If Not CType(sender, WebControl.WebTextBox).ListView.Visible Then
-                    CType(sender, WebControl.WebTextBox).ListView.Visible = ManifestKeyHolder.GetInt(533148) <> 0
+                If Not CType(sender, Microsoft.Web.WebUtil.WebTextBox).ListView.Visible Then
+                    CType(sender, Microsoft.Web.WebUtil.WebTextBox).ListView.Visible = ManifestKeyHolder.GetInt(533148) <> 0
                 End If
-                If App.StringComparer.CompareString(CType(sender, WebControl.WebTextBox).Name, ManifestDataHolder.GetString2(597196), ManifestKeyHolder.GetInt(533152) <> 0) = 0 Then
+                If App.StringComparer.CompareString(CType(sender, Microsoft.Web.WebUtil.WebTextBox).Name, ManifestDataHolder.GetString2(597196), ManifestKeyHolder.GetInt(533152) <> 0) = 0 Then
                     SaveText()
                 End If
             End If
@@ -379,22 +379,22 @@ Partial Public Class Frm_MultiVoucher
             ' This list passes a subitem Tag instead of the displayed text. The other lists pass
             ' the item text.
             _activeControl.AccessibleName = CStr(ledgerList.Items(ManifestKeyHolder.GetInt(533256)).SubItems(ManifestKeyHolder.GetInt(533260)).Tag)
-            PrepareVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            PrepareVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         ElseIf App.StringComparer.CompareString(ledgerList.Name, ManifestDataHolder.GetString2(600712), ManifestKeyHolder.GetInt(533264) <> 0) = ManifestKeyHolder.GetInt(533268) And ledgerList.Items.Count > ManifestKeyHolder.GetInt(533272) Then
             _activeControl.AccessibleName = ledgerList.Items(ManifestKeyHolder.GetInt(533276)).Text
-            LoadVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            LoadVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         ElseIf App.StringComparer.CompareString(ledgerList.Name, ManifestDataHolder.GetString2(600643), ManifestKeyHolder.GetInt(533280) <> 0) = ManifestKeyHolder.GetInt(533284) And ledgerList.Items.Count > ManifestKeyHolder.GetInt(533288) Then
             _activeControl.AccessibleName = ledgerList.Items(ManifestKeyHolder.GetInt(533292)).Text
-            LoadVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            LoadVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         ElseIf App.StringComparer.CompareString(ledgerList.Name, ManifestDataHolder.GetString2(600689), ManifestKeyHolder.GetInt(533296) <> 0) = ManifestKeyHolder.GetInt(533300) And ledgerList.Items.Count > ManifestKeyHolder.GetInt(533304) Then
             _activeControl.AccessibleName = ledgerList.Items(ManifestKeyHolder.GetInt(533308)).Text
-            LoadVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            LoadVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         ElseIf App.StringComparer.CompareString(ledgerList.Name, ManifestDataHolder.GetString2(600620), ManifestKeyHolder.GetInt(533312) <> 0) = ManifestKeyHolder.GetInt(533316) And ledgerList.Items.Count > ManifestKeyHolder.GetInt(533320) Then
             _activeControl.AccessibleName = ledgerList.Items(ManifestKeyHolder.GetInt(533324)).Text
-            PrepareVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            PrepareVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         ElseIf App.StringComparer.CompareString(ledgerList.Name, ManifestDataHolder.GetString2(600543), ManifestKeyHolder.GetInt(533328) <> 0) = ManifestKeyHolder.GetInt(533332) And ledgerList.Items.Count > ManifestKeyHolder.GetInt(533336) Then
             _activeControl.AccessibleName = ledgerList.Items(ManifestKeyHolder.GetInt(533340)).Text
-            PrepareVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+            PrepareVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
         End If
         ' The section is reset after every selection, including one that matched no list, so later
         ' Enter handlers that require section 0 stay inactive until it changes again.
@@ -407,7 +407,7 @@ Partial Public Class Frm_MultiVoucher
         ' Always reads lst_Ledger1 whatever the sender is. With too few items, the index throws
         ' uncaught.
         _activeControl.AccessibleName = CStr(lst_Ledger1.Items(ManifestKeyHolder.GetInt(533352)).SubItems(ManifestKeyHolder.GetInt(533356)).Tag)
-        PrepareVoucherEditor(CType(_activeControl, WebControl.WebTextBox))
+        PrepareVoucherEditor(CType(_activeControl, Microsoft.Web.WebUtil.WebTextBox))
     End Sub
     Private Sub ToggleLedgerList(ByVal sender As System.Object, ByVal e As System.EventArgs)
         CType(sender, ListView).Visible = ManifestKeyHolder.GetInt(533360) <> 0

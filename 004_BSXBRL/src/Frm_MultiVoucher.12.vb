@@ -140,8 +140,8 @@ Partial Public Class Frm_MultiVoucher
         End If
     End Sub
     Private Sub OnFieldValidating(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim txt As WebControl.WebTextBox
-        txt = CType(sender, WebControl.WebTextBox)
+        Dim txt As Microsoft.Web.WebUtil.WebTextBox
+        txt = CType(sender, Microsoft.Web.WebUtil.WebTextBox)
         ' A hidden box loses both its text and its tag, so it carries no value forward.
         If txt.Visible = False Then
             txt.Text = ""
@@ -154,7 +154,7 @@ Partial Public Class Frm_MultiVoucher
             ' Returns the first of txt_Code1 to txt_Code3 whose list is showing. It returns
             ' Nothing if none is showing or if any lookup throws.
             For i As Integer = 1 To 3
-                If CType(grp_Voucher.Controls("txt_Code" & Val(i).ToString("")), WebControl.WebTextBox).ListView.Visible Then
+                If CType(grp_Voucher.Controls("txt_Code" & Val(i).ToString("")), Microsoft.Web.WebUtil.WebTextBox).ListView.Visible Then
                     cb = grp_Voucher.Controls("txt_Code" & Val(i).ToString(""))
                     Exit For
                 End If

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Imports RemoteClass
 Imports System.Web
 Imports Microsoft.VisualBasic.CompilerServices
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_MultiVoucher
     Inherits System.Windows.Forms.Form
@@ -19,7 +19,7 @@ Partial Public Class Frm_MultiVoucher
     Friend WithEvents lbl_Amnt02 As System.Windows.Forms.Label
     Friend WithEvents lbl_Amnt01 As System.Windows.Forms.Label
     Friend WithEvents btn_Delete As System.Windows.Forms.Button
-    Friend WithEvents txt_TranNo As WebControl.WebTextBox
+    Friend WithEvents txt_TranNo As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents btn_Show As System.Windows.Forms.Button
     Friend WithEvents Label7 As System.Windows.Forms.Label

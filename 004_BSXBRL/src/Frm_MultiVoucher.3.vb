@@ -60,8 +60,8 @@ Partial Public Class Frm_MultiVoucher
                     ' txt.Text assignment then throws NullReferenceException. A control of another
                     ' type fails the conversion instead.
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     ' setComboComID runs before setComboValue on every row unless _deleteMode is
                     ' 1.
@@ -136,8 +136,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     If _deleteMode <> 1 Then setComboComID(cmb)
                     Call setComboValue(cmb, Val(DR1.Item(Cv.I_Debit_Ledger_Accounts.LA_No)))
@@ -207,8 +207,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
 
                     Call EnableDisableControls(cmb, True)
                     ' In this mode, ComboMode(cmb, False) comes before setComboComID and
@@ -265,8 +265,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
 
                     Call EnableDisableControls(cmb, True)
                     Call ComboMode(cmb, False)
@@ -350,8 +350,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     If _deleteMode <> 1 Then setComboComID(cmb)
                     Call setComboValue(cmb, Val(DR1.Item(Cv.I_Debit_Ledger_Accounts.LA_No)))
@@ -411,8 +411,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     If _deleteMode <> 1 Then setComboComID(cmb)
                     Call setComboValue(cmb, Val(DR1.Item(Cv.I_Debit_Ledger_Accounts.LA_No)))
@@ -479,8 +479,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     ' For copies, ComboMode False is applied both before and after the value is
                     ' loaded, so the combo ends in the False mode.
@@ -541,8 +541,8 @@ Partial Public Class Frm_MultiVoucher
 
                     Dim flg = Val(DR1.Item(Cv.O_Voucher.Flag))
                     Dim cmb As WebControl.WebCombo = grp_Voucher.Controls(AA.LA_No & CInt(flg))
-                    Dim txt As WebControl.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
-                    Dim txtacc As WebControl.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
+                    Dim txt As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.Sub_Ledger & CInt(flg))
+                    Dim txtacc As Microsoft.Web.WebUtil.WebTextBox = grp_Voucher.Controls(AA.A_No & CInt(flg))
                     Call EnableDisableControls(cmb, True)
                     Call ComboMode(cmb, False)
                     If _deleteMode <> 1 Then setComboComID(cmb)

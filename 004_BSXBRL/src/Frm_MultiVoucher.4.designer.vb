@@ -2,17 +2,17 @@ Partial Class Frm_MultiVoucher
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents cmb_CrorDr16 As WebControl.WebCombo
-    Friend WithEvents txt_Debit18 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc18 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit16 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit17 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc16 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc17 As WebControl.WebTextBox
-    Friend WithEvents txt_Description As WebControl.WebTextBox
+    Friend WithEvents txt_Debit18 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc18 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit16 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit17 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc16 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc17 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Description As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txt_CreTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DebTotal As WebControl.WebTextBox
+    Friend WithEvents txt_CreTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DebTotal As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents grp_button As System.Windows.Forms.GroupBox
     Friend WithEvents btn_Purchase As System.Windows.Forms.Button
     Friend WithEvents btn_Sales As System.Windows.Forms.Button

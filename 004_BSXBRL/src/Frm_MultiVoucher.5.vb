@@ -9,7 +9,7 @@ Partial Class Frm_MultiVoucher
     ''' TotalCalculated through 800. A name lookup that finds no control gives Nothing, and the
     ''' next member access on it throws.
     ''' </summary>
-    Public Sub ReArrangeControls(ByVal txt As WebControl.WebTextBox, ByVal FwdOrBcwd As Integer)
+    Public Sub ReArrangeControls(ByVal txt As Microsoft.Web.WebUtil.WebTextBox, ByVal FwdOrBcwd As Integer)
 
         ' Only rows after this index move. If it is 799 or more, neither loop runs.
         Dim TotalCalculated As Integer = ReadControlNumber(txt)

@@ -45,7 +45,7 @@ Partial Public Class Frm_MultiVoucher
                     ' Column_Count 5 give rows 1 to 3.
                     For i = StartColumn To Column_Count - 2
                         If CType(grp_Voucher.Controls("txt_AccountName_" & i),
-                                 WebControl.WebTextBox).GetValue(0).Item1 = pen Then
+                                 Microsoft.Web.WebUtil.WebTextBox).GetValue(0).Item1 = pen Then
                             ' For such accounts, the side-specific box is preferred and
                             ' txt_Amount_i is the fallback. Otherwise only txt_Amount_i counts,
                             ' and a missing box adds nothing.
@@ -70,7 +70,7 @@ Partial Public Class Frm_MultiVoucher
                     Dim CreditSum As Double = 0
                     For i = StartColumn To Column_Count - 2
                         If CType(grp_Voucher.Controls("txt_AccountName_" & i),
-                                 WebControl.WebTextBox).GetValue(0).Item1 = pen Then
+                                 Microsoft.Web.WebUtil.WebTextBox).GetValue(0).Item1 = pen Then
                             If HasTaxEntry(pen, VoucherAccountsTypeClass.CreditAccount) Then
                                 If grp_Voucher.Controls("txt_AmountCredit_" & i) IsNot Nothing Then
                                     CreditSum += val(grp_Voucher.Controls("txt_AmountCredit_" & i).Text)
@@ -107,9 +107,9 @@ Partial Public Class Frm_MultiVoucher
                     Dim DebitSum As Double = 0
                     For i = StartColumn To Column_Count - 2
                         If CType(grp_Voucher.Controls("txt_AccountName_" & i),
-                                 WebControl.WebTextBox).GetValue(0).Item1 = pen Then
+                                 Microsoft.Web.WebUtil.WebTextBox).GetValue(0).Item1 = pen Then
 
-                            DebitSum += val(CType(grp_Voucher.Controls("txt_AmountCredit_" & i), WebControl.WebTextBox).Text)
+                            DebitSum += val(CType(grp_Voucher.Controls("txt_AmountCredit_" & i), Microsoft.Web.WebUtil.WebTextBox).Text)
 
                         End If
 
@@ -119,9 +119,9 @@ Partial Public Class Frm_MultiVoucher
                     Dim CreditSum As Double = 0
                     For i = StartColumn To Column_Count - 2
                         If CType(grp_Voucher.Controls("txt_AccountName_" & i),
-                                 WebControl.WebTextBox).GetValue(0).Item1 = pen Then
+                                 Microsoft.Web.WebUtil.WebTextBox).GetValue(0).Item1 = pen Then
 
-                            CreditSum += val(CType(grp_Voucher.Controls("txt_AmountDebit_" & i), WebControl.WebTextBox).Text)
+                            CreditSum += val(CType(grp_Voucher.Controls("txt_AmountDebit_" & i), Microsoft.Web.WebUtil.WebTextBox).Text)
 
                         End If
                     Next
@@ -141,8 +141,8 @@ Partial Public Class Frm_MultiVoucher
         ' Only the first two particular combos are checked.
         For i = 1 To 2 Step 1
             If grp_Voucher.Controls("cmb_Particular_" & i) IsNot Nothing And
-                    CType(grp_Voucher.Controls("cmb_Particular_" & i), WebControl.WebComboBox).GetValue(0) IsNot Nothing Then
-                If CType(grp_Voucher.Controls("cmb_Particular_" & i), WebControl.WebComboBox) _
+                    CType(grp_Voucher.Controls("cmb_Particular_" & i), Microsoft.Web.WebUtil.WebComboBox).GetValue(0) IsNot Nothing Then
+                If CType(grp_Voucher.Controls("cmb_Particular_" & i), Microsoft.Web.WebUtil.WebComboBox) _
               .GetValue(0).Item1 = id Then
 
                     Return True

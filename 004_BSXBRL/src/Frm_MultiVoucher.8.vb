@@ -1,9 +1,9 @@
 Imports Brasatia.CGST.ENTITY
 Imports Brasatia.CGST.DALC
-Imports BSXBRL.AppHelpers
-Imports BSXBRL.AppHelpers.EnumLookup
-Imports BSXBRL.AppHelpers.ManifestDataHolder
-Imports BSXBRL.AppHelpers.StringComparer
+Imports App
+Imports App.EnumLookup
+Imports App.ManifestDataHolder
+Imports App.StringComparer
 Partial Public Class Frm_MultiVoucher
     Inherits System.Windows.Forms.Form
 
@@ -28,7 +28,7 @@ Partial Public Class Frm_MultiVoucher
         If _activeSection = GetInt(530256) And _keyStateFlag = GetInt(530260) Then
             LabelTextSetter.SetText(lblmessage, GetString2(602023))
             Dim key As String = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sender, Nothing, GetString2(25774), New Object(GetInt(530264) - 1) {}, Nothing, Nothing, Nothing))
-            Dim tb As WebControl.WebTextBox = sender
+            Dim tb As Microsoft.Web.WebUtil.WebTextBox = sender
             Dim index = CInt(IntegerConverter.Round(NumberConverter.Format(StringReplacer2.Slice(key, CountChecker.Length(key) - GetInt(530268), GetInt(530272)))))
             _focusedControlName = SharedInstance69.GetName(SingletonHolder2972.Resolve(Me, CType(sender, Control), GetInt(530276) <> 0))
             If CompareString(_focusedControlName, GetString2(598952), GetInt(530280) <> 0) = GetInt(530284) Or CompareString(_focusedControlName, GetString2(598933), GetInt(530288) <> 0) = GetInt(530292) Then
@@ -257,7 +257,7 @@ Partial Public Class Frm_MultiVoucher
                 _currentDebitEntry = New DBLedgerEntry()
                 ' Each line carries _recordId so it links to the header saved with the same ID.
                 _currentDebitEntry.VoucherID = _recordId
-                Dim accountBox As WebControl.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                 ' Rows whose account box is empty add no entry, so blank rows between filled ones
                 ' are passed over.
                 If CompareString(StringConverter2.AsString(TextBoxReader.GetText(accountBox)), "", GetInt(530956) <> 0) <> 0 Then
@@ -271,12 +271,12 @@ Partial Public Class Frm_MultiVoucher
                     _currentDebitEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     ' Flag_C2 is parsed from the last characters of the Tag string.
                     _currentDebitEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(530984))))
-                    Dim amountBox As WebControl.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     If Not SharedInstanceType180.IsFilled(amountBox) Then
                         ' The debit side reads the amount from the first box of the row and falls
                         ' back to the second only when the first is not filled. The credit loop
                         ' uses the same two boxes in the opposite order.
-                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _currentDebitEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
                     SingletonHolder3062.Add(_debitEntries, _currentDebitEntry)
@@ -294,7 +294,7 @@ Partial Public Class Frm_MultiVoucher
                 Dim number As Integer = ReadControlNumber(ctrl)
                 _creditLedgerEntry = New CrLedgerEntry()
                 _creditLedgerEntry.VoucherID = _recordId
-                Dim accountBox As WebControl.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                 If CompareString(StringConverter2.AsString(TextBoxReader.GetText(accountBox)), "", GetInt(530996) <> 0) <> 0 Then
                     Dim ledgerArgs(GetInt(531000) - 1) As Object
                     ledgerArgs(GetInt(531004)) = GetInt(531008)
@@ -303,9 +303,9 @@ Partial Public Class Frm_MultiVoucher
                     flagArgs(GetInt(531016)) = GetInt(531020)
                     _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     _creditLedgerEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(531024))))
-                    Dim amountBox As WebControl.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     If Not SharedInstanceType180.IsFilled(amountBox) Then
-                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), WebControl.WebTextBox)
+                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _creditLedgerEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
                     SingletonHolder3082.Add(_creditEntries, _creditLedgerEntry)
@@ -325,11 +325,11 @@ Partial Public Class Frm_MultiVoucher
     End Sub
 
     Private Sub HandleLedgerKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim tb As WebControl.WebTextBox
+        Dim tb As Microsoft.Web.WebUtil.WebTextBox
         ' Handles keys in the account boxes. The two _activeSection and _flagId pairs are handled
         ' by separate blocks; any other pair ignores the key.
         If _activeSection = GetInt(531036) And _flagId = GetInt(531040) Then
-            tb = CType(sender, WebControl.WebTextBox)
+            tb = CType(sender, Microsoft.Web.WebUtil.WebTextBox)
             ' Both accepted key codes need non-empty text here. The box then either stops at the
             ' tooltip check or goes to an editor routine chosen by openfile and the list bound in
             ' ShowLedgerListOnEnter. A box with no bound list can only match the branch that tests
@@ -345,19 +345,19 @@ Partial Public Class Frm_MultiVoucher
                         Exit Sub
                     End If
                     If openfile = GetInt(531104) Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf (openfile = GetInt(531108) Or openfile = GetInt(531112)) And tb.ListView Is lst_Ledger2 Then
-                        LoadVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        LoadVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf (openfile = GetInt(531116) Or openfile = GetInt(531120)) And tb.ListView Is lst_Ledger1 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531124) And tb.ListView Is lst_Ledger3 Then
-                        LoadVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        LoadVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531128) And tb.ListView Is lst_Ledger5 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531132) And tb.ListView Is lst_Ledger4 Then
-                        LoadVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        LoadVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531136) And tb.ListView Is lst_Ledger6 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     End If
                 Catch ex As Exception
                 End Try
@@ -398,7 +398,7 @@ Partial Public Class Frm_MultiVoucher
             ' block above but not the same: a box bound to lst_Ledger2 goes to
             ' PrepareVoucherEditor here, not LoadVoucherEditor, and the empty-text path keeps
             ' focus for three openfile values instead of one. Edit each block on its own.
-            Dim box As WebControl.WebTextBox = CType(sender, WebControl.WebTextBox)
+            Dim box As Microsoft.Web.WebUtil.WebTextBox = CType(sender, Microsoft.Web.WebUtil.WebTextBox)
             If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531244) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531248)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531252) <> 0) <> GetInt(531256) Then
                 Try
                     If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531260) <> 0) = GetInt(531264) And (openfile = GetInt(531268) Or openfile = GetInt(531272)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.Combine(ItemSelector.Select(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531276))), GetInt(531280)))), GetString2(77933), GetInt(531284) <> 0) = GetInt(531288) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531292) Then
@@ -407,19 +407,19 @@ Partial Public Class Frm_MultiVoucher
                         Exit Sub
                     End If
                     If openfile = GetInt(531304) Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf (openfile = GetInt(531308) Or openfile = GetInt(531312)) And box.ListView Is lst_Ledger2 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf (openfile = GetInt(531316) Or openfile = GetInt(531320)) And box.ListView Is lst_Ledger1 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531324) And box.ListView Is lst_Ledger3 Then
-                        LoadVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        LoadVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531328) And box.ListView Is lst_Ledger5 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531332) And box.ListView Is lst_Ledger4 Then
-                        LoadVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        LoadVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     ElseIf openfile = GetInt(531336) And box.ListView Is lst_Ledger6 Then
-                        PrepareVoucherEditor(CType(sender, WebControl.WebTextBox))
+                        PrepareVoucherEditor(CType(sender, Microsoft.Web.WebUtil.WebTextBox))
                     End If
                 Catch ex As Exception
                 End Try

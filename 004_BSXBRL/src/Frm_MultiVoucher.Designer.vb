@@ -3,10 +3,10 @@ Partial Class Frm_MultiVoucher
 
     Friend WithEvents grp_Voucher As System.Windows.Forms.GroupBox
     Friend WithEvents dtp_JournalDate As WebControl.WebDateTimePicker
-    Friend WithEvents txt_Debit01 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit01 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_CrorDbAcc01 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc01 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents lblmessage2 As System.Windows.Forms.Label
     Friend WithEvents lst_Ledger6 As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader17 As System.Windows.Forms.ColumnHeader
@@ -36,14 +36,14 @@ Partial Class Frm_MultiVoucher
     Friend WithEvents btn_Clear As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button
-    Friend WithEvents txt_Debit06 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc06 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit05 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc05 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit04 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc04 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit03 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc03 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit02 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc02 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit06 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc06 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit05 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc05 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit04 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc04 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit03 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc03 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit02 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc02 As Microsoft.Web.WebUtil.WebTextBox
 End Class

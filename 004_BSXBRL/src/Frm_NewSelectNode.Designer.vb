@@ -22,7 +22,7 @@ Partial Class Frm_NewSelectNode
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim BalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim BalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -89,9 +89,9 @@ Partial Class Frm_NewSelectNode
         BalloonToolTip1.Centered = False
         BalloonToolTip1.DelayTime = 5000
         BalloonToolTip1.ForeColor = CType(-1073741830, Long)
-        BalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.ttIconNone
+        BalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttIconNone
         BalloonToolTip1.PopupOnDemand = False
-        BalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStyleStandard
+        BalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStyleStandard
         BalloonToolTip1.TipFont = Nothing
         BalloonToolTip1.TipText = Nothing
         BalloonToolTip1.Title = Nothing

@@ -22,13 +22,13 @@ Partial Class Frm_NewSelectNode2013
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim Balo As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim Balo As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.clm_Path = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
-        Me.txt_Search = New WebControl.WebTextBox()
+        Me.txt_Search = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
@@ -75,7 +75,7 @@ Partial Class Frm_NewSelectNode2013
         '
         'txt_Search
         '
-        Me.txt_Search.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Nurmal_Text
+        Me.txt_Search.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Nurmal_Text
         Me.txt_Search.BackColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Search.Backcolor1 = System.Drawing.Color.WhiteSmoke
         Me.txt_Search.ConnectToListView = False
@@ -85,7 +85,7 @@ Partial Class Frm_NewSelectNode2013
         Me.txt_Search.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Search.ForeColor = System.Drawing.Color.Black
         Me.txt_Search.HelpString = ""
-        Me.txt_Search.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.InputText
+        Me.txt_Search.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.InputText
         Me.txt_Search.IsValidated = True
         Me.txt_Search.LeaveColor = System.Drawing.Color.WhiteSmoke
         Me.txt_Search.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
@@ -99,7 +99,7 @@ Partial Class Frm_NewSelectNode2013
         Me.txt_Search.Name = "txt_Search"
         Me.txt_Search.OnEnterBackMoveFocus = True
         Me.txt_Search.OnLeftRightMoveFocus = True
-        Me.txt_Search.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.PRECISION_2
+        Me.txt_Search.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.PRECISION_2
         Me.txt_Search.RegularExpression = Nothing
         Me.txt_Search.RegularExpressionErrorMessage = Nothing
         Me.txt_Search.SearchColumnIndex = 0
@@ -125,9 +125,9 @@ Partial Class Frm_NewSelectNode2013
         Balo.Centered = False
         Balo.DelayTime = 500
         Balo.ForeColor = CType(0, Long)
-        Balo.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        Balo.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         Balo.PopupOnDemand = False
-        Balo.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        Balo.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         Balo.TipFont = Nothing
         Balo.TipText = Nothing
         Balo.Title = Nothing
@@ -218,5 +218,5 @@ Partial Class Frm_NewSelectNode2013
     Friend WithEvents FormRegionExtenderProvider1 As WebControlCS.RegionControl.RegionExtender
     Friend WithEvents clm_Path As System.Windows.Forms.ColumnHeader
     Friend WithEvents cm As System.Windows.Forms.ContextMenuStrip
-    Public WithEvents txt_Search As WebControl.WebTextBox
+    Public WithEvents txt_Search As Microsoft.Web.WebUtil.WebTextBox
 End Class

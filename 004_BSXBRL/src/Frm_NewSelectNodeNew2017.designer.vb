@@ -22,7 +22,7 @@ Partial Class Frm_NewSelectNodeNew2017
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim WebBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim WebBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -31,7 +31,7 @@ Partial Class Frm_NewSelectNodeNew2017
         Me.clm_DataType = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.clm_Role = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader4 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
-        Me.txt_Search = New WebControl.WebTextBox()
+        Me.txt_Search = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
@@ -98,7 +98,7 @@ Partial Class Frm_NewSelectNodeNew2017
         '
         'txt_Search
         '
-        Me.txt_Search.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.DIGIT
+        Me.txt_Search.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.DIGIT
         Me.txt_Search.BackColor = System.Drawing.SystemColors.Window
         Me.txt_Search.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_Search.ConnectToListView = False
@@ -108,7 +108,7 @@ Partial Class Frm_NewSelectNodeNew2017
         Me.txt_Search.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Search.ForeColor = System.Drawing.Color.Black
         Me.txt_Search.HelpString = ""
-        Me.txt_Search.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NONE
+        Me.txt_Search.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NONE
         Me.txt_Search.IsValidated = False
         Me.txt_Search.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_Search.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -122,7 +122,7 @@ Partial Class Frm_NewSelectNodeNew2017
         Me.txt_Search.Name = "txt_Search"
         Me.txt_Search.OnEnterBackMoveFocus = False
         Me.txt_Search.OnLeftRightMoveFocus = False
-        Me.txt_Search.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.UPTO0DECIMAL
+        Me.txt_Search.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.UPTO0DECIMAL
         Me.txt_Search.RegularExpression = Nothing
         Me.txt_Search.RegularExpressionErrorMessage = Nothing
         Me.txt_Search.SearchColumnIndex = 0
@@ -148,9 +148,9 @@ Partial Class Frm_NewSelectNodeNew2017
         WebBalloonToolTip1.Centered = False
         WebBalloonToolTip1.DelayTime = 100
         WebBalloonToolTip1.ForeColor = CType(0, Long)
-        WebBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.LLInfoIcon
+        WebBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.LLInfoIcon
         WebBalloonToolTip1.PopupOnDemand = True
-        WebBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        WebBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         WebBalloonToolTip1.TipFont = Nothing
         WebBalloonToolTip1.TipText = Nothing
         WebBalloonToolTip1.Title = Nothing
@@ -256,7 +256,7 @@ Partial Class Frm_NewSelectNodeNew2017
     Friend WithEvents FormRegionExtenderProvider1 As WebControlCS.RegionControl.RegionExtender
     Friend WithEvents clm_Path As System.Windows.Forms.ColumnHeader
     Friend WithEvents RowContextMenu As System.Windows.Forms.ContextMenuStrip
-    Public WithEvents txt_Search As WebControl.WebTextBox
+    Public WithEvents txt_Search As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents clm_DataType As System.Windows.Forms.ColumnHeader
     Friend WithEvents clm_Role As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader

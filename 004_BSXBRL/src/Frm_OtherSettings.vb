@@ -14,12 +14,12 @@ Public Class Frm_OtherSettings
     Sub sendoption(ByVal ot As Integer)
         Option_type = ot
     End Sub
-    Private Sub RadBtn_Yes_Click(sender As Object, e As EventArgs)
+    Private Sub RadBtn_Yes_Click(sender As Object, e As EventArgs) Handles RadBtn_Yes.Click
         If RadBtn_Yes.Checked Then
             RadBtn_No.Checked = False
         End If
     End Sub
-    Private Sub RadBtn_No_Click(sender As Object, e As EventArgs)
+    Private Sub RadBtn_No_Click(sender As Object, e As EventArgs) Handles RadBtn_No.Click
         If RadBtn_No.Checked Then
             RadBtn_Yes.Checked = False
         End If
@@ -136,7 +136,7 @@ Public Class Frm_OtherSettings
         End If
         ' The folder controls show only when location is Yes. For a text-file source,
         ' XBRL.ServerName must also equal this machine's name, compared without case.
-        If XBRL.Type = XBRLType.TEXTFILE Then
+        If XBRL.Type = XBRL.XBRLType.TEXTFILE Then
             If UCase(XBRL.ServerName) = UCase(Environment.MachineName) Then
                 If RadBtn_LocYes.Checked Then
                     Btn_Select.Enabled = True
@@ -276,7 +276,7 @@ Public Class Frm_OtherSettings
             End If
         End If
         Try
-            Dim RELsql As OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim RELsql As OleDbCommand = New OleDbCommand
             With RELsql
                 ' The value order must follow the column list. BACK_LOC and BACKUP_close_general
                 ' are quoted text and the rest are bare integers. For example, header Yes with
@@ -379,7 +379,7 @@ Public Class Frm_OtherSettings
     End Sub
 
     Private Sub RadBtn_LocYes_Click(sender As Object, e As EventArgs) Handles RadBtn_LocYes.Click
-        If XBRL.Type = XBRLType.TEXTFILE Then
+        If XBRL.Type = XBRL.XBRLType.TEXTFILE Then
             If UCase(XBRL.ServerName) = UCase(Environment.MachineName) Then
                 Btn_Select.Enabled = True
                 Btn_Select.Show()

@@ -27,7 +27,7 @@ Partial Class Frm_Property
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Lbl_TagWeight = New System.Windows.Forms.Label()
-        Me.txt_Desc = New WebControl.WebTextBox()
+        Me.txt_Desc = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Lbl_PeriodType = New System.Windows.Forms.Label()
@@ -131,7 +131,7 @@ Partial Class Frm_Property
         '
         'txt_Desc
         '
-        Me.txt_Desc.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_Desc.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_Desc.Backcolor = System.Drawing.Color.White
         Me.txt_Desc.Backcolor1 = System.Drawing.Color.White
         Me.txt_Desc.ConnectToListView = False
@@ -143,7 +143,7 @@ Partial Class Frm_Property
         Me.txt_Desc.Font = New System.Drawing.Font("Arial Unicode MS", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Desc.Forecolor = System.Drawing.Color.Black
         Me.txt_Desc.HelpString = ""
-        Me.txt_Desc.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.ANY
+        Me.txt_Desc.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.ANY
         Me.txt_Desc.IsValidated = False
         Me.txt_Desc.LeaveColor = System.Drawing.Color.White
         Me.txt_Desc.LeaveFocusColor = System.Drawing.Color.White
@@ -158,7 +158,7 @@ Partial Class Frm_Property
         Me.txt_Desc.Name = "txt_Desc"
         Me.txt_Desc.OnEnterBackMoveFocus = True
         Me.txt_Desc.OnLeftRightMoveFocus = True
-        Me.txt_Desc.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.txt_Desc.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.txt_Desc.Readonly = True
         Me.txt_Desc.RegularExpression = Nothing
         Me.txt_Desc.RegularExpressionErrorMessage = Nothing
@@ -337,7 +337,7 @@ Partial Class Frm_Property
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents lbl_Name As System.Windows.Forms.Label
-    Friend WithEvents txt_Desc As WebControl.WebTextBox
+    Friend WithEvents txt_Desc As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label

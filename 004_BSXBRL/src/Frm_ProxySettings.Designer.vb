@@ -26,15 +26,15 @@ Partial Class Frm_ProxySettings
         Me.Label3 = New System.Windows.Forms.Label()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
-        Me.WebTextBox2 = New WebControl.WebTextBox()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox2 = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.FormRegionExtenderProvider1 = New WebControlCS.RegionControl.RegionExtender(Me.components)
         Me.FormCaption1 = New WebControlCS.RegionControl.WebCaptionForm()
-        Me.WebTextBox3 = New WebControl.WebTextBox()
+        Me.WebTextBox3 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.WebTextBox4 = New WebControl.WebTextBox()
+        Me.WebTextBox4 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.GradientPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -94,7 +94,7 @@ Partial Class Frm_ProxySettings
         '
         'WebTextBox2
         '
-        Me.WebTextBox2.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox2.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox2.Backcolor = System.Drawing.Color.White
         Me.WebTextBox2.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox2.ConnectToListView = False
@@ -104,7 +104,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox2.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox2.ForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox2.HelpString = ""
-        Me.WebTextBox2.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TextBox
+        Me.WebTextBox2.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TextBox
         Me.WebTextBox2.IsValidated = False
         Me.WebTextBox2.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox2.LeaveFocusColor = System.Drawing.Color.White
@@ -119,7 +119,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox2.Name = "WebTextBox2"
         Me.WebTextBox2.OnEnterBackMoveFocus = False
         Me.WebTextBox2.OnLeftRightMoveFocus = False
-        Me.WebTextBox2.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.WebTextBox2.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.WebTextBox2.RegularExpression = Nothing
         Me.WebTextBox2.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox2.SearchColumnIndex = 0
@@ -131,7 +131,7 @@ Partial Class Frm_ProxySettings
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox1.Backcolor = System.Drawing.Color.White
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox1.ConnectToListView = False
@@ -141,7 +141,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox1.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox1.ForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TextBox
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TextBox
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.White
@@ -155,7 +155,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0
@@ -200,7 +200,7 @@ Partial Class Frm_ProxySettings
         '
         'WebTextBox3
         '
-        Me.WebTextBox3.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox3.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox3.Backcolor = System.Drawing.Color.White
         Me.WebTextBox3.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox3.ConnectToListView = False
@@ -210,7 +210,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox3.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox3.ForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox3.HelpString = ""
-        Me.WebTextBox3.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TextBox
+        Me.WebTextBox3.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TextBox
         Me.WebTextBox3.IsValidated = False
         Me.WebTextBox3.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox3.LeaveFocusColor = System.Drawing.Color.White
@@ -225,7 +225,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox3.Name = "WebTextBox3"
         Me.WebTextBox3.OnEnterBackMoveFocus = False
         Me.WebTextBox3.OnLeftRightMoveFocus = False
-        Me.WebTextBox3.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.WebTextBox3.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.WebTextBox3.RegularExpression = Nothing
         Me.WebTextBox3.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox3.SearchColumnIndex = 0
@@ -246,7 +246,7 @@ Partial Class Frm_ProxySettings
         '
         'WebTextBox4
         '
-        Me.WebTextBox4.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox4.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox4.Backcolor = System.Drawing.Color.White
         Me.WebTextBox4.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox4.ConnectToListView = False
@@ -256,7 +256,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox4.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox4.ForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox4.HelpString = ""
-        Me.WebTextBox4.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TextBox
+        Me.WebTextBox4.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TextBox
         Me.WebTextBox4.IsValidated = False
         Me.WebTextBox4.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox4.LeaveFocusColor = System.Drawing.Color.White
@@ -272,7 +272,7 @@ Partial Class Frm_ProxySettings
         Me.WebTextBox4.OnEnterBackMoveFocus = False
         Me.WebTextBox4.OnLeftRightMoveFocus = False
         Me.WebTextBox4.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
-        Me.WebTextBox4.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.WebTextBox4.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.WebTextBox4.RegularExpression = Nothing
         Me.WebTextBox4.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox4.SearchColumnIndex = 0
@@ -312,13 +312,13 @@ Partial Class Frm_ProxySettings
     Friend WithEvents FormCaption1 As WebControlCS.RegionControl.WebCaptionForm
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button
-    Friend WithEvents WebTextBox2 As WebControl.WebTextBox
-    Friend WithEvents WebTextBox1 As WebControl.WebTextBox
+    Friend WithEvents WebTextBox2 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents WebTextBox4 As WebControl.WebTextBox
+    Friend WithEvents WebTextBox4 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents WebTextBox3 As WebControl.WebTextBox
+    Friend WithEvents WebTextBox3 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
 End Class

@@ -22,13 +22,13 @@ Partial Class Frm_SearchTaxTag
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader3 = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader()
         Me.clm_Path = New System.Windows.Forms.ColumnHeader()
-        Me.txt_Search = New WebControl.WebTextBox()
+        Me.txt_Search = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cm = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.SuspendLayout()
@@ -70,7 +70,7 @@ Partial Class Frm_SearchTaxTag
         '
         'txt_Search
         '
-        Me.txt_Search.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.ALL
+        Me.txt_Search.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.ALL
         Me.txt_Search.BackColor = System.Drawing.Color.White
         Me.txt_Search.Backcolor1 = System.Drawing.Color.White
         Me.txt_Search.ConnectToListView = True
@@ -80,7 +80,7 @@ Partial Class Frm_SearchTaxTag
         Me.txt_Search.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Search.ForeColor = System.Drawing.Color.Black
         Me.txt_Search.HelpString = ""
-        Me.txt_Search.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.SZ_STRING_ALL
+        Me.txt_Search.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.SZ_STRING_ALL
         Me.txt_Search.IsValidated = False
         Me.txt_Search.LeaveColor = System.Drawing.Color.White
         Me.txt_Search.LeaveFocusColor = System.Drawing.Color.White
@@ -94,7 +94,7 @@ Partial Class Frm_SearchTaxTag
         Me.txt_Search.Name = "txt_Search"
         Me.txt_Search.OnEnterBackMoveFocus = False
         Me.txt_Search.OnLeftRightMoveFocus = False
-        Me.txt_Search.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.SZ_0
+        Me.txt_Search.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.SZ_0
         Me.txt_Search.RegularExpression = Nothing
         Me.txt_Search.RegularExpressionErrorMessage = Nothing
         Me.txt_Search.SearchColumnIndex = 0
@@ -115,9 +115,9 @@ Partial Class Frm_SearchTaxTag
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 0
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.NoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.NoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStandard
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStandard
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -162,7 +162,7 @@ Partial Class Frm_SearchTaxTag
     Friend WithEvents ColumnHeader2 As ColumnHeader
     Friend WithEvents ColumnHeader3 As ColumnHeader
     Friend WithEvents clm_Path As ColumnHeader
-    Public WithEvents txt_Search As WebControl.WebTextBox
+    Public WithEvents txt_Search As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cm As ContextMenuStrip
     Friend WithEvents WebCombo1 As WebControl.WebCombo
 End Class

@@ -26,7 +26,7 @@ Partial Class Frm_SelectYear
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_SelectYear))
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.FormCaption1 = New WebControlCS.RegionControl.WebCaptionForm()
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -109,9 +109,9 @@ Partial Class Frm_SelectYear
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing

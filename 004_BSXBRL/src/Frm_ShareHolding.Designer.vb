@@ -24,20 +24,20 @@ Partial Class Frm_ShareHolding
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.cmb_Year = New WebControl.WebCombo()
         Me.cmb_Type = New WebControl.WebCombo()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txt_Total = New WebControl.WebTextBox()
-        Me.txt_AsOfHolding = New WebControl.WebTextBox()
-        Me.txt_AsOfUltimate = New WebControl.WebTextBox()
+        Me.txt_Total = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AsOfHolding = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AsOfUltimate = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.txt_SubOfHolding = New WebControl.WebTextBox()
-        Me.txt_SubOfUltimate = New WebControl.WebTextBox()
-        Me.txt_holding = New WebControl.WebTextBox()
-        Me.txt_Ultimate = New WebControl.WebTextBox()
+        Me.txt_SubOfHolding = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_SubOfUltimate = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_holding = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_Ultimate = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -60,9 +60,9 @@ Partial Class Frm_ShareHolding
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -89,9 +89,9 @@ Partial Class Frm_ShareHolding
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 500
         CBalloonToolTip2.ForeColor = CType(0, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -149,7 +149,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_Total
         '
-        Me.txt_Total.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_Total.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_Total.BackColor = System.Drawing.Color.LightGray
         Me.txt_Total.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_Total.ConnectToListView = False
@@ -159,7 +159,7 @@ Partial Class Frm_ShareHolding
         Me.txt_Total.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Total.ForeColor = System.Drawing.Color.Black
         Me.txt_Total.HelpString = ""
-        Me.txt_Total.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_Total.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_Total.IsValidated = False
         Me.txt_Total.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_Total.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -173,7 +173,7 @@ Partial Class Frm_ShareHolding
         Me.txt_Total.Name = "txt_Total"
         Me.txt_Total.OnEnterBackMoveFocus = False
         Me.txt_Total.OnLeftRightMoveFocus = False
-        Me.txt_Total.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_Total.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_Total.RegularExpression = Nothing
         Me.txt_Total.RegularExpressionErrorMessage = Nothing
         Me.txt_Total.SearchColumnIndex = 0
@@ -185,7 +185,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_AsOfHolding
         '
-        Me.txt_AsOfHolding.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_AsOfHolding.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_AsOfHolding.BackColor = System.Drawing.Color.LightGray
         Me.txt_AsOfHolding.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_AsOfHolding.ConnectToListView = False
@@ -195,7 +195,7 @@ Partial Class Frm_ShareHolding
         Me.txt_AsOfHolding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AsOfHolding.ForeColor = System.Drawing.Color.Black
         Me.txt_AsOfHolding.HelpString = ""
-        Me.txt_AsOfHolding.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_AsOfHolding.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_AsOfHolding.IsValidated = False
         Me.txt_AsOfHolding.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_AsOfHolding.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -209,7 +209,7 @@ Partial Class Frm_ShareHolding
         Me.txt_AsOfHolding.Name = "txt_AsOfHolding"
         Me.txt_AsOfHolding.OnEnterBackMoveFocus = False
         Me.txt_AsOfHolding.OnLeftRightMoveFocus = False
-        Me.txt_AsOfHolding.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_AsOfHolding.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_AsOfHolding.RegularExpression = Nothing
         Me.txt_AsOfHolding.RegularExpressionErrorMessage = Nothing
         Me.txt_AsOfHolding.SearchColumnIndex = 0
@@ -221,7 +221,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_AsOfUltimate
         '
-        Me.txt_AsOfUltimate.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_AsOfUltimate.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_AsOfUltimate.BackColor = System.Drawing.Color.LightGray
         Me.txt_AsOfUltimate.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_AsOfUltimate.ConnectToListView = False
@@ -231,7 +231,7 @@ Partial Class Frm_ShareHolding
         Me.txt_AsOfUltimate.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AsOfUltimate.ForeColor = System.Drawing.Color.Black
         Me.txt_AsOfUltimate.HelpString = ""
-        Me.txt_AsOfUltimate.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_AsOfUltimate.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_AsOfUltimate.IsValidated = False
         Me.txt_AsOfUltimate.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_AsOfUltimate.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -245,7 +245,7 @@ Partial Class Frm_ShareHolding
         Me.txt_AsOfUltimate.Name = "txt_AsOfUltimate"
         Me.txt_AsOfUltimate.OnEnterBackMoveFocus = False
         Me.txt_AsOfUltimate.OnLeftRightMoveFocus = False
-        Me.txt_AsOfUltimate.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_AsOfUltimate.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_AsOfUltimate.RegularExpression = Nothing
         Me.txt_AsOfUltimate.RegularExpressionErrorMessage = Nothing
         Me.txt_AsOfUltimate.SearchColumnIndex = 0
@@ -266,7 +266,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_SubOfHolding
         '
-        Me.txt_SubOfHolding.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_SubOfHolding.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_SubOfHolding.BackColor = System.Drawing.Color.LightGray
         Me.txt_SubOfHolding.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_SubOfHolding.ConnectToListView = False
@@ -276,7 +276,7 @@ Partial Class Frm_ShareHolding
         Me.txt_SubOfHolding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_SubOfHolding.ForeColor = System.Drawing.Color.Black
         Me.txt_SubOfHolding.HelpString = ""
-        Me.txt_SubOfHolding.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_SubOfHolding.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_SubOfHolding.IsValidated = False
         Me.txt_SubOfHolding.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_SubOfHolding.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -290,7 +290,7 @@ Partial Class Frm_ShareHolding
         Me.txt_SubOfHolding.Name = "txt_SubOfHolding"
         Me.txt_SubOfHolding.OnEnterBackMoveFocus = False
         Me.txt_SubOfHolding.OnLeftRightMoveFocus = False
-        Me.txt_SubOfHolding.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_SubOfHolding.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_SubOfHolding.RegularExpression = Nothing
         Me.txt_SubOfHolding.RegularExpressionErrorMessage = Nothing
         Me.txt_SubOfHolding.SearchColumnIndex = 0
@@ -302,7 +302,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_SubOfUltimate
         '
-        Me.txt_SubOfUltimate.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_SubOfUltimate.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_SubOfUltimate.BackColor = System.Drawing.Color.LightGray
         Me.txt_SubOfUltimate.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_SubOfUltimate.ConnectToListView = False
@@ -312,7 +312,7 @@ Partial Class Frm_ShareHolding
         Me.txt_SubOfUltimate.EnterForeColor = System.Drawing.Color.Black
         Me.txt_SubOfUltimate.ForeColor = System.Drawing.Color.Black
         Me.txt_SubOfUltimate.HelpString = ""
-        Me.txt_SubOfUltimate.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_SubOfUltimate.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_SubOfUltimate.IsValidated = False
         Me.txt_SubOfUltimate.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_SubOfUltimate.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -326,7 +326,7 @@ Partial Class Frm_ShareHolding
         Me.txt_SubOfUltimate.Name = "txt_SubOfUltimate"
         Me.txt_SubOfUltimate.OnEnterBackMoveFocus = False
         Me.txt_SubOfUltimate.OnLeftRightMoveFocus = False
-        Me.txt_SubOfUltimate.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_SubOfUltimate.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_SubOfUltimate.RegularExpression = Nothing
         Me.txt_SubOfUltimate.RegularExpressionErrorMessage = Nothing
         Me.txt_SubOfUltimate.SearchColumnIndex = 0
@@ -338,7 +338,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_holding
         '
-        Me.txt_holding.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_holding.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_holding.BackColor = System.Drawing.Color.LightGray
         Me.txt_holding.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_holding.ConnectToListView = False
@@ -348,7 +348,7 @@ Partial Class Frm_ShareHolding
         Me.txt_holding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_holding.ForeColor = System.Drawing.Color.Black
         Me.txt_holding.HelpString = ""
-        Me.txt_holding.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_holding.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_holding.IsValidated = False
         Me.txt_holding.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_holding.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -362,7 +362,7 @@ Partial Class Frm_ShareHolding
         Me.txt_holding.Name = "txt_holding"
         Me.txt_holding.OnEnterBackMoveFocus = False
         Me.txt_holding.OnLeftRightMoveFocus = False
-        Me.txt_holding.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_holding.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_holding.RegularExpression = Nothing
         Me.txt_holding.RegularExpressionErrorMessage = Nothing
         Me.txt_holding.SearchColumnIndex = 0
@@ -374,7 +374,7 @@ Partial Class Frm_ShareHolding
         '
         'txt_Ultimate
         '
-        Me.txt_Ultimate.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
+        Me.txt_Ultimate.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Without_Auto_Format
         Me.txt_Ultimate.BackColor = System.Drawing.Color.LightGray
         Me.txt_Ultimate.Backcolor1 = System.Drawing.Color.LightGray
         Me.txt_Ultimate.ConnectToListView = False
@@ -384,7 +384,7 @@ Partial Class Frm_ShareHolding
         Me.txt_Ultimate.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Ultimate.ForeColor = System.Drawing.Color.Black
         Me.txt_Ultimate.HelpString = ""
-        Me.txt_Ultimate.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
+        Me.txt_Ultimate.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithNegFlg_NUMERIC_ONLY
         Me.txt_Ultimate.IsValidated = False
         Me.txt_Ultimate.LeaveColor = System.Drawing.Color.LightGray
         Me.txt_Ultimate.LeaveFocusColor = System.Drawing.Color.LightGray
@@ -398,7 +398,7 @@ Partial Class Frm_ShareHolding
         Me.txt_Ultimate.Name = "txt_Ultimate"
         Me.txt_Ultimate.OnEnterBackMoveFocus = False
         Me.txt_Ultimate.OnLeftRightMoveFocus = False
-        Me.txt_Ultimate.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.F12_2
+        Me.txt_Ultimate.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.F12_2
         Me.txt_Ultimate.RegularExpression = Nothing
         Me.txt_Ultimate.RegularExpressionErrorMessage = Nothing
         Me.txt_Ultimate.SearchColumnIndex = 0
@@ -550,18 +550,18 @@ Partial Class Frm_ShareHolding
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_AsOfHolding As WebControl.WebTextBox
-    Friend WithEvents txt_AsOfUltimate As WebControl.WebTextBox
-    Friend WithEvents txt_SubOfHolding As WebControl.WebTextBox
-    Friend WithEvents txt_SubOfUltimate As WebControl.WebTextBox
-    Friend WithEvents txt_holding As WebControl.WebTextBox
-    Friend WithEvents txt_Ultimate As WebControl.WebTextBox
+    Friend WithEvents txt_AsOfHolding As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AsOfUltimate As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_SubOfHolding As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_SubOfUltimate As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_holding As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Ultimate As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents btn_ClearAll As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
-    Friend WithEvents txt_Total As WebControl.WebTextBox
+    Friend WithEvents txt_Total As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
 End Class

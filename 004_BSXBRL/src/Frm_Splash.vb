@@ -33,8 +33,8 @@ Partial Public Class Frm_Splash
     Private _splashThread As Thread
     Public glb_frm_duplicacy As frmDuplicacy
     Dim _licenseService As com.lansavia.www.Service1
-    Dim _dbCommand As OleDb.OleDbCommand
-    Dim _dbAdapter As OleDb.OleDbDataAdapter
+    Dim _dbCommand As OleDbCommand
+    Dim _dbAdapter As OleDbDataAdapter
     Dim _dataSet As DataSet
     Private Shared TripleDesProvider As TripleDESCryptoServiceProvider = New TripleDESCryptoServiceProvider()
     Private Shared Md5Provider As MD5CryptoServiceProvider = New MD5CryptoServiceProvider()

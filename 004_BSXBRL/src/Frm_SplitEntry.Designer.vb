@@ -33,7 +33,7 @@ Partial Class Frm_SplitEntry
         Me.btn_Save = New System.Windows.Forms.Button()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txt_displayname = New WebControl.WebTextBox()
+        Me.txt_displayname = New Microsoft.Web.WebUtil.WebTextBox()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.NameColumn = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.IdColumn = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -116,7 +116,7 @@ Partial Class Frm_SplitEntry
         '
         'txt_displayname
         '
-        Me.txt_displayname.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_displayname.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_displayname.BackColor = System.Drawing.SystemColors.Info
         Me.txt_displayname.Backcolor1 = System.Drawing.SystemColors.Info
         Me.txt_displayname.ConnectToListView = False
@@ -127,7 +127,7 @@ Partial Class Frm_SplitEntry
         Me.txt_displayname.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_displayname.ForeColor = System.Drawing.Color.Black
         Me.txt_displayname.HelpString = ""
-        Me.txt_displayname.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.ALPHABATESWITHSPACE
+        Me.txt_displayname.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.ALPHABATESWITHSPACE
         Me.txt_displayname.IsValidated = False
         Me.txt_displayname.LeaveColor = System.Drawing.SystemColors.Info
         Me.txt_displayname.LeaveFocusColor = System.Drawing.SystemColors.Info
@@ -141,7 +141,7 @@ Partial Class Frm_SplitEntry
         Me.txt_displayname.Name = "txt_displayname"
         Me.txt_displayname.OnEnterBackMoveFocus = False
         Me.txt_displayname.OnLeftRightMoveFocus = False
-        Me.txt_displayname.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_displayname.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_displayname.RegularExpression = Nothing
         Me.txt_displayname.RegularExpressionErrorMessage = Nothing
         Me.txt_displayname.SearchColumnIndex = 1
@@ -255,7 +255,7 @@ Partial Class Frm_SplitEntry
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_displayname As WebControl.WebTextBox
+    Friend WithEvents txt_displayname As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents ListView1 As System.Windows.Forms.ListView
     Friend WithEvents NameColumn As System.Windows.Forms.ColumnHeader
     Friend WithEvents IdColumn As System.Windows.Forms.ColumnHeader

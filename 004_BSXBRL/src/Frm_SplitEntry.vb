@@ -4,7 +4,7 @@ Imports App
 
 Public Class Frm_SplitEntry
     Dim DiffAmt As Double = 500.0
-    Dim MyCon As OleDb.OleDbConnection
+    Dim MyCon As OleDbConnection
     Dim cmd As OleDbCommand
     Dim MyDa As OleDbDataAdapter
     Dim oDs As DataSet

@@ -87,7 +87,7 @@ Partial Public Class Frm_TangibleAsstets
     ''' matching row it runs two statements, reloads the summary data set and then syncs the tree.
     ''' Failures are reported and logged, never thrown to the caller.
     ''' </summary>
-    Private Sub ApplyAdjustment(ByVal local_str As Double, ByVal firm_str As String, ByVal message_str As String, ByRef cmd As System.Data.OleDb.OleDbCommand, ByVal strColumnlocal As String)
+    Private Sub ApplyAdjustment(ByVal local_str As Double, ByVal firm_str As String, ByVal message_str As String, ByRef cmd As OleDbCommand, ByVal strColumnlocal As String)
         Dim ExecutionFlag As String = ""
         Try
             _remoteServer3.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetCompanyNumber(), AppHelpers.EnumLookup.GetInt(40580))

@@ -1,6 +1,6 @@
 Imports BSXBRL.EXBRLMigration
 Imports BSXBRL.BSXBRL
-Imports BSXBRL.AppHelpers
+Imports App
 Imports System.Web
 Imports System.Runtime.InteropServices
 

@@ -95,7 +95,7 @@ Partial Public Class Frm_TangibleAsstets
     Private _summaryDataSet As DataSet
     Private _currentYear As Integer = AppHelpers.EnumLookup.GetInt(47212)
     Private _assetDataSet2 As DataSet
-    Private _command As System.Data.OleDb.OleDbCommand
+    Private _command As OleDbCommand
     Private _codeColumn As Integer = AppHelpers.EnumLookup.GetInt(47216)
     Private _endRow As Integer = AppHelpers.EnumLookup.GetInt(47220)
     Private _altCodeColumn As Integer = AppHelpers.EnumLookup.GetInt(47224)

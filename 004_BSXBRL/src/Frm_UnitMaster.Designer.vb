@@ -24,8 +24,8 @@ Partial Class Frm_UnitMaster
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_UnitMaster))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txt_Name = New WebControl.WebTextBox()
-        Me.txt_Add = New WebControl.WebTextBox()
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_Add = New Microsoft.Web.WebUtil.WebTextBox()
         Me.ListView1 = New System.Windows.Forms.ListView()
         Me.clm_UnitName = New System.Windows.Forms.ColumnHeader()
         Me.clm_UnitAddress = New System.Windows.Forms.ColumnHeader()
@@ -56,7 +56,7 @@ Partial Class Frm_UnitMaster
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Name.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Name.BackColor = System.Drawing.Color.White
         Me.txt_Name.Backcolor1 = System.Drawing.Color.White
         Me.txt_Name.ConnectToListView = False
@@ -66,7 +66,7 @@ Partial Class Frm_UnitMaster
         Me.txt_Name.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Name.ForeColor = System.Drawing.Color.Black
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.CharactersOnly
+        Me.txt_Name.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.CharactersOnly
         Me.txt_Name.IsValidated = False
         Me.txt_Name.LeaveColor = System.Drawing.Color.White
         Me.txt_Name.LeaveFocusColor = System.Drawing.Color.White
@@ -80,7 +80,7 @@ Partial Class Frm_UnitMaster
         Me.txt_Name.Name = "txt_Name"
         Me.txt_Name.OnEnterBackMoveFocus = True
         Me.txt_Name.OnLeftRightMoveFocus = False
-        Me.txt_Name.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Name.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = 0
@@ -91,7 +91,7 @@ Partial Class Frm_UnitMaster
         '
         'txt_Add
         '
-        Me.txt_Add.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Add.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Add.BackColor = System.Drawing.Color.White
         Me.txt_Add.Backcolor1 = System.Drawing.Color.White
         Me.txt_Add.ConnectToListView = False
@@ -101,7 +101,7 @@ Partial Class Frm_UnitMaster
         Me.txt_Add.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Add.ForeColor = System.Drawing.Color.Black
         Me.txt_Add.HelpString = ""
-        Me.txt_Add.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.txt_Add.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.txt_Add.IsValidated = False
         Me.txt_Add.LeaveColor = System.Drawing.Color.White
         Me.txt_Add.LeaveFocusColor = System.Drawing.Color.White
@@ -116,7 +116,7 @@ Partial Class Frm_UnitMaster
         Me.txt_Add.Name = "txt_Add"
         Me.txt_Add.OnEnterBackMoveFocus = True
         Me.txt_Add.OnLeftRightMoveFocus = False
-        Me.txt_Add.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Add.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Add.RegularExpression = Nothing
         Me.txt_Add.RegularExpressionErrorMessage = Nothing
         Me.txt_Add.SearchColumnIndex = 0
@@ -223,8 +223,8 @@ Partial Class Frm_UnitMaster
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
-    Friend WithEvents txt_Add As WebControl.WebTextBox
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Add As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents ListView1 As System.Windows.Forms.ListView
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents btn_Save As System.Windows.Forms.Button

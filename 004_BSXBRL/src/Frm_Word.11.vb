@@ -14,7 +14,7 @@ Imports DevExpress.XtraRichEdit.API.Layout
 Imports Microsoft.VisualBasic.Logging
 Imports Brasatia.CGST.ENTITY
 Imports HtmlToXamlConverter
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_Word
     Inherits System.Windows.Forms.Form
@@ -323,7 +323,7 @@ Partial Public Class Frm_Word
     Private Function GetScalarValue(ApplicationID As Integer) As String
         Dim Indas As String = ""
         Try
-            Dim cmd As System.Data.OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim cmd As OleDbCommand = New OleDbCommand
             ' ApplicationID is an Integer, so only digits are appended. The command object only
             ' holds the text; the query runs through the remote server.
             cmd.CommandText = "select Value from Ent_Application_Fin_Data where ApplicationID=" & CStr(ApplicationID)

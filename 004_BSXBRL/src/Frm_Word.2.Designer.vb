@@ -20,7 +20,7 @@ Partial Class Frm_Word
     Friend WithEvents Button1 As Button
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents btn_Search As Button
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_SaveData As Button
     Public WithEvents ExcelSpreadsheet As AxOWC11.AxSpreadsheet
     Friend WithEvents Label1 As Label

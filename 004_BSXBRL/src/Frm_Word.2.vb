@@ -133,15 +133,15 @@ Partial Public Class Frm_Word
 
                             If IO.File.Exists(gen_ReplaceSpecChars(xr)) = True Then
                                 If gen_OpenSpreadSheetInDevEx(SpreadsheetEditor, gen_ReplaceSpecChars(xr)) = True Then
-                                    Dim cmd As OleDb.OleDbCommand = dbCommand
+                                    Dim cmd As OleDbCommand = dbCommand
                                     Dim Efile() As Byte = IO.File.ReadAllBytes(gen_ReplaceSpecChars(xr))
-                                    Dim p_name As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("fileName", gen_ReplaceSpecChars(xr))
+                                    Dim p_name As OleDbParameter = cmd.Parameters.AddWithValue("fileName", gen_ReplaceSpecChars(xr))
                                     ' Mid is 1-based and LastIndexOf is 0-based, so +2 starts just
                                     ' past the last "~". For "ab~cd.xls", LastIndexOf is 2 and
                                     ' Mid(..., 4) gives "cd.xls".
-                                    Dim p_pic As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("PicPath", Mid(gen_ReplaceSpecChars(xr), gen_ReplaceSpecChars(xr).LastIndexOf("~") + 2))
-                                    Dim p_pic1 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("imagename1", Efile)
-                                    Dim p_pic2 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("editFlag", "1")
+                                    Dim p_pic As OleDbParameter = cmd.Parameters.AddWithValue("PicPath", Mid(gen_ReplaceSpecChars(xr), gen_ReplaceSpecChars(xr).LastIndexOf("~") + 2))
+                                    Dim p_pic1 As OleDbParameter = cmd.Parameters.AddWithValue("imagename1", Efile)
+                                    Dim p_pic2 As OleDbParameter = cmd.Parameters.AddWithValue("editFlag", "1")
                                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, gen_GetTempPath_User, 0)
                                     ' Both columns are filled from the same @imagename1 bytes, and
                                     ' the row is chosen by the DocId passed to sendoption.

@@ -58,7 +58,7 @@ Partial Class Frm_Word
         Me.Label3 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Button5 = New System.Windows.Forms.Button()
         Me.Button4 = New System.Windows.Forms.Button()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
@@ -798,7 +798,7 @@ Partial Class Frm_Word
         'WebTextBox1
         '
         Me.WebTextBox1.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.WebTextBox1.BackColor = System.Drawing.Color.PaleTurquoise
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.PaleTurquoise
         Me.WebTextBox1.ConnectToListView = False
@@ -808,7 +808,7 @@ Partial Class Frm_Word
         Me.WebTextBox1.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox1.ForeColor = System.Drawing.SystemColors.WindowText
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.STRING
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.STRING
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.PaleTurquoise
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.PaleTurquoise
@@ -822,7 +822,7 @@ Partial Class Frm_Word
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

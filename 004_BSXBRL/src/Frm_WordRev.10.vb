@@ -433,7 +433,7 @@ Partial Public Class Frm_WordRev
 
     Private Sub UpdateNodeValue(ByRef n As AdvancedDataGridView.TreeGridNode, ByVal lcolindex As Double)
         Try
-            Dim lcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand()
+            Dim lcmd As OleDbCommand = New OleDbCommand()
 
             With lcmd
                 .CommandText = ManifestDataHolder.GetString2(217353) & SessionState.ToStr(NodeAccessor.GetCells(n)(EnumLookup.GetInt(475120))) & ManifestDataHolder.GetString2(21329) & DoubleFormatter.ToText(lcolindex)

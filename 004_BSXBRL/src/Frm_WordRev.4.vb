@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Text
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class Frm_WordRev
     Inherits Form

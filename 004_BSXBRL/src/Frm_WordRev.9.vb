@@ -364,7 +364,7 @@ Partial Public Class Frm_WordRev
     Private Function LookupNodeName(ByVal tblName As Integer) As String
         Dim strElmntNodeId As String = ""
         Try
-            Dim cmd As OleDb.OleDbCommand = App.CommandFactory.Create()
+            Dim cmd As OleDbCommand = App.CommandFactory.Create()
             ' The command text is built from the prefix and the number's text form. tblName is an
             ' Integer, so only digits and a sign can enter the text.
             App.CommandTextSetter.SetText(cmd, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(388250), App.IndexFormatter.ToText(tblName)))

@@ -8,9 +8,9 @@ Partial Class Frm_spreadbalancesheet
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_spreadbalancesheet))
         Me.TT_Sheet = New System.Windows.Forms.ToolTip(Me._components)
         Me.GradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
@@ -165,9 +165,9 @@ Partial Class Frm_spreadbalancesheet
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTStandard
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTStandard
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -195,9 +195,9 @@ Partial Class Frm_spreadbalancesheet
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 500
         CBalloonToolTip2.ForeColor = CType(0, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTStandard
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTStandard
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -225,9 +225,9 @@ Partial Class Frm_spreadbalancesheet
         CBalloonToolTip3.Centered = False
         CBalloonToolTip3.DelayTime = 500
         CBalloonToolTip3.ForeColor = CType(0, Long)
-        CBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip3.PopupOnDemand = False
-        CBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTStandard
+        CBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTStandard
         CBalloonToolTip3.TipFont = Nothing
         CBalloonToolTip3.TipText = Nothing
         CBalloonToolTip3.Title = Nothing

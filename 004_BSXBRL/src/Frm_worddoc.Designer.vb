@@ -29,7 +29,7 @@ Partial Class Frm_worddoc
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.btn_upload = New System.Windows.Forms.Button()
-        Me.txt_doc = New WebControl.WebTextBox()
+        Me.txt_doc = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Lst_Doc = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -125,7 +125,7 @@ Partial Class Frm_worddoc
         '
         'txt_doc
         '
-        Me.txt_doc.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.All
+        Me.txt_doc.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.All
         Me.txt_doc.BackColor = System.Drawing.Color.White
         Me.txt_doc.Backcolor1 = System.Drawing.Color.White
         Me.txt_doc.ConnectToListView = False
@@ -135,7 +135,7 @@ Partial Class Frm_worddoc
         Me.txt_doc.EnterForeColor = System.Drawing.Color.Black
         Me.txt_doc.ForeColor = System.Drawing.Color.Black
         Me.txt_doc.HelpString = ""
-        Me.txt_doc.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.WithSpecialCharacters
+        Me.txt_doc.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.WithSpecialCharacters
         Me.txt_doc.IsValidated = False
         Me.txt_doc.LeaveColor = System.Drawing.Color.White
         Me.txt_doc.LeaveFocusColor = System.Drawing.Color.White
@@ -149,7 +149,7 @@ Partial Class Frm_worddoc
         Me.txt_doc.Name = "txt_doc"
         Me.txt_doc.OnEnterBackMoveFocus = False
         Me.txt_doc.OnLeftRightMoveFocus = False
-        Me.txt_doc.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_doc.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_doc.RegularExpression = Nothing
         Me.txt_doc.RegularExpressionErrorMessage = Nothing
         Me.txt_doc.SearchColumnIndex = 0
@@ -271,7 +271,7 @@ Partial Class Frm_worddoc
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents btn_upload As System.Windows.Forms.Button
-    Friend WithEvents txt_doc As WebControl.WebTextBox
+    Friend WithEvents txt_doc As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Lst_Doc As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader

@@ -1,6 +1,6 @@
 Imports System.Reflection
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class FrmfixedassetsExcel3
     Inherits System.Windows.Forms.Form

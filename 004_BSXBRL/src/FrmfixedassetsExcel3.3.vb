@@ -279,7 +279,7 @@ Partial Public Class FrmfixedassetsExcel3
             If (AppSettings.DefaultDateFormat = ManifestDataHolder.GetString2(42025)) Then
                 Dim key3 As String
 
-                _dbCommand = New OleDb.OleDbCommand
+                _dbCommand = New OleDbCommand
                 _assetData = New DataSet
                 _categoryData = New DataSet
                 _additionDataSet = New DataSet

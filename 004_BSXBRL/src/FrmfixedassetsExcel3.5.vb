@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Partial Public Class FrmfixedassetsExcel3
 	Inherits System.Windows.Forms.Form
 
-	Private Sub ProcessRecords(Parent_Account_id As String, ByRef cmd As System.Data.OleDb.OleDbCommand,
+	Private Sub ProcessRecords(Parent_Account_id As String, ByRef cmd As OleDbCommand,
 										  Schedule As Integer, Optional Type As String = "")
 
 		_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(64508))
@@ -259,7 +259,7 @@ Partial Public Class FrmfixedassetsExcel3
 	''' reloads the addition data, and then recomputes the tree below each row. Any exception ends
 	''' the method silently.
 	''' </summary>
-	Private Sub UpdateAssetValues(ByVal Amount As Double, ByVal PlaceHolderId As String, ByVal ParentPlaceholderId As String, ByRef cmd As System.Data.OleDb.OleDbCommand, ByVal Updatetype As String)
+	Private Sub UpdateAssetValues(ByVal Amount As Double, ByVal PlaceHolderId As String, ByVal ParentPlaceholderId As String, ByRef cmd As OleDbCommand, ByVal Updatetype As String)
 
 		Dim Uploadcomment As String = ""
 		Try

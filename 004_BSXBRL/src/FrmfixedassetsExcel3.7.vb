@@ -1,5 +1,5 @@
 Imports System.Reflection
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class FrmfixedassetsExcel3
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class FrmfixedassetsExcel3
     Inherits System.Windows.Forms.Form

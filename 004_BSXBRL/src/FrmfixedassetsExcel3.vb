@@ -87,7 +87,7 @@ Partial Public Class FrmfixedassetsExcel3
     Dim _additionDataSet As DataSet
     Dim _assetMode As Integer = AppHelpers.EnumLookup.GetInt(71804)
     Dim _exportData As DataSet
-    Dim _dbCommand As OleDb.OleDbCommand
+    Dim _dbCommand As OleDbCommand
     Dim _firstPeriod As Integer = AppHelpers.EnumLookup.GetInt(71808)
     Dim _lastPeriod As Integer = AppHelpers.EnumLookup.GetInt(71812)
     Dim _firstPeriodValue As Integer = AppHelpers.EnumLookup.GetInt(71816)

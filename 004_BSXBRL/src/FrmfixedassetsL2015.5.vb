@@ -14,7 +14,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' each row's key up the hierarchy. Errors are logged and swallowed, so writes already made
     ''' stay in place and the caller is not told.
     ''' </summary>
-    Private Sub PostAssetBranch(ByVal amount As Double, ByVal assetKey As String, ByVal periodKey As String, ByRef command As OleDb.OleDbCommand, ByVal mode As String)
+    Private Sub PostAssetBranch(ByVal amount As Double, ByVal assetKey As String, ByVal periodKey As String, ByRef command As OleDbCommand, ByVal mode As String)
         Dim status As String = ""
         Try
             ' The connection is set up before the lookup and set up again before most write and
@@ -196,7 +196,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' set it reads from and calls itself with the parent key. The command parameter is only handed
     ''' on to the recursive calls.
     ''' </summary>
-    Private Sub ApplyAllocations(ByVal assetKey As String, ByRef command As OleDb.OleDbCommand, ByVal level As Integer, Optional ByVal mode As String = "")
+    Private Sub ApplyAllocations(ByVal assetKey As String, ByRef command As OleDbCommand, ByVal level As Integer, Optional ByVal mode As String = "")
         WriteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSecurityKey(), AppHelpers.EnumLookup.GetInt(52792))
 
 

@@ -1,6 +1,8 @@
 Imports System.IO
 
 Public Class ReadEncFile
+    ' The key's value is not part of the source.
+    Private Const AIC As String = ""
     ''' <summary>
     ''' 暗号化された文字列ファイルから文字列を取得する
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports unvell.ReoGrid
 Imports unvell.ReoGrid.Graphics
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent

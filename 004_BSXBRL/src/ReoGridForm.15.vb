@@ -426,19 +426,19 @@ Check:
     Private Sub SaveYearSettings()
         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(410688))
 
-        Dim OleCmd As OleDb.OleDbCommand
+        Dim OleCmd As OleDbCommand
         OleCmd = CommandFactory.Create()
 
-        Dim oleparameter As OleDb.OleDbParameter
+        Dim oleparameter As OleDbParameter
         oleparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28398), ManifestDataHolder.GetString2(4552))
 
-        Dim oleDateparameter As OleDb.OleDbParameter
+        Dim oleDateparameter As OleDbParameter
         oleDateparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28459), ManifestDataHolder.GetString2(4552))
 
-        Dim OleEleparameter As OleDb.OleDbParameter
+        Dim OleEleparameter As OleDbParameter
         OleEleparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28377), _reportCode)
 
-        Dim OleLabeparameter As OleDb.OleDbParameter
+        Dim OleLabeparameter As OleDbParameter
         OleLabeparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28440), ManifestDataHolder.GetString2(4552))
 
         Dim Qur As String
@@ -448,7 +448,7 @@ Check:
         If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410692) <> 0) <> 0 Then
             Dim result As MsgBoxResult = MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(410696), MsgBoxStyle), Nothing)
         Else
-            Dim OleYearparameter As OleDb.OleDbParameter
+            Dim OleYearparameter As OleDbParameter
             OleYearparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(467101), _viewMode)
             Qur = ManifestDataHolder.GetString2(497038)
             Dim retvalueYearupdate As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))

@@ -4,7 +4,7 @@ Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
     Private Sub SaveRecords()
-        Dim cmd As OleDb.OleDbCommand = App.CommandFactory.CreateCommand()
+        Dim cmd As OleDbCommand = App.CommandFactory.CreateCommand()
         _remoteServer.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath, App.AppPaths2.DatabasePath(), App.EnumLookup.GetInt(413472))
         Dim newRow As DataRow
         If _viewMode = App.EnumLookup.GetInt(413476) Then
@@ -12,13 +12,13 @@ Partial Public Class ReoGridForm
                 Dim r As MsgBoxResult = MsgBox(App.AppSettings.ConnectionStatus, CType(App.EnumLookup.GetInt(413520), MsgBoxStyle))
             End If
             If SourceTable.Rows.Count > App.EnumLookup.GetInt(413524) Then
-                Dim details As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
-                Dim defid As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), "")
-                Dim scale As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
-                Dim refyr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), "")
-                Dim refpr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), "")
-                Dim required As OleDb.OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(37937), CType(App.EnumLookup.GetInt(413528), OleDb.OleDbType), App.EnumLookup.GetInt(413532))
-                Dim key_id As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), "")
+                Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
+                Dim defid As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), "")
+                Dim scale As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
+                Dim refyr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), "")
+                Dim refpr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), "")
+                Dim required As OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(37937), CType(App.EnumLookup.GetInt(413528), OleDbType), App.EnumLookup.GetInt(413532))
+                Dim key_id As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), "")
                 If App.AppSettings.EmptyText = "" Then
                     App.SessionState.StartProgress(App.EnumLookup.GetInt(413540), SourceTable.Rows.Count)
                 End If
@@ -45,13 +45,13 @@ Partial Public Class ReoGridForm
                 End If
                 If DetailTable.Rows.Count > App.EnumLookup.GetInt(413588) Then
                     cmd.Parameters.Clear()
-                    Dim Dete As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
-                    Dim headid1 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140516), "")
-                    Dim headid2 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140543), App.EnumLookup.GetInt(413592))
-                    Dim RowTagid As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140556), App.EnumLookup.GetInt(413596))
-                    Dim level As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140573), App.EnumLookup.GetInt(413600))
-                    Dim ismulti As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140625), App.EnumLookup.GetInt(413604))
-                    Dim runID As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140673), "")
+                    Dim Dete As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
+                    Dim headid1 As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140516), "")
+                    Dim headid2 As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140543), App.EnumLookup.GetInt(413592))
+                    Dim RowTagid As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140556), App.EnumLookup.GetInt(413596))
+                    Dim level As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140573), App.EnumLookup.GetInt(413600))
+                    Dim ismulti As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140625), App.EnumLookup.GetInt(413604))
+                    Dim runID As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140673), "")
                     For Each row As DataRow In DetailTable.Rows
                         cmd.Parameters(App.ManifestDataHolder.GetString2(37901)).Value = CStr(row(App.ManifestDataHolder.GetString2(135666)))
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140516)).Value = CStr(row(App.ManifestDataHolder.GetString2(42269)))
@@ -108,17 +108,17 @@ Partial Public Class ReoGridForm
                 newRow(App.ManifestDataHolder.GetString2(219197)) = App.ManifestDataHolder.GetString2(4552)
                 newRow(App.ManifestDataHolder.GetString2(362086)) = App.EnumLookup.GetInt(413748)
                 ResultTable.Rows.Add(newRow)
-                Dim element As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")
-                Dim defid As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), "")
-                Dim details As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
-                Dim scale As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
-                Dim reportType As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330230), "")
-                Dim refyr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), "")
-                Dim refpr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), "")
-                Dim required As OleDb.OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(37937), CType(App.EnumLookup.GetInt(413752), OleDb.OleDbType), App.EnumLookup.GetInt(413756))
-                Dim tagid As OleDb.OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(331940), CType(App.EnumLookup.GetInt(413760), OleDb.OleDbType), App.EnumLookup.GetInt(413764))
-                Dim roundParam As OleDb.OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(331346), CType(App.EnumLookup.GetInt(413768), OleDb.OleDbType), App.EnumLookup.GetInt(413772))
-                Dim key_id As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), "")
+                Dim element As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")
+                Dim defid As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), "")
+                Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), "")
+                Dim scale As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
+                Dim reportType As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330230), "")
+                Dim refyr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), "")
+                Dim refpr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), "")
+                Dim required As OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(37937), CType(App.EnumLookup.GetInt(413752), OleDbType), App.EnumLookup.GetInt(413756))
+                Dim tagid As OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(331940), CType(App.EnumLookup.GetInt(413760), OleDbType), App.EnumLookup.GetInt(413764))
+                Dim roundParam As OleDbParameter = cmd.Parameters.Add(App.ManifestDataHolder.GetString2(331346), CType(App.EnumLookup.GetInt(413768), OleDbType), App.EnumLookup.GetInt(413772))
+                Dim key_id As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), "")
                 If App.AppSettings.EmptyText = "" Then
                     App.SessionState.StartProgress(App.EnumLookup.GetInt(413780), ResultTable.Rows.Count)
                 End If
@@ -161,7 +161,7 @@ Partial Public Class ReoGridForm
     End Sub
 
     Private Sub InsertComboItems()
-        Dim cmd As OleDb.OleDbCommand
+        Dim cmd As OleDbCommand
         Dim comboTable As DataTable
         Try
             If CurrentRemark <> "" Then
@@ -171,15 +171,15 @@ Partial Public Class ReoGridForm
                     cmd = App.CommandFactory.CreateCommand()
                     comboTable = CType(App.SingletonHolder2933.GetDataSource(ComboBox2), DataTable)
                     For Each row As DataRow In comboTable.Rows
-                        Dim details As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), App.ManifestDataHolder.GetString2(12799) & App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(96981))) & App.ManifestDataHolder.GetString2(126228) & CurrentRemark)
-                        Dim element As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")
-                        Dim defid As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), App.ManifestDataHolder.GetString2(345221))
-                        Dim scale As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
-                        Dim reportType As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330230), CurrentRemark)
-                        Dim refyr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), _reportCode)
-                        Dim refpr As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), CStr(row(App.ManifestDataHolder.GetString2(25774))))
-                        Dim headid2 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140543), App.EnumLookup.GetInt(413884))
-                        Dim key_id As OleDb.OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), OperatorId)
+                        Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), App.ManifestDataHolder.GetString2(12799) & App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(96981))) & App.ManifestDataHolder.GetString2(126228) & CurrentRemark)
+                        Dim element As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")
+                        Dim defid As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), App.ManifestDataHolder.GetString2(345221))
+                        Dim scale As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")
+                        Dim reportType As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330230), CurrentRemark)
+                        Dim refyr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(28440), _reportCode)
+                        Dim refpr As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(131109), CStr(row(App.ManifestDataHolder.GetString2(25774))))
+                        Dim headid2 As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140543), App.EnumLookup.GetInt(413884))
+                        Dim key_id As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), OperatorId)
                         cmd.CommandText = App.ManifestDataHolder.GetString2(505956)
                         Dim result As Object = _remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(cmd))
                         cmd.Parameters.Clear()

@@ -1,7 +1,7 @@
-Imports BSXBRL.AppHelpers
-Imports BSXBRL.AppHelpers.EnumLookup
-Imports BSXBRL.AppHelpers.ManifestDataHolder
-Imports BSXBRL.AppHelpers.StringComparer
+Imports App
+Imports App.EnumLookup
+Imports App.ManifestDataHolder
+Imports App.StringComparer
 Imports unvell.ReoGrid
 Imports unvell.ReoGrid.Graphics
 

@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent

@@ -2,7 +2,7 @@ Imports Brasatia.CGST.DALC
 Imports Brasatia.CGST.ENTITY
 Imports unvell.ReoGrid
 Imports unvell.ReoGrid.Events
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent

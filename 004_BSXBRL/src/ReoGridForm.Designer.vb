@@ -11,8 +11,8 @@ Partial Class ReoGridForm
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ReoGridForm))
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Me.ReoGridControl1 = New unvell.ReoGrid.ReoGridControl()
@@ -736,9 +736,9 @@ Partial Class ReoGridForm
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 200
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -871,9 +871,9 @@ Partial Class ReoGridForm
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 200
         CBalloonToolTip2.ForeColor = CType(0, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing

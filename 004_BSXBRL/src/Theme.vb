@@ -51,7 +51,7 @@ Public Class Theme
                     End If
 
                     ApplyThemeToGroup(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
-                ElseIf TypeOf CTL Is WebControl.WebTextBox Then
+                ElseIf TypeOf CTL Is Microsoft.Web.WebUtil.WebTextBox Then
                     ApplyThemeToWebTextBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
                 ElseIf TypeOf CTL Is WebControl.WebCombo Then
                     ApplyThemeToWebComboBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
@@ -114,7 +114,7 @@ Public Class Theme
         End If
     End Function
 
-    Public Function ApplyThemeToWebTextBox(ByRef CTL As WebControl.WebTextBox, DarkestColor As Color, DarkColor As Color, MediumColor As Color, LightColor As Color, LightestColor As Color, HL As Color)
+    Public Function ApplyThemeToWebTextBox(ByRef CTL As Microsoft.Web.WebUtil.WebTextBox, DarkestColor As Color, DarkColor As Color, MediumColor As Color, LightColor As Color, LightestColor As Color, HL As Color)
         ' Leave colours apply while the box has no focus, and Enter colours apply while it is
         ' focused.
         If CStr(CTL.Tag) <> "" Then
@@ -179,7 +179,7 @@ Public Class Theme
                 End If
 
                 ApplyThemeToGroup(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
-            ElseIf TypeOf CTL Is WebControl.WebTextBox Then
+            ElseIf TypeOf CTL Is Microsoft.Web.WebUtil.WebTextBox Then
                 ApplyThemeToWebTextBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
             ElseIf TypeOf CTL Is WebControl.WebCombo Then
                 ApplyThemeToWebComboBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
@@ -231,7 +231,7 @@ Public Class Theme
                     CTL.BackColor = EX_UI_Color.Elrira()
                     CTL.ForeColor = DarkestColor
                     ApplyThemeToGroup(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
-                ElseIf TypeOf CTL Is WebControl.WebTextBox Then
+                ElseIf TypeOf CTL Is Microsoft.Web.WebUtil.WebTextBox Then
                     ApplyThemeToWebTextBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)
                 ElseIf TypeOf CTL Is WebControl.WebCombo Then
                     ApplyThemeToWebComboBox(CTL, DarkestColor, DarkColor, MediumColor, LightColor, LightestColor, HL)

@@ -24,9 +24,9 @@ Partial Class frm_AddElement1
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Dim BaloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim BaloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim BaloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim BaloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim BaloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim BaloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -51,13 +51,13 @@ Partial Class frm_AddElement1
         Me.clm_BalanceType = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.clm_DataType = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader6 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
-        Me.txt_DisplayName = New WebControl.WebTextBox()
+        Me.txt_DisplayName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_PeriodType = New WebControl.WebCombo()
         Me.cmb_BalType = New WebControl.WebCombo()
         Me.cmb_DataType = New WebControl.WebCombo()
-        Me.txt_RoleName = New WebControl.WebTextBox()
-        Me.txt_LabelName = New WebControl.WebTextBox()
-        Me.txt_ParentName = New WebControl.WebTextBox()
+        Me.txt_RoleName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_LabelName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_ParentName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_Abs = New System.Windows.Forms.CheckBox()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -270,7 +270,7 @@ Partial Class frm_AddElement1
         '
         'txt_DisplayName
         '
-        Me.txt_DisplayName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_DisplayName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_DisplayName.Backcolor = System.Drawing.Color.White
         Me.txt_DisplayName.Backcolor1 = System.Drawing.Color.White
         Me.txt_DisplayName.ConnectToListView = False
@@ -280,7 +280,7 @@ Partial Class frm_AddElement1
         Me.txt_DisplayName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DisplayName.Forecolor = System.Drawing.Color.Black
         Me.txt_DisplayName.HelpString = ""
-        Me.txt_DisplayName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.StringType
+        Me.txt_DisplayName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.StringType
         Me.txt_DisplayName.IsValidated = False
         Me.txt_DisplayName.LeaveColor = System.Drawing.Color.White
         Me.txt_DisplayName.LeaveFocusColor = System.Drawing.Color.White
@@ -294,7 +294,7 @@ Partial Class frm_AddElement1
         Me.txt_DisplayName.Name = "txt_DisplayName"
         Me.txt_DisplayName.OnEnterBackMoveFocus = False
         Me.txt_DisplayName.OnLeftRightMoveFocus = False
-        Me.txt_DisplayName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
+        Me.txt_DisplayName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
         Me.txt_DisplayName.RegularExpression = Nothing
         Me.txt_DisplayName.RegularExpressionErrorMessage = Nothing
         Me.txt_DisplayName.SearchColumnIndex = 0
@@ -310,9 +310,9 @@ Partial Class frm_AddElement1
         BaloonToolTip1.Centered = False
         BaloonToolTip1.DelayTime = 2
         BaloonToolTip1.ForeColor = 0
-        BaloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        BaloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         BaloonToolTip1.PopupOnDemand = False
-        BaloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        BaloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         BaloonToolTip1.TipFont = Nothing
         BaloonToolTip1.TipText = Nothing
         BaloonToolTip1.Title = Nothing
@@ -338,9 +338,9 @@ Partial Class frm_AddElement1
         BaloonToolTip2.Centered = False
         BaloonToolTip2.DelayTime = 2
         BaloonToolTip2.ForeColor = 0
-        BaloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        BaloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         BaloonToolTip2.PopupOnDemand = False
-        BaloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        BaloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         BaloonToolTip2.TipFont = Nothing
         BaloonToolTip2.TipText = Nothing
         BaloonToolTip2.Title = Nothing
@@ -366,9 +366,9 @@ Partial Class frm_AddElement1
         BaloonToolTip3.Centered = False
         BaloonToolTip3.DelayTime = 2
         BaloonToolTip3.ForeColor = 0
-        BaloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        BaloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         BaloonToolTip3.PopupOnDemand = False
-        BaloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        BaloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         BaloonToolTip3.TipFont = Nothing
         BaloonToolTip3.TipText = Nothing
         BaloonToolTip3.Title = Nothing
@@ -389,7 +389,7 @@ Partial Class frm_AddElement1
         '
         'txt_RoleName
         '
-        Me.txt_RoleName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_RoleName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_RoleName.Backcolor = System.Drawing.Color.White
         Me.txt_RoleName.Backcolor1 = System.Drawing.Color.White
         Me.txt_RoleName.ConnectToListView = False
@@ -399,7 +399,7 @@ Partial Class frm_AddElement1
         Me.txt_RoleName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_RoleName.Forecolor = System.Drawing.Color.Black
         Me.txt_RoleName.HelpString = ""
-        Me.txt_RoleName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.StringType
+        Me.txt_RoleName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.StringType
         Me.txt_RoleName.IsValidated = False
         Me.txt_RoleName.LeaveColor = System.Drawing.Color.White
         Me.txt_RoleName.LeaveFocusColor = System.Drawing.Color.White
@@ -413,7 +413,7 @@ Partial Class frm_AddElement1
         Me.txt_RoleName.Name = "txt_RoleName"
         Me.txt_RoleName.OnEnterBackMoveFocus = False
         Me.txt_RoleName.OnLeftRightMoveFocus = False
-        Me.txt_RoleName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
+        Me.txt_RoleName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
         Me.txt_RoleName.RegularExpression = Nothing
         Me.txt_RoleName.RegularExpressionErrorMessage = Nothing
         Me.txt_RoleName.SearchColumnIndex = 0
@@ -424,7 +424,7 @@ Partial Class frm_AddElement1
         '
         'txt_LabelName
         '
-        Me.txt_LabelName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_LabelName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_LabelName.Backcolor = System.Drawing.Color.White
         Me.txt_LabelName.Backcolor1 = System.Drawing.Color.White
         Me.txt_LabelName.ConnectToListView = False
@@ -434,7 +434,7 @@ Partial Class frm_AddElement1
         Me.txt_LabelName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_LabelName.Forecolor = System.Drawing.Color.Black
         Me.txt_LabelName.HelpString = ""
-        Me.txt_LabelName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.StringType
+        Me.txt_LabelName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.StringType
         Me.txt_LabelName.IsValidated = False
         Me.txt_LabelName.LeaveColor = System.Drawing.Color.White
         Me.txt_LabelName.LeaveFocusColor = System.Drawing.Color.White
@@ -448,7 +448,7 @@ Partial Class frm_AddElement1
         Me.txt_LabelName.Name = "txt_LabelName"
         Me.txt_LabelName.OnEnterBackMoveFocus = False
         Me.txt_LabelName.OnLeftRightMoveFocus = False
-        Me.txt_LabelName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
+        Me.txt_LabelName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
         Me.txt_LabelName.RegularExpression = Nothing
         Me.txt_LabelName.RegularExpressionErrorMessage = Nothing
         Me.txt_LabelName.SearchColumnIndex = 0
@@ -459,7 +459,7 @@ Partial Class frm_AddElement1
         '
         'txt_ParentName
         '
-        Me.txt_ParentName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_ParentName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_ParentName.Backcolor = System.Drawing.Color.White
         Me.txt_ParentName.Backcolor1 = System.Drawing.Color.White
         Me.txt_ParentName.ConnectToListView = False
@@ -469,7 +469,7 @@ Partial Class frm_AddElement1
         Me.txt_ParentName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ParentName.Forecolor = System.Drawing.Color.Black
         Me.txt_ParentName.HelpString = ""
-        Me.txt_ParentName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.StringType
+        Me.txt_ParentName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.StringType
         Me.txt_ParentName.IsValidated = False
         Me.txt_ParentName.LeaveColor = System.Drawing.Color.White
         Me.txt_ParentName.LeaveFocusColor = System.Drawing.Color.White
@@ -483,7 +483,7 @@ Partial Class frm_AddElement1
         Me.txt_ParentName.Name = "txt_ParentName"
         Me.txt_ParentName.OnEnterBackMoveFocus = False
         Me.txt_ParentName.OnLeftRightMoveFocus = False
-        Me.txt_ParentName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
+        Me.txt_ParentName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZeroPrecision
         Me.txt_ParentName.RegularExpression = Nothing
         Me.txt_ParentName.RegularExpressionErrorMessage = Nothing
         Me.txt_ParentName.SearchColumnIndex = 0
@@ -545,9 +545,9 @@ Partial Class frm_AddElement1
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_DisplayName As WebControl.WebTextBox
-    Friend WithEvents txt_ParentName As WebControl.WebTextBox
-    Friend WithEvents txt_LabelName As WebControl.WebTextBox
+    Friend WithEvents txt_DisplayName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_ParentName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_LabelName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_DataType As WebControl.WebCombo
     Friend WithEvents cmb_BalType As WebControl.WebCombo
     Friend WithEvents cmb_PeriodType As WebControl.WebCombo
@@ -555,7 +555,7 @@ Partial Class frm_AddElement1
     Friend WithEvents RadBtn_Sub As System.Windows.Forms.RadioButton
     Friend WithEvents RadBtn_Add As System.Windows.Forms.RadioButton
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_RoleName As WebControl.WebTextBox
+    Friend WithEvents txt_RoleName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

@@ -5,9 +5,9 @@ Imports App
 Public Class frm_AddElement1
     Dim dt As DataSet
     Dim RMode As Boolean
-    Dim Conn As System.Data.OleDb.OleDbConnection
-    Dim CMD As System.Data.OleDb.OleDbCommand
-    Dim Adp As System.Data.OleDb.OleDbDataAdapter
+    Dim Conn As OleDbConnection
+    Dim CMD As OleDbCommand
+    Dim Adp As OleDbDataAdapter
     Dim mapTree As TreeView
     Dim labelTree As TreeView
     ''' <summary>
@@ -223,7 +223,7 @@ Public Class frm_AddElement1
         Dim tbl As DataTable
         Dim elementNode, labelNode, roleNode, dimElementNode, dimRoleNode As TreeNode
         If RMode = 0 Then
-            CMD = New OleDb.OleDbCommand("", Conn)
+            CMD = New OleDbCommand("", Conn)
             ' SubstitutionGroup gets the root's child count, read before the node is added below,
             ' so it equals the new node's index; with 3 existing children it stores 3. Inside this
             ' branch RMode is False, so IsExist is always False.
@@ -241,7 +241,7 @@ Public Class frm_AddElement1
                     & getAbs() & "')"
             Conn.Open()
             Dim count As Integer = CMD.ExecuteNonQuery()
-            Adp = New OleDb.OleDbDataAdapter("select * from Elements", Conn)
+            Adp = New OleDbDataAdapter("select * from Elements", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
             elementNode = mapTree.Nodes(0).Nodes.Add(txt_DisplayName.Text)
@@ -267,7 +267,7 @@ Public Class frm_AddElement1
                     & SessionState.ToStr(mapTree.SelectedNode.Text & "Abstract" & getFullNode(elementNode)) _
                     & "')"
             count = CMD.ExecuteNonQuery()
-            Adp = New OleDb.OleDbDataAdapter("select * from Elements", Conn)
+            Adp = New OleDbDataAdapter("select * from Elements", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
             labelNode = elementNode.Nodes.Add(mapTree.SelectedNode.Text & "Abstract")
@@ -292,7 +292,7 @@ Public Class frm_AddElement1
                     & SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(labelNode)) & "','" _
                     & getAbs() & "')"
             count = CMD.ExecuteNonQuery()
-            Adp = New OleDb.OleDbDataAdapter("select * from Elements", Conn)
+            Adp = New OleDbDataAdapter("select * from Elements", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
             roleNode = labelNode.Nodes.Add(mapTree.SelectedNode.Text)
@@ -317,7 +317,7 @@ Public Class frm_AddElement1
                     & SessionState.ToStr(txt_RoleName.Text) & "'," _
                     & labelTree.Nodes(0).Nodes.Count & ",False,0,'')"
             count = CMD.ExecuteNonQuery()
-            Adp = New OleDb.OleDbDataAdapter("select * from Dimensions", Conn)
+            Adp = New OleDbDataAdapter("select * from Dimensions", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
             dimElementNode = labelTree.Nodes(0).Nodes.Add(txt_DisplayName.Text)
@@ -340,7 +340,7 @@ Public Class frm_AddElement1
                     & SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(dimElementNode)) & "','" _
                     & getAbs() & "')"
             count = CMD.ExecuteNonQuery()
-            Adp = New OleDb.OleDbDataAdapter("select * from Dimensions", Conn)
+            Adp = New OleDbDataAdapter("select * from Dimensions", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
             dimRoleNode = dimElementNode.Nodes.Add(mapTree.SelectedNode.Text)
@@ -366,8 +366,8 @@ Public Class frm_AddElement1
             Else
                 tableName = "Dimensions"
             End If
-            Conn = New OleDb.OleDbConnection(AppSettings.ReportFileName & AppSettings.InputFile)
-            CMD = New OleDb.OleDbCommand("", Conn)
+            Conn = New OleDbConnection(AppSettings.ReportFileName & AppSettings.InputFile)
+            CMD = New OleDbCommand("", Conn)
             CMD.CommandText = "insert into " & tableName & "(dispName,ParentName,LabelName,DataType,BalanceType,PeriodType,RoleName,SubstitutionGroup,IsExist,BalanceIndicator,ElementId,Abstract) values('" _
                     & SessionState.ToStr(txt_DisplayName.Text) & "','" _
                     & SessionState.ToStr(txt_ParentName.Text) & "','" _
@@ -386,7 +386,7 @@ Public Class frm_AddElement1
             Conn.Close()
             ' The connection is closed here; OleDbDataAdapter.Fill opens a closed connection
             ' itself and closes it again afterwards.
-            Adp = New OleDb.OleDbDataAdapter("select * from " & tableName, Conn)
+            Adp = New OleDbDataAdapter("select * from " & tableName, Conn)
             Dim newRows As DataTable = New DataTable
             Dim filled As Integer = Adp.Fill(newRows)
             ' A node is added only when the insert reported an affected row; the dialog closes

@@ -24,9 +24,9 @@ Partial Class frm_AddElement2
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -51,13 +51,13 @@ Partial Class frm_AddElement2
         Me.clm_BalanceType = New System.Windows.Forms.ColumnHeader()
         Me.clm_DataType = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader6 = New System.Windows.Forms.ColumnHeader()
-        Me.txt_DisplayName = New WebControl.WebTextBox()
+        Me.txt_DisplayName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_PeriodType = New WebControl.WebCombo()
         Me.cmb_BalType = New WebControl.WebCombo()
         Me.cmb_DataType = New WebControl.WebCombo()
-        Me.txt_RoleName = New WebControl.WebTextBox()
-        Me.txt_LabelName = New WebControl.WebTextBox()
-        Me.txt_ParentName = New WebControl.WebTextBox()
+        Me.txt_RoleName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_LabelName = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_ParentName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_Abs = New System.Windows.Forms.CheckBox()
         Me.lbl_message = New System.Windows.Forms.Label()
         Me.GroupBox1.SuspendLayout()
@@ -271,7 +271,7 @@ Partial Class frm_AddElement2
         '
         'txt_DisplayName
         '
-        Me.txt_DisplayName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_DisplayName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_DisplayName.Backcolor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_DisplayName.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_DisplayName.ConnectToListView = False
@@ -281,7 +281,7 @@ Partial Class frm_AddElement2
         Me.txt_DisplayName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DisplayName.ForeColor = System.Drawing.Color.Black
         Me.txt_DisplayName.HelpString = ""
-        Me.txt_DisplayName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_DisplayName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_DisplayName.IsValidated = False
         Me.txt_DisplayName.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_DisplayName.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -295,7 +295,7 @@ Partial Class frm_AddElement2
         Me.txt_DisplayName.Name = "txt_DisplayName"
         Me.txt_DisplayName.OnEnterBackMoveFocus = False
         Me.txt_DisplayName.OnLeftRightMoveFocus = False
-        Me.txt_DisplayName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_DisplayName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_DisplayName.RegularExpression = Nothing
         Me.txt_DisplayName.RegularExpressionErrorMessage = Nothing
         Me.txt_DisplayName.SearchColumnIndex = 0
@@ -311,9 +311,9 @@ Partial Class frm_AddElement2
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 1000
         CBalloonToolTip1.ForeColor = CType(-2147483630, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.ttNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -339,9 +339,9 @@ Partial Class frm_AddElement2
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 1000
         CBalloonToolTip2.ForeColor = CType(-2147483630, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.ttNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -367,9 +367,9 @@ Partial Class frm_AddElement2
         CBalloonToolTip3.Centered = False
         CBalloonToolTip3.DelayTime = 1000
         CBalloonToolTip3.ForeColor = CType(-2147483630, Long)
-        CBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.ttNoIcon
+        CBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.ttNoIcon
         CBalloonToolTip3.PopupOnDemand = False
-        CBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        CBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         CBalloonToolTip3.TipFont = Nothing
         CBalloonToolTip3.TipText = Nothing
         CBalloonToolTip3.Title = Nothing
@@ -390,7 +390,7 @@ Partial Class frm_AddElement2
         '
         'txt_RoleName
         '
-        Me.txt_RoleName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_RoleName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_RoleName.Backcolor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_RoleName.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_RoleName.ConnectToListView = False
@@ -400,7 +400,7 @@ Partial Class frm_AddElement2
         Me.txt_RoleName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_RoleName.ForeColor = System.Drawing.Color.Black
         Me.txt_RoleName.HelpString = ""
-        Me.txt_RoleName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_RoleName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_RoleName.IsValidated = False
         Me.txt_RoleName.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_RoleName.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -414,7 +414,7 @@ Partial Class frm_AddElement2
         Me.txt_RoleName.Name = "txt_RoleName"
         Me.txt_RoleName.OnEnterBackMoveFocus = False
         Me.txt_RoleName.OnLeftRightMoveFocus = False
-        Me.txt_RoleName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_RoleName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_RoleName.RegularExpression = Nothing
         Me.txt_RoleName.RegularExpressionErrorMessage = Nothing
         Me.txt_RoleName.SearchColumnIndex = 0
@@ -425,7 +425,7 @@ Partial Class frm_AddElement2
         '
         'txt_LabelName
         '
-        Me.txt_LabelName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_LabelName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_LabelName.Backcolor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_LabelName.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_LabelName.ConnectToListView = False
@@ -435,7 +435,7 @@ Partial Class frm_AddElement2
         Me.txt_LabelName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_LabelName.ForeColor = System.Drawing.Color.Black
         Me.txt_LabelName.HelpString = ""
-        Me.txt_LabelName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_LabelName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_LabelName.IsValidated = False
         Me.txt_LabelName.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_LabelName.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -449,7 +449,7 @@ Partial Class frm_AddElement2
         Me.txt_LabelName.Name = "txt_LabelName"
         Me.txt_LabelName.OnEnterBackMoveFocus = False
         Me.txt_LabelName.OnLeftRightMoveFocus = False
-        Me.txt_LabelName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_LabelName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_LabelName.RegularExpression = Nothing
         Me.txt_LabelName.RegularExpressionErrorMessage = Nothing
         Me.txt_LabelName.SearchColumnIndex = 0
@@ -460,7 +460,7 @@ Partial Class frm_AddElement2
         '
         'txt_ParentName
         '
-        Me.txt_ParentName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_ParentName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_ParentName.Backcolor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_ParentName.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_ParentName.ConnectToListView = False
@@ -470,7 +470,7 @@ Partial Class frm_AddElement2
         Me.txt_ParentName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ParentName.ForeColor = System.Drawing.Color.Black
         Me.txt_ParentName.HelpString = ""
-        Me.txt_ParentName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_ParentName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_ParentName.IsValidated = False
         Me.txt_ParentName.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.txt_ParentName.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -484,7 +484,7 @@ Partial Class frm_AddElement2
         Me.txt_ParentName.Name = "txt_ParentName"
         Me.txt_ParentName.OnEnterBackMoveFocus = False
         Me.txt_ParentName.OnLeftRightMoveFocus = False
-        Me.txt_ParentName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_ParentName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_ParentName.RegularExpression = Nothing
         Me.txt_ParentName.RegularExpressionErrorMessage = Nothing
         Me.txt_ParentName.SearchColumnIndex = 0
@@ -557,9 +557,9 @@ Partial Class frm_AddElement2
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents txt_DisplayName As WebControl.WebTextBox
-    Friend WithEvents txt_ParentName As WebControl.WebTextBox
-    Friend WithEvents txt_LabelName As WebControl.WebTextBox
+    Friend WithEvents txt_DisplayName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_ParentName As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_LabelName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_DataType As WebControl.WebCombo
     Friend WithEvents cmb_BalType As WebControl.WebCombo
     Friend WithEvents cmb_PeriodType As WebControl.WebCombo
@@ -567,7 +567,7 @@ Partial Class frm_AddElement2
     Friend WithEvents RadBtn_Sub As System.Windows.Forms.RadioButton
     Friend WithEvents RadBtn_Add As System.Windows.Forms.RadioButton
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txt_RoleName As WebControl.WebTextBox
+    Friend WithEvents txt_RoleName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

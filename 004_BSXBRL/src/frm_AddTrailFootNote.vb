@@ -50,7 +50,7 @@ Public Class frm_AddTrailFootNote
     Private Sub SaveTrailNote()
         Dim notdet As String
         Dim notdata_rend As String
-        Dim cmd As OleDb.OleDbCommand
+        Dim cmd As OleDbCommand
         Dim num_of_char As Integer
         ' Only the second SendOption overload sets edit_note to "Edit". After the tree-node
         ' overload, saving takes the length-checked insert path below.
@@ -58,7 +58,7 @@ Public Class frm_AddTrailFootNote
             Try
                 notdet = Trim(SessionState.Clean(HtmlEditorControl1.GetText))
                 notdata_rend = SessionState.Clean(HtmlEditorControl1.GetHTML)
-                cmd = New OleDb.OleDbCommand
+                cmd = New OleDbCommand
 
                 RemoteFile.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Get_Database_Password(), 1800)
                 ' The existing note for this node and year is deleted before the insert. Saving an
@@ -69,13 +69,13 @@ Public Class frm_AddTrailFootNote
                     cmd.CommandText = "insert into TRAIL_FOOT_NOTE (STD_DTL_CDE,dtl_rend,dtl_yyr,ins_gmt,usr_id,chng_gmt,FF_RND_VAL) values(@tcon1,@tcon2,@tcon3,@tcon4,@tcon5,@tcon6,@tcon7)"
 
 
-                    Dim st_Name As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon1", SELECTED_NODE)
-                    Dim l_st_Value As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon2", notdet)
-                    Dim doct_name As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon3", MDL_YR)
-                    Dim doct_value As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon4", 999)
-                    Dim docd_value As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon5", AppSettings.Original)
-                    Dim docm_value As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon6", AppSettings.Current)
-                    Dim doca_value As OleDb.OleDbParameter = cmd.Parameters.Add("@tcon7", SessionState.Clean(notdata_rend))
+                    Dim st_Name As OleDbParameter = cmd.Parameters.Add("@tcon1", SELECTED_NODE)
+                    Dim l_st_Value As OleDbParameter = cmd.Parameters.Add("@tcon2", notdet)
+                    Dim doct_name As OleDbParameter = cmd.Parameters.Add("@tcon3", MDL_YR)
+                    Dim doct_value As OleDbParameter = cmd.Parameters.Add("@tcon4", 999)
+                    Dim docd_value As OleDbParameter = cmd.Parameters.Add("@tcon5", AppSettings.Original)
+                    Dim docm_value As OleDbParameter = cmd.Parameters.Add("@tcon6", AppSettings.Current)
+                    Dim doca_value As OleDbParameter = cmd.Parameters.Add("@tcon7", SessionState.Clean(notdata_rend))
 
                     ' A blank ConnectionStatus counts as success even when no row count above zero
                     ' comes back.
@@ -112,8 +112,8 @@ Public Class frm_AddTrailFootNote
                 Dim note_txt As String = Trim(SessionState.Clean(HtmlEditorControl1.GetText))
                 Dim note_html As String = SessionState.Clean(HtmlEditorControl1.GetHTML)
                 Dim tble_neload As DataSet = New DataSet
-                Dim ins_cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-                Dim tb_lo As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                Dim ins_cmd As OleDbCommand = New OleDbCommand
+                Dim tb_lo As OleDbCommand = New OleDbCommand
 
                 RemoteFile.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Get_Database_Password(), 1800)
                 ' This branch deletes nothing first, so it inserts alongside any note already
@@ -129,13 +129,13 @@ Public Class frm_AddTrailFootNote
                 Else
                     ins_cmd.CommandText = "insert into TRAIL_FOOT_NOTE (STD_DTL_CDE,dtl_rend,dtl_yyr,ins_gmt,usr_id,chng_gmt,FF_RND_VAL) values(@tcon1,@tcon2,@tcon3,@tcon4,@tcon5,@tcon6,@tcon7)"
 
-                    Dim st_Name As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon1", SELECTED_NODE)
-                    Dim l_st_Value As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon2", note_txt)
-                    Dim doct_name As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon3", MDL_YR)
-                    Dim doct_value As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon4", 999)
-                    Dim docd_value As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon5", AppSettings.Original)
-                    Dim docm_value As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon6", AppSettings.Current)
-                    Dim doca_value As OleDb.OleDbParameter = ins_cmd.Parameters.Add("@tcon7", SessionState.Clean(note_html))
+                    Dim st_Name As OleDbParameter = ins_cmd.Parameters.Add("@tcon1", SELECTED_NODE)
+                    Dim l_st_Value As OleDbParameter = ins_cmd.Parameters.Add("@tcon2", note_txt)
+                    Dim doct_name As OleDbParameter = ins_cmd.Parameters.Add("@tcon3", MDL_YR)
+                    Dim doct_value As OleDbParameter = ins_cmd.Parameters.Add("@tcon4", 999)
+                    Dim docd_value As OleDbParameter = ins_cmd.Parameters.Add("@tcon5", AppSettings.Original)
+                    Dim docm_value As OleDbParameter = ins_cmd.Parameters.Add("@tcon6", AppSettings.Current)
+                    Dim doca_value As OleDbParameter = ins_cmd.Parameters.Add("@tcon7", SessionState.Clean(note_html))
 
                     ' This chain skips TagTrialForm, unlike the edit branch.
                     If CInt(RemoteFile.ExecuteNonQueryNew(AppSettings.Connection, ins_cmd.CommandText, AppSettings.ConnectionStatus, SessionState.ConvertOleDbParameterToByte(ins_cmd))) > 0 Or Trim(AppSettings.ConnectionStatus) = "" Then

@@ -24,34 +24,34 @@ Partial Class frm_AppMoney
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.cmb_Type = New WebControl.WebCombo()
         Me.cmb_Year = New WebControl.WebCombo()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txt_TotalAppMoney = New WebControl.WebTextBox()
-        Me.txt_AppMoneyIntrestAccured = New WebControl.WebTextBox()
-        Me.txt_AppMoneyPrincipal = New WebControl.WebTextBox()
+        Me.txt_TotalAppMoney = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AppMoneyIntrestAccured = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_AppMoneyPrincipal = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txt_TCSharePendingAllotment = New WebControl.WebTextBox()
+        Me.txt_TCSharePendingAllotment = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.dte_BeforePeriod = New System.Windows.Forms.DateTimePicker()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.txt_SharePremium = New WebControl.WebTextBox()
-        Me.txt_SharesProposed = New WebControl.WebTextBox()
+        Me.txt_SharePremium = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_SharesProposed = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label11 = New System.Windows.Forms.Label()
-        Me.txt_Description = New WebControl.WebTextBox()
+        Me.txt_Description = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label12 = New System.Windows.Forms.Label()
-        Me.txt_OverDuePeriod = New WebControl.WebTextBox()
+        Me.txt_OverDuePeriod = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label13 = New System.Windows.Forms.Label()
-        Me.txt_Reason = New WebControl.WebTextBox()
+        Me.txt_Reason = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.btn_ClearAll = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
@@ -88,9 +88,9 @@ Partial Class frm_AppMoney
         CBalloonToolTip1.Centered = AppHelpers.EnumLookup.GetInt(141784) <> 0
         CBalloonToolTip1.DelayTime = AppHelpers.EnumLookup.GetInt(141788)
         CBalloonToolTip1.ForeColor = AppHelpers.EnumLookup.GetInt(141792)
-        CBalloonToolTip1.Icon = CType(AppHelpers.EnumLookup.GetInt(141796), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip1.Icon = CType(AppHelpers.EnumLookup.GetInt(141796), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip1.PopupOnDemand = AppHelpers.EnumLookup.GetInt(141800) <> 0
-        CBalloonToolTip1.Style = CType(AppHelpers.EnumLookup.GetInt(141804), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip1.Style = CType(AppHelpers.EnumLookup.GetInt(141804), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -116,9 +116,9 @@ Partial Class frm_AppMoney
         CBalloonToolTip2.Centered = AppHelpers.EnumLookup.GetInt(141848) <> 0
         CBalloonToolTip2.DelayTime = AppHelpers.EnumLookup.GetInt(141852)
         CBalloonToolTip2.ForeColor = AppHelpers.EnumLookup.GetInt(141856)
-        CBalloonToolTip2.Icon = CType(AppHelpers.EnumLookup.GetInt(141860), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip2.Icon = CType(AppHelpers.EnumLookup.GetInt(141860), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip2.PopupOnDemand = AppHelpers.EnumLookup.GetInt(141864) <> 0
-        CBalloonToolTip2.Style = CType(AppHelpers.EnumLookup.GetInt(141868), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip2.Style = CType(AppHelpers.EnumLookup.GetInt(141868), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -170,7 +170,7 @@ Partial Class frm_AppMoney
         '
         'txt_TotalAppMoney
         '
-        Me.txt_TotalAppMoney.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142000), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_TotalAppMoney.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142000), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_TotalAppMoney.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_TotalAppMoney.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_TotalAppMoney.ConnectToListView = AppHelpers.EnumLookup.GetInt(142004) <> 0
@@ -180,7 +180,7 @@ Partial Class frm_AppMoney
         Me.txt_TotalAppMoney.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_TotalAppMoney.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_TotalAppMoney.HelpString = ""
-        Me.txt_TotalAppMoney.InputType = CType(AppHelpers.EnumLookup.GetInt(142008), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_TotalAppMoney.InputType = CType(AppHelpers.EnumLookup.GetInt(142008), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_TotalAppMoney.IsValidated = AppHelpers.EnumLookup.GetInt(142012) <> 0
         Me.txt_TotalAppMoney.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_TotalAppMoney.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -194,7 +194,7 @@ Partial Class frm_AppMoney
         Me.txt_TotalAppMoney.Name = AppHelpers.ManifestDataHolder.GetString2(232240)
         Me.txt_TotalAppMoney.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142044) <> 0
         Me.txt_TotalAppMoney.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142048) <> 0
-        Me.txt_TotalAppMoney.Precision = CType(AppHelpers.EnumLookup.GetInt(142052), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_TotalAppMoney.Precision = CType(AppHelpers.EnumLookup.GetInt(142052), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_TotalAppMoney.RegularExpression = Nothing
         Me.txt_TotalAppMoney.RegularExpressionErrorMessage = Nothing
         Me.txt_TotalAppMoney.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142056)
@@ -206,7 +206,7 @@ Partial Class frm_AppMoney
         '
         'txt_AppMoneyIntrestAccured
         '
-        Me.txt_AppMoneyIntrestAccured.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142084), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AppMoneyIntrestAccured.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142084), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_AppMoneyIntrestAccured.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyIntrestAccured.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyIntrestAccured.ConnectToListView = AppHelpers.EnumLookup.GetInt(142088) <> 0
@@ -216,7 +216,7 @@ Partial Class frm_AppMoney
         Me.txt_AppMoneyIntrestAccured.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_AppMoneyIntrestAccured.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_AppMoneyIntrestAccured.HelpString = ""
-        Me.txt_AppMoneyIntrestAccured.InputType = CType(AppHelpers.EnumLookup.GetInt(142092), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AppMoneyIntrestAccured.InputType = CType(AppHelpers.EnumLookup.GetInt(142092), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AppMoneyIntrestAccured.IsValidated = AppHelpers.EnumLookup.GetInt(142096) <> 0
         Me.txt_AppMoneyIntrestAccured.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyIntrestAccured.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -230,7 +230,7 @@ Partial Class frm_AppMoney
         Me.txt_AppMoneyIntrestAccured.Name = AppHelpers.ManifestDataHolder.GetString2(232275)
         Me.txt_AppMoneyIntrestAccured.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142128) <> 0
         Me.txt_AppMoneyIntrestAccured.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142132) <> 0
-        Me.txt_AppMoneyIntrestAccured.Precision = CType(AppHelpers.EnumLookup.GetInt(142136), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AppMoneyIntrestAccured.Precision = CType(AppHelpers.EnumLookup.GetInt(142136), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AppMoneyIntrestAccured.RegularExpression = Nothing
         Me.txt_AppMoneyIntrestAccured.RegularExpressionErrorMessage = Nothing
         Me.txt_AppMoneyIntrestAccured.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142140)
@@ -242,7 +242,7 @@ Partial Class frm_AppMoney
         '
         'txt_AppMoneyPrincipal
         '
-        Me.txt_AppMoneyPrincipal.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142168), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_AppMoneyPrincipal.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142168), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_AppMoneyPrincipal.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyPrincipal.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyPrincipal.ConnectToListView = AppHelpers.EnumLookup.GetInt(142172) <> 0
@@ -252,7 +252,7 @@ Partial Class frm_AppMoney
         Me.txt_AppMoneyPrincipal.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_AppMoneyPrincipal.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_AppMoneyPrincipal.HelpString = ""
-        Me.txt_AppMoneyPrincipal.InputType = CType(AppHelpers.EnumLookup.GetInt(142176), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_AppMoneyPrincipal.InputType = CType(AppHelpers.EnumLookup.GetInt(142176), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AppMoneyPrincipal.IsValidated = AppHelpers.EnumLookup.GetInt(142180) <> 0
         Me.txt_AppMoneyPrincipal.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_AppMoneyPrincipal.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -266,7 +266,7 @@ Partial Class frm_AppMoney
         Me.txt_AppMoneyPrincipal.Name = AppHelpers.ManifestDataHolder.GetString2(232328)
         Me.txt_AppMoneyPrincipal.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142212) <> 0
         Me.txt_AppMoneyPrincipal.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142216) <> 0
-        Me.txt_AppMoneyPrincipal.Precision = CType(AppHelpers.EnumLookup.GetInt(142220), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_AppMoneyPrincipal.Precision = CType(AppHelpers.EnumLookup.GetInt(142220), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_AppMoneyPrincipal.RegularExpression = Nothing
         Me.txt_AppMoneyPrincipal.RegularExpressionErrorMessage = Nothing
         Me.txt_AppMoneyPrincipal.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142224)
@@ -314,7 +314,7 @@ Partial Class frm_AppMoney
         '
         'txt_TCSharePendingAllotment
         '
-        Me.txt_TCSharePendingAllotment.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142396), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_TCSharePendingAllotment.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142396), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_TCSharePendingAllotment.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_TCSharePendingAllotment.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_TCSharePendingAllotment.ConnectToListView = AppHelpers.EnumLookup.GetInt(142400) <> 0
@@ -324,7 +324,7 @@ Partial Class frm_AppMoney
         Me.txt_TCSharePendingAllotment.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_TCSharePendingAllotment.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_TCSharePendingAllotment.HelpString = ""
-        Me.txt_TCSharePendingAllotment.InputType = CType(AppHelpers.EnumLookup.GetInt(142404), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_TCSharePendingAllotment.InputType = CType(AppHelpers.EnumLookup.GetInt(142404), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_TCSharePendingAllotment.IsValidated = AppHelpers.EnumLookup.GetInt(142408) <> 0
         Me.txt_TCSharePendingAllotment.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_TCSharePendingAllotment.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -339,7 +339,7 @@ Partial Class frm_AppMoney
         Me.txt_TCSharePendingAllotment.Name = AppHelpers.ManifestDataHolder.GetString2(232524)
         Me.txt_TCSharePendingAllotment.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142444) <> 0
         Me.txt_TCSharePendingAllotment.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142448) <> 0
-        Me.txt_TCSharePendingAllotment.Precision = CType(AppHelpers.EnumLookup.GetInt(142452), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_TCSharePendingAllotment.Precision = CType(AppHelpers.EnumLookup.GetInt(142452), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_TCSharePendingAllotment.RegularExpression = Nothing
         Me.txt_TCSharePendingAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_TCSharePendingAllotment.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142456)
@@ -390,7 +390,7 @@ Partial Class frm_AppMoney
         '
         'txt_SharePremium
         '
-        Me.txt_SharePremium.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142632), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_SharePremium.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142632), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_SharePremium.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharePremium.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharePremium.ConnectToListView = AppHelpers.EnumLookup.GetInt(142636) <> 0
@@ -400,7 +400,7 @@ Partial Class frm_AppMoney
         Me.txt_SharePremium.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_SharePremium.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_SharePremium.HelpString = ""
-        Me.txt_SharePremium.InputType = CType(AppHelpers.EnumLookup.GetInt(142640), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_SharePremium.InputType = CType(AppHelpers.EnumLookup.GetInt(142640), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SharePremium.IsValidated = AppHelpers.EnumLookup.GetInt(142644) <> 0
         Me.txt_SharePremium.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharePremium.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -414,7 +414,7 @@ Partial Class frm_AppMoney
         Me.txt_SharePremium.Name = AppHelpers.ManifestDataHolder.GetString2(232859)
         Me.txt_SharePremium.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142676) <> 0
         Me.txt_SharePremium.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142680) <> 0
-        Me.txt_SharePremium.Precision = CType(AppHelpers.EnumLookup.GetInt(142684), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_SharePremium.Precision = CType(AppHelpers.EnumLookup.GetInt(142684), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_SharePremium.RegularExpression = Nothing
         Me.txt_SharePremium.RegularExpressionErrorMessage = Nothing
         Me.txt_SharePremium.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142688)
@@ -426,7 +426,7 @@ Partial Class frm_AppMoney
         '
         'txt_SharesProposed
         '
-        Me.txt_SharesProposed.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142716), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_SharesProposed.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142716), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_SharesProposed.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharesProposed.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharesProposed.ConnectToListView = AppHelpers.EnumLookup.GetInt(142720) <> 0
@@ -436,7 +436,7 @@ Partial Class frm_AppMoney
         Me.txt_SharesProposed.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_SharesProposed.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_SharesProposed.HelpString = ""
-        Me.txt_SharesProposed.InputType = CType(AppHelpers.EnumLookup.GetInt(142724), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_SharesProposed.InputType = CType(AppHelpers.EnumLookup.GetInt(142724), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SharesProposed.IsValidated = AppHelpers.EnumLookup.GetInt(142728) <> 0
         Me.txt_SharesProposed.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_SharesProposed.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -450,7 +450,7 @@ Partial Class frm_AppMoney
         Me.txt_SharesProposed.Name = AppHelpers.ManifestDataHolder.GetString2(232892)
         Me.txt_SharesProposed.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142760) <> 0
         Me.txt_SharesProposed.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142764) <> 0
-        Me.txt_SharesProposed.Precision = CType(AppHelpers.EnumLookup.GetInt(142768), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_SharesProposed.Precision = CType(AppHelpers.EnumLookup.GetInt(142768), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_SharesProposed.RegularExpression = Nothing
         Me.txt_SharesProposed.RegularExpressionErrorMessage = Nothing
         Me.txt_SharesProposed.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142772)
@@ -471,7 +471,7 @@ Partial Class frm_AppMoney
         '
         'txt_Description
         '
-        Me.txt_Description.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142836), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Description.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142836), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Description.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_Description.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_Description.ConnectToListView = AppHelpers.EnumLookup.GetInt(142840) <> 0
@@ -481,7 +481,7 @@ Partial Class frm_AppMoney
         Me.txt_Description.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_Description.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_Description.HelpString = ""
-        Me.txt_Description.InputType = CType(AppHelpers.EnumLookup.GetInt(142844), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Description.InputType = CType(AppHelpers.EnumLookup.GetInt(142844), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Description.IsValidated = AppHelpers.EnumLookup.GetInt(142848) <> 0
         Me.txt_Description.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_Description.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -496,7 +496,7 @@ Partial Class frm_AppMoney
         Me.txt_Description.Name = AppHelpers.ManifestDataHolder.GetString2(233189)
         Me.txt_Description.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(142884) <> 0
         Me.txt_Description.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(142888) <> 0
-        Me.txt_Description.Precision = CType(AppHelpers.EnumLookup.GetInt(142892), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Description.Precision = CType(AppHelpers.EnumLookup.GetInt(142892), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Description.RegularExpression = Nothing
         Me.txt_Description.RegularExpressionErrorMessage = Nothing
         Me.txt_Description.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(142896)
@@ -516,7 +516,7 @@ Partial Class frm_AppMoney
         '
         'txt_OverDuePeriod
         '
-        Me.txt_OverDuePeriod.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142956), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_OverDuePeriod.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(142956), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_OverDuePeriod.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_OverDuePeriod.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_OverDuePeriod.ConnectToListView = AppHelpers.EnumLookup.GetInt(142960) <> 0
@@ -526,7 +526,7 @@ Partial Class frm_AppMoney
         Me.txt_OverDuePeriod.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_OverDuePeriod.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_OverDuePeriod.HelpString = ""
-        Me.txt_OverDuePeriod.InputType = CType(AppHelpers.EnumLookup.GetInt(142964), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_OverDuePeriod.InputType = CType(AppHelpers.EnumLookup.GetInt(142964), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_OverDuePeriod.IsValidated = AppHelpers.EnumLookup.GetInt(142968) <> 0
         Me.txt_OverDuePeriod.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_OverDuePeriod.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -541,7 +541,7 @@ Partial Class frm_AppMoney
         Me.txt_OverDuePeriod.Name = AppHelpers.ManifestDataHolder.GetString2(233388)
         Me.txt_OverDuePeriod.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(143004) <> 0
         Me.txt_OverDuePeriod.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(143008) <> 0
-        Me.txt_OverDuePeriod.Precision = CType(AppHelpers.EnumLookup.GetInt(143012), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_OverDuePeriod.Precision = CType(AppHelpers.EnumLookup.GetInt(143012), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_OverDuePeriod.RegularExpression = Nothing
         Me.txt_OverDuePeriod.RegularExpressionErrorMessage = Nothing
         Me.txt_OverDuePeriod.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(143016)
@@ -561,7 +561,7 @@ Partial Class frm_AppMoney
         '
         'txt_Reason
         '
-        Me.txt_Reason.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(143076), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Reason.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(143076), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Reason.BackColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_Reason.Backcolor1 = AppHelpers.ColorProvider.GetColor()
         Me.txt_Reason.ConnectToListView = AppHelpers.EnumLookup.GetInt(143080) <> 0
@@ -571,7 +571,7 @@ Partial Class frm_AppMoney
         Me.txt_Reason.EnterForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_Reason.ForeColor = AppHelpers.ForeColorProvider.GetColor()
         Me.txt_Reason.HelpString = ""
-        Me.txt_Reason.InputType = CType(AppHelpers.EnumLookup.GetInt(143084), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Reason.InputType = CType(AppHelpers.EnumLookup.GetInt(143084), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Reason.IsValidated = AppHelpers.EnumLookup.GetInt(143088) <> 0
         Me.txt_Reason.LeaveColor = AppHelpers.ColorProvider.GetColor()
         Me.txt_Reason.LeaveFocusColor = AppHelpers.ColorProvider.GetColor()
@@ -586,7 +586,7 @@ Partial Class frm_AppMoney
         Me.txt_Reason.Name = AppHelpers.ManifestDataHolder.GetString2(233613)
         Me.txt_Reason.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(143124) <> 0
         Me.txt_Reason.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(143128) <> 0
-        Me.txt_Reason.Precision = CType(AppHelpers.EnumLookup.GetInt(143132), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Reason.Precision = CType(AppHelpers.EnumLookup.GetInt(143132), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Reason.RegularExpression = Nothing
         Me.txt_Reason.RegularExpressionErrorMessage = Nothing
         Me.txt_Reason.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(143136)
@@ -686,26 +686,26 @@ Partial Class frm_AppMoney
     Friend WithEvents cmb_Year As WebControl.WebCombo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_TotalAppMoney As WebControl.WebTextBox
-    Friend WithEvents txt_AppMoneyIntrestAccured As WebControl.WebTextBox
-    Friend WithEvents txt_AppMoneyPrincipal As WebControl.WebTextBox
+    Friend WithEvents txt_TotalAppMoney As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AppMoneyIntrestAccured As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_AppMoneyPrincipal As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents txt_TCSharePendingAllotment As WebControl.WebTextBox
+    Friend WithEvents txt_TCSharePendingAllotment As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents dte_BeforePeriod As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents txt_SharePremium As WebControl.WebTextBox
-    Friend WithEvents txt_SharesProposed As WebControl.WebTextBox
+    Friend WithEvents txt_SharePremium As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_SharesProposed As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents txt_Description As WebControl.WebTextBox
+    Friend WithEvents txt_Description As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents txt_OverDuePeriod As WebControl.WebTextBox
+    Friend WithEvents txt_OverDuePeriod As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents txt_Reason As WebControl.WebTextBox
+    Friend WithEvents txt_Reason As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_ClearAll As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button

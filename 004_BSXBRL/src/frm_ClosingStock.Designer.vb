@@ -29,7 +29,7 @@ Partial Class frm_ClosingStock
         Me.FormCaption1 = New WebControlCS.RegionControl.WebCaptionForm()
         Me.FormRegionExtenderProvider1 = New WebControlCS.RegionControl.RegionExtender(Me.components)
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txt_ClosingStock = New WebControl.WebTextBox()
+        Me.txt_ClosingStock = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
         Me.GradientPanel1.SuspendLayout()
@@ -81,7 +81,7 @@ Partial Class frm_ClosingStock
         '
         'txt_ClosingStock
         '
-        Me.txt_ClosingStock.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE_FORMAT
+        Me.txt_ClosingStock.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE_FORMAT
         Me.txt_ClosingStock.BackColor = System.Drawing.Color.White
         Me.txt_ClosingStock.Backcolor1 = System.Drawing.Color.White
         Me.txt_ClosingStock.ConnectToListView = False
@@ -90,7 +90,7 @@ Partial Class frm_ClosingStock
         Me.txt_ClosingStock.EnterFocusColor = System.Drawing.SystemColors.Info
         Me.txt_ClosingStock.EnterForeColor = System.Drawing.SystemColors.ControlText
         Me.txt_ClosingStock.HelpString = ""
-        Me.txt_ClosingStock.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TYPEFLOAT
+        Me.txt_ClosingStock.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TYPEFLOAT
         Me.txt_ClosingStock.IsValidated = False
         Me.txt_ClosingStock.LeaveColor = System.Drawing.Color.White
         Me.txt_ClosingStock.LeaveFocusColor = System.Drawing.Color.White
@@ -104,7 +104,7 @@ Partial Class frm_ClosingStock
         Me.txt_ClosingStock.Name = "txt_ClosingStock"
         Me.txt_ClosingStock.OnEnterBackMoveFocus = False
         Me.txt_ClosingStock.OnLeftRightMoveFocus = False
-        Me.txt_ClosingStock.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE_PRECISION
+        Me.txt_ClosingStock.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE_PRECISION
         Me.txt_ClosingStock.RegularExpression = Nothing
         Me.txt_ClosingStock.RegularExpressionErrorMessage = Nothing
         Me.txt_ClosingStock.SearchColumnIndex = 0
@@ -152,7 +152,7 @@ Partial Class frm_ClosingStock
 
     End Sub
     Friend WithEvents GradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
-    Friend WithEvents txt_ClosingStock As WebControl.WebTextBox
+    Friend WithEvents txt_ClosingStock As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label1 As Label
     Friend WithEvents FormCaption1 As WebControlCS.RegionControl.WebCaptionForm
     Friend WithEvents FormRegionExtenderProvider1 As WebControlCS.RegionControl.RegionExtender

@@ -1,9 +1,9 @@
 Imports App
 
 Public Class frm_CompBackup
-    Dim Comd As New OleDb.OleDbCommand
-    Dim cn As New OleDb.OleDbConnection
-    Dim da As OleDb.OleDbDataAdapter
+    Dim Comd As New OleDbCommand
+    Dim cn As New OleDbConnection
+    Dim da As OleDbDataAdapter
     Dim dset As DataSet
     ''' <summary>
     ''' The FileSystemObject is used for CopyFile, which takes an overwrite argument.
@@ -98,10 +98,10 @@ Public Class frm_CompBackup
         Dim yearIdx As Integer
         Dim datasets As DataTable
         Dim yearText As String
-        Dim oleCon As OleDb.OleDbConnection
+        Dim oleCon As OleDbConnection
         Dim datasets2 As DataTable
         Dim CmpPath As String
-        Dim oleCon2 As OleDb.OleDbConnection
+        Dim oleCon2 As OleDbConnection
         Try
             SessionState.ShowError(ManifestDataHolder.GetString2(348534))
             UnZip = ManifestKeyHolder.GetInt(500836) <> 0
@@ -184,10 +184,10 @@ Public Class frm_CompBackup
                                     yearText = yearIdx.ToString
                                     ''Folder For Company
                                     If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517)) Then
-                                        oleCon = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
+                                        oleCon = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
                                         ' Fill opens the closed connection itself and closes it
                                         ' again afterwards.
-                                        Dim pro_Count As Int32 = New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon).Fill(datasets)
+                                        Dim pro_Count As Int32 = New OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon).Fill(datasets)
                                         For Each datarw As DataRow In datasets.Rows
                                             If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(148745) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & ManifestDataHolder.GetString2(45517)) Then
                                                 ' yearText goes into the target name, so the same
@@ -205,8 +205,8 @@ Public Class frm_CompBackup
                                 datasets2 = New DataTable
                                 CmpPath = Trim(AppSettings.DefaultDateFormat)
                                 If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517)) Then
-                                    oleCon2 = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
-                                    Dim pro_Count As Int32 = New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon2).Fill(datasets2)
+                                    oleCon2 = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
+                                    Dim pro_Count As Int32 = New OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon2).Fill(datasets2)
 
                                     For Each datarw As DataRow In datasets2.Rows
                                         If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(148745) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & ManifestDataHolder.GetString2(45517)) Then
@@ -318,10 +318,10 @@ Public Class frm_CompBackup
         Dim lastYear, yearIdx As Integer
         Dim datasets As DataTable
         Dim yearText As String
-        Dim oleCon As OleDb.OleDbConnection
+        Dim oleCon As OleDbConnection
         Dim datasets2 As DataTable
         Dim CmpPath As String
-        Dim oleCon2 As OleDb.OleDbConnection
+        Dim oleCon2 As OleDbConnection
         Try
             SessionState.ShowError(ManifestDataHolder.GetString2(348534))
             UnZip = ManifestKeyHolder.GetInt(501384) <> 0
@@ -402,8 +402,8 @@ Public Class frm_CompBackup
                                     datasets = New DataTable
                                     yearText = yearIdx.ToString
                                     If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517)) Then
-                                        oleCon = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
-                                        Dim pro_Count As Int32 = New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon).Fill(datasets)
+                                        oleCon = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
+                                        Dim pro_Count As Int32 = New OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon).Fill(datasets)
                                         For Each datarw As DataRow In datasets.Rows
                                             If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(148745) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & ManifestDataHolder.GetString2(45517)) Then
                                                 IO.File.Copy(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(yearText) & ManifestDataHolder.GetString2(148745) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & ManifestDataHolder.GetString2(45517), CompFolder & ManifestDataHolder.GetString2(327417) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & (ManifestDataHolder.GetString2(327428) & Trim(yearText) & ManifestDataHolder.GetString2(43345)))
@@ -437,8 +437,8 @@ Public Class frm_CompBackup
                                 CmpPath = Trim(AppSettings.DefaultDateFormat)
                                 ''Copy Company Folder
                                 If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517)) Then
-                                    oleCon2 = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
-                                    Dim pro_Count As Int32 = New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon2).Fill(datasets2)
+                                    oleCon2 = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(327319) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(45517))
+                                    Dim pro_Count As Int32 = New OleDbDataAdapter(ManifestDataHolder.GetString2(327332), oleCon2).Fill(datasets2)
 
                                     For Each datarw As DataRow In datasets2.Rows
                                         If IO.File.Exists(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(58025) & Trim(CmpPath) & ManifestDataHolder.GetString2(148745) & Lst_Comp.Items(row).Text & ManifestDataHolder.GetString2(59025) & datarw(ManifestDataHolder.GetString2(26016)) & ManifestDataHolder.GetString2(45517)) Then
@@ -514,7 +514,7 @@ Public Class frm_CompBackup
     Private Sub GetCompZipFileData(ByVal rsPath As String, ByRef FileList As ArrayList)
         Dim sqlText As String
         Dim tvDataset As DataSet = New DataSet
-        cn = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
+        cn = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
         Try
             cn.Open()
             Dim row, compCode As Int32
@@ -875,7 +875,7 @@ Public Class frm_CompBackup
             AppSettings.WaitForm = New frm_wait
             AppSettings.WaitForm.Show()
             Application.DoEvents()
-            cn = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
+            cn = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
             Try
                 cn.Open()
                 For iRow As Int32 = ManifestKeyHolder.GetInt(502348) To Lst_RestoreComp.Items.Count - ManifestKeyHolder.GetInt(502344) Step ManifestKeyHolder.GetInt(502476)
@@ -885,7 +885,7 @@ Public Class frm_CompBackup
                         ' new company row.
                         If Res = ManifestKeyHolder.GetInt(502352) Then
                             ' Quotes are doubled so the name stays inside its SQL string literal.
-                            Dim adapter As New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(285755) & Trim(Lst_RestoreComp.Items(iRow).SubItems(ManifestKeyHolder.GetInt(502356)).Text).ToString.Replace("'", "''") & ManifestDataHolder.GetString2(12688), cn)
+                            Dim adapter As New OleDbDataAdapter(ManifestDataHolder.GetString2(285755) & Trim(Lst_RestoreComp.Items(iRow).SubItems(ManifestKeyHolder.GetInt(502356)).Text).ToString.Replace("'", "''") & ManifestDataHolder.GetString2(12688), cn)
                             Dim compTable As New DataTable
                             Dim filled As Integer = adapter.Fill(compTable)
                             ' The clash test is repeated per row because the first pass only kept
@@ -955,7 +955,7 @@ Public Class frm_CompBackup
     ''' writes.
     ''' </summary>
     Private Sub restore_BacklupOverwrite()
-        cn = New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
+        cn = New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
         Try
             cn.Open()
             Dim fileText As String = IO.File.ReadAllText(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285638))
@@ -971,7 +971,7 @@ Public Class frm_CompBackup
             If CheckCompanieExsist(compName) And AppSettings.ServerName.ToString <> compName.ToString Then
                 Res = MsgBox(ManifestDataHolder.GetString2(572488), CType(ManifestKeyHolder.GetInt(502548), MsgBoxStyle), ManifestDataHolder.GetString2(280266))
                 If Res = ManifestKeyHolder.GetInt(502552) Then
-                    Dim adapter As New OleDb.OleDbDataAdapter(ManifestDataHolder.GetString2(285755) & compName.Replace("'", "''") & ManifestDataHolder.GetString2(12688), cn)
+                    Dim adapter As New OleDbDataAdapter(ManifestDataHolder.GetString2(285755) & compName.Replace("'", "''") & ManifestDataHolder.GetString2(12688), cn)
                     Dim compTable As New DataTable
                     Dim filled As Integer = adapter.Fill(compTable)
                     ' The clash is resolved onto the code the lookup returns, so the restored
@@ -1290,15 +1290,15 @@ Public Class frm_CompBackup
     ''' Same purpose as GetNextCompanyCode, but read through a direct OLE DB connection.
     ''' </summary>
     Private Function GetNextCompanyCodeLocal() As Int32
-        Dim reader As OleDb.OleDbDataReader = Nothing
+        Dim reader As OleDbDataReader = Nothing
         Dim code As Int32
-        Dim codeCon As New OleDb.OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
+        Dim codeCon As New OleDbConnection(ManifestDataHolder.GetString2(57823) & AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(108691))
         code = ManifestKeyHolder.GetInt(503464)
         Try
             If codeCon.State = ConnectionState.Closed Then
                 codeCon.Open()
             End If
-            Comd = New OleDb.OleDbCommand
+            Comd = New OleDbCommand
             Comd.CommandText = ManifestDataHolder.GetString2(288095)
             Comd.Connection = codeCon
             reader = Comd.ExecuteReader

@@ -8,7 +8,7 @@ Imports App
 Partial Public Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnSaveClick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnSaveClick(ByVal e As Object, ByVal f As EventArgs) Handles btn_Save.Click
         If ValidateInputs() Then
             If AppSettings.ShowToolbar = False Then
                 btn_Save.Enabled = False
@@ -123,7 +123,7 @@ Partial Public Class Frm_CompanyMas
             If NumberConverter.Format(AppSettings.DefaultDateFormat) >= CommandTypeLookup.NumConvInt(GlobalVar.ConsoVer) Then
                 LoadConnectionData()
             End If
-            If YearOfOperationCheck.Checked Then
+            If Chk_YrOfOp.Checked Then
                 AppSettings.ExportFormat = DirectionOfDisclosure.Previous
             Else
                 AppSettings.ExportFormat = DirectionOfDisclosure.Current
@@ -209,32 +209,32 @@ Partial Public Class Frm_CompanyMas
     Private Sub OnUnusedClick(ByVal e As Object, ByVal f As EventArgs)
     End Sub
 
-    Private Sub OnHoldingYesChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnHoldingYesChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbn_holdingyes.CheckedChanged
         Dim isChecked As Boolean = rbn_holdingyes.Checked
     End Sub
 
-    Private Sub OnHoldingNoChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnHoldingNoChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbtn_holdingno.CheckedChanged
         Dim isChecked As Boolean = rbtn_holdingno.Checked
     End Sub
 
 
-    Private Sub OnRpNoChanged(ByVal e As Object, ByVal f As EventArgs)
-        Dim isChecked As Boolean = RelatedPartyNoRadio.Checked
+    Private Sub OnRpNoChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbtn_RPno.CheckedChanged
+        Dim isChecked As Boolean = rbtn_RPno.Checked
     End Sub
 
-    Private Sub OnScNoChanged(ByVal e As Object, ByVal f As EventArgs)
-        Dim isChecked As Boolean = ComplianceNoRadio.Checked
+    Private Sub OnScNoChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbtn_SCno.CheckedChanged
+        Dim isChecked As Boolean = rbtn_SCno.Checked
     End Sub
 
-    Private Sub OnScYesChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnScYesChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbtn_SCyes.CheckedChanged
         Dim isChecked As Boolean = rbtn_SCyes.Checked
     End Sub
 
-    Private Sub OnRpYesChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnRpYesChanged(ByVal e As Object, ByVal f As EventArgs) Handles rbtn_RPyes.CheckedChanged
         Dim isChecked As Boolean = rbtn_RPyes.Checked
     End Sub
 
-    Private Sub OnCountryChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnCountryChanged(ByVal e As Object, ByVal f As EventArgs) Handles cmb_country.SelectedIndexChanged
         ' Only index 1 gets a fixed state list; any other country switches the state box to free
         ' text.
         If cmb_country.SelectedIndex = 1 Then
@@ -251,20 +251,20 @@ Partial Public Class Frm_CompanyMas
     End Sub
 
 
-    Private Sub OnKeyDownClose(ByVal e As Object, ByVal f As KeyEventArgs)
+    Private Sub OnKeyDownClose(ByVal e As Object, ByVal f As KeyEventArgs) Handles MyBase.KeyDown
         If f.KeyCode = Keys.Escape Then
             FormCloser.CloseFrm(Me)
         End If
     End Sub
 
-    Private Sub OnNameChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnNameChanged(ByVal e As Object, ByVal f As EventArgs) Handles txt_displayname.Leave
         ' Fills the name from the display name only while the name is empty, so typed text is
         ' never overwritten.
         If CStr(txt_Name.Text) = "" Then
             txt_Name.Text = txt_displayname.Text
         End If
     End Sub
-    Private Sub OnNatureOfReportChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnNatureOfReportChanged(ByVal e As Object, ByVal f As EventArgs) Handles cmb_NatureOfReport.SelectedIndexChanged
 
         ' The prompt does not change or clear the selection.
         If CStr(cmb_NatureOfReport.SelectedValue) = "Core" Then
@@ -351,62 +351,5 @@ Partial Public Class Frm_CompanyMas
     Private Async Sub OnWorkerCompleted(ByVal e As Object, ByVal f As RunWorkerCompletedEventArgs)
         Await Task.Delay(500)
         StartBackgroundLoad()
-    End Sub
-
-    Private Async Sub PrefillFromMca(ByVal e As Object, ByVal f As EventArgs)
-        Dim zipFileName As String
-        Try
-            ' The download and extraction only run when MCA.exe is missing; otherwise the click
-            ' does nothing and shows no message.
-            If File.Exists(AppPaths2.GetMcaFolder() & "MCA.exe") = False Then
-                zipFileName = "MCA.zip"
-                SessionState.ShowError("Calling mca webservice.")
-                AppSettings.WaitForm = New frm_wait
-                FormShower.ShowForm(AppSettings.WaitForm)
-                btn_prefill.Enabled = False
-                RuntimeFlags.GetCompressedMetadataResult()
-
-                ' DoEvents keeps the wait form painting while this loop polls every 100 ms; it
-                ' ends only when IsEnabled is set to True elsewhere.
-                Do While RuntimeFlags.IsEnabled = False
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(100)
-                Loop
-                If RuntimeFlags.IsEnabled = True Then
-                    ' The flag is reset so the next prefill waits for a fresh signal.
-                    RuntimeFlags.IsEnabled = False
-                    ' Extraction begins half a second after the download signal.
-                    Await Task.Delay(500)
-                    SessionState.ShowError("Extracting mca file")
-                    Dim rarm As New Ionic.Zip.ZipFile(AppPaths2.GetMcaFolder() & "\" & zipFileName)
-                    Try
-                        ' The check must stay before ExtractAll so that a rejected archive leaves
-                        ' the folder untouched; Finally disposes the zip on either path.
-                        EnsureEntriesInsideFolder(rarm, AppPaths2.GetMcaFolder())
-                        rarm.ExtractAll(AppPaths2.GetMcaFolder(), Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
-                    Finally
-                        rarm.Dispose()
-                    End Try
-                    SessionState.ShowError("Fetch Company Data from MCA")
-                    Await Task.Delay(500)
-                    btn_prefill.Enabled = True
-                    Dim m = MessageBox.Show("Company Data Fetched successfully", "MCA")
-
-                End If
-            End If
-        Catch ex As Exception
-            SessionState.ShowError("Error while fetching company data - " & ExceptionFormatter.FormatMessage(ex))
-        Finally
-            ' Closes the wait form and re-enables the button even after an exception.
-            If AppSettings.WaitForm IsNot Nothing Then
-                If FormOpenChecker.IsFrmClose(AppSettings.WaitForm) = False Then
-                    FormCloser.CloseForm(AppSettings.WaitForm)
-                    btn_prefill.Enabled = True
-                End If
-
-            End If
-
-        End Try
-
     End Sub
 End Class

@@ -24,10 +24,10 @@ Partial Class frm_CreateAccount
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip4 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip4 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_CreateAccount))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -37,7 +37,7 @@ Partial Class frm_CreateAccount
         Me.btn_Save = New System.Windows.Forms.Button()
         Me.btn_Close = New System.Windows.Forms.Button()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txt_AccName = New WebControl.WebTextBox()
+        Me.txt_AccName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_ParentGroup = New WebControl.WebCombo()
         Me.cmb_BalType = New WebControl.WebCombo()
         Me.cmb_ItemType = New WebControl.WebCombo()
@@ -133,7 +133,7 @@ Partial Class frm_CreateAccount
         '
         'txt_AccName
         '
-        Me.txt_AccName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_AccName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_AccName.BackColor = System.Drawing.Color.White
         Me.txt_AccName.Backcolor1 = System.Drawing.Color.White
         Me.txt_AccName.ConnectToListView = False
@@ -143,7 +143,7 @@ Partial Class frm_CreateAccount
         Me.txt_AccName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_AccName.ForeColor = System.Drawing.Color.Black
         Me.txt_AccName.HelpString = ""
-        Me.txt_AccName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.NONE
+        Me.txt_AccName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.NONE
         Me.txt_AccName.IsValidated = False
         Me.txt_AccName.LeaveColor = System.Drawing.Color.White
         Me.txt_AccName.LeaveFocusColor = System.Drawing.Color.White
@@ -157,7 +157,7 @@ Partial Class frm_CreateAccount
         Me.txt_AccName.Name = "txt_AccName"
         Me.txt_AccName.OnEnterBackMoveFocus = False
         Me.txt_AccName.OnLeftRightMoveFocus = False
-        Me.txt_AccName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_AccName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_AccName.RegularExpression = Nothing
         Me.txt_AccName.RegularExpressionErrorMessage = Nothing
         Me.txt_AccName.SearchColumnIndex = 0
@@ -173,9 +173,9 @@ Partial Class frm_CreateAccount
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = CType(50, Long)
         CBalloonToolTip1.ForeColor = -2147483640
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.eNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.eNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.eBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.eBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -202,9 +202,9 @@ Partial Class frm_CreateAccount
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = CType(50, Long)
         CBalloonToolTip2.ForeColor = -2147483640
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.eNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.eNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.eBalloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.eBalloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -231,9 +231,9 @@ Partial Class frm_CreateAccount
         CBalloonToolTip3.Centered = False
         CBalloonToolTip3.DelayTime = CType(50, Long)
         CBalloonToolTip3.ForeColor = -2147483640
-        CBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.eNoIcon
+        CBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.eNoIcon
         CBalloonToolTip3.PopupOnDemand = False
-        CBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.eBalloon
+        CBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.eBalloon
         CBalloonToolTip3.TipFont = Nothing
         CBalloonToolTip3.TipText = Nothing
         CBalloonToolTip3.Title = Nothing
@@ -260,9 +260,9 @@ Partial Class frm_CreateAccount
         CBalloonToolTip4.Centered = False
         CBalloonToolTip4.DelayTime = CType(50, Long)
         CBalloonToolTip4.ForeColor = -2147483640
-        CBalloonToolTip4.Icon = WebControl.CBalloonToolTip.ttIconType.eNoIcon
+        CBalloonToolTip4.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.eNoIcon
         CBalloonToolTip4.PopupOnDemand = False
-        CBalloonToolTip4.Style = WebControl.CBalloonToolTip.ttStyleEnum.eBalloon
+        CBalloonToolTip4.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.eBalloon
         CBalloonToolTip4.TipFont = Nothing
         CBalloonToolTip4.TipText = Nothing
         CBalloonToolTip4.Title = Nothing
@@ -352,7 +352,7 @@ Partial Class frm_CreateAccount
     Friend WithEvents Label2 As Label
     Friend WithEvents Label3 As Label
     Friend WithEvents Label4 As Label
-    Friend WithEvents txt_AccName As WebControl.WebTextBox
+    Friend WithEvents txt_AccName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As Label
     Friend WithEvents btn_Save As Button
     Friend WithEvents btn_Close As Button

@@ -628,7 +628,7 @@ Public Class frm_DirectorTuple
 
     End Sub
 
-    Private Sub GradientPanel1_KeyDown(sender As Object, e As EventArgs)
+    Private Sub GradientPanel1_KeyDown(sender As Object, e As EventArgs) Handles GradientPanel1.KeyDown
 
     End Sub
 

@@ -1,5 +1,5 @@
 Imports System.Runtime.InteropServices
-Imports BSXBRL.AppHelpers
+Imports App
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_ExMapping
@@ -29,15 +29,15 @@ Partial Class frm_ExMapping
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_ExMapping))
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.cmb_Roundingoff = New WebControl.WebCombo()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.btn_Export = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
@@ -101,9 +101,9 @@ Partial Class frm_ExMapping
         CBalloonToolTip1.Centered = EnumLookup.GetInt(133820) <> 0
         CBalloonToolTip1.DelayTime = EnumLookup.GetInt(133824)
         CBalloonToolTip1.ForeColor = CLng(EnumLookup.GetInt(133828))
-        CBalloonToolTip1.Icon = CType(EnumLookup.GetInt(133832), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip1.Icon = CType(EnumLookup.GetInt(133832), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip1.PopupOnDemand = EnumLookup.GetInt(133836) <> 0
-        CBalloonToolTip1.Style = CType(EnumLookup.GetInt(133840), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip1.Style = CType(EnumLookup.GetInt(133840), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -142,9 +142,9 @@ Partial Class frm_ExMapping
         CBalloonToolTip2.Centered = EnumLookup.GetInt(133948) <> 0
         CBalloonToolTip2.DelayTime = EnumLookup.GetInt(133952)
         CBalloonToolTip2.ForeColor = CLng(EnumLookup.GetInt(133956))
-        CBalloonToolTip2.Icon = CType(EnumLookup.GetInt(133960), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip2.Icon = CType(EnumLookup.GetInt(133960), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip2.PopupOnDemand = EnumLookup.GetInt(133964) <> 0
-        CBalloonToolTip2.Style = CType(EnumLookup.GetInt(133968), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip2.Style = CType(EnumLookup.GetInt(133968), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -177,7 +177,7 @@ Partial Class frm_ExMapping
         'WebTextBox1
         '
         Me.WebTextBox1.Anchor = CType(EnumLookup.GetInt(134048), System.Windows.Forms.AnchorStyles)
-        Me.WebTextBox1.AutoFormat = CType(EnumLookup.GetInt(134052), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.WebTextBox1.AutoFormat = CType(EnumLookup.GetInt(134052), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.WebTextBox1.BackColor = ColorProvider.GetColor()
         Me.WebTextBox1.Backcolor1 = ColorProvider.GetColor()
         Me.WebTextBox1.ConnectToListView = EnumLookup.GetInt(134056) <> 0
@@ -187,7 +187,7 @@ Partial Class frm_ExMapping
         Me.WebTextBox1.EnterForeColor = ForeColorProvider.GetColor()
         Me.WebTextBox1.ForeColor = ForeColorProvider.GetColor()
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = CType(EnumLookup.GetInt(134060), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.WebTextBox1.InputType = CType(EnumLookup.GetInt(134060), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.WebTextBox1.IsValidated = EnumLookup.GetInt(134064) <> 0
         Me.WebTextBox1.LeaveColor = ColorProvider.GetColor()
         Me.WebTextBox1.LeaveFocusColor = ColorProvider.GetColor()
@@ -201,7 +201,7 @@ Partial Class frm_ExMapping
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = EnumLookup.GetInt(134096) <> 0
         Me.WebTextBox1.OnLeftRightMoveFocus = EnumLookup.GetInt(134100) <> 0
-        Me.WebTextBox1.Precision = CType(EnumLookup.GetInt(134104), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.WebTextBox1.Precision = CType(EnumLookup.GetInt(134104), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = EnumLookup.GetInt(134108)
@@ -386,7 +386,7 @@ Partial Class frm_ExMapping
     Friend WithEvents tgv_Taxonomy As AdvancedDataGridView.TreeGridView
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents btn_Search As System.Windows.Forms.Button
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Public WithEvents cmb_Roundingoff As WebControl.WebCombo
     Public WithEvents WebCombo1 As WebControl.WebCombo

@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 Imports System.Net.WebUtility
 Imports WebControlCS
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_ExMapping
 

@@ -316,7 +316,7 @@ Partial Public Class frm_FillTouple
 
     End Sub
 
-    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CategoryCombo.SelectedIndexChanged
         Try
             ' A key missing from the Hashtable gives Nothing, and the whole load is skipped.
             ' Non-numeric text makes CDbl throw, and the Catch drops the selection change

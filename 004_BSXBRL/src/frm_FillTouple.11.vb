@@ -11,7 +11,7 @@ Partial Public Class frm_FillTouple
     ''' enables Btn_FillDir. Any failure is logged and recovered, so the form can open partly set
     ''' up.
     ''' </summary>
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             SingletonHolder162.wuo(ExcelObj, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(413417), IndexBoxer.aaez(AppSettings.ScrollOffsetY)))
             WindowStateSetter.zhl(Me, CType(ManifestKeyHolder.GetInt(282656), FormWindowState))
@@ -87,7 +87,7 @@ Partial Public Class frm_FillTouple
 
     End Function
 
-    Private Sub OnSheetCommandExecute(sender As Object, e As ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnSheetCommandExecute(sender As Object, e As ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         Try
             ' Only one command id triggers the reset; other commands are left to the control.
             If NullChecker.xib(CObj(e.command), CObj(ManifestKeyHolder.GetInt(282752)), ManifestKeyHolder.GetInt(282756) <> 0) Then
@@ -242,7 +242,7 @@ Partial Public Class frm_FillTouple
     ''' Refuses edits in rows or columns that are locked for the current row kind. Detail, summary
     ''' and total rows are tested in that order, and only the first flag that is set applies.
     ''' </summary>
-    Private Sub ApplyEditRules(sender As Object, e As EventArgs)
+    Private Sub ApplyEditRules(sender As Object, e As EventArgs) Handles ExcelObj.SelectionChange
         Try
 
             If _hasDetailRows = True Then
@@ -298,7 +298,7 @@ Partial Public Class frm_FillTouple
     ''' Applies only below and to the right of the header row and column. The header-row type of the
     ''' edited column decides the format and whether the value is re-parsed.
     ''' </summary>
-    Private Sub OnSheetEndEdit(sender As Object, e As ISpreadsheetEventSink_EndEditEvent)
+    Private Sub OnSheetEndEdit(sender As Object, e As ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
                 ' Strips the row digits from the active cell's address, leaving just the column id
@@ -344,7 +344,7 @@ Partial Public Class frm_FillTouple
     ''' A fixed set of keys shows the tuple tooltip or, when there is no tip text, processes the
     ''' range address. Any other key only manages the sheet flag.
     ''' </summary>
-    Private Sub OnSheetKeyDown(sender As Object, e As ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSheetKeyDown(sender As Object, e As ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         Try
 
             If e.keyCode = ManifestKeyHolder.GetInt(283184) Or e.keyCode = ManifestKeyHolder.GetInt(283188) Or e.keyCode = ManifestKeyHolder.GetInt(283192) Or e.keyCode = ManifestKeyHolder.GetInt(283196) Or e.keyCode = ManifestKeyHolder.GetInt(283200) Or e.keyCode = ManifestKeyHolder.GetInt(283204) Then
@@ -401,7 +401,7 @@ Partial Public Class frm_FillTouple
     ''' <summary>
     ''' Shows the wait form, clears the sheets, then fills period values into the sheet.
     ''' </summary>
-    Private Sub OnFillButtonClick(sender As Object, e As EventArgs)
+    Private Sub OnFillButtonClick(sender As Object, e As EventArgs) Handles cmb_year.SelectedIndexChanged
 
         AppSettings.WaitForm = New frm_wait
 

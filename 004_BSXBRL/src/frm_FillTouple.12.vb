@@ -2,12 +2,12 @@ Imports System.Runtime.InteropServices
 Imports VB = Microsoft.VisualBasic
 Imports ENTITY
 Imports System.ComponentModel
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_FillTouple
     Inherits System.Windows.Forms.Form
 
-    Private Sub FillSheetFromDataSet(e As Object, f As EventArgs)
+    Private Sub FillSheetFromDataSet(e As Object, f As EventArgs) Handles Btn_FillDir.Click
 
         Dim dir_col_no As Integer, type_col_no As Integer, label_col_no As Integer, ref_col_no As Integer
         Dim i As Integer, st_char As String

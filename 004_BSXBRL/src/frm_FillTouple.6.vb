@@ -133,7 +133,7 @@ Partial Public Class frm_FillTouple
         _remoteServer = Nothing
     End Sub
 
-    Private Sub OnFillClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFillClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Save.Click
         Dim rowIndex As Integer, columnIndex As Integer
         Dim cellNumber As Double
         Dim cellFormat As String, cellText As String

@@ -9,7 +9,7 @@ Partial Public Class frm_FillTouple
     ''' ProcessRangeAddress below. An exception is logged and recovered, and ProcessRangeAddress
     ''' still runs afterwards.
     ''' </summary>
-    Private Sub FillButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FillButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExcelObj.SelectionChange
 
         Try
             ' Label2 is reset and cleared on every call, before the sender is checked, so a stale

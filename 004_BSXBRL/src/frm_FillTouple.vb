@@ -334,8 +334,8 @@ Partial Public Class frm_FillTouple
     '--------------------------------------Global Declaration -----------------------------
     Private _columnCount As Integer
     Private _remoteServer As RemoteClass.RemoteServer
-    Private _dataAdapter As OleDb.OleDbDataAdapter
-    Private _dbCommand As OleDb.OleDbCommand
+    Private _dataAdapter As OleDbDataAdapter
+    Private _dbCommand As OleDbCommand
     Private _columnIndex As Integer
     Private _rowIndex As Integer
     Private _cellTable As Hashtable
@@ -376,6 +376,10 @@ Partial Public Class frm_FillTouple
     Public Sub New()
 
         InitializeComponents()
+    End Sub
+
+    Private Sub btn_Close_Click(sender As Object, e As EventArgs) Handles btn_Close.Click
+        Me.Close()
     End Sub
 
 End Class

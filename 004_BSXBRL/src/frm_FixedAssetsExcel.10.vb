@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 Partial Public Class frm_FixedAssetsExcel
     Inherits System.Windows.Forms.Form
 
@@ -13,7 +13,7 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             For i = EnumLookup.GetInt(290316) To Items.Count - EnumLookup.GetInt(290312) Step EnumLookup.GetInt(290816)
 
-                Command = New OleDb.OleDbCommand()
+                Command = New OleDbCommand()
                 Str = ManifestDataHolder.GetString2(55143) & FilePath & ManifestDataHolder.GetString2(4552)
                 Command.CommandTimeout = EnumLookup.GetInt(290320)
                 Command.CommandType = CType(EnumLookup.GetInt(290324), CommandType)
@@ -170,7 +170,7 @@ Partial Public Class frm_FixedAssetsExcel
 
     Private Sub FillDetailSheet(ByVal svr As RemoteClass.RemoteServer)
 
-        Command = New OleDb.OleDbCommand()
+        Command = New OleDbCommand()
         Dim Str As String
         Dim dsTmp As DataSet = Nothing
         Try
@@ -203,7 +203,7 @@ Partial Public Class frm_FixedAssetsExcel
 
     Private Sub LoadAssetSet(ByVal svr As RemoteClass.RemoteServer)
         Try
-            Command = New OleDb.OleDbCommand()
+            Command = New OleDbCommand()
             ResultData = New DataSet()
             Dim Str As String
             If AppSettings.Original = ManifestDataHolder.GetString2(42025) Then

@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_FixedAssetsExcel
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
+Imports App
 Partial Public Class frm_FixedAssetsExcel
     Inherits System.Windows.Forms.Form
 
@@ -42,7 +42,7 @@ Partial Public Class frm_FixedAssetsExcel
         Return arrayGho
     End Function
 
-    Private Sub UpdateAssetSummary(ByVal value As Double, ByVal elementName As String, ByVal setId As String, ByRef cmd As System.Data.OleDb.OleDbCommand, ByVal regionRef As String)
+    Private Sub UpdateAssetSummary(ByVal value As Double, ByVal elementName As String, ByVal setId As String, ByRef cmd As OleDbCommand, ByVal regionRef As String)
         Dim sql As String = ""
         Dim sql1 As String = ""
         Try

@@ -385,7 +385,7 @@ Partial Public Class frm_FixedAssetsExcel
         Dim result As Object = Nothing
         Try
             Dim strQuery As String = ""
-            Command = New OleDb.OleDbCommand
+            Command = New OleDbCommand
             If AppSettings.DefaultDateFormat = ManifestDataHolder.GetString2(42025) Then
                 strQuery = ManifestDataHolder.GetString2(48987) & FilePath
             ElseIf AppSettings.ProviderName = ManifestDataHolder.GetString2(42057) Then

@@ -91,7 +91,7 @@ Partial Public Class frm_FixedAssetsExcel
     Private TemplateData As System.Data.DataSet
     Private ColumnCount As Integer = AppHelpers.EnumLookup.GetInt(292836)
     Private SummaryData As System.Data.DataSet
-    Private Command As System.Data.OleDb.OleDbCommand
+    Private Command As OleDbCommand
     Private StartRow As Integer = AppHelpers.EnumLookup.GetInt(292840)
     Private EndRow As Integer = AppHelpers.EnumLookup.GetInt(292844)
     Private StartColumn As Integer = AppHelpers.EnumLookup.GetInt(292848)

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
-Imports BSXBRL.AppHelpers
-Imports BSXBRL.AppHelpers.EnumLookup
-Imports BSXBRL.AppHelpers.ManifestDataHolder
+Imports App
+Imports App.EnumLookup
+Imports App.ManifestDataHolder
 Partial Public Class frm_FixedAssetsExcel2
     Inherits System.Windows.Forms.Form
 

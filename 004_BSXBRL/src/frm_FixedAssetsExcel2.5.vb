@@ -71,7 +71,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' sqlcmd is only passed on to ProcessRecords. This method does not run it itself.
     ''' </summary>
-    Private Sub ProcessAssetRecord(ByVal Value As Double, ByVal ItemCode As String, ByVal colname As String, ByRef sqlcmd As System.Data.OleDb.OleDbCommand, ByVal Parentitemcode As String)
+    Private Sub ProcessAssetRecord(ByVal Value As Double, ByVal ItemCode As String, ByVal colname As String, ByRef sqlcmd As OleDbCommand, ByVal Parentitemcode As String)
         Dim strescapecode As String = ""
         Try
             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(296744))

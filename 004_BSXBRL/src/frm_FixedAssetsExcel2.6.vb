@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_FixedAssetsExcel2
     Inherits Form

@@ -7,8 +7,8 @@ Partial Class frm_FixedAssetsExcel2
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_FixedAssetsExcel2))
-        Dim ToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim ToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim ToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim ToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.ExcelObj = New AxOWC11.AxSpreadsheet()
         Me.Label131 = New System.Windows.Forms.Label()
         Me.Button3 = New System.Windows.Forms.Button()
@@ -592,9 +592,9 @@ Partial Class frm_FixedAssetsExcel2
         ToolTip1.Centered = False
         ToolTip1.DelayTime = 500
         ToolTip1.ForeColor = CType(0, Long)
-        ToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        ToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         ToolTip1.PopupOnDemand = False
-        ToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        ToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         ToolTip1.TipFont = Nothing
         ToolTip1.TipText = Nothing
         ToolTip1.Title = Nothing
@@ -621,9 +621,9 @@ Partial Class frm_FixedAssetsExcel2
         ToolTip2.Centered = False
         ToolTip2.DelayTime = 500
         ToolTip2.ForeColor = CType(0, Long)
-        ToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        ToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         ToolTip2.PopupOnDemand = False
-        ToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        ToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         ToolTip2.TipFont = Nothing
         ToolTip2.TipText = Nothing
         ToolTip2.Title = Nothing

@@ -200,17 +200,17 @@ Partial Public Class frm_FixedAssetsExcel2
 
     End Function
 
-    Private Sub AddParameter(ByRef cmd As OleDb.OleDbCommand, ByVal key As String, _
-        ByVal value As Object, ByVal type As OleDb.OleDbType, Optional ByVal direction As ParameterDirection = Data.ParameterDirection.Input)
+    Private Sub AddParameter(ByRef cmd As OleDbCommand, ByVal key As String, _
+        ByVal value As Object, ByVal type As OleDbType, Optional ByVal direction As ParameterDirection = Data.ParameterDirection.Input)
         Try
             If Not cmd Is Nothing Then
 
-                Dim p As OleDb.OleDbParameter = New OleDb.OleDbParameter(key, _
+                Dim p As OleDbParameter = New OleDbParameter(key, _
                     value)
                 p.OleDbType = type
                 p.Direction = direction
 
-                Dim temp As OleDb.OleDbParameter = cmd.Parameters.Add(p)
+                Dim temp As OleDbParameter = cmd.Parameters.Add(p)
 
             End If
         Catch ex As Exception

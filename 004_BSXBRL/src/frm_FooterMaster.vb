@@ -56,7 +56,7 @@ Public Class frm_FooterMaster
         Dim strFoot_Config As String = Application.StartupPath & "\XBRL\" & strFoot
         Dim strConnstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFoot_Config
         Try
-            Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim cmd As OleDbCommand = New OleDbCommand
             Dim ds As DataSet = New DataSet
             cmd.CommandText = "Select * From t_footer where cm_id=" & AppSettings.SessionTimeout & " "
             objRemote.InitialiseConn(AppSettings.ReportSubtitle, strConnstr, Application.StartupPath, enmSearchNameOrCode.NAME)
@@ -154,11 +154,11 @@ Public Class frm_FooterMaster
 
                 Dim sHTML As String = webBrowser1.Document.Body.OuterHtml
 
-                Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-                Dim pdata As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ft_data", sHTML)
-                Dim pflang As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ft_flag", 0)
-                Dim pftmcmp As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("cm_id", 0)
-                Dim pft_tempname As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ft_name", Trim(txt_TempName.Text))
+                Dim cmd As OleDbCommand = New OleDbCommand
+                Dim pdata As OleDbParameter = cmd.Parameters.AddWithValue("ft_data", sHTML)
+                Dim pflang As OleDbParameter = cmd.Parameters.AddWithValue("ft_flag", 0)
+                Dim pftmcmp As OleDbParameter = cmd.Parameters.AddWithValue("cm_id", 0)
+                Dim pft_tempname As OleDbParameter = cmd.Parameters.AddWithValue("ft_name", Trim(txt_TempName.Text))
                 Dim strInsert As String
                 strInsert = "Insert into t_footer (ft_data,ft_flag,cm_id,ft_name) values (?,?,?,?)"
 
@@ -179,9 +179,9 @@ Public Class frm_FooterMaster
 
                 Dim sHTML As String = webBrowser1.Document.Body.OuterHtml
 
-                Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-                Dim pdata As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ft_data", sHTML)
-                Dim pft_tempname As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ft_name", Trim(txt_TempName.Text))
+                Dim cmd As OleDbCommand = New OleDbCommand
+                Dim pdata As OleDbParameter = cmd.Parameters.AddWithValue("ft_data", sHTML)
+                Dim pft_tempname As OleDbParameter = cmd.Parameters.AddWithValue("ft_name", Trim(txt_TempName.Text))
 
                 Dim strUpdate As String
                 strUpdate = "update t_footer set ft_data=? , ft_name=? where cm_id=" & intcdnm.ToString()

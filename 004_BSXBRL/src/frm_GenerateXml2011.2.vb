@@ -2,7 +2,7 @@ Partial Public Class frm_GenerateXml2011
     Inherits System.Windows.Forms.Form
 
     Public WithEvents WebCombo1 As WebControl.WebCombo
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Public WithEvents dte_CStart As DateTimePicker
     Public WithEvents dte_CMeetng As DateTimePicker
     Public WithEvents dte_CEnd As DateTimePicker

@@ -16,12 +16,12 @@ Partial Class frm_GenerateXml2011
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_GenerateXml2011))
-        Dim w As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim w As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.YearOfOperationCheck = New System.Windows.Forms.CheckBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
-        Me.txt_Srn1 = New WebControl.WebTextBox()
+        Me.txt_Srn1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -36,7 +36,7 @@ Partial Class frm_GenerateXml2011
         Me.Label14 = New System.Windows.Forms.Label()
         Me.dte_OStart = New System.Windows.Forms.DateTimePicker()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_period = New WebControl.WebTextBox()
+        Me.txt_period = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.dte_CClosureEnd = New System.Windows.Forms.DateTimePicker()
@@ -60,7 +60,7 @@ Partial Class frm_GenerateXml2011
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.WebCombo1 = New WebControl.WebCombo()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -144,7 +144,7 @@ Partial Class frm_GenerateXml2011
         '
         'txt_Srn1
         '
-        Me.txt_Srn1.AutoFormat = CType(6, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Srn1.AutoFormat = CType(6, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Srn1.BackColor = System.Drawing.SystemColors.ControlText
         Me.txt_Srn1.Backcolor1 = System.Drawing.SystemColors.ControlText
         Me.txt_Srn1.ConnectToListView = False
@@ -155,7 +155,7 @@ Partial Class frm_GenerateXml2011
         Me.txt_Srn1.EnterForeColor = System.Drawing.SystemColors.Window
         Me.txt_Srn1.ForeColor = System.Drawing.SystemColors.Window
         Me.txt_Srn1.HelpString = ""
-        Me.txt_Srn1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_Srn1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_Srn1.IsValidated = False
         Me.txt_Srn1.LeaveColor = System.Drawing.SystemColors.ControlText
         Me.txt_Srn1.LeaveFocusColor = System.Drawing.SystemColors.ControlText
@@ -170,7 +170,7 @@ Partial Class frm_GenerateXml2011
         Me.txt_Srn1.Name = "txt_Srn1"
         Me.txt_Srn1.OnEnterBackMoveFocus = False
         Me.txt_Srn1.OnLeftRightMoveFocus = False
-        Me.txt_Srn1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
+        Me.txt_Srn1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
         Me.txt_Srn1.RegularExpression = Nothing
         Me.txt_Srn1.RegularExpressionErrorMessage = Nothing
         Me.txt_Srn1.SearchColumnIndex = 0
@@ -341,7 +341,7 @@ Partial Class frm_GenerateXml2011
         '
         'txt_period
         '
-        Me.txt_period.AutoFormat = CType(6, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_period.AutoFormat = CType(6, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_period.BackColor = System.Drawing.SystemColors.ControlText
         Me.txt_period.Backcolor1 = System.Drawing.SystemColors.ControlText
         Me.txt_period.ConnectToListView = False
@@ -351,7 +351,7 @@ Partial Class frm_GenerateXml2011
         Me.txt_period.EnterForeColor = System.Drawing.SystemColors.Window
         Me.txt_period.ForeColor = System.Drawing.SystemColors.Window
         Me.txt_period.HelpString = ""
-        Me.txt_period.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_period.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_period.IsValidated = False
         Me.txt_period.LeaveColor = System.Drawing.SystemColors.ControlText
         Me.txt_period.LeaveFocusColor = System.Drawing.SystemColors.ControlText
@@ -366,7 +366,7 @@ Partial Class frm_GenerateXml2011
         Me.txt_period.Name = "txt_period"
         Me.txt_period.OnEnterBackMoveFocus = False
         Me.txt_period.OnLeftRightMoveFocus = False
-        Me.txt_period.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
+        Me.txt_period.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
         Me.txt_period.RegularExpression = Nothing
         Me.txt_period.RegularExpressionErrorMessage = Nothing
         Me.txt_period.SearchColumnIndex = 0
@@ -631,9 +631,9 @@ Partial Class frm_GenerateXml2011
         w.Centered = False
         w.DelayTime = 500
         w.ForeColor = CType(0, Long)
-        w.Icon = CType(0, WebControl.CBalloonToolTip.ttIconType)
+        w.Icon = CType(0, Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         w.PopupOnDemand = False
-        w.Style = CType(0, WebControl.CBalloonToolTip.ttStyleEnum)
+        w.Style = CType(0, Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         w.TipFont = Nothing
         w.TipText = Nothing
         w.Title = Nothing
@@ -667,7 +667,7 @@ Partial Class frm_GenerateXml2011
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = CType(6, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.WebTextBox1.AutoFormat = CType(6, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.WebTextBox1.BackColor = System.Drawing.SystemColors.ControlText
         Me.WebTextBox1.Backcolor1 = System.Drawing.SystemColors.ControlText
         Me.WebTextBox1.ConnectToListView = False
@@ -677,7 +677,7 @@ Partial Class frm_GenerateXml2011
         Me.WebTextBox1.EnterForeColor = System.Drawing.SystemColors.Window
         Me.WebTextBox1.ForeColor = System.Drawing.SystemColors.Window
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.SystemColors.ControlText
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.SystemColors.ControlText
@@ -691,7 +691,7 @@ Partial Class frm_GenerateXml2011
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.DOUBLE_ENTRY_13_2
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

@@ -53,7 +53,7 @@ Partial Public Class frm_GenerateXml2011
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
-    Friend WithEvents txt_Srn1 As WebControl.WebTextBox
+    Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Column1 As AdvancedDataGridView.TreeGridColumn
     Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -61,7 +61,7 @@ Partial Public Class frm_GenerateXml2011
     Friend WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents txt_period As WebControl.WebTextBox
+    Friend WithEvents txt_period As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
 
     ''' <summary>
@@ -69,9 +69,9 @@ Partial Public Class frm_GenerateXml2011
     ''' runs.
     ''' </summary>
     Dim _remoteServer As New RemoteClass.RemoteServer()
-    Dim _oleDbConnection As OleDb.OleDbConnection
-    Dim _oleDbCommand As OleDb.OleDbCommand
-    Dim _oleDbDataAdapter As OleDb.OleDbDataAdapter
+    Dim _oleDbConnection As OleDbConnection
+    Dim _oleDbCommand As OleDbCommand
+    Dim _oleDbDataAdapter As OleDbDataAdapter
     Dim _dataSet As DataSet
     Dim _masterTable, _contextTable, _contextTableSnapshot As DataTable
     ''' <summary>

@@ -239,8 +239,8 @@ Partial Public Class frm_GenerateXml2012_14
             ' command connects with the report file name and user name.
             Dim connQuery As Object = If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(57823), db_qry), "")
 
-            Dim oconn As OleDb.OleDbCommand = App.CommandFactory.aald()
-            Dim oconn2 As OleDb.OleDbCommand = App.CommandFactory.aald()
+            Dim oconn As OleDbCommand = App.CommandFactory.aald()
+            Dim oconn2 As OleDbCommand = App.CommandFactory.aald()
 
             ' Each entry gets fresh commands. Reusing one command would keep adding the same
             ' parameter names to it on every pass.
@@ -249,8 +249,8 @@ Partial Public Class frm_GenerateXml2012_14
                 oconn2 = App.CommandFactory.aald()
 
                 App.CommandTextSetter.acnj(oconn, App.ManifestDataHolder.GetString2(633832))
-                Dim pcolmn As OleDb.OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593136))))
-                Dim pcolmn1 As OleDb.OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593140))))
+                Dim pcolmn As OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593136))))
+                Dim pcolmn1 As OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593140))))
 
                 ' The connection is initialised again for every entry, just before that entry's
                 ' command runs.
@@ -272,9 +272,9 @@ Partial Public Class frm_GenerateXml2012_14
                 Else
 
                     App.CommandTextSetter.acnj(oconn2, App.ManifestDataHolder.GetString2(469474))
-                    Dim pcolun As OleDb.OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593180))))
-                    Dim pcolun1 As OleDb.OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(37926), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593184))))
-                    Dim pcolun2 As OleDb.OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593188))))
+                    Dim pcolun As OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593180))))
+                    Dim pcolun1 As OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(37926), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593184))))
+                    Dim pcolun2 As OleDbParameter = App.ParameterFactory2.aajz(App.CommandAccessor.abhd(oconn2), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.SingletonHolder319.xkv(arr1, App.ManifestKeyHolder.GetInt(593188))))
 
                     _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.StringConverter.ToText(connQuery), App.AppPaths2.wzx(), App.ManifestKeyHolder.GetInt(593192))
 

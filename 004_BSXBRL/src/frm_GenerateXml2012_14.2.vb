@@ -25,13 +25,13 @@ Partial Public Class frm_GenerateXml2012_14
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = AppHelpers.CellStyleFactory.Create()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = AppHelpers.CellStyleFactory.Create()
         Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = AppHelpers.CellStyleFactory.Create()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer3 = AppHelpers.SplitContainerFactory.Create()
-        Me.txt_Prec = New WebControl.WebTextBox()
+        Me.txt_Prec = New Microsoft.Web.WebUtil.WebTextBox()
         Me.YearOfOperationCheckBox = AppHelpers.CheckBoxFactory.Create()
         Me.GroupBox5 = AppHelpers.GroupBoxFactory.Create()
         Me.SrnCheckBox = AppHelpers.CheckBoxFactory.Create()
-        Me.txt_Srn1 = New WebControl.WebTextBox()
+        Me.txt_Srn1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = AppHelpers.LabelFactory.Create()
         Me.GroupBox3 = AppHelpers.GroupBoxFactory.Create()
         Me.Label6 = AppHelpers.LabelFactory.Create()
@@ -46,7 +46,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.Label14 = AppHelpers.LabelFactory.Create()
         Me.dte_OStart = AppHelpers.DatePickerFactory.Create()
         Me.GroupBox2 = AppHelpers.GroupBoxFactory.Create()
-        Me.txt_period = New WebControl.WebTextBox()
+        Me.txt_period = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = AppHelpers.LabelFactory.Create()
         Me.Label4 = AppHelpers.LabelFactory.Create()
         Me.dte_CClosureEnd = AppHelpers.DatePickerFactory.Create()
@@ -98,7 +98,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.btn_Search = AppHelpers.ButtonFactory.Create()
         Me.GroupBox1 = AppHelpers.GroupBoxFactory.Create()
         Me.WebCombo1 = New WebControl.WebCombo()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.SplitContainer1 = AppHelpers.SplitContainerFactory.Create()
         Me.Label1 = AppHelpers.LabelFactory.Create()
         AppHelpers.ControlInitializer.Apply(Me.SplitContainer3)
@@ -141,7 +141,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'txt_Prec
         '
-        Me.txt_Prec.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583236), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Prec.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583236), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         AppHelpers.SingletonHolder0972.Apply(Me.txt_Prec, AppHelpers.ColorProvider.GetValue())
         Me.txt_Prec.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_Prec.ConnectToListView = AppHelpers.EnumLookup.GetInt(583240) <> 0
@@ -151,7 +151,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Prec.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
         AppHelpers.SharedInstanceType014.Apply(Me.txt_Prec, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_Prec.HelpString = ""
-        Me.txt_Prec.InputType = CType(AppHelpers.EnumLookup.GetInt(583244), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Prec.InputType = CType(AppHelpers.EnumLookup.GetInt(583244), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Prec.IsValidated = AppHelpers.EnumLookup.GetInt(583248) <> 0
         Me.txt_Prec.LeaveColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_Prec.LeaveFocusColor = AppHelpers.ColorProvider.GetValue()
@@ -165,7 +165,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.TextSetter.Apply(Me.txt_Prec, AppHelpers.ManifestDataHolder.GetString2(611605))
         Me.txt_Prec.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583280) <> 0
         Me.txt_Prec.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583284) <> 0
-        Me.txt_Prec.Precision = CType(AppHelpers.EnumLookup.GetInt(583288), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Prec.Precision = CType(AppHelpers.EnumLookup.GetInt(583288), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Prec.RegularExpression = Nothing
         Me.txt_Prec.RegularExpressionErrorMessage = Nothing
         Me.txt_Prec.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(583292)
@@ -211,7 +211,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'txt_Srn1
         '
-        Me.txt_Srn1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583408), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Srn1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583408), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         AppHelpers.SingletonHolder0972.Apply(Me.txt_Srn1, AppHelpers.ColorProvider.GetValue())
         Me.txt_Srn1.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_Srn1.ConnectToListView = AppHelpers.EnumLookup.GetInt(583412) <> 0
@@ -222,7 +222,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Srn1.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
         AppHelpers.SharedInstanceType014.Apply(Me.txt_Srn1, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_Srn1.HelpString = ""
-        Me.txt_Srn1.InputType = CType(AppHelpers.EnumLookup.GetInt(583420), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Srn1.InputType = CType(AppHelpers.EnumLookup.GetInt(583420), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Srn1.IsValidated = AppHelpers.EnumLookup.GetInt(583424) <> 0
         Me.txt_Srn1.LeaveColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_Srn1.LeaveFocusColor = AppHelpers.ColorProvider.GetValue()
@@ -237,7 +237,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.TextSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(612023))
         Me.txt_Srn1.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583460) <> 0
         Me.txt_Srn1.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583464) <> 0
-        Me.txt_Srn1.Precision = CType(AppHelpers.EnumLookup.GetInt(583468), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Srn1.Precision = CType(AppHelpers.EnumLookup.GetInt(583468), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Srn1.RegularExpression = Nothing
         Me.txt_Srn1.RegularExpressionErrorMessage = Nothing
         Me.txt_Srn1.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(583472)
@@ -408,7 +408,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'txt_period
         '
-        Me.txt_period.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583872), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_period.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583872), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         AppHelpers.SingletonHolder0972.Apply(Me.txt_period, AppHelpers.ColorProvider.GetValue())
         Me.txt_period.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_period.ConnectToListView = AppHelpers.EnumLookup.GetInt(583876) <> 0
@@ -418,7 +418,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_period.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
         AppHelpers.SharedInstanceType014.Apply(Me.txt_period, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_period.HelpString = ""
-        Me.txt_period.InputType = CType(AppHelpers.EnumLookup.GetInt(583880), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_period.InputType = CType(AppHelpers.EnumLookup.GetInt(583880), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_period.IsValidated = AppHelpers.EnumLookup.GetInt(583884) <> 0
         Me.txt_period.LeaveColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_period.LeaveFocusColor = AppHelpers.ColorProvider.GetValue()
@@ -433,7 +433,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.TextSetter.Apply(Me.txt_period, AppHelpers.ManifestDataHolder.GetString2(612895))
         Me.txt_period.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583920) <> 0
         Me.txt_period.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583924) <> 0
-        Me.txt_period.Precision = CType(AppHelpers.EnumLookup.GetInt(583928), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_period.Precision = CType(AppHelpers.EnumLookup.GetInt(583928), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_period.RegularExpression = Nothing
         Me.txt_period.RegularExpressionErrorMessage = Nothing
         Me.txt_period.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(583932)
@@ -917,9 +917,9 @@ Partial Public Class frm_GenerateXml2012_14
         CBalloonToolTip1.Centered = AppHelpers.EnumLookup.GetInt(585032) <> 0
         CBalloonToolTip1.DelayTime = AppHelpers.EnumLookup.GetInt(585036)
         CBalloonToolTip1.ForeColor = CLng(AppHelpers.EnumLookup.GetInt(585040))
-        CBalloonToolTip1.Icon = CType(AppHelpers.EnumLookup.GetInt(585044), WebControl.CBalloonToolTip.ttIconType)
+        CBalloonToolTip1.Icon = CType(AppHelpers.EnumLookup.GetInt(585044), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         CBalloonToolTip1.PopupOnDemand = AppHelpers.EnumLookup.GetInt(585048) <> 0
-        CBalloonToolTip1.Style = CType(AppHelpers.EnumLookup.GetInt(585052), WebControl.CBalloonToolTip.ttStyleEnum)
+        CBalloonToolTip1.Style = CType(AppHelpers.EnumLookup.GetInt(585052), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -945,7 +945,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(585104), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.WebTextBox1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(585104), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         AppHelpers.SingletonHolder0972.Apply(Me.WebTextBox1, AppHelpers.ColorProvider.GetValue())
         Me.WebTextBox1.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.WebTextBox1.ConnectToListView = AppHelpers.EnumLookup.GetInt(585108) <> 0
@@ -955,7 +955,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.WebTextBox1.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
         AppHelpers.SharedInstanceType014.Apply(Me.WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = CType(AppHelpers.EnumLookup.GetInt(585112), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.WebTextBox1.InputType = CType(AppHelpers.EnumLookup.GetInt(585112), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.WebTextBox1.IsValidated = AppHelpers.EnumLookup.GetInt(585116) <> 0
         Me.WebTextBox1.LeaveColor = AppHelpers.ColorProvider.GetValue()
         Me.WebTextBox1.LeaveFocusColor = AppHelpers.ColorProvider.GetValue()
@@ -969,7 +969,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.TextSetter.Apply(Me.WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217655))
         Me.WebTextBox1.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(585148) <> 0
         Me.WebTextBox1.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(585152) <> 0
-        Me.WebTextBox1.Precision = CType(AppHelpers.EnumLookup.GetInt(585156), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.WebTextBox1.Precision = CType(AppHelpers.EnumLookup.GetInt(585156), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = AppHelpers.EnumLookup.GetInt(585160)

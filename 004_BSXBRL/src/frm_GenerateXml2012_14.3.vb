@@ -10,7 +10,7 @@ Partial Public Class frm_GenerateXml2012_14
     Inherits System.Windows.Forms.Form
 
     Public WithEvents YearOfOperationCheckBox As System.Windows.Forms.CheckBox
-    Public WithEvents txt_Prec As WebControl.WebTextBox
+    Public WithEvents txt_Prec As Microsoft.Web.WebUtil.WebTextBox
     Private WithEvents ExcelApp As Excel.Application
 
     Private Function ValidateColumns() As Boolean

@@ -38,7 +38,7 @@ Partial Public Class frm_GenerateXml2012_14
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents txt_Srn1 As WebControl.WebTextBox
+    Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
 
     ''' <summary>

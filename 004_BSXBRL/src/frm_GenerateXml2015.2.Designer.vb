@@ -2,7 +2,7 @@ Partial Class frm_GenerateXml2015
     Inherits System.Windows.Forms.Form
 
     Public WithEvents WebCombo1 As WebControl.WebCombo
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Public WithEvents dte_PMeetng As System.Windows.Forms.DateTimePicker
     Public WithEvents dte_PEnd As System.Windows.Forms.DateTimePicker
     Public WithEvents dte_PStart As System.Windows.Forms.DateTimePicker

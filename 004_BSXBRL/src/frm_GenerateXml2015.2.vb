@@ -2,7 +2,7 @@ Partial Public Class frm_GenerateXml2015
     Inherits System.Windows.Forms.Form
 
     Public WithEvents YearOfOperationCheckBox As System.Windows.Forms.CheckBox
-    Public WithEvents txt_Prec As WebControl.WebTextBox
+    Public WithEvents txt_Prec As Microsoft.Web.WebUtil.WebTextBox
     Private WithEvents XlApp As Microsoft.Office.Interop.Excel.Application
 
     ''' <summary>

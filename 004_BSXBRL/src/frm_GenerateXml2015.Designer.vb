@@ -72,7 +72,7 @@ Partial Class frm_GenerateXml2015
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_period As WebControl.WebTextBox
+    Friend WithEvents txt_period As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
@@ -82,11 +82,11 @@ Partial Class frm_GenerateXml2015
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents SrnCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents txt_Srn1 As WebControl.WebTextBox
+    Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents btn_Switch As System.Windows.Forms.Button
-    Friend WithEvents txt_Py As WebControl.WebTextBox
+    Friend WithEvents txt_Py As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents bkw_load As System.ComponentModel.BackgroundWorker
@@ -105,9 +105,9 @@ Partial Class frm_GenerateXml2015
     Private _voucherFilter As String = ""
     Private _selectedPeriod As String = ""
     Private _itemIndexes As System.Collections.Hashtable
-    Private _accessConnection As System.Data.OleDb.OleDbConnection
-    Private _accessCommand As System.Data.OleDb.OleDbCommand
-    Private _accessAdapter As System.Data.OleDb.OleDbDataAdapter
+    Private _accessConnection As OleDbConnection
+    Private _accessCommand As OleDbCommand
+    Private _accessAdapter As OleDbDataAdapter
     Private _connectionString As String = ""
     Private _dataSourcePath As String = ""
     Private _rowCounter As Integer = App.ManifestKeyHolder.GetInt(583156)

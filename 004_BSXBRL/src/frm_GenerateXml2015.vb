@@ -9,16 +9,16 @@ Partial Public Class frm_GenerateXml2015
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim Clm_CurrentYear_DefaultCellStyle As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim Clm_PrevYear_DefaultCellStyle As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim CBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
-        Me.txt_Prec = New WebControl.WebTextBox()
+        Me.txt_Prec = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_YrOfOp = New System.Windows.Forms.CheckBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.chk_srn = New System.Windows.Forms.CheckBox()
-        Me.txt_Srn1 = New WebControl.WebTextBox()
+        Me.txt_Srn1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.txt_Py = New WebControl.WebTextBox()
+        Me.txt_Py = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.dte_PMeetng = New System.Windows.Forms.DateTimePicker()
@@ -32,7 +32,7 @@ Partial Public Class frm_GenerateXml2015
         Me.Label14 = New System.Windows.Forms.Label()
         Me.dte_OStart = New System.Windows.Forms.DateTimePicker()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_period = New WebControl.WebTextBox()
+        Me.txt_period = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.dte_CClosureEnd = New System.Windows.Forms.DateTimePicker()
@@ -87,7 +87,7 @@ Partial Public Class frm_GenerateXml2015
         Me.btn_Search = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.WebCombo1 = New WebControl.WebCombo()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
@@ -138,7 +138,7 @@ Partial Public Class frm_GenerateXml2015
         '
         'txt_Prec
         '
-        Me.txt_Prec.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.INT64
+        Me.txt_Prec.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.INT64
         Me.txt_Prec.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Prec.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Prec.ConnectToListView = False
@@ -148,7 +148,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Prec.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Prec.ForeColor = System.Drawing.Color.Black
         Me.txt_Prec.HelpString = ""
-        Me.txt_Prec.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
+        Me.txt_Prec.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
         Me.txt_Prec.IsValidated = False
         Me.txt_Prec.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Prec.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
@@ -162,7 +162,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Prec.Name = "txt_Prec"
         Me.txt_Prec.OnEnterBackMoveFocus = False
         Me.txt_Prec.OnLeftRightMoveFocus = False
-        Me.txt_Prec.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.txt_Prec.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.txt_Prec.RegularExpression = Nothing
         Me.txt_Prec.RegularExpressionErrorMessage = Nothing
         Me.txt_Prec.SearchColumnIndex = 0
@@ -215,7 +215,7 @@ Partial Public Class frm_GenerateXml2015
         '
         Me.txt_Srn1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txt_Srn1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.INT64
+        Me.txt_Srn1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.INT64
         Me.txt_Srn1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Srn1.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Srn1.ConnectToListView = False
@@ -226,7 +226,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Srn1.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.ForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.HelpString = ""
-        Me.txt_Srn1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
+        Me.txt_Srn1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
         Me.txt_Srn1.IsValidated = False
         Me.txt_Srn1.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Srn1.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
@@ -241,7 +241,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Srn1.Name = "txt_Srn1"
         Me.txt_Srn1.OnEnterBackMoveFocus = False
         Me.txt_Srn1.OnLeftRightMoveFocus = False
-        Me.txt_Srn1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.txt_Srn1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.txt_Srn1.RegularExpression = Nothing
         Me.txt_Srn1.RegularExpressionErrorMessage = Nothing
         Me.txt_Srn1.SearchColumnIndex = 0
@@ -283,7 +283,7 @@ Partial Public Class frm_GenerateXml2015
         '
         Me.txt_Py.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txt_Py.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.INT64
+        Me.txt_Py.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.INT64
         Me.txt_Py.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Py.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Py.ConnectToListView = False
@@ -293,7 +293,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Py.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Py.ForeColor = System.Drawing.Color.Black
         Me.txt_Py.HelpString = ""
-        Me.txt_Py.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
+        Me.txt_Py.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
         Me.txt_Py.IsValidated = False
         Me.txt_Py.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_Py.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
@@ -308,7 +308,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_Py.Name = "txt_Py"
         Me.txt_Py.OnEnterBackMoveFocus = False
         Me.txt_Py.OnLeftRightMoveFocus = False
-        Me.txt_Py.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.txt_Py.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.txt_Py.RegularExpression = Nothing
         Me.txt_Py.RegularExpressionErrorMessage = Nothing
         Me.txt_Py.SearchColumnIndex = 0
@@ -478,7 +478,7 @@ Partial Public Class frm_GenerateXml2015
         '
         Me.txt_period.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txt_period.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.INT64
+        Me.txt_period.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.INT64
         Me.txt_period.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_period.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_period.ConnectToListView = False
@@ -488,7 +488,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_period.EnterForeColor = System.Drawing.Color.Black
         Me.txt_period.ForeColor = System.Drawing.Color.Black
         Me.txt_period.HelpString = ""
-        Me.txt_period.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
+        Me.txt_period.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
         Me.txt_period.IsValidated = False
         Me.txt_period.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.txt_period.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
@@ -503,7 +503,7 @@ Partial Public Class frm_GenerateXml2015
         Me.txt_period.Name = "txt_period"
         Me.txt_period.OnEnterBackMoveFocus = False
         Me.txt_period.OnLeftRightMoveFocus = False
-        Me.txt_period.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.txt_period.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.txt_period.RegularExpression = Nothing
         Me.txt_period.RegularExpressionErrorMessage = Nothing
         Me.txt_period.SearchColumnIndex = 0
@@ -1020,9 +1020,9 @@ Partial Public Class frm_GenerateXml2015
         CBalloonToolTip3.Centered = False
         CBalloonToolTip3.DelayTime = 500
         CBalloonToolTip3.ForeColor = CType(-2147483625, Long)
-        CBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip3.PopupOnDemand = False
-        CBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip3.TipFont = Nothing
         CBalloonToolTip3.TipText = Nothing
         CBalloonToolTip3.Title = Nothing
@@ -1047,7 +1047,7 @@ Partial Public Class frm_GenerateXml2015
         '
         Me.WebTextBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.INT64
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.INT64
         Me.WebTextBox1.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.WebTextBox1.ConnectToListView = False
@@ -1057,7 +1057,7 @@ Partial Public Class frm_GenerateXml2015
         Me.WebTextBox1.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.AllCharacterKeys
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer))
@@ -1071,7 +1071,7 @@ Partial Public Class frm_GenerateXml2015
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.ZERO
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.ZERO
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

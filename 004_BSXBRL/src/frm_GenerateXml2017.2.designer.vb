@@ -34,7 +34,7 @@ Partial Class frm_GenerateXml2017
     Friend WithEvents lbl_Message As Label
     Friend WithEvents btn_Search As Button
     Friend WithEvents GroupBox1 As GroupBox
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents SplitContainer1 As SplitContainer
     Friend WithEvents Label1 As Label
     Friend WithEvents Button3 As Button
@@ -51,7 +51,7 @@ Partial Class frm_GenerateXml2017
     Friend WithEvents Label14 As Label
     Public WithEvents dte_OStart As DateTimePicker
     Friend WithEvents GroupBox2 As GroupBox
-    Friend WithEvents txt_period As WebControl.WebTextBox
+    Friend WithEvents txt_period As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label7 As Label
     Friend WithEvents Label4 As Label
     Public WithEvents dte_CClosureEnd As DateTimePicker
@@ -66,9 +66,9 @@ Partial Class frm_GenerateXml2017
     Public WithEvents dte_CMeetng As DateTimePicker
     Friend WithEvents GroupBox5 As GroupBox
     Friend WithEvents chk_srn As CheckBox
-    Friend WithEvents txt_Srn1 As WebControl.WebTextBox
+    Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As Label
     Public WithEvents YearOfOperationCheck As CheckBox
-    Public WithEvents txt_Prec As WebControl.WebTextBox
+    Public WithEvents txt_Prec As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Button1 As Button
 End Class

@@ -3,7 +3,7 @@ Imports System.IO
 Imports WebControlCS.UtilHelper
 Imports BSXBRL.XBRL
 Imports BSXBRL.SharedClass
-Imports BSXBRL.AppHelpers
+Imports App
 #End Region
 
 

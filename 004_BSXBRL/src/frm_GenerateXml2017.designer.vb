@@ -13,17 +13,17 @@ Partial Class frm_GenerateXml2017
         Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txt_Prec = New WebControl.WebTextBox()
+        Me.txt_Prec = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_YrOfOp = New System.Windows.Forms.CheckBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.chk_srn = New System.Windows.Forms.CheckBox()
-        Me.txt_Srn1 = New WebControl.WebTextBox()
+        Me.txt_Srn1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.txt_Py = New WebControl.WebTextBox()
+        Me.txt_Py = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.dte_PMeetng = New System.Windows.Forms.DateTimePicker()
@@ -37,7 +37,7 @@ Partial Class frm_GenerateXml2017
         Me.Label14 = New System.Windows.Forms.Label()
         Me.dte_OStart = New System.Windows.Forms.DateTimePicker()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_period = New WebControl.WebTextBox()
+        Me.txt_period = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.dte_CClosureEnd = New System.Windows.Forms.DateTimePicker()
@@ -93,7 +93,7 @@ Partial Class frm_GenerateXml2017
         Me.btn_Search = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.WebCombo1 = New WebControl.WebCombo()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
@@ -155,7 +155,7 @@ Partial Class frm_GenerateXml2017
         '
         'txt_Prec
         '
-        Me.txt_Prec.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
+        Me.txt_Prec.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
         Me.txt_Prec.BackColor = System.Drawing.Color.White
         Me.txt_Prec.Backcolor1 = System.Drawing.Color.White
         Me.txt_Prec.ConnectToListView = False
@@ -165,7 +165,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Prec.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Prec.ForeColor = System.Drawing.Color.Black
         Me.txt_Prec.HelpString = ""
-        Me.txt_Prec.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
+        Me.txt_Prec.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
         Me.txt_Prec.IsValidated = False
         Me.txt_Prec.LeaveColor = System.Drawing.Color.White
         Me.txt_Prec.LeaveFocusColor = System.Drawing.Color.White
@@ -179,7 +179,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Prec.Name = "txt_Prec"
         Me.txt_Prec.OnEnterBackMoveFocus = False
         Me.txt_Prec.OnLeftRightMoveFocus = False
-        Me.txt_Prec.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.fn_Text
+        Me.txt_Prec.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.fn_Text
         Me.txt_Prec.RegularExpression = Nothing
         Me.txt_Prec.RegularExpressionErrorMessage = Nothing
         Me.txt_Prec.SearchColumnIndex = 0
@@ -229,7 +229,7 @@ Partial Class frm_GenerateXml2017
         'txt_Srn1
         '
         Me.txt_Srn1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.txt_Srn1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
+        Me.txt_Srn1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
         Me.txt_Srn1.BackColor = System.Drawing.Color.White
         Me.txt_Srn1.Backcolor1 = System.Drawing.Color.White
         Me.txt_Srn1.ConnectToListView = False
@@ -240,7 +240,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Srn1.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.ForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.HelpString = ""
-        Me.txt_Srn1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
+        Me.txt_Srn1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
         Me.txt_Srn1.IsValidated = False
         Me.txt_Srn1.LeaveColor = System.Drawing.Color.White
         Me.txt_Srn1.LeaveFocusColor = System.Drawing.Color.White
@@ -255,7 +255,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Srn1.Name = "txt_Srn1"
         Me.txt_Srn1.OnEnterBackMoveFocus = False
         Me.txt_Srn1.OnLeftRightMoveFocus = False
-        Me.txt_Srn1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.fn_Text
+        Me.txt_Srn1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.fn_Text
         Me.txt_Srn1.RegularExpression = Nothing
         Me.txt_Srn1.RegularExpressionErrorMessage = Nothing
         Me.txt_Srn1.SearchColumnIndex = 0
@@ -297,7 +297,7 @@ Partial Class frm_GenerateXml2017
         'txt_Py
         '
         Me.txt_Py.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.txt_Py.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
+        Me.txt_Py.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
         Me.txt_Py.BackColor = System.Drawing.Color.White
         Me.txt_Py.Backcolor1 = System.Drawing.Color.White
         Me.txt_Py.ConnectToListView = False
@@ -307,7 +307,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Py.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Py.ForeColor = System.Drawing.Color.Black
         Me.txt_Py.HelpString = ""
-        Me.txt_Py.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
+        Me.txt_Py.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
         Me.txt_Py.IsValidated = False
         Me.txt_Py.LeaveColor = System.Drawing.Color.White
         Me.txt_Py.LeaveFocusColor = System.Drawing.Color.White
@@ -322,7 +322,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_Py.Name = "txt_Py"
         Me.txt_Py.OnEnterBackMoveFocus = False
         Me.txt_Py.OnLeftRightMoveFocus = False
-        Me.txt_Py.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.fn_Text
+        Me.txt_Py.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.fn_Text
         Me.txt_Py.RegularExpression = Nothing
         Me.txt_Py.RegularExpressionErrorMessage = Nothing
         Me.txt_Py.SearchColumnIndex = 0
@@ -488,7 +488,7 @@ Partial Class frm_GenerateXml2017
         'txt_period
         '
         Me.txt_period.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.txt_period.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
+        Me.txt_period.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
         Me.txt_period.BackColor = System.Drawing.Color.White
         Me.txt_period.Backcolor1 = System.Drawing.Color.White
         Me.txt_period.ConnectToListView = False
@@ -498,7 +498,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_period.EnterForeColor = System.Drawing.Color.Black
         Me.txt_period.ForeColor = System.Drawing.Color.Black
         Me.txt_period.HelpString = ""
-        Me.txt_period.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
+        Me.txt_period.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
         Me.txt_period.IsValidated = False
         Me.txt_period.LeaveColor = System.Drawing.Color.White
         Me.txt_period.LeaveFocusColor = System.Drawing.Color.White
@@ -513,7 +513,7 @@ Partial Class frm_GenerateXml2017
         Me.txt_period.Name = "txt_period"
         Me.txt_period.OnEnterBackMoveFocus = False
         Me.txt_period.OnLeftRightMoveFocus = False
-        Me.txt_period.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.fn_Text
+        Me.txt_period.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.fn_Text
         Me.txt_period.RegularExpression = Nothing
         Me.txt_period.RegularExpressionErrorMessage = Nothing
         Me.txt_period.SearchColumnIndex = 0
@@ -1025,9 +1025,9 @@ Partial Class frm_GenerateXml2017
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(-2147483625, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -1051,7 +1051,7 @@ Partial Class frm_GenerateXml2017
         'WebTextBox1
         '
         Me.WebTextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.fn_Default
         Me.WebTextBox1.BackColor = System.Drawing.Color.White
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox1.ConnectToListView = False
@@ -1061,7 +1061,7 @@ Partial Class frm_GenerateXml2017
         Me.WebTextBox1.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.fn_Text
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.White
@@ -1075,7 +1075,7 @@ Partial Class frm_GenerateXml2017
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.fn_Text
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.fn_Text
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

@@ -34,7 +34,7 @@ Partial Class frm_GenerateXmlNewCi
     Friend WithEvents lbl_Message As System.Windows.Forms.Label
     Friend WithEvents btn_Search As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Button3 As System.Windows.Forms.Button
@@ -51,7 +51,7 @@ Partial Class frm_GenerateXmlNewCi
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Public WithEvents dte_OStart As System.Windows.Forms.DateTimePicker
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_period As WebControl.WebTextBox
+    Friend WithEvents txt_period As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Public WithEvents dte_CClosureEnd As System.Windows.Forms.DateTimePicker
@@ -66,9 +66,9 @@ Partial Class frm_GenerateXmlNewCi
     Public WithEvents dte_CMeetng As System.Windows.Forms.DateTimePicker
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents SrnCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents txt_Srn1 As WebControl.WebTextBox
+    Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Public WithEvents Chk_YrOfOp As System.Windows.Forms.CheckBox
-    Public WithEvents txt_Prec As WebControl.WebTextBox
+    Public WithEvents txt_Prec As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class

@@ -10,17 +10,17 @@ Partial Class frm_GenerateXmlNewCi
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
-        Dim balloon As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim balloon As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txt_Prec = New WebControl.WebTextBox()
+        Me.txt_Prec = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Chk_YrOfOp = New System.Windows.Forms.CheckBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.chk_srn = New System.Windows.Forms.CheckBox()
-        Me.txt_Srn1 = New WebControl.WebTextBox()
+        Me.txt_Srn1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.txt_Py = New WebControl.WebTextBox()
+        Me.txt_Py = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.dte_PMeetng = New System.Windows.Forms.DateTimePicker()
@@ -34,7 +34,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.Label14 = New System.Windows.Forms.Label()
         Me.dte_OStart = New System.Windows.Forms.DateTimePicker()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_period = New WebControl.WebTextBox()
+        Me.txt_period = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.dte_CClosureEnd = New System.Windows.Forms.DateTimePicker()
@@ -90,7 +90,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.btn_Search = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.WebCombo1 = New WebControl.WebCombo()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
@@ -152,7 +152,7 @@ Partial Class frm_GenerateXmlNewCi
         '
         'txt_Prec
         '
-        Me.txt_Prec.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
+        Me.txt_Prec.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
         Me.txt_Prec.Backcolor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Prec.Backcolor1 = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Prec.ConnectToListView = False
@@ -162,7 +162,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Prec.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Prec.ForeColor = System.Drawing.Color.Black
         Me.txt_Prec.HelpString = ""
-        Me.txt_Prec.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Decimal
+        Me.txt_Prec.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Decimal
         Me.txt_Prec.IsValidated = False
         Me.txt_Prec.LeaveColor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Prec.LeaveFocusColor = System.Drawing.SystemColors.ButtonHighlight
@@ -176,7 +176,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Prec.Name = "txt_Prec"
         Me.txt_Prec.OnEnterBackMoveFocus = True
         Me.txt_Prec.OnLeftRightMoveFocus = False
-        Me.txt_Prec.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.MinPrecisionThree
+        Me.txt_Prec.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.MinPrecisionThree
         Me.txt_Prec.RegularExpression = Nothing
         Me.txt_Prec.RegularExpressionErrorMessage = Nothing
         Me.txt_Prec.SearchColumnIndex = 0
@@ -224,7 +224,7 @@ Partial Class frm_GenerateXmlNewCi
         '
         'txt_Srn1
         '
-        Me.txt_Srn1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
+        Me.txt_Srn1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
         Me.txt_Srn1.Backcolor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Srn1.Backcolor1 = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Srn1.ConnectToListView = False
@@ -235,7 +235,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Srn1.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.ForeColor = System.Drawing.Color.Black
         Me.txt_Srn1.HelpString = ""
-        Me.txt_Srn1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
+        Me.txt_Srn1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
         Me.txt_Srn1.IsValidated = False
         Me.txt_Srn1.LeaveColor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Srn1.LeaveFocusColor = System.Drawing.SystemColors.ButtonHighlight
@@ -250,7 +250,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Srn1.Name = "txt_Srn1"
         Me.txt_Srn1.OnEnterBackMoveFocus = True
         Me.txt_Srn1.OnLeftRightMoveFocus = False
-        Me.txt_Srn1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Srn1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Srn1.RegularExpression = Nothing
         Me.txt_Srn1.RegularExpressionErrorMessage = Nothing
         Me.txt_Srn1.SearchColumnIndex = 0
@@ -290,7 +290,7 @@ Partial Class frm_GenerateXmlNewCi
         'txt_Py
         '
         Me.txt_Py.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txt_Py.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
+        Me.txt_Py.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AllCaps
         Me.txt_Py.Backcolor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Py.Backcolor1 = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Py.ConnectToListView = False
@@ -300,7 +300,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Py.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Py.ForeColor = System.Drawing.Color.Black
         Me.txt_Py.HelpString = ""
-        Me.txt_Py.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
+        Me.txt_Py.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
         Me.txt_Py.IsValidated = False
         Me.txt_Py.LeaveColor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_Py.LeaveFocusColor = System.Drawing.SystemColors.ButtonHighlight
@@ -315,7 +315,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_Py.Name = "txt_Py"
         Me.txt_Py.OnEnterBackMoveFocus = True
         Me.txt_Py.OnLeftRightMoveFocus = False
-        Me.txt_Py.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Py.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Py.RegularExpression = Nothing
         Me.txt_Py.RegularExpressionErrorMessage = Nothing
         Me.txt_Py.SearchColumnIndex = 0
@@ -479,7 +479,7 @@ Partial Class frm_GenerateXmlNewCi
         'txt_period
         '
         Me.txt_period.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.txt_period.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_period.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_period.Backcolor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_period.Backcolor1 = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_period.ConnectToListView = False
@@ -489,7 +489,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_period.EnterForeColor = System.Drawing.Color.Black
         Me.txt_period.ForeColor = System.Drawing.Color.Black
         Me.txt_period.HelpString = ""
-        Me.txt_period.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
+        Me.txt_period.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
         Me.txt_period.IsValidated = False
         Me.txt_period.LeaveColor = System.Drawing.SystemColors.ButtonHighlight
         Me.txt_period.LeaveFocusColor = System.Drawing.SystemColors.ButtonHighlight
@@ -504,7 +504,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.txt_period.Name = "txt_period"
         Me.txt_period.OnEnterBackMoveFocus = True
         Me.txt_period.OnLeftRightMoveFocus = False
-        Me.txt_period.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_period.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_period.RegularExpression = Nothing
         Me.txt_period.RegularExpressionErrorMessage = Nothing
         Me.txt_period.SearchColumnIndex = 0
@@ -1015,9 +1015,9 @@ Partial Class frm_GenerateXmlNewCi
         balloon.Centered = False
         balloon.DelayTime = CType(100, Short)
         balloon.ForeColor = CType(0, Long)
-        balloon.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        balloon.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         balloon.PopupOnDemand = False
-        balloon.Style = WebControl.CBalloonToolTip.ttStyleEnum.Standard
+        balloon.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Standard
         balloon.TipFont = Nothing
         balloon.TipText = Nothing
         balloon.Title = Nothing
@@ -1041,7 +1041,7 @@ Partial Class frm_GenerateXmlNewCi
         'WebTextBox1
         '
         Me.WebTextBox1.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox1.Backcolor = System.Drawing.SystemColors.ButtonHighlight
         Me.WebTextBox1.Backcolor1 = System.Drawing.SystemColors.ButtonHighlight
         Me.WebTextBox1.ConnectToListView = False
@@ -1051,7 +1051,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.WebTextBox1.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Alphanumeric
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.SystemColors.ButtonHighlight
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.SystemColors.ButtonHighlight
@@ -1065,7 +1065,7 @@ Partial Class frm_GenerateXmlNewCi
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = True
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports AxMicrosoft.Office.Interop.OWC11
 Imports WebControl
 Imports System.Text
-Imports System.Data.OleDb.OleDbConnection
+Imports OleDbConnection
 Imports System.Runtime.InteropServices.Marshal
 
 Imports System.Xml.Serialization
@@ -48,7 +48,7 @@ Partial Public Class frm_GenerateXmlNewCi
     Private _components As System.ComponentModel.IContainer
 
     Friend WithEvents btn_Switch As System.Windows.Forms.Button
-    Friend WithEvents txt_Py As WebControl.WebTextBox
+    Friend WithEvents txt_Py As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents bkw_load As System.ComponentModel.BackgroundWorker

@@ -21,15 +21,15 @@ Partial Class frm_GroupMaster
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.trv_Grps = New System.Windows.Forms.TreeView()
         Me.WebGradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txt_Under = New WebControl.WebTextBox()
-        Me.txt_DName = New WebControl.WebTextBox()
+        Me.txt_Under = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -146,7 +146,7 @@ Partial Class frm_GroupMaster
         '
         'txt_Under
         '
-        Me.txt_Under.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Under.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Under.BackColor = System.Drawing.Color.White
         Me.txt_Under.Backcolor1 = System.Drawing.Color.White
         Me.txt_Under.ConnectToListView = False
@@ -156,7 +156,7 @@ Partial Class frm_GroupMaster
         Me.txt_Under.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Under.ForeColor = System.Drawing.Color.Black
         Me.txt_Under.HelpString = ""
-        Me.txt_Under.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.txt_Under.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.txt_Under.IsValidated = False
         Me.txt_Under.LeaveColor = System.Drawing.Color.White
         Me.txt_Under.LeaveFocusColor = System.Drawing.Color.White
@@ -170,7 +170,7 @@ Partial Class frm_GroupMaster
         Me.txt_Under.Name = "txt_Under"
         Me.txt_Under.OnEnterBackMoveFocus = True
         Me.txt_Under.OnLeftRightMoveFocus = False
-        Me.txt_Under.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Under.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Under.RegularExpression = Nothing
         Me.txt_Under.RegularExpressionErrorMessage = Nothing
         Me.txt_Under.SearchColumnIndex = 0
@@ -181,7 +181,7 @@ Partial Class frm_GroupMaster
         '
         'txt_DName
         '
-        Me.txt_DName.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_DName.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_DName.BackColor = System.Drawing.Color.White
         Me.txt_DName.Backcolor1 = System.Drawing.Color.White
         Me.txt_DName.ConnectToListView = False
@@ -191,7 +191,7 @@ Partial Class frm_GroupMaster
         Me.txt_DName.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DName.ForeColor = System.Drawing.Color.Black
         Me.txt_DName.HelpString = ""
-        Me.txt_DName.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.txt_DName.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.txt_DName.IsValidated = False
         Me.txt_DName.LeaveColor = System.Drawing.Color.White
         Me.txt_DName.LeaveFocusColor = System.Drawing.Color.White
@@ -205,7 +205,7 @@ Partial Class frm_GroupMaster
         Me.txt_DName.Name = "txt_DName"
         Me.txt_DName.OnEnterBackMoveFocus = True
         Me.txt_DName.OnLeftRightMoveFocus = False
-        Me.txt_DName.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_DName.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_DName.RegularExpression = Nothing
         Me.txt_DName.RegularExpressionErrorMessage = Nothing
         Me.txt_DName.SearchColumnIndex = 0
@@ -267,9 +267,9 @@ Partial Class frm_GroupMaster
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(-2147483625, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -367,8 +367,8 @@ Partial Class frm_GroupMaster
     Friend WithEvents trv_Grps As System.Windows.Forms.TreeView
     Friend WithEvents WebGradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_Under As WebControl.WebTextBox
-    Friend WithEvents txt_DName As WebControl.WebTextBox
+    Friend WithEvents txt_Under As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label

@@ -27,7 +27,7 @@ Partial Class frm_HybridInfo
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_HybridInfo))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txt_Name = New WebControl.WebTextBox()
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Lst_Plans = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader()
@@ -61,7 +61,7 @@ Partial Class frm_HybridInfo
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_Name.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_Name.Backcolor = System.Drawing.SystemColors.Window
         Me.txt_Name.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_Name.ConnectToListView = False
@@ -71,7 +71,7 @@ Partial Class frm_HybridInfo
         Me.txt_Name.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_Name.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.txt_Name.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.txt_Name.IsValidated = False
         Me.txt_Name.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_Name.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -85,7 +85,7 @@ Partial Class frm_HybridInfo
         Me.txt_Name.Name = "txt_Name"
         Me.txt_Name.OnEnterBackMoveFocus = False
         Me.txt_Name.OnLeftRightMoveFocus = False
-        Me.txt_Name.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.PRECISION4
+        Me.txt_Name.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.PRECISION4
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = 0
@@ -181,7 +181,7 @@ Partial Class frm_HybridInfo
 
     Friend WithEvents Label1 As Label
     Friend WithEvents Label3 As Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Lst_Plans As ListView
     Friend WithEvents ColumnHeader1 As ColumnHeader
     Friend WithEvents ColumnHeader2 As ColumnHeader

@@ -26,23 +26,23 @@ Partial Class frm_LedgerMaster
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim ttp As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim ttp As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.trv_Grps = New System.Windows.Forms.TreeView()
         Me.WebGradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.txt_Under = New WebControl.WebTextBox()
+        Me.txt_Under = New Microsoft.Web.WebUtil.WebTextBox()
         Me.lst_Grps = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txt_DName = New WebControl.WebTextBox()
+        Me.txt_DName = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.cmb = New WebControl.WebCombo()
-        Me.txt_IT = New WebControl.WebTextBox()
+        Me.txt_IT = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Lst_IT = New System.Windows.Forms.ListView()
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader()
         Me.btn_close = New FormContCS.vButton()
@@ -158,7 +158,7 @@ Partial Class frm_LedgerMaster
         '
         'txt_Under
         '
-        Me.txt_Under.AutoFormat = CType(ManifestKeyHolder.GetInt(161752), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Under.AutoFormat = CType(ManifestKeyHolder.GetInt(161752), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Under.BackColor = ColorProvider.GetColor()
         Me.txt_Under.Backcolor1 = ColorProvider.GetColor()
         Me.txt_Under.ConnectToListView = ManifestKeyHolder.GetInt(161756) <> 0
@@ -168,7 +168,7 @@ Partial Class frm_LedgerMaster
         Me.txt_Under.EnterForeColor = ForeColorProvider.GetColor()
         Me.txt_Under.ForeColor = ForeColorProvider.GetColor()
         Me.txt_Under.HelpString = ""
-        Me.txt_Under.InputType = CType(ManifestKeyHolder.GetInt(161760), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Under.InputType = CType(ManifestKeyHolder.GetInt(161760), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Under.IsValidated = ManifestKeyHolder.GetInt(161764) <> 0
         Me.txt_Under.LeaveColor = ColorProvider.GetColor()
         Me.txt_Under.LeaveFocusColor = ColorProvider.GetColor()
@@ -182,7 +182,7 @@ Partial Class frm_LedgerMaster
         Me.txt_Under.Name = ManifestDataHolder.GetString2(266744)
         Me.txt_Under.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(161796) <> 0
         Me.txt_Under.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(161800) <> 0
-        Me.txt_Under.Precision = CType(ManifestKeyHolder.GetInt(161804), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Under.Precision = CType(ManifestKeyHolder.GetInt(161804), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Under.RegularExpression = Nothing
         Me.txt_Under.RegularExpressionErrorMessage = Nothing
         Me.txt_Under.SearchColumnIndex = ManifestKeyHolder.GetInt(161808)
@@ -221,7 +221,7 @@ Partial Class frm_LedgerMaster
         '
         'txt_DName
         '
-        Me.txt_DName.AutoFormat = CType(ManifestKeyHolder.GetInt(161924), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DName.AutoFormat = CType(ManifestKeyHolder.GetInt(161924), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DName.BackColor = ColorProvider.GetColor()
         Me.txt_DName.Backcolor1 = ColorProvider.GetColor()
         Me.txt_DName.ConnectToListView = ManifestKeyHolder.GetInt(161928) <> 0
@@ -231,7 +231,7 @@ Partial Class frm_LedgerMaster
         Me.txt_DName.EnterForeColor = ForeColorProvider.GetColor()
         Me.txt_DName.ForeColor = ForeColorProvider.GetColor()
         Me.txt_DName.HelpString = ""
-        Me.txt_DName.InputType = CType(ManifestKeyHolder.GetInt(161932), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DName.InputType = CType(ManifestKeyHolder.GetInt(161932), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DName.IsValidated = ManifestKeyHolder.GetInt(161936) <> 0
         Me.txt_DName.LeaveColor = ColorProvider.GetColor()
         Me.txt_DName.LeaveFocusColor = ColorProvider.GetColor()
@@ -245,7 +245,7 @@ Partial Class frm_LedgerMaster
         Me.txt_DName.Name = ManifestDataHolder.GetString2(266836)
         Me.txt_DName.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(161968) <> 0
         Me.txt_DName.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(161972) <> 0
-        Me.txt_DName.Precision = CType(ManifestKeyHolder.GetInt(161976), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DName.Precision = CType(ManifestKeyHolder.GetInt(161976), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DName.RegularExpression = Nothing
         Me.txt_DName.RegularExpressionErrorMessage = Nothing
         Me.txt_DName.SearchColumnIndex = ManifestKeyHolder.GetInt(161980)
@@ -288,9 +288,9 @@ Partial Class frm_LedgerMaster
         ttp.Centered = ManifestKeyHolder.GetInt(162080) <> 0
         ttp.DelayTime = ManifestKeyHolder.GetInt(162084)
         ttp.ForeColor = CType(ManifestKeyHolder.GetInt(162088), Long)
-        ttp.Icon = CType(ManifestKeyHolder.GetInt(162092), WebControl.CBalloonToolTip.ttIconType)
+        ttp.Icon = CType(ManifestKeyHolder.GetInt(162092), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         ttp.PopupOnDemand = ManifestKeyHolder.GetInt(162096) <> 0
-        ttp.Style = CType(ManifestKeyHolder.GetInt(162100), WebControl.CBalloonToolTip.ttStyleEnum)
+        ttp.Style = CType(ManifestKeyHolder.GetInt(162100), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         ttp.TipFont = Nothing
         ttp.TipText = Nothing
         ttp.Title = Nothing
@@ -312,7 +312,7 @@ Partial Class frm_LedgerMaster
         '
         'txt_IT
         '
-        Me.txt_IT.AutoFormat = CType(ManifestKeyHolder.GetInt(162152), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IT.AutoFormat = CType(ManifestKeyHolder.GetInt(162152), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IT.BackColor = ColorProvider.GetColor()
         Me.txt_IT.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IT.ConnectToListView = ManifestKeyHolder.GetInt(162156) <> 0
@@ -322,7 +322,7 @@ Partial Class frm_LedgerMaster
         Me.txt_IT.EnterForeColor = ForeColorProvider.GetColor()
         Me.txt_IT.ForeColor = ForeColorProvider.GetColor()
         Me.txt_IT.HelpString = ""
-        Me.txt_IT.InputType = CType(ManifestKeyHolder.GetInt(162160), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IT.InputType = CType(ManifestKeyHolder.GetInt(162160), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IT.IsValidated = ManifestKeyHolder.GetInt(162164) <> 0
         Me.txt_IT.LeaveColor = ColorProvider.GetColor()
         Me.txt_IT.LeaveFocusColor = ColorProvider.GetColor()
@@ -336,7 +336,7 @@ Partial Class frm_LedgerMaster
         Me.txt_IT.Name = ManifestDataHolder.GetString2(266897)
         Me.txt_IT.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(162196) <> 0
         Me.txt_IT.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(162200) <> 0
-        Me.txt_IT.Precision = CType(ManifestKeyHolder.GetInt(162204), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IT.Precision = CType(ManifestKeyHolder.GetInt(162204), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IT.RegularExpression = Nothing
         Me.txt_IT.RegularExpressionErrorMessage = Nothing
         Me.txt_IT.SearchColumnIndex = ManifestKeyHolder.GetInt(162208)
@@ -443,8 +443,8 @@ Partial Class frm_LedgerMaster
     Friend WithEvents trv_Grps As System.Windows.Forms.TreeView
     Friend WithEvents WebGradientPanel1 As WebControlCS.RegionControl.WebGradientPanel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_Under As WebControl.WebTextBox
-    Friend WithEvents txt_DName As WebControl.WebTextBox
+    Friend WithEvents txt_Under As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DName As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
@@ -457,7 +457,7 @@ Partial Class frm_LedgerMaster
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txt_IT As WebControl.WebTextBox
+    Friend WithEvents txt_IT As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Lst_IT As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents btn_Delete As FormContCS.vButton

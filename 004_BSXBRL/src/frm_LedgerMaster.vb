@@ -160,26 +160,26 @@ Public Class frm_LedgerMaster
             ' Requires txt_Under.Tag to name an existing account row. Otherwise indexing the empty
             ' Select result throws, and nothing on this path catches it.
             Dim ParentClass As String = CStr(DSGetLedgerData.Tables(ManifestDataHolder.GetString2(265271)).Select(ManifestDataHolder.GetString2(267062) & CStr(txt_Under.Tag) & ManifestDataHolder.GetString2(12688))(ManifestKeyHolder.GetInt(162592)).Item(ManifestDataHolder.GetString2(266519)))
-            Dim cmdd As New OleDb.OleDbCommand
+            Dim cmdd As New OleDbCommand
             ' OleDbCommand binds parameters by position, not by name, so the order of these
             ' AddWithValue calls has to match the placeholders in the statement text. The same
             ' display name fills both name parameters.
-            Dim PDName As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), txt_DName.Text)
-            Dim PFName As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), txt_DName.Text)
-            Dim PUnder As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267096), txt_Under.Text)
-            Dim PDispUnder As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267119), txt_Under.Tag)
-            Dim PDGroup As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267128), cmb.SelectedIndex + ManifestKeyHolder.GetInt(162596))
-            Dim PDtp As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267153), ManifestDataHolder.GetString2(267164))
+            Dim PDName As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), txt_DName.Text)
+            Dim PFName As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), txt_DName.Text)
+            Dim PUnder As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267096), txt_Under.Text)
+            Dim PDispUnder As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267119), txt_Under.Tag)
+            Dim PDGroup As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267128), cmb.SelectedIndex + ManifestKeyHolder.GetInt(162596))
+            Dim PDtp As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267153), ManifestDataHolder.GetString2(267164))
             ' With no linked item the parameter is an empty string. Otherwise it is the Val of the
             ' tag, a Double, so the parameter's type differs between the two cases.
             If Not txt_IT.Tag Is Nothing Then
-                Dim PITTag As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), Val(txt_IT.Tag))
+                Dim PITTag As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), Val(txt_IT.Tag))
             Else
-                Dim PITTag As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), "")
+                Dim PITTag As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), "")
             End If
             ' The parent's class read above travels as its own parameter, separate from the class
             ' chosen in cmb.
-            Dim PrevTag As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ParentClass)
+            Dim PrevTag As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ParentClass)
             Dim strr As String = ManifestDataHolder.GetString2(267213)
 
             oRemoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, AppPaths2.GetPath(), ManifestKeyHolder.GetInt(162600))
@@ -253,8 +253,8 @@ Public Class frm_LedgerMaster
     ''' parameter's value before each execution, so only its presence matters here.
     ''' </summary>
     Private Sub ModifiedAccount(ByVal CurrentValueID As String, ByVal AccClass As String)
-        Dim command As New OleDb.OleDbCommand
-        Dim PClass As OleDb.OleDbParameter = command.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ManifestKeyHolder.GetInt(162688))
+        Dim command As New OleDbCommand
+        Dim PClass As OleDbParameter = command.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ManifestKeyHolder.GetInt(162688))
         ModifiedAccount(CurrentValueID, AccClass, command)
     End Sub
 
@@ -264,7 +264,7 @@ Public Class frm_LedgerMaster
     ''' server. If the rows ever lead back to an id already visited, the recursion does not end.
     ''' Each row is sent whatever the previous row's result was.
     ''' </summary>
-    Private Sub ModifiedAccount(ByVal CurrentValueID As String, ByVal AccClass As String, ByVal command As OleDb.OleDbCommand)
+    Private Sub ModifiedAccount(ByVal CurrentValueID As String, ByVal AccClass As String, ByVal command As OleDbCommand)
         command.Parameters(ManifestDataHolder.GetString2(267198)).Value = AccClass
         Dim strr As String = ManifestDataHolder.GetString2(267840) & AccClass & ManifestDataHolder.GetString2(247984) & CurrentValueID
         Dim DR() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(265271)).Select(ManifestDataHolder.GetString2(267903) & CurrentValueID)
@@ -286,18 +286,18 @@ Public Class frm_LedgerMaster
             ' Same precondition as SaveAccount: txt_Under.Tag must match an account row, or
             ' indexing the empty result throws.
             Dim ParentClass As String = CStr(DSGetLedgerData.Tables(ManifestDataHolder.GetString2(265271)).Select(ManifestDataHolder.GetString2(267062) & CStr(txt_Under.Tag) & ManifestDataHolder.GetString2(12688))(ManifestKeyHolder.GetInt(162708)).Item(ManifestDataHolder.GetString2(266519)))
-            Dim cmdd As New OleDb.OleDbCommand
-            Dim PDName As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), txt_DName.Text)
-            Dim PFName As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), txt_DName.Text)
-            Dim PUnder As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267096), txt_Under.Text)
-            Dim PDispUnder As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267119), txt_Under.Tag)
-            Dim PDGroup As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267128), cmb.SelectedIndex + ManifestKeyHolder.GetInt(162712))
+            Dim cmdd As New OleDbCommand
+            Dim PDName As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), txt_DName.Text)
+            Dim PFName As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), txt_DName.Text)
+            Dim PUnder As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267096), txt_Under.Text)
+            Dim PDispUnder As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267119), txt_Under.Tag)
+            Dim PDGroup As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267128), cmb.SelectedIndex + ManifestKeyHolder.GetInt(162712))
             If Not txt_IT.Tag Is Nothing Then
-                Dim PITTAG As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), Val(txt_IT.Tag))
+                Dim PITTAG As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), Val(txt_IT.Tag))
             Else
-                Dim PITTAG As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), "")
+                Dim PITTAG As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267177), "")
             End If
-            Dim PrevTag As OleDb.OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ParentClass)
+            Dim PrevTag As OleDbParameter = cmdd.Parameters.AddWithValue(ManifestDataHolder.GetString2(267198), ParentClass)
             Dim strr As String = ManifestDataHolder.GetString2(267912) & Acc_Value_id.ToString()
             oRemoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, AppPaths2.GetPath(), ManifestKeyHolder.GetInt(162716))
             If CInt(oRemoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strr, AppSettings.LastMessage, SessionState.ToBytes(cmdd))) = ManifestKeyHolder.GetInt(162720) Or StringConverter2.AsString(AppSettings.LastMessage) <> "" Then
@@ -997,7 +997,7 @@ Public Class frm_LedgerMaster
     ''' after LoadLI, so that list keeps the exclusions from before the delete.
     ''' </summary>
     Private Function DeleteAccount_XBRL() As Boolean
-        Dim command As New OleDb.OleDbCommand
+        Dim command As New OleDbCommand
         Dim strDelete As String = ManifestDataHolder.GetString2(269296) & Acc_Value_id.ToString()
         oRemoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, AppPaths2.GetPath(), ManifestKeyHolder.GetInt(163720))
         If CInt(oRemoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strDelete, AppSettings.LastMessage, Nothing)) = ManifestKeyHolder.GetInt(163724) Or StringConverter2.AsString(AppSettings.LastMessage) <> "" Then

@@ -52,13 +52,13 @@ Partial Public Class frm_Main
                             Dim addArgs As Object() = New Object(ManifestKeyHolder.GetInt(189500) - 1) {}
                             addArgs(ManifestKeyHolder.GetInt(189504)) = ManifestDataHolder.GetString2(21113)
                             HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(addRow, addArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
-                            Dim idParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
+                            Dim idParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
                             Dim idRow As Object = SingletonHolder319.GetItem(rows, index)
                             Dim idArgs As Object() = New Object(ManifestKeyHolder.GetInt(189508) - 1) {}
                             idArgs(ManifestKeyHolder.GetInt(189512)) = ManifestDataHolder.GetString2(21113)
                             ParameterSetter.SetValue(idParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(idRow, idArgs, Nothing)))
                             If StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129940))) Then
-                                Dim dateParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                Dim dateParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                 Dim dateParts As String() = New String(ManifestKeyHolder.GetInt(189516) - 1) {}
                                 dateParts(ManifestKeyHolder.GetInt(189520)) = NumberFormatter.FormatValue(NumberConverter.Format(StringSlicer.Substring(rawValue, ManifestKeyHolder.GetInt(189524))), ManifestDataHolder.GetString2(150242))
                                 dateParts(ManifestKeyHolder.GetInt(189528)) = ManifestDataHolder.GetString2(6934)
@@ -67,7 +67,7 @@ Partial Public Class frm_Main
                                 dateParts(ManifestKeyHolder.GetInt(189548)) = NumberFormatter.FormatValue(NumberConverter.Format(StringReplacer2.Slice(rawValue, ManifestKeyHolder.GetInt(189552), ManifestKeyHolder.GetInt(189556))), ManifestDataHolder.GetString2(150231))
                                 ParameterSetter.SetValue(dateParameter, ArrayJoiner.JoinValues(dateParts))
                             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509))) Then
-                                Dim amountParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                Dim amountParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                 Dim amount As Double = NumberConverter.Format(rawValue) / _scaleFactor
                                 amount = NumberConverter.Format(NumberFormatter.FormatValue(amount, ManifestDataHolder.GetString2(150096)))
                                 ParameterSetter.SetValue(amountParameter, DoubleBoxer.ToText(amount))
@@ -106,13 +106,13 @@ Partial Public Class frm_Main
                                 Dim addArgs As Object() = New Object(ManifestKeyHolder.GetInt(189636) - 1) {}
                                 addArgs(ManifestKeyHolder.GetInt(189640)) = ManifestDataHolder.GetString2(21113)
                                 HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(addRow, addArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
-                                Dim idParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
+                                Dim idParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
                                 Dim idRow As Object = SingletonHolder319.GetItem(rows, index)
                                 Dim idArgs As Object() = New Object(ManifestKeyHolder.GetInt(189644) - 1) {}
                                 idArgs(ManifestKeyHolder.GetInt(189648)) = ManifestDataHolder.GetString2(21113)
                                 ParameterSetter.SetValue(idParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(idRow, idArgs, Nothing)))
                                 If StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129940))) Then
-                                    Dim dateParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                    Dim dateParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                     Dim dateParts As String() = New String(ManifestKeyHolder.GetInt(189652) - 1) {}
                                     dateParts(ManifestKeyHolder.GetInt(189656)) = NumberFormatter.FormatValue(NumberConverter.Format(StringSlicer.Substring(rawValue, ManifestKeyHolder.GetInt(189660))), ManifestDataHolder.GetString2(150242))
                                     dateParts(ManifestKeyHolder.GetInt(189664)) = ManifestDataHolder.GetString2(6934)
@@ -121,17 +121,17 @@ Partial Public Class frm_Main
                                     dateParts(ManifestKeyHolder.GetInt(189684)) = NumberFormatter.FormatValue(NumberConverter.Format(StringReplacer2.Slice(rawValue, ManifestKeyHolder.GetInt(189688), ManifestKeyHolder.GetInt(189692))), ManifestDataHolder.GetString2(150231))
                                     ParameterSetter.SetValue(dateParameter, ArrayJoiner.JoinValues(dateParts))
                                 ElseIf StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509))) Then
-                                    Dim amountParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                    Dim amountParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                     Dim amount As Double = NumberConverter.Format(rawValue) / _scaleFactor
                                     amount = NumberConverter.Format(NumberFormatter.FormatValue(amount, ManifestDataHolder.GetString2(150096)))
                                     ParameterSetter.SetValue(amountParameter, DoubleBoxer.ToText(amount))
                                 Else
                                     ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109)), rawValue)
                                 End If
-                                Dim contextParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(140543))
+                                Dim contextParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(140543))
                                 ParameterSetter.SetValue(contextParameter, DoubleBoxer.ToText(NumberConverter.Format(contextId) + ManifestKeyHolder.GetConstant(189696)))
                                 ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(329971)), noteKey)
-                                Dim unitParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
+                                Dim unitParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
                                 Dim unitRow As Object = SingletonHolder319.GetItem(rows, index)
                                 Dim unitArgs As Object() = New Object(ManifestKeyHolder.GetInt(189704) - 1) {}
                                 unitArgs(ManifestKeyHolder.GetInt(189708)) = ManifestDataHolder.GetString2(81672)
@@ -158,13 +158,13 @@ Partial Public Class frm_Main
                             Dim otherAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(189756) - 1) {}
                             otherAddArgs(ManifestKeyHolder.GetInt(189760)) = ManifestDataHolder.GetString2(21113)
                             HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherAddRow, otherAddArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
-                            Dim otherIdParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
+                            Dim otherIdParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
                             Dim otherIdRow As Object = SingletonHolder319.GetItem(rows, index)
                             Dim otherIdArgs As Object() = New Object(ManifestKeyHolder.GetInt(189764) - 1) {}
                             otherIdArgs(ManifestKeyHolder.GetInt(189768)) = ManifestDataHolder.GetString2(21113)
                             ParameterSetter.SetValue(otherIdParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(otherIdRow, otherIdArgs, Nothing)))
                             If StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129940))) Then
-                                Dim otherDateParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                Dim otherDateParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                 Dim otherDateParts As String() = New String(ManifestKeyHolder.GetInt(189772) - 1) {}
                                 otherDateParts(ManifestKeyHolder.GetInt(189776)) = NumberFormatter.FormatValue(NumberConverter.Format(StringSlicer.Substring(rawValue, ManifestKeyHolder.GetInt(189780))), ManifestDataHolder.GetString2(150242))
                                 otherDateParts(ManifestKeyHolder.GetInt(189784)) = ManifestDataHolder.GetString2(6934)
@@ -173,7 +173,7 @@ Partial Public Class frm_Main
                                 otherDateParts(ManifestKeyHolder.GetInt(189804)) = NumberFormatter.FormatValue(NumberConverter.Format(StringReplacer2.Slice(rawValue, ManifestKeyHolder.GetInt(189808), ManifestKeyHolder.GetInt(189812))), ManifestDataHolder.GetString2(150231))
                                 ParameterSetter.SetValue(otherDateParameter, ArrayJoiner.JoinValues(otherDateParts))
                             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(dataType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509))) Then
-                                Dim otherAmountParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
+                                Dim otherAmountParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(131109))
                                 Dim otherAmount As Double = NumberConverter.Format(rawValue) / _scaleFactor
                                 otherAmount = NumberConverter.Format(NumberFormatter.FormatValue(otherAmount, ManifestDataHolder.GetString2(150096)))
                                 ParameterSetter.SetValue(otherAmountParameter, DoubleBoxer.ToText(otherAmount))
@@ -182,7 +182,7 @@ Partial Public Class frm_Main
                             End If
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(140543)), contextId)
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(329971)), noteKey)
-                            Dim otherUnitParameter As OleDb.OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
+                            Dim otherUnitParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
                             Dim otherUnitRow As Object = SingletonHolder319.GetItem(rows, index)
                             Dim otherUnitArgs As Object() = New Object(ManifestKeyHolder.GetInt(189816) - 1) {}
                             otherUnitArgs(ManifestKeyHolder.GetInt(189820)) = ManifestDataHolder.GetString2(81672)

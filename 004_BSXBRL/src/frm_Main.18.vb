@@ -489,7 +489,7 @@ Partial Public Class frm_Main
             entries.Add(key, "ID_")
             _settingsTable.Add(roleTitle, entries)
             Dim sql As String = "SELECT * FROM wfsavedlinkbases WHERE roletitle = @roletitle"
-            Dim roleCommand As New System.Data.OleDb.OleDbCommand()
+            Dim roleCommand As New OleDbCommand()
             roleCommand.Parameters.AddWithValue("@roletitle", ToStr(roleTitle))
             Dim ds = _remoteServer.ExecuteNonQueryNew(ReportSubtitle, sql, LastMessage, SerializeCommand(roleCommand))
             ' A non-empty LastMessage after the query is shown to the user. The id is returned
@@ -522,7 +522,7 @@ Partial Public Class frm_Main
             entries.Add(key, "id_")
             _auditTable.Add(roleTitle, entries)
             Dim sql As String = "SELECT * FROM wfsavedlinkbases WHERE roletitle = @roletitle"
-            Dim roleCommand As New System.Data.OleDb.OleDbCommand()
+            Dim roleCommand As New OleDbCommand()
             roleCommand.Parameters.AddWithValue("@roletitle", ToStr(roleTitle))
             Dim ds = _remoteServer.ExecuteNonQueryNew(ReportSubtitle, sql, LastMessage, SerializeCommand(roleCommand))
             If CStr(LastMessage) <> "" Then

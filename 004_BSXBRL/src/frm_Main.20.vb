@@ -97,7 +97,7 @@ Partial Public Class frm_Main
                                         AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                            Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                             Dim dateParts(AppHelpers.EnumLookup.GetInt(191820) - 1) As String
                                             ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(191828)))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191824)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
@@ -109,7 +109,7 @@ Partial Public Class frm_Main
                                             dateParts(AppHelpers.EnumLookup.GetInt(191852)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                             AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                                         ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                            Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                             ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                             ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                             AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))
@@ -176,7 +176,7 @@ Partial Public Class frm_Main
                                     AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                        Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                         Dim dateParts(AppHelpers.EnumLookup.GetInt(192000) - 1) As String
                                         ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(192008)))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192004)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
@@ -188,7 +188,7 @@ Partial Public Class frm_Main
                                         dateParts(AppHelpers.EnumLookup.GetInt(192032)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                         AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                                     ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                        Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                         ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                         ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                         AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))
@@ -275,7 +275,7 @@ Partial Public Class frm_Main
                             AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                             If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                 Dim dateParts(AppHelpers.EnumLookup.GetInt(192184) - 1) As String
                                 ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(192192)))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192188)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
@@ -287,7 +287,7 @@ Partial Public Class frm_Main
                                 dateParts(AppHelpers.EnumLookup.GetInt(192216)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                 AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                Dim valueParam As OleDb.OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                 ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                 ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                 AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))

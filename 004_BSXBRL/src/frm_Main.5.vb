@@ -65,7 +65,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub LoadDataTables(Optional ByRef con_CompDB As OleDb.OleDbConnection = Nothing)
+    Private Sub LoadDataTables(Optional ByRef con_CompDB As OleDbConnection = Nothing)
         Try
             clsGeneral.ConnClose()
 

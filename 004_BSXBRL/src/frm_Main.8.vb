@@ -381,7 +381,7 @@ Partial Public Class frm_Main
             End If
         ElseIf e.Control And e.Shift And e.KeyCode = Keys.E Then
 
-            Dim _conn As OleDb.OleDbConnection = Nothing
+            Dim _conn As OleDbConnection = Nothing
             LoadDataTables(_conn)
             Exit Sub
 

@@ -75,11 +75,11 @@ Public Class frm_NarrationMaster
             Else
                 '採番データの格納
                 Dim strSQL As String = BEGIN_INSERT + GEN_TABLE + FO + GEN_INSERT_ITEM + FC + VALUES_VALUE
-                Dim cmdGen As New OleDb.OleDbCommand()
+                Dim cmdGen As New OleDbCommand()
                 ' OleDbCommand binds parameters by position, so these two must stay in the column
                 ' order of the insert list.
-                Dim oleGno As OleDb.OleDbParameter = cmdGen.Parameters.AddWithValue(GENO, strNum)
-                Dim oleDesi As OleDb.OleDbParameter = cmdGen.Parameters.AddWithValue(GEN_DESCRIPTION, strNarration)
+                Dim oleGno As OleDbParameter = cmdGen.Parameters.AddWithValue(GENO, strNum)
+                Dim oleDesi As OleDbParameter = cmdGen.Parameters.AddWithValue(GEN_DESCRIPTION, strNarration)
                 ' cmdGen is never executed here; it travels serialized with the SQL text.
                 remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, SessionState.SerializeObject(cmdGen))
 

@@ -8,7 +8,7 @@ Partial Class frm_NewTagging1
     ''' Unlike the other controls this field is Public, so code outside the assembly can read or
     ''' replace it.
     ''' </summary>
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
 
     ''' <summary>
     ''' Appends one line per call; the True argument keeps earlier content and creates the file when

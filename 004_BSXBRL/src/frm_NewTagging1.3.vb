@@ -3,7 +3,7 @@ Imports RemoteClass
 Imports System.IO
 Imports System.Data.OleDb
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_NewTagging1
     Inherits System.Windows.Forms.Form

@@ -121,7 +121,7 @@ Partial Public Class frm_NewTagging1
 
                 End If
 
-                Dim adp3 As OleDb.OleDbDataAdapter
+                Dim adp3 As OleDbDataAdapter
                 Dim ds3 As New DataSet
                 adp3 = rzLoadUserWiseQuery(_dataSet, "Select Occurs,AcceptValue,TagField,Tuple,Contexts,ElementId,ElementRefId,IsScale from tblTagging where CSID=" & CLng(Val(XRBRL(drr("RuleId")))) & " and FCatId=0", True)
                 adp3.Fill(ds3)

@@ -13,7 +13,7 @@ Public Class frm_NotesTagging
         InitNotes()
     End Sub
     Public Function SaveData(ByVal _ElementName As String, ByVal _Data As String) As Boolean
-        Dim oCmd As New OleDb.OleDbCommand()
+        Dim oCmd As New OleDbCommand()
         oCmd.Parameters.AddWithValue(glb_FB_Parameter & "ElementName", _ElementName)
         oCmd.Parameters.AddWithValue(glb_FB_Parameter & "Data", _Data)
         oCmd.Parameters.AddWithValue(glb_FB_Parameter & "UserId", CStr(DefaultDateFormat))

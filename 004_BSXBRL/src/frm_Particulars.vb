@@ -43,7 +43,7 @@ Public Class frm_Particulars
 
         If AppSettings.HasUnsavedChanges = False Then
             ConClass.CreateAccessConnection(AppSettings.ConnectionString, "\Portal.MDB", "False", AppSettings.UserName & "\WIN.CST")
-            Dim Cmd As New OleDb.OleDbCommand
+            Dim Cmd As New OleDbCommand
             If AppSettings.DefaultDateFormat = "en" Then
                 Cmd.CommandText = "SELECT * FROM ACCOUNTING_TERMS"
             Else

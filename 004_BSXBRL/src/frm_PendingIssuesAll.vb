@@ -55,14 +55,14 @@ Public Class frm_PendingIssuesAll
 
     Private Sub SaveIssues()
         Dim lststr As String = ""
-        Dim comm As New Data.OleDb.OleDbCommand
-        Dim newparam As OleDb.OleDbParameter
+        Dim comm As New OleDbCommand
+        Dim newparam As OleDbParameter
         ' OleDb binds parameters by position, so these two must stay in the order their
         ' placeholders appear in SQL.UPDATEPENDINGISSUE; the starting value 1 is replaced for each
         ' row.
         newparam = comm.Parameters.AddWithValue("AUDITTRAILID", 1)
 
-        Dim IsssueIDParam As OleDb.OleDbParameter
+        Dim IsssueIDParam As OleDbParameter
         IsssueIDParam = comm.Parameters.AddWithValue("IssueIDPARAM", 1)
 
         lststr = SQL.UPDATEPENDINGISSUE

@@ -32,10 +32,10 @@ Partial Class frm_PendingMaster
         Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.btn_Add = New System.Windows.Forms.Button()
-        Me.txt_Cat = New WebControl.WebTextBox()
+        Me.txt_Cat = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txt_Desc = New WebControl.WebTextBox()
+        Me.txt_Desc = New Microsoft.Web.WebUtil.WebTextBox()
         Me.trv_EntryMod = New System.Windows.Forms.TreeView()
         Me.lst_issues = New System.Windows.Forms.ListView()
         Me.clm_Issues = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -152,7 +152,7 @@ Partial Class frm_PendingMaster
         'txt_Cat
         '
         Me.txt_Cat.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.txt_Cat.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Cat.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Cat.BackColor = System.Drawing.Color.White
         Me.txt_Cat.Backcolor1 = System.Drawing.Color.White
         Me.txt_Cat.ConnectToListView = False
@@ -162,7 +162,7 @@ Partial Class frm_PendingMaster
         Me.txt_Cat.EnterForeColor = System.Drawing.Color.Red
         Me.txt_Cat.ForeColor = System.Drawing.Color.Red
         Me.txt_Cat.HelpString = ""
-        Me.txt_Cat.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.txt_Cat.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.txt_Cat.IsValidated = False
         Me.txt_Cat.LeaveColor = System.Drawing.Color.White
         Me.txt_Cat.LeaveFocusColor = System.Drawing.Color.White
@@ -176,7 +176,7 @@ Partial Class frm_PendingMaster
         Me.txt_Cat.Name = "txt_Cat"
         Me.txt_Cat.OnEnterBackMoveFocus = False
         Me.txt_Cat.OnLeftRightMoveFocus = False
-        Me.txt_Cat.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Cat.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Cat.ReadOnly = True
         Me.txt_Cat.RegularExpression = Nothing
         Me.txt_Cat.RegularExpressionErrorMessage = Nothing
@@ -209,7 +209,7 @@ Partial Class frm_PendingMaster
         'txt_Desc
         '
         Me.txt_Desc.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.txt_Desc.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Desc.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Desc.BackColor = System.Drawing.Color.White
         Me.txt_Desc.Backcolor1 = System.Drawing.Color.White
         Me.txt_Desc.ConnectToListView = False
@@ -219,7 +219,7 @@ Partial Class frm_PendingMaster
         Me.txt_Desc.EnterForeColor = System.Drawing.Color.Red
         Me.txt_Desc.ForeColor = System.Drawing.Color.Red
         Me.txt_Desc.HelpString = ""
-        Me.txt_Desc.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.None
+        Me.txt_Desc.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.None
         Me.txt_Desc.IsValidated = False
         Me.txt_Desc.LeaveColor = System.Drawing.Color.White
         Me.txt_Desc.LeaveFocusColor = System.Drawing.Color.White
@@ -234,7 +234,7 @@ Partial Class frm_PendingMaster
         Me.txt_Desc.Name = "txt_Desc"
         Me.txt_Desc.OnEnterBackMoveFocus = False
         Me.txt_Desc.OnLeftRightMoveFocus = False
-        Me.txt_Desc.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_Desc.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_Desc.RegularExpression = Nothing
         Me.txt_Desc.RegularExpressionErrorMessage = Nothing
         Me.txt_Desc.SearchColumnIndex = 0
@@ -300,10 +300,10 @@ Partial Class frm_PendingMaster
     Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents btn_Add As System.Windows.Forms.Button
-    Friend WithEvents txt_Cat As WebControl.WebTextBox
+    Friend WithEvents txt_Cat As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txt_Desc As WebControl.WebTextBox
+    Friend WithEvents txt_Desc As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents trv_EntryMod As System.Windows.Forms.TreeView
     Friend WithEvents lst_issues As System.Windows.Forms.ListView
     Friend WithEvents clm_Issues As System.Windows.Forms.ColumnHeader

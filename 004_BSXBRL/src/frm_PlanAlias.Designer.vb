@@ -1,4 +1,4 @@
-Imports BSXBRL.AppHelpers
+Imports App
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_PlanAlias
@@ -26,13 +26,13 @@ Partial Class frm_PlanAlias
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim tp_CaseBox As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim tp_CaseBox As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_PlanAlias))
         Me.Label2 = New System.Windows.Forms.Label()
         Me.cmb_Type = New WebControl.WebCombo()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txt_Name = New WebControl.WebTextBox()
+        Me.txt_Name = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Lst_Plans = New System.Windows.Forms.ListView()
         Me.ColumnHeader1 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader2 = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -62,9 +62,9 @@ Partial Class frm_PlanAlias
         tp_CaseBox.Centered = EnumLookup.GetInt(310028) <> 0
         tp_CaseBox.DelayTime = EnumLookup.GetInt(310032)
         tp_CaseBox.ForeColor = CLng(EnumLookup.GetInt(310036))
-        tp_CaseBox.Icon = CType(EnumLookup.GetInt(310040), WebControl.CBalloonToolTip.ttIconType)
+        tp_CaseBox.Icon = CType(EnumLookup.GetInt(310040), Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType)
         tp_CaseBox.PopupOnDemand = EnumLookup.GetInt(310044) <> 0
-        tp_CaseBox.Style = CType(EnumLookup.GetInt(310048), WebControl.CBalloonToolTip.ttStyleEnum)
+        tp_CaseBox.Style = CType(EnumLookup.GetInt(310048), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         tp_CaseBox.TipFont = Nothing
         tp_CaseBox.TipText = Nothing
         tp_CaseBox.Title = Nothing
@@ -107,7 +107,7 @@ Partial Class frm_PlanAlias
         '
         'txt_Name
         '
-        Me.txt_Name.AutoFormat = CType(EnumLookup.GetInt(310188), WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_Name.AutoFormat = CType(EnumLookup.GetInt(310188), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_Name.BackColor = System.Drawing.Color.White
         Me.txt_Name.Backcolor1 = System.Drawing.Color.White
         Me.txt_Name.ConnectToListView = EnumLookup.GetInt(310192) <> 0
@@ -117,7 +117,7 @@ Partial Class frm_PlanAlias
         Me.txt_Name.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Name.ForeColor = System.Drawing.Color.Black
         Me.txt_Name.HelpString = ""
-        Me.txt_Name.InputType = CType(EnumLookup.GetInt(310196), WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_Name.InputType = CType(EnumLookup.GetInt(310196), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Name.IsValidated = EnumLookup.GetInt(310200) <> 0
         Me.txt_Name.LeaveColor = System.Drawing.Color.White
         Me.txt_Name.LeaveFocusColor = System.Drawing.Color.White
@@ -131,7 +131,7 @@ Partial Class frm_PlanAlias
         Me.txt_Name.Name = ManifestDataHolder.GetString2(90042)
         Me.txt_Name.OnEnterBackMoveFocus = EnumLookup.GetInt(310232) <> 0
         Me.txt_Name.OnLeftRightMoveFocus = EnumLookup.GetInt(310236) <> 0
-        Me.txt_Name.Precision = CType(EnumLookup.GetInt(310240), WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_Name.Precision = CType(EnumLookup.GetInt(310240), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_Name.RegularExpression = Nothing
         Me.txt_Name.RegularExpressionErrorMessage = Nothing
         Me.txt_Name.SearchColumnIndex = EnumLookup.GetInt(310244)
@@ -239,7 +239,7 @@ Partial Class frm_PlanAlias
     Friend WithEvents cmb_Type As WebControl.WebCombo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents txt_Name As WebControl.WebTextBox
+    Friend WithEvents txt_Name As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Lst_Plans As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader

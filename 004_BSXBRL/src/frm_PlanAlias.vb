@@ -1,5 +1,5 @@
 Imports RemoteClass
-Imports BSXBRL.AppHelpers
+Imports App
 
 Public Class frm_PlanAlias
     Dim dsplan As DataSet
@@ -51,11 +51,11 @@ Public Class frm_PlanAlias
             Exit Sub
         End If
         Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.wzx(), EnumLookup.GetInt(310544))
-        Dim Sqlcmd As New OleDb.OleDbCommand
+        Dim Sqlcmd As New OleDbCommand
         Dim Sql0 As String
-        Dim Des As OleDb.OleDbParameter
-        Dim Typ As OleDb.OleDbParameter
-        Dim Cod As OleDb.OleDbParameter
+        Dim Des As OleDbParameter
+        Dim Typ As OleDbParameter
+        Dim Cod As OleDbParameter
         If isAdd Then
             ' The duplicate check looks only at the cached table, so it sees only rows loaded by
             ' the last GetData.
@@ -92,7 +92,7 @@ Public Class frm_PlanAlias
             Dim Cnt As Integer = Lst_Plans.Items.Count + EnumLookup.GetInt(310580)
             Cod = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(135666), ManifestDataHolder.GetString2(12799) & IndexBoxer.aaez(Cnt) & ManifestDataHolder.GetString2(431257))
             Typ = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(351251), ManifestDataHolder.GetString2(385892))
-            Dim Rdd0 As OleDb.OleDbParameter = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
+            Dim Rdd0 As OleDbParameter = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
             ' This branch reloads only on the affected count and leaves isAdd and idAdd unchanged,
             ' unlike the other branch.
             If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Stag0, AppSettings.ConnectionStatus, SessionState.gvu(Sqlcmd))) > EnumLookup.GetConstant(310584) Then

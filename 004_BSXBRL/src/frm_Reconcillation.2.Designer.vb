@@ -9,10 +9,10 @@ Partial Class frm_Reconcillation
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents txt_IncValTotal As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumTotal As WebControl.WebTextBox
-    Friend WithEvents txt_IncValSecurities As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumSecurities As WebControl.WebTextBox
+    Friend WithEvents txt_IncValTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValSecurities As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumSecurities As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
@@ -21,41 +21,41 @@ Partial Class frm_Reconcillation
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txt_IncValOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncValAmalgamation As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumAmalgamation As WebControl.WebTextBox
-    Friend WithEvents txt_IncValCash As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumCash As WebControl.WebTextBox
-    Friend WithEvents txt_IncValAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncValPlacement As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumPlacement As WebControl.WebTextBox
-    Friend WithEvents txt_IncValRights As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumRights As WebControl.WebTextBox
-    Friend WithEvents txt_IncValBonusShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumBonusShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncValPublicOffering As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumPublicOffering As WebControl.WebTextBox
+    Friend WithEvents txt_IncValOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValAmalgamation As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumAmalgamation As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValCash As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumCash As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValPlacement As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumPlacement As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValRights As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumRights As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValBonusShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumBonusShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValPublicOffering As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumPublicOffering As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_DecValTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DecValOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_DecValBoughtBack As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumBoughtBack As WebControl.WebTextBox
-    Friend WithEvents txt_DecValRedeemed As WebControl.WebTextBox
+    Friend WithEvents txt_DecValTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValBoughtBack As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumBoughtBack As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValRedeemed As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label21 As System.Windows.Forms.Label
-    Friend WithEvents txt_DecNumRedeemed As WebControl.WebTextBox
+    Friend WithEvents txt_DecNumRedeemed As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txt_ValOpening As WebControl.WebTextBox
-    Friend WithEvents txt_NumOpening As WebControl.WebTextBox
+    Friend WithEvents txt_ValOpening As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_NumOpening As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents txt_ValEnding As WebControl.WebTextBox
-    Friend WithEvents txt_NumEnding As WebControl.WebTextBox
+    Friend WithEvents txt_ValEnding As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_NumEnding As Microsoft.Web.WebUtil.WebTextBox
 End Class

@@ -63,7 +63,7 @@ Partial Public Class frm_Reconcillation
         _remoteServer.GetDataSet(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(230478), App.AppSettings.LastMessage, _offeringData, App.ManifestDataHolder.GetString2(223501))
     End Sub
 
-    Private Sub OnYearSelected(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnYearSelected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Year.SelectedIndexChanged
         ' The type list is rebound and recorded on every year change, before the year checks, so
         ' this runs even when handling exits early.
         App.ComboBinder.Bind(App.ComboItemsProvider.GetItems(cmb_Type))
@@ -96,7 +96,7 @@ Partial Public Class frm_Reconcillation
         End If
     End Sub
 
-    Private Sub RefreshReconciliation(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RefreshReconciliation(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Type.SelectedIndexChanged
         ' This branch only toggles the three groups and reloads nothing. The totals and
         ' differences after the If still run.
         If App.CountChecker.Check(App.StringConverter2.AsString(App.ComboSelection.GetText(cmb_Type))) = App.ManifestKeyHolder.GetInt(155060) Or App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Type), App.ManifestDataHolder.GetString2(223249), App.ManifestKeyHolder.GetInt(155064) <> 0) = App.ManifestKeyHolder.GetInt(155068) Then
@@ -285,14 +285,14 @@ Partial Public Class frm_Reconcillation
         End Try
     End Sub
 
-    Private Sub CalculateEndingShares(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CalculateEndingShares(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NumOpening.TextChanged, txt_IncNumTotal.TextChanged, txt_DecNumTotal.TextChanged
         ' Opening plus increase total minus decrease total, e.g. 10,000 + 2,500 - 500 = 12,000.
         ' The totals are read as shown, so edited line fields count only after SumIncreaseShares
         ' and SumDecreaseShares have updated them.
         App.SingletonHolder438.SetText(txt_NumEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumTotal))))
     End Sub
 
-    Private Sub SumIncreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SumIncreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_IncNumPublicOffering.TextChanged, txt_IncNumBonusShares.TextChanged, txt_IncNumRights.TextChanged, txt_IncNumPlacement.TextChanged, txt_IncNumAllotment.TextChanged, txt_IncNumCash.TextChanged, txt_IncNumAmalgamation.TextChanged, txt_IncNumOtherShares.TextChanged, txt_IncNumSecurities.TextChanged
         ' Sum of the nine increase lines. The total box itself is not an input, so a value typed
         ' into it is replaced.
         App.SingletonHolder438.SetText(txt_IncNumTotal, App.DoubleFormatter.Format(
@@ -307,20 +307,20 @@ Partial Public Class frm_Reconcillation
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumSecurities))))
     End Sub
 
-    Private Sub SumDecreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SumDecreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DecNumRedeemed.TextChanged, txt_DecNumBoughtBack.TextChanged, txt_DecNumOtherShares.TextChanged
         ' Sum of the three decrease lines, e.g. 200 redeemed + 300 bought back + 0 other = 500.
         App.SingletonHolder438.SetText(txt_DecNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumRedeemed)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumBoughtBack)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumOtherShares))))
     End Sub
 
-    Private Sub CalculateEndingValue(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CalculateEndingValue(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_ValOpening.TextChanged, txt_IncValTotal.TextChanged, txt_DecValTotal.TextChanged
         ' Same rule as CalculateEndingShares for values, e.g. 50,000 + 5,000 - 1,000 = 54,000. It
         ' reads the displayed totals and does not recompute them.
         App.SingletonHolder438.SetText(txt_ValEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValTotal))))
     End Sub
 
-    Private Sub SumIncreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SumIncreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_IncValPublicOffering.TextChanged, txt_IncValBonusShares.TextChanged, txt_IncValRights.TextChanged, txt_IncValPlacement.TextChanged, txt_IncValAllotment.TextChanged, txt_IncValCash.TextChanged, txt_IncValAmalgamation.TextChanged, txt_IncValOtherShares.TextChanged, txt_IncValSecurities.TextChanged
         ' Sum of the nine increase value lines. Any value already in the total box is replaced,
         ' not added.
         App.SingletonHolder438.SetText(txt_IncValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValPublicOffering)) +
@@ -334,7 +334,7 @@ Partial Public Class frm_Reconcillation
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValSecurities))))
     End Sub
 
-    Private Sub SumDecreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SumDecreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DecValRedeemed.TextChanged, txt_DecValBoughtBack.TextChanged, txt_DecValOtherShares.TextChanged
         ' Sum of the three decrease value lines. Any value already in the total box is replaced,
         ' not added.
         App.SingletonHolder438.SetText(txt_DecValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValRedeemed)) +
@@ -342,22 +342,22 @@ Partial Public Class frm_Reconcillation
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValOtherShares))))
     End Sub
 
-    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         App.FormCloser.CloseForm(Me)
     End Sub
 
-    Private Sub CalculateShareDifference(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CalculateShareDifference(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_numofcurrshare.TextChanged, txt_NumEnding.TextChanged
         ' Current-year holdings minus ending shares. A positive result means holdings exceed the
         ' reconciled ending.
         App.SingletonHolder438.SetText(txt_diffnumshare, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_numofcurrshare)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumEnding))))
     End Sub
 
-    Private Sub CalculateValueDifference(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CalculateValueDifference(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_valueofsharecurryaer.TextChanged, txt_ValEnding.TextChanged
         ' Current-year value minus ending value, e.g. 54,300 - 54,000 = 300.
         App.SingletonHolder438.SetText(txt_diffofvalue, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_valueofsharecurryaer)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValEnding))))
     End Sub
 
-    Private Sub InitialiseForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InitialiseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ClearAll.Click
         ResetTextBoxes()
         App.SingletonHolder0912.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155288) <> 0)
         App.SingletonHolder0912.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155292) <> 0)

@@ -6,18 +6,18 @@ Partial Class frm_Reconcillation
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Dim BaloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim BaloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim BaloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim BaloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Label17 = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txt_IncValTotal = New WebControl.WebTextBox()
-        Me.txt_IncNumTotal = New WebControl.WebTextBox()
-        Me.txt_IncValSecurities = New WebControl.WebTextBox()
-        Me.txt_IncNumSecurities = New WebControl.WebTextBox()
+        Me.txt_IncValTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValSecurities = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumSecurities = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
@@ -26,34 +26,34 @@ Partial Class frm_Reconcillation
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txt_IncValOtherShares = New WebControl.WebTextBox()
-        Me.txt_IncNumOtherShares = New WebControl.WebTextBox()
-        Me.txt_IncValAmalgamation = New WebControl.WebTextBox()
-        Me.txt_IncNumAmalgamation = New WebControl.WebTextBox()
-        Me.txt_IncValCash = New WebControl.WebTextBox()
-        Me.txt_IncNumCash = New WebControl.WebTextBox()
-        Me.txt_IncValAllotment = New WebControl.WebTextBox()
-        Me.txt_IncNumAllotment = New WebControl.WebTextBox()
-        Me.txt_IncValPlacement = New WebControl.WebTextBox()
-        Me.txt_IncNumPlacement = New WebControl.WebTextBox()
-        Me.txt_IncValRights = New WebControl.WebTextBox()
-        Me.txt_IncNumRights = New WebControl.WebTextBox()
-        Me.txt_IncValBonusShares = New WebControl.WebTextBox()
-        Me.txt_IncNumBonusShares = New WebControl.WebTextBox()
-        Me.txt_IncValPublicOffering = New WebControl.WebTextBox()
-        Me.txt_IncNumPublicOffering = New WebControl.WebTextBox()
+        Me.txt_IncValOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValAmalgamation = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumAmalgamation = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValCash = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumCash = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValRights = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumRights = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValBonusShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumBonusShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValPublicOffering = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumPublicOffering = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_DecValTotal = New WebControl.WebTextBox()
-        Me.txt_DecNumTotal = New WebControl.WebTextBox()
-        Me.txt_DecValOtherShares = New WebControl.WebTextBox()
-        Me.txt_DecNumOtherShares = New WebControl.WebTextBox()
-        Me.txt_DecValBoughtBack = New WebControl.WebTextBox()
-        Me.txt_DecNumBoughtBack = New WebControl.WebTextBox()
-        Me.txt_DecValRedeemed = New WebControl.WebTextBox()
+        Me.txt_DecValTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValBoughtBack = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumBoughtBack = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValRedeemed = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label21 = New System.Windows.Forms.Label()
-        Me.txt_DecNumRedeemed = New WebControl.WebTextBox()
+        Me.txt_DecNumRedeemed = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label20 = New System.Windows.Forms.Label()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label19 = New System.Windows.Forms.Label()
@@ -63,20 +63,20 @@ Partial Class frm_Reconcillation
         Me.btn_ClearAll = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.txt_ValEnding = New WebControl.WebTextBox()
-        Me.txt_NumEnding = New WebControl.WebTextBox()
+        Me.txt_ValEnding = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_NumEnding = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
-        Me.txt_diffofvalue = New WebControl.WebTextBox()
-        Me.txt_diffnumshare = New WebControl.WebTextBox()
+        Me.txt_diffofvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_diffnumshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label25 = New System.Windows.Forms.Label()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.txt_valueofsharecurryaer = New WebControl.WebTextBox()
-        Me.txt_numofcurrshare = New WebControl.WebTextBox()
+        Me.txt_valueofsharecurryaer = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_numofcurrshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Label26 = New System.Windows.Forms.Label()
-        Me.txt_ValOpening = New WebControl.WebTextBox()
-        Me.txt_NumOpening = New WebControl.WebTextBox()
+        Me.txt_ValOpening = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_NumOpening = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_Type = New WebControl.WebCombo()
         Me.cmb_Year = New WebControl.WebCombo()
         Me.GroupBox1.SuspendLayout()
@@ -178,7 +178,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValTotal
         '
-        Me.txt_IncValTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValTotal.Backcolor = System.Drawing.Color.White
         Me.txt_IncValTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValTotal.ConnectToListView = False
@@ -188,7 +188,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValTotal.HelpString = ""
-        Me.txt_IncValTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValTotal.IsValidated = False
         Me.txt_IncValTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -202,7 +202,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValTotal.Name = "txt_IncValTotal"
         Me.txt_IncValTotal.OnEnterBackMoveFocus = False
         Me.txt_IncValTotal.OnLeftRightMoveFocus = False
-        Me.txt_IncValTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValTotal.RegularExpression = Nothing
         Me.txt_IncValTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValTotal.SearchColumnIndex = 0
@@ -214,7 +214,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumTotal
         '
-        Me.txt_IncNumTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumTotal.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumTotal.ConnectToListView = False
@@ -224,7 +224,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumTotal.HelpString = ""
-        Me.txt_IncNumTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumTotal.IsValidated = False
         Me.txt_IncNumTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -238,7 +238,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumTotal.Name = "txt_IncNumTotal"
         Me.txt_IncNumTotal.OnEnterBackMoveFocus = False
         Me.txt_IncNumTotal.OnLeftRightMoveFocus = False
-        Me.txt_IncNumTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumTotal.RegularExpression = Nothing
         Me.txt_IncNumTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumTotal.SearchColumnIndex = 0
@@ -250,7 +250,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValSecurities
         '
-        Me.txt_IncValSecurities.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValSecurities.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValSecurities.Backcolor = System.Drawing.Color.White
         Me.txt_IncValSecurities.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValSecurities.ConnectToListView = False
@@ -260,7 +260,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValSecurities.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValSecurities.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValSecurities.HelpString = ""
-        Me.txt_IncValSecurities.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValSecurities.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValSecurities.IsValidated = False
         Me.txt_IncValSecurities.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValSecurities.LeaveFocusColor = System.Drawing.Color.White
@@ -274,7 +274,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValSecurities.Name = "txt_IncValSecurities"
         Me.txt_IncValSecurities.OnEnterBackMoveFocus = False
         Me.txt_IncValSecurities.OnLeftRightMoveFocus = False
-        Me.txt_IncValSecurities.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValSecurities.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValSecurities.RegularExpression = Nothing
         Me.txt_IncValSecurities.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValSecurities.SearchColumnIndex = 0
@@ -286,7 +286,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumSecurities
         '
-        Me.txt_IncNumSecurities.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumSecurities.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumSecurities.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumSecurities.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumSecurities.ConnectToListView = False
@@ -296,7 +296,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumSecurities.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumSecurities.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumSecurities.HelpString = ""
-        Me.txt_IncNumSecurities.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumSecurities.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumSecurities.IsValidated = False
         Me.txt_IncNumSecurities.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumSecurities.LeaveFocusColor = System.Drawing.Color.White
@@ -310,7 +310,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumSecurities.Name = "txt_IncNumSecurities"
         Me.txt_IncNumSecurities.OnEnterBackMoveFocus = False
         Me.txt_IncNumSecurities.OnLeftRightMoveFocus = False
-        Me.txt_IncNumSecurities.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumSecurities.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumSecurities.RegularExpression = Nothing
         Me.txt_IncNumSecurities.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumSecurities.SearchColumnIndex = 0
@@ -402,7 +402,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValOtherShares
         '
-        Me.txt_IncValOtherShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValOtherShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncValOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValOtherShares.ConnectToListView = False
@@ -412,7 +412,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValOtherShares.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValOtherShares.HelpString = ""
-        Me.txt_IncValOtherShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValOtherShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValOtherShares.IsValidated = False
         Me.txt_IncValOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -426,7 +426,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValOtherShares.Name = "txt_IncValOtherShares"
         Me.txt_IncValOtherShares.OnEnterBackMoveFocus = False
         Me.txt_IncValOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_IncValOtherShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValOtherShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValOtherShares.RegularExpression = Nothing
         Me.txt_IncValOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValOtherShares.SearchColumnIndex = 0
@@ -438,7 +438,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumOtherShares
         '
-        Me.txt_IncNumOtherShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumOtherShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.ConnectToListView = False
@@ -448,7 +448,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumOtherShares.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumOtherShares.HelpString = ""
-        Me.txt_IncNumOtherShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumOtherShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumOtherShares.IsValidated = False
         Me.txt_IncNumOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -462,7 +462,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumOtherShares.Name = "txt_IncNumOtherShares"
         Me.txt_IncNumOtherShares.OnEnterBackMoveFocus = False
         Me.txt_IncNumOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_IncNumOtherShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumOtherShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumOtherShares.RegularExpression = Nothing
         Me.txt_IncNumOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumOtherShares.SearchColumnIndex = 0
@@ -474,7 +474,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValAmalgamation
         '
-        Me.txt_IncValAmalgamation.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValAmalgamation.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValAmalgamation.Backcolor = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.ConnectToListView = False
@@ -484,7 +484,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValAmalgamation.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValAmalgamation.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValAmalgamation.HelpString = ""
-        Me.txt_IncValAmalgamation.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValAmalgamation.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValAmalgamation.IsValidated = False
         Me.txt_IncValAmalgamation.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.LeaveFocusColor = System.Drawing.Color.White
@@ -498,7 +498,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValAmalgamation.Name = "txt_IncValAmalgamation"
         Me.txt_IncValAmalgamation.OnEnterBackMoveFocus = False
         Me.txt_IncValAmalgamation.OnLeftRightMoveFocus = False
-        Me.txt_IncValAmalgamation.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValAmalgamation.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValAmalgamation.RegularExpression = Nothing
         Me.txt_IncValAmalgamation.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValAmalgamation.SearchColumnIndex = 0
@@ -510,7 +510,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumAmalgamation
         '
-        Me.txt_IncNumAmalgamation.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumAmalgamation.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumAmalgamation.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.ConnectToListView = False
@@ -520,7 +520,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumAmalgamation.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAmalgamation.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAmalgamation.HelpString = ""
-        Me.txt_IncNumAmalgamation.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumAmalgamation.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumAmalgamation.IsValidated = False
         Me.txt_IncNumAmalgamation.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.LeaveFocusColor = System.Drawing.Color.White
@@ -534,7 +534,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumAmalgamation.Name = "txt_IncNumAmalgamation"
         Me.txt_IncNumAmalgamation.OnEnterBackMoveFocus = False
         Me.txt_IncNumAmalgamation.OnLeftRightMoveFocus = False
-        Me.txt_IncNumAmalgamation.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumAmalgamation.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumAmalgamation.RegularExpression = Nothing
         Me.txt_IncNumAmalgamation.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumAmalgamation.SearchColumnIndex = 0
@@ -546,7 +546,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValCash
         '
-        Me.txt_IncValCash.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValCash.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValCash.Backcolor = System.Drawing.Color.White
         Me.txt_IncValCash.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValCash.ConnectToListView = False
@@ -556,7 +556,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValCash.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValCash.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValCash.HelpString = ""
-        Me.txt_IncValCash.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValCash.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValCash.IsValidated = False
         Me.txt_IncValCash.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValCash.LeaveFocusColor = System.Drawing.Color.White
@@ -570,7 +570,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValCash.Name = "txt_IncValCash"
         Me.txt_IncValCash.OnEnterBackMoveFocus = False
         Me.txt_IncValCash.OnLeftRightMoveFocus = False
-        Me.txt_IncValCash.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValCash.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValCash.RegularExpression = Nothing
         Me.txt_IncValCash.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValCash.SearchColumnIndex = 0
@@ -582,7 +582,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumCash
         '
-        Me.txt_IncNumCash.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumCash.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumCash.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumCash.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumCash.ConnectToListView = False
@@ -592,7 +592,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumCash.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumCash.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumCash.HelpString = ""
-        Me.txt_IncNumCash.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumCash.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumCash.IsValidated = False
         Me.txt_IncNumCash.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumCash.LeaveFocusColor = System.Drawing.Color.White
@@ -606,7 +606,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumCash.Name = "txt_IncNumCash"
         Me.txt_IncNumCash.OnEnterBackMoveFocus = False
         Me.txt_IncNumCash.OnLeftRightMoveFocus = False
-        Me.txt_IncNumCash.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumCash.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumCash.RegularExpression = Nothing
         Me.txt_IncNumCash.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumCash.SearchColumnIndex = 0
@@ -618,7 +618,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValAllotment
         '
-        Me.txt_IncValAllotment.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValAllotment.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncValAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValAllotment.ConnectToListView = False
@@ -628,7 +628,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValAllotment.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValAllotment.HelpString = ""
-        Me.txt_IncValAllotment.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValAllotment.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValAllotment.IsValidated = False
         Me.txt_IncValAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -642,7 +642,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValAllotment.Name = "txt_IncValAllotment"
         Me.txt_IncValAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncValAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncValAllotment.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValAllotment.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValAllotment.RegularExpression = Nothing
         Me.txt_IncValAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValAllotment.SearchColumnIndex = 0
@@ -654,7 +654,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumAllotment
         '
-        Me.txt_IncNumAllotment.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumAllotment.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumAllotment.ConnectToListView = False
@@ -664,7 +664,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAllotment.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAllotment.HelpString = ""
-        Me.txt_IncNumAllotment.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumAllotment.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumAllotment.IsValidated = False
         Me.txt_IncNumAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -678,7 +678,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumAllotment.Name = "txt_IncNumAllotment"
         Me.txt_IncNumAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncNumAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncNumAllotment.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumAllotment.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumAllotment.RegularExpression = Nothing
         Me.txt_IncNumAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumAllotment.SearchColumnIndex = 0
@@ -690,7 +690,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValPlacement
         '
-        Me.txt_IncValPlacement.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValPlacement.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncValPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValPlacement.ConnectToListView = False
@@ -700,7 +700,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValPlacement.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValPlacement.HelpString = ""
-        Me.txt_IncValPlacement.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValPlacement.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValPlacement.IsValidated = False
         Me.txt_IncValPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -714,7 +714,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValPlacement.Name = "txt_IncValPlacement"
         Me.txt_IncValPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncValPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncValPlacement.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValPlacement.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValPlacement.RegularExpression = Nothing
         Me.txt_IncValPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValPlacement.SearchColumnIndex = 0
@@ -726,7 +726,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumPlacement
         '
-        Me.txt_IncNumPlacement.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumPlacement.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumPlacement.ConnectToListView = False
@@ -736,7 +736,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPlacement.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPlacement.HelpString = ""
-        Me.txt_IncNumPlacement.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumPlacement.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumPlacement.IsValidated = False
         Me.txt_IncNumPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -750,7 +750,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumPlacement.Name = "txt_IncNumPlacement"
         Me.txt_IncNumPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncNumPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncNumPlacement.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumPlacement.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumPlacement.RegularExpression = Nothing
         Me.txt_IncNumPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumPlacement.SearchColumnIndex = 0
@@ -762,7 +762,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValRights
         '
-        Me.txt_IncValRights.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValRights.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValRights.Backcolor = System.Drawing.Color.White
         Me.txt_IncValRights.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValRights.ConnectToListView = False
@@ -772,7 +772,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValRights.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValRights.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValRights.HelpString = ""
-        Me.txt_IncValRights.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValRights.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValRights.IsValidated = False
         Me.txt_IncValRights.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValRights.LeaveFocusColor = System.Drawing.Color.White
@@ -786,7 +786,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValRights.Name = "txt_IncValRights"
         Me.txt_IncValRights.OnEnterBackMoveFocus = False
         Me.txt_IncValRights.OnLeftRightMoveFocus = False
-        Me.txt_IncValRights.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValRights.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValRights.RegularExpression = Nothing
         Me.txt_IncValRights.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValRights.SearchColumnIndex = 0
@@ -798,7 +798,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumRights
         '
-        Me.txt_IncNumRights.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumRights.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumRights.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumRights.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumRights.ConnectToListView = False
@@ -808,7 +808,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumRights.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumRights.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumRights.HelpString = ""
-        Me.txt_IncNumRights.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumRights.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumRights.IsValidated = False
         Me.txt_IncNumRights.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumRights.LeaveFocusColor = System.Drawing.Color.White
@@ -822,7 +822,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumRights.Name = "txt_IncNumRights"
         Me.txt_IncNumRights.OnEnterBackMoveFocus = False
         Me.txt_IncNumRights.OnLeftRightMoveFocus = False
-        Me.txt_IncNumRights.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumRights.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumRights.RegularExpression = Nothing
         Me.txt_IncNumRights.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumRights.SearchColumnIndex = 0
@@ -834,7 +834,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValBonusShares
         '
-        Me.txt_IncValBonusShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValBonusShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValBonusShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncValBonusShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValBonusShares.ConnectToListView = False
@@ -844,7 +844,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValBonusShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValBonusShares.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValBonusShares.HelpString = ""
-        Me.txt_IncValBonusShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValBonusShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValBonusShares.IsValidated = False
         Me.txt_IncValBonusShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValBonusShares.LeaveFocusColor = System.Drawing.Color.White
@@ -858,7 +858,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValBonusShares.Name = "txt_IncValBonusShares"
         Me.txt_IncValBonusShares.OnEnterBackMoveFocus = False
         Me.txt_IncValBonusShares.OnLeftRightMoveFocus = False
-        Me.txt_IncValBonusShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValBonusShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValBonusShares.RegularExpression = Nothing
         Me.txt_IncValBonusShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValBonusShares.SearchColumnIndex = 0
@@ -870,7 +870,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumBonusShares
         '
-        Me.txt_IncNumBonusShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumBonusShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumBonusShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.ConnectToListView = False
@@ -880,7 +880,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumBonusShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumBonusShares.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumBonusShares.HelpString = ""
-        Me.txt_IncNumBonusShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumBonusShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumBonusShares.IsValidated = False
         Me.txt_IncNumBonusShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.LeaveFocusColor = System.Drawing.Color.White
@@ -894,7 +894,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumBonusShares.Name = "txt_IncNumBonusShares"
         Me.txt_IncNumBonusShares.OnEnterBackMoveFocus = False
         Me.txt_IncNumBonusShares.OnLeftRightMoveFocus = False
-        Me.txt_IncNumBonusShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumBonusShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumBonusShares.RegularExpression = Nothing
         Me.txt_IncNumBonusShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumBonusShares.SearchColumnIndex = 0
@@ -906,7 +906,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncValPublicOffering
         '
-        Me.txt_IncValPublicOffering.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncValPublicOffering.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncValPublicOffering.Backcolor = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.ConnectToListView = False
@@ -916,7 +916,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValPublicOffering.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValPublicOffering.ForeColor = System.Drawing.Color.Black
         Me.txt_IncValPublicOffering.HelpString = ""
-        Me.txt_IncValPublicOffering.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncValPublicOffering.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncValPublicOffering.IsValidated = False
         Me.txt_IncValPublicOffering.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.LeaveFocusColor = System.Drawing.Color.White
@@ -930,7 +930,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncValPublicOffering.Name = "txt_IncValPublicOffering"
         Me.txt_IncValPublicOffering.OnEnterBackMoveFocus = False
         Me.txt_IncValPublicOffering.OnLeftRightMoveFocus = False
-        Me.txt_IncValPublicOffering.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncValPublicOffering.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncValPublicOffering.RegularExpression = Nothing
         Me.txt_IncValPublicOffering.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValPublicOffering.SearchColumnIndex = 0
@@ -942,7 +942,7 @@ Partial Class frm_Reconcillation
         '
         'txt_IncNumPublicOffering
         '
-        Me.txt_IncNumPublicOffering.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_IncNumPublicOffering.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_IncNumPublicOffering.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.ConnectToListView = False
@@ -952,7 +952,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumPublicOffering.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPublicOffering.ForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPublicOffering.HelpString = ""
-        Me.txt_IncNumPublicOffering.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_IncNumPublicOffering.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_IncNumPublicOffering.IsValidated = False
         Me.txt_IncNumPublicOffering.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.LeaveFocusColor = System.Drawing.Color.White
@@ -966,7 +966,7 @@ Partial Class frm_Reconcillation
         Me.txt_IncNumPublicOffering.Name = "txt_IncNumPublicOffering"
         Me.txt_IncNumPublicOffering.OnEnterBackMoveFocus = False
         Me.txt_IncNumPublicOffering.OnLeftRightMoveFocus = False
-        Me.txt_IncNumPublicOffering.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_IncNumPublicOffering.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_IncNumPublicOffering.RegularExpression = Nothing
         Me.txt_IncNumPublicOffering.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumPublicOffering.SearchColumnIndex = 0
@@ -1020,7 +1020,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecValTotal
         '
-        Me.txt_DecValTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecValTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecValTotal.Backcolor = System.Drawing.Color.White
         Me.txt_DecValTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValTotal.ConnectToListView = False
@@ -1030,7 +1030,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_DecValTotal.HelpString = ""
-        Me.txt_DecValTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecValTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecValTotal.IsValidated = False
         Me.txt_DecValTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -1044,7 +1044,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValTotal.Name = "txt_DecValTotal"
         Me.txt_DecValTotal.OnEnterBackMoveFocus = False
         Me.txt_DecValTotal.OnLeftRightMoveFocus = False
-        Me.txt_DecValTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecValTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecValTotal.RegularExpression = Nothing
         Me.txt_DecValTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValTotal.SearchColumnIndex = 0
@@ -1056,7 +1056,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecNumTotal
         '
-        Me.txt_DecNumTotal.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecNumTotal.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecNumTotal.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumTotal.ConnectToListView = False
@@ -1066,7 +1066,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumTotal.ForeColor = System.Drawing.Color.Black
         Me.txt_DecNumTotal.HelpString = ""
-        Me.txt_DecNumTotal.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecNumTotal.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecNumTotal.IsValidated = False
         Me.txt_DecNumTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -1080,7 +1080,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumTotal.Name = "txt_DecNumTotal"
         Me.txt_DecNumTotal.OnEnterBackMoveFocus = False
         Me.txt_DecNumTotal.OnLeftRightMoveFocus = False
-        Me.txt_DecNumTotal.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecNumTotal.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecNumTotal.RegularExpression = Nothing
         Me.txt_DecNumTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumTotal.SearchColumnIndex = 0
@@ -1092,7 +1092,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecValOtherShares
         '
-        Me.txt_DecValOtherShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecValOtherShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecValOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_DecValOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValOtherShares.ConnectToListView = False
@@ -1102,7 +1102,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValOtherShares.ForeColor = System.Drawing.Color.Black
         Me.txt_DecValOtherShares.HelpString = ""
-        Me.txt_DecValOtherShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecValOtherShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecValOtherShares.IsValidated = False
         Me.txt_DecValOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1116,7 +1116,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValOtherShares.Name = "txt_DecValOtherShares"
         Me.txt_DecValOtherShares.OnEnterBackMoveFocus = False
         Me.txt_DecValOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_DecValOtherShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecValOtherShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecValOtherShares.RegularExpression = Nothing
         Me.txt_DecValOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValOtherShares.SearchColumnIndex = 0
@@ -1128,7 +1128,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecNumOtherShares
         '
-        Me.txt_DecNumOtherShares.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecNumOtherShares.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecNumOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.ConnectToListView = False
@@ -1138,7 +1138,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumOtherShares.ForeColor = System.Drawing.Color.Black
         Me.txt_DecNumOtherShares.HelpString = ""
-        Me.txt_DecNumOtherShares.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecNumOtherShares.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecNumOtherShares.IsValidated = False
         Me.txt_DecNumOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1152,7 +1152,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumOtherShares.Name = "txt_DecNumOtherShares"
         Me.txt_DecNumOtherShares.OnEnterBackMoveFocus = False
         Me.txt_DecNumOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_DecNumOtherShares.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecNumOtherShares.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecNumOtherShares.RegularExpression = Nothing
         Me.txt_DecNumOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumOtherShares.SearchColumnIndex = 0
@@ -1164,7 +1164,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecValBoughtBack
         '
-        Me.txt_DecValBoughtBack.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecValBoughtBack.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecValBoughtBack.Backcolor = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.ConnectToListView = False
@@ -1174,7 +1174,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValBoughtBack.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValBoughtBack.ForeColor = System.Drawing.Color.Black
         Me.txt_DecValBoughtBack.HelpString = ""
-        Me.txt_DecValBoughtBack.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecValBoughtBack.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecValBoughtBack.IsValidated = False
         Me.txt_DecValBoughtBack.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.LeaveFocusColor = System.Drawing.Color.White
@@ -1188,7 +1188,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValBoughtBack.Name = "txt_DecValBoughtBack"
         Me.txt_DecValBoughtBack.OnEnterBackMoveFocus = False
         Me.txt_DecValBoughtBack.OnLeftRightMoveFocus = False
-        Me.txt_DecValBoughtBack.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecValBoughtBack.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecValBoughtBack.RegularExpression = Nothing
         Me.txt_DecValBoughtBack.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValBoughtBack.SearchColumnIndex = 0
@@ -1200,7 +1200,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecNumBoughtBack
         '
-        Me.txt_DecNumBoughtBack.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecNumBoughtBack.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecNumBoughtBack.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.ConnectToListView = False
@@ -1210,7 +1210,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumBoughtBack.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumBoughtBack.ForeColor = System.Drawing.Color.Black
         Me.txt_DecNumBoughtBack.HelpString = ""
-        Me.txt_DecNumBoughtBack.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecNumBoughtBack.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecNumBoughtBack.IsValidated = False
         Me.txt_DecNumBoughtBack.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.LeaveFocusColor = System.Drawing.Color.White
@@ -1224,7 +1224,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumBoughtBack.Name = "txt_DecNumBoughtBack"
         Me.txt_DecNumBoughtBack.OnEnterBackMoveFocus = False
         Me.txt_DecNumBoughtBack.OnLeftRightMoveFocus = False
-        Me.txt_DecNumBoughtBack.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecNumBoughtBack.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecNumBoughtBack.RegularExpression = Nothing
         Me.txt_DecNumBoughtBack.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumBoughtBack.SearchColumnIndex = 0
@@ -1236,7 +1236,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecValRedeemed
         '
-        Me.txt_DecValRedeemed.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecValRedeemed.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecValRedeemed.Backcolor = System.Drawing.Color.White
         Me.txt_DecValRedeemed.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValRedeemed.ConnectToListView = False
@@ -1246,7 +1246,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValRedeemed.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValRedeemed.ForeColor = System.Drawing.Color.Black
         Me.txt_DecValRedeemed.HelpString = ""
-        Me.txt_DecValRedeemed.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecValRedeemed.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecValRedeemed.IsValidated = False
         Me.txt_DecValRedeemed.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValRedeemed.LeaveFocusColor = System.Drawing.Color.White
@@ -1260,7 +1260,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecValRedeemed.Name = "txt_DecValRedeemed"
         Me.txt_DecValRedeemed.OnEnterBackMoveFocus = False
         Me.txt_DecValRedeemed.OnLeftRightMoveFocus = False
-        Me.txt_DecValRedeemed.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecValRedeemed.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecValRedeemed.RegularExpression = Nothing
         Me.txt_DecValRedeemed.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValRedeemed.SearchColumnIndex = 0
@@ -1282,7 +1282,7 @@ Partial Class frm_Reconcillation
         '
         'txt_DecNumRedeemed
         '
-        Me.txt_DecNumRedeemed.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_DecNumRedeemed.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_DecNumRedeemed.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.ConnectToListView = False
@@ -1292,7 +1292,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumRedeemed.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumRedeemed.ForeColor = System.Drawing.Color.Black
         Me.txt_DecNumRedeemed.HelpString = ""
-        Me.txt_DecNumRedeemed.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_DecNumRedeemed.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_DecNumRedeemed.IsValidated = False
         Me.txt_DecNumRedeemed.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.LeaveFocusColor = System.Drawing.Color.White
@@ -1306,7 +1306,7 @@ Partial Class frm_Reconcillation
         Me.txt_DecNumRedeemed.Name = "txt_DecNumRedeemed"
         Me.txt_DecNumRedeemed.OnEnterBackMoveFocus = False
         Me.txt_DecNumRedeemed.OnLeftRightMoveFocus = False
-        Me.txt_DecNumRedeemed.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_DecNumRedeemed.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_DecNumRedeemed.RegularExpression = Nothing
         Me.txt_DecNumRedeemed.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumRedeemed.SearchColumnIndex = 0
@@ -1406,7 +1406,7 @@ Partial Class frm_Reconcillation
         '
         'txt_ValEnding
         '
-        Me.txt_ValEnding.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_ValEnding.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_ValEnding.Backcolor = System.Drawing.Color.White
         Me.txt_ValEnding.Backcolor1 = System.Drawing.Color.White
         Me.txt_ValEnding.ConnectToListView = False
@@ -1416,7 +1416,7 @@ Partial Class frm_Reconcillation
         Me.txt_ValEnding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ValEnding.ForeColor = System.Drawing.Color.Black
         Me.txt_ValEnding.HelpString = ""
-        Me.txt_ValEnding.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_ValEnding.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_ValEnding.IsValidated = False
         Me.txt_ValEnding.LeaveColor = System.Drawing.Color.White
         Me.txt_ValEnding.LeaveFocusColor = System.Drawing.Color.White
@@ -1430,7 +1430,7 @@ Partial Class frm_Reconcillation
         Me.txt_ValEnding.Name = "txt_ValEnding"
         Me.txt_ValEnding.OnEnterBackMoveFocus = False
         Me.txt_ValEnding.OnLeftRightMoveFocus = False
-        Me.txt_ValEnding.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_ValEnding.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_ValEnding.ReadOnly = True
         Me.txt_ValEnding.RegularExpression = Nothing
         Me.txt_ValEnding.RegularExpressionErrorMessage = Nothing
@@ -1443,7 +1443,7 @@ Partial Class frm_Reconcillation
         '
         'txt_NumEnding
         '
-        Me.txt_NumEnding.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_NumEnding.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_NumEnding.Backcolor = System.Drawing.Color.White
         Me.txt_NumEnding.Backcolor1 = System.Drawing.Color.White
         Me.txt_NumEnding.ConnectToListView = False
@@ -1453,7 +1453,7 @@ Partial Class frm_Reconcillation
         Me.txt_NumEnding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_NumEnding.ForeColor = System.Drawing.Color.Black
         Me.txt_NumEnding.HelpString = ""
-        Me.txt_NumEnding.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_NumEnding.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_NumEnding.IsValidated = False
         Me.txt_NumEnding.LeaveColor = System.Drawing.Color.White
         Me.txt_NumEnding.LeaveFocusColor = System.Drawing.Color.White
@@ -1467,7 +1467,7 @@ Partial Class frm_Reconcillation
         Me.txt_NumEnding.Name = "txt_NumEnding"
         Me.txt_NumEnding.OnEnterBackMoveFocus = False
         Me.txt_NumEnding.OnLeftRightMoveFocus = False
-        Me.txt_NumEnding.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_NumEnding.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_NumEnding.ReadOnly = True
         Me.txt_NumEnding.RegularExpression = Nothing
         Me.txt_NumEnding.RegularExpressionErrorMessage = Nothing
@@ -1497,7 +1497,7 @@ Partial Class frm_Reconcillation
         '
         'txt_diffofvalue
         '
-        Me.txt_diffofvalue.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_diffofvalue.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_diffofvalue.Backcolor = System.Drawing.Color.White
         Me.txt_diffofvalue.Backcolor1 = System.Drawing.Color.White
         Me.txt_diffofvalue.ConnectToListView = False
@@ -1507,7 +1507,7 @@ Partial Class frm_Reconcillation
         Me.txt_diffofvalue.EnterForeColor = System.Drawing.Color.Black
         Me.txt_diffofvalue.ForeColor = System.Drawing.Color.Black
         Me.txt_diffofvalue.HelpString = ""
-        Me.txt_diffofvalue.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_diffofvalue.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_diffofvalue.IsValidated = False
         Me.txt_diffofvalue.LeaveColor = System.Drawing.Color.White
         Me.txt_diffofvalue.LeaveFocusColor = System.Drawing.Color.White
@@ -1521,7 +1521,7 @@ Partial Class frm_Reconcillation
         Me.txt_diffofvalue.Name = "txt_diffofvalue"
         Me.txt_diffofvalue.OnEnterBackMoveFocus = False
         Me.txt_diffofvalue.OnLeftRightMoveFocus = False
-        Me.txt_diffofvalue.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_diffofvalue.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_diffofvalue.ReadOnly = True
         Me.txt_diffofvalue.RegularExpression = Nothing
         Me.txt_diffofvalue.RegularExpressionErrorMessage = Nothing
@@ -1534,7 +1534,7 @@ Partial Class frm_Reconcillation
         '
         'txt_diffnumshare
         '
-        Me.txt_diffnumshare.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_diffnumshare.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_diffnumshare.Backcolor = System.Drawing.Color.White
         Me.txt_diffnumshare.Backcolor1 = System.Drawing.Color.White
         Me.txt_diffnumshare.ConnectToListView = False
@@ -1544,7 +1544,7 @@ Partial Class frm_Reconcillation
         Me.txt_diffnumshare.EnterForeColor = System.Drawing.Color.Black
         Me.txt_diffnumshare.ForeColor = System.Drawing.Color.Black
         Me.txt_diffnumshare.HelpString = ""
-        Me.txt_diffnumshare.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_diffnumshare.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_diffnumshare.IsValidated = False
         Me.txt_diffnumshare.LeaveColor = System.Drawing.Color.White
         Me.txt_diffnumshare.LeaveFocusColor = System.Drawing.Color.White
@@ -1558,7 +1558,7 @@ Partial Class frm_Reconcillation
         Me.txt_diffnumshare.Name = "txt_diffnumshare"
         Me.txt_diffnumshare.OnEnterBackMoveFocus = False
         Me.txt_diffnumshare.OnLeftRightMoveFocus = False
-        Me.txt_diffnumshare.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_diffnumshare.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_diffnumshare.ReadOnly = True
         Me.txt_diffnumshare.RegularExpression = Nothing
         Me.txt_diffnumshare.RegularExpressionErrorMessage = Nothing
@@ -1591,7 +1591,7 @@ Partial Class frm_Reconcillation
         '
         'txt_valueofsharecurryaer
         '
-        Me.txt_valueofsharecurryaer.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_valueofsharecurryaer.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_valueofsharecurryaer.Backcolor = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.Backcolor1 = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.ConnectToListView = False
@@ -1601,7 +1601,7 @@ Partial Class frm_Reconcillation
         Me.txt_valueofsharecurryaer.EnterForeColor = System.Drawing.Color.Black
         Me.txt_valueofsharecurryaer.ForeColor = System.Drawing.Color.Black
         Me.txt_valueofsharecurryaer.HelpString = ""
-        Me.txt_valueofsharecurryaer.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_valueofsharecurryaer.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_valueofsharecurryaer.IsValidated = False
         Me.txt_valueofsharecurryaer.LeaveColor = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.LeaveFocusColor = System.Drawing.Color.White
@@ -1615,7 +1615,7 @@ Partial Class frm_Reconcillation
         Me.txt_valueofsharecurryaer.Name = "txt_valueofsharecurryaer"
         Me.txt_valueofsharecurryaer.OnEnterBackMoveFocus = False
         Me.txt_valueofsharecurryaer.OnLeftRightMoveFocus = False
-        Me.txt_valueofsharecurryaer.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_valueofsharecurryaer.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_valueofsharecurryaer.ReadOnly = True
         Me.txt_valueofsharecurryaer.RegularExpression = Nothing
         Me.txt_valueofsharecurryaer.RegularExpressionErrorMessage = Nothing
@@ -1628,7 +1628,7 @@ Partial Class frm_Reconcillation
         '
         'txt_numofcurrshare
         '
-        Me.txt_numofcurrshare.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_numofcurrshare.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_numofcurrshare.Backcolor = System.Drawing.Color.White
         Me.txt_numofcurrshare.Backcolor1 = System.Drawing.Color.White
         Me.txt_numofcurrshare.ConnectToListView = False
@@ -1638,7 +1638,7 @@ Partial Class frm_Reconcillation
         Me.txt_numofcurrshare.EnterForeColor = System.Drawing.Color.Black
         Me.txt_numofcurrshare.ForeColor = System.Drawing.Color.Black
         Me.txt_numofcurrshare.HelpString = ""
-        Me.txt_numofcurrshare.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_numofcurrshare.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_numofcurrshare.IsValidated = False
         Me.txt_numofcurrshare.LeaveColor = System.Drawing.Color.White
         Me.txt_numofcurrshare.LeaveFocusColor = System.Drawing.Color.White
@@ -1652,7 +1652,7 @@ Partial Class frm_Reconcillation
         Me.txt_numofcurrshare.Name = "txt_numofcurrshare"
         Me.txt_numofcurrshare.OnEnterBackMoveFocus = False
         Me.txt_numofcurrshare.OnLeftRightMoveFocus = False
-        Me.txt_numofcurrshare.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_numofcurrshare.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_numofcurrshare.ReadOnly = True
         Me.txt_numofcurrshare.RegularExpression = Nothing
         Me.txt_numofcurrshare.RegularExpressionErrorMessage = Nothing
@@ -1696,7 +1696,7 @@ Partial Class frm_Reconcillation
         '
         'txt_ValOpening
         '
-        Me.txt_ValOpening.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_ValOpening.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_ValOpening.Backcolor = System.Drawing.Color.White
         Me.txt_ValOpening.Backcolor1 = System.Drawing.Color.White
         Me.txt_ValOpening.ConnectToListView = False
@@ -1706,7 +1706,7 @@ Partial Class frm_Reconcillation
         Me.txt_ValOpening.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ValOpening.ForeColor = System.Drawing.Color.Black
         Me.txt_ValOpening.HelpString = ""
-        Me.txt_ValOpening.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_ValOpening.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_ValOpening.IsValidated = False
         Me.txt_ValOpening.LeaveColor = System.Drawing.Color.White
         Me.txt_ValOpening.LeaveFocusColor = System.Drawing.Color.White
@@ -1720,7 +1720,7 @@ Partial Class frm_Reconcillation
         Me.txt_ValOpening.Name = "txt_ValOpening"
         Me.txt_ValOpening.OnEnterBackMoveFocus = False
         Me.txt_ValOpening.OnLeftRightMoveFocus = False
-        Me.txt_ValOpening.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_ValOpening.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_ValOpening.RegularExpression = Nothing
         Me.txt_ValOpening.RegularExpressionErrorMessage = Nothing
         Me.txt_ValOpening.SearchColumnIndex = 0
@@ -1732,7 +1732,7 @@ Partial Class frm_Reconcillation
         '
         'txt_NumOpening
         '
-        Me.txt_NumOpening.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
+        Me.txt_NumOpening.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.AUTOFORMATCURRENCY
         Me.txt_NumOpening.Backcolor = System.Drawing.Color.White
         Me.txt_NumOpening.Backcolor1 = System.Drawing.Color.White
         Me.txt_NumOpening.ConnectToListView = False
@@ -1742,7 +1742,7 @@ Partial Class frm_Reconcillation
         Me.txt_NumOpening.EnterForeColor = System.Drawing.Color.Black
         Me.txt_NumOpening.ForeColor = System.Drawing.Color.Black
         Me.txt_NumOpening.HelpString = ""
-        Me.txt_NumOpening.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
+        Me.txt_NumOpening.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.INTEGER
         Me.txt_NumOpening.IsValidated = False
         Me.txt_NumOpening.LeaveColor = System.Drawing.Color.White
         Me.txt_NumOpening.LeaveFocusColor = System.Drawing.Color.White
@@ -1756,7 +1756,7 @@ Partial Class frm_Reconcillation
         Me.txt_NumOpening.Name = "txt_NumOpening"
         Me.txt_NumOpening.OnEnterBackMoveFocus = False
         Me.txt_NumOpening.OnLeftRightMoveFocus = False
-        Me.txt_NumOpening.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
+        Me.txt_NumOpening.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NO_PRECISION
         Me.txt_NumOpening.RegularExpression = Nothing
         Me.txt_NumOpening.RegularExpressionErrorMessage = Nothing
         Me.txt_NumOpening.SearchColumnIndex = 0
@@ -1773,9 +1773,9 @@ Partial Class frm_Reconcillation
         BaloonToolTip1.Centered = False
         BaloonToolTip1.DelayTime = 500
         BaloonToolTip1.ForeColor = CType(0, Long)
-        BaloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        BaloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         BaloonToolTip1.PopupOnDemand = False
-        BaloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        BaloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         BaloonToolTip1.TipFont = Nothing
         BaloonToolTip1.TipText = Nothing
         BaloonToolTip1.Title = Nothing
@@ -1801,9 +1801,9 @@ Partial Class frm_Reconcillation
         BaloonToolTip2.Centered = False
         BaloonToolTip2.DelayTime = 500
         BaloonToolTip2.ForeColor = CType(0, Long)
-        BaloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        BaloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         BaloonToolTip2.PopupOnDemand = False
-        BaloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        BaloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         BaloonToolTip2.TipFont = Nothing
         BaloonToolTip2.TipText = Nothing
         BaloonToolTip2.Title = Nothing

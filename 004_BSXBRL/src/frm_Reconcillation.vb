@@ -31,12 +31,12 @@ Partial Public Class frm_Reconcillation
     Friend WithEvents GroupBox3 As GroupBox
     Friend WithEvents GroupBox4 As GroupBox
     Friend WithEvents Label22 As Label
-    Friend WithEvents txt_diffofvalue As WebControl.WebTextBox
-    Friend WithEvents txt_diffnumshare As WebControl.WebTextBox
+    Friend WithEvents txt_diffofvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_diffnumshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label25 As Label
     Friend WithEvents Label24 As Label
-    Friend WithEvents txt_valueofsharecurryaer As WebControl.WebTextBox
-    Friend WithEvents txt_numofcurrshare As WebControl.WebTextBox
+    Friend WithEvents txt_valueofsharecurryaer As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_numofcurrshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label23 As Label
     Friend WithEvents Label26 As Label
 

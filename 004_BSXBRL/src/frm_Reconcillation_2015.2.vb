@@ -8,66 +8,66 @@ Partial Public Class frm_Reconcillation_2015
     Friend WithEvents cmb_Type As WebControl.WebCombo
     Friend WithEvents cmb_Year As WebControl.WebCombo
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_IncValTotal As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumTotal As WebControl.WebTextBox
-    Friend WithEvents txt_IncValSecurities As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumSecurities As WebControl.WebTextBox
-    Friend WithEvents txt_IncValOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncValAmalgamation As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumAmalgamation As WebControl.WebTextBox
-    Friend WithEvents txt_IncValCash As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumCash As WebControl.WebTextBox
-    Friend WithEvents txt_IncValAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncValPlacement As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumPlacement As WebControl.WebTextBox
-    Friend WithEvents txt_IncValRights As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumRights As WebControl.WebTextBox
-    Friend WithEvents txt_IncValBonusShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumBonusShares As WebControl.WebTextBox
-    Friend WithEvents txt_IncValPublicOffering As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumPublicOffering As WebControl.WebTextBox
+    Friend WithEvents txt_IncValTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValSecurities As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumSecurities As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValAmalgamation As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumAmalgamation As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValCash As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumCash As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValPlacement As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumPlacement As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValRights As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumRights As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValBonusShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumBonusShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValPublicOffering As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumPublicOffering As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents txt_DecValTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DecValOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumOtherShares As WebControl.WebTextBox
-    Friend WithEvents txt_DecValBoughtBack As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumBoughtBack As WebControl.WebTextBox
-    Friend WithEvents txt_DecValRedeemed As WebControl.WebTextBox
-    Friend WithEvents txt_DecNumRedeemed As WebControl.WebTextBox
-    Friend WithEvents txt_ValOpening As WebControl.WebTextBox
-    Friend WithEvents txt_NumOpening As WebControl.WebTextBox
-    Friend WithEvents txt_ValEnding As WebControl.WebTextBox
-    Friend WithEvents txt_NumEnding As WebControl.WebTextBox
+    Friend WithEvents txt_DecValTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumOtherShares As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValBoughtBack As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumBoughtBack As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecValRedeemed As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DecNumRedeemed As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_ValOpening As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_NumOpening As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_ValEnding As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_NumEnding As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_ClearAll As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents Label22 As System.Windows.Forms.Label
-    Friend WithEvents txt_diffofvalue As WebControl.WebTextBox
-    Friend WithEvents txt_diffnumshare As WebControl.WebTextBox
+    Friend WithEvents txt_diffofvalue As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_diffnumshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents txt_valueofsharecurryaer As WebControl.WebTextBox
-    Friend WithEvents txt_numofcurrshare As WebControl.WebTextBox
+    Friend WithEvents txt_valueofsharecurryaer As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_numofcurrshare As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label23 As System.Windows.Forms.Label
     Friend WithEvents Label26 As System.Windows.Forms.Label
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents txt_IncValOthAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumOthAllotment As WebControl.WebTextBox
-    Friend WithEvents txt_IncValOthPlacement As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumOthPlacement As WebControl.WebTextBox
+    Friend WithEvents txt_IncValOthAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumOthAllotment As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncValOthPlacement As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumOthPlacement As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label29 As System.Windows.Forms.Label
-    Friend WithEvents txt_IncValEmployee As WebControl.WebTextBox
-    Friend WithEvents txt_IncNumEmployee As WebControl.WebTextBox
+    Friend WithEvents txt_IncValEmployee As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_IncNumEmployee As Microsoft.Web.WebUtil.WebTextBox
 
 #Region "Form Level Functions"
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Closing the form disposes it, so the same instance cannot be shown again afterwards.
         Me.Dispose(True)
     End Sub
@@ -76,7 +76,7 @@ Partial Public Class frm_Reconcillation_2015
 
 #Region "Load Function"
 
-    Private Sub HandleFormLoad(ByVal s As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal s As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' GroupBox1 to GroupBox3 go through LockUnLockGroupBox before any data loads. GroupBox4 is
         ' not passed here.
         LockUnLockGroupBox(GroupBox1, True)

@@ -245,7 +245,7 @@ Partial Public Class frm_Reconcillation_2015
     ''' Rebinding cmb_Type and recording its ItemData happen before the year checks, so they run
     ''' even when the method returns early.
     ''' </summary>
-    Private Sub RefreshDetails(sender As Object, e As EventArgs)
+    Private Sub RefreshDetails(sender As Object, e As EventArgs) Handles cmb_Year.SelectedIndexChanged
         App.ComboBinder.Bind(App.ComboItemsProvider.GetItems(cmb_Type))
         App.ItemRecorder.Record(cmb_Type.ItemData)
         ' When the year combo shows this entry, only the year combo is refreshed and no rows are

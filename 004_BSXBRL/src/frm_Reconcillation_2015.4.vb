@@ -7,7 +7,7 @@ Partial Public Class frm_Reconcillation_2015
     ''' MyCode, or MyCode contains "NO DATA", the three groups are hidden and nothing is loaded, but
     ''' the totals and differences below are still recomputed.
     ''' </summary>
-    Private Sub UpdateReconciliationView(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateReconciliationView(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Type.SelectedIndexChanged
         If UCase(cmb_Type.ItemData) = UCase(cmb_Type.MyCode) Or InStr(UCase(cmb_Type.MyCode), "NO DATA") <> 0 Then
             GroupBox1.Visible = False
             GroupBox2.Visible = False
@@ -180,16 +180,16 @@ Partial Public Class frm_Reconcillation_2015
     ''' Ending shares are opening plus increases minus decreases. For example, 1,000 + 300 - 100
     ''' gives 1,200. Blank boxes count as 0 through Val.
     ''' </summary>
-    Private Sub CalculateEndingShares(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CalculateEndingShares(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NumOpening.TextChanged, txt_IncNumTotal.TextChanged, txt_DecNumTotal.TextChanged
         txt_NumEnding.Text = Common.NumberFormat(Val(CmpD(txt_NumOpening)) + Val(CmpD(txt_IncNumTotal)) - Val(CmpD(txt_DecNumTotal)))
     End Sub
-    Private Sub SumIncreaseShares(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SumIncreaseShares(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_IncNumPublicOffering.TextChanged, txt_IncNumBonusShares.TextChanged, txt_IncNumRights.TextChanged, txt_IncNumPlacement.TextChanged, txt_IncNumAllotment.TextChanged, txt_IncNumCash.TextChanged, txt_IncNumAmalgamation.TextChanged, txt_IncNumOtherShares.TextChanged, txt_IncNumSecurities.TextChanged, txt_IncNumEmployee.TextChanged, txt_IncNumOthPlacement.TextChanged, txt_IncNumOthAllotment.TextChanged
         ' The total covers all twelve increase categories, including employee, other placement and
         ' other allotment. A category added to the form must also be added here.
         txt_IncNumTotal.Text = Common.NumberFormat(Val(CmpD(txt_IncNumPublicOffering)) + Val(CmpD(txt_IncNumBonusShares)) + Val(CmpD(txt_IncNumRights)) + Val(CmpD(txt_IncNumPlacement)) + Val(CmpD(txt_IncNumAllotment)) + Val(CmpD(txt_IncNumCash)) + Val(CmpD(txt_IncNumAmalgamation)) + Val(CmpD(txt_IncNumOtherShares)) + Val(CmpD(txt_IncNumSecurities)) + Val(CmpD(txt_IncNumOthPlacement)) + Val(CmpD(txt_IncNumOthAllotment)) + Val(CmpD(txt_IncNumEmployee)))
 
     End Sub
-    Private Sub SumDecreaseShares(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SumDecreaseShares(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DecNumRedeemed.TextChanged, txt_DecNumBoughtBack.TextChanged, txt_DecNumOtherShares.TextChanged
         ' The decrease total covers the redeemed, bought-back and other categories only.
         txt_DecNumTotal.Text = Common.NumberFormat(Val(CmpD(txt_DecNumRedeemed)) + Val(CmpD(txt_DecNumBoughtBack)) + Val(CmpD(txt_DecNumOtherShares)))
 
@@ -197,35 +197,35 @@ Partial Public Class frm_Reconcillation_2015
     ''' <summary>
     ''' Same rule as the share count. For example, a value of 50,000 + 10,000 - 5,000 gives 55,000.
     ''' </summary>
-    Private Sub CalculateEndingValue(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CalculateEndingValue(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_ValOpening.TextChanged, txt_IncValTotal.TextChanged, txt_DecValTotal.TextChanged
         txt_ValEnding.Text = Common.NumberFormat(Val(CmpD(txt_ValOpening)) + Val(CmpD(txt_IncValTotal)) - Val(CmpD(txt_DecValTotal)))
     End Sub
-    Private Sub SumIncreaseValues(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SumIncreaseValues(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_IncValPublicOffering.TextChanged, txt_IncValBonusShares.TextChanged, txt_IncValRights.TextChanged, txt_IncValPlacement.TextChanged, txt_IncValAllotment.TextChanged, txt_IncValCash.TextChanged, txt_IncValAmalgamation.TextChanged, txt_IncValOtherShares.TextChanged, txt_IncValSecurities.TextChanged, txt_IncValEmployee.TextChanged, txt_IncValOthPlacement.TextChanged, txt_IncValOthAllotment.TextChanged
         ' Mirrors the share total, category for category. Keep the two lists in step.
         txt_IncValTotal.Text = Common.NumberFormat(Val(CmpD(txt_IncValPublicOffering)) + Val(CmpD(txt_IncValBonusShares)) + Val(CmpD(txt_IncValRights)) + Val(CmpD(txt_IncValPlacement)) + Val(CmpD(txt_IncValAllotment)) + Val(CmpD(txt_IncValCash)) + Val(CmpD(txt_IncValAmalgamation)) + Val(CmpD(txt_IncValOtherShares)) + Val(CmpD(txt_IncValSecurities)) + Val(CmpD(txt_IncValOthPlacement)) + Val(CmpD(txt_IncValOthAllotment)) + Val(CmpD(txt_IncValEmployee)))
 
 
     End Sub
-    Private Sub SumDecreaseValues(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SumDecreaseValues(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DecValRedeemed.TextChanged, txt_DecValBoughtBack.TextChanged, txt_DecValOtherShares.TextChanged
         txt_DecValTotal.Text = Common.NumberFormat(Val(CmpD(txt_DecValRedeemed)) + Val(CmpD(txt_DecValBoughtBack)) + Val(CmpD(txt_DecValOtherShares)))
     End Sub
-    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
     ''' <summary>
     ''' Same calculation as the load path, available for use as a handler after edits.
     ''' </summary>
-    Private Sub CalculateShareDifference(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CalculateShareDifference(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_numofcurrshare.TextChanged, txt_NumEnding.TextChanged
         txt_diffnumshare.Text = Common.NumberFormat(Val(CmpD(txt_numofcurrshare)) - Val(CmpD(txt_NumEnding)))
     End Sub
-    Private Sub CalculateValueDifference(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CalculateValueDifference(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_valueofsharecurryaer.TextChanged, txt_ValEnding.TextChanged
         txt_diffofvalue.Text = Common.NumberFormat(Val(CmpD(txt_valueofsharecurryaer)) - Val(CmpD(txt_ValEnding)))
     End Sub
     ''' <summary>
     ''' Resets the view: clears entries, hides the groups, refills the year list for the current
     ''' type's worksheet, then reloads the data.
     ''' </summary>
-    Private Sub RefreshTotals(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshTotals(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_ClearAll.Click
         ClearTextBoxes()
         GroupBox1.Visible = False
         GroupBox2.Visible = False

@@ -6,18 +6,18 @@ Partial Class frm_Reconcillation_2015
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Label17 = New System.Windows.Forms.Label()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txt_IncValTotal = New WebControl.WebTextBox()
-        Me.txt_IncNumTotal = New WebControl.WebTextBox()
-        Me.txt_IncValSecurities = New WebControl.WebTextBox()
-        Me.txt_IncNumSecurities = New WebControl.WebTextBox()
+        Me.txt_IncValTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValSecurities = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumSecurities = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label29 = New System.Windows.Forms.Label()
         Me.Label15 = New System.Windows.Forms.Label()
         Me.Label27 = New System.Windows.Forms.Label()
@@ -29,40 +29,40 @@ Partial Class frm_Reconcillation_2015
         Me.Label28 = New System.Windows.Forms.Label()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txt_IncValEmployee = New WebControl.WebTextBox()
-        Me.txt_IncNumEmployee = New WebControl.WebTextBox()
-        Me.txt_IncValOtherShares = New WebControl.WebTextBox()
-        Me.txt_IncNumOtherShares = New WebControl.WebTextBox()
-        Me.txt_IncValAmalgamation = New WebControl.WebTextBox()
-        Me.txt_IncNumAmalgamation = New WebControl.WebTextBox()
-        Me.txt_IncValCash = New WebControl.WebTextBox()
-        Me.txt_IncNumCash = New WebControl.WebTextBox()
-        Me.txt_IncValOthAllotment = New WebControl.WebTextBox()
-        Me.txt_IncNumOthAllotment = New WebControl.WebTextBox()
-        Me.txt_IncValAllotment = New WebControl.WebTextBox()
-        Me.txt_IncNumAllotment = New WebControl.WebTextBox()
-        Me.txt_IncValOthPlacement = New WebControl.WebTextBox()
-        Me.txt_IncNumOthPlacement = New WebControl.WebTextBox()
-        Me.txt_IncValPlacement = New WebControl.WebTextBox()
-        Me.txt_IncNumPlacement = New WebControl.WebTextBox()
-        Me.txt_IncValRights = New WebControl.WebTextBox()
-        Me.txt_IncNumRights = New WebControl.WebTextBox()
-        Me.txt_IncValBonusShares = New WebControl.WebTextBox()
-        Me.txt_IncNumBonusShares = New WebControl.WebTextBox()
-        Me.txt_IncValPublicOffering = New WebControl.WebTextBox()
-        Me.txt_IncNumPublicOffering = New WebControl.WebTextBox()
+        Me.txt_IncValEmployee = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumEmployee = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValAmalgamation = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumAmalgamation = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValCash = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumCash = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValOthAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumOthAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumAllotment = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValOthPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumOthPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumPlacement = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValRights = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumRights = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValBonusShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumBonusShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncValPublicOffering = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_IncNumPublicOffering = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.txt_DecValTotal = New WebControl.WebTextBox()
-        Me.txt_DecNumTotal = New WebControl.WebTextBox()
-        Me.txt_DecValOtherShares = New WebControl.WebTextBox()
-        Me.txt_DecNumOtherShares = New WebControl.WebTextBox()
-        Me.txt_DecValBoughtBack = New WebControl.WebTextBox()
-        Me.txt_DecNumBoughtBack = New WebControl.WebTextBox()
-        Me.txt_DecValRedeemed = New WebControl.WebTextBox()
+        Me.txt_DecValTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumTotal = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumOtherShares = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValBoughtBack = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecNumBoughtBack = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_DecValRedeemed = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label21 = New System.Windows.Forms.Label()
-        Me.txt_DecNumRedeemed = New WebControl.WebTextBox()
+        Me.txt_DecNumRedeemed = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label20 = New System.Windows.Forms.Label()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label19 = New System.Windows.Forms.Label()
@@ -72,20 +72,20 @@ Partial Class frm_Reconcillation_2015
         Me.btn_ClearAll = New System.Windows.Forms.Button()
         Me.btn_Save = New System.Windows.Forms.Button()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.txt_ValEnding = New WebControl.WebTextBox()
-        Me.txt_NumEnding = New WebControl.WebTextBox()
+        Me.txt_ValEnding = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_NumEnding = New Microsoft.Web.WebUtil.WebTextBox()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
-        Me.txt_diffofvalue = New WebControl.WebTextBox()
-        Me.txt_diffnumshare = New WebControl.WebTextBox()
+        Me.txt_diffofvalue = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_diffnumshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label25 = New System.Windows.Forms.Label()
         Me.Label24 = New System.Windows.Forms.Label()
-        Me.txt_valueofsharecurryaer = New WebControl.WebTextBox()
-        Me.txt_numofcurrshare = New WebControl.WebTextBox()
+        Me.txt_valueofsharecurryaer = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_numofcurrshare = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Label26 = New System.Windows.Forms.Label()
-        Me.txt_ValOpening = New WebControl.WebTextBox()
-        Me.txt_NumOpening = New WebControl.WebTextBox()
+        Me.txt_ValOpening = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_NumOpening = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_Type = New WebControl.WebCombo()
         Me.cmb_Year = New WebControl.WebCombo()
         Me.GroupBox1.SuspendLayout()
@@ -196,7 +196,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValTotal
         '
-        Me.txt_IncValTotal.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValTotal.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValTotal.Backcolor = System.Drawing.Color.White
         Me.txt_IncValTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValTotal.ConnectToListView = False
@@ -206,7 +206,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValTotal.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValTotal.HelpString = ""
-        Me.txt_IncValTotal.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValTotal.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValTotal.IsValidated = False
         Me.txt_IncValTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -220,7 +220,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValTotal.Name = "txt_IncValTotal"
         Me.txt_IncValTotal.OnEnterBackMoveFocus = False
         Me.txt_IncValTotal.OnLeftRightMoveFocus = False
-        Me.txt_IncValTotal.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValTotal.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValTotal.RegularExpression = Nothing
         Me.txt_IncValTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValTotal.SearchColumnIndex = 0
@@ -232,7 +232,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumTotal
         '
-        Me.txt_IncNumTotal.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumTotal.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumTotal.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumTotal.ConnectToListView = False
@@ -242,7 +242,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumTotal.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumTotal.HelpString = ""
-        Me.txt_IncNumTotal.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumTotal.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumTotal.IsValidated = False
         Me.txt_IncNumTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -256,7 +256,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumTotal.Name = "txt_IncNumTotal"
         Me.txt_IncNumTotal.OnEnterBackMoveFocus = False
         Me.txt_IncNumTotal.OnLeftRightMoveFocus = False
-        Me.txt_IncNumTotal.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumTotal.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumTotal.RegularExpression = Nothing
         Me.txt_IncNumTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumTotal.SearchColumnIndex = 0
@@ -268,7 +268,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValSecurities
         '
-        Me.txt_IncValSecurities.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValSecurities.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValSecurities.Backcolor = System.Drawing.Color.White
         Me.txt_IncValSecurities.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValSecurities.ConnectToListView = False
@@ -278,7 +278,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValSecurities.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValSecurities.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValSecurities.HelpString = ""
-        Me.txt_IncValSecurities.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValSecurities.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValSecurities.IsValidated = False
         Me.txt_IncValSecurities.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValSecurities.LeaveFocusColor = System.Drawing.Color.White
@@ -292,7 +292,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValSecurities.Name = "txt_IncValSecurities"
         Me.txt_IncValSecurities.OnEnterBackMoveFocus = False
         Me.txt_IncValSecurities.OnLeftRightMoveFocus = False
-        Me.txt_IncValSecurities.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValSecurities.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValSecurities.RegularExpression = Nothing
         Me.txt_IncValSecurities.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValSecurities.SearchColumnIndex = 0
@@ -304,7 +304,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumSecurities
         '
-        Me.txt_IncNumSecurities.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumSecurities.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumSecurities.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumSecurities.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumSecurities.ConnectToListView = False
@@ -314,7 +314,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumSecurities.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumSecurities.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumSecurities.HelpString = ""
-        Me.txt_IncNumSecurities.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumSecurities.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumSecurities.IsValidated = False
         Me.txt_IncNumSecurities.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumSecurities.LeaveFocusColor = System.Drawing.Color.White
@@ -328,7 +328,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumSecurities.Name = "txt_IncNumSecurities"
         Me.txt_IncNumSecurities.OnEnterBackMoveFocus = False
         Me.txt_IncNumSecurities.OnLeftRightMoveFocus = False
-        Me.txt_IncNumSecurities.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumSecurities.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumSecurities.RegularExpression = Nothing
         Me.txt_IncNumSecurities.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumSecurities.SearchColumnIndex = 0
@@ -450,7 +450,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValEmployee
         '
-        Me.txt_IncValEmployee.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValEmployee.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValEmployee.Backcolor = System.Drawing.Color.White
         Me.txt_IncValEmployee.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValEmployee.ConnectToListView = False
@@ -460,7 +460,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValEmployee.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValEmployee.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValEmployee.HelpString = ""
-        Me.txt_IncValEmployee.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValEmployee.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValEmployee.IsValidated = False
         Me.txt_IncValEmployee.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValEmployee.LeaveFocusColor = System.Drawing.Color.White
@@ -474,7 +474,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValEmployee.Name = "txt_IncValEmployee"
         Me.txt_IncValEmployee.OnEnterBackMoveFocus = False
         Me.txt_IncValEmployee.OnLeftRightMoveFocus = False
-        Me.txt_IncValEmployee.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValEmployee.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValEmployee.RegularExpression = Nothing
         Me.txt_IncValEmployee.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValEmployee.SearchColumnIndex = 0
@@ -486,7 +486,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumEmployee
         '
-        Me.txt_IncNumEmployee.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumEmployee.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumEmployee.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumEmployee.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumEmployee.ConnectToListView = False
@@ -496,7 +496,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumEmployee.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumEmployee.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumEmployee.HelpString = ""
-        Me.txt_IncNumEmployee.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumEmployee.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumEmployee.IsValidated = False
         Me.txt_IncNumEmployee.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumEmployee.LeaveFocusColor = System.Drawing.Color.White
@@ -510,7 +510,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumEmployee.Name = "txt_IncNumEmployee"
         Me.txt_IncNumEmployee.OnEnterBackMoveFocus = False
         Me.txt_IncNumEmployee.OnLeftRightMoveFocus = False
-        Me.txt_IncNumEmployee.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumEmployee.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumEmployee.RegularExpression = Nothing
         Me.txt_IncNumEmployee.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumEmployee.SearchColumnIndex = 0
@@ -522,7 +522,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValOtherShares
         '
-        Me.txt_IncValOtherShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValOtherShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncValOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValOtherShares.ConnectToListView = False
@@ -532,7 +532,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValOtherShares.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValOtherShares.HelpString = ""
-        Me.txt_IncValOtherShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValOtherShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValOtherShares.IsValidated = False
         Me.txt_IncValOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -546,7 +546,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOtherShares.Name = "txt_IncValOtherShares"
         Me.txt_IncValOtherShares.OnEnterBackMoveFocus = False
         Me.txt_IncValOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_IncValOtherShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValOtherShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValOtherShares.RegularExpression = Nothing
         Me.txt_IncValOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValOtherShares.SearchColumnIndex = 0
@@ -558,7 +558,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumOtherShares
         '
-        Me.txt_IncNumOtherShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumOtherShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.ConnectToListView = False
@@ -568,7 +568,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumOtherShares.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumOtherShares.HelpString = ""
-        Me.txt_IncNumOtherShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumOtherShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumOtherShares.IsValidated = False
         Me.txt_IncNumOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -582,7 +582,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOtherShares.Name = "txt_IncNumOtherShares"
         Me.txt_IncNumOtherShares.OnEnterBackMoveFocus = False
         Me.txt_IncNumOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_IncNumOtherShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumOtherShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumOtherShares.RegularExpression = Nothing
         Me.txt_IncNumOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumOtherShares.SearchColumnIndex = 0
@@ -594,7 +594,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValAmalgamation
         '
-        Me.txt_IncValAmalgamation.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValAmalgamation.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValAmalgamation.Backcolor = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.ConnectToListView = False
@@ -604,7 +604,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValAmalgamation.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValAmalgamation.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValAmalgamation.HelpString = ""
-        Me.txt_IncValAmalgamation.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValAmalgamation.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValAmalgamation.IsValidated = False
         Me.txt_IncValAmalgamation.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValAmalgamation.LeaveFocusColor = System.Drawing.Color.White
@@ -618,7 +618,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValAmalgamation.Name = "txt_IncValAmalgamation"
         Me.txt_IncValAmalgamation.OnEnterBackMoveFocus = False
         Me.txt_IncValAmalgamation.OnLeftRightMoveFocus = False
-        Me.txt_IncValAmalgamation.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValAmalgamation.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValAmalgamation.RegularExpression = Nothing
         Me.txt_IncValAmalgamation.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValAmalgamation.SearchColumnIndex = 0
@@ -630,7 +630,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumAmalgamation
         '
-        Me.txt_IncNumAmalgamation.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumAmalgamation.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumAmalgamation.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.ConnectToListView = False
@@ -640,7 +640,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumAmalgamation.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAmalgamation.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumAmalgamation.HelpString = ""
-        Me.txt_IncNumAmalgamation.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumAmalgamation.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumAmalgamation.IsValidated = False
         Me.txt_IncNumAmalgamation.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumAmalgamation.LeaveFocusColor = System.Drawing.Color.White
@@ -654,7 +654,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumAmalgamation.Name = "txt_IncNumAmalgamation"
         Me.txt_IncNumAmalgamation.OnEnterBackMoveFocus = False
         Me.txt_IncNumAmalgamation.OnLeftRightMoveFocus = False
-        Me.txt_IncNumAmalgamation.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumAmalgamation.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumAmalgamation.RegularExpression = Nothing
         Me.txt_IncNumAmalgamation.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumAmalgamation.SearchColumnIndex = 0
@@ -666,7 +666,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValCash
         '
-        Me.txt_IncValCash.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValCash.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValCash.Backcolor = System.Drawing.Color.White
         Me.txt_IncValCash.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValCash.ConnectToListView = False
@@ -676,7 +676,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValCash.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValCash.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValCash.HelpString = ""
-        Me.txt_IncValCash.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValCash.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValCash.IsValidated = False
         Me.txt_IncValCash.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValCash.LeaveFocusColor = System.Drawing.Color.White
@@ -690,7 +690,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValCash.Name = "txt_IncValCash"
         Me.txt_IncValCash.OnEnterBackMoveFocus = False
         Me.txt_IncValCash.OnLeftRightMoveFocus = False
-        Me.txt_IncValCash.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValCash.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValCash.RegularExpression = Nothing
         Me.txt_IncValCash.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValCash.SearchColumnIndex = 0
@@ -702,7 +702,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumCash
         '
-        Me.txt_IncNumCash.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumCash.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumCash.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumCash.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumCash.ConnectToListView = False
@@ -712,7 +712,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumCash.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumCash.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumCash.HelpString = ""
-        Me.txt_IncNumCash.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumCash.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumCash.IsValidated = False
         Me.txt_IncNumCash.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumCash.LeaveFocusColor = System.Drawing.Color.White
@@ -726,7 +726,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumCash.Name = "txt_IncNumCash"
         Me.txt_IncNumCash.OnEnterBackMoveFocus = False
         Me.txt_IncNumCash.OnLeftRightMoveFocus = False
-        Me.txt_IncNumCash.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumCash.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumCash.RegularExpression = Nothing
         Me.txt_IncNumCash.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumCash.SearchColumnIndex = 0
@@ -738,7 +738,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValOthAllotment
         '
-        Me.txt_IncValOthAllotment.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValOthAllotment.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValOthAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncValOthAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValOthAllotment.ConnectToListView = False
@@ -748,7 +748,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOthAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValOthAllotment.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValOthAllotment.HelpString = ""
-        Me.txt_IncValOthAllotment.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValOthAllotment.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValOthAllotment.IsValidated = False
         Me.txt_IncValOthAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValOthAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -762,7 +762,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOthAllotment.Name = "txt_IncValOthAllotment"
         Me.txt_IncValOthAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncValOthAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncValOthAllotment.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValOthAllotment.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValOthAllotment.RegularExpression = Nothing
         Me.txt_IncValOthAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValOthAllotment.SearchColumnIndex = 0
@@ -774,7 +774,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumOthAllotment
         '
-        Me.txt_IncNumOthAllotment.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumOthAllotment.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumOthAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumOthAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumOthAllotment.ConnectToListView = False
@@ -784,7 +784,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOthAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumOthAllotment.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumOthAllotment.HelpString = ""
-        Me.txt_IncNumOthAllotment.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumOthAllotment.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumOthAllotment.IsValidated = False
         Me.txt_IncNumOthAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumOthAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -798,7 +798,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOthAllotment.Name = "txt_IncNumOthAllotment"
         Me.txt_IncNumOthAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncNumOthAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncNumOthAllotment.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumOthAllotment.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumOthAllotment.RegularExpression = Nothing
         Me.txt_IncNumOthAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumOthAllotment.SearchColumnIndex = 0
@@ -810,7 +810,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValAllotment
         '
-        Me.txt_IncValAllotment.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValAllotment.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncValAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValAllotment.ConnectToListView = False
@@ -820,7 +820,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValAllotment.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValAllotment.HelpString = ""
-        Me.txt_IncValAllotment.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValAllotment.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValAllotment.IsValidated = False
         Me.txt_IncValAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -834,7 +834,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValAllotment.Name = "txt_IncValAllotment"
         Me.txt_IncValAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncValAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncValAllotment.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValAllotment.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValAllotment.RegularExpression = Nothing
         Me.txt_IncValAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValAllotment.SearchColumnIndex = 0
@@ -846,7 +846,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumAllotment
         '
-        Me.txt_IncNumAllotment.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumAllotment.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumAllotment.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumAllotment.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumAllotment.ConnectToListView = False
@@ -856,7 +856,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumAllotment.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumAllotment.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumAllotment.HelpString = ""
-        Me.txt_IncNumAllotment.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumAllotment.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumAllotment.IsValidated = False
         Me.txt_IncNumAllotment.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumAllotment.LeaveFocusColor = System.Drawing.Color.White
@@ -870,7 +870,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumAllotment.Name = "txt_IncNumAllotment"
         Me.txt_IncNumAllotment.OnEnterBackMoveFocus = False
         Me.txt_IncNumAllotment.OnLeftRightMoveFocus = False
-        Me.txt_IncNumAllotment.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumAllotment.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumAllotment.RegularExpression = Nothing
         Me.txt_IncNumAllotment.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumAllotment.SearchColumnIndex = 0
@@ -882,7 +882,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValOthPlacement
         '
-        Me.txt_IncValOthPlacement.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValOthPlacement.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValOthPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncValOthPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValOthPlacement.ConnectToListView = False
@@ -892,7 +892,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOthPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValOthPlacement.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValOthPlacement.HelpString = ""
-        Me.txt_IncValOthPlacement.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValOthPlacement.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValOthPlacement.IsValidated = False
         Me.txt_IncValOthPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValOthPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -906,7 +906,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValOthPlacement.Name = "txt_IncValOthPlacement"
         Me.txt_IncValOthPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncValOthPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncValOthPlacement.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValOthPlacement.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValOthPlacement.RegularExpression = Nothing
         Me.txt_IncValOthPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValOthPlacement.SearchColumnIndex = 0
@@ -918,7 +918,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumOthPlacement
         '
-        Me.txt_IncNumOthPlacement.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumOthPlacement.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumOthPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumOthPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumOthPlacement.ConnectToListView = False
@@ -928,7 +928,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOthPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumOthPlacement.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumOthPlacement.HelpString = ""
-        Me.txt_IncNumOthPlacement.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumOthPlacement.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumOthPlacement.IsValidated = False
         Me.txt_IncNumOthPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumOthPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -942,7 +942,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumOthPlacement.Name = "txt_IncNumOthPlacement"
         Me.txt_IncNumOthPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncNumOthPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncNumOthPlacement.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumOthPlacement.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumOthPlacement.RegularExpression = Nothing
         Me.txt_IncNumOthPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumOthPlacement.SearchColumnIndex = 0
@@ -954,7 +954,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValPlacement
         '
-        Me.txt_IncValPlacement.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValPlacement.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncValPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValPlacement.ConnectToListView = False
@@ -964,7 +964,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValPlacement.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValPlacement.HelpString = ""
-        Me.txt_IncValPlacement.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValPlacement.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValPlacement.IsValidated = False
         Me.txt_IncValPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -978,7 +978,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValPlacement.Name = "txt_IncValPlacement"
         Me.txt_IncValPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncValPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncValPlacement.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValPlacement.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValPlacement.RegularExpression = Nothing
         Me.txt_IncValPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValPlacement.SearchColumnIndex = 0
@@ -990,7 +990,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumPlacement
         '
-        Me.txt_IncNumPlacement.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumPlacement.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumPlacement.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumPlacement.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumPlacement.ConnectToListView = False
@@ -1000,7 +1000,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumPlacement.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPlacement.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumPlacement.HelpString = ""
-        Me.txt_IncNumPlacement.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumPlacement.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumPlacement.IsValidated = False
         Me.txt_IncNumPlacement.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumPlacement.LeaveFocusColor = System.Drawing.Color.White
@@ -1014,7 +1014,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumPlacement.Name = "txt_IncNumPlacement"
         Me.txt_IncNumPlacement.OnEnterBackMoveFocus = False
         Me.txt_IncNumPlacement.OnLeftRightMoveFocus = False
-        Me.txt_IncNumPlacement.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumPlacement.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumPlacement.RegularExpression = Nothing
         Me.txt_IncNumPlacement.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumPlacement.SearchColumnIndex = 0
@@ -1026,7 +1026,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValRights
         '
-        Me.txt_IncValRights.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValRights.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValRights.Backcolor = System.Drawing.Color.White
         Me.txt_IncValRights.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValRights.ConnectToListView = False
@@ -1036,7 +1036,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValRights.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValRights.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValRights.HelpString = ""
-        Me.txt_IncValRights.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValRights.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValRights.IsValidated = False
         Me.txt_IncValRights.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValRights.LeaveFocusColor = System.Drawing.Color.White
@@ -1050,7 +1050,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValRights.Name = "txt_IncValRights"
         Me.txt_IncValRights.OnEnterBackMoveFocus = False
         Me.txt_IncValRights.OnLeftRightMoveFocus = False
-        Me.txt_IncValRights.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValRights.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValRights.RegularExpression = Nothing
         Me.txt_IncValRights.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValRights.SearchColumnIndex = 0
@@ -1062,7 +1062,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumRights
         '
-        Me.txt_IncNumRights.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumRights.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumRights.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumRights.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumRights.ConnectToListView = False
@@ -1072,7 +1072,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumRights.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumRights.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumRights.HelpString = ""
-        Me.txt_IncNumRights.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumRights.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumRights.IsValidated = False
         Me.txt_IncNumRights.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumRights.LeaveFocusColor = System.Drawing.Color.White
@@ -1086,7 +1086,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumRights.Name = "txt_IncNumRights"
         Me.txt_IncNumRights.OnEnterBackMoveFocus = False
         Me.txt_IncNumRights.OnLeftRightMoveFocus = False
-        Me.txt_IncNumRights.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumRights.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumRights.RegularExpression = Nothing
         Me.txt_IncNumRights.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumRights.SearchColumnIndex = 0
@@ -1098,7 +1098,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValBonusShares
         '
-        Me.txt_IncValBonusShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValBonusShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValBonusShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncValBonusShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValBonusShares.ConnectToListView = False
@@ -1108,7 +1108,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValBonusShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValBonusShares.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValBonusShares.HelpString = ""
-        Me.txt_IncValBonusShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValBonusShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValBonusShares.IsValidated = False
         Me.txt_IncValBonusShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValBonusShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1122,7 +1122,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValBonusShares.Name = "txt_IncValBonusShares"
         Me.txt_IncValBonusShares.OnEnterBackMoveFocus = False
         Me.txt_IncValBonusShares.OnLeftRightMoveFocus = False
-        Me.txt_IncValBonusShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValBonusShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValBonusShares.RegularExpression = Nothing
         Me.txt_IncValBonusShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValBonusShares.SearchColumnIndex = 0
@@ -1134,7 +1134,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumBonusShares
         '
-        Me.txt_IncNumBonusShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumBonusShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumBonusShares.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.ConnectToListView = False
@@ -1144,7 +1144,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumBonusShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumBonusShares.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumBonusShares.HelpString = ""
-        Me.txt_IncNumBonusShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumBonusShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumBonusShares.IsValidated = False
         Me.txt_IncNumBonusShares.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumBonusShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1158,7 +1158,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumBonusShares.Name = "txt_IncNumBonusShares"
         Me.txt_IncNumBonusShares.OnEnterBackMoveFocus = False
         Me.txt_IncNumBonusShares.OnLeftRightMoveFocus = False
-        Me.txt_IncNumBonusShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumBonusShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumBonusShares.RegularExpression = Nothing
         Me.txt_IncNumBonusShares.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumBonusShares.SearchColumnIndex = 0
@@ -1170,7 +1170,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncValPublicOffering
         '
-        Me.txt_IncValPublicOffering.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncValPublicOffering.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncValPublicOffering.Backcolor = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.ConnectToListView = False
@@ -1180,7 +1180,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValPublicOffering.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncValPublicOffering.Forecolor = System.Drawing.Color.Black
         Me.txt_IncValPublicOffering.HelpString = ""
-        Me.txt_IncValPublicOffering.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncValPublicOffering.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncValPublicOffering.IsValidated = False
         Me.txt_IncValPublicOffering.LeaveColor = System.Drawing.Color.White
         Me.txt_IncValPublicOffering.LeaveFocusColor = System.Drawing.Color.White
@@ -1194,7 +1194,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncValPublicOffering.Name = "txt_IncValPublicOffering"
         Me.txt_IncValPublicOffering.OnEnterBackMoveFocus = False
         Me.txt_IncValPublicOffering.OnLeftRightMoveFocus = False
-        Me.txt_IncValPublicOffering.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncValPublicOffering.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncValPublicOffering.RegularExpression = Nothing
         Me.txt_IncValPublicOffering.RegularExpressionErrorMessage = Nothing
         Me.txt_IncValPublicOffering.SearchColumnIndex = 0
@@ -1206,7 +1206,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_IncNumPublicOffering
         '
-        Me.txt_IncNumPublicOffering.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_IncNumPublicOffering.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_IncNumPublicOffering.Backcolor = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.Backcolor1 = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.ConnectToListView = False
@@ -1216,7 +1216,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumPublicOffering.EnterForeColor = System.Drawing.Color.Black
         Me.txt_IncNumPublicOffering.Forecolor = System.Drawing.Color.Black
         Me.txt_IncNumPublicOffering.HelpString = ""
-        Me.txt_IncNumPublicOffering.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_IncNumPublicOffering.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IncNumPublicOffering.IsValidated = False
         Me.txt_IncNumPublicOffering.LeaveColor = System.Drawing.Color.White
         Me.txt_IncNumPublicOffering.LeaveFocusColor = System.Drawing.Color.White
@@ -1230,7 +1230,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_IncNumPublicOffering.Name = "txt_IncNumPublicOffering"
         Me.txt_IncNumPublicOffering.OnEnterBackMoveFocus = False
         Me.txt_IncNumPublicOffering.OnLeftRightMoveFocus = False
-        Me.txt_IncNumPublicOffering.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_IncNumPublicOffering.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_IncNumPublicOffering.RegularExpression = Nothing
         Me.txt_IncNumPublicOffering.RegularExpressionErrorMessage = Nothing
         Me.txt_IncNumPublicOffering.SearchColumnIndex = 0
@@ -1284,7 +1284,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecValTotal
         '
-        Me.txt_DecValTotal.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecValTotal.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecValTotal.Backcolor = System.Drawing.Color.White
         Me.txt_DecValTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValTotal.ConnectToListView = False
@@ -1294,7 +1294,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValTotal.Forecolor = System.Drawing.Color.Black
         Me.txt_DecValTotal.HelpString = ""
-        Me.txt_DecValTotal.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecValTotal.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecValTotal.IsValidated = False
         Me.txt_DecValTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -1308,7 +1308,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValTotal.Name = "txt_DecValTotal"
         Me.txt_DecValTotal.OnEnterBackMoveFocus = False
         Me.txt_DecValTotal.OnLeftRightMoveFocus = False
-        Me.txt_DecValTotal.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecValTotal.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecValTotal.RegularExpression = Nothing
         Me.txt_DecValTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValTotal.SearchColumnIndex = 0
@@ -1320,7 +1320,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecNumTotal
         '
-        Me.txt_DecNumTotal.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecNumTotal.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecNumTotal.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumTotal.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumTotal.ConnectToListView = False
@@ -1330,7 +1330,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumTotal.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumTotal.Forecolor = System.Drawing.Color.Black
         Me.txt_DecNumTotal.HelpString = ""
-        Me.txt_DecNumTotal.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecNumTotal.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecNumTotal.IsValidated = False
         Me.txt_DecNumTotal.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumTotal.LeaveFocusColor = System.Drawing.Color.White
@@ -1344,7 +1344,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumTotal.Name = "txt_DecNumTotal"
         Me.txt_DecNumTotal.OnEnterBackMoveFocus = False
         Me.txt_DecNumTotal.OnLeftRightMoveFocus = False
-        Me.txt_DecNumTotal.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecNumTotal.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecNumTotal.RegularExpression = Nothing
         Me.txt_DecNumTotal.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumTotal.SearchColumnIndex = 0
@@ -1356,7 +1356,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecValOtherShares
         '
-        Me.txt_DecValOtherShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecValOtherShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecValOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_DecValOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValOtherShares.ConnectToListView = False
@@ -1366,7 +1366,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValOtherShares.Forecolor = System.Drawing.Color.Black
         Me.txt_DecValOtherShares.HelpString = ""
-        Me.txt_DecValOtherShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecValOtherShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecValOtherShares.IsValidated = False
         Me.txt_DecValOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1380,7 +1380,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValOtherShares.Name = "txt_DecValOtherShares"
         Me.txt_DecValOtherShares.OnEnterBackMoveFocus = False
         Me.txt_DecValOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_DecValOtherShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecValOtherShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecValOtherShares.RegularExpression = Nothing
         Me.txt_DecValOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValOtherShares.SearchColumnIndex = 0
@@ -1392,7 +1392,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecNumOtherShares
         '
-        Me.txt_DecNumOtherShares.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecNumOtherShares.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecNumOtherShares.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.ConnectToListView = False
@@ -1402,7 +1402,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumOtherShares.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumOtherShares.Forecolor = System.Drawing.Color.Black
         Me.txt_DecNumOtherShares.HelpString = ""
-        Me.txt_DecNumOtherShares.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecNumOtherShares.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecNumOtherShares.IsValidated = False
         Me.txt_DecNumOtherShares.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumOtherShares.LeaveFocusColor = System.Drawing.Color.White
@@ -1416,7 +1416,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumOtherShares.Name = "txt_DecNumOtherShares"
         Me.txt_DecNumOtherShares.OnEnterBackMoveFocus = False
         Me.txt_DecNumOtherShares.OnLeftRightMoveFocus = False
-        Me.txt_DecNumOtherShares.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecNumOtherShares.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecNumOtherShares.RegularExpression = Nothing
         Me.txt_DecNumOtherShares.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumOtherShares.SearchColumnIndex = 0
@@ -1428,7 +1428,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecValBoughtBack
         '
-        Me.txt_DecValBoughtBack.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecValBoughtBack.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecValBoughtBack.Backcolor = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.ConnectToListView = False
@@ -1438,7 +1438,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValBoughtBack.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValBoughtBack.Forecolor = System.Drawing.Color.Black
         Me.txt_DecValBoughtBack.HelpString = ""
-        Me.txt_DecValBoughtBack.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecValBoughtBack.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecValBoughtBack.IsValidated = False
         Me.txt_DecValBoughtBack.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValBoughtBack.LeaveFocusColor = System.Drawing.Color.White
@@ -1452,7 +1452,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValBoughtBack.Name = "txt_DecValBoughtBack"
         Me.txt_DecValBoughtBack.OnEnterBackMoveFocus = False
         Me.txt_DecValBoughtBack.OnLeftRightMoveFocus = False
-        Me.txt_DecValBoughtBack.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecValBoughtBack.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecValBoughtBack.RegularExpression = Nothing
         Me.txt_DecValBoughtBack.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValBoughtBack.SearchColumnIndex = 0
@@ -1464,7 +1464,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecNumBoughtBack
         '
-        Me.txt_DecNumBoughtBack.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecNumBoughtBack.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecNumBoughtBack.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.ConnectToListView = False
@@ -1474,7 +1474,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumBoughtBack.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumBoughtBack.Forecolor = System.Drawing.Color.Black
         Me.txt_DecNumBoughtBack.HelpString = ""
-        Me.txt_DecNumBoughtBack.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecNumBoughtBack.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecNumBoughtBack.IsValidated = False
         Me.txt_DecNumBoughtBack.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumBoughtBack.LeaveFocusColor = System.Drawing.Color.White
@@ -1488,7 +1488,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumBoughtBack.Name = "txt_DecNumBoughtBack"
         Me.txt_DecNumBoughtBack.OnEnterBackMoveFocus = False
         Me.txt_DecNumBoughtBack.OnLeftRightMoveFocus = False
-        Me.txt_DecNumBoughtBack.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecNumBoughtBack.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecNumBoughtBack.RegularExpression = Nothing
         Me.txt_DecNumBoughtBack.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumBoughtBack.SearchColumnIndex = 0
@@ -1500,7 +1500,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecValRedeemed
         '
-        Me.txt_DecValRedeemed.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecValRedeemed.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecValRedeemed.Backcolor = System.Drawing.Color.White
         Me.txt_DecValRedeemed.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecValRedeemed.ConnectToListView = False
@@ -1510,7 +1510,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValRedeemed.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecValRedeemed.Forecolor = System.Drawing.Color.Black
         Me.txt_DecValRedeemed.HelpString = ""
-        Me.txt_DecValRedeemed.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecValRedeemed.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecValRedeemed.IsValidated = False
         Me.txt_DecValRedeemed.LeaveColor = System.Drawing.Color.White
         Me.txt_DecValRedeemed.LeaveFocusColor = System.Drawing.Color.White
@@ -1524,7 +1524,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecValRedeemed.Name = "txt_DecValRedeemed"
         Me.txt_DecValRedeemed.OnEnterBackMoveFocus = False
         Me.txt_DecValRedeemed.OnLeftRightMoveFocus = False
-        Me.txt_DecValRedeemed.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecValRedeemed.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecValRedeemed.RegularExpression = Nothing
         Me.txt_DecValRedeemed.RegularExpressionErrorMessage = Nothing
         Me.txt_DecValRedeemed.SearchColumnIndex = 0
@@ -1546,7 +1546,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_DecNumRedeemed
         '
-        Me.txt_DecNumRedeemed.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_DecNumRedeemed.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_DecNumRedeemed.Backcolor = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.Backcolor1 = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.ConnectToListView = False
@@ -1556,7 +1556,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumRedeemed.EnterForeColor = System.Drawing.Color.Black
         Me.txt_DecNumRedeemed.Forecolor = System.Drawing.Color.Black
         Me.txt_DecNumRedeemed.HelpString = ""
-        Me.txt_DecNumRedeemed.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_DecNumRedeemed.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_DecNumRedeemed.IsValidated = False
         Me.txt_DecNumRedeemed.LeaveColor = System.Drawing.Color.White
         Me.txt_DecNumRedeemed.LeaveFocusColor = System.Drawing.Color.White
@@ -1570,7 +1570,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_DecNumRedeemed.Name = "txt_DecNumRedeemed"
         Me.txt_DecNumRedeemed.OnEnterBackMoveFocus = False
         Me.txt_DecNumRedeemed.OnLeftRightMoveFocus = False
-        Me.txt_DecNumRedeemed.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_DecNumRedeemed.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_DecNumRedeemed.RegularExpression = Nothing
         Me.txt_DecNumRedeemed.RegularExpressionErrorMessage = Nothing
         Me.txt_DecNumRedeemed.SearchColumnIndex = 0
@@ -1670,7 +1670,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_ValEnding
         '
-        Me.txt_ValEnding.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_ValEnding.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_ValEnding.Backcolor = System.Drawing.Color.White
         Me.txt_ValEnding.Backcolor1 = System.Drawing.Color.White
         Me.txt_ValEnding.ConnectToListView = False
@@ -1680,7 +1680,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_ValEnding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ValEnding.Forecolor = System.Drawing.Color.Black
         Me.txt_ValEnding.HelpString = ""
-        Me.txt_ValEnding.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_ValEnding.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_ValEnding.IsValidated = False
         Me.txt_ValEnding.LeaveColor = System.Drawing.Color.White
         Me.txt_ValEnding.LeaveFocusColor = System.Drawing.Color.White
@@ -1694,7 +1694,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_ValEnding.Name = "txt_ValEnding"
         Me.txt_ValEnding.OnEnterBackMoveFocus = False
         Me.txt_ValEnding.OnLeftRightMoveFocus = False
-        Me.txt_ValEnding.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_ValEnding.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_ValEnding.ReadOnly = True
         Me.txt_ValEnding.RegularExpression = Nothing
         Me.txt_ValEnding.RegularExpressionErrorMessage = Nothing
@@ -1707,7 +1707,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_NumEnding
         '
-        Me.txt_NumEnding.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_NumEnding.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_NumEnding.Backcolor = System.Drawing.Color.White
         Me.txt_NumEnding.Backcolor1 = System.Drawing.Color.White
         Me.txt_NumEnding.ConnectToListView = False
@@ -1717,7 +1717,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_NumEnding.EnterForeColor = System.Drawing.Color.Black
         Me.txt_NumEnding.Forecolor = System.Drawing.Color.Black
         Me.txt_NumEnding.HelpString = ""
-        Me.txt_NumEnding.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_NumEnding.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_NumEnding.IsValidated = False
         Me.txt_NumEnding.LeaveColor = System.Drawing.Color.White
         Me.txt_NumEnding.LeaveFocusColor = System.Drawing.Color.White
@@ -1731,7 +1731,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_NumEnding.Name = "txt_NumEnding"
         Me.txt_NumEnding.OnEnterBackMoveFocus = False
         Me.txt_NumEnding.OnLeftRightMoveFocus = False
-        Me.txt_NumEnding.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_NumEnding.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_NumEnding.ReadOnly = True
         Me.txt_NumEnding.RegularExpression = Nothing
         Me.txt_NumEnding.RegularExpressionErrorMessage = Nothing
@@ -1761,7 +1761,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_diffofvalue
         '
-        Me.txt_diffofvalue.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_diffofvalue.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_diffofvalue.Backcolor = System.Drawing.Color.White
         Me.txt_diffofvalue.Backcolor1 = System.Drawing.Color.White
         Me.txt_diffofvalue.ConnectToListView = False
@@ -1771,7 +1771,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_diffofvalue.EnterForeColor = System.Drawing.Color.Black
         Me.txt_diffofvalue.Forecolor = System.Drawing.Color.Black
         Me.txt_diffofvalue.HelpString = ""
-        Me.txt_diffofvalue.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_diffofvalue.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_diffofvalue.IsValidated = False
         Me.txt_diffofvalue.LeaveColor = System.Drawing.Color.White
         Me.txt_diffofvalue.LeaveFocusColor = System.Drawing.Color.White
@@ -1785,7 +1785,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_diffofvalue.Name = "txt_diffofvalue"
         Me.txt_diffofvalue.OnEnterBackMoveFocus = False
         Me.txt_diffofvalue.OnLeftRightMoveFocus = False
-        Me.txt_diffofvalue.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_diffofvalue.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_diffofvalue.ReadOnly = True
         Me.txt_diffofvalue.RegularExpression = Nothing
         Me.txt_diffofvalue.RegularExpressionErrorMessage = Nothing
@@ -1798,7 +1798,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_diffnumshare
         '
-        Me.txt_diffnumshare.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_diffnumshare.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_diffnumshare.Backcolor = System.Drawing.Color.White
         Me.txt_diffnumshare.Backcolor1 = System.Drawing.Color.White
         Me.txt_diffnumshare.ConnectToListView = False
@@ -1808,7 +1808,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_diffnumshare.EnterForeColor = System.Drawing.Color.Black
         Me.txt_diffnumshare.Forecolor = System.Drawing.Color.Black
         Me.txt_diffnumshare.HelpString = ""
-        Me.txt_diffnumshare.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_diffnumshare.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_diffnumshare.IsValidated = False
         Me.txt_diffnumshare.LeaveColor = System.Drawing.Color.White
         Me.txt_diffnumshare.LeaveFocusColor = System.Drawing.Color.White
@@ -1822,7 +1822,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_diffnumshare.Name = "txt_diffnumshare"
         Me.txt_diffnumshare.OnEnterBackMoveFocus = False
         Me.txt_diffnumshare.OnLeftRightMoveFocus = False
-        Me.txt_diffnumshare.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_diffnumshare.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_diffnumshare.ReadOnly = True
         Me.txt_diffnumshare.RegularExpression = Nothing
         Me.txt_diffnumshare.RegularExpressionErrorMessage = Nothing
@@ -1855,7 +1855,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_valueofsharecurryaer
         '
-        Me.txt_valueofsharecurryaer.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_valueofsharecurryaer.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_valueofsharecurryaer.Backcolor = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.Backcolor1 = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.ConnectToListView = False
@@ -1865,7 +1865,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_valueofsharecurryaer.EnterForeColor = System.Drawing.Color.Black
         Me.txt_valueofsharecurryaer.Forecolor = System.Drawing.Color.Black
         Me.txt_valueofsharecurryaer.HelpString = ""
-        Me.txt_valueofsharecurryaer.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_valueofsharecurryaer.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_valueofsharecurryaer.IsValidated = False
         Me.txt_valueofsharecurryaer.LeaveColor = System.Drawing.Color.White
         Me.txt_valueofsharecurryaer.LeaveFocusColor = System.Drawing.Color.White
@@ -1879,7 +1879,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_valueofsharecurryaer.Name = "txt_valueofsharecurryaer"
         Me.txt_valueofsharecurryaer.OnEnterBackMoveFocus = False
         Me.txt_valueofsharecurryaer.OnLeftRightMoveFocus = False
-        Me.txt_valueofsharecurryaer.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_valueofsharecurryaer.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_valueofsharecurryaer.ReadOnly = True
         Me.txt_valueofsharecurryaer.RegularExpression = Nothing
         Me.txt_valueofsharecurryaer.RegularExpressionErrorMessage = Nothing
@@ -1892,7 +1892,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_numofcurrshare
         '
-        Me.txt_numofcurrshare.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_numofcurrshare.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_numofcurrshare.Backcolor = System.Drawing.Color.White
         Me.txt_numofcurrshare.Backcolor1 = System.Drawing.Color.White
         Me.txt_numofcurrshare.ConnectToListView = False
@@ -1902,7 +1902,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_numofcurrshare.EnterForeColor = System.Drawing.Color.Black
         Me.txt_numofcurrshare.Forecolor = System.Drawing.Color.Black
         Me.txt_numofcurrshare.HelpString = ""
-        Me.txt_numofcurrshare.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_numofcurrshare.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_numofcurrshare.IsValidated = False
         Me.txt_numofcurrshare.LeaveColor = System.Drawing.Color.White
         Me.txt_numofcurrshare.LeaveFocusColor = System.Drawing.Color.White
@@ -1916,7 +1916,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_numofcurrshare.Name = "txt_numofcurrshare"
         Me.txt_numofcurrshare.OnEnterBackMoveFocus = False
         Me.txt_numofcurrshare.OnLeftRightMoveFocus = False
-        Me.txt_numofcurrshare.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_numofcurrshare.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_numofcurrshare.ReadOnly = True
         Me.txt_numofcurrshare.RegularExpression = Nothing
         Me.txt_numofcurrshare.RegularExpressionErrorMessage = Nothing
@@ -1960,7 +1960,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_ValOpening
         '
-        Me.txt_ValOpening.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_ValOpening.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_ValOpening.Backcolor = System.Drawing.Color.White
         Me.txt_ValOpening.Backcolor1 = System.Drawing.Color.White
         Me.txt_ValOpening.ConnectToListView = False
@@ -1970,7 +1970,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_ValOpening.EnterForeColor = System.Drawing.Color.Black
         Me.txt_ValOpening.Forecolor = System.Drawing.Color.Black
         Me.txt_ValOpening.HelpString = ""
-        Me.txt_ValOpening.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_ValOpening.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_ValOpening.IsValidated = False
         Me.txt_ValOpening.LeaveColor = System.Drawing.Color.White
         Me.txt_ValOpening.LeaveFocusColor = System.Drawing.Color.White
@@ -1984,7 +1984,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_ValOpening.Name = "txt_ValOpening"
         Me.txt_ValOpening.OnEnterBackMoveFocus = False
         Me.txt_ValOpening.OnLeftRightMoveFocus = False
-        Me.txt_ValOpening.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_ValOpening.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_ValOpening.RegularExpression = Nothing
         Me.txt_ValOpening.RegularExpressionErrorMessage = Nothing
         Me.txt_ValOpening.SearchColumnIndex = 0
@@ -1996,7 +1996,7 @@ Partial Class frm_Reconcillation_2015
         '
         'txt_NumOpening
         '
-        Me.txt_NumOpening.AutoFormat = CType(0, WebControl.WebTextBox.AUTOFORMAT_SETTINGS)
+        Me.txt_NumOpening.AutoFormat = CType(0, Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
         Me.txt_NumOpening.Backcolor = System.Drawing.Color.White
         Me.txt_NumOpening.Backcolor1 = System.Drawing.Color.White
         Me.txt_NumOpening.ConnectToListView = False
@@ -2006,7 +2006,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_NumOpening.EnterForeColor = System.Drawing.Color.Black
         Me.txt_NumOpening.Forecolor = System.Drawing.Color.Black
         Me.txt_NumOpening.HelpString = ""
-        Me.txt_NumOpening.InputType = CType(1, WebControl.WebTextBox.INPUTTYPES_SETTINGS)
+        Me.txt_NumOpening.InputType = CType(1, Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_NumOpening.IsValidated = False
         Me.txt_NumOpening.LeaveColor = System.Drawing.Color.White
         Me.txt_NumOpening.LeaveFocusColor = System.Drawing.Color.White
@@ -2020,7 +2020,7 @@ Partial Class frm_Reconcillation_2015
         Me.txt_NumOpening.Name = "txt_NumOpening"
         Me.txt_NumOpening.OnEnterBackMoveFocus = False
         Me.txt_NumOpening.OnLeftRightMoveFocus = False
-        Me.txt_NumOpening.Precision = CType(2, WebControl.WebTextBox.PRECISION_SETTINGS)
+        Me.txt_NumOpening.Precision = CType(2, Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
         Me.txt_NumOpening.RegularExpression = Nothing
         Me.txt_NumOpening.RegularExpressionErrorMessage = Nothing
         Me.txt_NumOpening.SearchColumnIndex = 0
@@ -2037,9 +2037,9 @@ Partial Class frm_Reconcillation_2015
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 0
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNone
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNone
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStandard
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStandard
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -2065,9 +2065,9 @@ Partial Class frm_Reconcillation_2015
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 0
         CBalloonToolTip2.ForeColor = CType(0, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNone
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNone
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.ttStandard
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.ttStandard
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing

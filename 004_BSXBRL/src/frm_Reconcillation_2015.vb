@@ -34,30 +34,30 @@ Partial Public Class frm_Reconcillation_2015
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents EndingNumberBox As WebControl.WebTextBox
+    Friend WithEvents EndingNumberBox As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Friend WithEvents ClearAllButton As System.Windows.Forms.Button
     Friend WithEvents SaveButton As System.Windows.Forms.Button
     Friend WithEvents ComparisonGroup As System.Windows.Forms.GroupBox
     Friend WithEvents DifferenceGroup As System.Windows.Forms.GroupBox
     Friend WithEvents DifferenceLabel As System.Windows.Forms.Label
-    Friend WithEvents DifferenceValueBox As WebControl.WebTextBox
-    Friend WithEvents DifferenceNumberBox As WebControl.WebTextBox
+    Friend WithEvents DifferenceValueBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents DifferenceNumberBox As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents CurrentValueLabel As System.Windows.Forms.Label
     Friend WithEvents CurrentNumberLabel As System.Windows.Forms.Label
-    Friend WithEvents CurrentValueBox As WebControl.WebTextBox
-    Friend WithEvents CurrentNumberBox As WebControl.WebTextBox
+    Friend WithEvents CurrentValueBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents CurrentNumberBox As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents ComparisonLabel As System.Windows.Forms.Label
     Friend WithEvents ComparisonValueLabel As System.Windows.Forms.Label
     Friend WithEvents ComparisonNumberLabel As System.Windows.Forms.Label
     Friend WithEvents ComparisonNoteLabel As System.Windows.Forms.Label
-    Friend WithEvents IncreaseValueOtherAllotmentBox As WebControl.WebTextBox
-    Friend WithEvents IncreaseNumberOtherAllotmentBox As WebControl.WebTextBox
-    Friend WithEvents IncreaseValueOtherPlacementBox As WebControl.WebTextBox
-    Friend WithEvents IncreaseNumberOtherPlacementBox As WebControl.WebTextBox
+    Friend WithEvents IncreaseValueOtherAllotmentBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents IncreaseNumberOtherAllotmentBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents IncreaseValueOtherPlacementBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents IncreaseNumberOtherPlacementBox As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents IncreaseEmployeeLabel As System.Windows.Forms.Label
-    Friend WithEvents IncreaseValueEmployeeBox As WebControl.WebTextBox
-    Friend WithEvents IncreaseNumberEmployeeBox As WebControl.WebTextBox
+    Friend WithEvents IncreaseValueEmployeeBox As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents IncreaseNumberEmployeeBox As Microsoft.Web.WebUtil.WebTextBox
 
     ''' <summary>
     ''' Field initializers run before the constructor body, so this server object already exists

@@ -25,7 +25,7 @@ Partial Class frm_ReportVars
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim ToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim ToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_ReportVars))
         Me.grd_Var = New GenericDataGridView.GenericDataGridView(Me.components)
         Me.btn_Save = New System.Windows.Forms.Button()
@@ -80,9 +80,9 @@ Partial Class frm_ReportVars
         ToolTip1.Centered = False
         ToolTip1.DelayTime = 1000
         ToolTip1.ForeColor = CType(-2147483625, Long)
-        ToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.NoIcon
+        ToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.NoIcon
         ToolTip1.PopupOnDemand = False
-        ToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.Balloon
+        ToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.Balloon
         ToolTip1.TipFont = Nothing
         ToolTip1.TipText = Nothing
         ToolTip1.Title = Nothing

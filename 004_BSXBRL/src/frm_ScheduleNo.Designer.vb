@@ -25,7 +25,7 @@ Partial Class frm_ScheduleNo
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.btn_Close = New System.Windows.Forms.Button
         Me.btn_Save = New System.Windows.Forms.Button
-        Me.txt_Schedule = New WebControl.WebTextBox
+        Me.txt_Schedule = New Microsoft.Web.WebUtil.WebTextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.GradientPanel1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -79,7 +79,7 @@ Partial Class frm_ScheduleNo
         '
         'txt_Schedule
         '
-        Me.txt_Schedule.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_Schedule.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_Schedule.Backcolor = System.Drawing.SystemColors.Window
         Me.txt_Schedule.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_Schedule.ConnectToListView = False
@@ -89,7 +89,7 @@ Partial Class frm_ScheduleNo
         Me.txt_Schedule.EnterForeColor = System.Drawing.Color.Black
         Me.txt_Schedule.ForeColor = System.Drawing.Color.Black
         Me.txt_Schedule.HelpString = ""
-        Me.txt_Schedule.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.OnlyAlpha
+        Me.txt_Schedule.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.OnlyAlpha
         Me.txt_Schedule.IsValidated = False
         Me.txt_Schedule.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_Schedule.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -103,7 +103,7 @@ Partial Class frm_ScheduleNo
         Me.txt_Schedule.Name = "txt_Schedule"
         Me.txt_Schedule.OnEnterBackMoveFocus = False
         Me.txt_Schedule.OnLeftRightMoveFocus = False
-        Me.txt_Schedule.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Zero
+        Me.txt_Schedule.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Zero
         Me.txt_Schedule.RegularExpression = Nothing
         Me.txt_Schedule.RegularExpressionErrorMessage = Nothing
         Me.txt_Schedule.SearchColumnIndex = 0
@@ -143,5 +143,5 @@ Partial Class frm_ScheduleNo
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button
-    Friend WithEvents txt_Schedule As WebControl.WebTextBox
+    Friend WithEvents txt_Schedule As Microsoft.Web.WebUtil.WebTextBox
 End Class

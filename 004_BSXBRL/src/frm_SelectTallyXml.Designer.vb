@@ -23,8 +23,8 @@ Partial Class frm_SelectTallyXml
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_SelectTallyXml))
-        Dim WebCombo1_BaloonToolTip As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip
-        Dim WebCombo2_BaloonToolTip As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip
+        Dim WebCombo1_BaloonToolTip As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip
+        Dim WebCombo2_BaloonToolTip As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
@@ -34,11 +34,11 @@ Partial Class frm_SelectTallyXml
         Me.RadBtn_Tally = New System.Windows.Forms.RadioButton
         Me.Grp_XML = New System.Windows.Forms.GroupBox
         Me.Button1 = New System.Windows.Forms.Button
-        Me.txt_xls = New WebControl.WebTextBox
+        Me.txt_xls = New Microsoft.Web.WebUtil.WebTextBox
         Me.btn_xls = New System.Windows.Forms.Button
         Me.Label4 = New System.Windows.Forms.Label
-        Me.txt_MasterPath = New WebControl.WebTextBox
-        Me.txt_TrialPath = New WebControl.WebTextBox
+        Me.txt_MasterPath = New Microsoft.Web.WebUtil.WebTextBox
+        Me.txt_TrialPath = New Microsoft.Web.WebUtil.WebTextBox
         Me.btn_BrowseMaster = New System.Windows.Forms.Button
         Me.btn_BrowseTrial = New System.Windows.Forms.Button
         Me.lbl_Msg = New System.Windows.Forms.Label
@@ -157,7 +157,7 @@ Partial Class frm_SelectTallyXml
         '
         'txt_xls
         '
-        Me.txt_xls.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_xls.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_xls.BackColor = System.Drawing.SystemColors.Window
         Me.txt_xls.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_xls.ConnectToListView = False
@@ -167,7 +167,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_xls.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_xls.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_xls.HelpString = ""
-        Me.txt_xls.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Text
+        Me.txt_xls.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Text
         Me.txt_xls.IsValidated = False
         Me.txt_xls.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_xls.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -181,7 +181,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_xls.Name = "txt_xls"
         Me.txt_xls.OnEnterBackMoveFocus = False
         Me.txt_xls.OnLeftRightMoveFocus = False
-        Me.txt_xls.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_xls.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_xls.RegularExpression = Nothing
         Me.txt_xls.RegularExpressionErrorMessage = Nothing
         Me.txt_xls.SearchColumnIndex = 0
@@ -212,7 +212,7 @@ Partial Class frm_SelectTallyXml
         '
         'txt_MasterPath
         '
-        Me.txt_MasterPath.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_MasterPath.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_MasterPath.BackColor = System.Drawing.SystemColors.Window
         Me.txt_MasterPath.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_MasterPath.ConnectToListView = False
@@ -222,7 +222,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_MasterPath.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_MasterPath.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_MasterPath.HelpString = ""
-        Me.txt_MasterPath.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Text
+        Me.txt_MasterPath.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Text
         Me.txt_MasterPath.IsValidated = False
         Me.txt_MasterPath.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_MasterPath.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -236,7 +236,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_MasterPath.Name = "txt_MasterPath"
         Me.txt_MasterPath.OnEnterBackMoveFocus = False
         Me.txt_MasterPath.OnLeftRightMoveFocus = False
-        Me.txt_MasterPath.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_MasterPath.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_MasterPath.RegularExpression = Nothing
         Me.txt_MasterPath.RegularExpressionErrorMessage = Nothing
         Me.txt_MasterPath.SearchColumnIndex = 0
@@ -247,7 +247,7 @@ Partial Class frm_SelectTallyXml
         '
         'txt_TrialPath
         '
-        Me.txt_TrialPath.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.txt_TrialPath.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.txt_TrialPath.BackColor = System.Drawing.SystemColors.Window
         Me.txt_TrialPath.Backcolor1 = System.Drawing.SystemColors.Window
         Me.txt_TrialPath.ConnectToListView = False
@@ -257,7 +257,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_TrialPath.EnterForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_TrialPath.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txt_TrialPath.HelpString = ""
-        Me.txt_TrialPath.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.Text
+        Me.txt_TrialPath.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.Text
         Me.txt_TrialPath.IsValidated = False
         Me.txt_TrialPath.LeaveColor = System.Drawing.SystemColors.Window
         Me.txt_TrialPath.LeaveFocusColor = System.Drawing.SystemColors.Window
@@ -271,7 +271,7 @@ Partial Class frm_SelectTallyXml
         Me.txt_TrialPath.Name = "txt_TrialPath"
         Me.txt_TrialPath.OnEnterBackMoveFocus = False
         Me.txt_TrialPath.OnLeftRightMoveFocus = False
-        Me.txt_TrialPath.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.None
+        Me.txt_TrialPath.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.None
         Me.txt_TrialPath.RegularExpression = Nothing
         Me.txt_TrialPath.RegularExpressionErrorMessage = Nothing
         Me.txt_TrialPath.SearchColumnIndex = 0
@@ -336,9 +336,9 @@ Partial Class frm_SelectTallyXml
         WebCombo1_BaloonToolTip.Centered = EnumLookup.GetInt(311432) <> 0
         WebCombo1_BaloonToolTip.DelayTime = EnumLookup.GetInt(311436)
         WebCombo1_BaloonToolTip.ForeColor = CType(EnumLookup.GetInt(311440), Long)
-        WebCombo1_BaloonToolTip.Icon = WebControl.CBalloonToolTip.ttIconType.Info
+        WebCombo1_BaloonToolTip.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.Info
         WebCombo1_BaloonToolTip.PopupOnDemand = EnumLookup.GetInt(311448) <> 0
-        WebCombo1_BaloonToolTip.Style = CType(EnumLookup.GetInt(311452), WebControl.CBalloonToolTip.ttStyleEnum)
+        WebCombo1_BaloonToolTip.Style = CType(EnumLookup.GetInt(311452), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         WebCombo1_BaloonToolTip.TipFont = Nothing
         WebCombo1_BaloonToolTip.TipText = Nothing
         WebCombo1_BaloonToolTip.Title = Nothing
@@ -396,9 +396,9 @@ Partial Class frm_SelectTallyXml
         WebCombo2_BaloonToolTip.Centered = EnumLookup.GetInt(311588) <> 0
         WebCombo2_BaloonToolTip.DelayTime = EnumLookup.GetInt(311592)
         WebCombo2_BaloonToolTip.ForeColor = CType(EnumLookup.GetInt(311596), Long)
-        WebCombo2_BaloonToolTip.Icon = WebControl.CBalloonToolTip.ttIconType.Info
+        WebCombo2_BaloonToolTip.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.Info
         WebCombo2_BaloonToolTip.PopupOnDemand = EnumLookup.GetInt(311604) <> 0
-        WebCombo2_BaloonToolTip.Style = CType(EnumLookup.GetInt(311608), WebControl.CBalloonToolTip.ttStyleEnum)
+        WebCombo2_BaloonToolTip.Style = CType(EnumLookup.GetInt(311608), Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum)
         WebCombo2_BaloonToolTip.TipFont = Nothing
         WebCombo2_BaloonToolTip.TipText = Nothing
         WebCombo2_BaloonToolTip.Title = Nothing
@@ -454,8 +454,8 @@ Partial Class frm_SelectTallyXml
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents txt_MasterPath As WebControl.WebTextBox
-    Friend WithEvents txt_TrialPath As WebControl.WebTextBox
+    Friend WithEvents txt_MasterPath As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_TrialPath As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_BrowseMaster As System.Windows.Forms.Button
     Friend WithEvents btn_BrowseTrial As System.Windows.Forms.Button
     Friend WithEvents btn_Import As System.Windows.Forms.Button
@@ -469,7 +469,7 @@ Partial Class frm_SelectTallyXml
     Friend WithEvents WebCombo1 As WebControl.WebCombo
     Friend WithEvents Grp_XML As System.Windows.Forms.GroupBox
     Friend WithEvents rbtn_xls As System.Windows.Forms.RadioButton
-    Friend WithEvents txt_xls As WebControl.WebTextBox
+    Friend WithEvents txt_xls As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_xls As System.Windows.Forms.Button
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button

@@ -34,8 +34,8 @@ Partial Class frm_ShowCtlr
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txt_PrvYear = New WebControl.WebTextBox()
-        Me.txt_CurrYear = New WebControl.WebTextBox()
+        Me.txt_PrvYear = New Microsoft.Web.WebUtil.WebTextBox()
+        Me.txt_CurrYear = New Microsoft.Web.WebUtil.WebTextBox()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -148,7 +148,7 @@ Partial Class frm_ShowCtlr
         '
         'txt_PrvYear
         '
-        Me.txt_PrvYear.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Account
+        Me.txt_PrvYear.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Account
         Me.txt_PrvYear.BackColor = System.Drawing.Color.White
         Me.txt_PrvYear.Backcolor1 = System.Drawing.Color.White
         Me.txt_PrvYear.ConnectToListView = False
@@ -158,7 +158,7 @@ Partial Class frm_ShowCtlr
         Me.txt_PrvYear.EnterForeColor = System.Drawing.Color.Black
         Me.txt_PrvYear.ForeColor = System.Drawing.Color.Black
         Me.txt_PrvYear.HelpString = ""
-        Me.txt_PrvYear.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.SimpleTextInput
+        Me.txt_PrvYear.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.SimpleTextInput
         Me.txt_PrvYear.IsValidated = True
         Me.txt_PrvYear.LeaveColor = System.Drawing.Color.White
         Me.txt_PrvYear.LeaveFocusColor = System.Drawing.Color.White
@@ -172,7 +172,7 @@ Partial Class frm_ShowCtlr
         Me.txt_PrvYear.Name = "txt_PrvYear"
         Me.txt_PrvYear.OnEnterBackMoveFocus = True
         Me.txt_PrvYear.OnLeftRightMoveFocus = True
-        Me.txt_PrvYear.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Text
+        Me.txt_PrvYear.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Text
         Me.txt_PrvYear.RegularExpression = Nothing
         Me.txt_PrvYear.RegularExpressionErrorMessage = Nothing
         Me.txt_PrvYear.SearchColumnIndex = 0
@@ -184,7 +184,7 @@ Partial Class frm_ShowCtlr
         '
         'txt_CurrYear
         '
-        Me.txt_CurrYear.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.Account
+        Me.txt_CurrYear.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.Account
         Me.txt_CurrYear.BackColor = System.Drawing.Color.White
         Me.txt_CurrYear.Backcolor1 = System.Drawing.Color.White
         Me.txt_CurrYear.ConnectToListView = False
@@ -194,7 +194,7 @@ Partial Class frm_ShowCtlr
         Me.txt_CurrYear.EnterForeColor = System.Drawing.Color.Black
         Me.txt_CurrYear.ForeColor = System.Drawing.Color.Black
         Me.txt_CurrYear.HelpString = ""
-        Me.txt_CurrYear.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.SimpleTextInput
+        Me.txt_CurrYear.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.SimpleTextInput
         Me.txt_CurrYear.IsValidated = True
         Me.txt_CurrYear.LeaveColor = System.Drawing.Color.White
         Me.txt_CurrYear.LeaveFocusColor = System.Drawing.Color.White
@@ -208,7 +208,7 @@ Partial Class frm_ShowCtlr
         Me.txt_CurrYear.Name = "txt_CurrYear"
         Me.txt_CurrYear.OnEnterBackMoveFocus = True
         Me.txt_CurrYear.OnLeftRightMoveFocus = True
-        Me.txt_CurrYear.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Text
+        Me.txt_CurrYear.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Text
         Me.txt_CurrYear.RegularExpression = Nothing
         Me.txt_CurrYear.RegularExpressionErrorMessage = Nothing
         Me.txt_CurrYear.SearchColumnIndex = 0
@@ -299,8 +299,8 @@ Partial Class frm_ShowCtlr
     Friend WithEvents Panel2 As Panel
     Friend WithEvents Timer1 As Timer
     Friend WithEvents GroupBox1 As GroupBox
-    Friend WithEvents txt_PrvYear As WebControl.WebTextBox
-    Friend WithEvents txt_CurrYear As WebControl.WebTextBox
+    Friend WithEvents txt_PrvYear As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CurrYear As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label4 As Label
     Friend WithEvents Label3 As Label
     Friend WithEvents Button1 As Button

@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports Newtonsoft.Json
-Imports BSXBRL.AppHelpers
+Imports App
 Partial Public Class frm_TagNotes
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,5 @@
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_TagNotes
     Inherits Form

@@ -34,11 +34,11 @@ Partial Class frm_TagNotes
     Friend WithEvents Column11 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents GoToScheduleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GoToParentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents GoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GoToScheduleToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btn_Search As System.Windows.Forms.Button
-    Public WithEvents WebTextBox2 As WebControl.WebTextBox
+    Public WithEvents WebTextBox2 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents ChangeSignToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RemoveLinkedScheduleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RemoveLinkedScheduleToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem

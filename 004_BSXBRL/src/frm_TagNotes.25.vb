@@ -108,7 +108,7 @@ Partial Public Class frm_TagNotes
     ''' lists are reloaded.
     ''' </summary>
     Private Sub RefreshTagData(ByVal e As System.Object, ByVal f As System.EventArgs)
-        Dim cmd As OleDb.OleDbCommand
+        Dim cmd As OleDbCommand
         If NodeHasRecords(CalendarTree.CurrentNode) Then
             cmd = createcmd()
             cmd.CommandText = bsxbrlfunctions.AppendStDeleteImages(CalendarTree.CurrentNode.Tag(0))

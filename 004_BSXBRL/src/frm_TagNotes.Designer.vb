@@ -11,8 +11,8 @@ Partial Class frm_TagNotes
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_TagNotes))
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
@@ -71,9 +71,9 @@ Partial Class frm_TagNotes
         Me.AxSpreadsheet1 = New AxOWC11.AxSpreadsheet()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
         Me.btn_Search = New System.Windows.Forms.Button()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.WebCombo1 = New WebControl.WebCombo()
-        Me.WebTextBox2 = New WebControl.WebTextBox()
+        Me.WebTextBox2 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.CalendarTree = New AdvancedDataGridView.TreeGridView()
@@ -391,9 +391,9 @@ Partial Class frm_TagNotes
         CBalloonToolTip1.Centered = True
         CBalloonToolTip1.DelayTime = 1000
         CBalloonToolTip1.ForeColor = 8355584
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = True
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -583,7 +583,7 @@ Partial Class frm_TagNotes
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.OFF
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.OFF
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox1.Backcolor2 = System.Drawing.Color.White
         Me.WebTextBox1.ConnectToListView = False
@@ -593,7 +593,7 @@ Partial Class frm_TagNotes
         Me.WebTextBox1.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.White
@@ -607,7 +607,7 @@ Partial Class frm_TagNotes
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NA
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NA
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0
@@ -624,9 +624,9 @@ Partial Class frm_TagNotes
         CBalloonToolTip2.Centered = True
         CBalloonToolTip2.DelayTime = 1000
         CBalloonToolTip2.ForeColor = 8355584
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = True
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -650,7 +650,7 @@ Partial Class frm_TagNotes
         '
         'WebTextBox2
         '
-        Me.WebTextBox2.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.OFF
+        Me.WebTextBox2.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.OFF
         Me.WebTextBox2.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox2.Backcolor2 = System.Drawing.Color.White
         Me.WebTextBox2.ConnectToListView = False
@@ -660,7 +660,7 @@ Partial Class frm_TagNotes
         Me.WebTextBox2.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox2.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox2.HelpString = ""
-        Me.WebTextBox2.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.TEXT
+        Me.WebTextBox2.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.TEXT
         Me.WebTextBox2.IsValidated = False
         Me.WebTextBox2.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox2.LeaveFocusColor = System.Drawing.Color.White
@@ -674,7 +674,7 @@ Partial Class frm_TagNotes
         Me.WebTextBox2.Name = "WebTextBox2"
         Me.WebTextBox2.OnEnterBackMoveFocus = False
         Me.WebTextBox2.OnLeftRightMoveFocus = False
-        Me.WebTextBox2.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NA
+        Me.WebTextBox2.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NA
         Me.WebTextBox2.RegularExpression = Nothing
         Me.WebTextBox2.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox2.SearchColumnIndex = 0

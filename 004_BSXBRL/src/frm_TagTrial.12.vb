@@ -239,7 +239,7 @@ Partial Public Class frm_TagTrial
     End Function
 
     Private Sub SaveTagChanges()
-        Dim cmd As OleDb.OleDbCommand = Nothing
+        Dim cmd As OleDbCommand = Nothing
 
         Try
             ' cmd only carries the text and parameters. Every statement is sent through
@@ -295,13 +295,13 @@ Partial Public Class frm_TagTrial
                 cmd.Parameters.Clear()
                 ' The six parameters are built once, and only their values change per row. The
                 ' statement reads just @cell_position (tagref) and @cell_header (lid).
-                Dim itemTagRef As OleDb.OleDbParameter = cmd.Parameters.Add("cell_position", OleDb.OleDbType.Char)
+                Dim itemTagRef As OleDbParameter = cmd.Parameters.Add("cell_position", OleDbType.Char)
 
-                Dim contextid As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("unitmeasure", OleDb.OleDbType.Char)
-                Dim unitid As OleDb.OleDbParameter = cmd.Parameters.Add("cell_format", OleDb.OleDbType.Char)
-                Dim tagref_id As OleDb.OleDbParameter = cmd.Parameters.Add("cell_value", OleDb.OleDbType.Char)
-                Dim l_id As OleDb.OleDbParameter = cmd.Parameters.Add("cell_header", OleDb.OleDbType.Char)
-                Dim lastmodifiedtime As OleDb.OleDbParameter = cmd.Parameters.Add("lastmodifiedtime", OleDb.OleDbType.Char)
+                Dim contextid As OleDbParameter = cmd.Parameters.AddWithValue("unitmeasure", OleDbType.Char)
+                Dim unitid As OleDbParameter = cmd.Parameters.Add("cell_format", OleDbType.Char)
+                Dim tagref_id As OleDbParameter = cmd.Parameters.Add("cell_value", OleDbType.Char)
+                Dim l_id As OleDbParameter = cmd.Parameters.Add("cell_header", OleDbType.Char)
+                Dim lastmodifiedtime As OleDbParameter = cmd.Parameters.Add("lastmodifiedtime", OleDbType.Char)
 
                 For Each rwr As DataRow In _tallyTable.Rows
                     cmd.Parameters("cell_position").Value = rwr("tagref")
@@ -340,7 +340,7 @@ Partial Public Class frm_TagTrial
             AuxTable.Rows.Clear()
             _tallyTable.Rows.Clear()
             _tallyTable2.Rows.Clear()
-            Dim dotConn As OleDb.OleDbConnection = Nothing
+            Dim dotConn As OleDbConnection = Nothing
             closeWithCommit(dotConn)
 
             ' Balances are recalculated only after the tables are cleared and the commit call. An

@@ -1,5 +1,5 @@
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_TagTrial
     Inherits System.Windows.Forms.Form

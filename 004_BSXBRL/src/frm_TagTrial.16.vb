@@ -69,7 +69,7 @@ Partial Public Class frm_TagTrial
         Me.Invoke(New DoProcess(AddressOf FillTree))
     End Sub
 
-    Private Sub LoadTaxonomyTable(Optional ByRef conn As System.Data.OleDb.OleDbConnection = Nothing)
+    Private Sub LoadTaxonomyTable(Optional ByRef conn As OleDbConnection = Nothing)
         Dim dt As DataTable = InitializeDataTable()
         _remoteServer.GetDataTable(AppSettings.Connection, "Select * From Taxonomy_Structure", AppSettings.ConnectionStatus, dt, TableName.Taxonomy_Structure)
         ' Table names in a DataSet must be unique, so the old table is removed before the fresh
@@ -79,7 +79,7 @@ Partial Public Class frm_TagTrial
         TreeGridData_Fill(MainDataSet)
     End Sub
 
-    Private Sub LoadVoucherData(Optional ByRef conn As System.Data.OleDb.OleDbConnection = Nothing)
+    Private Sub LoadVoucherData(Optional ByRef conn As OleDbConnection = Nothing)
         Dim voucherBytes As Byte() = _remoteServer.GetVoucherData(AppSettings.Connection, AppSettings.ConnectionStatus)
         Me.mdl_Voucher = WebControlCS.DataSetCodec.DecompressDataSet(voucherBytes, 0)
     End Sub

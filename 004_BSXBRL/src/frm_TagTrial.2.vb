@@ -81,7 +81,7 @@ Partial Public Class frm_TagTrial
     Public Sub GetData()
         mdl_ds = New DataSet
         mdl_Voucher = New DataSet
-        Dim conbld As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionString & SourcePath)
+        Dim conbld As OleDbConnection = New OleDbConnection(ConnectionString & SourcePath)
         _remoteServer.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, appcode)
         ' The Taxonomy type receives data sets directly. Other types receive compressed bytes that
         ' must be decoded.

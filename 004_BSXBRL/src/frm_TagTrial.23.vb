@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Xml.Serialization
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_TagTrial
     Inherits System.Windows.Forms.Form

@@ -5,10 +5,10 @@ Partial Class frm_TagTrial
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_TagTrial))
-        Dim WebBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebBalloonToolTip3 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim WebBalloonToolTip4 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim WebBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebBalloonToolTip3 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim WebBalloonToolTip4 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
@@ -528,9 +528,9 @@ Partial Class frm_TagTrial
         WebBalloonToolTip1.Centered = False
         WebBalloonToolTip1.DelayTime = 500
         WebBalloonToolTip1.ForeColor = CType(0, Long)
-        WebBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        WebBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         WebBalloonToolTip1.PopupOnDemand = False
-        WebBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        WebBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         WebBalloonToolTip1.TipFont = Nothing
         WebBalloonToolTip1.TipText = Nothing
         WebBalloonToolTip1.Title = Nothing
@@ -600,9 +600,9 @@ Partial Class frm_TagTrial
         WebBalloonToolTip2.Centered = False
         WebBalloonToolTip2.DelayTime = 500
         WebBalloonToolTip2.ForeColor = CType(0, Long)
-        WebBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        WebBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         WebBalloonToolTip2.PopupOnDemand = False
-        WebBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        WebBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         WebBalloonToolTip2.TipFont = Nothing
         WebBalloonToolTip2.TipText = Nothing
         WebBalloonToolTip2.Title = Nothing
@@ -629,9 +629,9 @@ Partial Class frm_TagTrial
         WebBalloonToolTip3.Centered = False
         WebBalloonToolTip3.DelayTime = 500
         WebBalloonToolTip3.ForeColor = CType(0, Long)
-        WebBalloonToolTip3.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        WebBalloonToolTip3.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         WebBalloonToolTip3.PopupOnDemand = False
-        WebBalloonToolTip3.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        WebBalloonToolTip3.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         WebBalloonToolTip3.TipFont = Nothing
         WebBalloonToolTip3.TipText = Nothing
         WebBalloonToolTip3.Title = Nothing
@@ -658,9 +658,9 @@ Partial Class frm_TagTrial
         WebBalloonToolTip4.Centered = False
         WebBalloonToolTip4.DelayTime = 500
         WebBalloonToolTip4.ForeColor = CType(0, Long)
-        WebBalloonToolTip4.Icon = WebControl.CBalloonToolTip.ttIconType.None
+        WebBalloonToolTip4.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.None
         WebBalloonToolTip4.PopupOnDemand = False
-        WebBalloonToolTip4.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        WebBalloonToolTip4.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         WebBalloonToolTip4.TipFont = Nothing
         WebBalloonToolTip4.TipText = Nothing
         WebBalloonToolTip4.Title = Nothing

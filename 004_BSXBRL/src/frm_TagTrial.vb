@@ -196,9 +196,9 @@ Partial Public Class frm_TagTrial
     Dim _lastSearchText As String = ""
     Dim _nodeIndexPaths As Hashtable
 
-    Dim _accessConnection As OleDb.OleDbConnection
-    Dim _accessCommand As OleDb.OleDbCommand
-    Dim _accessAdapter As OleDb.OleDbDataAdapter
+    Dim _accessConnection As OleDbConnection
+    Dim _accessCommand As OleDbCommand
+    Dim _accessAdapter As OleDbDataAdapter
     Dim _currentNodeKey As String = ""
     Dim _lastErrorMessage As String = ""
     Dim _nodeCounter As Integer = 0

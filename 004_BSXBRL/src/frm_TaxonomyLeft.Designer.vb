@@ -28,7 +28,7 @@ Partial Class frm_TaxonomyLeft
         Me.WebGradientPanel1 = New WebControlCS.RegionControl.WebGradientPanel()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.SplitContainer2 = New System.Windows.Forms.SplitContainer()
-        Me.WebTextBox1 = New WebControl.WebTextBox()
+        Me.WebTextBox1 = New Microsoft.Web.WebUtil.WebTextBox()
         Me.lst_Taxonomy = New System.Windows.Forms.ListView()
         Me.clm_Taxonomy = New System.Windows.Forms.ColumnHeader()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -102,7 +102,7 @@ Partial Class frm_TaxonomyLeft
         '
         'WebTextBox1
         '
-        Me.WebTextBox1.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.None
+        Me.WebTextBox1.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.None
         Me.WebTextBox1.BackColor = System.Drawing.Color.White
         Me.WebTextBox1.Backcolor1 = System.Drawing.Color.White
         Me.WebTextBox1.ConnectToListView = False
@@ -113,7 +113,7 @@ Partial Class frm_TaxonomyLeft
         Me.WebTextBox1.EnterForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.ForeColor = System.Drawing.Color.Black
         Me.WebTextBox1.HelpString = ""
-        Me.WebTextBox1.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.General
+        Me.WebTextBox1.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.General
         Me.WebTextBox1.IsValidated = False
         Me.WebTextBox1.LeaveColor = System.Drawing.Color.White
         Me.WebTextBox1.LeaveFocusColor = System.Drawing.Color.White
@@ -127,7 +127,7 @@ Partial Class frm_TaxonomyLeft
         Me.WebTextBox1.Name = "WebTextBox1"
         Me.WebTextBox1.OnEnterBackMoveFocus = False
         Me.WebTextBox1.OnLeftRightMoveFocus = False
-        Me.WebTextBox1.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.Zero
+        Me.WebTextBox1.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.Zero
         Me.WebTextBox1.RegularExpression = Nothing
         Me.WebTextBox1.RegularExpressionErrorMessage = Nothing
         Me.WebTextBox1.SearchColumnIndex = 0
@@ -218,5 +218,5 @@ Partial Class frm_TaxonomyLeft
     Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
     Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
-    Friend WithEvents WebTextBox1 As WebControl.WebTextBox
+    Friend WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
 End Class

@@ -216,7 +216,7 @@ Public Class frm_TaxonomyLeft
             Return "There is some error in save the taxonomy."
         End Try
     End Function
-    Private Sub Saving(Optional ByRef CN As System.Data.OleDb.OleDbConnection = Nothing)
+    Private Sub Saving(Optional ByRef CN As OleDbConnection = Nothing)
         Dim dt As DataTable = New DataTable
         rsrMRAutomation.GetDataTable(AppSettings.ReportSubtitle, "TaxonomyMasterList", AppSettings.LastMessage, dt, "SecondLevel")
         ds.Tables.Remove("SecondLevel")

@@ -8,7 +8,7 @@ Public Class frm_auditor
     Dim th_sm_search As New Threading.Thread(AddressOf fn_search)
     Dim gStr_Membno = ""
 
-    Dim elementCollection As HtmlElementCollection
+    Dim elementCollection As System.Windows.Forms.HtmlElementCollection
     Dim element As HtmlElement
 
     Dim thob_pass As HTMLInputElement
@@ -51,7 +51,7 @@ Public Class frm_auditor
         Try
             mdl_wait = New frm_wait()
 
-            frm_wait.Show(mdl_wait)
+            frm_wait.BringToForeground(mdl_wait)
             fnc_clic_browser()
 
             '-----------เลขใบอนุญาต------
@@ -160,7 +160,7 @@ Public Class frm_auditor
             Dim lg_wait As frm_wait
             lg_wait = New frm_wait()
 
-            frm_wait.Show(lg_wait)
+            frm_wait.BringToForeground(lg_wait)
             Application.DoEvents()
 
 

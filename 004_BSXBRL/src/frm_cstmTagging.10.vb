@@ -8,7 +8,7 @@ Partial Public Class frm_cstmTagging
 
     Private Sub SaveTaggingData()
         Try
-            Dim cmd_Post As OleDb.OleDbCommand
+            Dim cmd_Post As OleDbCommand
             cmd_Post = App.CommandFactory.Create()
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.InputFile), App.AppPaths2.GetServerName(), App.ManifestKeyHolder.GetInt(261604))
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(_workTable)) > App.ManifestKeyHolder.GetInt(261608) Then
@@ -49,13 +49,13 @@ Partial Public Class frm_cstmTagging
             End If
 
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(dt_SaveData)) > App.ManifestKeyHolder.GetInt(261944) Then
-                Dim chgM, chgTxnElang, chgTxnJlang, chgTyp, chgTxnVal, chgTaxo As OleDb.OleDbParameter
-                chgM = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(261948), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(261952))
+                Dim chgM, chgTxnElang, chgTxnJlang, chgTyp, chgTxnVal, chgTaxo As OleDbParameter
+                chgM = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(261948), OleDbType), App.ManifestKeyHolder.GetInt(261952))
                 chgTxnElang = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37901), "")
-                chgTxnJlang = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(261956), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(261960))
-                chgTyp = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(261964), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(261968))
-                chgTxnVal = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(261972), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(261976))
-                chgTaxo = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(261980), OleDb.OleDbType), App.ManifestKeyHolder.GetInt(261984))
+                chgTxnJlang = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(261956), OleDbType), App.ManifestKeyHolder.GetInt(261960))
+                chgTyp = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(261964), OleDbType), App.ManifestKeyHolder.GetInt(261968))
+                chgTxnVal = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(261972), OleDbType), App.ManifestKeyHolder.GetInt(261976))
+                chgTaxo = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(261980), OleDbType), App.ManifestKeyHolder.GetInt(261984))
 
                 For Each Drw As DataRow In App.RowCollectionProvider.GetRows(dt_SaveData)
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(218258))))
@@ -173,7 +173,7 @@ Partial Public Class frm_cstmTagging
     End Sub
     Private Sub ClearState()
     End Sub
-    Private Sub LoadReferenceTables(Optional ByRef ipt_conn As OleDb.OleDbConnection = Nothing)
+    Private Sub LoadReferenceTables(Optional ByRef ipt_conn As OleDbConnection = Nothing)
         Dim dt_Mtx As DataTable
         dt_Mtx = _remoteServer.GetDataTableNew1(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(11584), App.AppSettings.LastMessage)
         App.ColumnTagger.SetName(dt_Mtx, App.ManifestDataHolder.GetString2(12130))

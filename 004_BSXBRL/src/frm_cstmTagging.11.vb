@@ -1,6 +1,6 @@
 Imports WebControl
 Imports AdvancedDataGridView
-Imports BSXBRL.AppHelpers
+Imports App
 
 Partial Public Class frm_cstmTagging
     Inherits System.Windows.Forms.Form

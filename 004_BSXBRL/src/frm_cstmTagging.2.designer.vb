@@ -38,7 +38,7 @@ Partial Class frm_cstmTagging
     Friend WithEvents ExpandAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents btn_Search As System.Windows.Forms.Button
-    Public WithEvents WebTextBox1 As WebControl.WebTextBox
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents AddFootNoteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CurrentYearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PreviousYearToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -92,7 +92,7 @@ Partial Public Class frm_cstmTagging
 
                     If File.Exists(Trim(pth)) Then
                         Dim Chkvr As Boolean = Spreadsheet.LoadDocument(Trim(pth))
-                        Dim cmd As New OleDb.OleDbCommand
+                        Dim cmd As New OleDbCommand
                         Dim img1() As Byte = SessionState.ToBytes(Base64Encoder.Encode(Trim(pth)))
                         Dim parimg As OleDbParameter = cmd.Parameters.AddWithValue("@img", Trim(pth))
                         Dim parpid As OleDbParameter = cmd.Parameters.AddWithValue("@file", Mid(Trim(pth), InStrRev(Trim(pth), ManifestDataHolder.GetString2(3019)) + 1))

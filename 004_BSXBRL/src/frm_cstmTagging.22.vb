@@ -100,24 +100,24 @@ Partial Public Class frm_cstmTagging
                 Dim CurrFinFootNote, cFN, prevFinFootNote, pFN As String
                 CurrFinFootNote = CurrYrFootNote
                 cFN = CurrYrFootNote
-                Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand()
+                Dim cmd As OleDbCommand = New OleDbCommand()
                 _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Single_User_Windows(), EnumLookup.GetInt(272588))
                 ' Each footnote write runs two statements for the same key and year flag: this one
                 ' first, then the parameterized one below. Its row count in Part1 is not checked.
                 Dim Part1 As Integer = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(140433) & CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & CStr(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272620))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original, AppSettings.ConnectionStatus, Nothing)
                 cmd.CommandText = ManifestDataHolder.GetString2(140027)
-                Dim iPrmtr As OleDb.OleDbParameterCollection = cmd.Parameters
+                Dim iPrmtr As OleDbParameterCollection = cmd.Parameters
                 ' OleDb binds parameters by position, not by name. These AddWithValue calls must
                 ' stay in the order of the placeholders in the command text, and renaming a
                 ' parameter does not change binding.
-                Dim fp1 As OleDb.OleDbParameter = iPrmtr.AddWithValue("acd", CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272640)))
-                Dim fp As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("FinFootNote", CurrFinFootNote)
-                Dim fp23 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("FinfootNoteFlag", AppSettings.Original)
-                Dim fp2 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("Source", EnumLookup.GetInt(272644))
-                Dim fp3 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("modifyFlg", AppSettings.Original)
-                Dim fp4 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ReadOnly", AppSettings.Current)
+                Dim fp1 As OleDbParameter = iPrmtr.AddWithValue("acd", CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272640)))
+                Dim fp As OleDbParameter = cmd.Parameters.AddWithValue("FinFootNote", CurrFinFootNote)
+                Dim fp23 As OleDbParameter = cmd.Parameters.AddWithValue("FinfootNoteFlag", AppSettings.Original)
+                Dim fp2 As OleDbParameter = cmd.Parameters.AddWithValue("Source", EnumLookup.GetInt(272644))
+                Dim fp3 As OleDbParameter = cmd.Parameters.AddWithValue("modifyFlg", AppSettings.Original)
+                Dim fp4 As OleDbParameter = cmd.Parameters.AddWithValue("ReadOnly", AppSettings.Current)
                 ' PrevYrVal receives the same text as FinFootNote for this year's footnote.
-                Dim fp6 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("PrevYrVal", cFN)
+                Dim fp6 As OleDbParameter = cmd.Parameters.AddWithValue("PrevYrVal", cFN)
                 ' Success means a row count above zero or an empty ConnectionStatus. A statement
                 ' that affected no rows but reported no status still marks column 1 as modified.
                 If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, wsGetInDataReturnStringParameters(cmd))) > 0 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
@@ -128,20 +128,20 @@ Partial Public Class frm_cstmTagging
 
                 prevFinFootNote = PrvYrFootNote
                 pFN = PrvYrFootNote
-                cmd = New OleDb.OleDbCommand()
+                cmd = New OleDbCommand()
                 _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Single_User_Windows(), EnumLookup.GetInt(272664))
                 Dim Part2 As Integer = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(140433) & CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & CStr(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272696))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current, AppSettings.ConnectionStatus, Nothing)
                 cmd.CommandText = ManifestDataHolder.GetString2(140027)
-                Dim iPrmtr1 As OleDb.OleDbParameterCollection = cmd.Parameters
+                Dim iPrmtr1 As OleDbParameterCollection = cmd.Parameters
                 ' Binding is positional here as well, so keep the same order as in the
                 ' current-year write.
-                Dim fp11 As OleDb.OleDbParameter = iPrmtr1.AddWithValue("acd", CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272716)))
-                Dim fp12 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("FinFootNote", prevFinFootNote)
-                Dim fp123 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("FinfootNoteFlag", AppSettings.Current)
-                Dim fp22 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("Source", EnumLookup.GetInt(272720))
-                Dim fp31 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("modifyFlg", AppSettings.Original)
-                Dim fp41 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("ReadOnly", AppSettings.Current)
-                Dim fp61 As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("PrevYrVal", pFN)
+                Dim fp11 As OleDbParameter = iPrmtr1.AddWithValue("acd", CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & ManifestDataHolder.GetString2(81708) & tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272716)))
+                Dim fp12 As OleDbParameter = cmd.Parameters.AddWithValue("FinFootNote", prevFinFootNote)
+                Dim fp123 As OleDbParameter = cmd.Parameters.AddWithValue("FinfootNoteFlag", AppSettings.Current)
+                Dim fp22 As OleDbParameter = cmd.Parameters.AddWithValue("Source", EnumLookup.GetInt(272720))
+                Dim fp31 As OleDbParameter = cmd.Parameters.AddWithValue("modifyFlg", AppSettings.Original)
+                Dim fp41 As OleDbParameter = cmd.Parameters.AddWithValue("ReadOnly", AppSettings.Current)
+                Dim fp61 As OleDbParameter = cmd.Parameters.AddWithValue("PrevYrVal", pFN)
                 If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, wsGetInDataReturnStringParameters(cmd))) > 0 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
                     SetModifiedFont(tgv_Taxonomy.CurrentNode, 1)
                 Else
@@ -181,9 +181,9 @@ Partial Public Class frm_cstmTagging
             ' The key is the selected item's ItemData value, a separator string, and the node's
             ' tag value. OnSaveClicked builds the footnote key in the same format.
             Dim conceptKey As String = CStr(tablePrefix & tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272772)))
-            Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand()
+            Dim cmd As OleDbCommand = New OleDbCommand()
             cmd.CommandText = ManifestDataHolder.GetString2(378494)
-            Dim keyParam As OleDb.OleDbParameter = cmd.Parameters.AddWithValue("acd", conceptKey)
+            Dim keyParam As OleDbParameter = cmd.Parameters.AddWithValue("acd", conceptKey)
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Single_User_Windows(), EnumLookup.GetInt(272776))
             ' Local Custom_Tagging rows are removed only when the database delete affected at
             ' least one row. Otherwise the table and the node style stay as they were.

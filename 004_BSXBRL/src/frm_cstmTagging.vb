@@ -56,9 +56,9 @@ Partial Public Class frm_cstmTagging
     Dim _currentYearLabel As String = ""
     Dim _previousYearLabel As String = ""
     Dim LabelPathIndex As Hashtable
-    Dim _oleDbConnection As OleDb.OleDbConnection
-    Dim _oleDbCommand As OleDb.OleDbCommand
-    Dim _oleDbAdapter As OleDb.OleDbDataAdapter
+    Dim _oleDbConnection As OleDbConnection
+    Dim _oleDbCommand As OleDbCommand
+    Dim _oleDbAdapter As OleDbDataAdapter
     Dim _sqlText As String = ""
     Dim _connectionText As String = ""
     ''' <summary>

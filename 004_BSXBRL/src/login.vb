@@ -48,8 +48,8 @@ Partial Public Class login
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponents()
         Me._components = New System.ComponentModel.Container()
-        Dim CBalloonToolTip1 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
-        Dim CBalloonToolTip2 As WebControl.CBalloonToolTip = New WebControl.CBalloonToolTip()
+        Dim CBalloonToolTip1 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
+        Dim CBalloonToolTip2 As Microsoft.Web.WebUtil.CBalloonToolTip = New Microsoft.Web.WebUtil.CBalloonToolTip()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(login))
         Me.Timer1 = New System.Windows.Forms.Timer(Me._components)
         Me.btn_Reg = New System.Windows.Forms.Button()
@@ -61,7 +61,7 @@ Partial Public Class login
         Me.txt_registrationid = New System.Windows.Forms.TextBox()
         Me.txt_customerid = New System.Windows.Forms.TextBox()
         Me.cmb_Year = New WebControl.WebCombo()
-        Me.txt_Password = New WebControl.WebTextBox()
+        Me.txt_Password = New Microsoft.Web.WebUtil.WebTextBox()
         Me.cmb_Comp = New WebControl.WebCombo()
         Me.SuspendLayout()
         '
@@ -170,9 +170,9 @@ Partial Public Class login
         CBalloonToolTip1.Centered = False
         CBalloonToolTip1.DelayTime = 500
         CBalloonToolTip1.ForeColor = CType(0, Long)
-        CBalloonToolTip1.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip1.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip1.PopupOnDemand = False
-        CBalloonToolTip1.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip1.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip1.TipFont = Nothing
         CBalloonToolTip1.TipText = Nothing
         CBalloonToolTip1.Title = Nothing
@@ -195,7 +195,7 @@ Partial Public Class login
         '
         'txt_Password
         '
-        Me.txt_Password.AutoFormat = WebControl.WebTextBox.AUTOFORMAT_SETTINGS.NONE
+        Me.txt_Password.AutoFormat = Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS.NONE
         Me.txt_Password.BackColor = System.Drawing.SystemColors.ButtonFace
         Me.txt_Password.Backcolor1 = System.Drawing.SystemColors.ButtonFace
         Me.txt_Password.ConnectToListView = False
@@ -206,7 +206,7 @@ Partial Public Class login
         Me.txt_Password.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.txt_Password.ForeColor = System.Drawing.Color.Black
         Me.txt_Password.HelpString = ""
-        Me.txt_Password.InputType = WebControl.WebTextBox.INPUTTYPES_SETTINGS.ALL_NORMAL_CHAR_NUMBERS
+        Me.txt_Password.InputType = Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS.ALL_NORMAL_CHAR_NUMBERS
         Me.txt_Password.IsValidated = False
         Me.txt_Password.LeaveColor = System.Drawing.SystemColors.ButtonFace
         Me.txt_Password.LeaveFocusColor = System.Drawing.SystemColors.ButtonFace
@@ -221,7 +221,7 @@ Partial Public Class login
         Me.txt_Password.OnEnterBackMoveFocus = False
         Me.txt_Password.OnLeftRightMoveFocus = False
         Me.txt_Password.PasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
-        Me.txt_Password.Precision = WebControl.WebTextBox.PRECISION_SETTINGS.NONE
+        Me.txt_Password.Precision = Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS.NONE
         Me.txt_Password.RegularExpression = Nothing
         Me.txt_Password.RegularExpressionErrorMessage = Nothing
         Me.txt_Password.SearchColumnIndex = 0
@@ -237,9 +237,9 @@ Partial Public Class login
         CBalloonToolTip2.Centered = False
         CBalloonToolTip2.DelayTime = 500
         CBalloonToolTip2.ForeColor = CType(0, Long)
-        CBalloonToolTip2.Icon = WebControl.CBalloonToolTip.ttIconType.TTNoIcon
+        CBalloonToolTip2.Icon = Microsoft.Web.WebUtil.CBalloonToolTip.ttIconType.TTNoIcon
         CBalloonToolTip2.PopupOnDemand = False
-        CBalloonToolTip2.Style = WebControl.CBalloonToolTip.ttStyleEnum.TTBalloon
+        CBalloonToolTip2.Style = Microsoft.Web.WebUtil.CBalloonToolTip.ttStyleEnum.TTBalloon
         CBalloonToolTip2.TipFont = Nothing
         CBalloonToolTip2.TipText = Nothing
         CBalloonToolTip2.Title = Nothing
@@ -296,7 +296,7 @@ Partial Public Class login
     Friend WithEvents btn_create As System.Windows.Forms.Button
     Friend WithEvents cmb_Comp As WebControl.WebCombo
     Friend WithEvents btn_close As System.Windows.Forms.Button
-    Friend WithEvents txt_Password As WebControl.WebTextBox
+    Friend WithEvents txt_Password As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_login As System.Windows.Forms.Button
     Friend WithEvents txt_login As System.Windows.Forms.TextBox
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

@@ -23,10 +23,10 @@ Partial Public Class Frm_MultiVoucher
     ''' held in an array. A change to one row's behaviour therefore has to be repeated for every
     ''' suffix, or some rows will act differently from others.
     ''' </summary>
-    Friend WithEvents txt_Debit01 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit01 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txt_CrorDbAcc01 As WebControl.WebTextBox
+    Friend WithEvents txt_CrorDbAcc01 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents lblmessage2 As System.Windows.Forms.Label
     Friend WithEvents lst_Ledger6 As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader17 As System.Windows.Forms.ColumnHeader
@@ -56,24 +56,24 @@ Partial Public Class Frm_MultiVoucher
     Friend WithEvents btn_Clear As System.Windows.Forms.Button
     Friend WithEvents btn_Close As System.Windows.Forms.Button
     Friend WithEvents btn_Save As System.Windows.Forms.Button
-    Friend WithEvents txt_Debit06 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc06 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit05 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc05 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit04 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc04 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit03 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc03 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit02 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc02 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit10 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc10 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit09 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc09 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit08 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc08 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit07 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc07 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit06 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc06 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit05 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc05 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit04 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc04 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit03 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc03 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit02 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc02 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit10 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc10 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit09 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc09 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit08 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc08 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit07 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc07 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_CrorDr10 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr09 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr08 As WebControl.WebCombo
@@ -90,50 +90,50 @@ Partial Public Class Frm_MultiVoucher
     Friend WithEvents cmb_CrorDr13 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr12 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr11 As WebControl.WebCombo
-    Friend WithEvents txt_Debit15 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc15 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit14 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc14 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit13 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc13 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit12 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc12 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit11 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc11 As WebControl.WebTextBox
+    Friend WithEvents txt_Debit15 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc15 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit14 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc14 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit13 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc13 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit12 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc12 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit11 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc11 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txt_Credit04 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit03 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit02 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit01 As WebControl.WebTextBox
+    Friend WithEvents txt_Credit04 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit03 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit02 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit01 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents txt_Credit18 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit16 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit17 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit15 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit14 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit13 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit12 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit11 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit10 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit09 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit08 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit07 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit06 As WebControl.WebTextBox
-    Friend WithEvents txt_Credit05 As WebControl.WebTextBox
+    Friend WithEvents txt_Credit18 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit16 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit17 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit15 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit14 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit13 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit12 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit11 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit10 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit09 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit08 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit07 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit06 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Credit05 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents cmb_CrorDr18 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr17 As WebControl.WebCombo
     Friend WithEvents cmb_CrorDr16 As WebControl.WebCombo
-    Friend WithEvents txt_Debit18 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc18 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit16 As WebControl.WebTextBox
-    Friend WithEvents txt_Debit17 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc16 As WebControl.WebTextBox
-    Friend WithEvents txt_CrorDbAcc17 As WebControl.WebTextBox
-    Friend WithEvents txt_Description As WebControl.WebTextBox
+    Friend WithEvents txt_Debit18 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc18 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit16 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Debit17 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc16 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_CrorDbAcc17 As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_Description As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txt_CreTotal As WebControl.WebTextBox
-    Friend WithEvents txt_DebTotal As WebControl.WebTextBox
+    Friend WithEvents txt_CreTotal As Microsoft.Web.WebUtil.WebTextBox
+    Friend WithEvents txt_DebTotal As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents grp_button As System.Windows.Forms.GroupBox
     Friend WithEvents btn_Purchase As System.Windows.Forms.Button
     Friend WithEvents btn_Sales As System.Windows.Forms.Button
@@ -187,7 +187,7 @@ Partial Public Class Frm_MultiVoucher
     Friend WithEvents lbl_Amnt02 As System.Windows.Forms.Label
     Friend WithEvents lbl_Amnt01 As System.Windows.Forms.Label
     Friend WithEvents btn_Delete As System.Windows.Forms.Button
-    Friend WithEvents txt_TranNo As WebControl.WebTextBox
+    Friend WithEvents txt_TranNo As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents btn_Show As System.Windows.Forms.Button
     Friend WithEvents Label7 As System.Windows.Forms.Label
@@ -220,7 +220,7 @@ Partial Public Class Frm_MultiVoucher
     Private _debitRows As ArrayList
     Private _creditRows As ArrayList
     Private _recordId As Integer
-    Private _activeTextBox As WebControl.WebTextBox
+    Private _activeTextBox As Microsoft.Web.WebUtil.WebTextBox
     ''' <summary>
     ''' A Boolean field starts as False, so the form is not in edit mode until something sets this.
     ''' </summary>

@@ -4,7 +4,7 @@ Imports System.Text
 Imports AdvancedDataGridView
 Imports RemoteClass
 Imports WebControlCS
-Imports FENTELOR.AppHelpers
+Imports App
 
 Namespace Global.FENTELOR
     Partial Public Class frm_NewTagging1
@@ -21,7 +21,7 @@ Namespace Global.FENTELOR
         Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
         Friend WithEvents AccountTree As AdvancedDataGridView.TreeGridView
         Friend WithEvents HtmlEditorControl1 As Microsoft.ConsultingServices.HtmlEditor.HtmlEditorControl
-        Public WithEvents WebTextBox1 As WebControl.WebTextBox
+        Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
         Friend WithEvents btn_Save As System.Windows.Forms.Button
         Friend WithEvents Label2 As System.Windows.Forms.Label
 

@@ -139,5 +139,56 @@ Partial Public Class frmCalculator
         End If
     End Sub
 
+    ''' <summary>The buttons act as their keys: digits and "." type, an operator or "=" calculates.</summary>
+    Private Sub Button_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim key As String = CType(sender, Button).Text
+        Select Case key
+            Case "+", "-", "*", "/"
+                optField = True
+                Calculate(p, CDec(Val(txtData.Text)), CChar(key))
+                txtData.Text = "0"
+                optFirst = True
+            Case "="
+                Calculate(p, CDec(Val(txtData.Text)), "="c)
+                If optProcess = False Then
+                    Me.Close()
+                End If
+            Case Else
+                PressKey(CChar(key))
+        End Select
+    End Sub
+
+    ''' <summary>Types a digit or "." into the display; the first key after an operator starts a new number.</summary>
+    Private Sub PressKey(ByVal key As Char)
+        If optFirst Then
+            txtData.Text = If(key = "."c, "0.", CStr(key))
+            optFirst = False
+        ElseIf key <> "."c OrElse InStr(txtData.Text, ".") = 0 Then
+            txtData.Text &= key
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Applies the pending operator (opCode) to the running value a and the display b, keeps the
+    ''' result in p, shows it and returns it through calValue; op becomes the pending operator.
+    ''' </summary>
+    Private Sub Calculate(ByVal a As Decimal, ByVal b As Decimal, ByVal op As Char)
+        Select Case opCode
+            Case "+"
+                p = a + b
+            Case "-"
+                p = a - b
+            Case "*"
+                p = a * b
+            Case "/"
+                If b <> 0 Then p = a / b
+            Case Else
+                p = b
+        End Select
+        opCode = op
+        calValue = CStr(p)
+        txtData.Text = calValue
+    End Sub
+
 End Class
 End Namespace

@@ -23,6 +23,11 @@ Public Class frm_Registration
         InitializeComponent()
     End Sub
 
+    ''' <summary>A value from the program's appSettings; Nothing (read as 0 / False) when it is not set.</summary>
+    Private Function GetConfigValue(ByVal key As String) As String
+        Return System.Configuration.ConfigurationManager.AppSettings(key)
+    End Function
+
     Public Sub SendOption(ByVal openType As Integer)
         openwebosType = openType
     End Sub

@@ -7,6 +7,24 @@ Namespace Microsoft.Web.WebUtil.com.lansavia.www
     Partial Public Class Service1
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
         
+        Private CheckDOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckLicPeriodOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckModuleOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckRequestOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckSrvNewOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckSrvOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckvalidityForTDOperationCompleted As System.Threading.SendOrPostCallback
+        Private CheckvalidityOperationCompleted As System.Threading.SendOrPostCallback
+        Private CreateSetupDownloadRequestOperationCompleted As System.Threading.SendOrPostCallback
+        Private GetHashOperationCompleted As System.Threading.SendOrPostCallback
+        Private GetSrvDateOperationCompleted As System.Threading.SendOrPostCallback
+        Private GetnewsOperationCompleted As System.Threading.SendOrPostCallback
+        Private SaveDetailExtOperationCompleted As System.Threading.SendOrPostCallback
+        Private SaveDetailOperationCompleted As System.Threading.SendOrPostCallback
+        Private SendMailOperationCompleted As System.Threading.SendOrPostCallback
+        Private UpdateSetupDownloadRequestOperationCompleted As System.Threading.SendOrPostCallback
+        Private updatevalidityForTDOperationCompleted As System.Threading.SendOrPostCallback
+        
         '''<remarks/>
         <System.Web.Services.Protocols.SoapHeaderAttribute("AuthHeaderValue"),  _
          System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SendMail", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _

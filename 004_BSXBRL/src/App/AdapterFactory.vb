@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class AdapterFactory
+        Public Shared Sub Initialize()
+            Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError()
+        End Sub
+        Public Shared Sub vxh()
+            Initialize()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class BackColorSetter
+        Public Shared Sub SetBackColor(control, color)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub aabt(control, color)
+            control.BackColor = color
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class BorderColorFactory
+        Public Shared Function GetColor() As Color
+            Return SystemColors.ActiveBorder
+        End Function
+    End Class
+End Namespace

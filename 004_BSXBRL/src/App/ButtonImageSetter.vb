@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ButtonImageSetter
+        Public Shared Sub Apply(button, image)
+            button.Image = image
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class CellAccess
+        Public Shared Function GetSubItem(items, index)
+            Return items(index)
+        End Function
+    End Class
+End Namespace

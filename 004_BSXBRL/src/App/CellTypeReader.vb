@@ -1,0 +1,28 @@
+Namespace Global.App
+    Public NotInheritable Class CellTypeReader
+        Public Shared Function Read(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function GetRow(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function GetRowIndex(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function wrq(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function GetColumn(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function ReadType(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function GetRowCount(range) As Integer
+            Return range.Rows.Count
+        End Function
+        Public Shared Function GetCellType(range) As Integer
+            Return range.Row
+        End Function
+    End Class
+End Namespace

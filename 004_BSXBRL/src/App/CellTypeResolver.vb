@@ -1,0 +1,34 @@
+Namespace Global.App
+    Public NotInheritable Class CellTypeResolver
+        Public Shared Function Resolve(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function GetColumn(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function GetIntValue(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function GetRow(range) As Integer
+            Return range.Row
+        End Function
+        Public Shared Function GetColumnIndex(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function GetCellType(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function yvn(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function ResolveType(range) As Integer
+            Return range.Column
+        End Function
+        Public Shared Function GetColumnCount(range) As Integer
+            Return range.Columns.Count
+        End Function
+        Public Shared Function GetCount(range) As Integer
+            Return range.Count
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class CellValueReader
+        Public Shared Function GetCellValue(cell)
+            Return cell.Value
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class ColumnIndexGetter
+        Public Shared Function GetRowIndex(e) As Integer
+            Return e.RowIndex
+        End Function
+        Public Shared Function GetIndex(e) As Integer
+            Return e.RowIndex
+        End Function
+        Public Shared Function aazh(e) As Integer
+            Return e.RowIndex
+        End Function
+    End Class
+End Namespace

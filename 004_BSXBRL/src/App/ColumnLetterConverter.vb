@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class ColumnLetterConverter
+        Public Shared Function ToLetter(c) As String
+            Return CStr(c)
+        End Function
+        Public Shared Function vbb(c) As String
+            Return CStr(c)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class ColumnRemover
+        Public Shared Sub Remove(tables, name)
+            tables.Remove(name)
+        End Sub
+        Public Shared Sub RemoveTable(tables, name)
+            tables.Remove(name)
+        End Sub
+        Public Shared Sub wdj(tables, name)
+            tables.Remove(name)
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,25 @@
+Namespace Global.App
+    Public NotInheritable Class ComMethodInvoker
+        Public Shared Sub SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateSetComplex(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub Invoke(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub InvokeMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub InvokeMethod(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub InvokeSet(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub InvokeCall(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+        Public Shared Sub zrx(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
+        End Sub
+    End Class
+End Namespace

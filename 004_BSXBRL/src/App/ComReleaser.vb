@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class ComReleaser
+        Public Shared Sub SelectRange(range)
+            range.Select()
+        End Sub
+        Public Shared Sub Release(range)
+            range.Select()
+        End Sub
+        Public Shared Sub Invoke(range)
+            range.Select()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class ComboBinder
+        Public Shared Sub Bind(items)
+            items.Clear()
+        End Sub
+        Public Shared Sub ClearItems(items)
+            items.Clear()
+        End Sub
+        Public Shared Sub Clear(items)
+            items.Clear()
+        End Sub
+    End Class
+End Namespace

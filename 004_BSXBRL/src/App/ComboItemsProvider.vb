@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class ComboItemsProvider
+        Public Shared Function GetItems(combo)
+            Return combo.Items
+        End Function
+        Public Shared Function aawb(combo)
+            Return combo.Items
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class CommandAccessor
+        Public Shared Function GetParameters(cmd)
+            Return cmd.Parameters
+        End Function
+        Public Shared Function GetCommand(cmd)
+            Return cmd.Parameters
+        End Function
+        Public Shared Function abhd(cmd)
+            Return cmd.Parameters
+        End Function
+    End Class
+End Namespace

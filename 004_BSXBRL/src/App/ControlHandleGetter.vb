@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class ControlHandleGetter
+        Public Shared Function GetCells(sheet)
+            Return sheet.Cells
+        End Function
+        Public Shared Function GetHandle(sheet)
+            Return sheet.Cells
+        End Function
+        Public Shared Function Invoke(sheet)
+            Return sheet.Cells
+        End Function
+        Public Shared Function GetSheetCells(sheet)
+            Return sheet.Cells
+        End Function
+    End Class
+End Namespace

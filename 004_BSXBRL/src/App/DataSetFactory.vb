@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class DataSetFactory
+        Public Shared Function Create() As DataSet
+            Return New DataSet()
+        End Function
+        Public Shared Function CreateDataSet() As DataSet
+            Return New DataSet()
+        End Function
+        Public Shared Function aahz() As DataSet
+            Return New DataSet()
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class DecimalSetter
+        Public Shared Sub Assign(ByRef target, value)
+            target = value
+        End Sub
+        Public Shared Sub SetValue(ByRef target, value)
+            target = value
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class DocumentAccessor
+        Public Shared Function GetBookmarks(document)
+            Return document.Bookmarks
+        End Function
+        Public Shared Function uvk(document)
+            Return document.Bookmarks
+        End Function
+    End Class
+End Namespace

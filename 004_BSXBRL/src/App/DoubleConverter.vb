@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class DoubleConverter
+        Public Shared Function ParseInt(o) As Double
+            Return CDbl(o)
+        End Function
+    End Class
+End Namespace

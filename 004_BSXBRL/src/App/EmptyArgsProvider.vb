@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class EmptyArgsProvider
+        Public Shared Function GetValue() As Color
+            Return Color.Empty
+        End Function
+        Public Shared Function GetEmptyArgs() As Color
+            Return Color.Empty
+        End Function
+    End Class
+End Namespace

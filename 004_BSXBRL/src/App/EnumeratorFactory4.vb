@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class EnumeratorFactory4
+        Public Shared Function GetEnumerator(items) As IEnumerator
+            Return items.GetEnumerator()
+        End Function
+    End Class
+End Namespace

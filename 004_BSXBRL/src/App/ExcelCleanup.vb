@@ -1,0 +1,28 @@
+Namespace Global.App
+    Public NotInheritable Class ExcelCleanup
+        Public Shared Sub Apply(control)
+            control.Refresh()
+        End Sub
+        Public Shared Sub SendToBack(control)
+            control.SendToBack()
+        End Sub
+        Public Shared Sub Run(control)
+            control.Refresh()
+        End Sub
+        Public Shared Sub Update(control)
+            control.Update()
+        End Sub
+        Public Shared Sub Clear(control)
+            control.Refresh()
+        End Sub
+        Public Shared Sub Hide(control)
+            control.Hide()
+        End Sub
+        Public Shared Sub Clean(control)
+            control.Refresh()
+        End Sub
+        Public Shared Sub Cleanup(control)
+            control.Refresh()
+        End Sub
+    End Class
+End Namespace

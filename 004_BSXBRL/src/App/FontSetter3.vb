@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class FontSetter3
+        Public Shared Sub SetFont(control, width)
+            control.Width = width
+        End Sub
+        Public Shared Sub SetSize(control, width)
+            control.Width = width
+        End Sub
+        Public Shared Sub Apply(control, width)
+            control.Width = width
+        End Sub
+        Public Shared Sub SetWidth(control, width)
+            control.Width = width
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class FontStyleSetter
+        Public Shared Sub SetSize(font, size)
+            font.Size = size
+        End Sub
+        Public Shared Sub Invoke(font, size)
+            font.Size = size
+        End Sub
+        Public Shared Sub SetStyle(font, size)
+            font.Size = size
+        End Sub
+        Public Shared Sub Apply(font, size)
+            font.Size = size
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class FormTextSetter
+        Public Shared Sub SetText(form, text)
+            form.Text = text
+        End Sub
+        Public Shared Sub Apply(form, text)
+            form.Text = text
+        End Sub
+        Public Shared Sub xen(form, text)
+            form.Text = text
+        End Sub
+    End Class
+End Namespace

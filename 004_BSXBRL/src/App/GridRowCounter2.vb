@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class GridRowCounter2
+        Public Shared Function GetCurrentIndex(rows) As Integer
+            Return rows.Add()
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class GridlinesToggle
+        Public Shared Sub SetValue(sheet, value)
+            sheet.Application.ActiveWindow.DisplayGridlines = value
+        End Sub
+        Public Shared Sub Invoke(sheet, value)
+            SetValue(sheet, value)
+        End Sub
+        Public Shared Sub SetDisplay(sheet, value)
+            SetValue(sheet, value)
+        End Sub
+        Public Shared Sub SetVisible(sheet, value)
+            SetValue(sheet, value)
+        End Sub
+    End Class
+End Namespace

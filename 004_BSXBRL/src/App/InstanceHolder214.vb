@@ -1,0 +1,19 @@
+Namespace Global.App
+    Public NotInheritable Class InstanceHolder214
+        Public Shared Sub SetFlag(form, value)
+            form.TopMost = value
+        End Sub
+        Public Shared Sub SetTopMost(form, value)
+            form.TopMost = value
+        End Sub
+        Public Shared Sub SetOption(form, value)
+            form.TopMost = value
+        End Sub
+        Public Shared Sub zrt(form, value)
+            form.TopMost = value
+        End Sub
+        Public Shared Sub SetNavigationBar(form, value)
+            form.TopMost = value
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class IntConverter
+        Public Shared Function GetParentKey(o) As Integer
+            Return CInt(o)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class ItemRecorder
+        Public Shared Sub Clear(list)
+            list.Clear()
+        End Sub
+        Public Shared Sub Record(list)
+            list.Clear()
+        End Sub
+        Public Shared Sub ClearItems(list)
+            list.Clear()
+        End Sub
+    End Class
+End Namespace

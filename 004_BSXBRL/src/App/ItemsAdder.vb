@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ItemsAdder
+        Public Shared Sub AddRange(items, values)
+            items.AddRange(values)
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ListContainsChecker
+        Public Shared Function IsExcluded(list, item) As Boolean
+            Return list.Contains(item)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ListViewItemsGetter
+        Public Shared Function GetItems(list)
+            Return list.Items
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,11 @@
+Namespace Global.App
+    Public NotInheritable Class ParameterAdder
+        Public Shared Function Add(params, param, Optional type = Nothing) As OleDb.OleDbParameter
+            If type Is Nothing Then Return params.Add(param)
+            Return params.Add(CStr(param), CType(type, OleDb.OleDbType))
+        End Function
+        Public Shared Function ujr(params, param) As OleDb.OleDbParameter
+            Return params.Add(param)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,19 @@
+Namespace Global.App
+    Public NotInheritable Class ParameterFactory2
+        Public Shared Function Add(params, name, value)
+            Return params.AddWithValue(name, value)
+        End Function
+        Public Shared Function AddParameter(params, name, value)
+            Return params.AddWithValue(name, value)
+        End Function
+        Public Shared Function AddWithValue(params, name, value)
+            Return params.AddWithValue(name, value)
+        End Function
+        Public Shared Function PrepareParameter(params, name, value)
+            Return params.AddWithValue(name, value)
+        End Function
+        Public Shared Function aajz(params, name, value)
+            Return params.AddWithValue(name, value)
+        End Function
+    End Class
+End Namespace

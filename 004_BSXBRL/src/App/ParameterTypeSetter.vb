@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class ParameterTypeSetter
+        Public Shared Sub SetType(parameter, type)
+            parameter.OleDbType = type
+        End Sub
+        Public Shared Sub ymb(parameter, type)
+            parameter.OleDbType = type
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,19 @@
+Namespace Global.App
+    Public NotInheritable Class PointFactory
+        Public Shared Function Create() As Point
+            Return Cursor.Position
+        End Function
+        Public Shared Function GetCursorPosition() As Point
+            Return Cursor.Position
+        End Function
+        Public Shared Function GetPoint() As Point
+            Return Cursor.Position
+        End Function
+        Public Shared Function GetMousePosition() As Point
+            Return Cursor.Position
+        End Function
+        Public Shared Function xzz() As Point
+            Return Cursor.Position
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,19 @@
+Namespace Global.App
+    Public NotInheritable Class PointX
+        Public Shared Function GetPoint(point) As Point
+            Return point
+        End Function
+        Public Shared Function ToInt(point) As Point
+            Return point
+        End Function
+        Public Shared Function Compute(point) As Point
+            Return point
+        End Function
+        Public Shared Function GetX(point) As Point
+            Return point
+        End Function
+        Public Shared Function vnf(point) As Point
+            Return point
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class RangeSelector
+        Public Shared Sub ujd(sheet, range)
+            sheet.SelectionRange = range
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ReaderCloser
+        Public Shared Sub Release(reader)
+            reader.Dispose()
+        End Sub
+    End Class
+End Namespace

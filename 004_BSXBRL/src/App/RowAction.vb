@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class RowAction
+        Public Shared Sub Invoke(range)
+            range.Delete()
+        End Sub
+    End Class
+End Namespace

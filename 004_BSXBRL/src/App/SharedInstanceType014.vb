@@ -1,0 +1,19 @@
+Namespace Global.App
+    Public NotInheritable Class SharedInstanceType014
+        Public Shared Sub SetForeColor(control As Object, color As Object)
+            control.ForeColor = color
+        End Sub
+        Public Shared Sub Apply(control As Object, color As Object)
+            control.ForeColor = color
+        End Sub
+        Public Shared Sub SetFocus(control As Object, color As Object)
+            control.ForeColor = color
+        End Sub
+        Public Shared Sub abqp(control As Object, color As Object)
+            control.ForeColor = color
+        End Sub
+        Public Shared Sub SetColor(control As Object, color As Object)
+            control.ForeColor = color
+        End Sub
+    End Class
+End Namespace

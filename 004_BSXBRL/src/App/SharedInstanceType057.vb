@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SharedInstanceType057
+        Public Shared Function IsChecked(checkBox As Object) As Boolean
+            Return checkBox.Checked
+        End Function
+        Public Shared Function GetChecked(checkBox As Object) As Boolean
+            Return checkBox.Checked
+        End Function
+        Public Shared Function abvf(checkBox As Object) As Boolean
+            Return checkBox.Checked
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SharedInstanceType111
+        Public Shared Function GetItem(list As Object, index As Object) As Object
+            Return list(index)
+        End Function
+        Public Shared Function ItemAt(list As Object, index As Object) As Object
+            Return list(index)
+        End Function
+        Public Shared Function acbh(list As Object, index As Object) As Object
+            Return list(index)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SheetAccessor2
+        Public Shared Function GetCells(worksheet As Object) As Object
+            Return worksheet.Cells
+        End Function
+        Public Shared Function GetSheet(worksheet As Object) As Object
+            Return worksheet.Cells
+        End Function
+        Public Shared Function vlj(worksheet As Object) As Object
+            Return worksheet.Cells
+        End Function
+    End Class
+End Namespace

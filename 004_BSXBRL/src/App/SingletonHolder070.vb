@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder070
+        Public Shared Function wkv(value As Boolean) As String
+            Return CStr(value)
+        End Function
+        Public Shared Function Reset(value As Boolean) As String
+            Return CStr(value)
+        End Function
+        Public Shared Function ToText(value As Boolean) As String
+            Return CStr(value)
+        End Function
+        Public Shared Function GetDefault(value As Boolean) As String
+            Return CStr(value)
+        End Function
+    End Class
+End Namespace

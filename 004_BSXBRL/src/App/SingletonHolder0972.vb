@@ -1,0 +1,25 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder0972
+        Public Shared Sub Add(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub SetBackColor(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub SetNumControl(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub Apply(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub SetText(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub SetColor(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+        Public Shared Sub aadd(control As Object, color As Object)
+            control.BackColor = color
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder213
+        Public Shared Sub Shutdown()
+            GC.Collect()
+        End Sub
+        Public Shared Sub Release()
+            GC.Collect()
+        End Sub
+        Public Shared Sub wzz()
+            GC.Collect()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder270
+        Public Shared Function GetText(label As Object) As String
+            Return label.Text
+        End Function
+        Public Shared Function xft(label As Object) As String
+            Return label.Text
+        End Function
+        Public Shared Function GetControl(label As Object) As String
+            Return label.Text
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,25 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder392
+        Public Shared Function Trim(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function xsh(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function GetPath(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function Resolve(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function TrimText(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function ToText(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+        Public Shared Function ToPath(text As Object) As String
+            Return Strings.Trim(CStr(text))
+        End Function
+    End Class
+End Namespace

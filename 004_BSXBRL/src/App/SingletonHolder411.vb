@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder411
+        Public Shared Function GetValue(cell As Object) As Object
+            Return cell.Data
+        End Function
+        Public Shared Function GetData(cell As Object) As Object
+            Return cell.Data
+        End Function
+        Public Shared Function xuf(cell As Object) As Object
+            Return cell.Data
+        End Function
+    End Class
+End Namespace

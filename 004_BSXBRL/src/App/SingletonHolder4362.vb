@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class SingletonHolder4362
+        Public Shared Sub AddRow(rows As DataRowCollection, row As DataRow)
+            rows.Add(row)
+        End Sub
+        Public Shared Sub abop(rows As DataRowCollection, row As DataRow)
+            rows.Add(row)
+        End Sub
+        Public Shared Sub Add(rows As DataRowCollection, row As DataRow)
+            rows.Add(row)
+        End Sub
+    End Class
+End Namespace

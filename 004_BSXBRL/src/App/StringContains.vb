@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class StringContains
+        Public Shared Function Matches(text As Object, part As Object) As Boolean
+            Return InStr(CStr(text), CStr(part), CompareMethod.Binary) > 0
+        End Function
+        Public Shared Function Contains(text As Object, part As Object) As Boolean
+            Return InStr(CStr(text), CStr(part), CompareMethod.Binary) > 0
+        End Function
+        Public Shared Function Check(text As Object, part As Object) As Boolean
+            Return InStr(CStr(text), CStr(part), CompareMethod.Binary) > 0
+        End Function
+    End Class
+End Namespace

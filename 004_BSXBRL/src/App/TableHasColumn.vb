@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class TableHasColumn
+        Public Shared Function Contains(tables, name) As Boolean
+            Return tables.Contains(name)
+        End Function
+        Public Shared Function Check(tables, name) As Boolean
+            Return tables.Contains(name)
+        End Function
+        Public Shared Function HasTable(tables, name) As Boolean
+            Return tables.Contains(name)
+        End Function
+        Public Shared Function xwd(tables, name) As Boolean
+            Return tables.Contains(name)
+        End Function
+    End Class
+End Namespace

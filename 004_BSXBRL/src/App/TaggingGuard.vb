@@ -1,0 +1,22 @@
+Namespace Global.App
+    Public NotInheritable Class TaggingGuard
+        Public Shared Function IsShown(form) As Boolean
+            Return form.Visible
+        End Function
+        Public Shared Function IsOpen(form) As Boolean
+            Return form.Visible
+        End Function
+        Public Shared Function IsLoaded(form) As Boolean
+            Return form.Visible
+        End Function
+        Public Shared Function IsAvailable(form) As Boolean
+            Return form.Visible
+        End Function
+        Public Shared Function IsClosable(form) As Boolean
+            Return form.Visible
+        End Function
+        Public Shared Function IsVisible(form) As Boolean
+            Return form.Visible
+        End Function
+    End Class
+End Namespace

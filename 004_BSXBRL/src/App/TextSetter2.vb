@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class TextSetter2
+        Public Shared Sub SetText(control, text)
+            control.Text = text
+        End Sub
+        Public Shared Sub Apply(control, text)
+            control.Text = text
+        End Sub
+    End Class
+End Namespace

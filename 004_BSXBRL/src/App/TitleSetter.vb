@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class TitleSetter
+        Public Shared Sub Apply(control, text)
+            control.Text = text
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class ToolTipIconSetter
+        Public Shared Sub SetIcon(tip, icon)
+            tip.ToolTipIcon = icon
+        End Sub
+        Public Shared Sub aagb(tip, icon)
+            tip.ToolTipIcon = icon
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class ToolTipSheetBinder
+        Public Shared Sub Bind(tip, control, text)
+            tip.SetToolTip(control, CStr(text))
+        End Sub
+        Public Shared Sub ybl(tip, control, text)
+            tip.SetToolTip(control, CStr(text))
+        End Sub
+    End Class
+End Namespace

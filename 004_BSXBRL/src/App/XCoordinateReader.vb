@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class XCoordinateReader
+        Public Shared Function GetX(point) As Integer
+            Return point.X
+        End Function
+        Public Shared Function wbn(point) As Integer
+            Return point.X
+        End Function
+    End Class
+End Namespace
