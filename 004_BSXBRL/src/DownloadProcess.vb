@@ -211,7 +211,7 @@ Public Class DownloadProcess
 
 
         Catch ex As Exception
-            frm_wait.Close_FrmWait(My.Forms.frm_wait)
+            frm_wait.Close_FrmWait(Nothing)
         End Try
     End Function
 

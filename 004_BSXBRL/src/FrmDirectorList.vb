@@ -135,7 +135,7 @@ Public Class FrmDirectorList
                 ' The update has no WHERE clause and success needs exactly one affected row, so
                 ' MCA_Cred must hold a single row. Only then are the values cached in ImageUrl and
                 ' IconName, which btn_Verify_Click checks before it shows the captcha.
-                If rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmsel, AppSettings.LastMessage, SessionState.GetSQL(cmsel)) = 1 And Trim(AppSettings.LastMessage) = "" Then
+                If rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmsel.CommandText, AppSettings.LastMessage, SessionState.GetSQL(cmsel)) = 1 And Trim(AppSettings.LastMessage) = "" Then
                     AppSettings.ImageUrl = Trim(txt_McaUserid.Text)
                     AppSettings.IconName = Trim(txt_mcapassword.Text)
                 Else
@@ -576,7 +576,7 @@ Public Class FrmDirectorList
             cmd.Parameters.AddWithValue("@Flag2", 0)
             cmd.Parameters.AddWithValue("@Flag3", 0)
             rs.InitialiseConn(AppSettings.ReportSubtitle, CStr(con), Application.StartupPath, 1)
-            Dim result As Integer = CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd, AppSettings.LastMessage, SessionState.GetSQL(cmd)))
+            Dim result As Integer = CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.GetSQL(cmd)))
         Catch ex As Exception
         End Try
     End Function
@@ -635,7 +635,7 @@ Public Class FrmDirectorList
             strDB = AppSettings.ReportFileName & str_DBName
             con = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDB
             rs.InitialiseConn(AppSettings.ReportSubtitle, CStr(con), Application.StartupPath, 1)
-            Dim result As Integer = CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd, AppSettings.LastMessage, SessionState.GetSQL(cmd)))
+            Dim result As Integer = CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.GetSQL(cmd)))
         Catch ex As Exception
         End Try
     End Sub
@@ -663,7 +663,7 @@ Public Class FrmDirectorList
                 cmd.Parameters.AddWithValue("@Designation_ID", maxId)
                 cmd.Parameters.AddWithValue("@Designation", Trim(DI_DESIGNATION))
                 rs.InitialiseConn(AppSettings.ReportSubtitle, strCon, Application.StartupPath, 1)
-                If CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd, AppSettings.LastMessage, SessionState.GetSQL(cmd))) <= 0 Then
+                If CInt(rs.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.GetSQL(cmd))) <= 0 Then
                     Dim rt As DialogResult = MessageBox.Show(AppSettings.LastMessage)
                 End If
             End If

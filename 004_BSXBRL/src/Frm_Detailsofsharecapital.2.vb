@@ -114,6 +114,8 @@ Partial Public Class Frm_Detailsofsharecapital
     Private Function FormatShareAmount(ByVal nominalvalue As String, ByVal contentid As Integer) As String
         Try
             Dim convertstring As String
+            ' A whole number has no fraction to round: it reads as ending in ".00".
+            If InStr(nominalvalue, ".") = 0 Then nominalvalue &= ".00"
 
             ' Code 1903 rounds to a whole number. Every other code rounds to two decimals by
             ' scaling by 100 and unscaling after. Comparisons with a String rely on implicit
@@ -142,6 +144,7 @@ Partial Public Class Frm_Detailsofsharecapital
                 ' Shifts two decimals into the integer part, so the same round-half check as the
                 ' 1903 path works on cents.
                 nominalvalue = (nominalvalue * 100)
+                If InStr(nominalvalue, ".") = 0 Then nominalvalue &= ".00"
 
                 If nominalvalue >= 1 Then
                     If Mid(nominalvalue, (InStr(nominalvalue, ".") + 1)) >= 50 Then
@@ -339,9 +342,9 @@ Partial Public Class Frm_Detailsofsharecapital
         ' second connection is initialised with the current Original.
         _remoteServer.InitialiseConn(Connection, GetConnectionString(conStr), Constr, 1504)
 
-        _remoteServer.GetDataSet(Connection, str, ConnectionStatus, _shareDataSet)
+        _remoteServer.GetDataSet(Connection, str, ConnectionStatus, _shareDataSet, "datatesub")
         _remoteServer.InitialiseConn(Connection, GetConnectionString(conStr), Constr, Original)
-        _remoteServer.GetDataSet(Connection, str, ConnectionStatus, _shareDataSet)
+        _remoteServer.GetDataSet(Connection, str, ConnectionStatus, _shareDataSet, "datatesub")
 
     End Sub
 

@@ -28,7 +28,7 @@ Partial Public Class Frm_Detailsofsharecapital
             ' The remote connection must be initialised before GetDataSet uses DBConnection.
             _remoteServer.InitialiseConn(DBConnection, CmnFunction.CheckNullString(dsn), UserCode, User_Type)
 
-            _remoteServer.GetDataSet(DBConnection, "sp_GetDetailsofShareCapital", ReqPeriodID, _shareDataSet2)
+            _remoteServer.GetDataSet(DBConnection, "sp_GetDetailsofShareCapital", ReqPeriodID, _shareDataSet2, "datatesub")
             Dim nitm As ListViewItem
             Dim Slno As Integer
             Dim strType As String

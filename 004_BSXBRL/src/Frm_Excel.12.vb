@@ -318,7 +318,7 @@ Partial Public Class Frm_Excel
 #Region "Mouse Click Event "
 
     ''TAX_POINT_NODE_EXPANDING
-    Private Sub RunExportOnce(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tgv_Taxonomy.NodeExpanding
+    Private Sub RunExportOnce(ByVal sender As Object, ByVal e As ExpandingEventArgs) Handles tgv_Taxonomy.NodeExpanding
 
         ' Stopping and then re-enabling restarts RefreshTimer's full interval on every expand. A
         ' burst of expands therefore leads to one refresh after the last one.

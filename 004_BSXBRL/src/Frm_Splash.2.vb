@@ -10,7 +10,7 @@ Partial Public Class Frm_Splash
     ''' Runs on the BackgroundWorker thread. CD key and registration ID are read once at the start
     ''' and shown in whichever dialog ends the check.
     ''' </summary>
-    Private Sub RegistrationWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RegistrationWorker_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_Registration.DoWork
         Dim myDataSet As DataSet
         Dim intval As Integer
         Dim iss_val As Double
@@ -226,7 +226,7 @@ StartActivation:
         End Try
     End Sub
 
-    Private Sub OnRegistrationCheckCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnRegistrationCheckCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_Registration.RunWorkerCompleted
         _registrationChecked = True
         ' Exit is delayed by one second through tmr_Registration rather than happening inside the
         ' worker.
@@ -286,7 +286,7 @@ StartActivation:
         SessionState.ErrorLog()
     End Sub
 
-    Private Sub StartupSequence(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub StartupSequence(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try
             ' Cleanup runs before CreateFolderStructure so that folders it removes are recreated
             ' empty.

@@ -350,7 +350,7 @@ WaitForSplash:
 
     End Sub
 
-    Private Sub OnBackgroundDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnBackgroundDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_Start.DoWork
 
         If InvokeChecker.IsInvokeRequired(Me) Then
             Dim asyncResult As IAsyncResult = AsyncInvoker.BeginInvokeDelegate(Me, New DoProcess(AddressOf RunStartupChecks))
@@ -483,7 +483,7 @@ WaitForSplash:
         pingS = SharedInstanceType059.GetStatus(InstanceHolder211.GetReply(e))
     End Sub
 
-    Private Sub OnIdleCheck(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnIdleCheck(ByVal sender As Object, ByVal e As EventArgs) Handles tmr_Exit.Tick
         End
     End Sub
 

@@ -146,9 +146,9 @@ Partial Public Class Frm_Splash
         End Try
         Return lastID
     End Function
-    Private Sub OnWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_Start.RunWorkerCompleted
     End Sub
-    Private Sub OnDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         If Me.InvokeRequired Then
             Dim d As New DoProcess1(AddressOf EvaluateExitFlag)
             Me.BeginInvoke(d)
@@ -171,14 +171,14 @@ Partial Public Class Frm_Splash
             End If
         End If
     End Sub
-    Private Sub ShowExitMessage(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub ShowExitMessage(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If _licenseValid = True Then
             Me.tmr_Exit.Enabled = True
             Dim dlgdr As DialogResult = MessageBox.Show("Unable to locate GRID.xls file. Contact NSDL.", "VelvoRix", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End
         End If
     End Sub
-    Private Sub OnTimerTick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnTimerTick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         Me.Timer1.Enabled = False
         Me.BackgroundWorker1.RunWorkerAsync()
     End Sub

@@ -51,7 +51,7 @@ Partial Public Class frm_TagTrial
     ''' The button caption doubles as the mode flag, so changing either caption string breaks the
     ''' toggle.
     ''' </summary>
-    Private Sub OnShowUntaggedClick(sender As Object, e As EventArgs)
+    Private Sub OnShowUntaggedClick(sender As Object, e As EventArgs) Handles btn_ShowUntagged.Click
         If btn_ShowUntagged.Text = "Show Untagged" Then
             Call ApplyViewMode(Nothing, Nothing)
             btn_ShowUntagged.Text = "Show All"
@@ -73,7 +73,7 @@ Partial Public Class frm_TagTrial
     ''' The dialog result is ignored; the trial data is reloaded and the tally tree rebuilt however
     ''' the dialog closes. Any year text other than the two choices does nothing.
     ''' </summary>
-    Private Sub OnOpenVoucherClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenVoucherClick(sender As Object, e As EventArgs) Handles btn_Voucher.Click
         Dim intFinYr As Integer = 1
         If cmb_Year.Text = "Current Year" Then
             intFinYr = CInt(Original)
@@ -290,7 +290,7 @@ Partial Public Class frm_TagTrial
         End If
     End Sub
 
-    Private Sub OnAddFootNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnAddFootNoteClick(sender As Object, e As EventArgs) Handles AddFootNoteToolStripMenuItem1.Click
         Try
             AddTrailFootNote2013Form = New frm_AddTrailFootNote2013
             Dim tagName As String = CStr(tgv_Taxonomy.CurrentNode.Cells(0).Value)
@@ -300,7 +300,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnEditFootNote(sender As Object, e As EventArgs)
+    Private Sub OnEditFootNote(sender As Object, e As EventArgs) Handles EditFootNoteToolStripMenuItem1.Click
         Try
             Dim intColumn As Integer = 0
             If cmb_Year.Text = "Current Year" Then
@@ -352,7 +352,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnDeleteTagClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteTagClick(sender As Object, e As EventArgs) Handles RemoveFootNoteToolStripMenuItem1.Click
         Try
             _dataSourcePath = GetParentNodeLabel(tgv_Taxonomy.CurrentNode)
             _lastSearchText = GetTopLevelNodeText(tgv_Taxonomy.CurrentNode)
@@ -388,7 +388,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnAddNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnAddNoteClick(sender As Object, e As EventArgs) Handles AddFootNoteToolStripMenuItem.Click
         Try
             Dim intColumn As Integer = 0
             If cmb_Year.Text = "Current Year" Then
@@ -411,7 +411,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnEditNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnEditNoteClick(sender As Object, e As EventArgs) Handles EditFootNoteToolStripMenuItem.Click
         Try
             Dim intColumn As Integer = 0
             If cmb_Year.Text = "Current Year" Then
@@ -437,7 +437,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnDeleteNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteNoteClick(sender As Object, e As EventArgs) Handles RemoveFootNoteToolStripMenuItem.Click
         Try
             _dataSourcePath = GetParentNodeLabel(tgv_Taxonomy.CurrentNode)
             _lastSearchText = GetTopLevelNodeText(tgv_Taxonomy.CurrentNode)

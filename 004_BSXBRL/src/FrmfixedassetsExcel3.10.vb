@@ -123,7 +123,7 @@ Partial Public Class FrmfixedassetsExcel3
         FormatDataRows()
     End Sub
 
-    Private Sub HighlightFilledRows(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HighlightFilledRows(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim row As Integer = EnumLookup.GetInt(69116)
         ' Do...Loop While tests the bound after the body, so the starting row is always processed
         ' once, even if it is past the end row.
@@ -360,7 +360,7 @@ Partial Public Class FrmfixedassetsExcel3
         Me.Dispose(EnumLookup.GetInt(69632) <> 0)
     End Sub
 
-    Private Sub FormLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         WindowStateSetter.SetWindowState(Me, CType(EnumLookup.GetInt(69636), FormWindowState))
         ' Only ExcelObj is protected here; AxSpreadsheet1 is left as it is.
         InstanceHolder134.Protect(ExcelObj, EnumLookup.GetInt(69640) <> 0)
@@ -380,7 +380,7 @@ Partial Public Class FrmfixedassetsExcel3
             _assetKey = ManifestDataHolder.GetString2(42126)
             _pendingOption = ManifestDataHolder.GetString2(23425)
         End If
-        InitializeForm()
+        InitializeForm(Me, EventArgs.Empty)
         ApplyCellColors()
         ' CopyAiRows runs only when the additions box is already checked at load, and only after
         ' data loading and cell colouring.
@@ -389,18 +389,18 @@ Partial Public Class FrmfixedassetsExcel3
         End If
     End Sub
 
-    Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseMove
         ' The label is rewritten on each mouse event with the cell under the pointer.
         LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), SharedInstance53.GetCell(e).ToString()))
     End Sub
 
-    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
 
         FormCloser.CloseForm(Me)
 
     End Sub
 
-    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         ' The event's menu is set to Nothing before the sheet shows it.
         ByRefSetter.Assign(e.menu, Nothing)
     End Sub

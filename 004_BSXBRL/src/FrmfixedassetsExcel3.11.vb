@@ -316,7 +316,7 @@ Partial Public Class FrmfixedassetsExcel3
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only one command id triggers this block; all other commands pass through untouched.
         If App.NullChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(70456), App.ManifestKeyHolder.GetInt(70460) <> 0) Then
             If Not App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
@@ -343,7 +343,7 @@ Partial Public Class FrmfixedassetsExcel3
     Private Sub OnSheetEvent(ByVal sender As Object, ByVal e As System.EventArgs)
         HandleSpreadsheetKeyDown(sender, Nothing)
     End Sub
-    Private Sub HandleEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Both bounds are exclusive, so only columns strictly between the two values are
             ' parsed and rewritten.
@@ -409,7 +409,7 @@ Partial Public Class FrmfixedassetsExcel3
     ''' </summary>
     Private Sub OnNoOpEvent(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key in one column is ignored entirely, and no refresh runs for it.
         If Not (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70580) And e.keyCode = App.ManifestKeyHolder.GetInt(70584)) Then
             Try

@@ -204,30 +204,30 @@ Partial Public Class FrmfixedassetsExcel3
 
 #Region "Cell State Coding Part"
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Shown
         LayoutLabels()
     End Sub
 
-    Private Sub HandleMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub HandleMouseDown(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseDown
 
         ' Passes Nothing as the key arguments, so HandleSpreadsheetKeyDown must not read e on this
         ' path.
         HandleSpreadsheetKeyDown(sender, Nothing)
 
     End Sub
-    Private Sub HandleMouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub HandleMouseUp(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseUp
         HandleSpreadsheetKeyDown(sender, Nothing)
     End Sub
 
 #End Region
-    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs) Handles btn_Reset.Click
         ' Unprotected first so ShowExcel can write to the sheet.
         If ExcelObj.ActiveSheet.Protection.Enabled Then
             ExcelObj.ActiveSheet.Protection.Enabled = False
         End If
         ShowExcel(ExcelObj)
     End Sub
-    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             If AxSpreadsheet1.ActiveSheet.Protection.Enabled Then
                 AxSpreadsheet1.ActiveSheet.Protection.Enabled = False
@@ -260,7 +260,7 @@ Partial Public Class FrmfixedassetsExcel3
         WriteSheetHeaders(1)
     End Sub
 
-    Private Sub HandleEndEdit2(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit2(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             If _assetMode = 3 Or _assetMode = 4 Then
                 ' The typed value is replaced by its parsed form before the edit is committed.

@@ -163,7 +163,7 @@ End Function
         App.ControlRefresher2.BringToFront(ExcelObj)
 
     End Sub
-    Private Sub HandleAiCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleAiCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AdditionsCheckBox.CheckedChanged
         Try
             ' When checked, the additions group box is placed at a fixed position and brought in
             ' front of the main sheet.
@@ -235,12 +235,12 @@ End Function
     Private Sub HandleCalculateClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FormatDataRows()
     End Sub
-    Private Sub OnSpreadsheetCommandExecuted(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnSpreadsheetCommandExecuted(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         ' This runs after every spreadsheet command, so FormatDataRows must be safe to repeat on
         ' unchanged data.
         FormatDataRows()
     End Sub
-    Private Sub OnAiKeyDown(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnAiKeyDown(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only one key code, pressed on one of three cell types, sets the flag on the additions
         ' sheet. Other keys are ignored.
         If e.keyCode = App.ManifestKeyHolder.GetInt(71600) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71604) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71608) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71612)) Then
@@ -263,7 +263,7 @@ End Function
             Next
         End If
     End Sub
-    Private Sub OnActivated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnActivated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The first activation only sets _isLoaded. Later activations reload everything.
         If _isLoaded Then
             ' LoadDataSets is outside the Try, so its exceptions reach the caller. Failures in the

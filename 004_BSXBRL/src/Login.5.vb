@@ -91,7 +91,7 @@ Partial Public Class login
         End Try
     End Sub
 
-    Private Sub OnLoginClick(sender As Object, e As EventArgs)
+    Private Sub OnLoginClick(sender As Object, e As EventArgs) Handles btn_login.Click
         Try
             If IsValidLogin() Then
                 Try
@@ -131,11 +131,11 @@ Partial Public Class login
         End Try
     End Sub
 
-    Private Sub OnCloseClick(sender As Object, e As EventArgs)
+    Private Sub OnCloseClick(sender As Object, e As EventArgs) Handles btn_close.Click
         Me.Close()
     End Sub
 
-    Private Sub OnCompanyClick(sender As Object, e As EventArgs)
+    Private Sub OnCompanyClick(sender As Object, e As EventArgs) Handles btn_create.Click
         AppSettings.ShowToolbar = True
         AppSettings.IsDirty = True
         FormRegistry.CompanyMasterForm = New Frm_CompanyMas
@@ -315,7 +315,7 @@ Partial Public Class login
         Return Au
     End Function
 
-    Private Sub OnTimerTick(sender As Object, e As EventArgs)
+    Private Sub OnTimerTick(sender As Object, e As EventArgs) Handles Timer1.Tick
         End
     End Sub
 
@@ -411,7 +411,7 @@ Partial Public Class login
 #Enable Warning BC42105 ' Function 'DecryptFile' doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function 'DecryptFile' doesn't return a value on all code paths
 
-    Private Sub OnRegisterClick(sender As Object, e As EventArgs)
+    Private Sub OnRegisterClick(sender As Object, e As EventArgs) Handles btn_Reg.Click
         If XBRL.Type = IITEnType.Web Then
             Me.Enabled = False
 

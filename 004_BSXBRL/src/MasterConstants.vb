@@ -60,6 +60,7 @@ Public Module MasterConstants
     Public Const GIJI As String = ""
     Public Const GEN_UPDATE As String = ""
     Public Const HYPHEN As String = "-"
+    Public Const EQUAL As String = "="
     Public Const BACK_COMMA As String = "'"
     Public Const USER_REGIST_COMPLETED As String = "Registration completed"
     Public Const MSG_ALERT As String = "Alert"
@@ -82,9 +83,23 @@ Public Module MasterConstants
     Public Const broker_path As String = "broker_path"
     Public Const PlainXBRL As String = "Plain XBRL"
 
+    ''' <summary>BalanceSheetForm.4.vb: a failed step is written to the trace log, a finished save noted there.</summary>
+    Public Sub CallErrorLog(ByVal ex As Exception)
+        System.Diagnostics.Trace.WriteLine(ex.ToString())
+    End Sub
+
+    Public Sub CallSuccess()
+        System.Diagnostics.Trace.WriteLine("Saved")
+    End Sub
+
     ''' <summary>frm_PeriodMaster.vb: a stored period date as the date boxes show it.</summary>
     Public Function SetDate(ByVal value As Object) As String
         Return If(IsDate(value), CDate(value).ToShortDateString(), "")
+    End Function
+
+    ''' <summary>frm_Captcha_New.vb: a new table of the given name, its columns added by the caller.</summary>
+    Public Function CreateTable(ByVal name As String) As DataTable
+        Return New DataTable(name)
     End Function
 
     ''' <summary>Frm_DirectorMas.2.vb: a date as the date-of-birth box takes it.</summary>

@@ -1,6 +1,5 @@
 Imports System.Globalization
 Imports System.Runtime.CompilerServices
-Imports App
 
 ''' <summary>
 ''' The functions the MCA portal readers (CompanyPrefill) call by bare name: logging and the text
@@ -8,7 +7,7 @@ Imports App
 ''' </summary>
 Public Module PrefillFunctions
     Public Sub Log(ByVal message As String)
-        SessionState.ShowError(message)
+        System.Diagnostics.Trace.WriteLine(message)
     End Sub
 
     <Extension()>

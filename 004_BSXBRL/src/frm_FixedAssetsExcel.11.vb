@@ -6,7 +6,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' characters. Each listed column whose value fails IsValidCodeList gets a red font, and colors
     ''' already set are never reset.
     ''' </summary>
-    Private Sub HighlightFilledAssetCells(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HighlightFilledAssetCells(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim i As Integer
         For i = 3640 To 3670
             If Len(CStr(ExcelObj.ActiveSheet.Range("A" & i).Value)) > 7 Then
@@ -136,15 +136,15 @@ Partial Public Class frm_FixedAssetsExcel
         AppHelpers.FontSetter3.SetFont(Label29, AppHelpers.EnumLookup.GetInt(291356))
     End Sub
 
-    Private Sub HandleSheetKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleSheetKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
     End Sub
 
-    Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ExcelObj.MouseMove
         ' e.Button gives the button name, such as "Left", or "None" when no button is held.
         Label131.Text = "鼠标位置:" & e.Button.ToString()
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         m_Window(Me, FormWindowState.Maximized)
         hide_myexcel(ExcelObj, True)
         ' GroupBox1 is tied to B6:B14 and GroupBox2 to P6:P14.
@@ -163,11 +163,11 @@ Partial Public Class frm_FixedAssetsExcel
         If AiCheckBox.Checked Then OnExportClick(sender, e)
     End Sub
 
-    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CloseForm(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 
-    Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         ' Clearing the menu stops the spreadsheet's own context menu from appearing.
         e.menu.Value = Nothing
     End Sub
@@ -251,7 +251,7 @@ Partial Public Class frm_FixedAssetsExcel
         End If
     End Function
 
-    Private Sub OnSheetActivate(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSheetActivate(ByVal sender As Object, ByVal e As EventArgs) Handles ExcelObj.SelectionChange
         '加载统计率
         RefreshLabelValues(0)
         ' And and Or evaluate both sides, so Sys_CheBan and Sys_FunName are called once per

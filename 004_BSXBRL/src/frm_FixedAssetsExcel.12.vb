@@ -205,7 +205,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' cleared first. After that, rows are reformatted, asset rows are written and the workbook is
     ''' formatted, in that order.
     ''' </summary>
-    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         If AppHelpers.NullChecker.IsEqual(e.command, AppHelpers.EnumLookup.GetInt(292076), AppHelpers.EnumLookup.GetInt(292080) <> 0) Then
             If Not AppHelpers.SharedInstanceType057.IsChecked(AiCheckBox) Then
                 Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(292084)
@@ -234,7 +234,7 @@ Partial Public Class frm_FixedAssetsExcel
         HandleKeyPress(AppHelpers.ValueUnwrapper.GetObject(sender), Nothing)
     End Sub
 
-    Private Sub ProcessEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub ProcessEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Only cells to the right of a fixed column are converted here. Cells at or left of
             ' that column commit their typed value unchanged.
@@ -266,7 +266,7 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub NoOpHandler(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key in one column does nothing at all. For the six listed key codes, labels and
         ' asset rows are refreshed before the active cell itself is rewritten.
         If Not (AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292120) And e.keyCode = AppHelpers.EnumLookup.GetInt(292124)) Then
@@ -475,7 +475,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' Walks one row of AxSpreadsheet1 column by column for a fixed number of passes. cellIndex
     ''' picks the column, converted to a letter, while loopIndex only counts passes.
     ''' </summary>
-    Private Sub WriteCellValues(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub WriteCellValues(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             ' The protection flag is written only when it is currently set, before any cell in the
             ' row is changed.
@@ -533,7 +533,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' Unlike ProcessEndEdit, this converts every edited cell, with no column check and no
     ''' recalculation.
     ''' </summary>
-    Private Sub StoreEditedValue(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub StoreEditedValue(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             Dim amount As Double
             If ColumnCount = AppHelpers.EnumLookup.GetInt(292424) Or ColumnCount = AppHelpers.EnumLookup.GetInt(292428) Then

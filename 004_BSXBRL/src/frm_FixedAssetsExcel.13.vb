@@ -56,13 +56,13 @@ Partial Public Class frm_FixedAssetsExcel
         End If
     End Function
 
-    Private Sub OnAiRefresh(sender As Object, e As EventArgs)
+    Private Sub OnAiRefresh(sender As Object, e As EventArgs) Handles btn_Reset.Click
         ' Formatting runs first, so the rows are written into the already formatted sheet.
         FormatWorkbook()
         WriteAssetRows(App.ManifestKeyHolder.GetInt(292604))
     End Sub
 
-    Private Sub UpdateSheetProtection(sender As Object, e As EventArgs)
+    Private Sub UpdateSheetProtection(sender As Object, e As EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' Every path sets the flag, so after any call it reflects the active cell's type. The
         ' Return keeps the second call from overriding the first.
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292608) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292612) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292616) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292620) Then
@@ -72,7 +72,7 @@ Partial Public Class frm_FixedAssetsExcel
         App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(292628) <> 0)
     End Sub
 
-    Private Sub LoadDataFromServer(sender As Object, e As EventArgs)
+    Private Sub LoadDataFromServer(sender As Object, e As EventArgs) Handles btn_LoadData.Click
         Dim client As New RemoteClass.RemoteServer
         Try
             ' The connection is opened twice with different last arguments. Each GetDataSet uses
@@ -104,7 +104,7 @@ Partial Public Class frm_FixedAssetsExcel
         End Try
     End Sub
 
-    Private Sub OnExportClick(sender As Object, e As EventArgs)
+    Private Sub OnExportClick(sender As Object, e As EventArgs) Handles btn_Export.Click
         Try
             ' The flag is cleared only if set, so the writes below reach the cells. It is left
             ' cleared after the copy.
@@ -130,7 +130,7 @@ Partial Public Class frm_FixedAssetsExcel
         App.ControlRefresher2.Refresh(ExcelObj)
     End Sub
 
-    Private Sub ToggleAiMode(sender As Object, e As EventArgs)
+    Private Sub ToggleAiMode(sender As Object, e As EventArgs) Handles chk_AI.CheckedChanged
         Try
             ' Checking only shows and places the group. Unchecking acts only when the extra sheet
             ' holds data.
@@ -178,7 +178,7 @@ Partial Public Class frm_FixedAssetsExcel
         End Try
     End Sub
 
-    Private Sub ResetAiOptions(sender As Object, e As EventArgs)
+    Private Sub ResetAiOptions(sender As Object, e As EventArgs) Handles btn_HideGrp.Click
         App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292768) <> 0)
         App.ExcelCleanup.Apply(grp_AI)
         App.ControlRefresher2.Refresh(ExcelObj)
@@ -193,11 +193,11 @@ Partial Public Class frm_FixedAssetsExcel
         FormatRowHeaders()
     End Sub
 
-    Private Sub OnAiCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnAiCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         FormatRowHeaders()
     End Sub
 
-    Private Sub OnAiKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnAiKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only the matching key on one of three cell types sets the flag. Other keys and cells
         ' leave it as it was.
         If e.keyCode = App.ManifestKeyHolder.GetInt(292780) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292784) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292788) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292792)) Then
@@ -205,7 +205,7 @@ Partial Public Class frm_FixedAssetsExcel
         End If
     End Sub
 
-    Private Sub CopyCellsToAi(sender As Object, e As EventArgs)
+    Private Sub CopyCellsToAi(sender As Object, e As EventArgs) Handles btn_OK.Click
         ' Nothing is copied while the group is hidden.
         If App.SharedInstanceType180.IsVisible(grp_AI) Then
             For i As Integer = App.ManifestKeyHolder.GetInt(292800) To App.ManifestKeyHolder.GetInt(292812) Step App.ManifestKeyHolder.GetInt(292808)

@@ -65,7 +65,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' Order matters. State is reset and the sheets are prepared first. If ApplyCellFormatting
     ''' fails, the wait form is closed and nothing is exported.
     ''' </summary>
-    Private Sub LoadFixedAssets(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LoadFixedAssets(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
         ' These are reset on every run, so values from a previous run never carry over.
         Depreciation = EnumLookup.GetConstant(286548)
         Balance = EnumLookup.GetConstant(286556)

@@ -100,7 +100,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' eleven columns go through IsValidNumericList, and each cell that fails has its font
     ''' recoloured.
     ''' </summary>
-    Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         For rowIndex As Integer = ManifestKeyHolder.GetInt(301664) To ManifestKeyHolder.GetInt(301680) Step ManifestKeyHolder.GetInt(301676)
             If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301668) Then
                 If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
@@ -297,7 +297,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' This runs on every mouse move over the control, so the work done here should stay small.
     ''' </summary>
-    Private Sub OnMouseMoveShowInfo(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseMoveShowInfo(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseMove
 
         LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), SharedInstance53.GetX(e).ToString()))
 
@@ -307,7 +307,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' ReportType and _fileName must be chosen before LoadFormState and ShadeCells run. The
     ''' DefaultDateFormat test comes first and takes precedence over both provider tests.
     ''' </summary>
-    Private Sub OnFormShown2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormShown2(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         WindowStateSetter.SetWindowState(Me, CType(ManifestKeyHolder.GetInt(302048), FormWindowState))
         InstanceHolder134.Apply(ExcelObj, ManifestKeyHolder.GetInt(302052) <> 0)
         ComponentTagSetter.SetTag(GroupBox1, ManifestDataHolder.GetString2(58699))
@@ -341,13 +341,13 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' Closes this form every time the handler runs.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
 
         FormCloser.CloseForm(Me)
 
     End Sub
 
-    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         ' Replaces the menu the spreadsheet is about to show with Nothing.
         ByRefSetter.SetValue(e.menu, Nothing)
     End Sub

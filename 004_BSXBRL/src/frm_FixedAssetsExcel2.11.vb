@@ -3,7 +3,7 @@ Imports App
 Partial Public Class frm_FixedAssetsExcel2
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleSelectionChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleSelectionChanged(sender As System.Object, e As System.EventArgs) Handles ExcelObj.SelectionChange
         UpdateLabelTexts(ManifestKeyHolder.GetInt(302240))
         ' VB's And and Or always evaluate both sides, so each comparison here calls GetActiveCell
         ' again. The assistant panel is shown only when the active row matches and the checkbox is
@@ -225,7 +225,7 @@ Partial Public Class frm_FixedAssetsExcel2
         End Try
     End Sub
 
-    Private Sub HandleCommandExecute(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub HandleCommandExecute(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only the one command equal to this value triggers the clearing and the reprocessing.
         ' Every other command passes through untouched.
         If NullChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(302764), ManifestKeyHolder.GetInt(302768) <> 0) Then
@@ -258,7 +258,7 @@ Partial Public Class frm_FixedAssetsExcel2
         UpdateToolbarState(ValueUnwrapper.GetObject(sender), Nothing)
     End Sub
 
-    Private Sub OnCellEndEdit(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub OnCellEndEdit(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Both bounds are exclusive. Only rows strictly between the two values have their
             ' entry adjusted.
@@ -330,7 +330,7 @@ Partial Public Class frm_FixedAssetsExcel2
 
     End Sub
 
-    Private Sub HandleKeyDown(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub HandleKeyDown(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key pressed on one row skips the whole handler, including the protection step at the
         ' end.
         If Not (CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302888) And e.keyCode = ManifestKeyHolder.GetInt(302892)) Then

@@ -201,7 +201,7 @@ Partial Public Class frm_FixedAssetsExcel2
         End Try
     End Function
 
-    Private Sub OnFormShown(sender As Object, e As EventArgs)
+    Private Sub OnFormShown(sender As Object, e As EventArgs) Handles MyBase.Shown
         LayoutInfoLabels()
     End Sub
 
@@ -263,17 +263,17 @@ Partial Public Class frm_FixedAssetsExcel2
         End Try
     End Sub
 
-    Private Sub OnSheetMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub OnSheetMouseDown(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseDown
         ' The mouse handlers pass Nothing for the key arguments, so every key-code read inside
         ' UpdateToolbarState sees Nothing.
         UpdateToolbarState(sender, Nothing)
     End Sub
 
-    Private Sub OnSheetMouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub OnSheetMouseUp(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseUp
         UpdateToolbarState(sender, Nothing)
     End Sub
 
-    Private Sub OnFormActivated(sender As Object, e As EventArgs)
+    Private Sub OnFormActivated(sender As Object, e As EventArgs) Handles MyBase.Activated
         ' The flag is reset before the sheet is shown each time the form gains focus.
         If App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.GetOwner(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
             App.Handler.SetSheetFlag(App.ComObjectAccess.GetOwner(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303452) <> 0)
@@ -281,7 +281,7 @@ Partial Public Class frm_FixedAssetsExcel2
         App.SingletonHolder1462.ShowSheet(ExcelObj)
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dispose(App.ManifestKeyHolder.GetInt(303456) <> 0)
     End Sub
 
@@ -290,7 +290,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' column, starting from the manifest column index. Cells holding the 6934 marker text are
     ''' emptied. Every other non-empty cell is reformatted, then written back as formatted text.
     ''' </summary>
-    Private Sub ApplyCommandFormatting(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub ApplyCommandFormatting(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             If App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.GetOwner(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetOwner(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303460) <> 0)
@@ -333,7 +333,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' adjusted number instead of what was typed. If the adjustment throws, the typed value
     ''' stays as entered.
     ''' </summary>
-    Private Sub StoreEditedValue(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub StoreEditedValue(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             If ExportMode = App.ManifestKeyHolder.GetInt(303504) Or ExportMode = App.ManifestKeyHolder.GetInt(303508) Then
                 ' The adjusted value is boxed as a Double, so the cell receives a number

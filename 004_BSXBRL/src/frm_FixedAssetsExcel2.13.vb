@@ -126,7 +126,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' The headers are written after the workbook is reformatted.
     ''' </summary>
-    Private Sub HandleResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Reset.Click
         FormatWorkbook()
         WriteHeaders(ManifestKeyHolder.GetInt(303856))
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frm_FixedAssetsExcel2
         Dim isopen As DialogResult = DialogRunner.Run(MFA)
     End Sub
 
-    Private Sub CopyAiSheetData(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CopyAiSheetData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             ' The flag on ExcelObj is changed before the copy loop writes to it, and only when it
             ' reads as set.
@@ -183,7 +183,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' are scanned and the first row that passes the test asks once for confirmation. Any failure
     ''' is swallowed.
     ''' </summary>
-    Private Sub HandleAiCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleAiCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AiCheckBox.CheckedChanged
         Try
             If SharedInstanceType057.GetChecked(AiCheckBox) Then
                 VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(303912) <> 0)
@@ -247,11 +247,11 @@ Partial Public Class frm_FixedAssetsExcel2
         FormatDataRows()
     End Sub
 
-    Private Sub OnSpreadsheetCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnSpreadsheetCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         FormatDataRows()
     End Sub
 
-    Private Sub OnAiKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnAiKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Both conditions must hold: the configured key code, and an active Excel_AI cell of one
         ' of three resolved types.
         If e.keyCode = ManifestKeyHolder.GetInt(304020) And (CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304024) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304028) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304032)) Then

@@ -13,4 +13,6 @@ Partial Class frm_GenerateXml2015
     Public WithEvents dte_CEnd As System.Windows.Forms.DateTimePicker
     Public WithEvents dte_CStart As System.Windows.Forms.DateTimePicker
     Public WithEvents dte_CMeetng As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Chk_YrOfOp As CheckBox
+    Friend WithEvents chk_srn As CheckBox
 End Class

@@ -66,6 +66,7 @@ Partial Class frm_GenerateXml2017
     Public WithEvents dte_CMeetng As DateTimePicker
     Friend WithEvents GroupBox5 As GroupBox
     Friend WithEvents chk_srn As CheckBox
+    Friend WithEvents Chk_YrOfOp As CheckBox
     Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As Label
     Public WithEvents YearOfOperationCheck As CheckBox

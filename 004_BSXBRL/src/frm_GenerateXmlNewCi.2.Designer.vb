@@ -69,6 +69,7 @@ Partial Class frm_GenerateXmlNewCi
     Friend WithEvents txt_Srn1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Public WithEvents Chk_YrOfOp As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_srn As CheckBox
     Public WithEvents txt_Prec As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class

@@ -68,7 +68,6 @@ Partial Public Class frm_Main
   Dim _selectedIndex As Integer = AppHelpers.EnumLookup.GetInt(196860)
   Dim _companyName2 As String = ""
   Dim _reportingPeriod As String = ""
-  Private Property activityTimer As New Timer
 
   Dim _idleDuration As TimeSpan = TimeSpan.Zero
 

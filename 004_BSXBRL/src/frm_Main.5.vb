@@ -11,7 +11,7 @@ Imports System.DirectoryServices.Protocols
 Partial Public Class frm_Main
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents activityTimer As System.Windows.Forms.Timer
+    Private WithEvents activityTimer As New System.Windows.Forms.Timer
 
     Private Sub ActivityTimer_Tick(sender As Object, e As EventArgs) Handles activityTimer.Tick
         Dim totalIdle As TimeSpan

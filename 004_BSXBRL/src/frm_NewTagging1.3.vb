@@ -155,7 +155,7 @@ Partial Public Class frm_NewTagging1
         End Try
     End Sub
 
-    Private Sub SaveOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SaveOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' With an empty tree no note is written, but the form is still disposed.
         If AccountTree.Nodes.Count <> 0 Then
             Try
@@ -180,7 +180,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles AccountTree.KeyDown
         Try
 
             ' This is a separate If, so on Enter with a non-empty body OnCellClick runs and the
@@ -215,7 +215,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub LoadForm(sender As Object, e As EventArgs)
+    Private Sub LoadForm(sender As Object, e As EventArgs) Handles Me.Load
         Try
             htmlControl.SetDesignMode(HtmlEditorControl1, True)
             SetText(WebTextBox1, Application.ProductVersion)

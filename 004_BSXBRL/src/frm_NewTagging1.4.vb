@@ -245,17 +245,17 @@ Partial Public Class frm_NewTagging1
         Next
     End Sub
 
-    Private Sub OnGradientPaint(sender As Object, e As PaintEventArgs)
+    Private Sub OnGradientPaint(sender As Object, e As PaintEventArgs) Handles GradientPanel1.Paint
 
     End Sub
-    Private Sub OnLoadDataClick(sender As Object, e As EventArgs)
+    Private Sub OnLoadDataClick(sender As Object, e As EventArgs) Handles btn_LoadData.Click
         ImportWordDocument()
     End Sub
-    Private Sub OnCellValidating(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub OnCellValidating(sender As Object, e As DataGridViewCellCancelEventArgs) Handles AccountTree.CellBeginEdit
         ' Keeps column 17 of the current node as it stands when validation starts.
         _lastValue = XRBRL(AccountTree.CurrentNode.Cells(17).Value)
     End Sub
-    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs) Handles AccountTree.CellMouseClick
         ' Reacts only to a right-click while a node is current.
         If e.Button = Windows.Forms.MouseButtons.Right And AccountTree.CurrentNode Is Nothing = 0 Then
             ' The open-balance item is offered only when column 17 maps to Balance.xlsx.

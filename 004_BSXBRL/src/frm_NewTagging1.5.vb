@@ -7,7 +7,7 @@ Imports App
 Partial Public Class frm_NewTagging1
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles AccountTree.CellClick
         If Trim(CStr(AccountTree.CurrentNode.Cells("ColHIddenNodeId").Value)) <> "" Then
             ' Nodes marked as having choices are ignored. Abstract nodes open the selection
             ' dialog, and all others take typed values.
@@ -264,7 +264,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub OnFillTreeWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnFillTreeWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         Try
             ' DoWork normally runs on a worker thread. BeginInvoke queues FillTree on the UI
             ' thread and returns without waiting, so the worker may complete before the tree is
@@ -280,7 +280,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub OnFillTreeCompleted(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFillTreeCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles bkw_FillTree.RunWorkerCompleted
         ' The worker is disposed once it completes, so it cannot be started again.
         bkw_FillTree.Dispose()
     End Sub
@@ -296,7 +296,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub ResetTagCell(sender As Object, e As EventArgs)
+    Private Sub ResetTagCell(sender As Object, e As EventArgs) Handles DeleteToolStripMenuItem.Click
         Try
             ' Nodes with a blank hidden node id are left untouched.
             If Not Trim(CStr(AccountTree.CurrentNode.Cells("ColHIddenNodeId").Value)) = "" Then

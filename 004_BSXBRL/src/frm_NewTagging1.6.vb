@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Public Class frm_NewTagging1
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AccountTree.MouseDown
         Try
             ' e is Nothing when this is called directly; the last recorded position is then kept.
             If e IsNot Nothing Then
@@ -160,7 +160,7 @@ Partial Public Class frm_NewTagging1
         Me.HtmlEditorControl1.Visible = True
     End Sub
 
-    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
 
@@ -284,7 +284,7 @@ Partial Public Class frm_NewTagging1
         Return New Regex("").IsMatch(s)
     End Function
 
-    Private Sub OnDatePickerChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDatePickerChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
         Try
             ' Mid is 1-based: characters 1-2 are taken as day, 4-5 as month and 7-10 as year, so a
             ' DD/MM/YYYY text reaches the editor as MM/DD/YYYY. Any other picker format gives a

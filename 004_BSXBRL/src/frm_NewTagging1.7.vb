@@ -12,7 +12,7 @@ Partial Public Class frm_NewTagging1
     ''' Clears Value_frmCtrl on every click, then saves the node only when its statement/note value
     ''' differs from _lastValue and IsOverall is not empty.
     ''' </summary>
-    Private Sub OnTreeCellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnTreeCellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles AccountTree.CellEndEdit
         Value_frmCtrl = ""
         If _lastValue <> CStr(Common_Procedures.Rnd_Text(AccountTree.CurrentNode.Cells(ac_StmtNoteVal).Value)) And CStr(Common_Procedures.Rnd_Text(AccountTree.CurrentNode.Cells(ac_IsOverall).Value)) <> "" Then
             ' A failed check puts _lastValue back into the overall comment cell and returns before
@@ -36,7 +36,7 @@ Partial Public Class frm_NewTagging1
     ''' Nothing happens unless the user answers Yes. Any exception during the delete or the import
     ''' is caught and ends the handler quietly.
     ''' </summary>
-    Private Sub OnActClick(sender As Object, e As System.EventArgs)
+    Private Sub OnActClick(sender As Object, e As System.EventArgs) Handles btn_Act.Click
 
         Try
 
@@ -57,7 +57,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub OnTreeCurrentChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnTreeCurrentChanged(sender As Object, e As System.EventArgs) Handles AccountTree.CurrentCellChanged
 
         ' The current cell is locked first. Only the branch below unlocks anything.
         AccountTree.CurrentCell.ReadOnly = True
@@ -72,7 +72,7 @@ Partial Public Class frm_NewTagging1
             Exit Sub
         End If
         ''17-03-2022
-        _selectedRowIndex = AccountTree.CurrentRow.RowIndex
+        _selectedRowIndex = AccountTree.CurrentRow.Index
         btn_Save.Visible = True
         HtmlEditorControl1.Visible = False
         Dim bl_Edit As Boolean
@@ -82,7 +82,7 @@ Partial Public Class frm_NewTagging1
 
     End Sub
 
-    Private Sub OnTreeKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnTreeKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles AccountTree.KeyDown
         If e.KeyCode = Keys.Tab Then
             AccountTree.CurrentCell.ReadOnly = True
             If Trim(CStr(AccountTree.CurrentNode.Cells(ac_IsOverall).Value)) <> UCase(InstanceType.ToString()) _
@@ -94,7 +94,7 @@ Partial Public Class frm_NewTagging1
                 OnCellMouseDown(Nothing, Nothing)
             Else
                 ''17-03-2022
-                _selectedRowIndex = AccountTree.CurrentRow.RowIndex
+                _selectedRowIndex = AccountTree.CurrentRow.Index
                 btn_Save.Visible = True
                 HtmlEditorControl1.Visible = False
                 Dim bl_Edit As Boolean

@@ -22,7 +22,7 @@ Public Class frm_PendingIssuesAll
         ' Only rows whose combUser is '2' are listed, so only those rows are saved.
         IssuesRows = PendingDataSet.Tables("Issues").Select("combUser='2'")
         For i As Integer = 0 To IssuesRows.Length - 1
-            lstItem = New ListViewItem(Clean(IssuesRows(i).Item("Issue Title")))
+            lstItem = New ListViewItem(CStr(Clean(IssuesRows(i).Item("Issue Title"))))
             lstSubItem = lstItem.SubItems.Add(Clean(IssuesRows(i).Item("Description")))
             lstSubItem = lstItem.SubItems.Add("")
             ' The Tag keeps the AuditTrail value as an Integer, and SaveIssues sends it back as

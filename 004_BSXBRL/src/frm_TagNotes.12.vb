@@ -23,7 +23,7 @@ Partial Public Class frm_TagNotes
             iTmp = CalendarTree.CurrentNode
         End If
 
-        If CInt(Cmb_SelectYear) = 0 Then
+        If Cmb_SelectYear.SelectedIndex = 0 Then
 
             If (iTmp.Tag.Rows(0).Item("PRESENTATION_ORDER") > 0) And (CInt(iTmp.Tag.Rows(0).Item("PRESENTATION_ORDER")) = iTmp.Tag.Rows.Count) Then
                 iStr = CStr(iTmp.Tag.Rows(CInt(iTmp.Tag.Rows.Count) - 1).Item("LOCATION"))

@@ -179,12 +179,12 @@ Partial Public Class frm_TagNotes
     ''' These are stored so that the context menus open at the last pointer position. They are used
     ''' as CalendarTree client coordinates.
     ''' </summary>
-    Private Sub TrackMousePosition(sender As Object, e As MouseEventArgs)
+    Private Sub TrackMousePosition(sender As Object, e As MouseEventArgs) Handles CalendarTree.MouseDown
         MouseX = e.X
         MouseY = e.Y
     End Sub
 
-    Private Sub OnCalendarCellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub OnCalendarCellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles CalendarTree.CellMouseUp
         If e.Button = MouseButtons.Right Then
             Dim lcl As Object = CalendarTree.CurrentNode.Tag(0)
             ' The first top-level node gets no context menu.

@@ -21,7 +21,7 @@ Partial Class frm_TagNotes
         End If
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As EventArgs)
+    Private Sub CloseForm(sender As Object, e As EventArgs) Handles btn_Close.Click
         AppHelpers.FormCloser.CloseForm(Me)
     End Sub
 

@@ -182,7 +182,7 @@ Partial Public Class frm_TagNotes
 
     End Sub
 
-    Private Sub StartFillTree(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub StartFillTree(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
 
         If Me.InvokeRequired Then
             ' DoWork runs on the worker thread, so FillTree is queued to the UI thread and
@@ -194,7 +194,7 @@ Partial Public Class frm_TagNotes
         End If
     End Sub
 
-    Private Sub CancelFillTree(sender As Object, e As EventArgs)
+    Private Sub CancelFillTree(sender As Object, e As EventArgs) Handles bkw_FillTree.RunWorkerCompleted
         bkw_FillTree.Dispose()
     End Sub
 
@@ -371,12 +371,12 @@ Partial Public Class frm_TagNotes
         RecalculateCurrentNode()
     End Sub
 
-    Private Sub OnClearNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnClearNoteClick(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         WebTextBox1.Text = ""
         WebTextBox1.ForeColor = Color.Black
     End Sub
 
-    Private Sub OpenNodeSearch(sender As Object, e As KeyEventArgs)
+    Private Sub OpenNodeSearch(sender As Object, e As KeyEventArgs) Handles WebTextBox1.KeyDown
         If CalendarTree.Nodes.Count > 0 Then
             Dim frm_NewSelectNodeObj As Frm_NewSelectNode = New Frm_NewSelectNode
             frm_NewSelectNodeObj.SendOption(TagData, CalendarTree.Nodes(0), ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_032, CalendarTree)
@@ -393,7 +393,7 @@ Partial Public Class frm_TagNotes
 
     End Sub
 
-    Private Sub OnSetDefaultNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnSetDefaultNoteClick(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         WebTextBox1.Text = ResourceLib.frm_Consolidate_008
         ' Dark blue marks the default note text; clearing the note restores black.
         WebTextBox1.ForeColor = Color.DarkBlue

@@ -7,7 +7,7 @@ Partial Public Class frm_TagNotes
     ''' Key dispatch for the tree. The first matching branch wins and letter keys ignore modifiers,
     ''' so Ctrl+D or Shift+X take the same branch as the bare key.
     ''' </summary>
-    Private Sub HandleTreeKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleTreeKeyDown(sender As Object, e As KeyEventArgs) Handles CalendarTree.KeyDown
         If e.KeyCode = Keys.D Then
             ' VB Or/And do not short-circuit, so every check here runs on each press. The row is
             ' added only when this combined test is false.

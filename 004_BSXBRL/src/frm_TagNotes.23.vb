@@ -74,12 +74,12 @@ Partial Public Class frm_TagNotes
             Next
         End If
     End Sub
-    Private Sub ExpandCurrentNodeClick(sender As Object, e As EventArgs)
+    Private Sub ExpandCurrentNodeClick(sender As Object, e As EventArgs) Handles ExpandAllToolStripMenuItem.Click
         ' The current node is expanded first, and then its descendants.
         Dim expanded As Boolean = Me.CalendarTree.CurrentNode.Expand()
         ExpandChildNodes(Me.CalendarTree.CurrentNode)
     End Sub
-    Private Sub OpenPropertyForm(sender As Object, e As EventArgs)
+    Private Sub OpenPropertyForm(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem.Click
         App.FormRegistry.PropertyForm = New Frm_Property()
         App.FormFlagSetter.SetFlag(App.FormRegistry.PropertyForm, True)
         App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
@@ -88,7 +88,7 @@ Partial Public Class frm_TagNotes
         App.FormRegistry.OpacityForm.Show()
     End Sub
 
-    Private Sub ShowPropertyDialog(sender As Object, e As EventArgs)
+    Private Sub ShowPropertyDialog(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem1.Click
         App.FormRegistry.PropertyForm = New Frm_Property()
         App.InstanceHolder214.SetFlag(App.FormRegistry.PropertyForm, False)
         App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
@@ -146,7 +146,7 @@ Partial Public Class frm_TagNotes
         _toolTip.Show(_Message, _Control, MousePosition.X + addXaXIS, MousePosition.Y - addyaXIS, 1000)
     End Sub
 
-    Private Sub OnCalendarCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnCalendarCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles CalendarTree.CellClick
         Try
             ' Row index -1 is the header row, so it is excluded.
             If e.ColumnIndex = 1 And e.RowIndex >= 0 Then
@@ -227,7 +227,7 @@ Partial Public Class frm_TagNotes
     Private Sub OnWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
     End Sub
 
-    Private Sub ShowHelp(sender As Object, e As EventArgs)
+    Private Sub ShowHelp(sender As Object, e As EventArgs) Handles btn_help.Click
         Dim gd1 As DialogResult = (New frm_help).ShowDialog()
     End Sub
 

@@ -133,7 +133,7 @@ Partial Public Class frm_TagNotes
     ''' Edits the current-year footnote for the selected node. The dialog text is prefilled from the
     ''' first row of the node's table.
     ''' </summary>
-    Private Sub AddFootNote(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddFootNote(ByVal sender As Object, ByVal e As System.EventArgs) Handles CurrentYearToolStripMenuItem.Click
         Try
 
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
@@ -176,7 +176,7 @@ Partial Public Class frm_TagNotes
     ''' <summary>
     ''' Previous-year twin of AddFootNote, writing to PrevDtDel and Prevdt. Keep the two in step.
     ''' </summary>
-    Private Sub AddPreviousFootNote(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AddPreviousFootNote(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviousYearToolStripMenuItem.Click
         Try
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
             FormRegistry.AddFootNoteForm.TextBox1.Text = SessionState.Clean(CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339856)), DataTable).Rows(ManifestKeyHolder.GetInt(339860))(ManifestDataHolder.GetString2(131184)))

@@ -168,7 +168,7 @@ Partial Public Class frm_TagNotes
 
     End Sub
 
-    Private Sub LoadSheet(sender As Object, e As EventArgs)
+    Private Sub LoadSheet(sender As Object, e As EventArgs) Handles btn_Load.Click
         Try
 
             If File.Exists(Path.Combine(mdl.mdlPublic.TempDBFilePath, "IndMaster.xls")) = True Then

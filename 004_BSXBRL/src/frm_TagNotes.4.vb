@@ -142,7 +142,7 @@ Partial Public Class frm_TagNotes
         End If
     End Function
 
-    Private Sub ExportOnClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ExportOnClose(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If CalendarTree.Nodes.Count <> 0 Then
             Try
                 If Not IO.Directory.Exists(GetAppLocation() & "\SR\" & AppSettings.UserName) Then
@@ -167,7 +167,7 @@ Partial Public Class frm_TagNotes
         Me.Dispose(True)
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' This is checked before Ctrl+F, so Ctrl+Alt+F opens the search dialog instead of
         ' FindAndFocusNode.
         If e.Control = True And e.Alt = True And e.Shift = False And AxSpreadsheet1.Focused And (CalendarTree.CurrentNode Is Nothing) = False Then

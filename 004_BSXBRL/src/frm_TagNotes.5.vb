@@ -136,7 +136,7 @@ Partial Public Class frm_TagNotes
         Return f
 
     End Function
-    Private Sub OnFormLoad(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub OnFormLoad(ByVal e As Object, ByVal f As System.EventArgs) Handles Me.Load
         Me.WindowState = FormWindowState.Maximized
         If UCase(AppHelpers.AppSettings.HeaderText) = UCase("HeaderValue") Then
             Me.WebCombo1.Items.Add("ComboItem")

@@ -13,7 +13,7 @@ Partial Public Class frm_TagNotes
     ''' Takes all four values from CalendarTree.CurrentNode, so a current node must exist; e.Cancel
     ''' is never set, so the edit always goes ahead.
     ''' </summary>
-    Private Sub LoadCurrentNodeValues(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
+    Private Sub LoadCurrentNodeValues(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles CalendarTree.CellBeginEdit
 
         ' The four reads use the same conversion chain and differ only in the key passed to
         ' EnumLookup.GetInt.

@@ -3,7 +3,7 @@ Imports AdvancedDataGridView
 Partial Public Class frm_TagNotes
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleCellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub HandleCellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CalendarTree.CellEndEdit
         Dim noteRows As IEnumerator = Nothing
         Dim amountNode As TreeGridNode = Nothing
         Dim labelRows As IEnumerator = Nothing

@@ -104,7 +104,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub CaptureCellText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub CaptureCellText(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles tgv_Taxonomy.CellBeginEdit
         _currentCellText = StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(tgv_Taxonomy.CurrentNode.Cells(EnumLookup.GetInt(354764)).Value)))
     End Sub
 
@@ -144,7 +144,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles tgv_Taxonomy.CellDoubleClick
         HandleNodeAction()
     End Sub
 
@@ -222,11 +222,15 @@ Partial Public Class frm_TagTrial
         Loop
     End Function
 
-    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose(EnumLookup.GetInt(354880) <> 0)
     End Sub
 
-    Private Sub HandleKeyDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_Close_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Close.Click
+        Me.Close()
+    End Sub
+
+    Private Sub HandleKeyDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tgv_Tally.KeyDown
         If CInt(e.KeyCode) = EnumLookup.GetInt(354884) Then
             OnOpenVoucherClick(Nothing, Nothing)
         ElseIf CInt(e.KeyCode) = EnumLookup.GetInt(354888) And If(tgv_Tally.CurrentNode Is Nothing, 1, 0) = EnumLookup.GetInt(354892) Then
@@ -376,7 +380,7 @@ Partial Public Class frm_TagTrial
     ''' cleared and then filled on the background worker, so code after RunWorkerAsync cannot assume
     ''' its nodes exist yet.
     ''' </summary>
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.WindowState = CType(EnumLookup.GetInt(355224), FormWindowState)
         Dim Theem As FormResizer.SetTheem = New FormResizer.SetTheem
         Theem.ApplyTheme(Me, CType(EnumLookup.GetInt(355228), FormResizer.ThemeType))

@@ -6,7 +6,7 @@ Imports App
 Partial Public Class frm_TagTrial
     Inherits System.Windows.Forms.Form
 
-    Private Sub ApplyViewMode(sender As Object, e As EventArgs)
+    Private Sub ApplyViewMode(sender As Object, e As EventArgs) Handles WebCombo1.SelectedIndexChanged
         ' Index 2 shows every row. Index 1 keeps flagged concepts and DR ledger lines, and index 0
         ' keeps included concepts and CR ledger lines.
         If WebCombo1.SelectedIndex = 2 Then
@@ -59,7 +59,7 @@ Partial Public Class frm_TagTrial
         End If
     End Sub
 
-    Private Sub RunFillInBackground(sender As Object, e As DoWorkEventArgs)
+    Private Sub RunFillInBackground(sender As Object, e As DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If Me.InvokeRequired Then
             ' From a worker thread, FillTree is queued to the UI thread without waiting. On the UI
             ' thread it runs synchronously.
@@ -103,7 +103,7 @@ Partial Public Class frm_TagTrial
         RebuildCurrentNode(Nothing)
     End Sub
 
-    Private Sub FindNodeByPath(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub FindNodeByPath(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         If e.Control And e.KeyCode = Keys.U Then
             Try
                 Dim ActivityID As Integer = 1
@@ -347,7 +347,7 @@ Partial Public Class frm_TagTrial
         LoadTaxonomyTree()
     End Sub
 
-    Private Sub OpenTaxonomySelector(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub OpenTaxonomySelector(sender As Object, e As DataGridViewCellMouseEventArgs) Handles tgv_Tally.CellMouseDoubleClick
         If tgv_Tally.CurrentNode IsNot Nothing Then
             Dim frm_NewSelectnode As New Frm_NewSelectNode2013
             frm_NewSelectnode.SendOption(MainDataSet, GetNodeLabel2(tgv_Tally.CurrentNode), MainDataSet.Tables(TableName.TallyTable), WebCombo1.SelectedValue, ht_TaxonomyNodePath)
@@ -371,7 +371,7 @@ Partial Public Class frm_TagTrial
         End If
     End Sub
 
-    Private Sub ApplyNodeAmount(sender As Object, e As MouseEventArgs)
+    Private Sub ApplyNodeAmount(sender As Object, e As MouseEventArgs) Handles tgv_Taxonomy.MouseDown
         ' Coordinates are relative to the grid that raised the event.
         _lastMouseX = e.X
         _lastMouseY = e.Y

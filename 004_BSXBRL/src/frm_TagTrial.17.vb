@@ -156,7 +156,7 @@ Partial Public Class frm_TagTrial
     ''' <summary>
     ''' Runs auto-tagging for the selected year from the source the user picks in the toast.
     ''' </summary>
-    Private Sub HandleActionClick(sender As Object, e As EventArgs)
+    Private Sub HandleActionClick(sender As Object, e As EventArgs) Handles btn_AutoTag.Click
         If cmb_Year.SelectedValue = "Prior Year" Then
             ShowToast(cnToastInfo, cnAutoTagPrompt, "Autotags", AppSettings.Original, AppSettings.Current, cnDialogOkCancel)
 

@@ -169,7 +169,7 @@ Partial Public Class frm_TagTrial
         End If
     End Sub
 
-    Private Sub UpdateImportState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateImportState(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Year.SelectedIndexChanged
 
         If cmb_Year.SelectedValue = YearType.LastYear Then
             ' The import button is offered only for the last-year view, and only when the stored
@@ -225,7 +225,7 @@ Partial Public Class frm_TagTrial
     End Function
 
 
-    Private Sub ShowTallyContextMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub ShowTallyContextMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles tgv_Tally.CellMouseClick
         If e.Button = System.Windows.Forms.MouseButtons.Right Then
             If tgv_Tally.CurrentNode IsNot Nothing Then
                 If tgv_Tally.CurrentNode.HasChildren = False Then

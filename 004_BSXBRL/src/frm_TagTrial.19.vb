@@ -3,7 +3,7 @@ Imports AdvancedDataGridView
 Partial Public Class frm_TagTrial
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleKeyDown(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal e As Object, ByVal f As System.Windows.Forms.KeyEventArgs) Handles tgv_Tally.KeyDown
         ' 222, 220 and 219 are the Keys values OemQuotes, OemPipe and OemOpenBrackets. Each
         ' shortcut needs Ctrl held.
         If f.Control And CInt(f.KeyCode) = 222 Then
@@ -89,7 +89,7 @@ Partial Public Class frm_TagTrial
         _expandedTaxonomyNodes.Clear()
     End Sub
 
-    Private Sub ImportTallyXml(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub ImportTallyXml(ByVal e As Object, ByVal f As System.EventArgs) Handles btn_Import.Click
         Dim fr As New frm_SelectTallyXml
         Dim sYear As String
         If cmb_Year.SelectedItem = "PreviousYear" Then
@@ -153,14 +153,14 @@ Partial Public Class frm_TagTrial
         End If
     End Function
 
-    Private Sub OnRefreshClick(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub OnRefreshClick(ByVal e As Object, ByVal f As System.EventArgs) Handles btn_Refresh.Click
         RefreshTrialTree()
         FillTrialTree()
         RefreshTaxonomyTree()
 
     End Sub
 
-    Private Sub ConfirmAndClear(ByVal e As Object, ByVal f As System.EventArgs)
+    Private Sub ConfirmAndClear(ByVal e As Object, ByVal f As System.EventArgs) Handles Button3.Click
         Dim mdl_DB_Year As Integer = 0
 
         If cmb_Year.SelectedItem = "PreviousYear" Then
@@ -271,7 +271,7 @@ Partial Public Class frm_TagTrial
     End Function
 
 #Region "ContextMenuStrip Event"
-    Private Sub ShowTaxonomyContextMenu(ByVal e As Object, ByVal f As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub ShowTaxonomyContextMenu(ByVal e As Object, ByVal f As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles tgv_Taxonomy.CellMouseClick
         ' Every error is swallowed, so a node without a fourth Tag entry keeps whatever menu
         ' visibility was set before the failure.
         Try

@@ -50,7 +50,7 @@ Partial Public Class frm_TagTrial
     ''' Creates a new dialog on every call and replaces the one held in FormRegistry.CustomCalcForm.
     ''' The current node may be Nothing.
     ''' </summary>
-    Private Sub OpenCustomCalendarFromMenu(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OpenCustomCalendarFromMenu(ByVal e As Object, ByVal f As EventArgs) Handles DefineCalculationToolStripMenuItem.Click, ToolStripMenuItem3.Click
         Try
             FormRegistry.CustomCalcForm = New Frm_CustomCalNew
             FormRegistry.CustomCalcForm.SendOption(MainDataSet, tgv_Taxonomy.CurrentNode)
@@ -62,13 +62,13 @@ Partial Public Class frm_TagTrial
     ''' <summary>
     ''' The sync timer starts only for FromTaxonomy, but the layout is loaded in every case.
     ''' </summary>
-    Private Sub OnWorkerCompleted(ByVal e As Object, ByVal f As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(ByVal e As Object, ByVal f As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
         If XBRL.Type = FromType.FromTaxonomy Then
             tmr_Sync.Enabled = True
         End If
         LoadLayout()
     End Sub
-    Private Sub OpenCustomCalendarFromButton(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OpenCustomCalendarFromButton(ByVal e As Object, ByVal f As EventArgs) Handles btn_Cstm.Click
         Try
             FormRegistry.CustomCalcForm = New Frm_CustomCalNew
             FormRegistry.CustomCalcForm.SendOption(MainDataSet, tgv_Taxonomy.CurrentNode)
@@ -92,7 +92,7 @@ Partial Public Class frm_TagTrial
             Next
         End If
     End Sub
-    Private Sub ExpandCurrentNodeWithCursor(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ExpandCurrentNodeWithCursor(ByVal e As Object, ByVal f As EventArgs) Handles ExpandAllToolStripMenuItem.Click
         Try
             ' Keeps the previous cursor so it can be put back after the expansion.
             Dim d As Cursor = Cursor
@@ -108,7 +108,7 @@ Partial Public Class frm_TagTrial
     ''' <summary>
     ''' Combo text other than the two year choices opens no dialog.
     ''' </summary>
-    Private Sub ShowDetailsForYear(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ShowDetailsForYear(ByVal e As Object, ByVal f As EventArgs) Handles ViewDetailsToolStripMenuItem.Click
         Try
             Dim sy As Integer = 0
             If cmb_Year.Text = ManifestDataHolder.GetString2(25800) Then

@@ -12,7 +12,7 @@ Partial Public Class frm_TagTrial
         e.Cells(EnumLookup.GetInt(359444)).Style.Font = New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(359448), CType(EnumLookup.GetInt(359452), FontStyle))
     End Sub
 
-    Private Sub OnAddFootNoteClick2(sender As Object, e As EventArgs)
+    Private Sub OnAddFootNoteClick2(sender As Object, e As EventArgs) Handles AddFootNoteToolStripMenuItem2.Click
         Dim Static_Year As Integer
         Dim Static_Peri As Integer
         Try
@@ -44,7 +44,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnEditFootNoteClick(sender As Object, e As EventArgs)
+    Private Sub OnEditFootNoteClick(sender As Object, e As EventArgs) Handles EditFootNoteToolStripMenuItem2.Click
         Dim Static_Year As Integer
         Dim Static_Peri As Integer
         Dim str_edit As String
@@ -112,7 +112,7 @@ Partial Public Class frm_TagTrial
         Return SessionState.Clean(MainDataSet.Tables("TrlBal").Select(ManifestDataHolder.GetString2(46450) & Panno.ToString())(EnumLookup.GetInt(359584))("AcHead"))
     End Function
 
-    Private Sub OnDeleteClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteClick(sender As Object, e As EventArgs) Handles RemoveFootNoteToolStripMenuItem2.Click
         Try
             _dataSourcePath = GetParentNodeLabel(tgv_Taxonomy.CurrentNode)
             _lastSearchText = GetTopLevelNodeText(tgv_Taxonomy.CurrentNode)
@@ -138,7 +138,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnSplitEntryClick(sender As Object, e As EventArgs)
+    Private Sub OnSplitEntryClick(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
         Try
             Dim Static_Peri As Integer
             Static_Peri = EnumLookup.GetInt(359620)

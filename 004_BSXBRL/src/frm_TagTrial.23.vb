@@ -64,14 +64,14 @@ Partial Public Class frm_TagTrial
             End Try
         End If
     End Sub
-    Private Sub ShowSpreadBalanceSheet(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowSpreadBalanceSheet(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToolStripMenuItem.Click
         ' This window is modeless, so several can be open at once, each bound to the node that was
         ' current when it opened.
         Dim OpModelessWin As New Frm_spreadbalancesheet
         OpModelessWin.AddSecondNode(tgv_Taxonomy.CurrentNode)
         OpModelessWin.Show()
     End Sub
-    Private Sub ShowSpreadBalanceSheetForNode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowSpreadBalanceSheetForNode(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToolStripMenuItem1.Click
         Dim OpModelessWin As New Frm_spreadbalancesheet
         OpModelessWin.AddSecondNode(tgv_Taxonomy.CurrentNode)
         OpModelessWin.Show()
@@ -102,10 +102,10 @@ Partial Public Class frm_TagTrial
         End If
         NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.GetForeColor())
     End Sub
-    Private Sub MarkLinkScheduleNode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MarkLinkScheduleNode(ByVal sender As Object, ByVal e As EventArgs) Handles LinkScheduleToolStripMenuItem.Click, LinkScheduleToolStripMenuItem1.Click
         LinkScheduleNode = tgv_Taxonomy.CurrentNode
     End Sub
-    Private Sub OpenTaxonomyNode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenTaxonomyNode(ByVal sender As Object, ByVal e As EventArgs) Handles RemoveLinkToolStripMenuItem.Click, ToolStripMenuItem8.Click
         ClearNodeLink(tgv_Taxonomy.CurrentNode)
     End Sub
     Public Sub LinkSchedule(ByVal SchNo As String)
@@ -167,7 +167,7 @@ Partial Public Class frm_TagTrial
         ' Runs even when serialising failed, because it sits outside the Try.
         DeleteAllComboFiles(Me)
     End Sub
-    Private Sub OnRoundingChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRoundingChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_LvlOfRounding.SelectedIndexChanged
         ' Rounding changes are applied only after a schedule has been linked.
         If _isScheduleLinked Then
             ' The rounding level is stored in DayFilter. The filters are persisted only after the
@@ -179,7 +179,7 @@ Partial Public Class frm_TagTrial
             Call SessionState.UpdateDefaultdt(AppSettings.YearFilter, AppSettings.MonthFilter, AppSettings.DayFilter, AppSettings.HourFilter, AppSettings.ModuleName)
         End If
     End Sub
-    Private Sub OpenClosingStock(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenClosingStock(ByVal sender As Object, ByVal e As EventArgs) Handles btn_ClosinAmount.Click
         Dim Yr As Integer = 0
         If GetDefaultYear(Me.cmb_Year) = ManifestDataHolder.GetString2(25800) Then
             Yr = CInt(AppSettings.Original)
@@ -198,7 +198,7 @@ Partial Public Class frm_TagTrial
         Call FillTrialTree()
         Call SplitSelectedEntries()
     End Sub
-    Private Sub OpenClosingStockForm(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenClosingStockForm(ByVal sender As Object, ByVal e As EventArgs) Handles EnterClosingStockToolStripMenuItem.Click
         Try
             Dim Yr As Integer = 0
             If GetDefaultYear(Me.cmb_Year) = ManifestDataHolder.GetString2(25800) Then
@@ -224,7 +224,7 @@ Partial Public Class frm_TagTrial
     ''' InvalidOperationException if the worker is still busy. The timer started here is stopped
     ''' again in the RunWorkerCompleted handler.
     ''' </summary>
-    Private Sub StopSyncWorker(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub StopSyncWorker(ByVal sender As Object, ByVal e As EventArgs) Handles btn_sync.Click
         Me.tmr_Sync.Enabled = True
         Me.bkw_Sync.RunWorkerAsync()
     End Sub
@@ -233,14 +233,14 @@ Partial Public Class frm_TagTrial
     ''' thread and DoWork returns at once. RunWorkerCompleted can therefore fire before the reload
     ''' has finished.
     ''' </summary>
-    Private Sub SyncWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub SyncWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_Sync.DoWork
         If Me.InvokeRequired = True Then
             Dim asyncResult As IAsyncResult = Me.BeginInvoke(New DoProcess(AddressOf ReloadTaxonomy))
         Else
             Me.Invoke(New DoProcess(AddressOf ReloadTaxonomy))
         End If
     End Sub
-    Private Sub SyncWork(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub SyncWork(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_Sync.RunWorkerCompleted
         Me.tmr_Sync.Enabled = False
     End Sub
     Private Sub HandleCellEvent(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
@@ -287,7 +287,7 @@ Partial Public Class frm_TagTrial
         RefreshNodeCells(tgv_Taxonomy.Nodes(0))
         SessionState.HideProgress()
     End Sub
-    Private Sub OpenCreateAccount(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenCreateAccount(ByVal sender As Object, ByVal e As EventArgs) Handles CreateGroupLedgerToolStripMenuItem.Click
         Dim accountCode As String = ""
         Dim Yr As Integer = 0
         If GetDefaultYear(Me.cmb_Year) = ManifestDataHolder.GetString2(25800) Then
@@ -319,7 +319,7 @@ Partial Public Class frm_TagTrial
         Call FillTrialTree()
         Call SplitSelectedEntries()
     End Sub
-    Private Sub AddElementAbove(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AddElementAbove(ByVal sender As Object, ByVal e As EventArgs) Handles AfterToolStripMenuItem.Click, ToolStripMenuItem4.Click
         Dim Modal = New frm_AddElement2
         ' The current node at index 3 gives insert position 4 and a search from sibling 4. The
         ' flag passed is True.
@@ -331,7 +331,7 @@ Partial Public Class frm_TagTrial
         Call GetData()
         Call IndexNodePaths(Nothing)
     End Sub
-    Private Sub AddElementBelow(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AddElementBelow(ByVal sender As Object, ByVal e As EventArgs) Handles BeforeToolStripMenuItem.Click, ToolStripMenuItem5.Click
         Dim Modal = New frm_AddElement2
         ' Unlike AddElementAbove, this uses the current index itself (3 for index 3) and passes
         ' False.
@@ -368,7 +368,7 @@ Partial Public Class frm_TagTrial
         End Try
         FindMatchingNode = Nothing
     End Function
-    Private Sub AddChildElement(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AddChildElement(ByVal sender As Object, ByVal e As EventArgs) Handles ChildToolStripMenuItem.Click, ToolStripMenuItem7.Click
         Dim Modal = New frm_AddElement2
         ' Here the current node itself is the parent, so both the code and the level come from its
         ' own Tag(14).
@@ -377,7 +377,7 @@ Partial Public Class frm_TagTrial
         Call GetData()
         Call IndexNodePaths(Nothing)
     End Sub
-    Private Sub RemoveTaxonomyNode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RemoveTaxonomyNode(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteElementToolStripMenuItem1.Click, DeleteElementToolStripMenuItem.Click
         _pendingNodes2 = New ArrayList
         ' The grid node is removed only when DeleteNodeAndChildren reports success. The node paths
         ' are then re-indexed because later siblings shift position.

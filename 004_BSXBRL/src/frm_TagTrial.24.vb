@@ -69,7 +69,7 @@ Partial Public Class frm_TagTrial
         Return result
     End Function
 
-    Private Sub OnTaxonomyCellClick2(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub OnTaxonomyCellClick2(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles tgv_Taxonomy.CellEndEdit
         Try
             ' The save runs only for the one editable column, and only when the text differs
             ' from the value captured in _currentCellText; a click without an edit writes
@@ -140,12 +140,12 @@ Partial Public Class frm_TagTrial
     ''' The cell is blanked whether or not the save succeeded; on failure SaveNodeToDatabase
     ''' blanks it too.
     ''' </summary>
-    Private Sub ClearNodeCell(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearNodeCell(ByVal sender As Object, ByVal e As EventArgs) Handles RemoveNoteNoToolStripMenuItem.Click
         SaveNodeToDatabase(tgv_Taxonomy.CurrentNode, "")
         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(360812)).Value = ""
     End Sub
 
-    Private Sub ShowNodeInfo(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowNodeInfo(ByVal sender As Object, ByVal e As EventArgs) Handles AddNoteNoToolStripMenuItem.Click
         tgv_Taxonomy.CurrentCell = tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(360816))
         App.EventLog.Write(ManifestDataHolder.GetString2(364970))
     End Sub
@@ -268,7 +268,7 @@ Partial Public Class frm_TagTrial
     ''' The splitter distance is appended to the layout file only while _isLoading is set, and
     ''' any error while writing is ignored.
     ''' </summary>
-    Private Sub ResizeGridColumns(ByVal sender As Object, ByVal e As SplitterEventArgs)
+    Private Sub ResizeGridColumns(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         If _isLoading Then
             Try
                 Dim writer As New StreamWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(460796), ManifestKeyHolder.GetInt(361072) <> 0)
@@ -309,7 +309,7 @@ Partial Public Class frm_TagTrial
         End Try
     End Sub
 
-    Private Sub OnTallyRowClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTallyRowClick(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandAllToolStripMenuItem1.Click
         Try
             ExpandNodesRecursive(tgv_Tally.CurrentNode)
         Catch ex As Exception
@@ -319,7 +319,7 @@ Partial Public Class frm_TagTrial
     ''' <summary>
     ''' Nothing happens when no tally row is selected.
     ''' </summary>
-    Private Sub SelectTallyNode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectTallyNode(ByVal sender As Object, ByVal e As EventArgs) Handles AddToolStripMenuItem.Click
         If tgv_Tally.CurrentNode IsNot Nothing Then
             Dim selector As New Frm_NewSelectNode2013
             selector.SendOption(MainDataSet, GetNodeCode(tgv_Tally.CurrentNode), MainDataSet.Tables(ManifestDataHolder.GetString2(26277)), ComboSelection.GetSelection(WebCombo1), ht_TaxonomyNodePath)
@@ -369,7 +369,7 @@ Partial Public Class frm_TagTrial
         Dim expanded As Boolean = tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(361308)).Expand()
     End Sub
 
-    Private Sub CopyTaxonomyCell(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CopyTaxonomyCell(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem9.Click
         tgv_Taxonomy.CurrentCell = tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(361312))
         App.EventLog.Write(ManifestDataHolder.GetString2(364970))
     End Sub
@@ -378,7 +378,7 @@ Partial Public Class frm_TagTrial
     ''' Same as ClearNodeCell: the database value is cleared first, then the cell, whatever the
     ''' outcome of the save.
     ''' </summary>
-    Private Sub ClearTaxonomyCell(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearTaxonomyCell(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem10.Click
         SaveNodeToDatabase(tgv_Taxonomy.CurrentNode, "")
         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(361316)).Value = ""
     End Sub

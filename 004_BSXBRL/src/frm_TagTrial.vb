@@ -116,7 +116,6 @@ Partial Public Class frm_TagTrial
     Friend WithEvents _removeScheduleMenuItemTwo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _tallyTreeGrid As AdvancedDataGridView.TreeGridView
     Friend WithEvents _closeButton As System.Windows.Forms.Button
-    Friend WithEvents _label4 As System.Windows.Forms.Label
     Friend WithEvents _roundingLevelCombo As WebControl.WebCombo
     Friend WithEvents _enterClosingStockMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _closingAmountButton As System.Windows.Forms.Button

@@ -79,7 +79,7 @@ Partial Public Class frm_cstmTagging
             HandleNodeChanged(tgv_Taxonomy.CurrentNode)
         End If
     End Sub
-    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs) Handles tgv_Taxonomy.CellMouseClick
         ' The menu opens only for a left click with a current node and a selected entry in
         ' cmb_Name. The root node is excluded.
         If e.Button = MouseButtons.Left And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
@@ -185,7 +185,7 @@ Partial Public Class frm_cstmTagging
     ''' plain key it shares. Ctrl+Shift+C comes before Ctrl+C, and Ctrl+F10 before F10. Down arrow
     ''' clears tags just as Ctrl+A does.
     ''' </summary>
-    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         If (e.Control And e.KeyCode = Keys.A) Or e.KeyCode = Keys.Down Then
             RemoveTagsFromSelection()
         ElseIf e.KeyCode = Keys.Left Then

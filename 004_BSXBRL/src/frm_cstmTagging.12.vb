@@ -155,12 +155,12 @@ NodeSelected:
         _levelCount = e.Y
     End Sub
 
-    Private Sub TrackMouseDownLocation(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TrackMouseDownLocation(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tgv_Taxonomy.MouseDown
         _columnIndex = e.X
         _levelCount = e.Y
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             _isFootNoteChecked = True
             _workerThread.Abort()
@@ -179,7 +179,7 @@ NodeSelected:
         Dispose(True)
     End Sub
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' And does not short-circuit, so all three operands are evaluated on every key press.
         If e.Control And e.KeyCode = Keys.C And tgv_Taxonomy.Focused = True Then
             TagSelectedNodes()
@@ -233,7 +233,7 @@ NodeSelected:
     ''' Tables are loaded before LoadComboData because the combo is filled from mdl_ds; the
     ''' first statement is selected only if one exists.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Try
             Console.WriteLine("Running Customer Tag Form")
             GetData()

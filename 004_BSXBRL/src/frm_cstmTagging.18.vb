@@ -10,7 +10,7 @@ Partial Public Class frm_cstmTagging
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub RefreshNodeValue(ByRef e As AdvancedDataGridView.TreeGridNode) Handles tgv_Taxonomy.NodeExpanding
+    Private Sub RefreshNodeValue(ByRef e As AdvancedDataGridView.TreeGridNode)
         Try
             Dim dt_Data As DataTable = ModelDataSet.Tables("tbl_PreValuesGrid")
             Dim str_FindString As String = "N_ParentId = ("
@@ -83,7 +83,7 @@ Partial Public Class frm_cstmTagging
         End Try
     End Sub
 
-    Private Sub RunInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If InvokeRequired Then
             Dim result As IAsyncResult = BeginInvoke(New DoProcess(AddressOf BuildTaxonomyNodes))
         Else

@@ -18,7 +18,7 @@ Imports App
 Partial Public Class frm_cstmTagging
     Inherits Form
 
-    Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSaveClicked(ByVal sender As Object, ByVal e As EventArgs) Handles ViewDetailsToolStripMenuItem.Click
         Try
             Dim detailsForm As Frm_ShowDetailsNew = New Frm_ShowDetailsNew()
             detailsForm.SendOption(ModelDataSet, tgv_Taxonomy.CurrentNode, EnumLookup.GetInt(272096))
@@ -155,7 +155,7 @@ Partial Public Class frm_cstmTagging
         End Try
     End Sub
 
-    Private Sub OpenPropertyForm(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenPropertyForm(ByVal sender As Object, ByVal e As EventArgs) Handles PropertiesToolStripMenuItem.Click
         FormRegistry.PropertyForm = New Frm_Property()
         FormRegistry.PropertyForm.TopMost = True
         FormRegistry.PropertyForm.SendOption(CInt(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(272752))), ManifestDataHolder.GetString2(392751))
@@ -261,7 +261,7 @@ Partial Public Class frm_cstmTagging
 
     End Sub
 
-    Private Sub ToggleAutoTagButton(sender As Object, e As EventArgs)
+    Private Sub ToggleAutoTagButton(sender As Object, e As EventArgs) Handles btn_Close.Click
         btn_AutoTag.Visible = True
         Me.Close()
     End Sub
@@ -277,14 +277,14 @@ Partial Public Class frm_cstmTagging
         Next
     End Sub
 
-    Private Sub OnExpandAllClicked(sender As Object, e As EventArgs)
+    Private Sub OnExpandAllClicked(sender As Object, e As EventArgs) Handles ExpandAllToolStripMenuItem.Click
         ' With no current node, nothing is expanded.
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
             ExpandAllNodes(tgv_Taxonomy.CurrentNode)
         End If
     End Sub
 
-    Private Sub OnClearFilterClicked(sender As Object, e As EventArgs)
+    Private Sub OnClearFilterClicked(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         WebTextBox1.Text = ""
         WebTextBox1.ForeColor = Color.Black
     End Sub

@@ -9,7 +9,7 @@ Imports App
 Partial Public Class frm_cstmTagging
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnTaggingKeyDown(e As Object, f As KeyEventArgs)
+    Private Sub OnTaggingKeyDown(e As Object, f As KeyEventArgs) Handles WebTextBox1.KeyDown
         If tgv_Taxonomy.Nodes.Count > 0 Then
             Dim frm As New Frm_NewSelectNodeNew
             ' The pressed key's character is passed as the initial search key.
@@ -35,7 +35,7 @@ Partial Public Class frm_cstmTagging
         End If
     End Sub
 
-    Private Sub OnSetFilterClicked(e As Object, f As EventArgs)
+    Private Sub OnSetFilterClicked(e As Object, f As EventArgs) Handles WebTextBox1.Leave
         Call SetValue(WebTextBox1, "SrcThm")
         Call InitAutoTextBox(WebTextBox1, Getstring)
     End Sub
@@ -209,7 +209,7 @@ Partial Public Class frm_cstmTagging
         Call EndUpdate()
     End Sub
 
-    Private Sub OnWorkerCompleted(e As Object, f As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(e As Object, f As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
         ' Guards against an empty combo or tree before selecting index 0 or expanding the root.
         If cmb_Name.Items.Count > 0 Then
             cmb_Name.SelectedIndex = 0
@@ -251,7 +251,7 @@ Partial Public Class frm_cstmTagging
     ''' Checked plus OK unchecks the box and stops the worker. Checked plus Cancel restarts the
     ''' worker. Unchecked stops it.
     ''' </summary>
-    Private Sub ToggleAutoTag(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleAutoTag(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_AutoTag.CheckedChanged
         If chk_AutoTag.Checked Then
             If (MsgBox(getString(Getstring(1273)), MsgBoxStyle.OkCancel) = MsgBoxResult.Ok) Then
                 SetValue(chk_AutoTag, 0)

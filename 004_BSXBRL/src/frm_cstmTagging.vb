@@ -71,8 +71,8 @@ Partial Public Class frm_cstmTagging
     Dim _levelCount As Integer = GetValueOf_Constant("BsCustmTag_Exl_LevelColumn")
     Dim _cellRefSeed As Integer = GetValueOf_Constant("BsCustmTag_Exl_ExcludeColumn")
     Dim _sheetName As String = ""
-    Public LinkScheduleNode As TreeGridNode = Nothing
-    Public LinkScheduleNodeWith As TreeGridNode = Nothing
+    Public LinkScheduleNode As AdvancedDataGridView.TreeGridNode = Nothing
+    Public LinkScheduleNodeWith As AdvancedDataGridView.TreeGridNode = Nothing
     Public AfRw As Integer = GetValueOf_Constant("BsCustmTag_OneColForLabelValue")
     Public ColumnOffset As Integer = GetValueOf_Constant("BsCustmTag_OneRwForLabelValue")
     Public LabelCol As Integer = GetValueOf_Constant("BsCustmTag_LabelColumn")

@@ -55,7 +55,7 @@ Partial Public Class login
         End Try
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             FetchCustomerId()
         Catch ex As Exception

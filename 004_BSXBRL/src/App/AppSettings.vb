@@ -45,7 +45,7 @@ Namespace Global.App
         ''' Created and closed by RunBackup; it holds the last wait form shown and is Nothing before
         ''' the first backup.
         ''' </summary>
-        Public WaitForm As BSXBRL.frm_wait
+        Public WaitForm As frm_wait
         Public UserName As String = ""
         Public ServerName As String = ""
         Public DatabaseName As String = ""
@@ -275,5 +275,25 @@ Namespace Global.App
 
         Public RefreshInterval As Integer = GetInt(197376)
 
+            ' ---- Added: state and names the forms read and write (empty until set) ----
+        Public ConnectionStatus As String = "", Connection As String = "", CompanyId As String = "", SourcePath As String = ""
+        Public Original As Integer, Current As Integer, ReportType As Integer, Decompressdimentaion As Integer
+        Public ReportKind As String = "", CompanyName2 As String = "", ElapsedSeconds As String = "", EmptyText As String = ""
+        Public Edition As String = "", ReportPath As String = "", SaveFlag As Boolean
+        Public LiveUpdateVersion As Double, LiveUpdateBuild As Single, LiveUpdateSize As Long, UpdateSize As Single
+        Public DBN_EVOWEB As String = "", EVO_SYSCODE As String = "", USER_ID As String = "", gv_passwd As String = ""
+        Public TBL4 As String = "", SECVAL As String = "", SECVAL1 As String = "", SECVAL2 As String = "", SECVAL3 As String = "", SECVAL4 As String = "", SECVAL5 As String = "", SECVAL6 As String = ""
+        Public COLUMNNAME7 As String = "", COLUMNNAME10 As String = "", HeadColA As String = "", LvlRound As String = ""
+        Public Add1 As String = "", Add2 As String = "", Add3 As String = "", Add4 As String = "", Add5 As String = "", Add6 As String = "", Add7 As String = ""
+        Public CmpnyNme As String = "", Cinno As String = "", Pan As String = "", CcDocClr As String = "", IcDocClr As String = "", CashFDocClr As String = "", AsType As String = ""
+        Public CoInd As String = "", SchIII As String = "", Standalone As String = "", Consolidated As String = "", ConsDocContent As String = "", DesDefPresentationCurr As String = ""
+        Public CoverName As String = "", CnstrtsDs As String = "", CnstrtsSdln As String = "", CnstrtsCons As String = "", NameOfASIRistText As String = "", NameOfASIRistTextOpen As String = ""
+        Public INDAS As Integer, MOVAS As Integer, BALGCFY2017 As Integer, BALGCFY2018 As Integer, NB_6_BALGCFY2018 As Integer, GENT2017 As Integer, GEN2017 As Integer
+        Public IND_AS As Integer, IND_CA As Integer, IND_ASCFY2016 As Integer, IND_AS_CFY2017 As Integer, IND_AS_CFY2018 As Integer, IND_NB_AS_CFY2018 As Integer, IND_GEN_1 As Integer
+
+        ''' <summary>Writes an exception to the trace log.</summary>
+        Public Sub LogError(ByVal ex As Exception)
+            System.Diagnostics.Trace.WriteLine(ex.ToString())
+        End Sub
     End Module
 End Namespace

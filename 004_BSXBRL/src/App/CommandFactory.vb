@@ -1,22 +1,22 @@
 Namespace Global.App
     Public NotInheritable Class CommandFactory
-        Public Shared Function Create() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function Create() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
-        Public Shared Function CreateCommand() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function CreateCommand() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
-        Public Shared Function aald() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function aald() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
-        Public Shared Function GetCommand() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function GetCommand() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
-        Public Shared Function CollectCommand() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function CollectCommand() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
-        Public Shared Function NewCommand() As OleDb.OleDbCommand
-            Return New OleDb.OleDbCommand()
+        Public Shared Function NewCommand() As Global.OleDbCommand
+            Return New Global.OleDbCommand()
         End Function
     End Class
 End Namespace

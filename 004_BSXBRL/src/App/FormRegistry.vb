@@ -98,6 +98,13 @@ Friend Module FormRegistry
         TagMdiForm As frm_TagMdi,
         WhetherMandatoryForm As Frm_WhetherMandatory
 
+    ''' <summary>The main window under the name some forms use for it; it reads MainForm.</summary>
+    Public ReadOnly Property LicenseConfig As frm_Main
+        Get
+            Return MainForm
+        End Get
+    End Property
+
 End Module
 
 End Namespace

@@ -1,7 +1,7 @@
 Namespace Global.App
     Public NotInheritable Class OleDbConnectionFactory
-        Public Shared Function Create(connectionString) As OleDb.OleDbConnection
-            Return New OleDb.OleDbConnection(CStr(connectionString))
+        Public Shared Function Create(connectionString) As Global.OleDbConnection
+            Return New Global.OleDbConnection(CStr(connectionString))
         End Function
     End Class
 End Namespace

@@ -1,10 +1,10 @@
 Namespace Global.App
     Public NotInheritable Class ParameterAdder
-        Public Shared Function Add(params, param, Optional type = Nothing) As OleDb.OleDbParameter
+        Public Shared Function Add(params, param, Optional type = Nothing) As Global.OleDbParameter
             If type Is Nothing Then Return params.Add(param)
-            Return params.Add(CStr(param), CType(type, OleDb.OleDbType))
+            Return params.Add(CStr(param), CType(type, Global.OleDbType))
         End Function
-        Public Shared Function ujr(params, param) As OleDb.OleDbParameter
+        Public Shared Function ujr(params, param) As Global.OleDbParameter
             Return params.Add(param)
         End Function
     End Class

@@ -19,7 +19,12 @@ Namespace Global.App
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = MyServices.Forms.MainForm
+            Me.MainForm = Global.BSXBRL.My.MyProject.Forms.Frm_Splash
+        End Sub
+
+        <Global.System.STAThread()> _
+        Friend Shared Sub Main(ByVal args As String())
+            Call New SecondaryComponent().Run(args)
         End Sub
     End Class
 End Namespace

@@ -45,8 +45,9 @@ Module SessionState
     Public Function ToStr2(ByVal value As Object) As String
         Return ToStr(value)
     End Function
-    Public Function Format(ByVal value As Object) As String
-        Return ToStr(value)
+    ''' <summary>Same form as Strings.Format: bare Format calls in files that import App reach this module first.</summary>
+    Public Function Format(ByVal value As Object, Optional ByVal style As String = "") As String
+        Return Strings.Format(value, style)
     End Function
     Public Function GetNormalString(ByVal value As Object) As String
         Return ToStr(value)
@@ -140,14 +141,14 @@ Module SessionState
     ''' <summary>A command's parameters as the remote server reads them: names, values, OleDbTypes and sizes, serialized.</summary>
     Public Function SerializeParameters(ByVal cmd As Object) As Byte()
         Dim names As New ArrayList, values As New ArrayList, types As New ArrayList, sizes As New ArrayList
-        For Each p As OleDb.OleDbParameter In cmd.Parameters
+        For Each p As Global.OleDbParameter In cmd.Parameters
             names.Add(p.ParameterName) : values.Add(p.Value) : types.Add(p.OleDbType) : sizes.Add(p.Size)
         Next
         Return WebControlCS.ConvertinByte.GetArrListByte(New ArrayList From {names, values, types, sizes})
     End Function
     ''' <summary>Command payload for a command; decoded file bytes for a Base64 path; text for anything else.</summary>
     Private Function Payload(ByVal value As Object) As Object
-        If TypeOf value Is OleDb.OleDbCommand Then Return SerializeParameters(value)
+        If TypeOf value Is Global.OleDbCommand Then Return SerializeParameters(value)
         Return ToStr(value)
     End Function
     Public Function GetCommand(ByVal cmd As Object) As Byte()
@@ -254,7 +255,7 @@ Module SessionState
     End Function
     ''' <summary>Command payload, or the bytes of the file whose path is given Base64-encoded.</summary>
     Public Function ToBytes(ByVal value As Object) As Byte()
-        If TypeOf value Is OleDb.OleDbCommand Then Return SerializeParameters(value)
+        If TypeOf value Is Global.OleDbCommand Then Return SerializeParameters(value)
         Return IO.File.ReadAllBytes(Decode(value))
     End Function
 
@@ -443,6 +444,24 @@ Module SessionState
         EndProgress()
     End Sub
     Public Sub FinishLoading()
+        EndProgress()
+    End Sub
+    Public Sub DontRefresNow()
+        EndProgress()
+    End Sub
+    Public Sub Flush()
+        EndProgress()
+    End Sub
+    Public Sub gCalculateRunningTime()
+        EndProgress()
+    End Sub
+    Public Sub InputBox_Hide()
+        EndProgress()
+    End Sub
+    Public Sub SaveEntryNameSpace()
+        EndProgress()
+    End Sub
+    Public Sub Try_Expand_Click()
         EndProgress()
     End Sub
 

@@ -1,7 +1,7 @@
 Namespace Global.App
     Public NotInheritable Class TextAccessor
-        Public Shared Function [Get](control) As String
-            Return control.Text
+        Public Shared Function [Get](editor)
+            Return editor.Toolbar1
         End Function
     End Class
 End Namespace

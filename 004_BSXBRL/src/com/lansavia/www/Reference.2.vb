@@ -8,6 +8,16 @@ Option Explicit On
 ' operations 002's proxy lacks.
 Namespace com.lansavia.www
 
+    Partial Public Class Service1
+
+        ' True for a local development server: host localhost (any case) and port 1024 or above.
+        Private Function IsAllowedUrl(ByVal url As String) As Boolean
+            If url Is Nothing OrElse url Is String.Empty Then Return False
+            Dim wsUri As New System.Uri(url)
+            Return wsUri.Port >= 1024 AndAlso String.Compare(wsUri.Host, "localHost", System.StringComparison.OrdinalIgnoreCase) = 0
+        End Function
+    End Class
+
     <System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://tempuri.org/"),
      System.Xml.Serialization.XmlRootAttribute(Namespace:="http://tempuri.org/", IsNullable:=False)>
     Public Class AuthHeader

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class TextBinder
+        Public Shared Sub Apply(control, name)
+            control.Name = name
+        End Sub
+    End Class
+End Namespace

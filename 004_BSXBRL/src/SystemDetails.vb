@@ -1,0 +1,10 @@
+''' <summary>
+''' The start-up details the program was given: its command-line arguments without the program
+''' path. The splash reads them as (0) an update file, (1) the RESTORE marker and (2) the company
+''' to restore.
+''' </summary>
+Module SystemDetails
+    Public Function GetSysDetProcessorID() As String()
+        Return Environment.GetCommandLineArgs().Skip(1).ToArray()
+    End Function
+End Module
