@@ -165,7 +165,7 @@ Partial Public Class FlowDiagram
     ''' Reattaches the designer strips on each call. ToggleDirectorMenu can set btn_Director's strip
     ''' to Nothing, and this puts it back.
     ''' </summary>
-    Private Sub RefreshMenuButtons(sender As Object, e As EventArgs)
+    Private Sub RefreshMenuButtons(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
             btn_Masters.ContextMenuStrip = ContextMenuStrip1
@@ -181,7 +181,7 @@ Partial Public Class FlowDiagram
     End Sub
 
 
-    Private Sub OnDirectorMasterClick(sender As Object, e As EventArgs)
+    Private Sub OnDirectorMasterClick(sender As Object, e As EventArgs) Handles Btn_Exit.Click
         ' Main form handlers are called with Nothing for sender and e, so they must not read
         ' either argument.
         FormRegistry.MainForm.DirectorMasterToolStripMenuItem_Click(Nothing, Nothing)
@@ -192,17 +192,17 @@ Partial Public Class FlowDiagram
 
     End Sub
 
-    Private Sub ShowMastersMenu(sender As Object, e As EventArgs)
+    Private Sub ShowMastersMenu(sender As Object, e As EventArgs) Handles btn_Masters.Click
         ' The point is in button coordinates. (0, Height) opens the menu just below the button's
         ' left edge.
         btn_Masters.ContextMenuStrip.Show(btn_Masters, New Point(0, btn_Masters.Size.Height))
     End Sub
 
 
-    Private Sub OnFileValidationClick(sender As Object, e As EventArgs)
+    Private Sub OnFileValidationClick(sender As Object, e As EventArgs) Handles VSplitButton5.Click
         FormRegistry.MainForm.FileValidationUtilityToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
-    Private Sub OnModifyCompanyClick(sender As Object, e As EventArgs)
+    Private Sub OnModifyCompanyClick(sender As Object, e As EventArgs) Handles OrganisationBackupAndRestoreToolStripMenuItem.Click
         FormRegistry.MainForm.ModifyCompanyToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
@@ -210,7 +210,7 @@ Partial Public Class FlowDiagram
 
     End Sub
 
-    Private Sub ShowFixedAssetsMenu(sender As Object, e As EventArgs)
+    Private Sub ShowFixedAssetsMenu(sender As Object, e As EventArgs) Handles btn_FixedAssets.Click
         btn_FixedAssets.ContextMenuStrip.Show(btn_FixedAssets, New Point(0, btn_FixedAssets.Size.Height))
     End Sub
 
@@ -218,32 +218,32 @@ Partial Public Class FlowDiagram
     ''' This dereferences ContextMenuStrip with no null check. VButton1 needs a strip, such as the
     ''' one FillTbleMenu assigns, before it is clicked.
     ''' </summary>
-    Private Sub ShowVButton1Menu(sender As Object, e As EventArgs)
+    Private Sub ShowVButton1Menu(sender As Object, e As EventArgs) Handles VButton1.Click
         VButton1.ContextMenuStrip.Show(VButton1, New Point(0, VButton1.Size.Height))
     End Sub
 
-    Private Sub OnToolStripItem2Click(sender As Object, e As EventArgs)
+    Private Sub OnToolStripItem2Click(sender As Object, e As EventArgs) Handles CompanyBackupAndRestoreToolStripMenuItem.Click
         FormRegistry.MainForm.ToolStripMenuItem2_Click(Nothing, Nothing)
 
     End Sub
 
-    Private Sub OnToolStripItem1Click(sender As Object, e As EventArgs)
+    Private Sub OnToolStripItem1Click(sender As Object, e As EventArgs) Handles AuditorMasterToolStripMenuItem.Click
         FormRegistry.MainForm.ToolStripMenuItem1_Click(Nothing, Nothing)
 
     End Sub
-    Private Sub OnOtherSettingsClick(sender As Object, e As EventArgs)
+    Private Sub OnOtherSettingsClick(sender As Object, e As EventArgs) Handles VButton4.Click
         FormRegistry.MainForm.OtherSettingsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnBackupRestoreClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnBackupRestoreClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles VButton5.Click
         FormRegistry.MainForm.BackupAndRestoreToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnDeleteRestoreCompanyClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteRestoreCompanyClick(sender As Object, e As EventArgs) Handles VButton6.Click
         FormRegistry.MainForm.DeleteRestoreCompanyToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnTagNotesClick(sender As Object, e As EventArgs)
+    Private Sub OnTagNotesClick(sender As Object, e As EventArgs) Handles btn_NT.Click
         FormRegistry.MainForm.TagNotesToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
@@ -251,7 +251,7 @@ Partial Public Class FlowDiagram
     ''' The globals are reset before GetData. GetData swallows its own errors, so BuildFlowRecords
     ''' still runs after a failed load. The error form opens only when ReportPublicTable has rows.
     ''' </summary>
-    Private Sub LoadAndReportErrors(sender As Object, e As EventArgs)
+    Private Sub LoadAndReportErrors(sender As Object, e As EventArgs) Handles VSplitButton4.Click
 
         BALSHEET_NOTES_ONLY = 0
         PRE_FILLED_BSMDS_ALLSHEETS = 0
@@ -273,16 +273,16 @@ Partial Public Class FlowDiagram
 
     End Sub
 
-    Private Sub OnGenerateClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnGenerateClick(ByVal sender As Object, ByVal e As EventArgs) Handles VSplitButton3.Click
         FormRegistry.MainForm.GenerateToolStripMenuItem_Click(Nothing, Nothing)
 
     End Sub
 
-    Private Sub ShowShareCapitalMenu(sender As Object, e As EventArgs)
+    Private Sub ShowShareCapitalMenu(sender As Object, e As EventArgs) Handles btn_shareCapital.Click
         btn_shareCapital.ContextMenuStrip.Show(btn_shareCapital, New Point(0, btn_shareCapital.Size.Height))
     End Sub
 
-    Private Sub ToggleDirectorMenu(sender As Object, e As EventArgs)
+    Private Sub ToggleDirectorMenu(sender As Object, e As EventArgs) Handles btn_Director.Click
         ' "And" evaluates both sides, so CDbl runs even when the footer is not "yes". A
         ' non-numeric DefaultDateFormat throws here, and nothing in this handler catches it. The
         ' footer test ignores case.
@@ -297,41 +297,41 @@ Partial Public Class FlowDiagram
 
     End Sub
 
-    Private Sub OnShareCapitalDetailsClick(sender As Object, e As EventArgs)
+    Private Sub OnShareCapitalDetailsClick(sender As Object, e As EventArgs) Handles DetailsOfShareCapitalToolStripMenuItem.Click
         FormRegistry.MainForm.DetailsOfShareCapitalToolStripMenuItem_Click_1(Nothing, Nothing)
     End Sub
 
-    Private Sub OnReconcilationClick(sender As Object, e As EventArgs)
+    Private Sub OnReconcilationClick(sender As Object, e As EventArgs) Handles ReconcilationToolStripMenuItem1.Click
         FormRegistry.MainForm.ReconcilationToolStripMenuItem1_Click(Nothing, Nothing)
 
     End Sub
 
-    Private Sub OnShareHolderClick(sender As Object, e As EventArgs)
+    Private Sub OnShareHolderClick(sender As Object, e As EventArgs) Handles ShareHolderToolStripMenuItem.Click
         FormRegistry.MainForm.ShareHolderToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnApplicationMoneyClick(sender As Object, e As EventArgs)
+    Private Sub OnApplicationMoneyClick(sender As Object, e As EventArgs) Handles ApplicationMoneyToolStripMenuItem1.Click
         FormRegistry.MainForm.ApplicationMoneyToolStripMenuItem1_Click(Nothing, Nothing)
 
     End Sub
 
-    Private Sub OnShareholdingDisclosureClick(sender As Object, e As EventArgs)
+    Private Sub OnShareholdingDisclosureClick(sender As Object, e As EventArgs) Handles DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem.Click
         FormRegistry.MainForm.DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnToolStripItem9Click(sender As Object, e As EventArgs)
+    Private Sub OnToolStripItem9Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
         FormRegistry.MainForm.ToolStripMenuItem9_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnToolStripItem12Click(sender As Object, e As EventArgs)
+    Private Sub OnToolStripItem12Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem12.Click
         FormRegistry.MainForm.ToolStripMenuItem12_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnToolStripItem11Click(sender As Object, e As EventArgs)
+    Private Sub OnToolStripItem11Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11.Click
         FormRegistry.MainForm.ToolStripMenuItem11_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnPromoterShareholdingClick(sender As Object, e As EventArgs)
+    Private Sub OnPromoterShareholdingClick(sender As Object, e As EventArgs) Handles DetailsOfChangeInPromotersShareholdingToolStripMenuItem.Click
         FormRegistry.MainForm.DetailsOfChangeInPromotersShareholdingToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
@@ -339,31 +339,31 @@ Partial Public Class FlowDiagram
 
     End Sub
 
-    Private Sub OnTagClick(sender As Object, e As EventArgs)
+    Private Sub OnTagClick(sender As Object, e As EventArgs) Handles btn_FT.Click
         FormRegistry.MainForm.TagToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     Private Sub OnFinancialTaggingClick(sender As Object, e As EventArgs)
         FormRegistry.MainForm.FinancialTaggingToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnNotesTaggingClick(sender As Object, e As EventArgs)
+    Private Sub OnNotesTaggingClick(sender As Object, e As EventArgs) Handles Btn_XML.Click
         FormRegistry.MainForm.NotesTaggingToolStripMenuItem1_Click(Nothing, Nothing)
     End Sub
 
 
-    Private Sub OnTangibleAssetsClick(sender As Object, e As EventArgs)
+    Private Sub OnTangibleAssetsClick(sender As Object, e As EventArgs) Handles FinancialTaggingToolStripMenuItem.Click
         FormRegistry.MainForm.TangibleAssetsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnIntangibleAssetsClick(sender As Object, e As EventArgs)
+    Private Sub OnIntangibleAssetsClick(sender As Object, e As EventArgs) Handles IntangibleAssetsToolStripMenuItem.Click
         FormRegistry.MainForm.IntangibleAssetsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnTangibleDetailsClick(sender As Object, e As EventArgs)
+    Private Sub OnTangibleDetailsClick(sender As Object, e As EventArgs) Handles AdditionalToolStripMenuItem.Click
         FormRegistry.MainForm.AdditionalDetailsOfTangibleAssetsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnIntangibleDetailsClick(sender As Object, e As EventArgs)
+    Private Sub OnIntangibleDetailsClick(sender As Object, e As EventArgs) Handles AdditionalDetailsOfIntangibleAssetsToolStripMenuItem.Click
         FormRegistry.MainForm.AdditionalDetailsOfIntangibleAssetsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     ''' <summary>
@@ -407,7 +407,7 @@ Partial Public Class FlowDiagram
 
         End Try
     End Sub
-    Private Sub OnOpenTicketClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenTicketClick(sender As Object, e As EventArgs) Handles btn_OpnTkt.Click
         FormRegistry.MainForm.OpenTicketToolStripMenuItem_Click(Nothing, Nothing)
 
     End Sub

@@ -235,7 +235,7 @@ Partial Public Class FlowDiagram3
     Private Sub HandleEmptyMouseUp(sender As Object, e As MouseEventArgs)
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' menu_Tables, menu_StaticTables and menu_Auditor are attached only by their Fill
             ' methods, so those buttons have no menu until a Fill has run.
@@ -284,53 +284,53 @@ Partial Public Class FlowDiagram3
         FormRegistry.MainForm.AllYearsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnDirectorMasterClick(sender As Object, e As EventArgs)
+    Private Sub OnDirectorMasterClick(sender As Object, e As EventArgs) Handles Btn_Exit.Click
         FormRegistry.MainForm.DirectorMasterToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnMastersMenuOpening(sender As Object, e As EventArgs)
+    Private Sub OnMastersMenuOpening(sender As Object, e As EventArgs) Handles btn_Masters.Click
         ' The point is relative to the button: x 100, y equal to its height, so the menu drops
         ' just below it. For a button 30 px high it opens at (100, 30).
         btn_Masters.ContextMenuStrip.Show(btn_Masters, New System.Drawing.Point(100, btn_Masters.Size.Height))
     End Sub
 
-    Private Sub OnFileValidationClick(sender As Object, e As EventArgs)
+    Private Sub OnFileValidationClick(sender As Object, e As EventArgs) Handles VSplitButton5.Click
         FormRegistry.MainForm.FileValidationUtilityToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnModifyCompanyClick(sender As Object, e As EventArgs)
+    Private Sub OnModifyCompanyClick(sender As Object, e As EventArgs) Handles OrganisationBackupAndRestoreToolStripMenuItem.Click
         FormRegistry.MainForm.ModifyCompanyToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnFixedAssetsMenuOpening(sender As Object, e As EventArgs)
+    Private Sub OnFixedAssetsMenuOpening(sender As Object, e As EventArgs) Handles btn_FixedAssets.Click
         btn_FixedAssets.ContextMenuStrip.Show(btn_FixedAssets, New System.Drawing.Point(100, btn_FixedAssets.Size.Height))
     End Sub
 
-    Private Sub OnTablesMenuOpening(sender As Object, e As EventArgs)
+    Private Sub OnTablesMenuOpening(sender As Object, e As EventArgs) Handles VButton1.Click
         VButton1.ContextMenuStrip.Show(VButton1, New System.Drawing.Point(100, VButton1.Size.Height))
     End Sub
 
-    Private Sub OnMenuItemTwoClick(sender As Object, e As EventArgs)
+    Private Sub OnMenuItemTwoClick(sender As Object, e As EventArgs) Handles CompanyBackupAndRestoreToolStripMenuItem.Click
         FormRegistry.MainForm.ToolStripMenuItem2_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnMenuItemOneClick(sender As Object, e As EventArgs)
+    Private Sub OnMenuItemOneClick(sender As Object, e As EventArgs) Handles AuditorMasterToolStripMenuItem.Click
         FormRegistry.MainForm.ToolStripMenuItem1_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnOtherSettingsClick(sender As Object, e As EventArgs)
+    Private Sub OnOtherSettingsClick(sender As Object, e As EventArgs) Handles VButton4.Click
         FormRegistry.MainForm.OtherSettingsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnBackupAndRestoreClick(sender As Object, e As EventArgs)
+    Private Sub OnBackupAndRestoreClick(sender As Object, e As EventArgs) Handles VButton5.Click
         FormRegistry.MainForm.BackupAndRestoreToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnDeleteRestoreCompanyClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteRestoreCompanyClick(sender As Object, e As EventArgs) Handles VButton6.Click
         FormRegistry.MainForm.DeleteRestoreCompanyToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnTagNotesClick(sender As Object, e As EventArgs)
+    Private Sub OnTagNotesClick(sender As Object, e As EventArgs) Handles btn_NT.Click
         FormRegistry.MainForm.TagNotesToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
@@ -338,7 +338,7 @@ Partial Public Class FlowDiagram3
     ''' GetData catches its own exceptions, so SyncDataRows and the error report still run after a
     ''' failed load. The error report opens only when ReportPublicTable has rows.
     ''' </summary>
-    Private Sub RunStartupTasks(sender As Object, e As EventArgs)
+    Private Sub RunStartupTasks(sender As Object, e As EventArgs) Handles VSplitButton4.Click
         SessionState.StartProgress(0, 100)
         SessionState.ToStr("Loading data...", 0, 100)
         GetData()
@@ -351,15 +351,15 @@ Partial Public Class FlowDiagram3
         SessionState.StopProgress()
     End Sub
 
-    Private Sub OnGenerateClick(sender As Object, e As EventArgs)
+    Private Sub OnGenerateClick(sender As Object, e As EventArgs) Handles VSplitButton3.Click
         FormRegistry.MainForm.GenerateToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub OnShareCapitalMenuOpening(sender As Object, e As EventArgs)
+    Private Sub OnShareCapitalMenuOpening(sender As Object, e As EventArgs) Handles btn_shareCapital.Click
         btn_shareCapital.ContextMenuStrip.Show(btn_shareCapital, New System.Drawing.Point(100, btn_shareCapital.Size.Height))
     End Sub
 
-    Private Sub ToggleDirectorMenu(sender As Object, e As EventArgs)
+    Private Sub ToggleDirectorMenu(sender As Object, e As EventArgs) Handles btn_Director.Click
         ' The menu shows only when FooterText is "NO" in any case and Val(Original) is below 200.
         ' A non-numeric Original gives 0 and passes. Otherwise the menu is detached, so the button
         ' opens nothing until this check passes again.
@@ -413,7 +413,7 @@ Partial Public Class FlowDiagram3
     Private Sub OnPlaceholderClick(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub OnTagClick(sender As Object, e As EventArgs)
+    Private Sub OnTagClick(sender As Object, e As EventArgs) Handles btn_FT.Click
         FormRegistry.MainForm.TagToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     Private Sub OnFinancialTaggingClick(sender As Object, e As EventArgs)

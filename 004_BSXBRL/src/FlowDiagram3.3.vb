@@ -24,7 +24,7 @@ Partial Public Class FlowDiagram3
         _toolTip.Show(DoToolTip, ctrl, Cursor.Position.X + xoff, Cursor.Position.Y - yoff, 2500)
     End Sub
 
-    Private Sub LaunchFirstTool(sender As Object, e As EventArgs)
+    Private Sub LaunchFirstTool(sender As Object, e As EventArgs) Handles btn_Excel.Click
         ' Any failure to start the process is caught and dropped, so the click shows nothing.
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12456))
@@ -32,7 +32,7 @@ Partial Public Class FlowDiagram3
         End Try
     End Sub
 
-    Private Sub LaunchSecondTool(sender As Object, e As EventArgs)
+    Private Sub LaunchSecondTool(sender As Object, e As EventArgs) Handles btn_Word.Click
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12475))
         Catch ex As Exception
@@ -40,14 +40,14 @@ Partial Public Class FlowDiagram3
 
     End Sub
 
-    Private Sub LaunchThirdTool(sender As Object, e As EventArgs)
+    Private Sub LaunchThirdTool(sender As Object, e As EventArgs) Handles btn_Calc.Click
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12498))
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub OnOpenTicketClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenTicketClick(sender As Object, e As EventArgs) Handles btn_OpnTkt.Click
         App.FormRegistry.MainForm.OpenTicketToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 

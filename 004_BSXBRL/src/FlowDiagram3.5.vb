@@ -44,19 +44,19 @@ Partial Public Class FlowDiagram3
     End Function
 
 #Region "ButtonFunction"
-    Private Sub ShowAuditorMenu(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowAuditorMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles VSplitButton2.Click
         ' Attaches menu_Auditor only when the button has no menu yet, so a menu assigned elsewhere
         ' is kept.
         If VSplitButton2.ContextMenuStrip Is Nothing Then VSplitButton2.ContextMenuStrip = menu_Auditor
         ' Opening at (0, button height) drops the menu just below the button's left edge.
         VSplitButton2.ContextMenuStrip.Show(VSplitButton2, New System.Drawing.Point(0, VSplitButton2.Size.Height))
     End Sub
-    Private Sub ShowStaticTablesMenu(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowStaticTablesMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles VSpBtn_StaticTables.Click
         ' The button's ContextMenuStrip must be assigned before this runs.
         VSpBtn_StaticTables.ContextMenuStrip.Show(VSpBtn_StaticTables, New System.Drawing.Point(0, VSpBtn_StaticTables.Size.Height))
 
     End Sub
-    Private Sub ShowSplitButton1Menu(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowSplitButton1Menu(ByVal sender As Object, ByVal e As System.EventArgs) Handles VSplitButton1.Click
         VSplitButton1.ContextMenuStrip.Show(VSplitButton1, New System.Drawing.Point(0, VSplitButton1.Size.Height))
     End Sub
 
@@ -76,7 +76,7 @@ Partial Public Class FlowDiagram3
     Private Sub OnThirdToolItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         MsgBox("")
     End Sub
-    Private Sub OnOpenSelectNodeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenSelectNodeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Search.Click
         If AppSettings.Encoding = "" Or AppSettings.Encoding = "" Then
             ' The form is created once and reused; SendOption runs before ShowMyForm so the form
             ' has the tables and clipboard text when it first appears.
@@ -101,7 +101,7 @@ Partial Public Class FlowDiagram3
     Private Sub OnFourthToolItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         MsgBox("")
     End Sub
-    Private Sub OnFlashPageLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFlashPageLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_WhatsNew.Click
         Try
             ' The page loads even when the form is not shown. Any error is swallowed, so a failed
             ' load shows nothing.
@@ -118,17 +118,17 @@ Partial Public Class FlowDiagram3
     Private Sub OnNoOpClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub OnTagNotesRequested(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnTagNotesRequested(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_NT1.Click
         ' Passes Nothing for sender and event args, so the handler gets no event data.
         FormRegistry.MainForm.TagNotesToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
-    Private Sub OnTagNotesAltRequested(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnTagNotesAltRequested(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_NT2.Click
         FormRegistry.MainForm.TagNotesToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     Private Sub OnEmptyActionClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub OpenHelpVideoDemo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenHelpVideoDemo(ByVal sender As Object, ByVal e As System.EventArgs) Handles Vbtn_Video.Click
         If FormRegistry.HelpVideoDemoForm Is Nothing Then
             FormRegistry.HelpVideoDemoForm = New frm_HelpVideoDemo
             setMainFormReferance(FormRegistry.HelpVideoDemoForm, FormRegistry.MainForm)
@@ -164,7 +164,7 @@ Partial Public Class FlowDiagram3
     End Sub
 #End Region
 
-    Private Sub ShowImportXmlMenu(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowImportXmlMenu(ByVal sender As Object, ByVal e As EventArgs) Handles btn_importXmlNew.Click
         btn_importXmlNew.ContextMenuStrip.Show(btn_importXmlNew, New System.Drawing.Point(0, btn_importXmlNew.Size.Height))
     End Sub
 

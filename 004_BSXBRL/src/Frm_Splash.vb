@@ -180,7 +180,7 @@ Partial Public Class Frm_Splash
         Dim xnList As XmlNodeList
         Try
             keyName = "Default"
-            If File.Exists(Application.StartupPath & "\KeyList.xml") Then
+            If IO.File.Exists(Application.StartupPath & "\KeyList.xml") Then
                 Try
                     Dim xmlDoc As XmlDocument = New XmlDocument()
                     xmlDoc.Load(Application.StartupPath & "\KeyList.xml")

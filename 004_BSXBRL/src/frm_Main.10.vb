@@ -32,7 +32,7 @@ Partial Public Class frm_Main
         Return validationInfo
     End Function
 
-    Public Sub TagToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub TagToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TagToolStripMenuItem.Click
         Dim tagState As TagClickState = Nothing
         If _isUpdating = False Then
             ' The guard is set from a keyed value before any work. While it is True, later clicks
@@ -270,7 +270,7 @@ Partial Public Class frm_Main
     Private Sub NoOpHandler(e As Object, f As EventArgs)
 
     End Sub
-    Public Sub DirectorMasterToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub DirectorMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DirectorMasterToolStripMenuItem.Click
         ' This closes the main window itself. No director screen is opened from this handler.
         FormCloser.Close(Me)
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Public Sub TagNotesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub TagNotesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TagNotesToolStripMenuItem.Click
         If _isSaving = False Then
             ' This guard is separate from _isUpdating, so a running tag click does not block this
             ' command, and the other way round.
@@ -621,7 +621,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Public Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Public Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
         ' Same reuse rule: a new Frm_AuditMaster is created only when none exists or the stored
         ' one reports closed.
         If FormRegistry.AuditMasterForm Is Nothing Then
@@ -640,7 +640,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Public Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Public Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
         ' Same reuse rule, applied to Frm_DirectorMas.
         If FormRegistry.DirectorMasterForm Is Nothing Then
             FormRegistry.DirectorMasterForm = New Frm_DirectorMas

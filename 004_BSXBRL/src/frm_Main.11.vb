@@ -124,7 +124,7 @@ Partial Public Class frm_Main
         Return ManifestKeyHolder.GetInt(186516) <> 0
     End Function
 
-    Public Sub GenerateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub GenerateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GenerateToolStripMenuItem.Click
         If RemoteClass.XBRL.IsDemo Then
             Dim Messageval As MsgBoxResult = MsgBox(ManifestDataHolder.GetString2(322795), CType(ManifestKeyHolder.GetInt(186520), MsgBoxStyle))
             Exit Sub
@@ -319,7 +319,7 @@ Partial Public Class frm_Main
     ''' ActiveMdiChild is also Nothing while the last child closes. The side panels are restored
     ''' only when no child remains visible. Any visible child leaves them untouched.
     ''' </summary>
-    Public Sub frm_Main_MdiChildActivate(sender As Object, e As EventArgs)
+    Public Sub frm_Main_MdiChildActivate(sender As Object, e As EventArgs) Handles MyBase.MdiChildActivate
         If Me.ActiveMdiChild Is Nothing Then
             For Each cf As Form In Me.MdiChildren
                 If cf.Visible Then
@@ -481,7 +481,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub OnTuplesMenuItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub OnTuplesMenuItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Tuples.DropDownItemClicked
         Try
             ' One fixed key opens the directors form. Every other key is looked up in the report
             ' table to find its type before the generic fill form opens.
@@ -545,7 +545,7 @@ Partial Public Class frm_Main
     ''' The delete form is shown modally, so each click waits until it is closed. Activate is
     ''' reached only when the stored form is still open.
     ''' </summary>
-    Public Sub DeleteRestoreCompanyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub DeleteRestoreCompanyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteRestoreCompanyToolStripMenuItem.Click
         If FormRegistry.DeleteCompanyForm Is Nothing Then
             FormRegistry.DeleteCompanyForm = New Frm_DelCompany()
             Dim res As DialogResult = FormRegistry.DeleteCompanyForm.ShowDialog()

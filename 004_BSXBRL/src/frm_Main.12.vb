@@ -386,18 +386,18 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub OnUpdateTimerTick(sender As Object, e As EventArgs)
+    Private Sub OnUpdateTimerTick(sender As Object, e As EventArgs) Handles tmr_update.Tick
         SingletonHolder3842.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187368) <> 0)
         SingletonHolder012.RunAsync(bkw_SelectYear)
         SingletonHolder012.RunAsync(bkw_update)
     End Sub
 
-    Private Sub RunBackgroundWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackgroundWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_update.DoWork
         DownloadMetadataFile()
         Dim isTaxonomyNeedUpdate As Boolean = HasNewerRevision()
     End Sub
 
-    Private Sub OnUpdateWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnUpdateWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_update.RunWorkerCompleted
         ApplicationExiter.DoEvents()
         If AppSettings.IsExpanded Then
             AppSettings.IsExpanded = ManifestKeyHolder.GetInt(187372) <> 0
@@ -465,7 +465,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Public Sub ModifyCompanyToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub ModifyCompanyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ModifyCompanyToolStripMenuItem.Click
         AppSettings.ShowToolbar = ManifestKeyHolder.GetInt(187444) <> 0
         AppSettings.IsDirty = ManifestKeyHolder.GetInt(187448) <> 0
         If FormRegistry.CompanyMasterForm Is Nothing OrElse FormOpenChecker.IsClosed(FormRegistry.CompanyMasterForm) Then
@@ -485,7 +485,7 @@ Partial Public Class frm_Main
         SharedInstanceType035.Arrange(FormRegistry.CompanyMasterForm)
     End Sub
 
-    Private Sub OpenCompanyMaster(sender As Object, e As EventArgs)
+    Private Sub OpenCompanyMaster(sender As Object, e As EventArgs) Handles AddCompanyToolStripMenuItem.Click
         AppSettings.IsDirty = ManifestKeyHolder.GetInt(187460) <> 0
         If FormRegistry.CompanyMasterForm Is Nothing OrElse FormOpenChecker.IsClosed(FormRegistry.CompanyMasterForm) Then
             'open form

@@ -27,7 +27,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Public Sub FileValidationUtilityToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub FileValidationUtilityToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FileValidationUtilityToolStripMenuItem.Click
         Try
             Try
                 SingletonHolder2382.SetDirectory(AppPaths2.StartupPath())
@@ -110,7 +110,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Public Sub BackupAndRestoreToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub BackupAndRestoreToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BackupAndRestoreToolStripMenuItem.Click
 
         If RemoteClass.XBRL.IsDemo Then
             Dim xdg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(326785), CType(ManifestKeyHolder.GetInt(187764), MsgBoxStyle), Nothing)
@@ -488,7 +488,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub ShowAboutUs(sender As Object, e As EventArgs)
+    Private Sub ShowAboutUs(sender As Object, e As EventArgs) Handles AboutUsToolStripMenuItem.Click
 
 
         Dim Frm_Aboutus3 As New frm_Aboutus
@@ -496,7 +496,7 @@ Partial Public Class frm_Main
         Dim dg As DialogResult = DialogRunner.Run(Frm_Aboutus3)
     End Sub
 
-    Private Sub LaunchOrCloseProcesses(sender As Object, e As EventArgs)
+    Private Sub LaunchOrCloseProcesses(sender As Object, e As EventArgs) Handles WebeMCAToolStripMenuItem.Click
 
         Try
 
@@ -527,7 +527,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub ShowHelpVideoDemo(sender As Object, e As EventArgs)
+    Private Sub ShowHelpVideoDemo(sender As Object, e As EventArgs) Handles ToolStripMenuVideo.Click
 
         Try
 

@@ -7,7 +7,7 @@ Partial Public Class frm_Main
 
 #Region "Menus"
 
-    Private Sub CheckForUpdatesClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckForUpdatesClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LiveUpdateToolStripMenuItem.Click
         ' Demo builds stop here, before any download or update starts.
         If RemoteClass.XBRL.IsDemo = True Then
             Dim myVarDemo As MsgBoxResult = MsgBox(Constants.DEMOMSG, MsgBoxStyle.ApplicationModal, Nothing)
@@ -31,7 +31,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Public Sub ViewerToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub ViewerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewerToolStripMenuItem.Click
         ' Every exception is dropped, so a failed start shows nothing to the user.
         Try
             ' A missing Viewer.exe leads to one call to SessionState.Clean and a second check.
@@ -48,7 +48,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub RunProcessInBackground(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunProcessInBackground(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_RunUpdate.DoWork
         Dim objProcess As Process = New Process()
         Dim shell As Process = New Process()
         shell.StartInfo.FileName = Application.StartupPath & "\CopyUpdate.exe"
@@ -61,7 +61,7 @@ Partial Public Class frm_Main
         shell.Dispose()
     End Sub
 
-    Private Sub LaunchBackgroundProcess(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub LaunchBackgroundProcess(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_RunUpdate.RunWorkerCompleted
         ' This runs on the UI thread after the worker ends, whether or not CopyUpdate.exe
         ' started, since e.Error is not read. The timer ticks every 1000 ms (1 s).
         tmr_update.Interval = 1000
@@ -173,7 +173,7 @@ Partial Public Class frm_Main
         Next
     End Sub
 
-    Private Sub LoadDataOnStart(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub LoadDataOnStart(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         ' Data is loaded and the tree built only while the tree is empty. PopulateItemList
         ' runs on every call.
         If trv_Calculation.Nodes.Count = 0 Then
@@ -198,7 +198,7 @@ Partial Public Class frm_Main
 #Region "Master Forms"
 
 #Region "Designation Master"
-    Private Sub ShowDesignationMaster(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowDesignationMaster(ByVal sender As Object, ByVal e As System.EventArgs) Handles DesignationMasterToolStripMenuItem.Click
         If FormRegistry.DesignationMasterForm Is Nothing Then
             FormRegistry.DesignationMasterForm = New Frm_Designationmas
             FormRegistry.DesignationMasterForm.MdiParent = FormRegistry.MainForm
@@ -219,7 +219,7 @@ Partial Public Class frm_Main
 #End Region
 
 #Region "Proxy Setting"
-    Private Sub ShowProxySettings(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowProxySettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProxySettingsToolStripMenuItem.Click
         If FormRegistry.ProxySettingsForm Is Nothing Then
             FormRegistry.ProxySettingsForm = New Frm_ProxySettings
             Dim myvar As DialogResult = FormRegistry.ProxySettingsForm.ShowDialog()
@@ -251,7 +251,7 @@ Partial Public Class frm_Main
 #End Region
 
 #Region "Other Settings"
-    Public Sub OtherSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub OtherSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OtherSettingsToolStripMenuItem.Click
         If FormRegistry.OtherSettingsForm Is Nothing Then
             FormRegistry.OtherSettingsForm = New Frm_OtherSettings
             Dim myvar As DialogResult = FormRegistry.OtherSettingsForm.ShowDialog()
@@ -288,14 +288,14 @@ Partial Public Class frm_Main
     End Sub
 #End Region
 
-    Private Sub ShowUnitMaster(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowUnitMaster(ByVal sender As Object, ByVal e As System.EventArgs) Handles UnitMasterToolStripMenuItem.Click
         ' A new form is created on each click, and SendOption is called before ShowDialog.
         FormRegistry.UnitMasterForm = New Frm_UnitMaster
         FormRegistry.UnitMasterForm.SendOption()
         Dim myvar As DialogResult = FormRegistry.UnitMasterForm.ShowDialog()
     End Sub
 
-    Private Sub ShowSelectComp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowSelectComp(ByVal sender As Object, ByVal e As System.EventArgs) Handles UnitSelectorToolStripMenuItem.Click
         FormRegistry.SelectCompanyForm = New Frm_SelectComp
         FormRegistry.SelectCompanyForm.SendOption()
         Dim myvar As DialogResult = FormRegistry.SelectCompanyForm.ShowDialog()
@@ -319,7 +319,7 @@ Partial Public Class frm_Main
         FormRegistry.WordRevForm.Show()
     End Sub
 
-    Private Sub ShowWordDoc(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowWordDoc(ByVal sender As Object, ByVal e As System.EventArgs) Handles DocumentMasterToolStripMenuItem.Click
         FormRegistry.WorddocForm = New Frm_worddoc
         Dim myvar As DialogResult = FormRegistry.WorddocForm.ShowDialog()
     End Sub
@@ -543,10 +543,10 @@ Partial Public Class frm_Main
 
 #End Region
 
-    Private Sub HandleWorkerDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub HandleWorkerDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_SelectYear.DoWork
     End Sub
 
-    Private Sub OpenSelectYearDialog(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenSelectYearDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChangeYearToolStripMenuItem.Click
         ' Every child form is closed before the year dialog opens.
         CloseAllChildForm(Me)
         FormRegistry.SelectYearForm = New Frm_SelectYear
@@ -564,7 +564,7 @@ Partial Public Class frm_Main
         CommonFunc.SetStatusbar(Me, False)
     End Sub
 
-    Public Sub TangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub TangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TangibleAssetsToolStripMenuItem.Click
         ' Both branches set ProviderName and clear HasUnsavedChanges before any form opens.
         If AppSettings.SearchText = Constants.ProductTypeCanada Then
             AppSettings.ProviderName = "TangibleAssets"

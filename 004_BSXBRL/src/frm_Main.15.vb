@@ -10,7 +10,7 @@ Partial Public Class frm_Main
     ''' every click and is never stored in the registry. The other forms are kept in a registry slot
     ''' and reused while open.
     ''' </summary>
-    Public Sub IntangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub IntangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IntangibleAssetsToolStripMenuItem.Click
 
         If App.StringComparer.CompareString(App.AppSettings.SearchText, App.ManifestDataHolder.GetString2(12221), App.ManifestKeyHolder.GetInt(189008) <> 0) = 0 Then
             App.AppSettings.ProviderName = App.ManifestDataHolder.GetString2(42105)
@@ -104,7 +104,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Runs modally. The dialog result is not used.
     ''' </summary>
-    Private Sub OpenWordDocument(sender As Object, e As EventArgs)
+    Private Sub OpenWordDocument(sender As Object, e As EventArgs) Handles DocumentMasterToolStripMenuItem1.Click
         If App.FormRegistry.WorddocForm Is Nothing Then
             App.FormRegistry.WorddocForm = New Frm_worddoc
             App.FormRegistry.WorddocForm.sendoption(App.ManifestKeyHolder.GetInt(189040), App.ManifestKeyHolder.GetInt(189044))
@@ -125,13 +125,13 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Always creates a new instance and overwrites the registry slot, whatever was stored there.
     ''' </summary>
-    Private Sub OpenDirectorList(sender As Object, e As EventArgs)
+    Private Sub OpenDirectorList(sender As Object, e As EventArgs) Handles ImportDirectorToolStripMenuItem.Click
 
         App.FormRegistry.DirectorListForm = New FrmDirectorList
         Dim R As DialogResult = App.DialogRunner.Run(App.FormRegistry.DirectorListForm)
     End Sub
 
-    Public Sub ReconcilationToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Public Sub ReconcilationToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ReconcilationToolStripMenuItem1.Click
         If App.NumberConverter.Format(App.AppSettings.DefaultDateFormat) >= App.ManifestKeyHolder.GetConstant(189056) Then
             If App.FormRegistry.Reconciliation2015Form Is Nothing Then
                 App.FormRegistry.Reconciliation2015Form = New frm_Reconcillation_2015
@@ -172,7 +172,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Public Sub ShareHolderToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub ShareHolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShareHolderToolStripMenuItem.Click
 
 
         If App.FormRegistry.ShareHoldingForm Is Nothing Then
@@ -199,7 +199,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Public Sub ApplicationMoneyToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Public Sub ApplicationMoneyToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ApplicationMoneyToolStripMenuItem1.Click
 
         If App.FormRegistry.AppMoneyForm Is Nothing Then
             App.FormRegistry.AppMoneyForm = New frm_AppMoney
@@ -221,7 +221,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Public Sub DetailsOfShareCapitalToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
+    Public Sub DetailsOfShareCapitalToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles DetailsOfShareCapitalToolStripMenuItem.Click
         If App.FormRegistry.ShareCapitalDetailsForm Is Nothing Then
             App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital
             App.FormDataBinder.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
@@ -242,7 +242,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Public Sub DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DisclosureOfShareholdingMoreThanFivePerCentInCompanyToolStripMenuItem.Click
 
         ' A new instance is created on every click. Only the first and third AddTables arguments
         ' depend on the date-format threshold.
@@ -263,7 +263,7 @@ Partial Public Class frm_Main
     ''' This and OpenFixedAssetsExcelFour differ only in the ProviderName key. Both use the same
     ''' FixedAssetsExcel3Form slot, so an already open instance is reused whichever one runs.
     ''' </summary>
-    Private Sub OpenFixedAssetsExcelThree(sender As Object, e As EventArgs)
+    Private Sub OpenFixedAssetsExcelThree(sender As Object, e As EventArgs) Handles TANEWToolStripMenuItem.Click
         App.AppSettings.ProviderName = App.ManifestDataHolder.GetString2(42057)
         ' The settings are written before the create-or-focus step, so they change even when an
         ' existing form is only focused.
@@ -284,7 +284,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub OpenFixedAssetsExcelFour(sender As Object, e As EventArgs)
+    Private Sub OpenFixedAssetsExcelFour(sender As Object, e As EventArgs) Handles IntangibleAssetsExtendedToolStripMenuItem.Click
         App.AppSettings.ProviderName = App.ManifestDataHolder.GetString2(42105)
         App.AppSettings.HasUnsavedChanges = App.ManifestKeyHolder.GetInt(189128) <> 0
         If App.FormRegistry.FixedAssetsExcel3Form Is Nothing Then
@@ -307,7 +307,7 @@ Partial Public Class frm_Main
     ''' Timer tick. The timer's Enabled flag is set before the worker starts. RefreshWorkCompleted
     ''' sets the interval and Enabled again, so the gap between runs is set there.
     ''' </summary>
-    Private Sub StartRefreshTimer(sender As Object, e As EventArgs)
+    Private Sub StartRefreshTimer(sender As Object, e As EventArgs) Handles tmr_Refresh.Tick
         App.SingletonHolder3842.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189132) <> 0)
         App.SingletonHolder012.Start(bkw_Refresh)
     End Sub
@@ -317,7 +317,7 @@ Partial Public Class frm_Main
     ''' and re-arms the timer. Matching processes are killed before the updater is launched, so it
     ''' does not meet a running copy.
     ''' </summary>
-    Private Sub RunRefreshWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunRefreshWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_Refresh.DoWork
         Try
             Dim service As New BSXBRL.WebHelpService.WebHelpService
             App.AppSettings.Precision = service.GetVersion(App.ManifestKeyHolder.GetInt(189136), App.ManifestDataHolder.GetString2(328987), App.ManifestDataHolder.GetString2(329014))
@@ -338,7 +338,7 @@ Partial Public Class frm_Main
     ''' The worker was started from a timer tick on the UI thread, so this runs on the UI thread and
     ''' may change the timer.
     ''' </summary>
-    Private Sub RefreshWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub RefreshWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_Refresh.RunWorkerCompleted
         App.TimerIntervalHelper.SetInterval(tmr_Refresh, App.ManifestKeyHolder.GetInt(189160))
         App.SingletonHolder3842.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189164) <> 0)
     End Sub
@@ -347,7 +347,7 @@ Partial Public Class frm_Main
     ''' Opens a new browser window on each click while connected. When not connected, only a message
     ''' is shown.
     ''' </summary>
-    Public Sub OpenTicketToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub OpenTicketToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenTicketToolStripMenuItem.Click
         Try
             If App.SessionState.IsConnected() Then
 
@@ -367,7 +367,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Public Sub TicketStatusToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub TicketStatusToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TicketStatusToolStripMenuItem.Click
         Try
             If App.SessionState.IsConnected() Then
 
@@ -402,7 +402,7 @@ Partial Public Class frm_Main
         App.SingletonHolder3643.ShowTip(_hintPopup, text, control, App.XCoordinateReader.GetX(App.PointFactory.GetCursorPosition()) + xOffset, App.YCoordinateReader.GetY(App.PointFactory.GetCursorPosition()) - yOffset, App.ManifestKeyHolder.GetInt(189196))
     End Sub
 
-    Private Sub OpenExcelWorkbook(sender As Object, e As EventArgs)
+    Private Sub OpenExcelWorkbook(sender As Object, e As EventArgs) Handles btn_Excel.Click
         Try
             ' Excel is created from its CLSID. If that fails, for example when Excel is not
             ' registered, the click does nothing. It is made visible only after the workbook is
@@ -414,7 +414,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub OpenNewWordDocument(sender As Object, e As EventArgs)
+    Private Sub OpenNewWordDocument(sender As Object, e As EventArgs) Handles btn_Word.Click
         Try
             Dim jy As Word.Application = CType(App.SingletonHolder157.CreateInstance(App.SingletonHolder373.GetTypeFromClsid(New Guid(App.ManifestDataHolder.GetString2(155185)))), Word.Application)
             ' The first two arguments use Missing.Value so Word applies its own template defaults.
@@ -428,46 +428,46 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Passes Nothing for sender and e. The menu handlers called this way ignore both.
     ''' </summary>
-    Private Sub ViewerButton_Click(sender As Object, e As EventArgs)
+    Private Sub ViewerButton_Click(sender As Object, e As EventArgs) Handles btn_Viewer.Click
         ViewerToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub LaunchExternalProcess(sender As Object, e As EventArgs)
+    Private Sub LaunchExternalProcess(sender As Object, e As EventArgs) Handles btn_Calc.Click
         Try
             Dim gr As Process = App.ProcessStarter.Start(App.ManifestDataHolder.GetString2(12498))
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub OpenTicketButton_Click(sender As Object, e As EventArgs)
+    Private Sub OpenTicketButton_Click(sender As Object, e As EventArgs) Handles btn_OpnTkt.Click
         OpenTicketToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub TicketStatusButton_Click(sender As Object, e As EventArgs)
+    Private Sub TicketStatusButton_Click(sender As Object, e As EventArgs) Handles btn_TicketStatus.Click
         TicketStatusToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub ShowExcelTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowExcelTooltip(sender As Object, e As EventArgs) Handles btn_Excel.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24351), btn_Excel, App.ManifestKeyHolder.GetInt(189220), "", App.ManifestKeyHolder.GetInt(189224), App.ManifestKeyHolder.GetInt(189228))
     End Sub
 
-    Private Sub ShowWordTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowWordTooltip(sender As Object, e As EventArgs) Handles btn_Word.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24380), btn_Word, App.ManifestKeyHolder.GetInt(189232), "", App.ManifestKeyHolder.GetInt(189236), App.ManifestKeyHolder.GetInt(189240))
     End Sub
 
-    Private Sub ShowViewerTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowViewerTooltip(sender As Object, e As EventArgs) Handles btn_Viewer.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24425), btn_Viewer, App.ManifestKeyHolder.GetInt(189244), "", App.ManifestKeyHolder.GetInt(189248), App.ManifestKeyHolder.GetInt(189252))
     End Sub
 
-    Private Sub ShowCalcTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowCalcTooltip(sender As Object, e As EventArgs) Handles btn_Calc.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24458), btn_Calc, App.ManifestKeyHolder.GetInt(189256), "", App.ManifestKeyHolder.GetInt(189260), App.ManifestKeyHolder.GetInt(189264))
     End Sub
 
-    Private Sub ShowOpenTicketTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowOpenTicketTooltip(sender As Object, e As EventArgs) Handles btn_OpnTkt.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24489), btn_OpnTkt, App.ManifestKeyHolder.GetInt(189268), "", App.ManifestKeyHolder.GetInt(189272), App.ManifestKeyHolder.GetInt(189276))
     End Sub
 
-    Private Sub ShowTicketStatusTooltip(sender As Object, e As EventArgs)
+    Private Sub ShowTicketStatusTooltip(sender As Object, e As EventArgs) Handles btn_TicketStatus.MouseEnter
         ShowValidationTooltip(App.ManifestDataHolder.GetString2(24524), btn_TicketStatus, App.ManifestKeyHolder.GetInt(189280), "", App.ManifestKeyHolder.GetInt(189284), App.ManifestKeyHolder.GetInt(189288))
     End Sub
 
@@ -476,7 +476,7 @@ Partial Public Class frm_Main
     ''' The IsBusy check means a tick that arrives while a run is still in progress does not start a
     ''' second run.
     ''' </summary>
-    Private Sub StartPatchUpdate(sender As Object, e As EventArgs)
+    Private Sub StartPatchUpdate(sender As Object, e As EventArgs) Handles Tmr_PatchUpdate.Tick, DownloadPatchToolStripMenuItem.Click
         App.SingletonHolder3842.SetEnabled(Tmr_PatchUpdate, App.ManifestKeyHolder.GetInt(189292) <> 0)
         If Not App.SingletonHolder3773.IsBusy(bkw_PatchUpdate) Then
             App.SingletonHolder012.Start(bkw_PatchUpdate)
@@ -487,7 +487,7 @@ Partial Public Class frm_Main
     ''' Support files are downloaded before the version check, and updates only when a newer version
     ''' is reported.
     ''' </summary>
-    Private Sub RunInitialization(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunInitialization(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_PatchUpdate.DoWork
 
         DownloadSupportFiles()
 
@@ -504,7 +504,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Always replaces the stored footer form with a new instance, even if one is open.
     ''' </summary>
-    Private Sub OpenFooterMaster(sender As Object, e As EventArgs)
+    Private Sub OpenFooterMaster(sender As Object, e As EventArgs) Handles FooterMasterToolStripMenuItem.Click
         App.FormRegistry.FooterMasterForm = New frm_FooterMaster
         App.FormDataBinder.AttachToParent(App.FormRegistry.FooterMasterForm, Me)
         App.WindowStateSetter.SetState(App.FormRegistry.FooterMasterForm, App.ManifestKeyHolder.GetInt(189296))
@@ -514,7 +514,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Shown modally with a new instance each time. The dialog result is not used.
     ''' </summary>
-    Private Sub OpenPeriodMaster(sender As Object, e As EventArgs)
+    Private Sub OpenPeriodMaster(sender As Object, e As EventArgs) Handles PeriodMasterToolStripMenuItem.Click
         Dim ic As New frm_PeriodMaster
         ic.SendOption()
         App.FormOptionSetter.SetOption(ic, App.ManifestKeyHolder.GetInt(189300) <> 0)

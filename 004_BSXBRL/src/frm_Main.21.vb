@@ -318,7 +318,7 @@ RetryLoad:
         Dim focused As Boolean = ComboValueReader2.FocusForm(FormRegistry.WorddocForm)
     End Sub
 
-    Private Sub OnOpenFormClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOpenFormClick(ByVal sender As Object, ByVal e As EventArgs) Handles TestToolStripMenuItem1.Click
         Dim result As DialogResult = DialogRunner.ShowDialog(New Form1())
     End Sub
 
@@ -334,7 +334,7 @@ RetryLoad:
         End Try
     End Sub
 
-    Public Sub FinancialTaggingToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub FinancialTaggingToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles FinancialTaggingToolStripMenuItem.Click
         ' A visible tagging form is focused and refreshed without contacting the server. A
         ' hidden or disposed one is replaced by a new instance below.
         If FormRegistry.CustomTaggingForm IsNot Nothing Then

@@ -13,7 +13,7 @@ Partial Public Class frm_Main
     ''' tagging editor. If the count check finds no stored row, it shows the word document form
     ''' instead.
     ''' </summary>
-    Public Sub NotesTaggingToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Public Sub NotesTaggingToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles NotesTaggingToolStripMenuItem1.Click
         ' The reuse check sits outside the Try, so an exception here is not logged or shown by
         ' this handler's Catch. CType throws if SharedObject holds an object of another type. When
         ' the shared form exists and IsLoaded returns True, the form is activated and refreshed,
@@ -178,7 +178,7 @@ Partial Public Class frm_Main
     ''' check, so repeated clicks open separate windows. The four handlers differ only in their
     ''' configured values, the template string and the menu item whose Tag goes to AddTables.
     ''' </summary>
-    Public Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs)
+    Public Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
         Dim frm As New Frm_spreadbalancesheet
         ' Window state comes from a configured integer cast to FormWindowState. It is set before
         ' the tables are added and the form is shown.
@@ -192,7 +192,7 @@ Partial Public Class frm_Main
         App.FormShower.Show(frm)
     End Sub
 
-    Public Sub ToolStripMenuItem12_Click(sender As Object, e As EventArgs)
+    Public Sub ToolStripMenuItem12_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem12.Click
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195220), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195224), App.ManifestDataHolder.GetString2(345496), App.ManifestKeyHolder.GetInt(195228), App.ControlTagReader.ReadTag(ToolStripMenuItem12))
@@ -200,7 +200,7 @@ Partial Public Class frm_Main
         App.FormShower.Show(frm)
     End Sub
 
-    Public Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs)
+    Public Sub ToolStripMenuItem11_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem11.Click
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195232), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195236), App.ManifestDataHolder.GetString2(306870), App.ManifestKeyHolder.GetInt(195240), App.ControlTagReader.ReadTag(ToolStripMenuItem11))
@@ -208,7 +208,7 @@ Partial Public Class frm_Main
         App.FormShower.Show(frm)
     End Sub
 
-    Public Sub DetailsOfChangeInPromotersShareholdingToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub DetailsOfChangeInPromotersShareholdingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DetailsOfChangeInPromotersShareholdingToolStripMenuItem.Click
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195244), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195248), App.ManifestDataHolder.GetString2(307034), App.ManifestKeyHolder.GetInt(195252), App.ControlTagReader.ReadTag(DetailsOfChangeInPromotersShareholdingToolStripMenuItem))
@@ -222,7 +222,7 @@ Partial Public Class frm_Main
     ''' forward. The one structural difference is that OpenArgs gets two entries here instead of
     ''' one.
     ''' </summary>
-    Public Sub AdditionalDetailsOfTangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub AdditionalDetailsOfTangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdditionalDetailsOfTangibleAssetsToolStripMenuItem.Click
         If CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
             If App.TaggingGuard.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim Result As Boolean
@@ -337,7 +337,7 @@ Partial Public Class frm_Main
     ''' Identical to the tangible assets handler apart from configured values and the same two-entry
     ''' OpenArgs. The two handlers have to be kept in step by hand.
     ''' </summary>
-    Public Sub AdditionalDetailsOfIntangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub AdditionalDetailsOfIntangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdditionalDetailsOfIntangibleAssetsToolStripMenuItem.Click
         If CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
             If App.TaggingGuard.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim Result As Boolean

@@ -119,13 +119,13 @@ Partial Public Class frm_Main
     Private Sub OnDataGridCellContentClick(ByVal e As System.Object, ByVal f As System.Windows.Forms.DataGridViewCellEventArgs)
     End Sub
 
-    Private Sub OpenWhetherForm(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenWhetherForm(ByVal e As System.Object, ByVal f As System.EventArgs) Handles WhetherTagsToolStripMenuItem.Click
         Dim d As New WhetherForm
         Dim res As DialogResult
         res = DialogRunner.Run(d)
     End Sub
 
-    Private Sub OpenNarrationMaster(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenNarrationMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles NarrationMasterToolStripMenuItem.Click
         Dim frm As New frm_NarrationMaster
         ' The caption is set before the form is shown modally.
         LabelTextSetter.SetText(frm.WebCaptionForm1.CaptionLabel, ManifestDataHolder.GetString2(144449))
@@ -134,7 +134,7 @@ Partial Public Class frm_Main
         res = DialogRunner.Run(frm)
     End Sub
 
-    Private Sub ShowPeriodSelector(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub ShowPeriodSelector(ByVal e As System.Object, ByVal f As System.EventArgs) Handles ContextMasterToolStripMenuItem.Click
 
         ' Every remote call in this form first calls InitialiseConn with the same arguments apart
         ' from the last manifest value.
@@ -158,7 +158,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub OpenPendingMaster(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenPendingMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles PendingIssuesMasterToolStripMenuItem.Click
         Dim res As DialogResult
         res = DialogRunner.Run(New frm_PendingMaster)
     End Sub
@@ -166,7 +166,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' The timer state is set before the long-running LoadMainData call.
     ''' </summary>
-    Private Sub StartTimerClick(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub StartTimerClick(ByVal e As System.Object, ByVal f As System.EventArgs) Handles tmr_Start.Tick
         SingletonHolder3842.SetEnabled(tmr_Start, ManifestKeyHolder.GetInt(195876) <> 0)
         LoadMainData()
     End Sub
@@ -648,14 +648,14 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub OpenGroupMaster(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenGroupMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles GRoupMasterToolStripMenuItem.Click
         Dim Dialog As frm_GroupMaster = New frm_GroupMaster()
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196576), FormWindowState))
         FormDataBinder.SetParent(Dialog, Me)
         FormShower.ShowForm(Dialog)
     End Sub
 
-    Private Sub OpenLedgerMaster(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenLedgerMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles LedgerMasterToolStripMenuItem.Click
         Dim Dialog As frm_LedgerMaster = New frm_LedgerMaster()
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196580), FormWindowState))
         FormDataBinder.SetParent(Dialog, Me)
@@ -666,7 +666,7 @@ Partial Public Class frm_Main
     ''' OpenBsOptionOne and OpenBsOptionTwo differ only in the value passed to SendOption, which
     ''' runs before the form is shown.
     ''' </summary>
-    Private Sub OpenBsOptionOne(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenBsOptionOne(ByVal e As System.Object, ByVal f As System.EventArgs) Handles BSToolStripMenuItem.Click
 
         Dim Dialog As BalanceSheetForm = New BalanceSheetForm()
         Dialog.SendOption(ManifestKeyHolder.GetInt(196584))
@@ -676,7 +676,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub OpenBsOptionTwo(ByVal e As System.Object, ByVal f As System.EventArgs)
+    Private Sub OpenBsOptionTwo(ByVal e As System.Object, ByVal f As System.EventArgs) Handles PLToolStripMenuItem.Click
 
         Dim Dialog As BalanceSheetForm = New BalanceSheetForm()
         Dialog.SendOption(ManifestKeyHolder.GetInt(196592))

@@ -105,7 +105,7 @@ Partial Public Class frm_Main
         Dim Frm1 As New frm_Utill()
         Frm1.Show()
     End Sub
-    Private Sub OpenDefinitions(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OpenDefinitions(ByVal e As Object, ByVal f As EventArgs) Handles DefinitionMasterToolStripMenuItem.Click
 
         Dim def As New frm_Definitions
         def.MdiParent = FormRegistry.MainForm
@@ -126,24 +126,24 @@ Partial Public Class frm_Main
     ''' The four Forward handlers all pass the sender on to LaunchVersionEditor and drop the
     ''' EventArgs.
     ''' </summary>
-    Private Sub ForwardEventOne(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ForwardEventOne(ByVal e As Object, ByVal f As EventArgs) Handles MCAToolStripMenuItem.Click
         LaunchVersionEditor(e)
     End Sub
-    Private Sub ForwardEventTwo(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ForwardEventTwo(ByVal e As Object, ByVal f As EventArgs) Handles ICAIToolStripMenuItem.Click
         LaunchVersionEditor(e)
     End Sub
-    Private Sub ForwardEventThree(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ForwardEventThree(ByVal e As Object, ByVal f As EventArgs) Handles ICSIToolStripMenuItem.Click
         LaunchVersionEditor(e)
 
     End Sub
-    Private Sub ForwardEventFour(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ForwardEventFour(ByVal e As Object, ByVal f As EventArgs) Handles JAVAToolStripMenuItem.Click
         LaunchVersionEditor(e)
     End Sub
 
     ''' <summary>
     ''' Exceptions are swallowed, so an unset UpdateFlash1 leaves this toggle doing nothing.
     ''' </summary>
-    Private Sub ToggleFlash(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ToggleFlash(ByVal e As Object, ByVal f As EventArgs) Handles Timer1.Tick
         Try
             UpdateFlash1.Visible = GetInt(196724) <> 0
         Catch ex As Exception
@@ -200,7 +200,7 @@ Partial Public Class frm_Main
     End Sub
 
 #Region "Import Previous Year"
-    Private Sub OpenImportPreviousYear(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OpenImportPreviousYear(ByVal e As Object, ByVal f As EventArgs) Handles ImportDataFromPreviousYearToolStripMenuItem.Click
         If RemoteServerConnection.IsConnected() Then
             ' ds_AllTables must be filled before this runs; a Nothing dataset or a missing table
             ' throws here, with no handler in this method.
@@ -217,7 +217,7 @@ Partial Public Class frm_Main
 #End Region
 
 #Region "Timer Function"
-    Private Sub OnTimerTick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnTimerTick(ByVal e As Object, ByVal f As EventArgs) Handles PyTimer.Tick
         Try
             If AppSettings.IsRefreshing Then
                 If AppSettings.Encoding = GetString2(21567) Or AppSettings.Encoding = GetString2(21578) Then
@@ -258,11 +258,11 @@ Partial Public Class frm_Main
     Public Delegate Sub DoProcess()
 
     Private Delegate Sub ProgressDelegate(ByVal KbCount As Integer)
-    Public Sub AllYearsToolStripMenuItem_Click(ByVal sender As Object, e As EventArgs)
+    Public Sub AllYearsToolStripMenuItem_Click(ByVal sender As Object, e As EventArgs) Handles AllYearsToolStripMenuItem.Click
         ShowAllYears()
     End Sub
 
-    Public Sub PrevoiusYearToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Public Sub PrevoiusYearToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrevoiusYearToolStripMenuItem.Click
         ShowPreviousYear()
     End Sub
     ''' <summary>
@@ -275,7 +275,7 @@ Partial Public Class frm_Main
         End If
 
     End Sub
-    Private Sub OpenLastUsedCompany(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OpenLastUsedCompany(ByVal e As Object, ByVal f As EventArgs) Handles LastUsedCompany.Click
         Dim frmcom As New Frm_LastUsedCompany
         frmcom.StartPosition = CType(GetInt(196832), FormStartPosition)
         Dim frmlaunch As DialogResult = frmcom.ShowDialog()

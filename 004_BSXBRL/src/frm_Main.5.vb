@@ -254,7 +254,7 @@ Partial Public Class frm_Main
         End Try
     End Sub
 
-    Private Sub CheckRegistrationStatus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckRegistrationStatus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmr_Registration.Tick
         AppHelpers.SessionState.ShowError("tmr_Registration_Tick()")
         tmr_Registration.Enabled = AppHelpers.EnumLookup.GetInt(184440) <> 0
         _isRegistered = AppHelpers.EnumLookup.GetInt(184444) <> 0

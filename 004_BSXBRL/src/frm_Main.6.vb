@@ -7,7 +7,7 @@ Imports App
 Partial Public Class frm_Main
     Inherits System.Windows.Forms.Form
 
-    Private Sub CheckLicense(sender As Object, e As DoWorkEventArgs)
+    Private Sub CheckLicense(sender As Object, e As DoWorkEventArgs) Handles bkw_Registration.DoWork
         Dim dsSR As DataSet = Nothing
         Dim ShowRegDialog As Integer
         Dim DT As Double
@@ -222,7 +222,7 @@ CheckViaRegnet:
         End Try
     End Sub
 
-    Private Sub OnRegistrationCheckCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub OnRegistrationCheckCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_Registration.RunWorkerCompleted
         ' The registration timer is started only when the online branch set _isRegistered.
         ' Otherwise its state is left as it is.
         If _isRegistered Then
@@ -234,7 +234,7 @@ CheckViaRegnet:
     ''' <summary>
     ''' End ends the process at once, without closing events on open forms.
     ''' </summary>
-    Private Sub RunProtectionCheck(sender As Object, e As EventArgs)
+    Private Sub RunProtectionCheck(sender As Object, e As EventArgs) Handles tmr_Exit.Tick
         End
     End Sub
 

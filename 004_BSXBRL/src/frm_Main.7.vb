@@ -474,7 +474,7 @@ Partial Public Class frm_Main
     ''' value go to ExTable_Click instead. Any exception is swallowed, so a bad entry simply opens
     ''' nothing.
     ''' </summary>
-    Public Sub Table_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub Table_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TableMenu.Click
         Try
             Dim MenuItem As ToolStripItem = sender
             If AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ReadValue(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder2724.GetTag(MenuItem))), AppHelpers.ManifestDataHolder.GetString2(12224), AppHelpers.EnumLookup.GetInt(185324) <> 0) = 0 Then

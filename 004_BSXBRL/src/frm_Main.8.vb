@@ -11,7 +11,7 @@ Partial Public Class frm_Main
     Inherits System.Windows.Forms.Form
 
 #Region "Ext Table"
-    Public Sub ExTable_Click(sender As Object, e As EventArgs)
+    Public Sub ExTable_Click(sender As Object, e As EventArgs) Handles ExTables.Click
         Try
             If FormRegistry.MdiForm Is Nothing Then
                 FormRegistry.MdiForm = New frm_MDI()
@@ -208,7 +208,7 @@ Partial Public Class frm_Main
         StartBackup()
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             If Not AppSettings.IsEnabled Then
                 If MessageBox.Show(LNG_frm_Main_CloseFrmTitle, mci_INFO, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
@@ -421,7 +421,7 @@ Partial Public Class frm_Main
         End Try
     End Function
 
-    Private Sub ResetTablesView(sender As Object, e As EventArgs)
+    Private Sub ResetTablesView(sender As Object, e As EventArgs) Handles MyBase.Load
         ExTables.Visible = False
         tmr_Start.Enabled = True
     End Sub

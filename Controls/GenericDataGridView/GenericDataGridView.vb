@@ -9,6 +9,14 @@ Namespace GenericDataGridView
         Private m_Table As DataTable
         Private m_Columns As String()
 
+        Public Sub New()
+        End Sub
+
+        ''' <summary>As the designers build it, joined to the form's components.</summary>
+        Public Sub New(ByVal container As System.ComponentModel.IContainer)
+            container?.Add(Me)
+        End Sub
+
         Public Property ChangeEscape As Boolean
         ''' <summary>The connection the grid's data came from; kept for the caller.</summary>
         Public Property DataConnection As Object

@@ -24,5 +24,19 @@ Namespace WebControl
                 If expand Then node.Expand() Else node.Collapse()
             Next
         End Sub
+
+        Public Sub EnableDisableControls(ByVal ctrl As Control, ByVal enabled As Boolean)
+            WebControlCS.UtilHelper.setenable(ctrl, enabled)
+        End Sub
+
+        ''' <summary>With on, the box only shows the value chosen for it (a combo keeps its item, a text box is read-only).</summary>
+        Public Sub ComboMode(ByVal ctrl As Control, ByVal [on] As Boolean)
+            If TypeOf ctrl Is WebCombo Then CType(ctrl, WebCombo).IsReadOnly = [on] Else WebControlCS.UtilHelper.setreadonly(ctrl, [on])
+        End Sub
+
+        ''' <summary>A number as text (0 for an empty value).</summary>
+        Public Function cvn(ByVal value As Object) As String
+            Return CStr(Val(If(value, 0)))
+        End Function
     End Module
 End Namespace

@@ -116,6 +116,12 @@ Namespace WebControlCS
             ctrl.Text = text
         End Sub
 
+        ''' <summary>The taxonomy's element table after parsing: counts the entries that hold an element.</summary>
+        Public Shared Function ParseTx(ByVal table As Hashtable) As Integer
+            If table Is Nothing Then Return 0
+            Return table.Values.Cast(Of Object)().Count(Function(v) v IsNot Nothing)
+        End Function
+
         Public Shared Sub setenable(ByVal ctrl As Control, ByVal enabled As Boolean)
             ctrl.Enabled = enabled
         End Sub

@@ -299,12 +299,19 @@ Namespace DevExpress.XtraSpreadsheet
             End Set
         End Property
 
-        Public Sub LoadDocument(ByVal path As String, Optional ByVal format As Spreadsheet.DocumentFormat = Spreadsheet.DocumentFormat.Undefined)
-            Using rd As New IO.StreamReader(path, Options.Import.Txt.Encoding)
-                Document.LoadDocument(New IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(rd.ReadToEnd())), format)
-            End Using
+        ''' <summary>True when the file was read; False when it is missing or cannot be read.</summary>
+        Public Function LoadDocument(ByVal path As String, Optional ByVal format As Spreadsheet.DocumentFormat = Spreadsheet.DocumentFormat.Undefined) As Boolean
+            If Not IO.File.Exists(path) Then Return False
+            Try
+                Using rd As New IO.StreamReader(path, Options.Import.Txt.Encoding)
+                    Document.LoadDocument(New IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(rd.ReadToEnd())), format)
+                End Using
+            Catch ex As IO.IOException
+                Return False
+            End Try
             _view.Invalidate()
-        End Sub
+            Return True
+        End Function
 
         Public Sub SaveDocument(ByVal path As String, Optional ByVal format As Spreadsheet.DocumentFormat = Spreadsheet.DocumentFormat.Undefined)
             Document.SaveDocument(path, format)

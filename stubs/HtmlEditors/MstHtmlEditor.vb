@@ -1,5 +1,5 @@
 ' Stand-in for MstHtmlEditor (an HTML editor control, not served here): the editor and the toolbar buttons its
-' designer adds through Toolbars.Add2.
+' designer adds through Toolbars.Add2; and, under the name frm_HTML's designer gives it, the editor with an HTML property.
 Namespace MstHtmlEditor
 
     Public Class NewToolbarControl
@@ -21,6 +21,24 @@ Namespace MstHtmlEditor
 
     Public Class HtmlEditor
         Inherits SpiceLogic.WinHTMLEditor.HTMLEditor
+    End Class
+
+End Namespace
+
+' The same editor under the full name frm_HTML's designer gives it, with its HTML property (the whole document).
+Namespace BaiqiSoft.HtmlEditorControl
+
+    Public Class MstHtmlEditor
+        Inherits HtmlEditorBase
+
+        Public Property HTML As String
+            Get
+                Return DocumentHtml
+            End Get
+            Set(ByVal value As String)
+                DocumentHtml = value
+            End Set
+        End Property
     End Class
 
 End Namespace

@@ -259,9 +259,9 @@ Namespace AxOWC11
             If r.Row <= View.RowCount AndAlso r.Column <= View.ColumnCount Then View.CurrentCell = View(r.Column - 1, r.Row - 1)
         End Sub
 
-        ''' <summary>Pastes the last copied range at the active cell.</summary>
-        Public Sub Paste()
-            PasteAt(ActiveCell)
+        ''' <summary>Pastes the last copied range at Destination (a Range), or at the active cell.</summary>
+        Public Sub Paste(Optional ByVal Destination As Object = Nothing, Optional ByVal Link As Object = Nothing)
+            PasteAt(If(TryCast(Destination, Range), ActiveCell))
         End Sub
 
         Friend Sub PasteAt(ByVal target As Range)

@@ -305,7 +305,12 @@ Namespace Microsoft.Office.Interop.Word
             If Text <> "" Then Clipboard.SetText(Text)
         End Sub
 
-        Public Sub Delete()
+        ''' <summary>Deletes the range's text; a collapsed range deletes Count characters after it (one when not given).</summary>
+        Public Sub Delete(Optional ByVal Unit As Object = Nothing, Optional ByVal Count As Object = Nothing)
+            If Start = [End] Then
+                Dim n As Integer = If(TypeOf Count Is System.Reflection.Missing OrElse Count Is Nothing, 1, CInt(Count))
+                [End] = Math.Min(Start + Math.Max(n, 0), _doc.Text.Length)
+            End If
             Text = ""
         End Sub
 

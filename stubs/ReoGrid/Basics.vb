@@ -247,6 +247,19 @@ Namespace unvell.ReoGrid.Graphics
         Public Shared Widening Operator CType(ByVal c As SolidColor) As Color
             Return Color.FromArgb(c.A, c.R, c.G, c.B)
         End Operator
+        Public Shared Operator =(ByVal x As SolidColor, ByVal y As SolidColor) As Boolean
+            Return x.A = y.A AndAlso x.R = y.R AndAlso x.G = y.G AndAlso x.B = y.B
+        End Operator
+        Public Shared Operator <>(ByVal x As SolidColor, ByVal y As SolidColor) As Boolean
+            Return Not x = y
+        End Operator
+        ' Against a Color too, so that a comparison with Color.White is not ambiguous with Color's own operator.
+        Public Shared Operator =(ByVal x As SolidColor, ByVal y As Color) As Boolean
+            Return x = CType(y, SolidColor)
+        End Operator
+        Public Shared Operator <>(ByVal x As SolidColor, ByVal y As Color) As Boolean
+            Return Not x = CType(y, SolidColor)
+        End Operator
         Public Shared ReadOnly Property Transparent As SolidColor = New SolidColor(0, 255, 255, 255)
         Public Shared ReadOnly Property Black As SolidColor = Color.Black
         Public Shared ReadOnly Property White As SolidColor = Color.White
@@ -326,13 +339,18 @@ Namespace unvell.ReoGrid.Events
         Inherits CellEventArgs
         Public ReadOnly Property CellPosition As CellPosition
         Public ReadOnly Property RelativePosition As Graphics.Point
+        Public ReadOnly Property AbsolutePosition As Graphics.Point
         Public ReadOnly Property Buttons As Interaction.MouseButtons
-        Public Property Clicks As Integer = 1
-        Public Sub New(ByVal cell As Cell, ByVal pos As CellPosition, ByVal relative As Graphics.Point, ByVal buttons As Interaction.MouseButtons)
+        Public ReadOnly Property Clicks As Integer
+        Public ReadOnly Property Worksheet As Worksheet
+        Public Sub New(ByVal sheet As Worksheet, ByVal cell As Cell, ByVal relative As Graphics.Point, ByVal absolute As Graphics.Point, ByVal buttons As Interaction.MouseButtons, ByVal clicks As Integer)
             MyBase.New(cell)
-            CellPosition = pos
+            Worksheet = sheet
+            CellPosition = cell.Position
             RelativePosition = relative
+            AbsolutePosition = absolute
             Me.Buttons = buttons
+            Me.Clicks = clicks
         End Sub
     End Class
 

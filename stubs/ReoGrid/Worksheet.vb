@@ -15,6 +15,8 @@ Namespace unvell.ReoGrid
         Public Property Tag As Object
         Public Property Formula As String
         Public Property IsReadOnly As Boolean
+        ' A marker number the program keeps with the cell (0 until set).
+        Public Property SetMisc As Integer
         Public Property Style As WorksheetRangeStyle = New WorksheetRangeStyle()
         Friend Property BorderStyle As RangeBorderStyle
         Private _data As Object
@@ -62,6 +64,7 @@ Namespace unvell.ReoGrid
             Formula = c.Formula
             Tag = c.Tag
             IsReadOnly = c.IsReadOnly
+            SetMisc = c.SetMisc
             Style = c.Style
             BorderStyle = c.BorderStyle
             Body = c.Body
@@ -318,11 +321,13 @@ Namespace unvell.ReoGrid
             Public Property Text As String
             Public Property Width As Integer = 70
             Public Property IsVisible As Boolean = True
+            Public Property IsAutoWidth As Boolean = True
         End Class
 
         Public Class RowHeader
             Public Property Text As String
             Public Property Height As Integer = 20
+            Public Property IsAutoHeight As Boolean = True
         End Class
 
         Friend Function RowHeaderAt(ByVal row As Integer) As RowHeader
@@ -492,8 +497,76 @@ Namespace unvell.ReoGrid
             ScrollToCell(New CellPosition(address))
         End Sub
 
+        Public Sub SetCellBody(ByVal address As String, ByVal body As CellTypes.CellBody)
+            Cells(address).Body = body
+            RequestInvalidate()
+        End Sub
+
+        Public Sub ScrollToCell(ByVal row As Integer, ByVal col As Integer)
+            ScrollToCell(New CellPosition(row, col))
+        End Sub
+
         Public Sub RequestInvalidate()
             If Owner IsNot Nothing Then Owner.ShowSheet()
+        End Sub
+
+        ' The fill form's designer builds a worksheet as the note it shows over its grid: these forward to a ToolTip.
+        Private _tip As ToolTip
+
+        Public Sub New(ByVal container As System.ComponentModel.IContainer)
+            Me.New()
+            _tip = New ToolTip(container)
+        End Sub
+
+        Private ReadOnly Property Tip As ToolTip
+            Get
+                If _tip Is Nothing Then _tip = New ToolTip()
+                Return _tip
+            End Get
+        End Property
+
+        Public Property Active As Boolean
+            Get
+                Return Tip.Active
+            End Get
+            Set(ByVal value As Boolean)
+                Tip.Active = value
+            End Set
+        End Property
+
+        Public Property IsBalloon As Boolean
+            Get
+                Return Tip.IsBalloon
+            End Get
+            Set(ByVal value As Boolean)
+                Tip.IsBalloon = value
+            End Set
+        End Property
+
+        Public Property ToolTipIcon As ToolTipIcon
+            Get
+                Return Tip.ToolTipIcon
+            End Get
+            Set(ByVal value As ToolTipIcon)
+                Tip.ToolTipIcon = value
+            End Set
+        End Property
+
+        Public Property ToolTipTitle As String
+            Get
+                Return Tip.ToolTipTitle
+            End Get
+            Set(ByVal value As String)
+                Tip.ToolTipTitle = value
+            End Set
+        End Property
+
+        Public Sub SetToolTip(ByVal control As Control, ByVal caption As String)
+            Tip.SetToolTip(control, caption)
+        End Sub
+
+        Public Sub Show(ByVal text As String, ByVal window As IWin32Window, ByVal point As System.Drawing.Point)
+            Tip.Show(text, window, point)
         End Sub
 
         Friend Sub RaiseAfterPaste(ByVal range As RangePosition)
@@ -622,7 +695,7 @@ Namespace unvell.ReoGrid
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim c As Cell = _current.Cells(e.RowIndex, e.ColumnIndex)
             Dim btn As Interaction.MouseButtons = If(e.Button = System.Windows.Forms.MouseButtons.Right, Interaction.MouseButtons.Right, Interaction.MouseButtons.Left)
-            Dim args As New CellMouseEventArgs(c, c.Position, New Graphics.Point(e.X, e.Y), btn)
+            Dim args As New CellMouseEventArgs(_current, c, New Graphics.Point(e.X, e.Y), New Graphics.Point(e.X, e.Y), btn, e.Clicks)
             If c.Body IsNot Nothing AndAlso c.Body.OnMouseDown(args) Then Return
             _current.RaiseMouseDown(args)
         End Sub

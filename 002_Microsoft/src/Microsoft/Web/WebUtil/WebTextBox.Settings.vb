@@ -112,5 +112,126 @@ Namespace Microsoft.Web.WebUtil
         Public Sub AddParameter(ByVal name As String, ByVal value As String)
             m_Parameters(name) = value
         End Sub
+
+        ' ---- The designer settings of the client's forms: focus and mandatory colours, help, pattern check ----
+        Private m_BackColor1 As Color = SystemColors.Window
+        Private m_Tip As ToolTip
+
+        ''' <summary>The back colour at rest; applied at once.</summary>
+        Public Property Backcolor1 As Color
+            Get
+                Return m_BackColor1
+            End Get
+            Set(ByVal value As Color)
+                m_BackColor1 = value
+                Me.BackColor = value
+            End Set
+        End Property
+
+        ''' <summary>Back colour while the box has the focus (Color.Empty leaves EnterColor in force).</summary>
+        Public Property EnterFocusColor As Color = Color.Empty
+        ''' <summary>Back colour once the box loses the focus (Color.Empty leaves LeaveColor in force).</summary>
+        Public Property LeaveFocusColor As Color = Color.Empty
+        ''' <summary>With MandatoryField, the back colour of a box left empty.</summary>
+        Public Property MandatoryColor As Color = Color.Empty
+        Public Property MandatoryField As Boolean
+        ''' <summary>When set, the only characters typed keys may add (control keys always pass).</summary>
+        Public Property CustomInputTypeString As String
+        ''' <summary>A pattern the text must match when the box is validated; empty text passes.</summary>
+        Public Property RegularExpression As String
+        Public Property RegularExpressionErrorMessage As String
+        ''' <summary>With ShowMessage, a text that fails RegularExpression is told in a message box.</summary>
+        Public Property ShowMessage As Boolean
+        ''' <summary>With ShowHelp, HelpString is shown under the box when it gets the focus.</summary>
+        Public Property ShowHelp As Boolean
+        Public Property HelpString As String = ""
+
+        ''' <summary>The text shown when the mouse rests on the box.</summary>
+        Public Property ToolTip As String
+            Get
+                Return If(m_Tip Is Nothing, "", m_Tip.GetToolTip(Me))
+            End Get
+            Set(ByVal value As String)
+                If m_Tip Is Nothing Then m_Tip = New ToolTip()
+                m_Tip.SetToolTip(Me, value)
+            End Set
+        End Property
+
+        ''' <summary>A box only for showing: the text cannot be edited.</summary>
+        Public Property DisplayOnly As Boolean
+            Get
+                Return Me.ReadOnly
+            End Get
+            Set(ByVal value As Boolean)
+                Me.ReadOnly = value
+            End Set
+        End Property
+
+        Public Property TextAlignment As HorizontalAlignment
+            Get
+                Return Me.TextAlign
+            End Get
+            Set(ByVal value As HorizontalAlignment)
+                Me.TextAlign = value
+            End Set
+        End Property
+
+        ''' <summary>The text of the box.</summary>
+        Public Property Value As String
+            Get
+                Return Me.Text
+            End Get
+            Set(ByVal value As String)
+                Me.Text = value
+            End Set
+        End Property
+
+        ''' <summary>The index-th value of the list the box's Tag holds, with the box's text as Item2;
+        ''' Nothing when the Tag holds no such entry.</summary>
+        Public Function GetValue(ByVal index As Integer) As Tuple(Of Object, String)
+            Dim values As IList = TryCast(Me.Tag, IList)
+            If values Is Nothing OrElse index < 0 OrElse index >= values.Count Then Return Nothing
+            Return Tuple.Create(values(index), Me.Text)
+        End Function
+
+        ' The overrides run after the event handlers of WebTextBox.vb, so these colours win where set.
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            MyBase.OnEnter(e)
+            If Not EnterFocusColor.IsEmpty Then Me.BackColor = EnterFocusColor
+            If ShowHelp AndAlso Not String.IsNullOrEmpty(HelpString) Then
+                If m_Tip Is Nothing Then m_Tip = New ToolTip()
+                m_Tip.Show(HelpString, Me, 0, Me.Height, 3000)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            If Not EnterFocusColor.IsEmpty Then Me.BackColor = EnterFocusColor
+        End Sub
+
+        Protected Overrides Sub OnLostFocus(ByVal e As EventArgs)
+            MyBase.OnLostFocus(e)
+            If Not LeaveFocusColor.IsEmpty Then Me.BackColor = LeaveFocusColor
+            If MandatoryField AndAlso Not MandatoryColor.IsEmpty AndAlso Trim(Me.Text) = "" Then Me.BackColor = MandatoryColor
+        End Sub
+
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            If Not String.IsNullOrEmpty(CustomInputTypeString) AndAlso Not Char.IsControl(e.KeyChar) _
+                AndAlso CustomInputTypeString.IndexOf(e.KeyChar) < 0 Then
+                e.Handled = True
+                Return
+            End If
+            MyBase.OnKeyPress(e)
+        End Sub
+
+        Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
+            MyBase.OnValidating(e)
+            If String.IsNullOrEmpty(RegularExpression) OrElse Me.Text = "" Then Return
+            IsValidated = System.Text.RegularExpressions.Regex.IsMatch(Me.Text, RegularExpression)
+            If Not IsValidated Then
+                If ShowMessage Then MessageBox.Show(If(RegularExpressionErrorMessage, ""), Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                e.Cancel = True
+            End If
+        End Sub
     End Class
 End Namespace

@@ -18,13 +18,15 @@ Namespace com.lansavia.www
         End Function
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://tempuri.org/"),
-     System.Xml.Serialization.XmlRootAttribute(Namespace:="http://tempuri.org/", IsNullable:=False)>
+    ' The XML type names differ from the base types' (one serializer sees both); the element names
+    ' on the wire stay the same.
+    <System.Xml.Serialization.XmlTypeAttribute("BSXBRLAuthHeader", Namespace:="http://tempuri.org/"),
+     System.Xml.Serialization.XmlRootAttribute("AuthHeader", Namespace:="http://tempuri.org/", IsNullable:=False)>
     Public Class AuthHeader
         Inherits Microsoft.Web.WebUtil.com.lansavia.www.AuthHeader
     End Class
 
-    <System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://tempuri.org/")>
+    <System.Xml.Serialization.XmlTypeAttribute("BSXBRLsoftwareinfo", Namespace:="http://tempuri.org/")>
     Public Class softwareinfo
         Inherits Microsoft.Web.WebUtil.com.lansavia.www.softwareinfo
     End Class
