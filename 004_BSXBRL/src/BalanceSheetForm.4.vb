@@ -190,6 +190,14 @@ Partial Public Class BalanceSheetForm
         Range1.Font.Size = 11
     End Sub
 
+    Private Sub SetRangeBold(ByRef Range1 As Excel.Range)
+        Range1.Font.Bold = True
+    End Sub
+
+    Private Sub SetRangeWrapText(ByRef Range1 As Excel.Range)
+        Range1.WrapText = True
+    End Sub
+
     Private Sub SetRangeAlignmentLeft(ByRef Range1 As Excel.Range)
         Try
             Range1.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter

@@ -33,8 +33,8 @@ Public Class Frm_DelCompany
             Dim lstitm As ListViewItem
             lstrow = 0
             Dim ds As New DataSet
-            remotecall.InitialiseConn(Connection, _strCon, gs_server)
-            remotecall.GetDataSet(Connection, "getdelcomp", ConnectionStatus, ds, "getdelcomp")
+            remotecall.InitialiseConn(AppSettings.Connection, _strCon, gs_server)
+            remotecall.GetDataSet(AppSettings.Connection, "getdelcomp", ConnectionStatus, ds, "getdelcomp")
             ' Clearing first keeps a reload from adding the rows a second time. If no table comes
             ' back, the list stays empty.
             lst_comp.Items.Clear()
@@ -73,8 +73,8 @@ Public Class Frm_DelCompany
             Dim lstitm As ListViewItem
             lstrow = 0
             Dim ds As New DataSet
-            remotecall.InitialiseConn(Connection, _strCon, gs_server)
-            remotecall.GetDataSet(Connection, "getdelcomp_delc", ConnectionStatus, ds, "getdelcomp_delc")
+            remotecall.InitialiseConn(AppSettings.Connection, _strCon, gs_server)
+            remotecall.GetDataSet(AppSettings.Connection, "getdelcomp_delc", ConnectionStatus, ds, "getdelcomp_delc")
             ' Same layout as lst_comp, so the restore code can read the id from SubItems(2).
             lst_delcomp.Items.Clear()
             lst_delcomp.CheckBoxes = True
@@ -164,10 +164,10 @@ Public Class Frm_DelCompany
                 cmd.CommandType = CommandType.StoredProcedure
                 Dim param_comp_id As OleDbParameter = cmd.Parameters.Add("@c_comp_id", CType(RightMargin, Integer))
 
-                remotecall.InitialiseConn(Connection, _strCon, gs_server)
+                remotecall.InitialiseConn(AppSettings.Connection, _strCon, gs_server)
                 ' ConnectionStatus is shown only when the call returns 0 or less and the status is
                 ' not empty.
-                If Not (CInt(remotecall.ExecuteNonQueryNew(Connection, cmd.CommandText, ConnectionStatus, SessionState.SerializeParameters(cmd))) > 0 Or Nz(ConnectionStatus) = "") Then
+                If Not (CInt(remotecall.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, ConnectionStatus, SessionState.SerializeParameters(cmd))) > 0 Or Nz(ConnectionStatus) = "") Then
                     Dim _diaresult As DialogResult
                     _diaresult = MessageBox.Show(ConnectionStatus)
                 End If

@@ -66,7 +66,7 @@ End Module
 ''' <summary>Number text and table helpers of frm_Reconcillation_2015.</summary>
 Public Module Common
     Public Function NumberFormat(ByVal value As Object) As String
-        Return Format(Val(Replace(CStr(value), ",", "")), "#,##0.##")
+        Return Strings.Format(Val(Replace(CStr(value), ",", "")), "#,##0.##")
     End Function
 
     ''' <summary>A stored amount as number text; a missing value reads 0.</summary>

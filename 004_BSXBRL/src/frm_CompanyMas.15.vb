@@ -345,6 +345,10 @@ Partial Public Class Frm_CompanyMas
         Next
     End Sub
 
+    Private Sub StartBackgroundLoad()
+        If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
+    End Sub
+
     ''' <summary>
     ''' The next background load starts half a second after the worker completes.
     ''' </summary>

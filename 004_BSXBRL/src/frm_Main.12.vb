@@ -606,7 +606,7 @@ Partial Public Class frm_Main
             FileWriter.Write(_fileStream, _buffer, ManifestKeyHolder.GetInt(187620), read)
             Dim LstAyr As Object() = New Object() {_downloadProgress}
 
-            Dim pm As Object = SingletonHolder2833.BeginInvoke(Me, New ProgressDelegate(AddressOf ReadDownloadChunk), LstAyr)
+            Dim pm As Object = SingletonHolder2833.BeginInvoke(Me, New ProgressDelegate(AddressOf ReportProgress), LstAyr)
             Dim readBytes As System.IAsyncResult = SingletonHolder405.BeginRead(_downloadStream, _buffer, ManifestKeyHolder.GetInt(187632), ManifestKeyHolder.GetInt(187636), New System.AsyncCallback(AddressOf ReadDownloadChunk), Nothing)
 
         Catch ex As Exception
