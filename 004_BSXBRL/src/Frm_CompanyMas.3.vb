@@ -4,6 +4,8 @@ Imports App
 Partial Public Class Frm_CompanyMas
     Inherits System.Windows.Forms.Form
 
+    Private DataAccessHelper As New RemoteClass.RemoteServer
+
     Private Function SaveCompany() As Boolean
         Dim returnValue As Boolean
         Dim saved As Boolean

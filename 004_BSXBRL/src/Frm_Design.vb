@@ -22,6 +22,7 @@ Partial Public Class Frm_Design
     Dim _dataTable As DataTable
     Dim _dataSet As DataSet
     Dim _elementNodes As Hashtable
+    Dim _isFilling As Boolean
     Dim _conceptNodes As Hashtable
     Dim _consolidatedTable As DataTable
     Public _ds_Consol As DataSet

@@ -8,6 +8,7 @@ Partial Public Class Frm_MultiVoucher
     ''' </summary>
     Private _creditRowCount As Integer = Nothing
     Dim _debitRows As New ArrayList
+    Private _currentDataRow As DataRow
     Dim _creditRows As New ArrayList
     Dim _recordId As Integer = AppHelpers.EnumLookup.GetInt(533672)
     ''' <summary>

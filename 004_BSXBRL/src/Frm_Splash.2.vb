@@ -6,6 +6,8 @@ Imports App
 Partial Public Class Frm_Splash
     Inherits System.Windows.Forms.Form
 
+    Private DevMode As Boolean
+
     ''' <summary>
     ''' Runs on the BackgroundWorker thread. CD key and registration ID are read once at the start
     ''' and shown in whichever dialog ends the check.

@@ -52,6 +52,7 @@ Partial Public Class Frm_WordRev
     Private _dataSet As DataSet
     Private _mainTable As DataTable
     Private _secondaryTable As DataTable
+    Private _isGroupType As Boolean
     Private _lastCellValue As String = ""
     Private _valueCache As Hashtable
     Private _nodePaths As Hashtable

@@ -47,6 +47,7 @@ Partial Public Class Frm_spreadbalancesheet
     Private _currencyCode As String = ""
     Private LookupData As DataSet
     Private _filterText2 As String = ""
+    Private _filterText3 As String = ""
     Private _searchText As String = ""
     Private YearMode As Integer = AppHelpers.EnumLookup.GetInt(320196)
     Private _selectedMember As String = ""

@@ -4,6 +4,8 @@ Partial Public Class frm_GenerateXml2017
     Inherits System.Windows.Forms.Form
 
     Private WithEvents ExcelApplication As Excel.Application
+    Private _FreezeColumn As Integer
+    Private _taxonomyfilename As String = ""
 
     Private Function ValidateColumns() As Boolean
         Dim scaleacctCol As DataColumn = ReportStateOne.Connection.Columns.Add(ENItem.c_Scale, Type.GetType("System.String"))

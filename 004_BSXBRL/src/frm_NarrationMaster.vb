@@ -74,7 +74,7 @@ Public Class frm_NarrationMaster
                 MessageBox.Show(AppSettings.LastMessage)
             Else
                 '採番データの格納
-                Dim strSQL As String = BEGIN_INSERT + GEN_TABLE + FO + GEN_INSERT_ITEM + FC + VALUES_VALUE
+                Dim strSQL As String = BEGIN_INSERT + GEN_TABLE + FO + GEN_INSERT_ITEM + ")" + VALUES_VALUE
                 Dim cmdGen As New OleDbCommand()
                 ' OleDbCommand binds parameters by position, so these two must stay in the column
                 ' order of the insert list.
