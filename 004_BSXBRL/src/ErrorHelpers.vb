@@ -13,6 +13,9 @@ Public NotInheritable Class ExceptionInfo
     Public Shared Function GetStackTrace(ByVal ex As Exception) As String
         Return ex.StackTrace
     End Function
+    Public Shared Function GetInner(ByVal ex As Exception) As Exception
+        Return ex.InnerException
+    End Function
 End Class
 
 ''' <summary>Collects error lines; err_handle shows them together and empties the list.</summary>

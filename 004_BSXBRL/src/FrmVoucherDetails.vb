@@ -56,7 +56,7 @@ Public Class FrmVoucherDetails
             ' The hidden column's header is retitled per view, and the drill-down sets it to
             ' "Type".
             Lst_vouchers.Columns(3).Text = "ntyfil"
-            pp.InitialiseConn(Connection, ConnectionString & SourcePath, objAppConfig.getUser, GApp_TimeOut)
+            pp.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, GApp_TimeOut)
             ' Three unioned groups, all limited to voucher_date on or before the cutoff: asset
             ' accounts, liability accounts, and lines with no control account.
             pp.GetDataSet(Connection, "select control_Acno,sum(debit) [Dr Amt],sum(credit) [Cr Amt] from tbl_voucherdetl where voucher_date <=" & yyyy & " and control_acno in(select control_acno from tbl_coa_det where major in(select majorcode from tbl_Schedule where major_type like '%Assets')) group by control_Acno union select control_Acno,sum(debit),sum(credit) from tbl_voucherdetl where voucher_date <=" & yyyy & " and control_acno in(select control_acno from tbl_coa_det where major in(select majorcode from tbl_Schedule where major_type like '%Liab%')) group by control_Acno union select control_Acno,sum(debit),sum(credit) from tbl_voucherdetl where voucher_date <=" & yyyy & " and control_acno is null group by control_Acno", ConnectionStatus, ds, "openingob")
@@ -133,7 +133,7 @@ Public Class FrmVoucherDetails
         Try
             Dim ds As New DataSet
 
-            pp.InitialiseConn(Connection, ConnectionString & SourcePath, objAppConfig.getUser, GApp_TimeOut)
+            pp.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, GApp_TimeOut)
             pp.GetDataSet(Connection, "select sum(debit)xndr,sum(credit) xcdr from tbl_voucherdetl where Branch_code='" & SqlText(acc_code) & "' and voucher_date <=" & yyyy, ConnectionStatus, ds, "openingbr")
             If ds.Tables("openingbr").Rows.Count > 0 Then
 
@@ -205,7 +205,7 @@ Public Class FrmVoucherDetails
                 Lst_vouchers.Columns(3).Text = "Type"
                 acc_code = Lst_vouchers.SelectedItems(0).SubItems(1).Text
                 Dim ds As New DataSet
-                pp.InitialiseConn(Connection, ConnectionString & SourcePath, objAppConfig.getUser, GApp_TimeOut)
+                pp.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, GApp_TimeOut)
                 pp.GetDataSet(Connection, "select sum(debit)xndr,sum(credit) xcdr from tbl_voucherdetl where Branch_code='" & SqlText(acc_code) & "' and voucher_date <=" & yyyy, ConnectionStatus, ds, "openingbr")
                 Dim itm As ListViewItem
                 For i = 0 To ds.Tables("openingbr").Rows.Count - 1
@@ -283,7 +283,7 @@ Public Class FrmVoucherDetails
                     Dim xamt As Double = CDbl(Lst_vouchers.SelectedItems(0).SubItems(1).Text)
                     If xamt > 0 Then
                         If MessageBox.Show("You want to Delete this Entry ?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
-                            pp.InitialiseConn(Connection, ConnectionString & SourcePath, objAppConfig.getUser, GApp_TimeOut)
+                            pp.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, GApp_TimeOut)
                             ' Success means rows were affected or getMessage is empty, so deleting
                             ' zero rows without an error also counts. On failure the error is
                             ' shown, but the purchase-return delete and the recalculation still
@@ -297,7 +297,7 @@ Public Class FrmVoucherDetails
                                 Dim i As Integer = 0
                                 Dim cajx As Double = CDbl(Lst_vouchers.SelectedItems(0).SubItems(3).Text)
                                 Dim ds3 As New DataSet
-                                pp.InitialiseConn(Connection, ConnectionString & SourcePath, objAppConfig.getUser, GApp_TimeOut)
+                                pp.InitialiseConn(Connection, ConnectionString & SourcePath, Application.StartupPath, GApp_TimeOut)
                                 pp.GetDataSet(Connection, "select control_Acno from tbl_voucherdetl where Vno_ID=" & cajx & " group by control_Acno", ConnectionStatus, ds3, "cashvou")
                                 For i = 0 To ds3.Tables("cashvou").Rows.Count - 1
                                     ' The ContainsKey check keeps each control account to one

@@ -151,7 +151,7 @@ Public Class frm_AddElement
                 End If
             Next
         End If
-        Lst_Elements.Sorting = SortOrder.Ascending
+        Lst_Elements.Sorting = Windows.Forms.SortOrder.Ascending
         Lst_Elements.Sort()
     End Sub
 
@@ -296,7 +296,7 @@ Public Class frm_AddElement
                     ElmntTp = "CFILRF"
                 End If
 
-                remoteInterface.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, key.gblpass, 0)
+                remoteInterface.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Application.StartupPath, 0)
                 MyCmd = New OleDbCommand("")
                 MyCmd.CommandText = "Insert Into " & ElmntTp & "(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight,EntMSC_Path,EntMSC_Abstract,BalanceGroup) Values('" _
                                          & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _

@@ -136,7 +136,7 @@ Partial Public Class Frm_Design
                 ' from the compared value. Without this check every root row would write a file,
                 ' empty or not.
                 If App.StringComparer.CompareString(App.SessionState.Clean(App.SharedInstance52.GetLength(_pathBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(443720) <> 0) <> 0 Then
-                    Dim writer As IO.StreamWriter = App.SingletonHolder004.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetDisplayPath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(443724) <> 0)
+                    Dim writer As System.IO.StreamWriter = App.SingletonHolder004.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetDisplayPath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(443724) <> 0)
                     App.ReportWriter.WriteLine(writer, App.ReportSerializer.ToText(_pathBuilder))
                     App.SingletonHolder220.CloseFile(writer)
                     App.SharedInstanceType066.DisposeData(writer)

@@ -152,7 +152,7 @@ Partial Public Class Frm_DirectorMas
             ' Whatever the outcome, the form returns to add mode and the list is reloaded from the
             ' table.
             Status = False
-            ClearText(Me, True, "", "", "", "", "", "", "", "")
+            SessionState.ClearControls(Me, True, "", "", "", "", "", "", "", "")
             LoadDetailList()
         End If
         ' SaveFlag is reset even when validation fails.

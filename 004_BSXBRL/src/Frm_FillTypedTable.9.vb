@@ -470,7 +470,7 @@ Partial Public Class Frm_FillTypedTable
 
             ' The message is built only after every row has been appended: header first, then
             ' rows. If the loop fails, _messageBuilder keeps its earlier value.
-            _messageBuilder = SingletonHolder2572.Append(_headerHtml, _rowsHtml)
+            _messageBuilder = _headerHtml.Append(_rowsHtml)
 
         Catch ex As Exception
             ErrorLogger.LogException(ex)

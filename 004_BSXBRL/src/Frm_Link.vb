@@ -8,6 +8,8 @@ Public Class Frm_Link
     Private ownname As String = ""
     Private Shadows ds As DataSet
     Dim svr As New RemoteClass.RemoteServer
+    Dim ServerIP As String = AppPaths2.GetServerAddress()
+    Dim TimeOut As Integer = gTimeOut
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.

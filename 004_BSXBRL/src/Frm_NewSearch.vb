@@ -64,7 +64,7 @@ Public Class Frm_NewSearch
         End If
     End Sub
     Private Sub Frm_Search_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
-        SetText("  Search")
+        SetText(Me, "  Search")
 
     End Sub
     Private Sub txt_Search_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Search.KeyDown

@@ -489,11 +489,11 @@ Public Class Frm_NewSelectNode2013
     End Sub
 
     Private Sub Frm_NewSelectNode2013_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        SetCSS(txt_Search, 1)
+        txt_Search.SelectionStart = 1
     End Sub
 
     Private Sub txt_Search_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Search.LostFocus
-        SetCSS(txt_Search, 0)
+        txt_Search.SelectionStart = 0
     End Sub
 
     Private Sub txt_Search_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Search.TextChanged

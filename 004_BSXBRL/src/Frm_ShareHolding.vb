@@ -39,7 +39,7 @@ Public Class Frm_ShareHolding
 
         ' Success needs exactly one affected row and an empty status. Otherwise the status text is
         ' shown.
-        If rmt.ExecuteNonQueryNew(Connection, strQuery, ConnectionStatus, cmdSave.Parameters) = 1 And Trim(ConnectionStatus) = "" Then
+        If rmt.ExecuteNonQueryNew(Connection, strQuery, ConnectionStatus, SessionState.SerializeParameters(cmdSave)) = 1 And Trim(ConnectionStatus) = "" Then
             Dim stat = MessageBox.Show("Record saved successfully.")
             Exit Sub
         End If
@@ -62,7 +62,7 @@ Public Class Frm_ShareHolding
         Dim Total As OleDbParameter = cmdSave.Parameters.AddWithValue("Total", Val(txt_Total.Text))
         Dim inst As OleDbParameter = cmdSave.Parameters.AddWithValue("@Org_Id", org_id)
 
-        If rmt.ExecuteNonQueryNew(Connection, strQuery, ConnectionStatus, cmdSave.Parameters) = 1 And Trim(ConnectionStatus) = "" Then
+        If rmt.ExecuteNonQueryNew(Connection, strQuery, ConnectionStatus, SessionState.SerializeParameters(cmdSave)) = 1 And Trim(ConnectionStatus) = "" Then
             Dim stat = MessageBox.Show("Record saved successfully.")
             Exit Sub
         End If

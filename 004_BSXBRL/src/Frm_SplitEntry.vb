@@ -99,16 +99,16 @@ Public Class Frm_SplitEntry
     Private Sub sortListview(ByVal lstView As ListView)
         ltsvw = New ShortListView
         If ltsvw.SortColumn = 0 Then
-            If ltsvw.Order <> SortOrder.Ascending Then
-                ltsvw.Order = SortOrder.Ascending
+            If ltsvw.Order <> Windows.Forms.SortOrder.Ascending Then
+                ltsvw.Order = Windows.Forms.SortOrder.Ascending
             End If
         Else
             ltsvw.SortColumn = 0
-            If ltsvw.Order <> SortOrder.Ascending Then
-                ltsvw.Order = SortOrder.Ascending
+            If ltsvw.Order <> Windows.Forms.SortOrder.Ascending Then
+                ltsvw.Order = Windows.Forms.SortOrder.Ascending
             End If
         End If
-        ltsvw.SortDataType = ShortListView.ColumnDataType.Text
+        ltsvw.SortDataType = ShortListView.ColumnDataType.LCString
         lstView.Sort()
     End Sub
 
@@ -569,7 +569,7 @@ Public Class Frm_SplitEntry
     Private Sub Frm_SplitEntry_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' ltsvw is only created in sortListview, so SendOption must run before the form loads.
         ltsvw.SortColumn = 0
-        ListView1.Sorting = SortOrder.Ascending
+        ListView1.Sorting = Windows.Forms.SortOrder.Ascending
         ListView1.Sort()
         FormCaption1.CaptionLabel.Text = "Split Tally For " + TallyValue
     End Sub

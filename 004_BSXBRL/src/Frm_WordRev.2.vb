@@ -3,7 +3,6 @@ Imports System.IO
 Partial Public Class Frm_WordRev
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Public WithEvents Spreadsheet As AxOWC11.AxSpreadsheet
     Friend WithEvents TreeNameColumn As AdvancedDataGridView.TreeGridColumn
 

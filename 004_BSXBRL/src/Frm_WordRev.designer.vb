@@ -11,7 +11,7 @@ Partial Class Frm_WordRev
         Me._components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frm_WordRev))
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
-        Me.wrd = New WebControlCS.WordControl.WinWordControlDesign()
+        Me.WordControl = New WebControlCS.WordControl.WinWordControlDesign()
         Me.exl = New AxOWC11.AxSpreadsheet()
         Me.SplitContainer4 = New System.Windows.Forms.SplitContainer()
         Me.tgv_Financial = New AdvancedDataGridView.TreeGridView()
@@ -25,7 +25,7 @@ Partial Class Frm_WordRev
         Me.clm_PrvYear = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.LabelName = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.HtmlEditor1 = New MstHtmlEditor.HtmlEditor()
-        Me.htm_View = New WindowsControl.LocalHTMLViewer()
+        Me.htm_View = New Microsoft.ConsultingServices.HtmlEditor.HtmlEditorControl()
         Me.btn_SaveData = New System.Windows.Forms.Button()
         Me.btn_close = New System.Windows.Forms.Button()
         Me.btn_Sync = New System.Windows.Forms.Button()
@@ -76,7 +76,7 @@ Partial Class Frm_WordRev
         '
         'SplitContainer1.Panel1
         '
-        Me.SplitContainer1.Panel1.Controls.Add(Me.wrd)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.WordControl)
         Me.SplitContainer1.Panel1.Controls.Add(Me.exl)
         Me.SplitContainer1.Panel1.Controls.Add(Me.SplitContainer4)
         '
@@ -89,12 +89,12 @@ Partial Class Frm_WordRev
         '
         'wrd
         '
-        Me.wrd.BackColor = System.Drawing.Color.White
-        Me.wrd.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.wrd.Location = New System.Drawing.Point(0, 0)
-        Me.wrd.Name = "wrd"
-        Me.wrd.Size = New System.Drawing.Size(244, 500)
-        Me.wrd.TabIndex = 1
+        Me.WordControl.BackColor = System.Drawing.Color.White
+        Me.WordControl.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.WordControl.Location = New System.Drawing.Point(0, 0)
+        Me.WordControl.Name = "wrd"
+        Me.WordControl.Size = New System.Drawing.Size(244, 500)
+        Me.WordControl.TabIndex = 1
         '
         'exl
         '

@@ -19,6 +19,7 @@ Partial Public Class Frm_WordRev
     Private _components As System.ComponentModel.IContainer
 
     Friend WithEvents SplitContainer1 As SplitContainer
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents btn_Load As Button
     Friend WithEvents btn_preview As Button
     Friend WithEvents btn_Sync As Button
@@ -46,7 +47,7 @@ Partial Public Class Frm_WordRev
     Friend WithEvents year1 As DataGridViewTextBoxColumn
     Friend WithEvents clm_PrvYear As DataGridViewTextBoxColumn
     Friend WithEvents LabelName As DataGridViewTextBoxColumn
-    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents SplitContainer2 As SplitContainer
 
     Private _dataSet As DataSet

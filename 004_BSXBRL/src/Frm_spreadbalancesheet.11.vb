@@ -288,7 +288,7 @@ Partial Public Class Frm_spreadbalancesheet
                 ' default is written.
                 Dim interior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445055), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
                 Dim colorValue As Object
-                Dim fillColor As Color = AppHelpers.ColorCodeProvider.GetColor()
+                Dim fillColor As Color = ColorTranslator.FromOle(AppHelpers.ColorCodeProvider.GetColor())
                 colorValue = AppHelpers.ColorBoxer.Box(fillColor)
                 AppHelpers.SharedInstance44.SetColor(interior, colorValue)
                 ' Which extra cells are defaulted depends on SessionKey. The second key value

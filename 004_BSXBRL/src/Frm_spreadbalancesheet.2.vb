@@ -43,7 +43,7 @@ Partial Public Class Frm_spreadbalancesheet
         dtTypMember2 = DataSetCodec.DecompressDataTable(cmd, AppHelpers.EnumLookup.GetInt(315604))
 
         cmb_TypMembers.Items.Clear()
-        cmb_TypMembers.ItemData = New ArrayList
+        cmb_TypMembers.ItemData.Clear()
 
         ' Items and ItemData are cleared above, but ItemData1 and ItemData2 are only appended to
         ' in this loop.
@@ -96,7 +96,7 @@ Partial Public Class Frm_spreadbalancesheet
         dtTypMember = DataSetCodec.DecompressDataTable(cmd1, AppHelpers.EnumLookup.GetInt(315656))
 
         cmb_TypMembers.Items.Clear()
-        cmb_TypMembers.ItemData = New ArrayList
+        cmb_TypMembers.ItemData.Clear()
         Dim contador As Integer = AppHelpers.EnumLookup.GetInt(315660)
 
         Dim ItemDat As New ArrayList

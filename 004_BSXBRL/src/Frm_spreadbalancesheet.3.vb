@@ -143,7 +143,7 @@ Partial Public Class Frm_spreadbalancesheet
                     ' The value set from the year combo holds only when the footnote text contains
                     ' neither format setting; otherwise it is replaced below.
                     Dim lines As Integer = ManifestKeyHolder.GetInt(316388)
-                    If cmb_year.hasValue = True Then
+                    If cmb_year.SelectedIndex >= 0 Then
                         If cmb_year.Text = ManifestDataHolder.GetString2(25846) Then
                             lines = CInt(NumberConverter.Format(AppSettings.DefaultNumberFormat))
                         Else

@@ -213,7 +213,7 @@ Public Class Frm_worddoc
                                             MessageBox.Show(exConvert.ToString())
                                         End Try
                                         usedRange = ws.UsedRange
-                                        Dim copied As Object = usedRange.Cells.Copy()
+                                        usedRange.Cells.Copy()
                                         ' The first Excel sheet reuses the control's sheet 1. Each
                                         ' later one is added after sheet sheetNo-1, so the
                                         ' control's sheet indices follow the Excel order.

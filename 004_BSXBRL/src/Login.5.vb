@@ -439,7 +439,7 @@ Partial Public Class login
             Catch ex As Exception
             End Try
 
-            ab.Filter = "Backup File ( " & SessionState.ToStr(cmb_Comp.Text, "") & "*.zip)|" & AppSettings.Current & "_" & AppSettings.Original.Substring(0) & "*.zip|All Files (*.*)|*.*"
+            ab.Filter = "Backup File ( " & SessionState.ToStr(cmb_Comp.Text, "") & "*.zip)|" & AppSettings.Current & "_" & CStr(AppSettings.Original).Substring(0) & "*.zip|All Files (*.*)|*.*"
             If ab.ShowDialog() = DialogResult.Cancel Then
                 Return False
             End If

@@ -169,7 +169,7 @@ Public Class frm_AddElement1
             Next
 
         End If
-        Lst_Elements.Sorting = SortOrder.Ascending
+        Lst_Elements.Sorting = Windows.Forms.SortOrder.Ascending
         Lst_Elements.Sort()
     End Sub
     ''' <summary>

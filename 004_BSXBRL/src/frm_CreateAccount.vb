@@ -130,7 +130,7 @@ Public Class frm_CreateAccount
         ' integer.
         Dim rowArry() As DataRow = dt.Select("Is_ChartOfAccount='" & Yr.ToString() & "' AND Identifier='Account'")
         For Each RR As DataRow In rowArry
-            Itm = New ListViewItem(App.SessionState.Clean(RR.Item("Account_Name")))
+            Itm = New ListViewItem(CStr(App.SessionState.Clean(RR.Item("Account_Name"))))
             Itm.SubItems.Add(App.SessionState.Clean(RR.Item("Parent_Group")))
             Itm.SubItems.Add(App.SessionState.Clean(RR.Item("Identifier")))
             Itm.Tag = CInt(App.SessionState.Clean(RR.Item("Level")))

@@ -110,7 +110,7 @@ Partial Public Class frm_FillTouple
                 End If
                 AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282304) <> 0)
 
-                Dim activeCell As OWC11.Range = AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)
+                Dim activeCell As OWC11.Range = CType(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj), OWC11.Range)
                 ' Missing.Value leaves these optional COM arguments to their defaults, so only the
                 ' reference style is chosen here.
                 Dim rowAbsolute As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
@@ -158,7 +158,7 @@ Partial Public Class frm_FillTouple
     ''' </summary>
     Private Sub ProcessRangeAddress()
         Try
-            Dim activeCell As OWC11.Range = AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)
+            Dim activeCell As OWC11.Range = CType(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), OWC11.Range)
             Dim rowAbsolute As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
             Dim columnAbsolute As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
             Dim referenceStyle As Integer = AppHelpers.EnumLookup.GetInt(282336)

@@ -1,19 +1,6 @@
 Partial Public Class frm_GenerateXml2011
     Inherits System.Windows.Forms.Form
 
-    Public WithEvents WebCombo1 As WebControl.WebCombo
-    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
-    Public WithEvents dte_CStart As DateTimePicker
-    Public WithEvents dte_CMeetng As DateTimePicker
-    Public WithEvents dte_CEnd As DateTimePicker
-    Public WithEvents dte_OEnd As DateTimePicker
-    Public WithEvents dte_OStart As DateTimePicker
-    Public WithEvents dte_PEnd As DateTimePicker
-    Public WithEvents dte_PStart As DateTimePicker
-    Public WithEvents dte_CClosureEnd As DateTimePicker
-    Public WithEvents dte_CClosureStart As DateTimePicker
-    Public WithEvents dte_PMeetng As DateTimePicker
-    Public WithEvents YearOfOperationCheck As CheckBox
 
 
     ''' <summary>

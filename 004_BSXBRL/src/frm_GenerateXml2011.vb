@@ -63,6 +63,19 @@ Partial Public Class frm_GenerateXml2011
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents txt_period As Microsoft.Web.WebUtil.WebTextBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents WebCombo1 As WebControl.WebCombo
+    Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
+    Public WithEvents dte_CStart As DateTimePicker
+    Public WithEvents dte_CMeetng As DateTimePicker
+    Public WithEvents dte_CEnd As DateTimePicker
+    Public WithEvents dte_OEnd As DateTimePicker
+    Public WithEvents dte_OStart As DateTimePicker
+    Public WithEvents dte_PEnd As DateTimePicker
+    Public WithEvents dte_PStart As DateTimePicker
+    Public WithEvents dte_CClosureEnd As DateTimePicker
+    Public WithEvents dte_CClosureStart As DateTimePicker
+    Public WithEvents dte_PMeetng As DateTimePicker
+    Public WithEvents YearOfOperationCheck As CheckBox
 
     ''' <summary>
     ''' A new RemoteServer is created with every instance of this form, before the constructor body

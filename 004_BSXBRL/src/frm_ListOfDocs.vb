@@ -4,6 +4,8 @@ Imports App
 Public Class frm_ListOfDocs
     Dim objServer As New RemoteServer
     Dim dtFiles As DataTable
+    Dim WorkingPath As String = AppPaths2.GetWorkingPath()
+    Dim TimeOut As Integer = gTimeOut
     Private Sub OpendDoc()
         SessionState.ToStr("In OpendDoc")
         Dim dsTemp As DataSet = New DataSet()

@@ -31,6 +31,11 @@ Partial Public Class frm_NotesControlDev
 
     Private _secondaryText As String = ""
 
+    ' The form's designer piece is not in the source; this builds only the components container.
+    Private Sub InitializeComponent()
+        Me._components = New System.ComponentModel.Container()
+    End Sub
+
 #End Region
 
 End Class

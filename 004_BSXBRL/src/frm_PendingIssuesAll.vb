@@ -85,8 +85,8 @@ Public Class frm_PendingIssuesAll
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        MainForm.flg_Gen = True
+        FormRegistry.MainForm.flg_Gen = True
         Me.Close()
-        MainForm.GenerateToolStripMenuItem_Click(Nothing, Nothing)
+        FormRegistry.MainForm.GenerateToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 End Class

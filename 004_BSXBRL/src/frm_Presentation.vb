@@ -307,9 +307,9 @@ Public Class frm_Presentation
                     InsertFrmRoot(child, "TreeView of Financial Statements")
                 End If
             Next
-            SessionState.DisposeConn()
+            SessionState.EndProgress()
         Catch ex As Exception
-            SessionState.DisposeConn()
+            SessionState.EndProgress()
         End Try
     End Sub
 
@@ -355,9 +355,9 @@ Public Class frm_Presentation
                     InsertFrmRoot(child, "Calculation")
                 End If
             Next
-            SessionState.DisposeConn()
+            SessionState.EndProgress()
         Catch ex As Exception
-            SessionState.DisposeConn()
+            SessionState.EndProgress()
         End Try
     End Sub
 

@@ -285,9 +285,9 @@ Partial Public Class frm_TagNotes
                         End If
                     Next
 
-                    childnode.Cells(5).SetValue(iFromWhichItTook)
-                    childnode.Cells(6).SetValue(iFromWhichItTook1)
-                    childnode.Cells(7).SetValue(dsfn.parseValueObject(childnode.Cells(8).Value))
+                    childnode.Cells(5).Value = iFromWhichItTook
+                    childnode.Cells(6).Value = iFromWhichItTook1
+                    childnode.Cells(7).Value = dsfn.parseValueObject(childnode.Cells(8).Value)
                     ' The child's own tables are cleared, so each one keeps a single row. The
                     ' first amount goes to Tag(3) and TagTable, the second to Tag(4) and Prevdt.
                     CType(childnode.Tag(3), DataTable).Rows.Clear()

@@ -100,6 +100,10 @@ Partial Class frm_TagMdi
         Me.PerformLayout()
 
     End Sub
+    ''' <summary>
+    ''' The designer sets it (False); nothing in the program reads it.
+    ''' </summary>
+    Public Property IsMinimizeWindows As Boolean
     Public WithEvents DockPanel1 As WeifenLuo.WinFormsUI.Docking.DockPanel
     Friend WithEvents MenuStrip2 As System.Windows.Forms.MenuStrip
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem

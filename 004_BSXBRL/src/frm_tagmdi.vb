@@ -1,10 +1,6 @@
 Imports App
 
 Public Class frm_TagMdi
-    ''' <summary>
-    ''' The designer sets it (False); nothing in the program reads it.
-    ''' </summary>
-    Public Property IsMinimizeWindows As Boolean
 
 
     Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click

@@ -312,7 +312,7 @@ Partial Public Class login
     ''' </summary>
     Public Sub sendoption(ByVal opentype As Integer)
         Me._openType = opentype
-        Dim myResize As FormResizer = New FormResizer()
+        Dim myResize As FormResizer.FormResizer = New FormResizer.FormResizer()
         App.AppSettings.CurrentTheme.ApplyThemeToForm(Me, App.AppSettings.MaxRetries)
         App.SessionState.SetToolTip(Me)
     End Sub

@@ -28,6 +28,7 @@ Namespace Microsoft.ConsultingServices.HtmlEditor
         Public Property EditorBody As Object
         Public Property ToolBar As Object
         Public Property TcenSign As Boolean
+        Public Shadows Property Validated As Boolean
 
         Public Property Html As String
             Get

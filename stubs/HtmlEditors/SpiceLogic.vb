@@ -189,14 +189,9 @@ Namespace SpiceLogic.WinHTMLEditor
             End Get
         End Property
 
-        ''' <summary>No script engine runs here: the call is refused.</summary>
-        Public Function InvokeScriptFunction(ByVal name As String, ParamArray args As Object()) As Object
-            Throw New NotSupportedException("This editor runs no scripts.")
-        End Function
-
-        Public Function InvokeScriptText(ByVal script As String) As Object
-            Throw New NotSupportedException("This editor runs no scripts.")
-        End Function
+        ' Designer-set script settings; no script engine runs here.
+        Public Property InvokeScriptFunction As String
+        Public Property InvokeScriptText As String
 
         Public Property BodyString As String
             Get

@@ -31,7 +31,5 @@ Module ReportStateOne
     ''' </summary>
     Private labelList As ArrayList, dateList As ArrayList, memberList As ArrayList, numberList As ArrayList, hasChanges As Boolean = ManifestKeyHolder.GetInt(699212) <> 0, styleText As String = "", contextMap As Hashtable, sectionList As ArrayList
     Private sectionText As String = ""
-    ''' <summary>The report's working table, Nothing until a form assigns it.</summary>
-    Public Connection As DataTable
 End Module
 End Namespace

@@ -30,10 +30,10 @@ Module SessionState
     ' ---- Added helpers: values, quoting, command payloads, progress state ----
     Public ProgressText As String = "", ProgressValue As Integer, ProgressMaximum As Integer, ProgressActive As Boolean
 
-    ''' <summary>DBNull or Nothing become ""; any other value is returned as it is.</summary>
-    Public Function Clean(Optional ByVal value As Object = Nothing) As Object
+    ''' <summary>DBNull or Nothing become ""; any other value as text.</summary>
+    Public Function Clean(Optional ByVal value As Object = Nothing) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return value
+        Return CStr(value)
     End Function
 
     ''' <summary>Text of a value; with a DataSet it drops the empty tables; with three arguments it sets the status text and progress.</summary>
@@ -140,11 +140,15 @@ Module SessionState
 
     ''' <summary>A command's parameters as the remote server reads them: names, values, OleDbTypes and sizes, serialized.</summary>
     Public Function SerializeParameters(ByVal cmd As Object) As Byte()
+        Return WebControlCS.ConvertinByte.GetArrListByte(ParametersToStringArray(cmd))
+    End Function
+    ''' <summary>A command's parameters as lists: names, values, OleDbTypes and sizes.</summary>
+    Public Function ParametersToStringArray(ByVal cmd As Object) As ArrayList
         Dim names As New ArrayList, values As New ArrayList, types As New ArrayList, sizes As New ArrayList
         For Each p As Global.OleDbParameter In cmd.Parameters
             names.Add(p.ParameterName) : values.Add(p.Value) : types.Add(p.OleDbType) : sizes.Add(p.Size)
         Next
-        Return WebControlCS.ConvertinByte.GetArrListByte(New ArrayList From {names, values, types, sizes})
+        Return New ArrayList From {names, values, types, sizes}
     End Function
     ''' <summary>Command payload for a command; decoded file bytes for a Base64 path; text for anything else.</summary>
     Private Function Payload(ByVal value As Object) As Object
@@ -173,9 +177,6 @@ Module SessionState
         Return SerializeParameters(cmd)
     End Function
     Public Function GetState(ByVal cmd As Object) As Byte()
-        Return SerializeParameters(cmd)
-    End Function
-    Public Function ParametersToStringArray(ByVal cmd As Object) As Byte()
         Return SerializeParameters(cmd)
     End Function
     Public Function PrepareCommand(ByVal cmd As Object) As Byte()
