@@ -117,6 +117,16 @@ Namespace Microsoft.Web.WebUtil
         Private m_BackColor1 As Color = SystemColors.Window
         Private m_Tip As ToolTip
 
+        ''' <summary>View mode: the text can be read and selected but not changed.</summary>
+        Public Property EnableViewMode As Boolean
+            Get
+                Return Me.ReadOnly
+            End Get
+            Set(ByVal value As Boolean)
+                Me.ReadOnly = value
+            End Set
+        End Property
+
         ''' <summary>The back colour at rest; applied at once.</summary>
         Public Property Backcolor1 As Color
             Get
