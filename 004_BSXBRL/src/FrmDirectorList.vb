@@ -349,13 +349,7 @@ Public Class FrmDirectorList
     ''' nine-character values fail.
     ''' </summary>
     Private Function IsValidPAN(ByVal pan As String) As Boolean
-        Dim result As Boolean
-        If Not New Regex("^[A-Z]{5}[0-9]{4}[A-Z]$").IsMatch(pan) Then
-            result = False
-        Else
-            result = True
-        End If
-        Return result
+        Return StringTable.IsValidPan(pan)
     End Function
 
     Private Sub FrmDirectorList_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

@@ -43,12 +43,15 @@ Namespace AdvancedDataGridView
             End Get
         End Property
 
-        ''' <summary>The position among the siblings (not the grid row index).</summary>
-        Public Shadows ReadOnly Property Index As Integer
+        ''' <summary>The position among the siblings (not the grid row index). It follows the node's place in its
+        ''' parent's Nodes, so a value set (callers renumber the children in that order) is already what Get gives.</summary>
+        Public Shadows Property Index As Integer
             Get
                 If _parent Is Nothing Then Return -1
                 Return _parent._nodes.IndexOf(Me)
             End Get
+            Set(ByVal value As Integer)
+            End Set
         End Property
 
         ''' <summary>The grid row index while shown, else -1.</summary>
@@ -59,7 +62,9 @@ Namespace AdvancedDataGridView
             End Get
         End Property
 
-        Public ReadOnly Property Level As Integer
+        ''' <summary>The depth in the tree; it follows from the parents, so a value set (parent's level + 1) is already
+        ''' what Get gives.</summary>
+        Public Property Level As Integer
             Get
                 Dim l As Integer = 0
                 Dim n As TreeGridNode = Me
@@ -69,6 +74,8 @@ Namespace AdvancedDataGridView
                 End While
                 Return l
             End Get
+            Set(ByVal value As Integer)
+            End Set
         End Property
 
         Public ReadOnly Property HasChildren As Boolean

@@ -131,7 +131,16 @@ Namespace SpiceLogic.WinHTMLEditor
         Public Property DocumentTitle As String
         Public Property IsStandAlone As Boolean
         Public Property ImagePath As String
-        Public Property FontName As String
+        Public Property FontName As Font
+        ''' <summary>The text colour of the editor's document.</summary>
+        Public Shadows Property DefaultForeColor As Color
+            Get
+                Return Source.ForeColor
+            End Get
+            Set(ByVal value As Color)
+                Source.ForeColor = value
+            End Set
+        End Property
         Public Property MenuFont As Font
         Public Property EditorContextMenuStrip As ContextMenuStrip
         Public Property EditorContextMenu As ContextMenuStrip

@@ -12,6 +12,9 @@ Namespace Global.App
         Public Shared Function CountRows(items) As Integer
             Return items.Count
         End Function
+        Public Shared Function CountOf(items) As Integer
+            Return items.Count
+        End Function
         Public Shared Function wyb(items) As Integer
             Return items.Count
         End Function

@@ -20,6 +20,16 @@ Friend Module StringTable
     ''' </summary>
     Private EdinetZipFolder As String = "EDINETZIP\"
     Private PublicDocFolder As String = "PublicDoc\"
+    ''' <summary>
+    ''' A PAN: five capitals, four digits, one capital. "ABCDE1234F" passes; "abcde1234f" and
+    ''' nine-character values fail. FrmDirectorList.IsValidPAN uses this rule.
+    ''' </summary>
+    Public Function IsValidPan(ByVal pan As String) As Boolean
+        Return New System.Text.RegularExpressions.Regex("^[A-Z]{5}[0-9]{4}[A-Z]$").IsMatch(pan)
+    End Function
+    Public Function PanValidation(ByVal pan As String) As Boolean
+        Return IsValidPan(pan)
+    End Function
 
 End Module
 End Namespace

@@ -138,6 +138,19 @@ Namespace Microsoft.Web.WebUtil
             End Set
         End Property
 
+        ''' <summary>A second back colour the forms' designers set; kept with the box.</summary>
+        Public Property Backcolor2 As Color
+
+        ''' <summary>The text colour; applied at once.</summary>
+        Public Property ForeColorTextBox As Color
+            Get
+                Return Me.ForeColor
+            End Get
+            Set(ByVal value As Color)
+                Me.ForeColor = value
+            End Set
+        End Property
+
         ''' <summary>Back colour while the box has the focus (Color.Empty leaves EnterColor in force).</summary>
         Public Property EnterFocusColor As Color = Color.Empty
         ''' <summary>Back colour once the box loses the focus (Color.Empty leaves LeaveColor in force).</summary>
