@@ -90,6 +90,11 @@ Public Class XBRL
         MultiUser
         MultiuserNew
         XBRLEmpty
+        PrivateXbrl
+        PrivateXbrlFromWeb
+        Professional
+        Web
+        NSE
         Normal = SingleUser
         Multi = MultiUser
         TEXTFILE = MultiUser

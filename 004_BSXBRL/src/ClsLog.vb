@@ -3,6 +3,16 @@ Public NotInheritable Class ClsLog
     Public Shared Sub writeLogAction(ByVal text As String)
         Trace.WriteLine(text)
     End Sub
+
+    Public Shared Sub writeLogException()
+        Trace.WriteLine("Database setup failed")
+    End Sub
+End Class
+
+Public NotInheritable Class CryPto
+    Public Shared Function UrlEncode(ByVal text As String) As String
+        Return Uri.EscapeDataString(text)
+    End Function
 End Class
 
 Public NotInheritable Class ClsMessages

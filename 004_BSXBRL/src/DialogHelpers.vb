@@ -15,7 +15,7 @@ Module DialogHelpers
     Public Sub ShowErrorMessage(ByVal ex As Exception)
         MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
-    Public Sub ShowMyForm(ByVal form As Form)
+    Public Sub ShowMyForm(ByVal form As Control)
         form.Show()
         form.BringToFront()
     End Sub

@@ -21,6 +21,10 @@ Public NotInheritable Class fs
     Public Shared Function ReadAllText(ByVal path As String) As String
         Return IO.File.ReadAllText(path)
     End Function
+
+    Public Shared Function Combine(ByVal folder As String, ByVal name As String) As String
+        Return IO.Path.Combine(folder, name)
+    End Function
 End Class
 
 Public NotInheritable Class FileUtility

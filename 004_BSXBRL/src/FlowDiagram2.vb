@@ -243,8 +243,8 @@ Public Class FlowDiagram2
     ''' so the free step is still reached when loading fails.
     ''' </summary>
     Private Sub VSplitButton4_Click(sender As Object, e As EventArgs) Handles VSplitButton4.Click
-        SessionState.MakeCompVariables(UserSettings.WorkCompId, UserSettings.SelectedYear)
-        SessionState.MakeUserVariables(UserSettings.UserID, 0, 0)
+        SessionState.MakeCompVariables(AppSettings.CompanyId, AppSettings.DatabaseName)
+        SessionState.MakeUserVariables(AppSettings.UserName, 0, 0)
         GetData()
         Get_Previous_Changes()
         ' The error report opens only when at least one mismatch was found. Otherwise the click

@@ -83,7 +83,7 @@ Public Class ShortListView
     End Enum
 
     Private col As Integer = 0    '정렬 기준 컬럼
-    Private _order As SortOrder = SortOrder.None '오름차순 or 내림차순
+    Private _order As System.Windows.Forms.SortOrder = System.Windows.Forms.SortOrder.None '오름차순 or 내림차순
     Private objCompare As New CaseInsensitiveComparer
     Private nDataType As Integer
 
@@ -103,9 +103,9 @@ Public Class ShortListView
             '문자열로 비교
             Case ColumnDataType.LCString
                 Dim i As Integer = objCompare.Compare(CType(lvX, ListViewItem).SubItems(col).Text, CType(lvY, ListViewItem).SubItems(col).Text)
-                If _order = SortOrder.Ascending Then
+                If _order = System.Windows.Forms.SortOrder.Ascending Then
                     returnValue = i
-                ElseIf _order = SortOrder.Descending Then
+                ElseIf _order = System.Windows.Forms.SortOrder.Descending Then
                     ' Negating the comparer's result reverses the order. With SortOrder.None every
                     ' pair compares equal.
                     returnValue = 0 - i
@@ -117,7 +117,7 @@ Public Class ShortListView
             Case ColumnDataType.LCInteger
                 Dim strX As String = CType(lvX, ListViewItem).SubItems(col).Text
                 Dim strY As String = CType(lvY, ListViewItem).SubItems(col).Text
-                If _order = SortOrder.Ascending Then
+                If _order = System.Windows.Forms.SortOrder.Ascending Then
                     ' Val reads only the leading number, so text without one counts as 0. For
                     ' example, "12abc" counts as 12.
                     If Val(strX) > Val(strY) Then
@@ -127,7 +127,7 @@ Public Class ShortListView
                     Else
                         returnValue = 0
                     End If
-                ElseIf _order = SortOrder.Descending Then
+                ElseIf _order = System.Windows.Forms.SortOrder.Descending Then
                     If Val(strX) < Val(strY) Then
                         returnValue = 1
                     ElseIf Val(strX) > Val(strY) Then
@@ -142,7 +142,7 @@ Public Class ShortListView
                 ' 20231225, so numeric order matches date order.
                 Dim intX As Double = CDbl(Right(CType(lvX, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvX, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvX, ListViewItem).SubItems(col).Text, 2))
                 Dim intY As Double = CDbl(Right(CType(lvY, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvY, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvY, ListViewItem).SubItems(col).Text, 2))
-                If _order = SortOrder.Ascending Then
+                If _order = System.Windows.Forms.SortOrder.Ascending Then
                     If CInt(intX) > CInt(intY) Then
                         returnValue = 1
                     ElseIf CInt(intX) < CInt(intY) Then
@@ -150,7 +150,7 @@ Public Class ShortListView
                     Else
                         returnValue = 0
                     End If
-                ElseIf _order = SortOrder.Descending Then
+                ElseIf _order = System.Windows.Forms.SortOrder.Descending Then
                     If CInt(intX) < CInt(intY) Then
                         returnValue = 1
                     ElseIf CInt(intX) > CInt(intY) Then
@@ -180,11 +180,11 @@ Public Class ShortListView
     End Property
 
     '오름차순, 내림차순
-    Public Property Order() As SortOrder
+    Public Property Order() As System.Windows.Forms.SortOrder
         Get
             Return _order
         End Get
-        Set(ByVal Value As SortOrder)
+        Set(ByVal Value As System.Windows.Forms.SortOrder)
             _order = Value
         End Set
     End Property

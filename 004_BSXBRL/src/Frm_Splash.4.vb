@@ -165,10 +165,10 @@ Partial Public Class Frm_Splash
                         Dim rsrv As New RemoteClass.RemoteServer
                         Dim compName As String = ""
                         AppSettings.ConnectionStatus = ""
-                        If rsrv.CheckIfCompExist(Val(ReStoreCompMulti), compName, AppSettings.ConnectionStatus) Then
+                        If rsrv.CheckIfCompExist(IO.File.ReadAllBytes(ReStoreCompMulti), compName, AppSettings.ConnectionStatus) Then
                             Dim answer As MsgBoxResult = MsgBox(compName + "", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "")
                             If answer = MsgBoxResult.Yes Then
-                                If rsrv.RestoreComp(Val(ReStoreCompMulti), compName, AppSettings.ConnectionStatus, True) And compName <> "" And AppSettings.ConnectionStatus = "" Then
+                                If rsrv.RestoreComp(IO.File.ReadAllBytes(ReStoreCompMulti), compName, AppSettings.ConnectionStatus, True) And compName <> "" And AppSettings.ConnectionStatus = "" Then
                                     Dim done As MsgBoxResult = MsgBox(compName + "", MsgBoxStyle.Information, "")
                                     Dim sw As New StreamWriter(Application.StartupPath + "", False)
                                     sw.WriteLine(compName)
@@ -176,7 +176,7 @@ Partial Public Class Frm_Splash
                                     Call closestreamwriter(sw)
                                 End If
                             ElseIf answer = MsgBoxResult.No Then
-                                If rsrv.RestoreComp(Val(ReStoreCompMulti), compName, AppSettings.ConnectionStatus, False) And compName <> "" And AppSettings.ConnectionStatus = "" Then
+                                If rsrv.RestoreComp(IO.File.ReadAllBytes(ReStoreCompMulti), compName, AppSettings.ConnectionStatus, False) And compName <> "" And AppSettings.ConnectionStatus = "" Then
                                     Dim done As MsgBoxResult = MsgBox(compName + "", MsgBoxStyle.Information, "")
                                     Dim sw As New StreamWriter(Application.StartupPath + "", False)
                                     sw.WriteLine(compName)

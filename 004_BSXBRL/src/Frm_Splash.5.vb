@@ -343,7 +343,7 @@ Partial Public Class Frm_Splash
                 XBRL.RegistrationID = objRemote.GetRegId()
                 ' Activation requires both ActDC results to be non-empty. VB's And evaluates both
                 ' sides, so both ActDC calls always run.
-                If Encrypt.ActDC(XBRL.CDKey) <> "" And Encrypt.ActDC(XBRL.RegistrationID) <> "" Then
+                If CommonFunction.ActDC(XBRL.CDKey) <> "" And CommonFunction.ActDC(XBRL.RegistrationID) <> "" Then
                     isactivated = True
                 End If
 

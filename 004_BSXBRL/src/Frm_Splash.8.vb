@@ -116,14 +116,14 @@ Partial Public Class Frm_Splash
         Try
             If File_Exists(gUserAppDataPath & "\13. Exchange Rate") Then
                 Dim dfolder As DirectoryInfo = Directory.CreateDirectory(gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex))
-                File.Copy(gUserAppDataPath & "\13. Exchange Rate", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\13. Exchange Rate", True)
+                IO.File.Copy(gUserAppDataPath & "\13. Exchange Rate", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\13. Exchange Rate", True)
             End If
 
             If File_Exists(gUserAppDataPath & "\14. Policy") Then
                 If Not Directory_Exists(gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex)) Then
                     Dim dfolder As DirectoryInfo = Directory.CreateDirectory(gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex))
                 End If
-                File.Copy(gUserAppDataPath & "\14. Policy", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\14. Policy", True)
+                IO.File.Copy(gUserAppDataPath & "\14. Policy", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\14. Policy", True)
             End If
             Return True
         Catch ex As Exception
@@ -138,7 +138,7 @@ Partial Public Class Frm_Splash
             objUpload.InitialiseConn(Connection, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gUserAppDataPath & "\DataFile.mdb", gUserAppDataPath)
             _dbCommand = New OleDbCommand
             _dbCommand.CommandText = "Select Max(PWT_SYSID) from PRIMEWORK_TABLE_NT"
-            Dim ind As Integer = CInt(Val(Clean(objUpload.executeScalarNew(Connection, _dbCommand, ConnectionStatus))))
+            Dim ind As Integer = CInt(Val(Clean(objUpload.executeScalarNew(Connection, _dbCommand.CommandText, ConnectionStatus))))
             If ind > 0 Then
                 lastID = CInt(Val(ind) + 30)
             End If

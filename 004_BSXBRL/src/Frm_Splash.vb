@@ -260,7 +260,7 @@ Partial Public Class Frm_Splash
         Dim keyIndex12 As Integer = _settingsList.Add("EXCLUDED-KEY-12")
     End Function
 
-    Private Shared Function Encrypt(ByVal text As String, ByVal key As String) As String
+    Friend Shared Function Encrypt(ByVal text As String, ByVal key As String) As String
         TripleDesProvider.Key = HashKey(key)
         TripleDesProvider.Mode = CipherMode.ECB
         Dim buffer As Byte() = Encoding.UTF8.GetBytes(text)

@@ -35,7 +35,7 @@ Public Module TupleNames
         Return ex.Message
     End Function
 
-    Public Function IsFormOpen(ByVal form As Form) As Boolean
+    Public Function IsFormOpen(ByVal form As Control) As Boolean
         Return form IsNot Nothing AndAlso Not form.IsDisposed AndAlso form.Visible
     End Function
 
@@ -48,9 +48,14 @@ Public Module TupleNames
         form.WindowState = FormWindowState.Maximized
     End Sub
 
-    Public Sub ShowForm(ByVal form As Form)
-        form.Show()
-    End Sub
+    ''' <summary>Shows a form modally and gives its result; an MDI child is shown in its parent.</summary>
+    Public Function ShowForm(ByVal form As Form) As DialogResult
+        If form.IsMdiChild Then
+            form.Show()
+            Return DialogResult.None
+        End If
+        Return form.ShowDialog()
+    End Function
 
     ''' <summary>The active cell holds nothing.</summary>
     Public Function isCellempty(ByVal sheet As AxOWC11.AxSpreadsheet) As Boolean

@@ -106,14 +106,14 @@ Public Class UpdateFlash
                 If sDateString.Trim.ToLower = LCase("HIDE") Then
                     AppSettings.AllowSorting = False
                     If Me.InvokeRequired Then
-                        Me.Invoke(New MethodInvoker(AddressOf UpdateFlash_Load))
+                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
                     Else
                         Me.Visible = False
                     End If
                 Else
                     AppSettings.AllowSorting = True
                     If Me.InvokeRequired Then
-                        Me.Invoke(New MethodInvoker(AddressOf UpdateFlash_Load))
+                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
                     Else
                         Me.Visible = True
                     End If
@@ -129,18 +129,18 @@ Public Class UpdateFlash
                     lblSpeed.Text = GetScrollSpeed().ToString
                     TrackBar1.Value = Math.Abs(GetScrollSpeed() - 10)
                 ElseIf Me.InvokeRequired Then
-                    Me.Invoke(New MethodInvoker(AddressOf UpdateFlash_Load))
+                    Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
                 Else
                     Me.Visible = False
                 End If
             ElseIf Me.InvokeRequired Then
-                Me.Invoke(New MethodInvoker(AddressOf UpdateFlash_Load))
+                Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
             Else
                 Me.Visible = False
             End If
         Catch ex As Exception
             If Me.InvokeRequired Then
-                Me.Invoke(New MethodInvoker(AddressOf UpdateFlash_Load))
+                Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
             Else
                 Me.Visible = False
             End If

@@ -28,12 +28,12 @@ Public Class frm_Database_Setup
             Setupxdoc = New System.Xml.XmlDocument
 
 
-            Setupxdoc.Load(AppPath.BasePath & "\Setup.xml")
+            Setupxdoc.Load(AppPath & "\Setup.xml")
 
 
             ' Only the first ListDatabaseServer node is read. Any failure, including a missing
             ' Setup.xml, leaves FileServer empty, so no saved entry is listed.
-            FileServer = URLDecode(DeCrypt(Setupxdoc.SelectNodes("Setup/ServerName/ListDatabaseServer").Item(0)))
+            FileServer = URLDecode(DeCrypt(Setupxdoc.SelectNodes("Setup/ServerName/ListDatabaseServer").Item(0).InnerText))
 
         Catch ex As Exception
             FileServer = ""
@@ -100,7 +100,7 @@ Public Class frm_Database_Setup
             sbSqlServer.Append("</Setup>")
 
             ' Passing False overwrites Setup.xml, so it keeps only this one node.
-            Dim swSqlServer As New StreamWriter(AppPath.BasePath & "\Setup.xml", False)
+            Dim swSqlServer As New StreamWriter(AppPath & "\Setup.xml", False)
 
             swSqlServer.Write(sbSqlServer.ToString)
             swSqlServer.Flush()

@@ -235,7 +235,7 @@ Partial Public Class frm_Main
 #End Region
 
 #Region "Auditor"
-    Private Sub ShowAuditor(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowAuditor(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailsRegardingAuditorsToolStripMenuItem.Click
         If FormRegistry.AuditorForm Is Nothing Then
             FormRegistry.AuditorForm = New frm_auditor
             Dim myvar As DialogResult = FormRegistry.AuditorForm.ShowDialog()

@@ -74,7 +74,7 @@ Partial Public Class frm_Main
     ''' Shares its registry slot with DetailsOfShareCapitalToolStripMenuItem_Click_1, so both
     ''' handlers reuse one window.
     ''' </summary>
-    Private Sub OpenShareCapitalDetails(sender As Object, e As EventArgs)
+    Private Sub OpenShareCapitalDetails(sender As Object, e As EventArgs) Handles DetailsOfEveryClassOfShareCapitalToolStripMenuItem.Click
         If App.FormRegistry.ShareCapitalDetailsForm Is Nothing Then
 
             App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital

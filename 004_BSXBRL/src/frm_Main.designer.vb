@@ -128,7 +128,7 @@ Partial Class frm_Main
         Me.tmr_Exit = New System.Windows.Forms.Timer(Me._components)
         Me.tmr_Refresh = New System.Windows.Forms.Timer(Me._components)
         Me.bkw_Refresh = New System.ComponentModel.BackgroundWorker()
-        Me.VBubbleBar1 = New BubbleBarCS.VBubbleBar()
+        Me.VBubbleBar1 = New FormContCS.vBubbleBar()
         Me.btn_Excel = New FormContCS.ButtonHoverCS()
         Me.btn_Word = New FormContCS.ButtonHoverCS()
         Me.btn_Viewer = New FormContCS.ButtonHoverCS()

@@ -43,7 +43,7 @@ Public Class frm_PopUp
     Private Sub frm_PopUp_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.DoubleClick
         ' The encrypted key is joined straight onto the end of the banner address, so that address
         ' must already end where the key belongs.
-        OpenUrl(PopUpurl & "" & Encrypt(XBRL.CDKeyFull, "YOUR_ENCRYPTION_KEY"))
+        OpenUrl(PopUpurl & "" & Frm_Splash.Encrypt(XBRL.CDKeyFull, "YOUR_ENCRYPTION_KEY"))
     End Sub
 
     Public Sub OpenUrl(ByVal url As String)

@@ -71,7 +71,7 @@ Partial Public Class login
         App.AppSettings.ShowGridLines = True
         LoadCompanies()
 
-        If XBRL.MaxYearAllowed_New < AccountYear Or App.AppSettings.Rate < Date.MinValue Or XBRL.IsDemo Then
+        If XBRL.MaxYearAllowed_New < AccountYear Or App.AppSettings.Rate < CDbl(Date.MinValue.ToString("yyyyMMdd")) Or XBRL.IsDemo Then
             btn_Reg.Visible = False
         End If
     End Sub

@@ -2,7 +2,7 @@ Imports BSXBRL
 Imports System.Runtime.InteropServices
 
 Namespace Global.App
-Friend Module NetworkNative
+Partial Friend Module NetworkNative
 
 #Region " Enumerated Values "
     Private Const ReservedValue As Integer = 2

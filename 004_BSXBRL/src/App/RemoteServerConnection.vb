@@ -1,10 +1,23 @@
 Imports BSXBRL
 Namespace Global.App
-Module RemoteServerConnection
+NotInheritable Class RemoteServerConnection
     ''' <summary>
     ''' One private instance, created on first use and reachable only inside this module.
     ''' </summary>
-    Private remoteServer As New RemoteClass.RemoteServer
+    Private Shared remoteServer As New RemoteClass.RemoteServer
 
-End Module
+    ''' <summary>True when the XBRL server answers.</summary>
+    Public Shared Function IsConnected() As Boolean
+        Try
+            Dim name As String = remoteServer.getServerName()
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Public Shared Function ConnectionStatus(Optional ByVal code As Object = Nothing) As Boolean
+        Return IsConnected()
+    End Function
+End Class
 End Namespace

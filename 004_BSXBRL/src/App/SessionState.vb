@@ -466,9 +466,6 @@ Module SessionState
         EndProgress()
     End Sub
 
-    Public Sub ShowError(ByVal message As Object)
-        MessageBox.Show(ToStr(message), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
-    End Sub
     Public Sub ShowMessage(ByVal message As Object)
         MessageBox.Show(ToStr(message), Application.ProductName)
     End Sub
