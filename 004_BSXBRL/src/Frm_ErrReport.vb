@@ -131,7 +131,7 @@ Public Class Frm_ErrReport
             ElseIf AppSettings.ReportKind = GetString2(21578) Then
                 drr = AppSettings.ExportData.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             Else
-                drr = FormRegistry.GenerateXml2015Form.mdl_ds.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
+                drr = FormRegistry.GenerateXml2015Form.ModelDataSet.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             End If
         Else
             drr = pag.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))

@@ -76,7 +76,7 @@ Partial Public Class frm_GenerateXml2011
                 ' Hashtable.Add throws on a key already present, and CInt throws on a value it
                 ' cannot convert. The empty Catch skips such rows, so the first row with a given
                 ' key keeps it and later duplicates are left out without notice.
-                _rowNodeTable.Add(CInt(CalendarTree.GetNodeForRow(itemName).Cells(AppHelpers.EnumLookup.GetInt(595352))), itemName.Index)
+                _rowNodeTable.Add(CInt(CalendarTree.GetNodeForRow(itemName).Cells(AppHelpers.EnumLookup.GetInt(595352)).Value), itemName.Index)
             Catch ex As Exception
             End Try
         Next
@@ -112,11 +112,11 @@ Partial Public Class frm_GenerateXml2011
 
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose(AppHelpers.EnumLookup.GetInt(595516) <> 0)
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Me.Load
         Call New FormResizer.SetTheem().ApplyTheme(Me, CType(AppHelpers.EnumLookup.GetInt(595520), FormResizer.ThemeType))
         Me.WindowState = CType(AppHelpers.EnumLookup.GetInt(595524), FormWindowState)
         LoadDataTables()

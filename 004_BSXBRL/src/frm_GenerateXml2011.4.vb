@@ -318,7 +318,7 @@ Partial Public Class frm_GenerateXml2011
     ''' Runs on the worker thread, while LoadReportAndTree touches controls and must run on the
     ''' UI thread.
     ''' </summary>
-    Private Sub HandleDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub HandleDoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw_FillTree.DoWork
 
         Try
 

@@ -49,7 +49,7 @@ Partial Public Class frm_GenerateXml2011
             Ri = CInt(Val(_rowNodeTable(Val(Id))))
             nd = CalendarTree.GetNodeForRow(CalendarTree.Rows(Ri))
             CalendarTree.CurrentCell = nd.Cells(1)
-            nd.Expanded = True
+            nd.Expand()
             _rootNode = nd
             ' Scrolls so the selected row is the top visible row.
             CalendarTree.FirstDisplayedScrollingRowIndex = Ri
@@ -61,7 +61,7 @@ Partial Public Class frm_GenerateXml2011
         BuildRowNodeTable()
     End Sub
 
-    Private Sub OnFormShown(sender As System.Object, e As System.EventArgs)
+    Private Sub OnFormShown(sender As System.Object, e As System.EventArgs) Handles Me.Shown
         Me.Close()
     End Sub
 
@@ -180,7 +180,7 @@ Partial Public Class frm_GenerateXml2011
     ''' Setting Handled to True throws the key away. While the box is empty, digits 0-9 are blocked.
     ''' After that, uppercase A-Z are blocked. Any other key passes.
     ''' </summary>
-    Private Sub OnSrn1KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnSrn1KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Srn1.KeyPress
         If UtilHelper.getValue(txt_Srn1) = "" Then
             If Asc(e.KeyChar) > 47 And Asc(e.KeyChar) < 58 Then
                 e.Handled = True  ' number
@@ -200,7 +200,7 @@ Partial Public Class frm_GenerateXml2011
         End If
     End Sub
 
-    Private Sub OnCheckBox1CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub OnCheckBox1CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' Checking the box locks txt_Srn1 and keeps its text. Unchecking clears the text and
         ' unlocks the box.
         If UtilHelper.getValue(CheckBox1) Then
@@ -211,7 +211,7 @@ Partial Public Class frm_GenerateXml2011
         End If
     End Sub
 
-    Private Sub OnChkYrOfOpCheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub OnChkYrOfOpCheckedChanged(sender As System.Object, e As System.EventArgs) Handles YearOfOperationCheck.CheckedChanged
         If UtilHelper.getValue(YearOfOperationCheck) Then
             UtilHelper.setenable(GroupBox3, True)
             UtilHelper.setenable(GroupBox4, True)

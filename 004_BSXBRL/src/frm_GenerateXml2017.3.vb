@@ -68,8 +68,8 @@ Partial Public Class frm_GenerateXml2017
             MessageBox.Show(ManifestDataHolder.GetString2(613838))
             dte_CStart.Focus()
             Return False
-        ElseIf CDbl(DateToNumber(dte_CStart.Value)) >= Val(CDbl(MaxYearAllowed_New).ToString & ManifestDataHolder.GetString2(613935)) Then
-            MessageBox.Show(ManifestDataHolder.GetString2(613944) & MaxYearAllowed_New.ToString)
+        ElseIf CDbl(DateToNumber(dte_CStart.Value)) >= Val(CDbl(XBRL.MaxYearAllowed_New).ToString & ManifestDataHolder.GetString2(613935)) Then
+            MessageBox.Show(ManifestDataHolder.GetString2(613944) & XBRL.MaxYearAllowed_New.ToString)
             dte_CStart.Focus()
             Return False
         ElseIf Not dte_CEnd.Checked Then

@@ -39,7 +39,7 @@ Partial Public Class frm_GenerateXml2017
     ''' View 2 expands every group, view 1 filters groups by XSD name, and view 0 by taxonomy name.
     ''' Any other index, including -1, leaves the tree as it is.
     ''' </summary>
-    Private Sub OnWebComboSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnWebComboSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles WebCombo1.SelectedIndexChanged
         If WebCombo1.SelectedIndex = 2 Then
             SAction.expandsAll(tgv_Taxonomy.Nodes(rownode_table), True)
 

@@ -193,7 +193,7 @@ Public Class frm_PendingIssuesOld
 
     End Sub
     'unused
-    Private Sub dataGridView1_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub dataGridView1_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dataGridView1.CellValidating
 
         Try
             If (e.ColumnIndex = 1) Then
