@@ -49,7 +49,7 @@ Partial Public Class Frm_ConditionalTags
             _remoteServer.InitialiseConn(Connection, GlobalConnection.CParam, G_STR_CLIENTNAME, G_STR_CMD_GETYOSHIKI_DAT)
             ' Only a failure of this first delete stops the save; failures in the later steps show
             ' a warning and carry on.
-            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd, ConnectionStatus), "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='100' AND   ObjectName ='" & _elementName & "'  AND Lan='" & G_STR_LANG & "' " & vbCrLf, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
+            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd.CommandText, ConnectionStatus), "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='100' AND   ObjectName ='" & _elementName & "'  AND Lan='" & G_STR_LANG & "' " & vbCrLf, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
                 Dim ret As DialogResult = MsgrWRN(ConnectionStatus)
                 Return
             End If
@@ -57,7 +57,7 @@ Partial Public Class Frm_ConditionalTags
             dbCmd.CommandText = "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='101' AND  ObjectName ='" & Replace(_elementName, "'", "''") & "' AND Lan='" & G_STR_LANG & "' "
 
             _remoteServer.InitialiseConn(Connection, GlobalConnection.CParam, G_STR_CLIENTNAME, G_STR_CMD_GETYOSHIKI_DAT)
-            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd, ConnectionStatus), "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='101' AND  ObjectName ='" & _elementName & "' AND Lan='" & G_STR_LANG & "' " & vbCrLf, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
+            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd.CommandText, ConnectionStatus), "DELETE FROM " & g_HaveManageTable & " WHERE SheetCode='101' AND  ObjectName ='" & _elementName & "' AND Lan='" & G_STR_LANG & "' " & vbCrLf, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
                 Dim ret As DialogResult = MsgrWRN(ConnectionStatus)
             End If
             dbCmd.CommandText = "INSERT INTO  " & g_HaveManageTable & " (SheetCode,ObjectName,Naiyou,Lan) VALUES (@Sheetcode,@ObjectName,@Naiyou,@Lan) "
@@ -69,7 +69,7 @@ Partial Public Class Frm_ConditionalTags
             AddParam(dbCmd, "@Lan", OleDbType.Numeric, CInt(G_STR_LANG))
 
             _remoteServer.InitialiseConn(Connection, GlobalConnection.CParam, G_STR_CLIENTNAME, G_STR_CMD_GETYOSHIKI_DAT)
-            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd, ConnectionStatus, CmdParameter(dbCmd)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
+            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd.CommandText, ConnectionStatus, CmdParameter(dbCmd)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
                 Dim ret As DialogResult = MsgrWRN(ConnectionStatus)
             End If
 
@@ -81,7 +81,7 @@ Partial Public Class Frm_ConditionalTags
             SetDBLongParam(dbCmd, "@Lan", G_STR_LANG)
 
             _remoteServer.InitialiseConn(Connection, GlobalConnection.CParam, G_STR_CLIENTNAME, G_STR_CMD_GETYOSHIKI_DAT)
-            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd, ConnectionStatus, CmdParameter(dbCmd)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
+            If ValidateReturnValue(CheckReturn(_remoteServer.ExecuteNonQueryNew(Connection, dbCmd.CommandText, ConnectionStatus, CmdParameter(dbCmd)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)), dbCmd.CommandText, SetMsgForCmd(ConnectionStatus)) = ReturnFuncErrorCode Then
                 Dim ret As DialogResult = MsgrWRN(ConnectionStatus)
             End If
 
@@ -90,7 +90,7 @@ Partial Public Class Frm_ConditionalTags
         End Try
     End Sub
 
-    Private Sub LoadEditorsFromRows(sender As Object, e As EventArgs)
+    Private Sub LoadEditorsFromRows(sender As Object, e As EventArgs) Handles Me.Load
 
         ' Quotes are doubled for the DataTable.Select filter. With no matching row the editors
         ' keep their content; with duplicate codes the last row wins.
@@ -103,6 +103,10 @@ Partial Public Class Frm_ConditionalTags
                 HtmlEditor3.BodyString = CStmt(DtR(i)(ColNaiyou))
             End If
         Next
+    End Sub
+
+    Private Sub btn_Close_Click(sender As Object, e As EventArgs) Handles btn_Close.Click
+        Me.Close()
     End Sub
 
 End Class

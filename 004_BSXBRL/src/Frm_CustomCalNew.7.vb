@@ -61,7 +61,7 @@ Partial Public Class Frm_CustomCalNew
             Next
         End If
     End Sub
-    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_taxonomy.KeyDown
         ' A modifier key plus this key expands the whole subtree under the current node, not just
         ' one level.
         If SingletonHolder2642.IsModifierPressed(e) And CInt(e.KeyCode) = EnumLookup.GetInt(439188) Then
@@ -79,7 +79,7 @@ Partial Public Class Frm_CustomCalNew
             ExpandNodeRecursively(snode)
         Next
     End Sub
-    Private Sub TaxonomyMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub TaxonomyMouseDown(sender As Object, e As MouseEventArgs) Handles DefineCalculationToolStripMenuItem.MouseDown
         ' Any exception, including one from a missing CurrentNode, is swallowed, and no row is
         ' added.
         Try
@@ -159,7 +159,7 @@ Partial Public Class Frm_CustomCalNew
     ''' ReloadDataSet runs after either path, even after an exception, so the cached table always
     ''' reflects the server afterwards.
     ''' </summary>
-    Private Sub SaveCalculations(sender As Object, e As EventArgs)
+    Private Sub SaveCalculations(sender As Object, e As EventArgs) Handles btn_Save.Click
         Try
             Dim intloc As Integer = EnumLookup.GetInt(439324)
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ReportPath, AppPaths2.GetSetting(), EnumLookup.GetInt(439328))
@@ -241,7 +241,7 @@ Frm_Load:
         ReloadDataSet()
     End Sub
 
-    Private Sub OnNodeSelected(sender As Object, e As EventArgs)
+    Private Sub OnNodeSelected(sender As Object, e As EventArgs) Handles Button1.Click
         Try
 
 
@@ -259,7 +259,7 @@ Frm_Load:
         LoadRowsIntoGrid()
     End Sub
 
-    Private Sub DeleteCalendar(sender As Object, e As EventArgs)
+    Private Sub DeleteCalendar(sender As Object, e As EventArgs) Handles btn_Reset.Click
         ' Nothing is deleted unless the user confirms the dialog.
         If CInt(MessageBox.Show(ManifestDataHolder.GetString2(537521), ManifestDataHolder.GetString2(122216), CType(EnumLookup.GetInt(439576), MessageBoxButtons), CType(EnumLookup.GetInt(439580), MessageBoxIcon))) = EnumLookup.GetInt(439584) Then
             ' This connection is opened with ConnectionString and SourcePath, unlike the
@@ -304,7 +304,7 @@ Frm_Load:
 
     End Sub
 
-    Private Sub ApplyFilter(sender As Object, e As EventArgs)
+    Private Sub ApplyFilter(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
         ' An empty filter rebuilds the full tree instead of an empty filtered one.
         If StringConverter2.AsString(TextBox1.Text) = "" Then
             BuildTaxonomyTree(Nothing)

@@ -71,7 +71,7 @@ Public Class Frm_ShowDetails2013
         Dim tmpNode As TreeGridNode = node
         Dim idx As Integer = 0
         'frm_TaxTrial 科目名稱欄位
-        With frm_TaxTrial
+        With frm_TagTrial
 
             idx = .tgv_Taxonomy.Columns(strAccountTitle).Index
 

@@ -192,4 +192,8 @@ Again:
     Private Sub Frm_ShowDetailsConsolidation_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
     End Sub
 
+    Private Sub btn_Close_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
+        Me.Close()
+    End Sub
+
 End Class
