@@ -206,7 +206,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' lookup threshold, each of the eleven other cells whose text fails IsDelimitedNumbers gets
     ''' the alert font colour. The closing message box shows whether or not anything was marked.
     ''' </summary>
-    Private Sub HighlightEmptyCells(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HighlightEmptyCells(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim j As Integer
         For j = EnumLookup.GetInt(32400) To EnumLookup.GetInt(32416) Step EnumLookup.GetInt(32412)
             ' The key cell is tested on the length of its value, the other cells on the text from
@@ -428,7 +428,7 @@ Partial Public Class Frm_InTangibleAsstets
         FontSetter3.SetSize(Label29, EnumLookup.GetInt(32912))
     End Sub
 
-    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Dispose(True)
     End Sub
 

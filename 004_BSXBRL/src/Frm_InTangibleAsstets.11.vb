@@ -8,7 +8,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Any exception stops the remaining load steps and is discarded. Later settings such as
     ''' sheet protection and the timer state are then not applied.
     ''' </summary>
-    Private Sub OnFormLoad4(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad4(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             FormTextSetter.SetText(Me, ManifestDataHolder.GetString2(23425))
             TimerIntervalHelper.SetInterval(Timer1, ManifestKeyHolder.GetInt(32920))
@@ -35,11 +35,11 @@ Partial Public Class Frm_InTangibleAsstets
         End Try
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As EventArgs)
+    Private Sub OnFormClosing(sender As Object, e As EventArgs) Handles btn_Close.Click
         FormCloser.CloseForm(Me)
     End Sub
 
-    Private Sub OnBeforeContextMenu(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub OnBeforeContextMenu(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         ' The menu passed by reference is replaced with Nothing before the spreadsheet can
         ' show it.
         ByRefSetter.SetValue(e.menu, Nothing)
@@ -88,7 +88,7 @@ Partial Public Class Frm_InTangibleAsstets
         Return result
     End Function
 
-    Private Sub RefreshStatus(sender As Object, e As EventArgs)
+    Private Sub RefreshStatus(sender As Object, e As EventArgs) Handles ExcelObj.SelectionChange
         ' Label38 is reset on every call before any check, so no status from an earlier
         ' selection stays visible unless it is rebuilt below.
         BackColorSetter.SetBackColor(Label38, ColorFactory.FromRgb(ManifestKeyHolder.GetInt(33032), ManifestKeyHolder.GetInt(33036), ManifestKeyHolder.GetInt(33040)))
@@ -425,7 +425,7 @@ Partial Public Class Frm_InTangibleAsstets
         End Try
     End Sub
 
-    Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only this one command triggers the clearing and recalculation steps. Every other
         ' command passes through unchanged.
         If NullChecker.Matches(e.command, ManifestKeyHolder.GetInt(33724), ManifestKeyHolder.GetInt(33728) <> 0) Then
@@ -453,7 +453,7 @@ Partial Public Class Frm_InTangibleAsstets
         HandleKeyDown(sender, Nothing)
     End Sub
 
-    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Both bounds are exclusive. Inside them the typed text is parsed, and the Double
             ' replaces the final value of the edit, so these cells hold numbers rather than
@@ -510,7 +510,7 @@ Partial Public Class Frm_InTangibleAsstets
 
     End Sub
 
-    Private Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One column and key combination is excluded from all of the flag handling below.
         If Not (CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33820) And e.keyCode = ManifestKeyHolder.GetInt(33824)) Then
             Try

@@ -237,7 +237,7 @@ Partial Public Class Frm_InTangibleAsstets
     End Function
 
 
-    Private Sub HandleReloadClick(sender As Object, e As EventArgs)
+    Private Sub HandleReloadClick(sender As Object, e As EventArgs) Handles MyBase.Shown
         LayoutLabels()
     End Sub
 
@@ -246,12 +246,12 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Both mouse handlers pass Nothing as the event arguments, so HandleKeyDown is reached without
     ''' key data.
     ''' </summary>
-    Private Sub HandleCellMouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub HandleCellMouseUp(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseUp
         HandleKeyDown(App.ValueUnwrapper.GetObject(sender), Nothing)
     End Sub
 
 
-    Private Sub HandleCellMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub HandleCellMouseDown(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseDown
         HandleKeyDown(App.ValueUnwrapper.GetObject(sender), Nothing)
     End Sub
 
@@ -270,7 +270,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Works on AxSpreadsheet1, not ExcelObj, moving across columns of one configured row.
     ''' rowCounter only counts iterations, and columnIndex selects the cell.
     ''' </summary>
-    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             If App.SingletonHolder265.IsProtected(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(34220) <> 0)
@@ -331,7 +331,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Replaces the typed value through the ByRef before the edit commits. Both page branches do
     ''' the same work. If parsing throws, the value stays as typed.
     ''' </summary>
-    Private Sub HandleEndEdit2(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit2(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             Dim amount As Double
             If _pageIndex = App.ManifestKeyHolder.GetInt(34268) Or _pageIndex = App.ManifestKeyHolder.GetInt(34272) Then
@@ -447,7 +447,7 @@ Partial Public Class Frm_InTangibleAsstets
     End Function
 
 
-    Private Sub HandleRefreshClick(sender As Object, e As EventArgs)
+    Private Sub HandleRefreshClick(sender As Object, e As EventArgs) Handles btn_Reset.Click
         ' The template is copied first so the formulas filled next land on the fresh sheet.
         CopyTemplateSheet()
         FillFormulas(App.ManifestKeyHolder.GetInt(34620))

@@ -8,7 +8,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Delegate Sub WorkerCallback()
 
 #Region "AI Private Function"
-    Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The four key-given columns get the flag False and every other column gets True.
         If AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34624) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34628) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34632) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34636) Then
             Handler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, False)
@@ -23,7 +23,7 @@ Partial Public Class Frm_InTangibleAsstets
         Dim rs As DialogResult = objfrmComments.ShowDialog()
     End Sub
 
-    Private Sub CopyAiSheetToMain(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyAiSheetToMain(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             If ExcelObj.ActiveSheet.ProtectContents Then
                 Handler.SetSheetFlag(ExcelObj.ActiveSheet, True)
@@ -48,7 +48,7 @@ Partial Public Class Frm_InTangibleAsstets
         ExcelObj.BringToFront()
     End Sub
 
-    Private Sub HandleAiCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleAiCheckChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IncludeAdjustmentsCheck.CheckedChanged
         Try
             If IncludeAdjustmentsCheck.Checked Then
                 AiGroupBox.Visible = True
@@ -95,7 +95,7 @@ Partial Public Class Frm_InTangibleAsstets
         End Try
     End Sub
 
-    Private Sub ResetAiPanel(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResetAiPanel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
         AiGroupBox.Visible = False
         AiGroupBox.SendToBack()
         ExcelObj.BringToFront()
@@ -110,11 +110,11 @@ Partial Public Class Frm_InTangibleAsstets
         FormatHeaderRows()
     End Sub
 
-    Private Sub OnCommandExecuted(ByVal sender As System.Object, ByVal f As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecuted(ByVal sender As System.Object, ByVal f As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         FormatHeaderRows()
     End Sub
 
-    Private Sub OnAiKeyDown(ByVal sender As Object, ByVal f As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnAiKeyDown(ByVal sender As Object, ByVal f As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' The flag is cleared only for Delete in the three key-given panel columns.
         If f.keyCode = Windows.Forms.Keys.Delete And (Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34788) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34792) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34796)) Then
             Handler.SetSheetFlag(Excel_AI.ActiveSheet, False)
@@ -137,7 +137,7 @@ Partial Public Class Frm_InTangibleAsstets
 #End Region
 
 #Region "Defined sub Excel handlers= Event Declarations "
-    Private Sub OnActivated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         If _isLoaded Then
             ConnectServer()
             Try
@@ -449,7 +449,7 @@ Partial Public Class Frm_InTangibleAsstets
         End Try
     End Sub
 
-    Private Sub RunBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub RunBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillData.DoWork
         ' On a worker thread, SetupWorkbook is queued on the UI thread without waiting. From the
         ' UI thread, Invoke runs it synchronously. The ActiveX spreadsheet is only touched from
         ' the thread that owns the form.
@@ -464,14 +464,14 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Runs after the background setup and repeats the formatting and panel copy done in the load
     ''' path.
     ''' </summary>
-    Private Sub OnBackgroundWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnBackgroundWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillData.RunWorkerCompleted
         ApplyCellFormats()
         If IncludeAdjustmentsCheck.Checked Then
             CopyAiSheetToMain(sender, e)
         End If
     End Sub
 
-    Private Sub OnTimerTick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnTimerTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Disabled first so the one-off setup is not repeated by a later tick.
         Timer1.Enabled = False
         SetupWorkbook()
@@ -511,7 +511,7 @@ Partial Public Class Frm_InTangibleAsstets
         FormRegistry.MainForm.ShowMenuFor2012(Nothing)
     End Sub
 
-    Private Sub OnCheckBox1Changed(sender As Object, e As EventArgs)
+    Private Sub OnCheckBox1Changed(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         ' Nothing is saved while _isDirty is False. Otherwise a checked box saves 1 and an
         ' unchecked box saves 0.
         If _isDirty Then

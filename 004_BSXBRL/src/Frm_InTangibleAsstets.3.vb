@@ -145,7 +145,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Form load handler. It resets the totals and rebuilds the sheet, then sends each filled
     ''' row, exports and reloads the datasets, and finally tells the user the load is done.
     ''' </summary>
-    Private Sub OnFormLoad3(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoad3(ByVal sender As Object, ByVal e As EventArgs) Handles btn_save.Click
         _totalAmountOne = EnumLookup.GetConstant(27436)
         _totalAmountTwo = EnumLookup.GetConstant(27444)
         _netValue = EnumLookup.GetConstant(27452)

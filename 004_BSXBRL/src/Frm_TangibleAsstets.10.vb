@@ -273,7 +273,7 @@ Partial Public Class Frm_TangibleAsstets
         FormatRowFonts()
     End Sub
 
-    Private Sub ColorAlertRows(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ColorAlertRows(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         For xc As Integer = AppHelpers.EnumLookup.GetInt(44400) To AppHelpers.EnumLookup.GetInt(44416) Step AppHelpers.EnumLookup.GetInt(44412)
             ' Only rows whose key-column text is longer than the threshold are checked. Each of
             ' the eleven value columns is tested separately, so one row can have several cells

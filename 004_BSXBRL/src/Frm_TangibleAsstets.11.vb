@@ -106,13 +106,13 @@ Partial Public Class Frm_TangibleAsstets
         Call AppHelpers.FontSetter3.SetFont(Label29, AppHelpers.ManifestKeyHolder.GetInt(44912))
     End Sub
 
-    Private Sub Frm_TangibleAsstets_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Frm_TangibleAsstets_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' The form is disposed while it is still closing. The disposing flag comes from the
         ' manifest.
         Dispose(AppHelpers.ManifestKeyHolder.GetInt(44916) <> 0)
     End Sub
 
-    Private Sub Frm_TangibleAsstets_Load(sender As Object, e As EventArgs)
+    Private Sub Frm_TangibleAsstets_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Call AppHelpers.FormTextSetter.SetText(Me, AppHelpers.ManifestDataHolder.GetString2(23327))
             Call AppHelpers.TimerIntervalHelper.SetInterval(Timer1, AppHelpers.ManifestKeyHolder.GetInt(44920))
@@ -143,16 +143,16 @@ Partial Public Class Frm_TangibleAsstets
         End Try
     End Sub
 
-    Private Sub ShowMouseCoordinates(sender As Object, e As MouseEventArgs)
+    Private Sub ShowMouseCoordinates(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseMove
         ' Only the X coordinate of the mouse is shown, appended to a prefix string.
         Call AppHelpers.LabelTextSetter.SetText(Label131, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(67122), AppHelpers.SharedInstance53.GetX(e).ToString()))
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As EventArgs)
+    Private Sub CloseForm(sender As Object, e As EventArgs) Handles btn_Close.Click
         Call AppHelpers.FormCloser.Close(Me)
     End Sub
 
-    Private Sub OnBeforeContextMenu(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub OnBeforeContextMenu(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         Call AppHelpers.ByRefSetter.Assign(e.menu, Nothing)
     End Sub
 
@@ -206,7 +206,7 @@ Partial Public Class Frm_TangibleAsstets
         Return result
     End Function
 
-    Private Sub RefreshStatus(sender As Object, e As EventArgs)
+    Private Sub RefreshStatus(sender As Object, e As EventArgs) Handles ExcelObj.SelectionChange
         ' Label38 is reset before any test, so details from the previously selected cell never
         ' remain when the new cell does not qualify.
         Call AppHelpers.BackColorSetter.SetBackColor(Label38, AppHelpers.ColorFactory.FromRgb(AppHelpers.ManifestKeyHolder.GetInt(45032), AppHelpers.ManifestKeyHolder.GetInt(45036), AppHelpers.ManifestKeyHolder.GetInt(45040)))

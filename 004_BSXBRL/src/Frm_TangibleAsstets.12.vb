@@ -26,14 +26,14 @@ Partial Public Class Frm_TangibleAsstets
                                 ' _currentYear 2 or 3; every other case uses two decimals.
                                 If _currentYear = 2 Or _currentYear = 3 Then
                                     ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).NumberFormat = "0"
-                                    ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0")
+                                    ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Strings.Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0")
                                 Else
                                     ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).NumberFormat = "0.00"
-                                    ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0.00")
+                                    ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Strings.Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0.00")
                                 End If
                             Else
                                 ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).NumberFormat = "0.00"
-                                ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0.00")
+                                ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value = Strings.Format(ComputeAdjustedValue(CStr(ExcelObj.ActiveSheet.Rows.Item(row).Cells(col).Value)), "0.00")
                             End If
                         End If
                     Next
@@ -45,7 +45,7 @@ Partial Public Class Frm_TangibleAsstets
 
     End Sub
 
-    Private Sub OnCommandExecute2(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute2(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         If e.command = OWC11.OCCommandId.ocCommandDelete Then
             If False = AiCheckBox.Checked Then
                 ' D1 to D7 are cleared from the top and the loop stops at the first blank cell, so
@@ -69,7 +69,7 @@ Partial Public Class Frm_TangibleAsstets
         HandleKeyDown(sender, Nothing)
     End Sub
 
-    Private Sub HandleCellEndEdit(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleCellEndEdit(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Only rows 7 to 9 are adjusted.
             If ExcelObj.ActiveCell.Row > 6 And ExcelObj.ActiveCell.Row < 10 Then
@@ -128,7 +128,7 @@ Partial Public Class Frm_TangibleAsstets
         End Try
     End Sub
 
-    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         If ExcelObj.ActiveCell.Row <> 1 Then
             Try
 

@@ -210,17 +210,17 @@ Partial Public Class Frm_TangibleAsstets
         End Try
     End Function
 
-    Private Sub OnFormShown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormShown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         LayoutLabels()
     End Sub
 
-    Private Sub OnCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseDown
         ' HandleKeyDown receives Nothing as its event arguments from both mouse handlers, so it
         ' must not depend on them.
         HandleKeyDown(sender, Nothing)
     End Sub
 
-    Private Sub OnCellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnCellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseUp
         HandleKeyDown(sender, Nothing)
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class Frm_TangibleAsstets
     ''' After a spreadsheet command, each non-empty cell along one row is either blanked, when it
     ''' matches a fixed marker, or given a number format and rewritten with its adjusted value.
     ''' </summary>
-    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
 
         Try
             ' This handler works on AxSpreadsheet1, while the other handlers use ExcelObj.
@@ -281,7 +281,7 @@ Partial Public Class Frm_TangibleAsstets
         FillReportHeaders(ManifestKeyHolder.GetInt(46348))
     End Sub
 
-    Private Sub OnEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub OnEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             If _currentYear = ManifestKeyHolder.GetInt(46352) Or _currentYear = ManifestKeyHolder.GetInt(46356) Then
                 ' finalValue is passed by reference, so this replaces the value the spreadsheet

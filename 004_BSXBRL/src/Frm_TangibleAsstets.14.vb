@@ -112,12 +112,12 @@ Partial Public Class Frm_TangibleAsstets
     ''' The used range is copied before FillReportHeaders runs, so the headers are written on top of
     ''' the copied content.
     ''' </summary>
-    Private Sub HandleLoad(sender As Object, e As EventArgs)
+    Private Sub HandleLoad(sender As Object, e As EventArgs) Handles btn_Reset.Click
         CopyUsedRangeFromWorkbook()
         FillReportHeaders(ManifestKeyHolder.GetInt(46704))
     End Sub
 
-    Private Sub ToggleSummaryProtection(sender As Object, e As EventArgs)
+    Private Sub ToggleSummaryProtection(sender As Object, e As EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' Four columns select one flag value and every other active cell gets the other, so the
         ' flag is rewritten each time this runs.
         If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46708) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46712) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46716) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46720) Then
@@ -135,7 +135,7 @@ Partial Public Class Frm_TangibleAsstets
         Dim dialresult As DialogResult = DialogRunner.ShowDialog(pendingForm)
     End Sub
 
-    Private Sub SyncAiSheetRows(sender As Object, e As EventArgs)
+    Private Sub SyncAiSheetRows(sender As Object, e As EventArgs) Handles btn_OK.Click
         Try
             ' The flag on ExcelObj is changed before any writes, and only when it is currently
             ' set.
@@ -160,7 +160,7 @@ Partial Public Class Frm_TangibleAsstets
         ControlRefresher2.RefreshControl(ExcelObj)
     End Sub
 
-    Private Sub HandleAiToggle(sender As Object, e As EventArgs)
+    Private Sub HandleAiToggle(sender As Object, e As EventArgs) Handles AiCheckBox.CheckedChanged
         Try
             If SharedInstanceType057.GetChecked(AiCheckBox) Then
 
@@ -220,7 +220,7 @@ Partial Public Class Frm_TangibleAsstets
 
     End Sub
 
-    Private Sub ResetAiGroup(sender As Object, e As EventArgs)
+    Private Sub ResetAiGroup(sender As Object, e As EventArgs) Handles btn_HideGrp.Click
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(46856) <> 0)
         ExcelCleanup.Run(AiGroupBox)
         ControlRefresher2.RefreshControl(ExcelObj)
@@ -235,11 +235,11 @@ Partial Public Class Frm_TangibleAsstets
         FormatRowFonts()
     End Sub
 
-    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         FormatRowFonts()
     End Sub
 
-    Private Sub OnSheetKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSheetKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only this one key, pressed in one of the three listed columns, sets the flag. Other keys
         ' leave it unchanged.
         If e.keyCode = ManifestKeyHolder.GetInt(46868) And (CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46872) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46876) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46880)) Then
@@ -261,7 +261,7 @@ Partial Public Class Frm_TangibleAsstets
         End If
     End Sub
 
-    Private Sub OnSaveClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles WebCombo1.SelectedIndexChanged
         ' The first click only sets _isLoaded. The reload below runs from the second click on.
         If _isLoaded Then
             ' This call is outside the Try, so an exception here leaves the sheets untouched and
@@ -499,7 +499,7 @@ Partial Public Class Frm_TangibleAsstets
         End Try
     End Sub
 
-    Private Sub HandleDoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub HandleDoWork(sender As Object, e As DoWorkEventArgs) Handles bkw_FillData.DoWork
         ' Off the form's thread, RefreshAll is started through AsyncInvoker and the handler
         ' returns without waiting on asyncResult. On the form's thread it runs through SyncInvoker
         ' before the handler returns.
@@ -513,14 +513,14 @@ Partial Public Class Frm_TangibleAsstets
     ''' <summary>
     ''' Styles and the AI sync run here, once the worker reports completion.
     ''' </summary>
-    Private Sub HandleWorkCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub HandleWorkCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillData.RunWorkerCompleted
         ApplyCellStyles()
         If SharedInstanceType057.GetChecked(AiCheckBox) Then
             SyncAiSheetRows(sender, e)
         End If
     End Sub
 
-    Private Sub OnTimerTick(sender As Object, e As EventArgs)
+    Private Sub OnTimerTick(sender As Object, e As EventArgs) Handles Timer1.Tick
         SingletonHolder3842.SetEnabled(Timer1, ManifestKeyHolder.GetInt(47144) <> 0)
         RefreshAll()
         VisibilitySetter.SetVisible(ExcelObj, ManifestKeyHolder.GetInt(47148) <> 0)
@@ -559,7 +559,7 @@ Partial Public Class Frm_TangibleAsstets
         End If
     End Sub
 
-    Private Sub HandleCheckBoxChanged(sender As Object, e As EventArgs)
+    Private Sub HandleCheckBoxChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         ' Nothing is sent unless _isDirty is set. The checked state only selects which of the two
         ' values is saved.
         If _isDirty Then

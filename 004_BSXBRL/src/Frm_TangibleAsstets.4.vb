@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Public Class Frm_TangibleAsstets
     Inherits Form
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles btn_save.Click
         _accumulatedAmount1 = AppHelpers.EnumLookup.GetConstant(39352)
         _accumulatedAmount2 = AppHelpers.EnumLookup.GetConstant(39360)
         _accumulatedAmount3 = AppHelpers.EnumLookup.GetConstant(39368)

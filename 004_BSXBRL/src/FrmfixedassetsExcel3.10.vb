@@ -354,7 +354,7 @@ Partial Public Class FrmfixedassetsExcel3
 
     End Sub
 
-    Private Overloads Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Overloads Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' The form is disposed from inside its own closing event, so nothing that runs later in
         ' the close may use its controls or either spreadsheet.
         Me.Dispose(EnumLookup.GetInt(69632) <> 0)

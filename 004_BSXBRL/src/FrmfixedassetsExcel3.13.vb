@@ -113,7 +113,7 @@ End Function
         FormatSheets()
         WriteSheetHeaders(App.ManifestKeyHolder.GetInt(71436))
     End Sub
-    Private Sub ToggleSheetLock(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleSheetLock(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The active cell is fetched and resolved up to four times here. Each resolve reads the
         ' sheet at that moment.
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71440) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71444) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71448) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71452) Then
@@ -132,7 +132,7 @@ End Function
         f.SendOption(_pendingOption)
         Dim dr As DialogResult = App.DialogRunner.ShowDialog(f)
     End Sub
-    Private Sub CopyAiRows(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyAiRows(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             ' The flag on the main sheet is changed only when it is currently set, so writes below
             ' reach the cells.
@@ -217,7 +217,7 @@ End Function
         End Try
 
     End Sub
-    Private Sub ResetAiGroup(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ResetAiGroup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
 
         ' The group box is hidden and the main sheet is raised again, mirroring the end of
         ' CopyAiRows.

@@ -124,7 +124,7 @@ Partial Public Class FrmfixedassetsExcel3
         End Try
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles btn_save.Click
         _leftMargin = ManifestKeyHolder.GetConstant(63852)
         _depreciationTotal = ManifestKeyHolder.GetConstant(63860)
         _netTotal = ManifestKeyHolder.GetConstant(63868)

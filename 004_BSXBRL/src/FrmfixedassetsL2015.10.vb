@@ -151,7 +151,7 @@ Partial Class FrmfixedassetsL2015
 
     End Sub
 
-    Private Sub MarkFilledRows(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MarkFilledRows(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' colno holds the row number that is appended to each column letter. The loop checks rows
         ' 4 to 6 and runs at least once.
@@ -358,13 +358,13 @@ Partial Class FrmfixedassetsL2015
         Label29.Width = ManifestKeyHolder.GetInt(57600)
     End Sub
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Me.Dispose(True)
 
     End Sub
 
 
-    Private Sub InitializeWindow(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InitializeWindow(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Timer1.Interval = ManifestKeyHolder.GetInt(57608)
 
@@ -386,18 +386,18 @@ Partial Class FrmfixedassetsL2015
 
     End Sub
 
-    Private Sub ShowMouseLocation(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ShowMouseLocation(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseMove
         ' Only the X coordinate is shown.
         Label131.Text = "鼠标所在的 X 坐标: " & e.X.ToString()
 
     End Sub
 
-    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 
 
-    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent)
+    Private Sub OnBeforeContextMenu(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_BeforeContextMenuEvent) Handles ExcelObj.BeforeContextMenu
         ' Clearing the menu removes the context menu the spreadsheet control was about to show.
         e.menu.Value = Nothing
     End Sub

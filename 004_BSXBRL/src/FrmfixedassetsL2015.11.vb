@@ -7,7 +7,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Shows the note for the active cell, toggles the adjustment panel, sets the sheet flag
     ''' and may start the asset report, in that order.
     ''' </summary>
-    Private Sub RefreshStatus(sender As Object, e As EventArgs)
+    Private Sub RefreshStatus(sender As Object, e As EventArgs) Handles ExcelObj.SelectionChange
         ' Color, text and visibility are reset on every call, so a note from a previously
         ' selected cell never stays on screen.
         App.BackColorSetter.SetBackColor(Label38, App.ColorFactory.FromRgb(App.ManifestKeyHolder.GetInt(57696), App.ManifestKeyHolder.GetInt(57700), App.ManifestKeyHolder.GetInt(57704)))
@@ -261,7 +261,7 @@ Partial Public Class FrmfixedassetsL2015
         End Try
     End Sub
 
-    Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only the command matching key 58268 triggers clearing, reformatting and filling.
         ' Other commands pass through untouched.
         If App.NullChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(58268), App.ManifestKeyHolder.GetInt(58272) <> 0) Then
@@ -294,7 +294,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Rewrites the edited value as a parsed number and blanks entries whose row label is not
     ''' allowed under the current FieldLabel.
     ''' </summary>
-    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             ' Both bounds are exclusive: the column must lie strictly between keys 58296 and
             ' 58300.
@@ -356,7 +356,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Reparses a non-empty amount when one of six key codes is pressed inside the amount
     ''' columns.
     ''' </summary>
-    Private Overloads Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Overloads Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' The whole handler is skipped for one cell type combined with one key code.
         If Not (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58392) And e.keyCode = App.ManifestKeyHolder.GetInt(58396)) Then
             Try

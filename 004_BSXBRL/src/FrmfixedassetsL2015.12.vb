@@ -274,15 +274,15 @@ Partial Public Class FrmfixedassetsL2015
     ''' A refresh request only lays out the labels again. Cell contents and colours are left as they
     ''' are.
     ''' </summary>
-    Private Sub OnRefreshRequested(sender As System.Object, e As System.EventArgs)
+    Private Sub OnRefreshRequested(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
         LayoutLabels()
     End Sub
-    Private Sub OnMouseClickCell(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseClickCell(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseDown
         ' Clicks reuse the key-down handler with Nothing as its event arguments, so OnExcelKeyDown
         ' must not read its second parameter on this path.
         OnExcelKeyDown(ValueUnwrapper.GetObject(sender), Nothing)
     End Sub
-    Private Sub OnMouseDoubleClickCell(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnMouseDoubleClickCell(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseUp
         ' Same routing as a single click. A double click is treated as a key-down with no
         ' arguments.
         OnExcelKeyDown(ValueUnwrapper.GetObject(sender), Nothing)
@@ -295,7 +295,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' After a spreadsheet command, re-reads one row across a fixed run of columns on
     ''' AxSpreadsheet1 and rewrites each filled cell in the number format chosen by EditMode.
     ''' </summary>
-    Private Sub OnCommandExecuted(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecuted(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             ' The same flag change as in RunAssetReport, made before any cell on this sheet is
             ' rewritten.
@@ -347,7 +347,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Rewrites e.finalValue, so the cell commits the value from ParseAssetValue, boxed as a
     ''' Double, instead of the typed text.
     ''' </summary>
-    Private Sub OnCellEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub OnCellEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles AxSpreadsheet1.EndEdit
         Try
             If EditMode = ManifestKeyHolder.GetInt(58884) Or EditMode = ManifestKeyHolder.GetInt(58888) Then
                 ByRefSetter.SetValue(e.finalValue, DoubleBoxer.Box(ParseAssetValue(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))))

@@ -116,7 +116,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Sheets are formatted before they are filled, so the fill writes into cells that already
     ''' carry their layout.
     ''' </summary>
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Reset.Click
         FormatReportSheets()
         FillAssetSheets(App.ManifestKeyHolder.GetInt(59236))
     End Sub
@@ -125,7 +125,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Protection on AxSpreadsheet1 follows the type of the active cell. One of two flag values is
     ''' written on every call, so the earlier state never carries over.
     ''' </summary>
-    Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
 
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59240) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59244) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59248) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59252) Then
             App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59256) <> 0)
@@ -139,8 +139,8 @@ Partial Public Class FrmfixedassetsL2015
     ''' Loads both asset queries into _assetDataSet and prepares an empty work folder under the base
     ''' path.
     ''' </summary>
-    Private Sub LoadDataSets(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim server As RemoteClass.RemoteServer
+    Private Sub LoadDataSets(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_LoadData.Click
+        Dim server As New RemoteClass.RemoteServer
         Try
             ' The connection is initialised again before each query, each time with a different
             ' final argument.
@@ -172,7 +172,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' <summary>
     ''' sender and e are never read, which is why OnFormLoad2 can pass Nothing.
     ''' </summary>
-    Private Sub FillExcelData(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FillExcelData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             ' Protection is switched off first because the loop below writes into ExcelObj.
             If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
@@ -206,7 +206,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Checking shows the adjustment group. Unchecking asks before any adjustment data is thrown
     ''' away.
     ''' </summary>
-    Private Sub OnAiCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAiCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AdjustmentCheckBox.CheckedChanged
 
         Try
             If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
@@ -272,7 +272,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' Puts the main grid back in front. The checkbox state is changed only when a set Excel_AI
     ''' cell is empty.
     ''' </summary>
-    Private Sub ResetAiGroup(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResetAiGroup(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
         App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(59400) <> 0)
         App.ExcelCleanup.SendToBack(AiGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
@@ -288,11 +288,11 @@ Partial Public Class FrmfixedassetsL2015
         FormatDataRows()
     End Sub
 
-    Private Sub OnCommandExecuted2(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecuted2(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles Excel_AI.CommandExecute
         FormatDataRows()
     End Sub
 
-    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         If e.keyCode = App.ManifestKeyHolder.GetInt(59412) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59416) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59420) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59424)) Then
             App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59428) <> 0)
         End If
@@ -320,7 +320,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' <summary>
     ''' The first call only sets _isLoading. Every later call does the full reload.
     ''' </summary>
-    Private Sub ReloadWorkbook(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ReloadWorkbook(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebCombo1.SelectedIndexChanged
         If _isLoading = True Then
             ' This call is outside the Try, so a failure to connect or load is not caught here.
             ConnectAndLoadAssets()
@@ -544,7 +544,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' DoWork runs on a worker thread and InitializeReport touches controls, so the call is
     ''' marshalled to the UI thread.
     ''' </summary>
-    Private Sub StartBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub StartBackgroundWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillData.DoWork
         If App.InvokeChecker.InvokeRequired(Me) Then
             ' BeginInvoke returns without waiting for InitializeReport to finish.
             App.AsyncInvoker.BeginInvoke(Me, New ExecuteCallback(AddressOf InitializeReport))
@@ -553,7 +553,7 @@ Partial Public Class FrmfixedassetsL2015
         End If
     End Sub
 
-    Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillData.RunWorkerCompleted
         ApplyStateFormatting()
         If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
             ' RunWorkerCompletedEventArgs derives from EventArgs, so it can be passed here.
@@ -562,7 +562,7 @@ Partial Public Class FrmfixedassetsL2015
         End If
     End Sub
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         App.SingletonHolder3842.SetEnabled(Timer1, App.ManifestKeyHolder.GetInt(59628) <> 0)
         InitializeReport()
         App.VisibilitySetter.SetVisible(ExcelObj, App.ManifestKeyHolder.GetInt(59632) <> 0)

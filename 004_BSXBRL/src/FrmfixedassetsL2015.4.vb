@@ -11,7 +11,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' detail values. Any exception inside the Try skips every later step, including closing the
     ''' wait form and the final message.
     ''' </summary>
-    Private Sub FormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
         ToleranceLow = EnumLookup.GetConstant(52140)
         ToleranceMid = EnumLookup.GetConstant(52148)
         ToleranceHigh = EnumLookup.GetConstant(52156)

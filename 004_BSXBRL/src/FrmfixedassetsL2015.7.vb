@@ -40,7 +40,7 @@ Partial Public Class FrmfixedassetsL2015
                             Dim sr As DataRow()
                             ' One pass runs per stored row at the parent's position, so duplicate
                             ' stored rows repeat the same prompt.
-                            sr = tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asfbdr & "' ")
+                            sr = tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asfbdr & "' ")
                             Dim ectyoor As DataRow
                             For Each ectyoor In sr
                                 Dim asder As ArrayList
@@ -48,8 +48,8 @@ Partial Public Class FrmfixedassetsL2015
                                 Dim Esrd As Integer = ProjectXML_L1_parts_Find(asder.Item(2))
                                 ' Select(...)(0) throws when no row matches. The outer Catch then
                                 ' shows the error and the function returns False.
-                                Dim label1 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asfbdr & "' ")(0).Item("data"))
-                                Dim label2 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asder.Item(2) & "' ")(0).Item("data"))
+                                Dim label1 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asfbdr & "' ")(0).Item("data"))
+                                Dim label2 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asder.Item(2) & "' ")(0).Item("data"))
                                 ' VB's Or evaluates both sides, so both GetAssetList calls always
                                 ' run. The prompt fires when the later row's item 3, or its found
                                 ' part, equals the stored entry's item 3.
@@ -71,17 +71,17 @@ Partial Public Class FrmfixedassetsL2015
 
                             Next
                             Dim sr1 As DataRow()
-                            sr1 = tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asfbdr & "' ")
+                            sr1 = tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asfbdr & "' ")
                             Dim erty As DataRow
                             For Each erty In sr1
                                 Dim asder As ArrayList
                                 asder = GetAssetList(ExcelObj.Cells(d, c).Value)
                                 Dim Esrd As Integer = ProjectXML_L1_parts_Find(asder.Item(2))
-                                Dim label1 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asfbdr & "' ")(0).Item("data"))
-                                Dim label2 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & asder.Item(2) & "' ")(0).Item("data"))
+                                Dim label1 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asfbdr & "' ")(0).Item("data"))
+                                Dim label2 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & asder.Item(2) & "' ")(0).Item("data"))
                                 ' Esrd must resolve to a stored position, or this lookup throws
                                 ' like the ones above.
-                                Dim label3 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetDataSet & "' and Position='" & Esrd & "' ")(0).Item("data"))
+                                Dim label3 As String = ProjectXML_L1_parts_Label(tagmemberfoldart_CSXBRLforms1.Select("formno='" & AssetId & "' and Position='" & Esrd & "' ")(0).Item("data"))
                                 ' Unlike the first pass, this one ignores Esrd and matches on item
                                 ' 3 alone. Its message names both the found part and the later
                                 ' row's part.
@@ -113,7 +113,7 @@ Partial Public Class FrmfixedassetsL2015
             For a = 11 To 15
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
                     If COLT1_formdata1.Count > 0 Then
                         ' Braces and '#' are stripped before parsing, so GetAssetList sees only
                         ' the delimited items.
@@ -131,7 +131,7 @@ Partial Public Class FrmfixedassetsL2015
                 c = 11
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
 
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
@@ -152,7 +152,7 @@ Partial Public Class FrmfixedassetsL2015
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
 
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
 
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
@@ -169,7 +169,7 @@ Partial Public Class FrmfixedassetsL2015
             For a = 44 To 52
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
                         Dim cmd1202 As String = ertys
@@ -184,7 +184,7 @@ Partial Public Class FrmfixedassetsL2015
             For a = 58 To 62
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
                         Dim cmd1202 As String = ertys
@@ -201,7 +201,7 @@ Partial Public Class FrmfixedassetsL2015
 
 
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
 
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
@@ -218,7 +218,7 @@ Partial Public Class FrmfixedassetsL2015
             For a = 44 To 52
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
                         Dim cmd1202 As String = ertys
@@ -236,7 +236,7 @@ Partial Public Class FrmfixedassetsL2015
             For a = 58 To 62
                 Dim cmd As String = ExcelObj.Cells(a, c).Value
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
                         Dim cmd1202 As String = ertys
@@ -252,7 +252,7 @@ Partial Public Class FrmfixedassetsL2015
 
 
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
 
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
@@ -271,7 +271,7 @@ Partial Public Class FrmfixedassetsL2015
 
 
                 If ExcelObj.Cells(a, c).Value <> Nothing Then
-                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetDataSet & "' and Position='" & a & "'"))
+                    Dim COLT1_formdata1 As DataRow() = db_Connect.tagData2015.Select(("formno='" & AssetId & "' and Position='" & a & "'"))
 
                     If COLT1_formdata1.Count > 0 Then
                         Dim ertys As String = COLT1_formdata1(0).Item("data").Replace("{", "").Replace("}", "").Replace("#", "")
@@ -365,7 +365,7 @@ Partial Public Class FrmfixedassetsL2015
             Next
             ' The adjustment sheet is checked only when the box is ticked. Rows 11–30 are read for
             ' each logical column 12–20, mapped through IsNumberCol.
-            If AdjustmentCheckBox Then
+            If AdjustmentCheckBox.Checked Then
                 For i = 12 To 20
                     For j = 11 To 30
                         ' The first empty name in column 11 ends the row scan for that column.

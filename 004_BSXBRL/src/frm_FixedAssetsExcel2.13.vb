@@ -131,7 +131,7 @@ Partial Public Class frm_FixedAssetsExcel2
         WriteHeaders(ManifestKeyHolder.GetInt(303856))
     End Sub
 
-    Private Sub UpdateSheetVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSheetVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The active cell's type is resolved anew for each of the four comparisons. One flag value
         ' is used for these types, the other for all the rest.
         If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303860) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303864) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303868) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303872) Then
@@ -232,7 +232,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' The group box is hidden and refreshed before the check state is looked at.
     ''' </summary>
-    Private Sub ApplyAiGroupState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyAiGroupState(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(304008) <> 0)
         ExcelCleanup.Apply(AiGroupBox)
         ControlRefresher2.Refresh(ExcelObj)

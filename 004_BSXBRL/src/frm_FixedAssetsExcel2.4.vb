@@ -95,7 +95,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' The order matters. Margins and the start row are set first, then headers, labels and row
     ''' formatting are laid out. Only after that is the sheet validated and data sent to the server.
     ''' </summary>
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
         LeftMargin = GetConstant(296320)
         TopMargin = GetConstant(296328)
         BottomMargin = GetConstant(296336)

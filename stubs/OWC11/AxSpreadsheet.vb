@@ -141,11 +141,20 @@ Namespace AxOWC11
 
     Public Class AxSpreadsheet
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designer brackets its settings with these; the control needs no deferred set-up.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Friend ReadOnly View As New DataGridView()
         Private ReadOnly _sheets As Worksheets
         Private _viewable As String = ""
         Friend CopySource As Range
+        ''' <summary>A range copied in another program (the Excel stand-in): what a paste takes when this control copied nothing.</summary>
+        Friend Shared Clipboard As Range
 
         Public Event CommandExecute As ISpreadsheetEventSink_CommandExecuteEventHandler
         Public Event EndEdit As ISpreadsheetEventSink_EndEditEventHandler
@@ -265,7 +274,10 @@ Namespace AxOWC11
         End Sub
 
         Friend Sub PasteAt(ByVal target As Range)
-            If CopySource Is Nothing Then Return
+            If CopySource Is Nothing Then
+                If Clipboard IsNot Nothing Then Clipboard.PasteTo(target) : ShowSheet()
+                Return
+            End If
             CopySource.PasteTo(target)
             If CutPending Then
                 CopySource.Clear()

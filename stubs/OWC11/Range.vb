@@ -393,15 +393,16 @@ Namespace OWC11
         End Sub
 
         ''' <summary>Copies the cells to Destination, or to the control's clipboard for a later Paste.</summary>
-        Public Sub Copy(Optional ByVal Destination As Object = Nothing)
+        Public Function Copy(Optional ByVal Destination As Object = Nothing) As Object
             Dim target As Range = TryCast(Destination, Range)
             If target Is Nothing Then
                 Dim app As AxOWC11.AxSpreadsheet = TryCast(Sheet.Application, AxOWC11.AxSpreadsheet)
-                If app IsNot Nothing Then app.CopySource = Me
-                Return
+                If app IsNot Nothing Then app.CopySource = Me Else AxOWC11.AxSpreadsheet.Clipboard = Me
+                Return True
             End If
             PasteTo(target)
-        End Sub
+            Return True
+        End Function
 
         Friend Sub PasteTo(ByVal target As Range)
             Dim copies As New List(Of Tuple(Of Integer, Integer, CellData))

@@ -5,18 +5,10 @@ Imports System.Text.RegularExpressions
 Imports RemoteClass
 Imports App
 
-Namespace Global.FENTELOR
 Partial Public Class Frm_TangibleAsstets
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents ExcelObj As AxOWC11.AxSpreadsheet
-    Friend WithEvents WebCombo1 As WebControl.WebCombo
-    Friend WithEvents AiCheckBox As System.Windows.Forms.CheckBox
 
-    Dim RowIndexes As ArrayList
-    Dim _command As OleDbCommand
-    Dim ReportName As String
-    Dim _accumulatedAmount1, _accumulatedAmount2, _accumulatedAmount3 As Double
 
     Private Function IsSeparatedCodeList(ByVal WhereStr As String) As Boolean
         If CountChecker.GetLength(StringConverter2.AsString(WhereStr)) = ManifestKeyHolder.GetInt(42824) And App.StringComparer.CompareString(WhereStr, ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(42828) <> 0) = ManifestKeyHolder.GetInt(42832) Or CountChecker.GetLength(StringConverter2.AsString(WhereStr)) = ManifestKeyHolder.GetInt(42836) Then
@@ -242,4 +234,3 @@ Partial Public Class Frm_TangibleAsstets
     End Sub
 
 End Class
-End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class RowCountHelper
+        Public Shared Function Count(items) As Integer
+            Return items.Count
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,36 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BSXBRL
+Imports Xunit
+
+''' <summary>The fixed-asset schedules (tangible and intangible assets) driven through their forms' own handlers.</summary>
+Public Class FixedAssetsTests
+    Private Shared Function Field(Of T)(ByVal form As Form, ByVal name As String) As T
+        Return CType(form.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form), T)
+    End Function
+
+    Private Shared Sub Click(ByVal button As Button)
+        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(button, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub TangibleResetPastesTheTemplateWorkbookIntoSheet11100()
+        Dim template As String = Path.Combine(AppGlobals.ApplicationPath, "Temp.xls")
+        Dim book As New AxOWC11.AxSpreadsheet()
+        book.ActiveSheet.Range("A1").Value = "Land"
+        book.ActiveSheet.Range("B1").Value = 1200
+        File.WriteAllText(template, book.XMLData)
+        Try
+            Using form As New Frm_TangibleAsstets(), closer As New DialogCloser(form)
+                Dim sheet As AxOWC11.AxSpreadsheet = Field(Of AxOWC11.AxSpreadsheet)(form, "ExcelObj")
+                sheet.ActiveSheet.Name = "11100"
+                Click(Field(Of Button)(form, "btn_Reset"))
+                Assert.Equal("Land", CStr(sheet.Worksheets("11100").Range("B24").Value))
+                Assert.Equal("1200", CStr(sheet.Worksheets("11100").Range("C24").Value))
+            End Using
+        Finally
+            File.Delete(template)
+        End Try
+    End Sub
+End Class
