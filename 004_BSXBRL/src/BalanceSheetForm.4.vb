@@ -54,7 +54,7 @@ Partial Public Class BalanceSheetForm
         For Each Item As TreeGridNode In TreeGridView2.Nodes
             If Not CStr(Clean(Item.Cells(ColType1).Value)) = "" Then
                 Row = dt.NewRow()
-                Row(ColLabel) = NumberConverter.Format(Clean(ToKey(Item.Tag)))
+                Row(ColLabel) = NumberConverter.Format(Clean(KeyConverter.ToKey(Item.Tag)))
                 Row(ColParent) = 0
                 If Item.Level = 2 Then
                     Row(ColType) = NumberConverter.Format(Clean(Item.Cells(ColLiaType1).Value))
@@ -78,7 +78,7 @@ Partial Public Class BalanceSheetForm
     ''' </summary>
     Private Sub SaveandPost(ByVal dt As DataTable, ByVal StatementType As String)
         _remoteServer.InitialiseConn(Connection, ConnectionString & SourcePath, SQLDB.DbName)
-        Dim CompanyId As Integer = GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, "Delete from " & TableSummary & " Where Type='" & StatementType & "' And Prefix='" & Prefix & "'", ConnectionStatus))
+        Dim CompanyId As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, "Delete from " & TableSummary & " Where Type='" & StatementType & "' And Prefix='" & Prefix & "'", ConnectionStatus))
         Dim cmd As New OleDbCommand
         ' OleDb binds parameters by position, not by name. This Add order must match the
         ' placeholder order in the insert query.
@@ -93,7 +93,7 @@ Partial Public Class BalanceSheetForm
             cmd.Parameters(ColParent).Value = dr(ColParent)
             cmd.Parameters("Type").Value = dr(ColType)
             cmd.Parameters(ColValue).Value = dr(ColValue)
-            If GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, query, ConnectionStatus, Cmd_Master(cmd))) = 0 Or CStr(ConnectionStatus) <> "" Then
+            If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, query, ConnectionStatus, Cmd_Master(cmd))) = 0 Or CStr(ConnectionStatus) <> "" Then
             End If
         Next
     End Sub
@@ -105,8 +105,8 @@ Partial Public Class BalanceSheetForm
     Private Sub CollectNodeRows(ByRef dt As DataTable, ByVal Row As TreeGridNode)
         For Each Item As TreeGridNode In Row.Nodes
             Dim dr As DataRow = dt.NewRow()
-            dr(ColLabel) = NumberConverter.Format(Clean(ToKey(Item.Tag)))
-            dr(ColParent) = NumberConverter.Format(Clean(ToKey(Row.Tag)))
+            dr(ColLabel) = NumberConverter.Format(Clean(KeyConverter.ToKey(Item.Tag)))
+            dr(ColParent) = NumberConverter.Format(Clean(KeyConverter.ToKey(Row.Tag)))
             If Item.Level = 2 Then
                 dr(ColType) = NumberConverter.Format(Clean(Item.Cells(ColLiaType).Value))
             Else

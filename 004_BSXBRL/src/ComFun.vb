@@ -17,4 +17,14 @@ Public Class ComFun
     Public Function GetCommandString(ByVal cmd As OleDbCommand) As String
         Return cmd.CommandText
     End Function
+
+    ''' <summary>Frm_CompanyMas.8.vb: the command's text joins the list of statements the cache depends on.</summary>
+    Public Sub SetCacheDependency(ByVal cmd As OleDbCommand, ByVal dependencies As List(Of String))
+        dependencies.Add(cmd.CommandText)
+    End Sub
+
+    ''' <summary>Frm_CompanyMas.8.vb: a new command for a save on the named company database.</summary>
+    Public Function CreateDatabaseCommand(ByVal dbName As String) As OleDbCommand
+        Return New OleDbCommand()
+    End Function
 End Class

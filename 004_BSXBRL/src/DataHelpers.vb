@@ -93,6 +93,11 @@ Public Module DataHelpers
     Public Function Get_InputValue(ByVal ctrl As Control) As String
         Return ctrl.Text
     End Function
+
+    ''' <summary>Frm_CompanyMas.8.vb: a value the save already holds as text.</summary>
+    Public Function Get_InputValue(ByVal value As String) As String
+        Return value
+    End Function
     Public Function GetWebCombo(ByVal combo As Control) As String
         Return combo.Text
     End Function

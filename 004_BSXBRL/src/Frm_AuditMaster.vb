@@ -529,7 +529,7 @@ Public Class Frm_AuditMaster
         End Try
     End Sub
 
-    Private Sub cmb_country_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_country_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_country.Click
         If cmb_country.SelectedIndex = 0 Then
             fillstate()
         Else

@@ -111,6 +111,46 @@ Public Module MasterConstants
     Public Function SetParameter(ByVal command As OleDbCommand) As Byte()
         Return App.SessionState.SerializeParameters(command)
     End Function
+    ''' <summary>frm_Captcha_New.vb: True when another open form of the same type is already shown.</summary>
+    Public Function CheckForm(ByVal frm As Form) As Boolean
+        For Each f As Form In Application.OpenForms
+            If f IsNot frm AndAlso f.GetType() Is frm.GetType() Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>frm_Captcha_New.vb: puts a table the caller built into a data set of its own name.</summary>
+    Public Function CreateTableDB(ByVal table As DataTable) As DataSet
+        If table.DataSet IsNot Nothing Then Return table.DataSet
+        Dim ds As New DataSet(table.TableName)
+        ds.Tables.Add(table)
+        Return ds
+    End Function
+
+    ''' <summary>frm_Captcha_New.vb: the drop shadow is a window class style set only inside a form's
+    ''' CreateParams, so from outside the form this leaves it as it is.</summary>
+    Public Sub EnableShadow(ByVal frm As Form)
+    End Sub
+    ''' <summary>Frm_CompanyMas.8.vb: a server answer as a number, 0 for Nothing or DBNull.</summary>
+    Public Function ConvNull(ByVal value As Object, ByVal mode As RemoteClass.ActionMode, ByVal option1 As Integer) As Integer
+        If value Is Nothing OrElse IsDBNull(value) Then Return 0
+        Return CInt(value)
+    End Function
+
+    ''' <summary>Frm_CompanyMas.8.vb: whether a save step passed.</summary>
+    Public Function CheckError(ByVal passed As Boolean) As Boolean
+        Return passed
+    End Function
+
+    ''' <summary>Frm_CompanyMas.8.vb: the connection string of a database named under a folder.</summary>
+    Public Function Get_ConnectionsString(ByVal folder As String, ByVal dbName As String) As String
+        Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & folder & dbName
+    End Function
+
+    ''' <summary>Frm_CompanyMas.8.vb: the query text as the existence check takes it.</summary>
+    Public Function _46p(ByVal text As String) As String
+        Return text
+    End Function
 End Module
 
 ''' <summary>Frm_DelCompany.vb: the kinds of database a connection string is built for.</summary>

@@ -485,7 +485,7 @@ Namespace OWC11
             If app IsNot Nothing Then app.PasteAt(Me)
         End Sub
 
-        Public Sub Merge()
+        Public Sub Merge(Optional ByVal Across As Boolean = False)
         End Sub
 
         Public Sub AutoFit()

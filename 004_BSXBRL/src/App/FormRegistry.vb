@@ -37,7 +37,7 @@ Friend Module FormRegistry
         TagMapNodesForm As Frm_TagMapNodes,
         NoteForm As frm_Note,
         ShowControlForm As frm_ShowCtlr,
-        LoginForm As login,
+        LoginForm As Object,
         CompanyBackupForm As frm_CompBackup,
         AddFootNoteForm As frm_AddFootNote,
         DesignationMasterForm As Frm_Designationmas,

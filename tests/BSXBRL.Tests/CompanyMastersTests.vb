@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports BSXBRL
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>Company masters (issue 11): the company prefill from the registry portal by CIN.</summary>
+Public Class CompanyMastersTests
+
+    ''' <summary>A registry portal stand-in on loopback: a captcha image, then the company page; it keeps each request.</summary>
+    Private NotInheritable Class PortalStandIn
+        Public ReadOnly Listener As New TcpListener(IPAddress.Loopback, 0)
+        Public ReadOnly Requests As New List(Of String)
+        Public Page As String
+
+        Public Sub Start()
+            Listener.Start()
+            Dim t As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
+            t.Start()
+        End Sub
+
+        Private Sub Serve()
+            Try
+                Do
+                    Using c As TcpClient = Listener.AcceptTcpClient(), s As NetworkStream = c.GetStream()
+                        Dim r As New StreamReader(s, Encoding.ASCII)
+                        Dim head As String = r.ReadLine(), line As String, length As Integer
+                        Do
+                            line = r.ReadLine()
+                            If line.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then length = CInt(line.Substring(15))
+                        Loop Until line = ""
+                        Dim body(length - 1) As Char
+                        If length > 0 Then r.ReadBlock(body, 0, length)
+                        SyncLock Requests : Requests.Add(head & " " & New String(body)) : End SyncLock
+                        Dim payload As Byte()
+                        If head.Contains("captcha.do") Then
+                            Using bmp As New Drawing.Bitmap(8, 8), ms As New MemoryStream()
+                                bmp.Save(ms, Drawing.Imaging.ImageFormat.Png) : payload = ms.ToArray()
+                            End Using
+                        Else
+                            payload = Encoding.UTF8.GetBytes(Page)
+                        End If
+                        Dim header As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & payload.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                        s.Write(header, 0, header.Length) : s.Write(payload, 0, payload.Length)
+                    End Using
+                Loop
+            Catch ex As Exception
+            End Try
+        End Sub
+    End Class
+
+    ''' <summary>Sends the portal's https address to the loopback stand-in, for this test only.</summary>
+    Private NotInheritable Class ToLoopback
+        Implements IWebRequestCreate
+        Public Shared Port As Integer
+        Public Function Create(uri As Uri) As WebRequest Implements IWebRequestCreate.Create
+            Return WebRequest.CreateHttp("http://127.0.0.1:" & Port & uri.PathAndQuery)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub PrefillReadsTheCompanyFromThePortalPageAfterTheCaptcha()
+        Dim portal As New PortalStandIn With {.Page =
+            "<html><body><table><tr><td>City or Town</td></tr></table><table><tr>" &
+            "<td> Registered Office Address of the Company</td><td> CORPORATE IDENTITY NUMBER</td><td>U72200MH2009PTC123456</td>" &
+            "<td> BASIC DETAILS OF COMPANY</td><td>ACME PRIVATE LIMITED</td><td> CLASS OF COMPANY</td><td>Private</td>" &
+            "</tr></table></body></html>"}
+        portal.Start()
+        ToLoopback.Port = CType(portal.Listener.LocalEndpoint, IPEndPoint).Port
+        WebRequest.RegisterPrefix("https://www.mca.gov.in/", New ToLoopback())
+        Try
+            Dim com As Cls_ComPrefil
+            Using New DialogCloser()
+                com = New CompanyPrefill().GetComDetails("U72200MH2009PTC123456")
+            End Using
+            Assert.Equal("ACME PRIVATE LIMITED", com.Company_Name)
+            Assert.Equal("Private", com.Class_of_Company)
+            Assert.Equal("U72200MH2009PTC123456", com.CIN)
+            Assert.StartsWith("GET /mcafoportal/captcha.do", portal.Requests(0))
+            Assert.Contains("companyID=U72200MH2009PTC123456&userEnteredCaptcha=", portal.Requests(1))
+        Finally
+            portal.Listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LedgerPickerListsOnlyLedgersWithoutChildrenOfTheChosenSide()
+        Dim t As New DataTable("TBSCHLDR")
+        t.Columns.Add("BSIDlink", GetType(String)) : t.Columns.Add("trial", GetType(Integer)) : t.Columns.Add("cslink", GetType(Double))
+        t.Columns.Add("gllink", GetType(String)) : t.Columns.Add("clbalance", GetType(Double)) : t.Columns.Add("bsclass", GetType(String))
+        t.Rows.Add("A", 0, 0, "Current assets", 10, "") : t.Rows.Add("A", 0, 10, "Cash", 11, "")
+        t.Rows.Add("A", 0, 10, "Bank", 12, "") : t.Rows.Add("L", 0, 0, "Loans", 20, "")
+        Dim ds As New DataSet() : ds.Tables.Add(t)
+        Dim f As New Frm_Ledger()
+        f.SendOption(ds, 1, "A", "L", 300, 0, 0)
+        f.Show()
+        Dim box As TextBox = CType(f.Controls.Find("txt_ledger", True)(0), TextBox)
+        box.Text = "x" : box.Text = ""
+        Dim list As ListView = CType(f.Controls.Find("lst_ledger", True)(0), ListView)
+        Assert.Equal({"Cash", "Bank"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())
+        f.Close()
+    End Sub
+End Class
