@@ -190,13 +190,6 @@ Public NotInheritable Class break
     End Function
 End Class
 
-Public NotInheritable Class Func_System
-    ''' <summary>Sets the opacity of the overlay form, if one is open.</summary>
-    Public Shared Sub CloseOpacity(ByVal opacity As Double)
-        If App.FormRegistry.OpacityForm IsNot Nothing AndAlso Not App.FormRegistry.OpacityForm.IsDisposed Then App.FormRegistry.OpacityForm.Opacity = opacity
-    End Sub
-End Class
-
 ''' <summary>The entries of the note form; the main window gives it a new table each time it opens one.</summary>
 Public NotInheritable Class NoteState
     Public Shared Entries As Hashtable
