@@ -87,7 +87,7 @@ Partial Public Class frm_TagTrial
         MultiVoucherForm.SendOption(1, 0, 0)
         Dim dlgResult As DialogResult = MultiVoucherForm.ShowDialog()
         Dim conn As OleDbConnection = Nothing
-        Call OpenTrialConnection(conn)
+        Call LoadVoucherData(conn)
         Call FillTrialTree()
         Call SplitSelectedEntries()
         Call RebuildTallyTree()

@@ -11,26 +11,6 @@ Partial Class frm_NewTagging1
     Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
 
     ''' <summary>
-    ''' Opening or closing a branch moves the rows below it, so the map from node id to row index
-    ''' (_rowIdTable) is rebuilt after each.
-    ''' </summary>
-    Private Sub trv_Cal_NodeExpanded(ByVal sender As Object, ByVal e As AdvancedDataGridView.ExpandedEventArgs) Handles AccountTree.NodeExpanded
-        MapNodeRows()
-    End Sub
-
-    Private Sub trv_Cal_NodeCollapsed(ByVal sender As Object, ByVal e As AdvancedDataGridView.CollapsedEventArgs) Handles AccountTree.NodeCollapsed
-        MapNodeRows()
-    End Sub
-
-    Private Sub MapNodeRows()
-        _rowIdTable = New Hashtable
-        For Each r As DataGridViewRow In AccountTree.Rows
-            Dim id As Double = Val(CStr(AccountTree.GetNodeForRow(r).Cells(AppHelpers.EnumLookup.GetInt(308796)).Value))
-            If Not _rowIdTable.ContainsKey(id) Then _rowIdTable.Add(id, r.Index)
-        Next
-    End Sub
-
-    ''' <summary>
     ''' Appends one line per call; the True argument keeps earlier content and creates the file when
     ''' it does not exist.
     ''' </summary>

@@ -269,7 +269,7 @@ Partial Public Class frm_NewTagging1
             ' No menu is shown for an empty column 17. When it is shown, it opens at the stored
             ' mouse coordinates.
             If XRBRL(AccountTree.CurrentNode.Cells(17).Value) <> "" Then
-                ShowMenu(ContextMenuStrip1, AccountTree, _mouseX, _mouseY)
+                ContextMenuShower.ShowMenu(ContextMenuStrip1, AccountTree, _mouseX, _mouseY)
             End If
         End If
     End Sub

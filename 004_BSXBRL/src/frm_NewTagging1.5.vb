@@ -285,7 +285,7 @@ Partial Public Class frm_NewTagging1
         bkw_FillTree.Dispose()
     End Sub
 
-    Private Sub OnTreeDataChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTreeDataChanged(ByVal sender As Object, ByVal e As EventArgs) Handles EditToolStripMenuItem.Click
         Try
             ' This searches the input editor for the node's ColId text and moves focus there. Any
             ' failure is ignored.

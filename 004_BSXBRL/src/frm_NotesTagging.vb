@@ -14,8 +14,9 @@ Public Class frm_NotesTagging
     End Sub
     Public Function SaveData(ByVal _ElementName As String, ByVal _Data As String) As Boolean
         Dim oCmd As New OleDbCommand()
-        oCmd.Parameters.AddWithValue(glb_FB_Parameter & "ElementName", _ElementName)
+        ' Parameters bind by position: the update names @Data before @ElementName.
         oCmd.Parameters.AddWithValue(glb_FB_Parameter & "Data", _Data)
+        oCmd.Parameters.AddWithValue(glb_FB_Parameter & "ElementName", _ElementName)
         oCmd.Parameters.AddWithValue(glb_FB_Parameter & "UserId", CStr(DefaultDateFormat))
         Dim sql As String = "Update Elements_Master set Data=@Data Where ElementName=@ElementName"
         Dim lobjRet As Object = objWebService.ExecuteNonQueryNew(ReportSubtitle,
@@ -26,7 +27,8 @@ Public Class frm_NotesTagging
             Return False
         End If
         ' Runs only after the update succeeds, so the history row holds the newly saved Data; it
-        ' reuses oCmd to bind the same ElementName.
+        ' reuses oCmd to bind the same ElementName, which comes first once @Data is dropped.
+        oCmd.Parameters.RemoveAt(0)
         sql = "insert into Element_History Select * from Elements_Master Where ElementName=@ElementName"
         lobjRet = objWebService.ExecuteNonQueryNew(ReportSubtitle,
                                         sql, LastMessage, GetLobParameter(oCmd))

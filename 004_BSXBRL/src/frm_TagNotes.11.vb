@@ -27,9 +27,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode='" & dr("PHCDCode").ToString & "'"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -37,9 +37,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=" & dr("COACode").ToString
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -47,9 +47,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode='" & dr("PHCDCode").ToString & "' and COA_CODE=" & dr("COACode").ToString
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -58,9 +58,9 @@ Partial Public Class frm_TagNotes
                 cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=" & dr("COACode").ToString
                 cmdinsert.CommandTimeout = 600
                 cmdinsert.CommandType = CommandType.StoredProcedure
-                _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                 Else
                     MessageBox.Show(ConnectionStatus)
                 End If
@@ -71,9 +71,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode='" & dr("PHCDCode").ToString & "'"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -81,9 +81,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=" & dr("COACode").ToString
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -91,9 +91,9 @@ Partial Public Class frm_TagNotes
                     cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode='" & dr("PHCDCode").ToString & "' and COA_CODE=" & dr("COACode").ToString
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -102,9 +102,9 @@ Partial Public Class frm_TagNotes
                 cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=" & dr("COACode").ToString
                 cmdinsert.CommandTimeout = 600
                 cmdinsert.CommandType = CommandType.StoredProcedure
-                _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                 Else
                     MessageBox.Show(ConnectionStatus)
                 End If
@@ -113,17 +113,17 @@ Partial Public Class frm_TagNotes
             For Each dr As DataRow In TagTable.Rows
                 If Trim(LookupNormalizedNote(Val(dr("BankTemplateCode")))) = "Not Found" Then
                     cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
                     cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -133,17 +133,17 @@ Partial Public Class frm_TagNotes
             For Each dr As DataRow In Prevdt.Rows
                 If Trim(LookupNormalizedNote(Val(dr("BankTemplateCode")))) = "Not Found" Then
                     cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
                     cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
-                    _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+                    _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -154,16 +154,16 @@ Partial Public Class frm_TagNotes
             cmdinsert.CommandTimeout = 600
             cmdinsert.CommandType = CommandType.Text
             TagData.Tables("Template_Cal_Elements").Rows.Clear()
-            _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
-            _remoteServer.GetDataSet(Connection, "Select * from CT_Template_Cal", ConnectionStatus, TagData, "Template_Cal_Elements")
+            _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+            _remoteServer.GetDataSet(AppSettings.Connection, "Select * from CT_Template_Cal", ConnectionStatus, TagData, "Template_Cal_Elements")
 
             TagData.Tables("Elements").Rows.Clear()
             TagData.Tables("Elements_Variables").Rows.Clear()
-            _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
-            _remoteServer.GetDataSet(Connection, "Select * from Elements", ConnectionStatus, TagData, "Elements")
+            _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+            _remoteServer.GetDataSet(AppSettings.Connection, "Select * from Elements", ConnectionStatus, TagData, "Elements")
 
-            _remoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
-            _remoteServer.GetDataSet(Connection, "Select * from CT_Template_CAL_Nodes", ConnectionStatus, TagData, "Elements_Variables")
+            _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
+            _remoteServer.GetDataSet(AppSettings.Connection, "Select * from CT_Template_CAL_Nodes", ConnectionStatus, TagData, "Elements_Variables")
 
         Catch ex As Exception
         End Try

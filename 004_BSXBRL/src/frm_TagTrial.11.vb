@@ -132,7 +132,7 @@ Partial Public Class frm_TagTrial
                                 ' Only leaves are marked as mapped, and only when the lookup table
                                 ' has a row for this key and amount.
                                 If MainDataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(dRow(ManifestDataHolder.GetString2(218258))) & ManifestDataHolder.GetString2(459503) & amt).Length > EnumLookup.GetInt(351800) Then
-                                    MarkMappedNode(n)
+                                    MarkNodeTagged(n)
                                 End If
                                 ApplySubtotalStyle(n)
                             End If

@@ -268,7 +268,7 @@ Partial Public Class frm_TagTrial
                 If CStr(AppHelpers.SessionState.Clean(dr(Html.影響を与える数値))) <> "" Then
                     tallyNode = FindTallyNode(CStr(dr(Html.影響を与える数値)))
                     If tallyNode IsNot Nothing Then
-                        ClearLinkedNode(tallyNode)
+                        ClearNodeLink(tallyNode)
                     End If
                 End If
 

@@ -68,7 +68,7 @@ Partial Public Class frm_TagTrial
                             _lastNode = Nothing
                             SaveTagChanges()
                         End If
-                        UpdateTallyNode(tgv_Tally.CurrentNode)
+                        RefreshTallyNodes(tgv_Tally.CurrentNode)
                     ElseIf result = EnumLookup.GetInt(354728) Then
                         If CInt(MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441),
                                   CType(EnumLookup.GetInt(354732), MessageBoxButtons), CType(EnumLookup.GetInt(354736), MessageBoxIcon))) = EnumLookup.GetInt(354740) Then
@@ -90,7 +90,7 @@ Partial Public Class frm_TagTrial
                                 _lastNode = Nothing
                                 SaveTagChanges()
                             End If
-                            UpdateTallyNode(Nothing)
+                            RefreshTallyNodes(Nothing)
                         End If
                     End If
                 End If

@@ -156,7 +156,7 @@ Partial Public Class frm_TagTrial
     Private Sub OnRefreshClick(ByVal e As Object, ByVal f As System.EventArgs) Handles btn_Refresh.Click
         RefreshTrialTree()
         FillTrialTree()
-        RefreshTaxonomyTree()
+        RebuildTaxonomyTree()
 
     End Sub
 
@@ -169,7 +169,7 @@ Partial Public Class frm_TagTrial
             If MessageBox.Show("Do you want to remove mapping of all tagged elements of the previous year?", "Remove Mapping", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
                 mdl_DB_Year = CInt(Original)
                 ClearBlockOfSingleRef(mdl_DB_Year, True)
-                RefreshTaxonomyTree()
+                RebuildTaxonomyTree()
                 RecalculateBalances()
                 Exit Sub
             End If
@@ -177,7 +177,7 @@ Partial Public Class frm_TagTrial
             If MessageBox.Show("Do you want to remove mapping of all tagged elements of the current year?", "Remove Mapping", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
                 mdl_DB_Year = CInt(Current)
                 ClearBlockOfSingleRef(mdl_DB_Year, True)
-                RefreshTaxonomyTree()
+                RebuildTaxonomyTree()
                 RecalculateBalances()
                 Exit Sub
             End If

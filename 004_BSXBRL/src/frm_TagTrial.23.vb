@@ -283,7 +283,7 @@ Partial Public Class frm_TagTrial
         ' one root node for Nodes(0).
         SessionState.ShowProgress(EnumLookup.GetInt(360408), _nodeIndexPaths.Count)
         Dim conn As OleDbConnection = Nothing
-        LoadTaxonomyData(conn)
+        LoadTaxonomyTable(conn)
         RefreshNodeCells(tgv_Taxonomy.Nodes(0))
         SessionState.HideProgress()
     End Sub
@@ -315,7 +315,7 @@ Partial Public Class frm_TagTrial
         Dim conn As OleDbConnection = Nothing
         ' Tally data is reloaded from the source before the trees are refilled, so the new account
         ' appears.
-        LoadTallyData(conn)
+        LoadVoucherData(conn)
         Call FillTrialTree()
         Call SplitSelectedEntries()
     End Sub

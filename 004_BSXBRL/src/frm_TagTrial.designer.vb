@@ -1139,7 +1139,7 @@ Partial Class frm_TagTrial
     Private WithEvents WebCombo1 As WebControl.WebCombo
     Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Private WithEvents tgv_Tally As AdvancedDataGridView.TreeGridView
+    Friend WithEvents tgv_Tally As AdvancedDataGridView.TreeGridView
     Friend WithEvents TName As AdvancedDataGridView.TreeGridColumn
     Private WithEvents clm_Glcode As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents TBalanceType As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -1149,7 +1149,7 @@ Partial Class frm_TagTrial
     Private WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private WithEvents tgv_Taxonomy As AdvancedDataGridView.TreeGridView
+    Friend WithEvents tgv_Taxonomy As AdvancedDataGridView.TreeGridView
     Friend WithEvents ElementName As AdvancedDataGridView.TreeGridColumn
     Private WithEvents clm_Notes As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents Year1 As System.Windows.Forms.DataGridViewTextBoxColumn

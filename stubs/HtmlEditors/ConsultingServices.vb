@@ -39,9 +39,10 @@ Namespace Microsoft.ConsultingServices.HtmlEditor
             End Set
         End Property
 
-        Public ReadOnly Property HtmlAdapter As HtmlEditorControl
+        ''' <summary>The document, for a reader that walks its HTML.</summary>
+        Public ReadOnly Property HtmlAdapter As System.IO.TextReader
             Get
-                Return Me
+                Return New System.IO.StringReader(DocumentHtml)
             End Get
         End Property
 

@@ -6,26 +6,9 @@ Imports RemoteClass
 Imports WebControlCS
 Imports App
 
-Namespace Global.FENTELOR
     Partial Public Class frm_NewTagging1
-        Inherits System.Windows.Forms.Form
 
-        Public _dataSet As DataSet
-        Private _rowIdTable As Hashtable
-        Private _tempNode As TreeGridNode
-        Private _fillForm As frm_FillTouple
-        Private _selectedRowIndex As Integer
-        Private _remoteServer As RemoteServer
-        Private _reportBuilder As StringBuilder
-
-        Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-        Friend WithEvents AccountTree As AdvancedDataGridView.TreeGridView
-        Friend WithEvents HtmlEditorControl1 As Microsoft.ConsultingServices.HtmlEditor.HtmlEditorControl
-        Public WithEvents WebTextBox1 As Microsoft.Web.WebUtil.WebTextBox
-        Friend WithEvents btn_Save As System.Windows.Forms.Button
-        Friend WithEvents Label2 As System.Windows.Forms.Label
-
-        Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnSaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Save.Click
             Try
                 ' Rows whose cell contains this marker are never saved.
                 If CStr(AccountTree.Rows(_selectedRowIndex).Cells(EnumLookup.GetInt(308640)).Value).Contains(ManifestDataHolder.GetString2(297260)) Then
@@ -145,7 +128,7 @@ Namespace Global.FENTELOR
 
         End Sub
 
-        Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles WebTextBox1.KeyDown
             Try
                 If AccountTree.Nodes.Count > EnumLookup.GetInt(308800) Then
                     Dim it As New Frm_NewSelectNode
@@ -164,7 +147,7 @@ Namespace Global.FENTELOR
             End Try
         End Sub
 
-        Private Sub OnSearchClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnSearchClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Search.Click
             Try
                 If AccountTree.Nodes.Count > EnumLookup.GetInt(308808) Then
                     Dim it As New Frm_NewSelectNode
@@ -177,12 +160,12 @@ Namespace Global.FENTELOR
             End Try
         End Sub
 
-        Private Sub OnWebTextEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnWebTextEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebTextBox1.Enter
             WebTextBox1.Text = ""
             WebTextBox1.ForeColor = ForeColorProvider.abbz()
         End Sub
 
-        Private Sub OnWebTextLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnWebTextLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebTextBox1.Leave
             ' Leaving the box always restores the placeholder, so typed text does not survive
             ' losing focus.
             WebTextBox1.Text = ManifestDataHolder.GetString2(217678)
@@ -238,7 +221,7 @@ Namespace Global.FENTELOR
 
         End Sub
 
-        Private Sub OnPrintClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub OnPrintClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_Print.Click
             Try
                 ' _reportBuilder is shared with BuildReportText and must be recreated here, or a
                 ' second print would append to the first report. Any exception ends the whole
@@ -387,7 +370,7 @@ Namespace Global.FENTELOR
 
         End Sub
 
-        Private Sub ExpandAllNodesWithWait(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub ExpandAllNodesWithWait(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandNodeToolStripMenuItem.Click
             AppSettings.WaitForm = New frm_wait
             InstanceHolder214.zrt(AppSettings.WaitForm, EnumLookup.GetInt(309152) <> 0)
             AppSettings.WaitForm.Show()
@@ -400,7 +383,7 @@ Namespace Global.FENTELOR
             SingletonHolder213.wzz()
         End Sub
 
-        Private Sub OpenPropertiesForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub OpenPropertiesForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropertiesToolStripMenuItem1.Click, PropertiesToolStripMenuItem.Click
             FormRegistry.PropertyForm = New Frm_Property
             InstanceHolder214.zrt(FormRegistry.PropertyForm, EnumLookup.GetInt(309156) <> 0)
             FormRegistry.PropertyForm.SendOption(NodeAccessor.GetCells(AccountTree.CurrentNode)(EnumLookup.GetInt(309168)), ManifestDataHolder.GetString2(425023))
@@ -429,4 +412,3 @@ Namespace Global.FENTELOR
         End Sub
 
     End Class
-End Namespace
