@@ -65,7 +65,7 @@ Public Class Frm_ConCompSelector
 
         ' The first row always stands for the current company, and unit rows follow in the order
         ' of the 'C' rows.
-        StrItem = New ListViewItem(Version)
+        StrItem = New ListViewItem(AppSettings.Version)
         subItem = StrItem.SubItems.Add("Path")
         subItem1 = StrItem.SubItems.Add(CompanyId & UNIT_DTL_FILE)
 
@@ -105,7 +105,8 @@ Public Class Frm_ConCompSelector
         Next
 
 
-        If Accpos = CONSTANTS Then
+        ' frm_Main's SendConCompOption passes 1 for the design form; ShowConCompSelector passes 0.
+        If Accpos = 1 Then
             ' A copy of the table at RWVal, renamed ConTypTxt, becomes the last table and so the
             ' merge target below. With too few tables, whatever table is last is used instead.
             If CInt(ds1.Tables.Count) > RWVal Then

@@ -121,7 +121,7 @@ Partial Public Class Frm_CustomCalSchema
     End Sub
 
 
-    Private Sub OnTaxonomyKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tgv_taxonomy.KeyDown
         ' Ctrl+NumPad8 expands the whole subtree under the current node.
         If e.Control And e.KeyCode = Keys.NumPad8 Then
             If Not tgv_taxonomy.CurrentNode Is Nothing Then
@@ -140,7 +140,7 @@ Partial Public Class Frm_CustomCalSchema
         Next
     End Sub
 
-    Private Sub OnCalendarGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub OnCalendarGridMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CalculationGrid.MouseDown
 
         Try
             If HasConflictingRows() Then 'if existing tag not found add tag to the mapping list
@@ -219,7 +219,7 @@ Partial Public Class Frm_CustomCalSchema
 #Region "Save Mapping and other dialogue click events"
 
 
-    Private Sub SaveChanges(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveChanges(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Save.Click
         Try
             'save element to table
             Dim count As Integer = 0
@@ -315,7 +315,7 @@ Partial Public Class Frm_CustomCalSchema
         ReloadDataSet()
     End Sub
 
-    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Reset.Click
 
         If MessageBox.Show(RM.GetString("msg_deletelist"), RM.GetString("alert_warning"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
 
@@ -368,7 +368,7 @@ Partial Public Class Frm_CustomCalSchema
 
 #Region "clearsearch click event"
 
-    Private Sub ApplyFilter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyFilter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         ' An empty TextBox1 rebuilds the full tree and ignores the other three boxes.
         If NoString(TextBox1.Text) = "" Then
 
@@ -411,7 +411,7 @@ Partial Public Class Frm_CustomCalSchema
 #Region "Load Selected Node"
 
 
-    Private Sub OnTaxonomySelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnTaxonomySelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tgv_taxonomy.SelectionChanged
 
         Try
 

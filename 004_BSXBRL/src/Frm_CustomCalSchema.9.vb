@@ -298,7 +298,7 @@ Partial Public Class Frm_CustomCalSchema
 
     End Sub
 
-    Private Sub LoadTaxonomyFile(sender As System.Object, e As System.EventArgs)
+    Private Sub LoadTaxonomyFile(sender As System.Object, e As System.EventArgs) Handles Button1.Click
 
         ' The data set is reloaded before the dialog opens, so it also happens when the user
         ' cancels.

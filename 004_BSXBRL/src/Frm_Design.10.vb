@@ -19,7 +19,7 @@ Partial Public Class Frm_Design
                     Dim taxonomyId As String = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing))
                     Dim level As Integer = AppHelpers.RowIndexer.GetLevel(cell)
                     Dim cellValue As String = AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(cell))
-                    FormatCellFontsGuarded(cell)
+                    HighlightCell(cell)
                     If AppHelpers.CellAccessor.GetStyle(cell) IsNot Nothing Then
                         Dim style As Object = AppHelpers.CellAccessor.GetStyle(cell)
                         Dim styleArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(452660) - 1) {}

@@ -509,7 +509,7 @@ Partial Public Class Frm_Design
             ' contents after another lookup runs.
             _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
-                Return CInt(Math.Abs(SessionState.Clean(_matchingRows(0)("ColumnSpan"))))
+                Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
                 Return 2
             End If
@@ -526,7 +526,7 @@ Partial Public Class Frm_Design
         Try
             _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
-                Return CInt(Math.Abs(SessionState.Clean(_matchingRows(0)("ColumnSpan"))))
+                Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
                 Return 2
             End If
@@ -542,7 +542,7 @@ Partial Public Class Frm_Design
         Try
             _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
-                Return CInt(Math.Abs(SessionState.Clean(_matchingRows(0)("ColumnSpan1"))))
+                Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan1")))))
             Else
                 Return 2
             End If
@@ -558,7 +558,7 @@ Partial Public Class Frm_Design
         Try
             _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
-                Return CInt(Math.Abs(SessionState.Clean(_matchingRows(0)("ColumnSpan2"))))
+                Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan2")))))
             Else
                 Return 2
             End If

@@ -28,7 +28,7 @@ Partial Public Class Frm_Design
                     Dim par As OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
                     ' The connection is initialised on every call before the command runs.
                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, strPassword)
-                    If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
+                    If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury.CommandText, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
                         Return True
                     End If
                     Return False
@@ -38,7 +38,7 @@ Partial Public Class Frm_Design
                     Dim uid As OleDbParameter = search_qury.Parameters.AddWithValue("@uid", lbl)
                     Dim LabelParam As OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, strPassword)
-                    If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
+                    If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury.CommandText, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
                         Return True
                     Else
                         ' Only the insert path shows the connection status to the user; a failed

@@ -161,7 +161,7 @@ Partial Public Class Frm_Design
                 Dim RoleLabels As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleLabel, RoleLabel)
                 Dim RoleDefinitions As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleDefinitions, RoleDefinition)
                 Dim IsRole As OleDbParameter = Command.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(467101), AppHelpers.EnumLookup.GetInt(456088))
-                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, BSXBRL.SQLOperations.GetAllData(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                     AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(456112)) = AppHelpers.EnumLookup.GetInt(456120)
                     ReloadTaxonomy()
                 Else
@@ -230,7 +230,7 @@ Partial Public Class Frm_Design
                 Dim RoleLabels As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleLabel, RoleLabel)
                 Dim RoleDefinitions As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleDefinitions, RoleDefinition)
                 Dim IsRole As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.IsRole, AppHelpers.EnumLookup.GetInt(455888))
-                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, BSXBRL.SQLOperations.GetAllData(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                     AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(455912)) = AppHelpers.EnumLookup.GetInt(455920)
                     ReloadTaxonomy()
                 Else
@@ -269,7 +269,7 @@ Partial Public Class Frm_Design
                 Dim RoleLabels As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleLabel, RoleLabel)
                 Dim RoleDefinitions As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.RoleDefinitions, RoleDefinition)
                 Dim IsRole As OleDbParameter = Command.Parameters.AddWithValue(WebAppFilesCS.GlobalStringVariable.IsRole, AppHelpers.EnumLookup.GetInt(455988))
-                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, BSXBRL.SQLOperations.GetAllData(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                If CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, Command.CommandText, AppHelpers.AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(Command))) > -1 Or CStr(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                     AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(456012)) = AppHelpers.EnumLookup.GetInt(456020)
                     ReloadTaxonomy()
                 Else

@@ -395,7 +395,7 @@ Partial Public Class Frm_Design
             result = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(557548), CType(ManifestKeyHolder.GetInt(456984), MsgBoxStyle), Nothing)
             Return
         End If
-        SessionState.SetReportOptions(ManifestKeyHolder.GetInt(456988), ManifestDataHolder.GetString2(557607), ManifestDataHolder.GetString2(126087), ManifestDataHolder.GetString2(557654), ManifestDataHolder.GetString2(557679), "")
+        SessionState.Notify(ManifestKeyHolder.GetInt(456988), ManifestDataHolder.GetString2(557607), ManifestDataHolder.GetString2(126087), ManifestDataHolder.GetString2(557654), ManifestDataHolder.GetString2(557679), "")
         SessionState.SetReportOptions(AppSettings.YearFilter, AppSettings.MonthFilter, AppSettings.DayFilter, AppSettings.HourFilter, ComboSelection.GetText(cmb_Font))
         GridState2.GridTitle = ComboSelection.GetText(WebCombo1)
         If App.StringComparer.CompareString(AppSettings.CategoryName, ManifestDataHolder.GetString2(557654), ManifestKeyHolder.GetInt(456992) <> 0) = 0 Then

@@ -407,7 +407,7 @@ Partial Public Class Frm_Design
                             ' Descends into the new item node with the item's key and its group's
                             ' key. _rowCounter is passed as well, so nested rows point back at
                             ' this one.
-                            PopulateTreeNodes(itemNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                            PopulateNodes(itemNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                             If itemNode.HasChildren Then
                                 NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(itemNode), SingletonHolder2922.CreateDefault())
                             End If

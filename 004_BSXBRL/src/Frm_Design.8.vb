@@ -314,21 +314,19 @@ Partial Public Class Frm_Design
             End If
             ' Highlighting runs last, after both the fill and the clear paths, so it sees the
             ' cells as finally written. It is skipped if any earlier step threw.
-            ApplyCellHighlighting(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449016)))
-            ApplyCellHighlighting(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449020)))
-            ApplyCellHighlighting(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449024)))
-            ApplyCellHighlighting(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449028)))
-            ' This second group of four cells uses the checked variant of the highlighting.
-            ApplyCellHighlightingChecked(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449032)))
-            ApplyCellHighlightingChecked(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449036)))
-            ApplyCellHighlightingChecked(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449040)))
-            ApplyCellHighlightingChecked(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449044)))
-            ' The last group of four cells uses the alternate variant. All twelve highlighted
-            ' cells are chosen by key, apart from the four styled earlier.
-            ApplyCellHighlightingAlternate(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449048)))
-            ApplyCellHighlightingAlternate(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449052)))
-            ApplyCellHighlightingAlternate(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449056)))
-            ApplyCellHighlightingAlternate(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449060)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449016)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449020)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449024)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449028)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449032)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449036)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449040)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449044)))
+            ' All twelve highlighted cells are chosen by key, apart from the four styled earlier.
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449048)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449052)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449056)))
+            HighlightCell(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(449060)))
         Catch ex As Exception
             ' The exception is logged and then Recover is called, and nothing is rethrown. The
             ' caller cannot tell that the row was only partly formatted.

@@ -62,7 +62,7 @@ Partial Public Class Frm_Design
 				Dim nodeKey As String = CStr(tgv_Taxonomy.GetNodeForRow(dc.RowIndex).Tag(0))
 				Dim columnIndex As Integer = dc.ColumnIndex
 				Dim cellText As String = CStr(dc.Value)
-				FormatCellFonts(dc)
+				HighlightCell(dc)
 				If Not IsNothing(dc.Tag) Then
 					' Tag(1) toggles: 0 becomes 1, and any other value becomes 0.
 					If dc.Tag(1) = 0 Then

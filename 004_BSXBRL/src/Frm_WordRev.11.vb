@@ -203,7 +203,7 @@ Partial Public Class Frm_WordRev
 
         Catch ex As Exception
             Dim objAnswer As DialogResult
-            objAnswer = MessageBox.Show(Constants.vbNewLine & ex.Message, str_Product_short_name)
+            objAnswer = MessageBox.Show(vbNewLine & ex.Message, str_Product_short_name)
             WriteErrorLog(ex)
         End Try
 

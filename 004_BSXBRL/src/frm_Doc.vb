@@ -75,7 +75,7 @@ Public Class frm_Doc
     End Sub
     Private Sub ReoGridControl1_Load1(ByVal e As String)
         Try
-            zGetWorksheetObj(zSpreadsheetMain1.workbook, "Sheet 1").Name = rptname
+            zGetWorksheetObj(ReoGridControl1, "Sheet 1").Name = rptname
         Catch ex As Exception
         End Try
     End Sub

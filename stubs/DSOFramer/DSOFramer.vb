@@ -28,6 +28,13 @@ Namespace AxDSOFramer
 
     Public Class AxFramerControl
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designer brackets the control's settings with these, as with any ActiveX host.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private Shared ReadOnly _word As New WordApp.Application()
         Private ReadOnly _text As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill}

@@ -141,6 +141,13 @@ Namespace AxOWC11
 
     Public Class AxSpreadsheet
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designer brackets the control's settings with these, as with any ActiveX host.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Friend ReadOnly View As New DataGridView()
         Private ReadOnly _sheets As Worksheets

@@ -1,0 +1,31 @@
+Imports System.Windows.Forms
+Imports AdvancedDataGridView
+Imports BSXBRL
+Imports Xunit
+
+''' <summary>The custom calculation schema form of the Report menu (issue 15).</summary>
+Public Class WordDesignTests
+    <Fact>
+    Public Sub CustomCalSchemaShowsTheTaxonomyAndItsSavedCalculation()
+        Dim ds As New DataSet
+        Dim t As DataTable = ds.Tables.Add("TaxonomyTable")
+        t.Columns.Add("SecID")
+        t.Columns.Add("Element_Name")
+        t.Rows.Add("7", "RevenueFromOperations")
+        Dim links As DataTable = ds.Tables.Add("Element_List")
+        links.Columns.Add("schema") : links.Columns.Add("element_name") : links.Columns.Add("role_id", GetType(Integer)) : links.Columns.Add("link")
+        links.Rows.Add("7", "OtherIncome", 1, "L1")
+        Dim f As New Frm_CustomCalSchema()
+        Dim parent As New TreeGridNode()
+        parent.Tag = New ArrayList From {"7", "Revenue"}
+        f.SendOption(ds, parent)
+        Dim tree As TreeGridView = CType(f.Controls.Find("tgv_taxonomy", True)(0), TreeGridView)
+        Assert.Equal(1, tree.Nodes.Count)
+        Assert.Equal("RevenueFromOperations", CStr(tree.Nodes(0).Cells(1).Value))
+        ' The calculation saved for the element is listed for editing, header rows ticked.
+        Dim calc As DataGridView = CType(f.Controls.Find("grd_Cal", True)(0), DataGridView)
+        Assert.Equal("OtherIncome", CStr(calc.Rows(0).Cells(0).Value))
+        Assert.True(CBool(calc.Rows(0).Cells(1).Value))
+        f.Dispose()
+    End Sub
+End Class
