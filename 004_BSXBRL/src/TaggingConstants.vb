@@ -59,11 +59,6 @@ Public NotInheritable Class Html
     Public Const 項目名 As String = "項目名"
 End Class
 
-''' <summary>Columns of a taxonomy row.</summary>
-Public NotInheritable Class TaxonomyColumns
-    Public Const Element As String = "Element"
-End Class
-
 ''' <summary>Columns of the taxonomy grid.</summary>
 Public NotInheritable Class XBRLTaxonomy
     Public Const Balancesheet As String = "Balancesheet"

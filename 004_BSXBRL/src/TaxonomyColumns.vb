@@ -18,4 +18,6 @@ Public Module TaxonomyColumns
     Public Const strAutomate As String = "AUTOMATE"
     ''' <summary>Separates id, name and parent in the duplicate-element log, as frm_TagTrial's keys do.</summary>
     Public Const strDelYear As String = "~"
+    ''' <summary>The element column of a taxonomy row.</summary>
+    Public Const Element As String = "Element"
 End Module
