@@ -657,7 +657,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub FixedAssetsMenu_Click(e As Object, f As EventArgs)
+    Private Sub FixedAssetsMenu_Click(e As Object, f As EventArgs) Handles FixedAssetsToolStripMenuItem.Click
         ' HasUnsavedChanges is set on every click, before any check, even when no form ends up
         ' opened.
         AppSettings.HasUnsavedChanges = ManifestKeyHolder.GetInt(186392) <> 0

@@ -35,4 +35,16 @@ Partial Public Class frm_Main
     Private Sub ShowPreviousYear()
         ShowImportXml(Nothing, Nothing)
     End Sub
+
+    ''' <summary>Master, Logoff: closes the main window; the start-up flow that opened it then ends the session.</summary>
+    Private Sub LogOffToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogOffToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>Utilities, Repair Database: compacts the open company's database of the chosen year and shows the outcome.</summary>
+    Private Sub RepairDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RepairDatabaseToolStripMenuItem.Click
+        Dim status As String = ""
+        Dim repaired As Boolean = _remoteServer.RepairDatabase(IO.Path.GetFileName(AppSettings.SourcePath), status, CInt(Val(AppSettings.DatabaseName)))
+        Dim shown As DialogResult = MessageBox.Show(status, Application.ProductName)
+    End Sub
 End Class
