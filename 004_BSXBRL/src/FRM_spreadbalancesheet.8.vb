@@ -4,7 +4,7 @@ Imports System.Reflection
 Partial Public Class Frm_spreadbalancesheet
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveBalanceSheet(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveBalanceSheet(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
         ' Starting value of the flag checked after the loop; each value write further down
         ' overwrites it.
         Dim IsLockedData As Boolean = (App.ManifestKeyHolder.GetInt(318708) And &HFF) <> 0

@@ -7,7 +7,7 @@ Partial Public Class Frm_Excel
     ''' the amount parsed, passed to ExportNodeRows and saved. The amount goes into the argument
     ''' slot for its column, and the other two slots are passed empty.
     ''' </summary>
-    Private Sub ApplyCellAmount(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub ApplyCellAmount(sender As Object, e As DataGridViewCellEventArgs) Handles SecondaryTree.CellEndEdit
         If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216132) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeName, AppHelpers.EnumLookup.GetInt(216136) <> 0) <> AppHelpers.EnumLookup.GetInt(216140) Then
             ' The cell text is formatted before ParseRoundedValue and turned back into text
             ' afterwards, so ExportNodeRows receives the rounded amount as text rather than the
@@ -27,7 +27,7 @@ Partial Public Class Frm_Excel
         End If
     End Sub
 
-    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub ShowContextMenu(sender As Object, e As DataGridViewCellMouseEventArgs) Handles tgv_Taxonomy.CellMouseClick
         ' Everything in this branch reads CurrentNode's cells, so it relies on the node test in
         ' this condition. And does not short-circuit, so both operands are evaluated, but neither
         ' of them dereferences the node.
@@ -144,7 +144,7 @@ Partial Public Class Frm_Excel
     ''' in the filter (Original, Current, ElapsedSeconds). The fourth reads a different table and
     ''' field and uses its own balloon title.
     ''' </summary>
-    Private Sub TaxonomyCellClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub TaxonomyCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles tgv_Taxonomy.CellClick
         Try
             Dim rows As DataRow()
             If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216476) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216480), 1, 0) = AppHelpers.EnumLookup.GetInt(216484) Then

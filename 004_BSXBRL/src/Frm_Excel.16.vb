@@ -316,7 +316,7 @@ Partial Public Class Frm_Excel
 		End Try
 	End Sub
 
-	Private Sub TreeMouseDown(sender As Object, e As MouseEventArgs)
+	Private Sub TreeMouseDown(sender As Object, e As MouseEventArgs) Handles tgv_Taxonomy.MouseDown
 		' Panel1's visibility is changed here only while it is visible, before the mouse position
 		' is stored.
 		If AppHelpers.SharedInstanceType180.IsVisible(Panel1) Then
@@ -337,7 +337,7 @@ Partial Public Class Frm_Excel
 	''' The secondary tree's current node goes first and the main tree's current node second.
 	''' Swapping the arguments changes which node is merged into which.
 	''' </summary>
-	Private Sub HandleSecondaryKeyDown(sender As Object, e As KeyEventArgs)
+	Private Sub HandleSecondaryKeyDown(sender As Object, e As KeyEventArgs) Handles SecondaryTree.KeyDown
 		If AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217444) Then
 			MergeNodeTotals(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode)
 		End If
@@ -383,7 +383,7 @@ Partial Public Class Frm_Excel
 	''' <summary>
 	''' The thread abort has its own Try, so a failed abort still lets the combo text be saved.
 	''' </summary>
-	Private Overloads Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+	Private Overloads Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 		Try
 			' The flag is set before the load thread is aborted, so code that checks it sees the
 			' new value first.
@@ -407,7 +407,7 @@ Partial Public Class Frm_Excel
 		LocateNode()
 	End Sub
 
-	Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+	Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 		' Tree focus is turned into 1 or 0 and compared with a number, so this shortcut depends on
 		' which control has focus. The same Ctrl key pressed with the spreadsheet focused is not
 		' routed here.
@@ -517,7 +517,7 @@ Partial Public Class Frm_Excel
 		End Try
 	End Sub
 
-	Private Sub OnFormLoad(sender As Object, e As EventArgs)
+	Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Me.Load
 		Try
 			' The resize handler is attached first, so it is in place even if a later load step
 			' throws.

@@ -175,7 +175,7 @@ Partial Public Class Frm_Excel
                             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, eConnect, 0)
                             ' The document id is placed in the SQL text, while the other values go
                             ' in as parameters.
-                            Dim inum As Integer = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "  UPDATE [FilePath] SET fPath=@Url , fName=@Path, fData=@Data, fImage=@Img where DrDocID =" & CStr(_docId), AppSettings.ConnectionStatus, cmd)
+                            Dim inum As Integer = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "  UPDATE [FilePath] SET fPath=@Url , fName=@Path, fData=@Data, fImage=@Img where DrDocID =" & CStr(_docId), AppSettings.ConnectionStatus, SessionState.SerializeParameters(cmd))
                         End If
                         Try
                             ' The intermediate exported copy is removed only if it exists, and a
@@ -201,7 +201,7 @@ Partial Public Class Frm_Excel
         Catch ex As Exception
             EM(ex)
             Dim Ans1 As DialogResult = MessageBox.Show("Error on the form key in" & ErrorToString(ex))
-            EX()
+            Me.EX()
         End Try
     End Sub
 

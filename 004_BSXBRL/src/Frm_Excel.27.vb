@@ -58,7 +58,7 @@ Partial Public Class Frm_Excel
         End If
     End Function
 
-    Private Sub ApplyExpandMode(sender As Object, e As EventArgs)
+    Private Sub ApplyExpandMode(sender As Object, e As EventArgs) Handles WebCombo1.SelectedIndexChanged
         Try
             If SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225148) Then
                 ' Only the direct children of one top-level node are walked; deeper nodes keep
@@ -69,7 +69,7 @@ Partial Public Class Frm_Excel
             ElseIf SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225160) Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225164)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
-                    If IsExpandableSummary(CInt(DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225176))))) Then
+                    If IsExpandableSummary(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225176))))) Then
                         SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225180) <> 0)
                     Else
                         ' Collapse runs before the state is recorded, and its return value is
@@ -81,7 +81,7 @@ Partial Public Class Frm_Excel
             ElseIf SingletonHolder1412.GetSelectedIndex(WebCombo1) = 0 Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225188)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
-                    If IsExpandableElement(CInt(DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225200))))) Then
+                    If IsExpandableElement(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225200))))) Then
                         SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225204) <> 0)
                     Else
                         Dim collapsed As Boolean = node.Collapse()
@@ -98,7 +98,7 @@ Partial Public Class Frm_Excel
         End Try
     End Sub
 
-    Private Sub ImportWorkerDoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub ImportWorkerDoWork(sender As Object, e As DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If AppSettings.ReportKind = ManifestDataHolder.GetString2(75928) Then
             If Me.InvokeRequired Then
                 ' From the worker thread, BeginInvoke queues the load on the UI thread and
@@ -118,11 +118,11 @@ Partial Public Class Frm_Excel
         End If
     End Sub
 
-    Private Sub OnWorkerDoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub OnWorkerDoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
     End Sub
 
-    Private Sub OnWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
     End Sub
 #End Region
@@ -134,7 +134,7 @@ Partial Public Class Frm_Excel
             Dim valueCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             ' Or does not short-circuit, so GetTaxonomyValue is evaluated even when the marker
             ' was already found.
-            If hasMarker Or StringConverter2.AsString(GetTaxonomyValue(StringConverter.ToText(valueCells(ManifestKeyHolder.GetInt(225236))))) <> "" Then
+            If hasMarker Or StringConverter2.AsString(GetTaxonomyValue(App.StringConverter.ToText(valueCells(ManifestKeyHolder.GetInt(225236))))) <> "" Then
                 RefreshTaxonomyNode(tgv_Taxonomy.CurrentNode)
             Else
                 ' Both branches refresh the current node; only this one goes on to refresh
@@ -144,12 +144,12 @@ Partial Public Class Frm_Excel
                     Dim elementTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
                     Dim linkedRows As DataRow() = elementTable.Select(ManifestDataHolder.GetString2(28257) & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(225268)).Value) & ManifestDataHolder.GetString2(334207) & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(225280)).Value) & ManifestDataHolder.GetString2(12688))
                     For Each linkedRow As DataRow In linkedRows
-                        Dim refValue As Object = DoubleConverter.ParseInt(linkedRow(ManifestDataHolder.GetString2(96981)))
+                        Dim refValue As Object = App.DoubleConverter.ParseInt(linkedRow(ManifestDataHolder.GetString2(96981)))
                         Dim currentCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         ' This skips the linked row that points back at the current node, so
                         ' that node is not refreshed twice.
                         If Not (refValue = currentCells(ManifestKeyHolder.GetInt(225300))) Then
-                            Dim targetNode As TreeGridNode = FindNodeByKey(IntConverter.GetParentKey(linkedRow(ManifestDataHolder.GetString2(26016))), StringConverter.ToText(linkedRow(ManifestDataHolder.GetString2(21113))))
+                            Dim targetNode As TreeGridNode = FindNodeByKey(IntConverter.GetParentKey(linkedRow(ManifestDataHolder.GetString2(26016))), App.StringConverter.ToText(linkedRow(ManifestDataHolder.GetString2(21113))))
                             ' FindNodeByKey can return Nothing when the linked element is not
                             ' in the tree; such rows are skipped.
                             If targetNode IsNot Nothing Then

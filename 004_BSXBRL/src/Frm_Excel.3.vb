@@ -49,7 +49,7 @@ Partial Public Class Frm_Excel
     ''' <summary>
     ''' Unlike the taxonomy handler, this leaves _cellAddress at its previous value.
     ''' </summary>
-    Private Sub CaptureTreeNode(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub CaptureTreeNode(sender As Object, e As DataGridViewCellCancelEventArgs) Handles SecondaryTree.CellBeginEdit
         _currentNodeKey = UCase(GetCleanStringNUM(CStr(SecondaryTree.CurrentNode.Cells(1).Value)))
         _currentNodeName = UCase(GetCleanStringNUM(CStr(SecondaryTree.CurrentNode.Cells(2).Value)))
         _currentNodeCode = UCase(GetCleanStringNUM(CStr(SecondaryTree.CurrentNode.Cells(3).Value)))

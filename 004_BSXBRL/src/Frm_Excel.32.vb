@@ -178,7 +178,7 @@ Partial Public Class Frm_Excel
         LabelTextSetter.SetText(StatusLabel, ManifestDataHolder.GetString2(377748))
     End Sub
 
-    Private Sub OnSelectedNodeChanged(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnSelectedNodeChanged(ByVal e As Object, ByVal f As EventArgs) Handles tgv_Taxonomy.SelectionChanged
         SaveTreeNode(tgv_Taxonomy.CurrentNode)
     End Sub
 
@@ -272,7 +272,7 @@ Partial Public Class Frm_Excel
     ''' Edits a footnote for the Original set. dt_fr stays empty when the node has no fact row, and
     ''' the dialog opens anyway. The fact row is selected twice, first to count and then to index.
     ''' </summary>
-    Private Sub OnEditFootNoteClick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnEditFootNoteClick(ByVal e As Object, ByVal f As EventArgs) Handles CurrentYearToolStripMenuItem1.Click
         Try
             _currentYearText = GetParentCellValue(tgv_Taxonomy.CurrentNode)
             _previousYearText = FindAncestorKey(tgv_Taxonomy.CurrentNode)
@@ -308,7 +308,7 @@ Partial Public Class Frm_Excel
     ''' <summary>
     ''' Same steps as OnEditFootNoteClick, but against the Current set.
     ''' </summary>
-    Private Sub OnEditFootNoteAltClick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnEditFootNoteAltClick(ByVal e As Object, ByVal f As EventArgs) Handles PreviousYearToolStripMenuItem1.Click
         Try
             _currentYearText = GetParentCellValue(tgv_Taxonomy.CurrentNode)
             _previousYearText = FindAncestorKey(tgv_Taxonomy.CurrentNode)
@@ -363,7 +363,7 @@ Partial Public Class Frm_Excel
     ''' Unlike the edit handlers, editflag is not called here. Errors are shown to the user rather
     ''' than dropped.
     ''' </summary>
-    Private Sub OnAddFootNoteClick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnAddFootNoteClick(ByVal e As Object, ByVal f As EventArgs) Handles CurrentYearToolStripMenuItem.Click
         Try
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Original), "")
@@ -381,7 +381,7 @@ Partial Public Class Frm_Excel
     ''' <summary>
     ''' Same as OnAddFootNoteClick, but for the Current set.
     ''' </summary>
-    Private Sub OnAddFootNoteAltClick(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub OnAddFootNoteAltClick(ByVal e As Object, ByVal f As EventArgs) Handles PreviousYearToolStripMenuItem.Click
         Try
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Current), "")

@@ -5,7 +5,7 @@ Imports App
 Partial Public Class Frm_Excel
     Inherits System.Windows.Forms.Form
 
-    Private Sub EditDetailsAndSave(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub EditDetailsAndSave(ByVal e As Object, ByVal f As EventArgs) Handles ViewDetailsToolStripMenuItem.Click
         Try
             Dim obj As Frm_ShowDetailsNew = New Frm_ShowDetailsNew
             obj.SendOption(AppSettings.ExportData, tgv_Taxonomy.CurrentNode, 0)
@@ -162,7 +162,7 @@ Partial Public Class Frm_Excel
         Return False
     End Function
 
-    Private Sub OpenPropertiesDialog(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenPropertiesDialog(ByVal sender As Object, ByVal e As EventArgs) Handles PropertiesToolStripMenuItem.Click
         FormRegistry.PropertyForm = New Frm_Property
         FormRegistry.PropertyForm.ShowInTaskbar = False
         With FormRegistry.PropertyForm
@@ -268,7 +268,7 @@ Partial Public Class Frm_Excel
     Private Sub OnNodeEmpty(ByVal node As TreeGridNode)
     End Sub
 
-    Private Sub ToggleAutoTag(sender As Object, e As EventArgs)
+    Private Sub ToggleAutoTag(sender As Object, e As EventArgs) Handles btn_Close.Click
         ' The button is hidden before the form closes.
         btn_AutoTag.Visible = False
         Me.Close()
@@ -285,7 +285,7 @@ Partial Public Class Frm_Excel
         Next
     End Sub
 
-    Private Sub OnExpandClick(sender As Object, e As EventArgs)
+    Private Sub OnExpandClick(sender As Object, e As EventArgs) Handles ExpandAllToolStripMenuItem.Click
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
             ExpandAllNodes(tgv_Taxonomy.CurrentNode)
         End If
@@ -294,7 +294,7 @@ Partial Public Class Frm_Excel
     ''' <summary>
     ''' Differs from OnSetDefaultClick only in text colour: black here, gray there.
     ''' </summary>
-    Private Sub OnClearFilterClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnClearFilterClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         WebTextBox1.Text = ""
         WebTextBox1.ForeColor = Color.Black
     End Sub

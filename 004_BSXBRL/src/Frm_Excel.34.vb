@@ -60,7 +60,7 @@ Partial Public Class Frm_Excel
 
     End Sub
 
-    Private Sub OnDeleteClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteClick(sender As Object, e As EventArgs) Handles RemoveTaggingToolStripMenuItem.Click
         DeleteCurrentNode()
     End Sub
 
@@ -132,7 +132,7 @@ Partial Public Class Frm_Excel
 
     End Sub
 
-    Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub OnLoadCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
         ' With no source name, the selection is restored from the first line of a file in the
         ' startup folder. A missing file or an unreadable line falls back to the defaults.
         If AppSettings.SourceName = "" Then
@@ -211,7 +211,7 @@ Partial Public Class Frm_Excel
         Dim result As DialogResult = OBJ.ShowDialog()
     End Sub
 
-    Private Sub ResetSearchBox(sender As Object, e As EventArgs)
+    Private Sub ResetSearchBox(sender As Object, e As EventArgs) Handles txt_MemberSearch.Enter
         ' "Search" in the box is the placeholder. It is cleared on entry so it is not used as a
         ' filter.
         If txt_MemberSearch.Text = "Search" Then
@@ -222,7 +222,7 @@ Partial Public Class Frm_Excel
 
     End Sub
 
-    Private Sub SetSearchPlaceholder(sender As Object, e As EventArgs)
+    Private Sub SetSearchPlaceholder(sender As Object, e As EventArgs) Handles txt_MemberSearch.Leave
 
         ' Whitespace-only text also brings the placeholder back.
         If Trim(txt_MemberSearch.Text) = "" Or Trim(txt_MemberSearch.Text) = "Search" Then
@@ -268,7 +268,7 @@ Partial Public Class Frm_Excel
 
     End Sub
 
-    Private Sub ApplyMemberFilter(sender As Object, e As EventArgs)
+    Private Sub ApplyMemberFilter(sender As Object, e As EventArgs) Handles txt_MemberSearch.TextChanged
         Dim node As TreeGridNode
         ' Filtering starts only when the text is not the placeholder and reaches the minimum
         ' length. Shorter text resets visibility, but only while Panel1 is shown.

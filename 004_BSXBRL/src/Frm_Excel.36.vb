@@ -251,7 +251,7 @@ Partial Public Class Frm_Excel
                     Case ManifestKeyHolder.GetInt(231664)
                         ' If the user declines, control falls through to the Exit Sub after the
                         ' Select, so nothing is rebuilt or saved.
-                        If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), ManifestKeyHolder.GetInt(231668), ManifestKeyHolder.GetInt(231672)) = ManifestKeyHolder.GetInt(231676) Then
+                        If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), CType(ManifestKeyHolder.GetInt(231668), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(231672), MessageBoxIcon)) = ManifestKeyHolder.GetInt(231676) Then
                             RebuildTaxonomyRows(SingletonHolder441.GetSelection(Spreadsheet))
                             ' The menu opens at the last mouse press recorded by
                             ' RecordMouseOrigin.
@@ -267,7 +267,7 @@ Partial Public Class Frm_Excel
                         ' The order matters: rows are rebuilt from the selection before the entry
                         ' is saved, and the node rows are synced and conditional tags opened only
                         ' after the taxonomy data is stored.
-                        If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), ManifestKeyHolder.GetInt(231688), ManifestKeyHolder.GetInt(231692)) = ManifestKeyHolder.GetInt(231696) Then
+                        If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), CType(ManifestKeyHolder.GetInt(231688), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(231692), MessageBoxIcon)) = ManifestKeyHolder.GetInt(231696) Then
                             RebuildTaxonomyRows(SingletonHolder441.GetSelection(Spreadsheet))
                             SaveNodeEntry(Me.SecondaryTree.CurrentNode, SingletonHolder441.GetSelection(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
                             SaveTaxonomyData()
@@ -316,7 +316,7 @@ Partial Public Class Frm_Excel
         _columnIndex = e.Y
     End Sub
 
-    Private Sub RecordDragStart(sender As Object, e As MouseEventArgs)
+    Private Sub RecordDragStart(sender As Object, e As MouseEventArgs) Handles Panel1.MouseDown
         ' The press point is recorded only for the configured button. A move with another button
         ' pressed is ignored by DragPanelOnMove.
         If e.Button = ManifestKeyHolder.GetInt(231712) Then
@@ -324,7 +324,7 @@ Partial Public Class Frm_Excel
         End If
     End Sub
 
-    Private Sub DragPanelOnMove(sender As Object, e As MouseEventArgs)
+    Private Sub DragPanelOnMove(sender As Object, e As MouseEventArgs) Handles Panel1.MouseMove
         If e.Button = ManifestKeyHolder.GetInt(231716) Then
 
             ' The offset is measured from the press point, and _lastMouseLocation is not updated

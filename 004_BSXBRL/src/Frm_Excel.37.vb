@@ -51,7 +51,7 @@ Partial Public Class Frm_Excel
     ''' Any exception in this sequence is caught here and discarded, so a failed lookup or dialog
     ''' leaves the tree unchanged and shows no message.
     ''' </summary>
-    Private Sub EditFootNote(sender As Object, e As EventArgs)
+    Private Sub EditFootNote(sender As Object, e As EventArgs) Handles PriorPreviousYearToolStripMenuItem.Click
         Try
             ' Both year texts are stored in fields before the dialog is shown, so they hold this
             ' node's values for the whole edit.

@@ -147,7 +147,7 @@ Partial Public Class Frm_Excel
         End Try
 
     End Function
-    Private Sub OnRefreshTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRefreshTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
         ' The timer state is changed before the expand, so the change stays in effect even if
         ' ExpandNodeDetails throws. There is no Try in this handler.
         App.SingletonHolder3842.SetEnabled(RefreshTimer, App.ManifestKeyHolder.GetInt(232508) <> 0)
@@ -264,7 +264,7 @@ Partial Public Class Frm_Excel
     ''' Keeps a single Frm_worddoc in FormRegistry. A new one is built and shown modally only when
     ''' none exists or the stored one is disposed.
     ''' </summary>
-    Private Sub OpenWordDocForm(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenWordDocForm(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_listsofdoc.Click
 
         If App.FormRegistry.WorddocForm Is Nothing Then
             App.FormRegistry.WorddocForm = New Frm_worddoc

@@ -8,7 +8,7 @@ Partial Public Class Frm_FillTypedTable
     ''' note entries. Each data row fills one sheet row, writing into every marker column in the
     ''' header that the row's fields match.
     ''' </summary>
-    Private Sub FillTypedTable(sender As Object, e As EventArgs)
+    Private Sub FillTypedTable(sender As Object, e As EventArgs) Handles btn_FillDirector.Click, Btn_FillDir.Click
         ' PPE_Column is compared case-insensitively, while the other four names must match
         ' exactly.
         If _reportType = "TAS" Or _reportType = "TFRS" Or _reportType = "SOCE" Or _reportType = "PPE_Line" Or UCase(_reportType) = UCase("PPE_Column") Then
@@ -162,7 +162,7 @@ Partial Public Class Frm_FillTypedTable
     ''' <summary>
     ''' Protection is turned off before disposing, and ExcelObj cannot be used once this has run.
     ''' </summary>
-    Private Sub ReleaseSpreadsheet(sender As Object, e As EventArgs)
+    Private Sub ReleaseSpreadsheet(sender As Object, e As EventArgs) Handles Me.FormClosed
         If ExcelObj.ActiveSheet.Protection.Enabled Then
             ExcelObj.ActiveSheet.Protection.Enabled = False
         End If

@@ -8,7 +8,7 @@ Imports App
 Partial Public Class Frm_FillTypedTable
     Inherits System.Windows.Forms.Form
 
-    Private Sub ImportTypedTable(e As Object, f As EventArgs)
+    Private Sub ImportTypedTable(e As Object, f As EventArgs) Handles Bt_Export.Click
         Dim connectionText, connectionString As String
         Dim sourceTable As DataTable
         Dim answer As DialogResult
@@ -174,7 +174,7 @@ Partial Public Class Frm_FillTypedTable
         Return ""
     End Function
 
-    Private Sub FormatSpreadsheet(e As Object, f As EventArgs)
+    Private Sub FormatSpreadsheet(e As Object, f As EventArgs) Handles btn_AutoFill.Click
         If SessionState.HasEditRight() Then
             Dim hasUnresolved As Boolean = EnumLookup.GetInt(113972) <> 0
             Dim keyColumn As String = ""
@@ -230,7 +230,7 @@ Partial Public Class Frm_FillTypedTable
         End If
     End Sub
 
-    Private Sub OnStartEdit(e As Object, f As AxOWC11.ISpreadsheetEventSink_StartEditEvent)
+    Private Sub OnStartEdit(e As Object, f As AxOWC11.ISpreadsheetEventSink_StartEditEvent) Handles ExcelObj.StartEdit
         If _isExporting Then
             WriteSectionFormulas()
             If CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114072) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114076) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114080) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114084) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114088) Then

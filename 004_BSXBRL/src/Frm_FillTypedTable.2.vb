@@ -4,11 +4,11 @@ Imports App
 Partial Public Class Frm_FillTypedTable
     Inherits System.Windows.Forms.Form
 
-    Private Sub ConfirmClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ConfirmClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose(1 = 1)
     End Sub
 
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.Control = True And e.KeyCode = Keys.A Then
             Try
                 Dim nType As Integer = 0
@@ -90,7 +90,9 @@ Partial Public Class Frm_FillTypedTable
         End If
     End Function
 
-    Private Sub RefreshFormState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshFormState(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Joined here, after the designer's initial Checked value, so only the user's ticks run it.
+        AddHandler chk_Applicable.CheckedChanged, AddressOf OnApplicableChanged
         If _refreshMode = DocType.Notes Then
             _convertedYear = AppSettings.Original
         Else
@@ -113,7 +115,7 @@ Partial Public Class Frm_FillTypedTable
 
         lbl_Monetory.Text = "" & GetPeriodName(AppSettings.ItemCount) & ""
         Call LoadDataTable()
-        Call LoadSheetData()
+        Call LoadTableData()
 
         Call RefreshSheetLayout()
         _isApplicable = False

@@ -258,7 +258,7 @@ Partial Public Class Frm_FillTypedTable
 
     End Function
 
-    Private Sub FormLoad(sender As Object, e As EventArgs)
+    Private Sub FormLoad(sender As Object, e As EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 

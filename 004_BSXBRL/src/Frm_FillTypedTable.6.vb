@@ -4,7 +4,7 @@ Imports App
 Partial Public Class Frm_FillTypedTable
     Inherits System.Windows.Forms.Form
 
-    Private Sub SaveTypedTable(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveTypedTable(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Save.Click
         Try
             Dim i As Integer
             Dim d As Integer
@@ -178,7 +178,7 @@ Partial Public Class Frm_FillTypedTable
         _helpToolTip.Show(_Message, _Control, MousePosition.X + addXaXIS, MousePosition.Y - addyaXIS, 3000)
     End Sub
 
-    Private Sub RefreshSheetStatus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshSheetStatus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExcelObj.SelectionChange
         Try
             Dim cg As String
             Dim pp As String

@@ -347,7 +347,7 @@ Partial Public Class Frm_FillTypedTable
     ''' Only the command id from key 111688's neighbour key 112360 triggers a layout pass. Errors
     ''' are swallowed so a failed pass doesn't break the spreadsheet command.
     ''' </summary>
-    Private Sub OnCommandExecuted(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent)
+    Private Sub OnCommandExecuted(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         Try
             If NullChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(112360), ManifestKeyHolder.GetInt(112364) <> 0) Then
                 RefreshSheetLayout()

@@ -4,7 +4,7 @@ Imports App
 Partial Public Class Frm_FillTypedTable
     Inherits System.Windows.Forms.Form
 
-    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub HandleEndEdit(sender As Object, e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
             If App.StringComparer.CompareString(_reportType, ManifestDataHolder.GetString2(127061), ManifestKeyHolder.GetInt(112452) <> 0) = 0 Then
                 Call WriteSectionFormulas()
@@ -90,7 +90,7 @@ Partial Public Class Frm_FillTypedTable
         End Try
     End Sub
 
-    Private Sub OnSpreadsheetKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSpreadsheetKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         Try
             ' Only these six key codes mark the form as changed and refresh the tooltip. All other
             ' keys fall through with no effect.

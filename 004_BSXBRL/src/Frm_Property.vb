@@ -21,7 +21,7 @@ Public Class Frm_Property
 
     Private Sub Bind()
 
-        Dim view As DataRow
+        Dim view As DataRowView
         Try
 
 

@@ -7,7 +7,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Rebuilds the hint shown for the selected cell. The label and the balloon tooltip are
     ''' separate outputs, so a failure while building the label must not stop the tooltip.
     ''' </summary>
-    Private Sub RefreshSheetStatus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshSheetStatus(ByVal sender As Object, ByVal e As EventArgs) Handles ExcelObj.SelectionChange
         Try
             ' The label is reset to a fixed colour, empty text and a fixed visibility first.
             ' Without this, text from the previously selected cell would stay on screen when the
@@ -92,7 +92,7 @@ Partial Public Class Frm_spreadbalancesheet
         End Try
     End Sub
 
-    Private Sub OnSheetEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent)
+    Private Sub OnSheetEndEdit(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
     End Sub
 
     ''' <summary>
@@ -139,7 +139,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' The six listed key codes refresh the hint or fill the running value. Any other key only
     ''' updates the sheet flag.
     ''' </summary>
-    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent)
+    Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         Try
             If e.keyCode = AppHelpers.EnumLookup.GetInt(319888) Or e.keyCode = AppHelpers.EnumLookup.GetInt(319892) Or e.keyCode = AppHelpers.EnumLookup.GetInt(319896) Or
                e.keyCode = AppHelpers.EnumLookup.GetInt(319900) Or e.keyCode = AppHelpers.EnumLookup.GetInt(319904) Or e.keyCode = AppHelpers.EnumLookup.GetInt(319908) Then
@@ -199,7 +199,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Unlike the other handlers this has no Try, so a COM error here reaches the control's event
     ''' dispatch.
     ''' </summary>
-    Private Sub OnSheetKeyPress(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyPressEvent)
+    Private Sub OnSheetKeyPress(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyPressEvent) Handles ExcelObj.KeyPress
         Dim activeRange As OWC11.Range = AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)
         Dim address As String
         Dim optional1 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
@@ -246,7 +246,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Fills the member list and writes default values into empty cells. Cells that already hold a
     ''' value are never overwritten, so user input survives a reload.
     ''' </summary>
-    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Load.Click
         Try
             RemoveUnderline(AppHelpers.SingletonHolder262.GetRange(AppHelpers.SingletonHolder424.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
             AppHelpers.ComboBinder.Bind(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
@@ -321,7 +321,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Row and total saves differ only in the row offset added to the EndColumn bound. Keep the two
     ''' handlers in step when the target cell changes.
     ''' </summary>
-    Private Sub SaveBalanceRow(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveBalanceRow(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_memb.SelectedIndexChanged
         If _hasSavedState Then
             ' The order matters: clear the underline, apply SavedValues, write the key cell, then
             ' PopulateSheet. Redrawing before the write would show the old value.
@@ -335,7 +335,7 @@ Partial Public Class Frm_spreadbalancesheet
         End If
     End Sub
 
-    Private Sub SaveBalanceTotal(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveBalanceTotal(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_TypMembers.SelectedIndexChanged
         If _hasSavedState Then
             RemoveUnderline(AppHelpers.SingletonHolder262.GetRange(AppHelpers.SingletonHolder424.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
             AppHelpers.SingletonHolder338.Apply(SavedValues)
@@ -348,7 +348,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' The flag is cleared through the worksheet name, so this must run before the control is
     ''' released. After that the name can no longer be read.
     ''' </summary>
-    Private Sub ReleaseSheet(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ReleaseSheet(ByVal sender As Object, ByVal e As EventArgs) Handles Me.FormClosed
         If AppHelpers.SingletonHolder265.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
         End If
@@ -360,7 +360,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' answered with any result other than the one it checks for, including when the caption
     ''' matches neither text.
     ''' </summary>
-    Private Sub OnOpenButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOpenButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Add.Click
         If CInt(AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(445084), AppHelpers.ManifestDataHolder.GetString2(5520), CType(AppHelpers.EnumLookup.GetInt(320124), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(320128), MessageBoxIcon))) <> AppHelpers.EnumLookup.GetInt(320132) Then
             If AppHelpers.StringComparer.CompareString(AppHelpers.ButtonHelper.GetText(btn_Add), AppHelpers.ManifestDataHolder.GetString2(440134), CBool(AppHelpers.EnumLookup.GetInt(320136))) = 0 Then
                 ' One director form is shared through FormRegistry. A new one is made when none
@@ -390,7 +390,7 @@ Partial Public Class Frm_spreadbalancesheet
         End If
     End Sub
 
-    Private Sub ShowPendingIssues(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowPendingIssues(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Pending.Click
         Dim pendingIssuesForm As frm_PendingIssues = New frm_PendingIssues
         ' The module name must be sent before ShowDialog, because the dialog blocks until it is
         ' closed.

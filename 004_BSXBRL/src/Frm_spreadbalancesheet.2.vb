@@ -199,7 +199,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Fresh empty instances rather than Nothing, so code that touches _cache or _resultList after
     ''' closing does not meet a null.
     ''' </summary>
-    Private Sub ResetCachesOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ResetCachesOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         _cache = New Hashtable
         _resultList = New ArrayList
 

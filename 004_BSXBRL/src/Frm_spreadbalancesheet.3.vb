@@ -134,7 +134,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' Handles two Ctrl shortcuts: one opens the footnote dialog for the active cell, the other the
     ''' text block editor. All other keys are ignored.
     ''' </summary>
-    Private Sub HandleKeyDown(ByVal e As Object, ByVal evt As KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal e As Object, ByVal evt As KeyEventArgs) Handles Me.KeyDown
 
         If evt.Control = True And CInt(evt.KeyCode) = ManifestKeyHolder.GetInt(316384) Then
             ' The footnote shortcut does nothing while a typed member is selected.
@@ -216,7 +216,7 @@ Partial Public Class Frm_spreadbalancesheet
     End Sub
 
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         TreeGrid.Visible = ManifestKeyHolder.GetInt(316408) <> 0
         ' The range is fetched here only to be released at once; nothing else uses it.

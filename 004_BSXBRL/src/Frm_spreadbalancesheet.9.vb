@@ -43,11 +43,11 @@ Partial Public Class Frm_spreadbalancesheet
         End Try
     End Sub
 
-    Private Sub OnSpreadBeforeKeyPress(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeKeyPressEvent)
+    Private Sub OnSpreadBeforeKeyPress(sender As Object, e As AxOWC11.ISpreadsheetEventSink_BeforeKeyPressEvent) Handles ExcelObj.BeforeKeyPress
 
     End Sub
 
-    Private Sub OnFormResize(sender As Object, e As EventArgs)
+    Private Sub OnFormResize(sender As Object, e As EventArgs) Handles Me.Resize
 
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class ReoGridForm
 #End Region
 
 #Region "Form Events"
-    Private Overloads Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Overloads Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Me.Dispose(ManifestKeyHolder.GetInt(410612) <> 0)
             SingletonHolder213.Release()
@@ -77,7 +77,7 @@ Partial Public Class ReoGridForm
     End Sub
 
 
-    Private Sub OnSplitterMoved(sender As Object, e As SplitterEventArgs)
+    Private Sub OnSplitterMoved(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
 
     End Sub
 

@@ -4,7 +4,7 @@ Imports unvell.ReoGrid
 Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
-    Public Sub btn_Save_Click(sender As Object, e As EventArgs)
+    Public Sub btn_Save_Click(sender As Object, e As EventArgs) Handles btn_Save.Click
         Try
             ' The button state is set on entry. The matching call at EnableSave or before each
             ' Exit Sub sets it again.

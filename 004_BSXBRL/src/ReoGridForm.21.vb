@@ -34,7 +34,7 @@ Partial Public Class ReoGridForm
                     cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(45848)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330742)).Value = OperatorId
                     cmd.CommandText = App.ManifestDataHolder.GetString2(484979)
-                    If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(cmd))) > App.EnumLookup.GetInt(413556) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413560) <> 0) = App.EnumLookup.GetInt(413564)) Then
+                    If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))) > App.EnumLookup.GetInt(413556) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413560) <> 0) = App.EnumLookup.GetInt(413564)) Then
                         Dim r As MsgBoxResult = MsgBox(App.AppSettings.ConnectionStatus, CType(App.EnumLookup.GetInt(413568), MsgBoxStyle))
                     End If
                 Next
@@ -61,7 +61,7 @@ Partial Public Class ReoGridForm
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140625)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(140650)))
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140673)).Value = CStr(row(App.ManifestDataHolder.GetString2(42294)))
                         cmd.CommandText = App.ManifestDataHolder.GetString2(505041)
-                        If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(cmd))) > App.EnumLookup.GetInt(413612) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413616) <> 0) = App.EnumLookup.GetInt(413620)) Then
+                        If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))) > App.EnumLookup.GetInt(413612) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413616) <> 0) = App.EnumLookup.GetInt(413620)) Then
                             Dim r As MsgBoxResult = MsgBox(App.AppSettings.ConnectionStatus, CType(App.EnumLookup.GetInt(413624), MsgBoxStyle))
                         End If
                     Next
@@ -138,7 +138,7 @@ Partial Public Class ReoGridForm
                     cmd.Parameters(App.ManifestDataHolder.GetString2(331346)).Value = ComboValue
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330742)).Value = OperatorId
                     cmd.CommandText = App.ManifestDataHolder.GetString2(331957)
-                    If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(cmd))) > App.EnumLookup.GetInt(413804) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413808) <> 0) = App.EnumLookup.GetInt(413812)) Then
+                    If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))) > App.EnumLookup.GetInt(413804) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413808) <> 0) = App.EnumLookup.GetInt(413812)) Then
                         Dim r As MsgBoxResult = MsgBox(App.AppSettings.ConnectionStatus, CType(App.EnumLookup.GetInt(413816), MsgBoxStyle))
                     End If
                 Next
@@ -181,7 +181,7 @@ Partial Public Class ReoGridForm
                         Dim headid2 As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(140543), App.EnumLookup.GetInt(413884))
                         Dim key_id As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330742), OperatorId)
                         cmd.CommandText = App.ManifestDataHolder.GetString2(505956)
-                        Dim result As Object = _remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(cmd))
+                        Dim result As Object = _remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))
                         cmd.Parameters.Clear()
                     Next
                 End If

@@ -60,7 +60,7 @@ Partial Public Class ReoGridForm
     ''' <summary>
     ''' Closes the form, first asking what to do when HasChanges is set.
     ''' </summary>
-    Public Sub btn_Close_Click(sender As Object, e As EventArgs)
+    Public Sub btn_Close_Click(sender As Object, e As EventArgs) Handles btn_Close.Click
         If HasChanges Then
             Dim d As DialogResult = App.SingletonHolder382.ShowMessage(App.ManifestDataHolder.GetString2(508578), App.ManifestDataHolder.GetString2(499049), CType(App.ManifestKeyHolder.GetInt(413936), System.Windows.Forms.MessageBoxButtons))
 

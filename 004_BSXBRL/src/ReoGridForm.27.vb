@@ -7,7 +7,7 @@ Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
     'Shortcut Functions
-    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleKeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Any error from a shortcut is shown in a message box instead of leaving the handler.
         Try
             If e.Control And e.Shift And e.KeyCode = Keys.D Then

@@ -86,7 +86,7 @@ Partial Public Class ReoGridForm
     ''' Configures the window from _reportCode and the current settings. It also chooses the initial
     ''' year and then tries to locate and select the requested node.
     ''' </summary>
-    Public Sub frm_reo_Load(sender As Object, e As EventArgs)
+    Public Sub frm_reo_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             ' Both lists are cleared on each load, so cached items and selected keys never carry
             ' over from a previous load.

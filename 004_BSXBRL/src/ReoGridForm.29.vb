@@ -7,7 +7,7 @@ Imports unvell.ReoGrid
 Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
-    Private Sub OpenReportOrInfo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenReportOrInfo(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_DinDetails.Click
 
         ' With text in AmountText a new grid form opens for that field, otherwise a modal info
         ' dialog opens; either way the combo is reloaded from AppSettings.Connection unchanged.
@@ -197,7 +197,7 @@ Partial Public Class ReoGridForm
         End Try
     End Sub
 
-    Public Sub ComboBox2_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Public Sub ComboBox2_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
 
         ' Events raised while LoadComboItems is binding are ignored; see _isLoadingCombo.
         If Not _isLoadingCombo Then
@@ -215,7 +215,7 @@ Partial Public Class ReoGridForm
         End If
     End Sub
 
-    Private Sub MoveToNextColumn(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MoveToNextColumn(ByVal sender As Object, ByVal e As System.EventArgs) Handles FreezeColumnsToolStripMenuItem.Click
 
         Dim objsheet As Worksheet = ReoGridControl1.CurrentWorksheet
 
@@ -379,7 +379,7 @@ Partial Public Class ReoGridForm
         End Try
     End Sub
 
-    Private Sub OnDefinitionsClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDefinitionsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Definition.Click
         If HasChanges Then
             ' With unsaved changes one answer saves first, another leaves without saving, and any
             ' other answer keeps this form open.
@@ -413,7 +413,7 @@ Partial Public Class ReoGridForm
         End If
     End Sub
 
-    Private Sub ToggleShowButton(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToggleShowButton(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Shw.Click
         ' Option Compare Text makes this comparison case-insensitive; the text flips between two
         ' captions and the compact layout is reapplied each time.
         If btn_Shw.Text = ManifestDataHolder.GetString2(488272) Then
@@ -487,7 +487,7 @@ Partial Public Class ReoGridForm
 
     End Sub
 
-    Private Sub OnRefreshClick(sender As Object, e As EventArgs)
+    Private Sub OnRefreshClick(sender As Object, e As EventArgs) Handles btn_Export.Click
 
         ' The refresh button runs the full replay-and-export sequence, including the save dialog.
         ExportGrid()

@@ -228,7 +228,7 @@ Partial Public Class ReoGridForm
 
                 If _viewMode = GetInt(403668) Then
                     ' OrderBy builds a new ordered list, so _allNodes itself keeps its order.
-                    FillTopLevelRows(_allNodes.OrderBy(Function(s) s.ElementSrNo).Select(Function(s) s).ToList())
+                    FillTopLevelRows(_allNodes.OrderBy(Function(s) s.Order).Select(Function(s) s).ToList())
                 Else
                     FillTopLevelRows(_elementNodes)
                 End If
@@ -266,7 +266,7 @@ Partial Public Class ReoGridForm
                 If _viewMode = GetInt(403728) Then
                     FillElementRows(_elementNodes)
                 Else
-                    FillElementRows(_allNodes.OrderBy(Function(s) s.ElementSrNo).Select(Function(s) s).ToList())
+                    FillElementRows(_allNodes.OrderBy(Function(s) s.Order).Select(Function(s) s).ToList())
                 End If
                 ' The final sheet size comes from the counters left by FillElementRows, so
                 ' these two calls must stay after it.

@@ -275,7 +275,7 @@ Partial Public Class ReoGridForm
     ''' The file opened depends on Button3's exact, case-sensitive caption. A failure to start
     ''' it is swallowed.
     ''' </summary>
-    Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button3.Click
         Try
             If Button3.Text = "Exit Edit" Then
                 Dim proc As Process = Process.Start(Application.StartupPath & ManifestDataHolder.GetString2(533114))
@@ -290,7 +290,7 @@ Partial Public Class ReoGridForm
     ''' The report code is compared case-insensitively. Any other code falls through to filling
     ''' company details.
     ''' </summary>
-    Private Sub HandleActionClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleActionClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_FillDetails.Click
         Try
             If UCase(_reportCode) = UCase(ManifestDataHolder.GetString2(126992)) Then
                 ExportValues()

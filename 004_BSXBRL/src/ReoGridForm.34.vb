@@ -158,11 +158,11 @@ Partial Public Class ReoGridForm
     ''' Rewrites the value held in the fields without clearing first. OnApplyClick clears through
     ''' RefreshCellRow. Both act on _activeCell2, not on the current selection.
     ''' </summary>
-    Private Sub OnRefreshClick2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRefreshClick2(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
         WriteCellValue(_activeCell2, _cellData, _cellRef)
     End Sub
 
-    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button8.Click
         RefreshCellRow(_activeCell2, _cellData, _cellRef)
     End Sub
 
@@ -248,7 +248,7 @@ Partial Public Class ReoGridForm
         OnToggleSplitPanel(Nothing, Nothing)
     End Sub
 
-    Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button6.Click
         Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
         Dim keyCell As Cell
         Dim selection As RangePosition = App.SingletonHolder3672.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
@@ -374,7 +374,7 @@ Partial Public Class ReoGridForm
     ''' against another column scaled by a constant. When both tests hold, the target cell is
     ''' cleared.
     ''' </summary>
-    Private Sub HandleCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub HandleCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles _dataGrid.CellClick
         If App.CellEventHelper.GetColumnIndex(e) = App.ManifestKeyHolder.GetInt(420264) Then
             If (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420268))))), 1, 0) = App.ManifestKeyHolder.GetInt(420272)) And (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420276))))) * App.ManifestKeyHolder.GetConstant(420280), 1, 0) = App.ManifestKeyHolder.GetInt(420288)) Then
                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420292)), "")
@@ -444,14 +444,14 @@ Partial Public Class ReoGridForm
     ''' <summary>
     ''' ProcessCells runs before SyncAllCells, and only when EmptyText equals the configured string.
     ''' </summary>
-    Public Sub btn_Sync_Click(sender As Object, e As EventArgs)
+    Public Sub btn_Sync_Click(sender As Object, e As EventArgs) Handles btn_Sync.Click
         If App.StringComparer.CompareString(App.AppSettings.EmptyText, App.ManifestDataHolder.GetString2(1138), App.ManifestKeyHolder.GetInt(420376) <> 0) = 0 Then
             ProcessCells()
         End If
         SyncAllCells()
     End Sub
 
-    Private Sub OnTitleClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTitleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lbl_Title.Click
         App.SingletonHolder1003.Show(App.SingletonHolder270.GetControl(lbl_Title))
     End Sub
 

@@ -240,13 +240,13 @@ Partial Class ReoGridForm
         End Try
     End Sub
 
-    Private Sub OnYearMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub OnYearMouseDown(sender As Object, e As MouseEventArgs) Handles cmb_Year.MouseDown
         Dim index As Integer = AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year)
         _monthIndex = AppHelpers.CodeConverter.ToInt(AppHelpers.IndexBoxer.ToText(index))
         _changeStage = AppHelpers.EnumLookup.GetInt(420892)
     End Sub
 
-    Private Sub OnLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_promptMsg.RunWorkerCompleted
         Try
             If AppHelpers.ListContainsChecker.IsExcluded(_filterItems, _reportCode) Then
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535402), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
@@ -284,7 +284,7 @@ Partial Class ReoGridForm
         End Try
     End Sub
 
-    Private Sub ToggleGroupBox(sender As Object, e As EventArgs)
+    Private Sub ToggleGroupBox(sender As Object, e As EventArgs) Handles btn_hidevalidate.Click
         If Not AppHelpers.SharedInstanceType180.IsVisible(GroupBox3) Then
             AppHelpers.VisibilitySetter.SetVisible(GroupBox3, AppHelpers.EnumLookup.GetInt(420980) <> 0)
         Else
@@ -292,7 +292,7 @@ Partial Class ReoGridForm
         End If
     End Sub
 
-    Private Sub ShowWordDocument(sender As Object, e As EventArgs)
+    Private Sub ShowWordDocument(sender As Object, e As EventArgs) Handles Btn_listsofdoc.Click
         If AppHelpers.FormRegistry.WorddocForm Is Nothing Then
             AppHelpers.FormRegistry.WorddocForm = New Frm_worddoc()
             AppHelpers.FormRegistry.WorddocForm.sendoption(AppHelpers.EnumLookup.GetInt(420988), AppHelpers.EnumLookup.GetInt(420992))
@@ -364,7 +364,7 @@ Partial Class ReoGridForm
         End Try
     End Sub
 
-    Private Sub OnOpenTablesClick(sender As Object, e As EventArgs)
+    Private Sub OnOpenTablesClick(sender As Object, e As EventArgs) Handles Btn_LinkTable.Click
         OpenReportTables(_reportCode)
     End Sub
 End Class

@@ -62,7 +62,7 @@ Partial Public Class ReoGridForm
     End Sub
 #End Region
 
-    Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtsearechcontents.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 ' Whitespace-only input never triggers a search.
@@ -79,7 +79,7 @@ Partial Public Class ReoGridForm
     End Function
 
     Private Function MatchesSelectedCompany(ByVal e As Cell) As Boolean
-        Return CommandTypeLookup(IndexBoxer(ResolveElementNode(e).Id)) = DecimalPlaces
+        Return CommandTypeLookup.Lookup(IndexBoxer.ToText(ResolveElementNode(e).Id)) = DecimalPlaces
     End Function
 
 End Class

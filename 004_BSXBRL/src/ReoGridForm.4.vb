@@ -61,7 +61,7 @@ Partial Public Class ReoGridForm
                             ' The targets are cells of _selectedRange, not of the changed
                             ' range. They are filtered against the event arguments held by
                             ' scope.
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter1)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell2)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter1)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             ' Visual Basic evaluates the start, end and step of a For loop
                             ' once, on entry, so writes inside the loop do not change how many
                             ' cells are visited.
@@ -94,7 +94,7 @@ Partial Public Class ReoGridForm
                         If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403868))))), App.ManifestDataHolder.GetString2(491032), App.ManifestKeyHolder.GetInt(403872) <> 0) = 0 Then
                             ' This is the same copy loop as view mode 0, with a different
                             ' filter and projection over the same _selectedRange.
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter2)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasMatchingPaths1)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter2)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403880) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403876) Step App.ManifestKeyHolder.GetInt(403892)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403884) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -124,7 +124,7 @@ Partial Public Class ReoGridForm
                         ' Unlike the first report branch, the element name is normalized a
                         ' second time before the comparison.
                         If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(CType(App.MethodInvoker.InvokeGet(firstValue, secondArgs, Nothing), ElementNode).ElementName))), App.StringConverter2.AsText(App.ManifestDataHolder.GetString2(491275)), App.ManifestKeyHolder.GetInt(403924) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter3)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasMatchingPaths2)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter3)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403932) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403928) Step App.ManifestKeyHolder.GetInt(403944)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403936) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -143,7 +143,7 @@ Partial Public Class ReoGridForm
                         ' The label content is normalized before comparison here, unlike the
                         ' first and the last three report branches.
                         If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403952)))))), App.ManifestDataHolder.GetString2(491275), App.ManifestKeyHolder.GetInt(403956) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter4)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.MatchesNodePathsAndAncestor)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter4)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403964) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403960) Step App.ManifestKeyHolder.GetInt(403976)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403968) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -171,7 +171,7 @@ Partial Public Class ReoGridForm
                         ' The element name is normalized twice, as in the second report
                         ' branch.
                         If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(CType(App.MethodInvoker.InvokeGet(firstValue, secondArgs, Nothing), ElementNode).ElementName))), App.StringConverter2.AsText(App.ManifestDataHolder.GetString2(491360)), App.ManifestKeyHolder.GetInt(404008) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter5)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.MatchesNodePathsWithCode)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter5)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404016) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404012) Step App.ManifestKeyHolder.GetInt(404028)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404020) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -190,7 +190,7 @@ Partial Public Class ReoGridForm
                         ' The label content is normalized before comparison, as in the second
                         ' report branch.
                         If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404036)))))), App.ManifestDataHolder.GetString2(491360), App.ManifestKeyHolder.GetInt(404040) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter6)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.MatchesNodePathsWithSuffix)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter6)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404048) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404044) Step App.ManifestKeyHolder.GetInt(404060)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404052) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -218,7 +218,7 @@ Partial Public Class ReoGridForm
                         ' As in the first report branch, the element name is not normalized a
                         ' second time.
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextConverter.Normalize(CType(App.MethodInvoker.InvokeGet(firstValue, secondArgs, Nothing), ElementNode).ElementName)), App.StringConverter2.AsText(App.ManifestDataHolder.GetString2(491449)), App.ManifestKeyHolder.GetInt(404092) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter7)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.MatchesShortNodePaths)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter7)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404100) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404096) Step App.ManifestKeyHolder.GetInt(404112)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404104) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -237,7 +237,7 @@ Partial Public Class ReoGridForm
                         ' As in the first report branch, the label content is compared without
                         ' normalization.
                         If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404120))))), App.ManifestDataHolder.GetString2(491449), App.ManifestKeyHolder.GetInt(404124) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter8)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasElementNameMatch)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter8)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404132) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404128) Step App.ManifestKeyHolder.GetInt(404144)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404136) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -264,7 +264,7 @@ Partial Public Class ReoGridForm
                         secondArgs(App.ManifestKeyHolder.GetInt(404168)) = App.ManifestKeyHolder.GetInt(404172)
                         ' The element name is compared without a second normalization.
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextConverter.Normalize(CType(App.MethodInvoker.InvokeGet(firstValue, secondArgs, Nothing), ElementNode).ElementName)), App.StringConverter2.AsText(App.ManifestDataHolder.GetString2(491530)), App.ManifestKeyHolder.GetInt(404176) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter9)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueB)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter9)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404184) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404180) Step App.ManifestKeyHolder.GetInt(404196)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404188) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -282,7 +282,7 @@ Partial Public Class ReoGridForm
                         position = App.SingletonHolder357.GetRange(scope.RangeArgs)
                         ' The label content is compared without normalization.
                         If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404204))))), App.ManifestDataHolder.GetString2(491530), App.ManifestKeyHolder.GetInt(404208) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter10)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueC)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter10)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404216) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404212) Step App.ManifestKeyHolder.GetInt(404228)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404220) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -309,7 +309,7 @@ Partial Public Class ReoGridForm
                         secondArgs(App.ManifestKeyHolder.GetInt(404252)) = App.ManifestKeyHolder.GetInt(404256)
                         ' The element name is compared without a second normalization.
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextConverter.Normalize(CType(App.MethodInvoker.InvokeGet(firstValue, secondArgs, Nothing), ElementNode).ElementName)), App.StringConverter2.AsText(App.ManifestDataHolder.GetString2(491593)), App.ManifestKeyHolder.GetInt(404260) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter11)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueD)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter11)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404268) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404264) Step App.ManifestKeyHolder.GetInt(404280)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404272) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -327,7 +327,7 @@ Partial Public Class ReoGridForm
                         position = App.SingletonHolder357.GetRange(scope.RangeArgs)
                         ' The label content is compared without normalization.
                         If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404288))))), App.ManifestDataHolder.GetString2(491593), App.ManifestKeyHolder.GetInt(404292) <> 0) = 0 Then
-                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter12)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueE)).ToList()
+                            Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter12)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404300) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404296) Step App.ManifestKeyHolder.GetInt(404312)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404304) <> 0
                                 Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
@@ -350,7 +350,7 @@ Partial Public Class ReoGridForm
                 ' The range is resolved on the current worksheet from the event arguments, not
                 ' from _selectedRange.
                 Dim selection As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(scope.RangeArgs))
-                Dim filledCells As List(Of Cell) = App.CellCollector.Collect(selection).Where(New Func(Of Cell, Boolean)(AddressOf IsFilledNumericCell)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueF)).ToList()
+                Dim filledCells As List(Of Cell) = App.CellCollector.Collect(selection).Where(New Func(Of Cell, Boolean)(AddressOf IsFilledNumericCell)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 For Each filledCell As Cell In filledCells
                     ' Only cells whose background equals the highlight colour built from four
                     ' configured components get their row totals updated. Other filled cells
@@ -378,7 +378,7 @@ Partial Public Class ReoGridForm
                 ' as one batch.
                 Dim selection As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(scope.RangeArgs))
                 Dim selectionCells As Worksheet.CellCollection = App.CellCollector.Collect(selection)
-                Dim cellsToUpdate As List(Of Cell) = selectionCells.Where(New Func(Of Cell, Boolean)(AddressOf CellSelectorCache.Instance.GetCellIndex)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.HasNonEmptyValueG)).ToList()
+                Dim cellsToUpdate As List(Of Cell) = selectionCells.Where(New Func(Of Cell, Boolean)(AddressOf CellSelectorCache.Instance.GetCellIndex)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 ' The batch total is the number of cells to update. EndBatch below closes it
                 ' only after the display has moved.
                 App.SessionState.BeginBatch(App.ManifestKeyHolder.GetInt(404344), App.ListCounter3.Count(cellsToUpdate))

@@ -47,7 +47,7 @@ Partial Public Class ReoGridForm
                         ' ToList snapshots the targets before any write, so values written in the
                         ' loop cannot change which cells the filter selects or the count used for
                         ' the loop bound.
-                        Dim targetCells1 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell1(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueH(c)).ToList()
+                        Dim targetCells1 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell1(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index1 As Integer = EnumLookup.GetInt(404636) To ListCounter3.Count(targetCells1) - EnumLookup.GetInt(404632) Step EnumLookup.GetInt(404648)
                             ' _isDirty is reassigned around each write. While _isDirty is False
                             ' this handler does nothing, so the value set before the write decides
@@ -69,7 +69,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs2 As Object() = New Object(EnumLookup.GetInt(404668) - 1) {}
                     nodeArgs2(EnumLookup.GetInt(404672)) = EnumLookup.GetInt(404676)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData2, nodeArgs2, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491032), EnumLookup.GetInt(404680) <> 0) = 0 Then
-                        Dim targetCells2 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell2(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueI(c)).ToList()
+                        Dim targetCells2 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell2(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index2 As Integer = EnumLookup.GetInt(404688) To ListCounter3.Count(targetCells2) - EnumLookup.GetInt(404684) Step EnumLookup.GetInt(404700)
                             _isDirty = EnumLookup.GetInt(404692) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells2, index2), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -90,7 +90,7 @@ Partial Public Class ReoGridForm
                     If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData3, nodeArgs3, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404732) <> 0) = 0 Then
                         ' Targets here are mapped through HasFlaggedDataTypeMatch rather than a
                         ' non-empty-value selector.
-                        Dim targetCells3 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell3(c)).Select(Function(c) CellSelectorCache.Instance.HasFlaggedDataTypeMatch(c)).ToList()
+                        Dim targetCells3 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell3(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index3 As Integer = EnumLookup.GetInt(404740) To ListCounter3.Count(targetCells3) - EnumLookup.GetInt(404736) Step EnumLookup.GetInt(404752)
                             _isDirty = EnumLookup.GetInt(404744) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells3, index3), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -105,7 +105,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs4 As Object() = New Object(EnumLookup.GetInt(404772) - 1) {}
                     nodeArgs4(EnumLookup.GetInt(404776)) = EnumLookup.GetInt(404780)
                     If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData4, nodeArgs4, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404784) <> 0) = 0 Then
-                        Dim targetCells4 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell4(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueK(c)).ToList()
+                        Dim targetCells4 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell4(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index4 As Integer = EnumLookup.GetInt(404792) To ListCounter3.Count(targetCells4) - EnumLookup.GetInt(404788) Step EnumLookup.GetInt(404804)
                             _isDirty = EnumLookup.GetInt(404796) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells4, index4), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -125,7 +125,7 @@ Partial Public Class ReoGridForm
                         ' The mapping for this report code in mode 0 is
                         ' HasFlaggedDataTypeMatchAlt, not the variant used by the previous report
                         ' code.
-                        Dim targetCells5 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell5(c)).Select(Function(c) CellSelectorCache.Instance.HasFlaggedDataTypeMatchAlt(c)).ToList()
+                        Dim targetCells5 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell5(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index5 As Integer = EnumLookup.GetInt(404844) To ListCounter3.Count(targetCells5) - EnumLookup.GetInt(404840) Step EnumLookup.GetInt(404856)
                             _isDirty = EnumLookup.GetInt(404848) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells5, index5), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -140,7 +140,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs6 As Object() = New Object(EnumLookup.GetInt(404876) - 1) {}
                     nodeArgs6(EnumLookup.GetInt(404880)) = EnumLookup.GetInt(404884)
                     If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData6, nodeArgs6, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491360), EnumLookup.GetInt(404888) <> 0) = 0 Then
-                        Dim targetCells6 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell6(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueM(c)).ToList()
+                        Dim targetCells6 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell6(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index6 As Integer = EnumLookup.GetInt(404896) To ListCounter3.Count(targetCells6) - EnumLookup.GetInt(404892) Step EnumLookup.GetInt(404908)
                             _isDirty = EnumLookup.GetInt(404900) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells6, index6), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -157,7 +157,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs7 As Object() = New Object(EnumLookup.GetInt(404928) - 1) {}
                     nodeArgs7(EnumLookup.GetInt(404932)) = EnumLookup.GetInt(404936)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData7, nodeArgs7, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491449), EnumLookup.GetInt(404940) <> 0) = 0 Then
-                        Dim targetCells7 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell7(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueN(c)).ToList()
+                        Dim targetCells7 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell7(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index7 As Integer = EnumLookup.GetInt(404948) To ListCounter3.Count(targetCells7) - EnumLookup.GetInt(404944) Step EnumLookup.GetInt(404960)
                             _isDirty = EnumLookup.GetInt(404952) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells7, index7), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -175,7 +175,7 @@ Partial Public Class ReoGridForm
                         ' The mode-specific mapping here is HasMatchingElementAndValue; each
                         ' report code and mode pair has its own filter and mapping, so editing one
                         ' pair leaves the others unchanged.
-                        Dim targetCells8 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell8(c)).Select(Function(c) CellSelectorCache.Instance.HasMatchingElementAndValue(c)).ToList()
+                        Dim targetCells8 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell8(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index8 As Integer = EnumLookup.GetInt(405000) To ListCounter3.Count(targetCells8) - EnumLookup.GetInt(404996) Step EnumLookup.GetInt(405012)
                             _isDirty = EnumLookup.GetInt(405004) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells8, index8), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -192,7 +192,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs9 As Object() = New Object(EnumLookup.GetInt(405032) - 1) {}
                     nodeArgs9(EnumLookup.GetInt(405036)) = EnumLookup.GetInt(405040)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData9, nodeArgs9, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405044) <> 0) = 0 Then
-                        Dim targetCells9 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell9(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueP(c)).ToList()
+                        Dim targetCells9 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell9(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index9 As Integer = EnumLookup.GetInt(405052) To ListCounter3.Count(targetCells9) - EnumLookup.GetInt(405048) Step EnumLookup.GetInt(405064)
                             _isDirty = EnumLookup.GetInt(405056) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells9, index9), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -207,7 +207,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs10 As Object() = New Object(EnumLookup.GetInt(405084) - 1) {}
                     nodeArgs10(EnumLookup.GetInt(405088)) = EnumLookup.GetInt(405092)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData10, nodeArgs10, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405096) <> 0) = 0 Then
-                        Dim targetCells10 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell10(c)).Select(Function(c) CellSelectorCache.Instance.HasTrimmedTextMatch(c)).ToList()
+                        Dim targetCells10 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell10(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index10 As Integer = EnumLookup.GetInt(405104) To ListCounter3.Count(targetCells10) - EnumLookup.GetInt(405100) Step EnumLookup.GetInt(405116)
                             _isDirty = EnumLookup.GetInt(405108) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells10, index10), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -224,7 +224,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs11 As Object() = New Object(EnumLookup.GetInt(405136) - 1) {}
                     nodeArgs11(EnumLookup.GetInt(405140)) = EnumLookup.GetInt(405144)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData11, nodeArgs11, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405148) <> 0) = 0 Then
-                        Dim targetCells11 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell11(c)).Select(Function(c) CellSelectorCache.Instance.HasNonEmptyValueR(c)).ToList()
+                        Dim targetCells11 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell11(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index11 As Integer = EnumLookup.GetInt(405156) To ListCounter3.Count(targetCells11) - EnumLookup.GetInt(405152) Step EnumLookup.GetInt(405168)
                             _isDirty = EnumLookup.GetInt(405160) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells11, index11), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))
@@ -239,7 +239,7 @@ Partial Public Class ReoGridForm
                     Dim nodeArgs12 As Object() = New Object(EnumLookup.GetInt(405188) - 1) {}
                     nodeArgs12(EnumLookup.GetInt(405192)) = EnumLookup.GetInt(405196)
                     If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData12, nodeArgs12, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405200) <> 0) = 0 Then
-                        Dim targetCells12 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell12(c)).Select(Function(c) CellSelectorCache.Instance.HasInvokedTextResult(c)).ToList()
+                        Dim targetCells12 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell12(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index12 As Integer = EnumLookup.GetInt(405208) To ListCounter3.Count(targetCells12) - EnumLookup.GetInt(405204) Step EnumLookup.GetInt(405220)
                             _isDirty = EnumLookup.GetInt(405212) <> 0
                             SingletonHolder195.SetData(SingletonHolder0062.ItemAt(targetCells12, index12), ValueUnwrapper.GetObject(SingletonHolder411.GetValue(SingletonHolder2893.GetCell(e))))

@@ -138,7 +138,7 @@ Partial Public Class ReoGridForm
                     If CellSelectorCache.CellTransform30 IsNot Nothing Then
                         rowSelector = CellSelectorCache.CellTransform30
                     Else
-                        rowSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasTrimmedTextMatchB)
+                        rowSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                         CellSelectorCache.CellTransform30 = rowSelector
                     End If
                     Dim totalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(rowCandidates, rowSelector))
@@ -178,7 +178,7 @@ Partial Public Class ReoGridForm
                             If CellSelectorCache.CellTransform31 IsNot Nothing Then
                                 childSelector = CellSelectorCache.CellTransform31
                             Else
-                                childSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasTrimmedTextMatchWildcardB)
+                                childSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                                 CellSelectorCache.CellTransform31 = childSelector
                             End If
                             Dim childCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(childCandidates, childSelector))
@@ -231,7 +231,7 @@ Partial Public Class ReoGridForm
                     If CellSelectorCache.CellTransform32 IsNot Nothing Then
                         detailSelector = CellSelectorCache.CellTransform32
                     Else
-                        detailSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasTrimmedTextMatchC)
+                        detailSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                         CellSelectorCache.CellTransform32 = detailSelector
                     End If
                     Dim detailTotalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(detailCandidates, detailSelector))
@@ -253,7 +253,7 @@ Partial Public Class ReoGridForm
                             If CellSelectorCache.CellTransform33 IsNot Nothing Then
                                 linkedSelector = CellSelectorCache.CellTransform33
                             Else
-                                linkedSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueY)
+                                linkedSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                                 CellSelectorCache.CellTransform33 = linkedSelector
                             End If
                             Dim linkedCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(linkedCandidates, linkedSelector))
@@ -363,7 +363,7 @@ Partial Public Class ReoGridForm
                     If CellSelectorCache.CellTransform34 IsNot Nothing Then
                         groupSelector = CellSelectorCache.CellTransform34
                     Else
-                        groupSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueZ)
+                        groupSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                         CellSelectorCache.CellTransform34 = groupSelector
                     End If
                     Dim groupTotalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(groupCandidates, groupSelector))
@@ -393,7 +393,7 @@ Partial Public Class ReoGridForm
                             If CellSelectorCache.CellTransform35 IsNot Nothing Then
                                 memberSelector = CellSelectorCache.CellTransform35
                             Else
-                                memberSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueA)
+                                memberSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                                 CellSelectorCache.CellTransform35 = memberSelector
                             End If
                             Dim memberCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(memberCandidates, memberSelector))
@@ -450,7 +450,7 @@ Partial Public Class ReoGridForm
                         If CellSelectorCache.CellTransform36 IsNot Nothing Then
                             pathSelector = CellSelectorCache.CellTransform36
                         Else
-                            pathSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueBB)
+                            pathSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                             CellSelectorCache.CellTransform36 = pathSelector
                         End If
                         Dim pathTotalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(pathCandidates, pathSelector))
@@ -477,7 +477,7 @@ Partial Public Class ReoGridForm
                                     If CellSelectorCache.CellTransform37 IsNot Nothing Then
                                         itemSelector = CellSelectorCache.CellTransform37
                                     Else
-                                        itemSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueC2)
+                                        itemSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                                         CellSelectorCache.CellTransform37 = itemSelector
                                     End If
                                     Dim itemCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(itemCandidates, itemSelector))
@@ -532,7 +532,7 @@ Partial Public Class ReoGridForm
                     If CellSelectorCache.CellTransform38 IsNot Nothing Then
                         listSelector = CellSelectorCache.CellTransform38
                     Else
-                        listSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueOrFlag)
+                        listSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                         CellSelectorCache.CellTransform38 = listSelector
                     End If
                     Dim listTotalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(listCandidates, listSelector))
@@ -555,7 +555,7 @@ Partial Public Class ReoGridForm
                                 If CellSelectorCache.CellTransform39 IsNot Nothing Then
                                     setSelector = CellSelectorCache.CellTransform39
                                 Else
-                                    setSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).HasNonEmptyValueOrFlagAlt)
+                                    setSelector = New Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)(AddressOf DirectCast(CellSelectorCache.Instance, CellSelectorCache).PassThroughCell)
                                     CellSelectorCache.CellTransform39 = setSelector
                                 End If
                                 Dim setCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(setCandidates, setSelector))

@@ -42,7 +42,7 @@ Partial Public Class ReoGridForm
                 If lstRow.Count > 1 Then
                     ' A row whose column-8 data contains the highlight color is left
                     ' untouched, and no recursive pass runs for it.
-                    If Not CStr(lstRow(8).Data).Contains(_highlightColor) Then
+                    If Not CStr(lstRow(8).Data).Contains(_highlightColor.ToString()) Then
                         ' An empty key cell means the status is derived from e. A filled key
                         ' cell takes the branches further down.
                         If General.Get_SelectedItem_Extract(General.Get_Value_by_Element(lstRow(3))) = "" Then

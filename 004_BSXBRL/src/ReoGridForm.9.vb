@@ -16,7 +16,7 @@ Partial Public Class ReoGridForm
     ''' Fetches the report's data set from the remote server, but only for the report codes listed
     ''' in the condition below.
     ''' </summary>
-    Private Sub LoadReportData(sender As Object, e As EventArgs)
+    Private Sub LoadReportData(sender As Object, e As EventArgs) Handles btn_Load.Click
         ' Five alternative matches. The last one normalizes both sides before comparing, so it
         ' also matches variants that differ only in form.
         If App.StringComparer.CompareString(_reportCode, App.StringConverter2.ConvertText(App.ManifestDataHolder.GetString2(126669)), App.ManifestKeyHolder.GetInt(407228) <> 0) = App.ManifestKeyHolder.GetInt(407232) Or _

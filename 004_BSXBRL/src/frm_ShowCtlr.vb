@@ -26,7 +26,7 @@ Public Class frm_ShowCtlr
     Private PrevYearValue As String = ""
     Private ShowCurrentYear As Boolean = False
 
-    Private Sub frm_ShowCtlr_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_ShowCtlr_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Select Case m_frmType
             Case GetString2(425023)
                 Dim focused As Boolean = frm_NewTagging1.Focus()

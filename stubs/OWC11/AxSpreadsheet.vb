@@ -141,6 +141,14 @@ Namespace AxOWC11
 
     Public Class AxSpreadsheet
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The designers bracket their settings with BeginInit/EndInit, as for the ActiveX host; nothing waits on them here.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Friend ReadOnly View As New DataGridView()
         Private ReadOnly _sheets As Worksheets

@@ -13,6 +13,13 @@ Namespace unvell.ReoGrid
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
         Public Property Tag As Object
+        ''' <summary>True when the cell lies in its sheet's selection.</summary>
+        Public ReadOnly Property Selected As Boolean
+            Get
+                Dim r As RangePosition = Worksheet.SelectionRange
+                Return Row >= r.Row AndAlso Row < r.Row + r.Rows AndAlso Column >= r.Col AndAlso Column < r.Col + r.Cols
+            End Get
+        End Property
         Public Property Formula As String
         Public Property IsReadOnly As Boolean
         ' A marker number the program keeps with the cell (0 until set).
@@ -369,6 +376,18 @@ Namespace unvell.ReoGrid
             RaiseEvent CellMouseDown(Me, e)
         End Sub
 
+        ''' <summary>True while a cell of this sheet is being edited in the control.</summary>
+        Public ReadOnly Property IsEditing As Boolean
+            Get
+                Return Owner IsNot Nothing AndAlso Owner.ViewIsEditing(Me)
+            End Get
+        End Property
+
+        ''' <summary>Ends the edit in progress: Normal keeps the typed value, Cancel drops it. True when an edit was ended.</summary>
+        Public Function EndEdit(ByVal reason As EndEditReason) As Boolean
+            Return Owner IsNot Nothing AndAlso Owner.ViewEndEdit(Me, reason)
+        End Function
+
         Friend Function RaiseBeforeEdit(ByVal c As Cell) As Boolean
             If c.IsReadOnly Then Return False
             Dim e As New CellBeforeEditEventArgs(c)
@@ -630,6 +649,16 @@ Namespace unvell.ReoGrid
         Public Property ColumnHeaderContextMenuStrip As ContextMenuStrip
         Public Property LeadHeaderContextMenuStrip As ContextMenuStrip
         Public Property Script As String
+
+        Friend Function ViewIsEditing(ByVal sheet As Worksheet) As Boolean
+            Return sheet Is _current AndAlso _view.IsCurrentCellInEditMode
+        End Function
+
+        Friend Function ViewEndEdit(ByVal sheet As Worksheet, ByVal reason As EndEditReason) As Boolean
+            If Not ViewIsEditing(sheet) Then Return False
+            If reason = EndEditReason.Cancel Then Return _view.CancelEdit()
+            Return _view.EndEdit()
+        End Function
 
         Public Sub New()
             Worksheets = New WorksheetCollection(Me)

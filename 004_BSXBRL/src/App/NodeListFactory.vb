@@ -1,7 +1,8 @@
 Namespace Global.App
     Public NotInheritable Class NodeListFactory
-        Public Shared Function Create() As ArrayList
-            Return New ArrayList()
+        ''' <summary>A new, empty list of element nodes (ReoGridForm's node and child lists).</summary>
+        Public Shared Function Create() As List(Of Global.BSXBRL.ElementNode)
+            Return New List(Of Global.BSXBRL.ElementNode)()
         End Function
     End Class
 End Namespace
