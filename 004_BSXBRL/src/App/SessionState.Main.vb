@@ -17,15 +17,6 @@ Partial Module SessionState
         Parameters = values
     End Sub
 
-    ''' <summary>Forgets what the session holds.</summary>
-    Public Sub Reset()
-        UserData = Nothing
-        ExtraData = Nothing
-        ResultList = Nothing
-        CachedResults = Nothing
-        Parameters = Nothing
-    End Sub
-
     ''' <summary>The XBRL error codes of the company database, as LoadErrorCodes read them.</summary>
     Public ErrorCodes As DataTable
 
