@@ -3,7 +3,7 @@ Partial Module SessionState
     ''' <summary>The values the last SetParameters call handed over, in their order.</summary>
     Public Parameters As Object()
     ''' <summary>The company, year and user the session works with.</summary>
-    Public CompanyId As Object, CompanyYear As Object, UserId As Object, UserRights As Object()
+    Public CompanyCode As Object, CompanyYear As Object, UserId As Object, UserRights As Object()
 
     ''' <summary>Gives each control of the form its AccessibleDescription as tooltip.</summary>
     Public Sub SetToolTip(ByVal form As Control)
@@ -40,7 +40,7 @@ Partial Module SessionState
     End Sub
 
     Public Sub MakeCompVariables(ByVal company As Object, ByVal year As Object)
-        CompanyId = company
+        CompanyCode = company
         CompanyYear = year
     End Sub
 
