@@ -102,4 +102,33 @@ Public Class CompanyMastersTests
         Assert.Equal({"Cash", "Bank"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())
         f.Close()
     End Sub
+    <Fact>
+    Public Sub AdvanceSettingsSaveWritesTheChosenCodesToTheCompanyDatabase()
+        Dim mdb As String = Path.Combine(Path.GetTempPath(), "bhadv" & Guid.NewGuid().ToString("N") & ".mdb")
+        File.WriteAllBytes(mdb, New Byte() {})
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb)
+            con.Open()
+            Call New OleDbCommand("CREATE TABLE AdvanceSettings (AllBorder INTEGER, PageLayout INTEGER, HeaderBold INTEGER, NoSpace INTEGER)", con).ExecuteNonQuery()
+            Call New OleDbCommand("INSERT INTO AdvanceSettings VALUES (3, 2, 0, 4)", con).ExecuteNonQuery()
+        End Using
+        Dim settings As Type = GetType(Frm_AdvanceSettings).Assembly.GetType("App.AppSettings")
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=")
+        settings.GetField("SourcePath").SetValue(Nothing, mdb)
+        Dim f As New Frm_AdvanceSettings()
+        Using New DialogCloser(f)
+            f.Show()
+            CType(f.Controls.Find("RadBtn_Alb_Yes", True)(0), RadioButton).Checked = True
+            CType(f.Controls.Find("RadBtn_Bold_Yes", True)(0), RadioButton).Checked = True
+            CType(f.Controls.Find("btn_Save", True)(0), Button).PerformClick()
+        End Using
+        Assert.True(f.IsDisposed)
+        Assert.Equal(2, CInt(settings.GetField("PageNumber").GetValue(Nothing)))
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb)
+            con.Open()
+            Dim r As OleDbDataReader = New OleDbCommand("SELECT AllBorder, PageLayout, HeaderBold, NoSpace FROM AdvanceSettings", con).ExecuteReader()
+            Assert.True(r.Read())
+            Assert.Equal({2, 2, 1, 4}, Enumerable.Range(0, 4).Select(Function(i) CInt(r(i))).ToArray())
+            r.Close()
+        End Using
+    End Sub
 End Class
