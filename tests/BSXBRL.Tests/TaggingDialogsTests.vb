@@ -58,4 +58,62 @@ Public Class TaggingDialogsTests
         f.SendOption(ConsolidationData(), ConsolidationNode(New TreeGridView, "Redeemable"), 2020)
         Assert.Equal({"Seg A=40", "Seg B=-25"}, GridValues(f, "grd_AdjstmntEntries"))
     End Sub
+
+    <Fact>
+    Public Sub EditedFootNoteReplacesTheNoteOfItsNodeAndYear()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "c2notes" & Guid.NewGuid().ToString("N") & ".mdb")
+        Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path
+        IO.File.WriteAllBytes(path, New Byte() {}) ' an empty file is an empty database to the Jet stand-in
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            For Each sql As String In {"CREATE TABLE TRAIL_FOOT_NOTE (STD_DTL_CDE TEXT(50), dtl_rend MEMO, dtl_yyr DOUBLE, ins_gmt INTEGER, usr_id INTEGER, chng_gmt INTEGER, FF_RND_VAL MEMO)",
+                                       "INSERT INTO TRAIL_FOOT_NOTE (STD_DTL_CDE, dtl_rend, dtl_yyr) VALUES ('A1', 'old', 2020)",
+                                       "INSERT INTO TRAIL_FOOT_NOTE (STD_DTL_CDE, dtl_rend, dtl_yyr) VALUES ('A1', 'last year', 2019)"}
+                Call New OleDbCommand(sql, con).ExecuteNonQuery()
+            Next
+        End Using
+        Dim settings As Type = GetType(frm_AddTrailFootNote).Assembly.GetType("App.AppSettings")
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=")
+        settings.GetField("SourcePath").SetValue(Nothing, path)
+        Using f As New frm_AddTrailFootNote()
+            f.SendOption("A1", 2020D, "", "<p>Net sales</p>")
+            f.Show()
+            CType(f.Controls.Find("btn_Save", True)(0), Button).PerformClick()
+        End Using
+        Call New RemoteClass.RemoteServer().CloseConnections()
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            Dim notes As New List(Of String)
+            Using r = New OleDbCommand("SELECT dtl_rend, FF_RND_VAL FROM TRAIL_FOOT_NOTE WHERE STD_DTL_CDE = 'A1' ORDER BY dtl_yyr", con).ExecuteReader()
+                While r.Read()
+                    notes.Add(CStr(r(0)) & "|" & If(IsDBNull(r(1)), "", CStr(r(1))))
+                End While
+            End Using
+            Assert.Equal(2, notes.Count)
+            Assert.Equal("last year|", notes(0))
+            Assert.StartsWith("Net sales", notes(1))
+            Assert.Contains("|<html><body><p>Net sales</p></body>", notes(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PresentationTreeOrdersChildrenByIdAndDropsTheUsGaapPrefix()
+        Dim ds As New DataSet
+        For Each name As String In {"TreeView of Financial Statements", "Calculation"}
+            Dim t As DataTable = ds.Tables.Add(name)
+            For Each c In {"label", "is_parent", "prefix", "Element", "weight", "Type", "Level", "Role", "PresDocType", "RoleId", "id", "parent_id"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("Balance sheet", "True", "", "BS", "", "", "0", "", "", "", "1", "0")
+            t.Rows.Add("us-gaap:Assets", "False", "us-gaap", "Assets", "1", "", "1", "", "", "", "3", "1")
+            t.Rows.Add("ind-as:Equity", "False", "ind-as", "Equity", "1", "", "1", "", "", "", "2", "1")
+        Next
+        Using f As New frm_Presentation()
+            f.SendOption(ds)
+            For Each name As String In {"trv_Presentation", "trv_Calculation"}
+                Dim root As TreeNode = CType(f.Controls.Find(name, True)(0), TreeView).Nodes(0)
+                Assert.Equal({"ind-as:Equity", "Assets"}, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Next
+        End Using
+    End Sub
 End Class
