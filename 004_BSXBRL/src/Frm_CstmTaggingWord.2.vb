@@ -182,7 +182,7 @@ Partial Public Class Frm_CstmTaggingWord
                             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Application.StartupPath, ManifestKeyHolder.GetInt(238888))
                             ' The target row is picked by _documentId, which was set before the
                             ' load.
-                            i = CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(358853) & _documentId, AppSettings.ConnectionStatus, comm))
+                            i = CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(358853) & _documentId, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(comm)))
 
                         End If
                     End If

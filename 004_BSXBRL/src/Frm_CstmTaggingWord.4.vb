@@ -255,7 +255,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                 nd_n.ImageIndex = App.ManifestKeyHolder.GetInt(240016)
 
-                Call PopulateTaxonomyNodes(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(240020))
+                Call BuildTaggingTree(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(240020))
 
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)

@@ -397,7 +397,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Function IsDuplicateNode(ByVal e As String) As Boolean
         Try
-            If acds(AppSettings.ExportData).Tables("rpm_taxonomy").Select("element='" & ToStr(Normalize(e)) & "'").Length > 0 Then
+            If acds(AppSettings.ExportData).Tables("rpm_taxonomy").Select("element='" & ToStr(TextConverter.Normalize(e)) & "'").Length > 0 Then
                 Return True
             End If
             If CleanText(CStr(dotVW(tgv_Taxonomy.CurrentNode)(1))).Contains(CleanText("dimension")) Then

@@ -349,7 +349,7 @@ Partial Public Class Frm_Word
     End Sub
 
     ''' <summary>
-    ''' Same steps as RebuildTaxonomyTree, but the children are built by FillTreeLevel with a
+    ''' Same steps as RebuildTaxonomyTree, but the children are built by PopulateTreeNodes with a
     ''' different manifest string, and afterwards it tries to locate a node.
     ''' </summary>
     Private Sub RebuildTaxonomyTreeAndLocate()
@@ -419,9 +419,9 @@ Partial Public Class Frm_Word
                     App.ErrorLogger.LogException(ex)
                     App.ErrorHandler.Recover()
                 End Try
-                ' Child building goes through FillTreeLevel here. The progress message below
+                ' Child building goes through PopulateTreeNodes here. The progress message below
                 ' depends on it having finished.
-                FillTreeLevel(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(369432))
+                PopulateTreeNodes(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(369432))
                 Dim messagePrefix As String = App.ManifestDataHolder.GetString2(387840)
                 Dim nodeText As String = App.NodeKeyProvider.GetText(nodenodename)
                 Dim messageSuffix As String = App.ManifestDataHolder.GetString2(157575)

@@ -41,7 +41,7 @@ Partial Public Class Frm_Word
 
                     ' A hidden item with no children in mgAll is skipped entirely, so no node
                     ' or result row is created.
-                    If App.AppSettings.ExportData.Current.Tables("mgAll").Select("Itm_MPar=" & CStr(r("Itm_ID")).Trim).Length = 0 Then
+                    If App.AppSettings.ExportData.Tables("mgAll").Select("Itm_MPar=" & CStr(r("Itm_ID")).Trim).Length = 0 Then
                         Continue For
                     End If
 
@@ -63,8 +63,8 @@ Partial Public Class Frm_Word
                     ' When the path is in mgBwb, Tag(2) and Tag(3) start as the address and
                     ' content. Otherwise they start at 0. Amounts from mgVal may overwrite
                     ' both below.
-                    If App.AppSettings.ExportData.Current.Tables("mgBwb").Select("MBA_Path='" & CStr(wds) & "'").Length > 0 Then
-                        Dim dr As DataRow = App.AppSettings.ExportData.Current.Tables("mgBwb").Select("MBA_Path='" & CStr(wds) & "'")(0)
+                    If App.AppSettings.ExportData.Tables("mgBwb").Select("MBA_Path='" & CStr(wds) & "'").Length > 0 Then
+                        Dim dr As DataRow = App.AppSettings.ExportData.Tables("mgBwb").Select("MBA_Path='" & CStr(wds) & "'")(0)
 
                         ' N maps to an empty flag and T maps to "1". Any other value is stored
                         ' unchanged.
@@ -120,8 +120,8 @@ Partial Public Class Frm_Word
                         ' missing value shows as empty.
                         Try
                             ff.Cells(11).Value = ""
-                            If App.AppSettings.ExportData.Current.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Original).Length > 0 Then
-                                Dim prevRow As DataRow = App.AppSettings.ExportData.Current.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Original)(0)
+                            If App.AppSettings.ExportData.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Original).Length > 0 Then
+                                Dim prevRow As DataRow = App.AppSettings.ExportData.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Original)(0)
                                 ff.Cells(11).Value = CStr(prevRow("Value")).Trim
                                 ff.Tag(2) = CStr(prevRow("Amount")).Trim
                             End If
@@ -130,8 +130,8 @@ Partial Public Class Frm_Word
 
                         Try
                             ff.Cells(12).Value = ""
-                            If App.AppSettings.ExportData.Current.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Current).Length > 0 Then
-                                Dim curRow As DataRow = App.AppSettings.ExportData.Current.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Current)(0)
+                            If App.AppSettings.ExportData.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Current).Length > 0 Then
+                                Dim curRow As DataRow = App.AppSettings.ExportData.Tables("mgVal").Select("ID='" & CStr(ff.Tag(0)) & "' AND YearType=" & App.AppSettings.Current)(0)
                                 ff.Cells(12).Value = CStr(curRow("Value")).Trim
                                 ff.Tag(3) = CStr(curRow("Amount")).Trim
                             End If

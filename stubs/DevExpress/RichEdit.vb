@@ -91,11 +91,12 @@ Namespace DevExpress.XtraRichEdit
         End Property
 
         ''' <summary>Loads RTF (by content) or plain text; the bookmarks are dropped.</summary>
-        Public Sub LoadDocument(ByVal path As String, Optional ByVal format As DocumentFormat = DocumentFormat.Undefined)
+        Public Function LoadDocument(ByVal path As String, Optional ByVal format As DocumentFormat = DocumentFormat.Undefined) As Boolean
             Dim content As String = IO.File.ReadAllText(path)
             If content.StartsWith("{\rtf") Then Box.Rtf = content Else Box.Text = content
             Document.Bookmarks.Clear()
-        End Sub
+            Return True
+        End Function
 
         Public Sub Copy()
             Box.Copy()
@@ -131,6 +132,10 @@ Namespace DevExpress.XtraRichEdit.API.Native
             Me.Name = name
             Me.Range = range
         End Sub
+
+        Public Shared Widening Operator CType(ByVal b As Bookmark) As DocumentRange
+            Return b.Range
+        End Operator
     End Class
 
     Public Class BookmarkCollection
@@ -218,6 +223,7 @@ Namespace DevExpress.XtraRichEdit.API.Native
         End Function
 
         Public Sub Copy(Optional ByVal range As DocumentRange = Nothing)
+            If range IsNot Nothing Then _owner.Box.Select(range.Start.ToInt, range.Length)
             _owner.Box.Copy()
         End Sub
 
