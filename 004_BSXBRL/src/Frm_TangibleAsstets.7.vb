@@ -416,7 +416,7 @@ Partial Public Class Frm_TangibleAsstets
     End Sub
 
     Private Function LoadCategories(ByVal strPath As String) As ArrayList
-        _exportRemoteServer.InitialiseConn(Connection, ConnectionString & CompanyId & CMPLT_PREFIX, SharedProcs.GetLanguageCode, 0)
+        _exportRemoteServer.InitialiseConn(Connection, ConnectionString & AppSettings.CompanyId & CMPLT_PREFIX, SharedProcs.GetLanguageCode, 0)
         Dim Answer As ArrayList = Nothing
         Dim sqlstr1 As String = ""
         Dim sqlstr2 As String = ""
