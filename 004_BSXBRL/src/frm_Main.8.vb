@@ -268,7 +268,7 @@ Partial Public Class frm_Main
     End Sub
 
     Public Sub frm_Main_KeyDown(sender As Object,
-                                 e As KeyEventArgs)
+                                 e As KeyEventArgs) Handles Me.KeyDown
         If e.Control And e.Shift And e.KeyCode = Keys.C Then
             SessionState.GetCurrentTagCodeandScheme(0, GI_SchName, GI_CurrentTemplate, GI_CurrentName, GI_CurrentDefault, "")
             If AppSettings.CategoryName = GI_CurrentName Then
