@@ -73,7 +73,7 @@ Partial Public Class frm_TagNotes
                 pnode = CalendarTree.Nodes(0)
 
                 SID = New TreeNode
-                SID.Text = SyncNodeData(dcr(ResourceLib.frm_TagNotes_Format_004))
+                SID.Text = SessionState.Clean(dcr(ResourceLib.frm_TagNotes_Format_004))
                 SID.Name = SID.Text
                 pnode.Tag = New ArrayList
                 CallByName(pnode.Tag, ResourceLib.frm_TagNotes_TagListMethod, CallType.Method, dcr(ResourceLib.RichTextEditor_VirtualTagNotesEditor_047))

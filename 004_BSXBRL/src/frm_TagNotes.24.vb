@@ -20,7 +20,7 @@ Partial Public Class frm_TagNotes
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & ManifestDataHolder.GetString2(45517), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(339580))
             ' Success needs both the expected return value and an empty LastMessage. A failure
             ' only shows a message, and the second command still runs.
-            If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(339584) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+            If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DbQuery(cmd), AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(339584) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
 
             Else
                 Dim r As DialogResult = MessageBox.Show(AppSettings.LastMessage)
@@ -29,7 +29,7 @@ Partial Public Class frm_TagNotes
             cmd.CommandText = ManifestDataHolder.GetString2(455602) & CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339608))
             cmd.CommandType = CommandType.Text
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & ManifestDataHolder.GetString2(45517), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(339616))
-            If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(339620) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
+            If _remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, DbQuery(cmd), AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(339620) And StringConverter2.AsString(AppSettings.LastMessage) = "" Then
 
             Else
                 Dim r As DialogResult = MessageBox.Show(AppSettings.LastMessage)

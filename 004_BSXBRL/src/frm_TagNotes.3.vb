@@ -164,7 +164,7 @@ Partial Public Class frm_TagNotes
 
 
         AxSpreadsheet1.ActiveSheet.Protection.Enabled = False
-        frm_wait.Close()
+        App.AppSettings.WaitForm.Close()
 
     End Sub
 
@@ -195,7 +195,7 @@ Partial Public Class frm_TagNotes
 
                 End If
 
-                mdl.modpublic.ActivateClick(Me.AxSpreadsheet1, 0)
+                mdl.mdlPublic.ActivateClick(Me.AxSpreadsheet1, 0)
 
                 _fileSelected = True
 

@@ -25,7 +25,7 @@ Partial Public Class frm_TagNotes
                 Dim tNode As TreeNode = New TreeNode
                 Dim dtSrc As DataTable
                 Dim dtDes As DataTable
-                Dim CalendarElementId As String = CStr(SyncNodeData(drChild("TaxonomyElementId")))
+                Dim CalendarElementId As String = CStr(SessionState.Clean(drChild("TaxonomyElementId")))
                 ' Tag is an ArrayList read by position: 0 CalendarElementId, 1 source table, 2
                 ' Virtualreference or "", 3 ColumnContextRef, 4 target table, 5 Alignment. Tag(0)
                 ' is read elsewhere, so keep this order.

@@ -6,5 +6,9 @@ Partial Public Class mdl
         Public Shared Sub initialise_WebCombo(ByVal combo As ComboBox, ByVal index As Integer)
             If index < combo.Items.Count Then combo.SelectedIndex = index
         End Sub
+        ''' <summary>Brings the spreadsheet's sheet at the given position (0 the first) to the front.</summary>
+        Public Shared Sub ActivateClick(ByVal sheet As AxOWC11.AxSpreadsheet, ByVal index As Integer)
+            sheet.Worksheets(index + 1).Activate()
+        End Sub
     End Class
 End Class

@@ -33,7 +33,11 @@ Namespace WebControlCS
 
         ''' <summary>The callers' second argument is accepted and not read.</summary>
         Public Shared Function DecompressDataTable(ByVal data() As Byte, Optional ByVal flag As Integer = 0) As DataTable
-            Return DecompressDataSet(data).Tables(0)
+            ' The table leaves its carrier DataSet so that the caller can add it to a DataSet of its own.
+            Dim ds As DataSet = DecompressDataSet(data)
+            Dim dt As DataTable = ds.Tables(0)
+            ds.Tables.Remove(dt)
+            Return dt
         End Function
     End Class
 End Namespace

@@ -47,4 +47,36 @@ Public Class TaggingTests
         Assert.Equal("cash text", Scalar(conStr, "SELECT Data FROM Elements_Master WHERE ElementName = 'CashNote'"))
         Assert.Equal("<p>Revenue from operations</p>", Scalar(conStr, "SELECT Data FROM Element_History WHERE ElementName = 'RevenueNote'"))
     End Sub
+
+    ''' <summary>A taxonomy database of the program folder (variant file name) holding the given elements.</summary>
+    Private Shared Sub TaxonomyDatabase(ByVal file As String, ParamArray rows As String())
+        Dim path As String = IO.Path.Combine(StartUp.Pjt_Name, file)
+        IO.File.WriteAllBytes(path, New Byte() {})
+        Using con As New OleDbConnection(StartUp.InvestConnect & path)
+            con.Open()
+            Call New OleDbCommand("CREATE TABLE tbl_Element (Ele_ID INTEGER, Ele_Parent INTEGER, Ele_DisplayLabel TEXT(100), Ele_StandardLabel TEXT(100), Ele_DataType TEXT(50))", con).ExecuteNonQuery()
+            Call New OleDbCommand("CREATE TABLE tbl_Domain (Dom_ID INTEGER, Dom_Label TEXT(100))", con).ExecuteNonQuery()
+            For Each r As String In rows
+                Call New OleDbCommand("INSERT INTO tbl_Element VALUES (" & r & ", 'monetary')", con).ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function TreeText(ByVal nodes As IEnumerable) As String
+        Return String.Join(",", nodes.Cast(Of AdvancedDataGridView.TreeGridNode)().Select(Function(n) CStr(n.Cells(0).Value) & If(n.Nodes.Count > 0, "(" & TreeText(n.Nodes) & ")", "")))
+    End Function
+
+    <Fact>
+    Public Sub TaxonomyTreeIsBuiltFromTheElementTableAndReloadsForTheChosenVariant()
+        TaxonomyDatabase("Taxonomy.mdb", "1, 0, 'Assets', 'Assets'", "2, 1, 'Cash', 'Cash and bank'", "3, 0, 'Liabilities', 'Liabilities'")
+        TaxonomyDatabase("Taxonomy_CI.mdb", "5, 0, 'Equity', 'Equity'")
+        Using f As New frm_Taxonomy()
+            f.GetData()
+            Dim tree = CType(f.Controls.Find("tgv_Taxonomy", True)(0), AdvancedDataGridView.TreeGridView)
+            Assert.Equal("Assets(Cash),Liabilities", TreeText(tree.Nodes))
+            Assert.Equal(2, CType(tree.Nodes(0).Nodes(0).Tag, ElementNode).Id)
+            CType(f.Controls.Find("rdb_CI", True)(0), RadioButton).Checked = True
+            Assert.Equal("Equity", TreeText(tree.Nodes))
+        End Using
+    End Sub
 End Class
