@@ -13,7 +13,7 @@ Partial Public Class Frm_spreadbalancesheet
 
 #Region " Windows Form Designer generated code "
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Me.Load
         RobustMethod.ToolBarAddIn(Me)
     End Sub
 

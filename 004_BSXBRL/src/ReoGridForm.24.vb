@@ -142,7 +142,7 @@ Partial Public Class ReoGridForm
     End Sub
 
 
-    Public Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Public Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Year.SelectedIndexChanged
         Try
             lbl_Amount.Visible = (False)
 

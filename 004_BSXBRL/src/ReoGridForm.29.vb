@@ -424,7 +424,7 @@ Partial Public Class ReoGridForm
         ApplyCompactLayout()
     End Sub
 
-    Private Sub SplitContainerResize(sender As Object, e As EventArgs)
+    Private Sub SplitContainerResize(sender As Object, e As EventArgs) Handles SplitContainer2.Resize
         Try
 
             ' The splitter is reset only when the container is tall enough and the panel is not

@@ -158,11 +158,11 @@ Partial Public Class ReoGridForm
     ''' Rewrites the value held in the fields without clearing first. OnApplyClick clears through
     ''' RefreshCellRow. Both act on _activeCell2, not on the current selection.
     ''' </summary>
-    Private Sub OnRefreshClick2(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
+    Private Sub OnRefreshClick2(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click, AddToolStripMenuItem.Click
         WriteCellValue(_activeCell2, _cellData, _cellRef)
     End Sub
 
-    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button8.Click
+    Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button8.Click, ReplaceToolStripMenuItem.Click
         RefreshCellRow(_activeCell2, _cellData, _cellRef)
     End Sub
 
