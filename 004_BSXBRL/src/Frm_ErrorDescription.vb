@@ -30,7 +30,7 @@ Public Class Frm_ErrorDescription
     Dim iCount As Integer
 
     Public Sub SendOption()
-        Dim fr As New FormResizer
+        Dim fr As New FormResizer.FormResizer
         fr.ResizeForm(Me, 873, 875)
     End Sub
 
@@ -415,12 +415,12 @@ Public Class Frm_ErrorDescription
             lvwColumnSorter = CType(ListView1.ListViewItemSorter, ListColumnSorter)
         End If
         If e.Column <> iCount Then
-            ListView1.Sorting = SortOrder.Ascending
+            ListView1.Sorting = Forms.SortOrder.Ascending
         End If
-        If ListView1.Sorting = SortOrder.Ascending Then
-            ListView1.Sorting = SortOrder.Descending
+        If ListView1.Sorting = Forms.SortOrder.Ascending Then
+            ListView1.Sorting = Forms.SortOrder.Descending
         Else
-            ListView1.Sorting = SortOrder.Ascending
+            ListView1.Sorting = Forms.SortOrder.Ascending
         End If
         LVSort.SetSortIcons(ListView1, iCount, e.Column)
 

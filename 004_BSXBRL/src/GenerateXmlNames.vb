@@ -242,6 +242,9 @@ Public Module GenerateXmlNames
     Public Function ErrorMessage(ByVal text As String) As DialogResult
         Return MessageBox.Show(text, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Function
+    Public Function ErrorMessage(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon) As DialogResult
+        Return MessageBox.Show(text, caption, buttons, icon)
+    End Function
     ''' <summary>The model DataSet GetData starts from before the server's tables arrive.</summary>
     Public Function GetAllTable() As DataSet
         Return New DataSet
