@@ -4,7 +4,7 @@ Imports App
 Partial Public Class Frm_CstmTaggingWord
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         Dim cells As Object
         Dim indexArgs As Object()
         If SingletonHolder2642.HasControl(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246396) Then
@@ -287,7 +287,7 @@ Partial Public Class Frm_CstmTaggingWord
         End Try
     End Sub
 
-    Private Sub OnTaxonomyMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub OnTaxonomyMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tgv_Taxonomy.MouseDown
         If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetImage()) Then
             Dim dgv As DataGridView.HitTestInfo = SingletonHolder0994.HitTest(tgv_Taxonomy, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
             If SingletonHolder2603.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(246912) Then
@@ -347,7 +347,7 @@ Partial Public Class Frm_CstmTaggingWord
         End Try
     End Sub
 
-    Private Sub OnFinancialMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub OnFinancialMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tgv_Financial.MouseDown
         If RangeEquality.Compare(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(246996))), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.Nodes(ManifestKeyHolder.GetInt(247000)).Cells, ManifestKeyHolder.GetInt(247004))), ManifestKeyHolder.GetInt(247008) <> 0) Then
             If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Financial.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
                 SingletonHolder0222.Run()
@@ -361,7 +361,7 @@ Partial Public Class Frm_CstmTaggingWord
         End If
     End Sub
 
-    Private Sub ToggleSplitter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleSplitter(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         Dim buttonLocation As Point
         If Not SingletonHolder101.GetValue(SplitContainer4) Then
             PanelCollapser.SetCollapsed(SplitContainer4, ManifestKeyHolder.GetInt(247024) <> 0)
@@ -379,7 +379,7 @@ Partial Public Class Frm_CstmTaggingWord
         End If
     End Sub
 
-    Private Sub PositionExpandLeftButton(ByVal sender As Object, ByVal e As SplitterEventArgs)
+    Private Sub PositionExpandLeftButton(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles SplitContainer4.SplitterMoved
         Dim buttonLocation As Point = SingletonHolder2864.GetLocation(SplitContainer4)
         Dim buttonX As Integer = XCoordinateReader.GetX(buttonLocation) + SingletonHolder0812.GetWidth(SplitContainer4)
         buttonLocation = SingletonHolder2864.GetLocation(Button4)

@@ -18,7 +18,7 @@ Partial Public Class Frm_CstmTaggingWord
 #End Region
 
 #Region "Event Handling"
-    Private Sub PositionButtons(sender As Object, e As EventArgs)
+    Private Sub PositionButtons(sender As Object, e As EventArgs) Handles Button5.Click
         If Not SplitContainer1.Panel2Collapsed Then
             SplitContainer1.Panel2Collapsed = True
             Button5.Location = New Point(Me.Width - Button5.Width - 390, Button5.Location.Y)
@@ -30,10 +30,10 @@ Partial Public Class Frm_CstmTaggingWord
             Button5.Text = ">>"
         End If
     End Sub
-    Private Sub PositionExpandRightButton(sender As Object, e As SplitterEventArgs)
+    Private Sub PositionExpandRightButton(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         Button5.Location = New Point(SplitContainer1.Location.X + SplitContainer1.Panel1.Width - Button5.Width - 350, Button4.Location.Y)
     End Sub
-    Private Sub OnFormLoad2(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad2(sender As Object, e As EventArgs) Handles MyBase.FormClosed
         Try
             ' The framer's COM object is released before the form is closed.
             Call ReleaseCom(WordDocumentControl)
@@ -67,7 +67,7 @@ Partial Public Class Frm_CstmTaggingWord
             Dim result As DialogResult = LogAndShowMsg("Unable to delete bookmarks.")
         End Try
     End Sub
-    Private Sub OnSaveClick(sender As Object, e As EventArgs)
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles btn_Save.Click
         If _hasPendingEdit = True Then
             Try
                 ' This runs only while _hasPendingEdit is set, and the save in Doc format must
@@ -126,7 +126,7 @@ Partial Public Class Frm_CstmTaggingWord
             End Try
         End If
     End Sub
-    Private Sub OnInsertBookmarkClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnInsertBookmarkClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_FTag.Click
         Try
             RemoveNodeBookmarks(tgv_Taxonomy.CurrentNode)
             Dim bkmk As Bookmark = _document.Bookmarks.Create(_document.Selection, "CSTM_" & CStr(tgv_Taxonomy.CurrentNode.Tag(0)))
@@ -203,11 +203,11 @@ Partial Public Class Frm_CstmTaggingWord
     Private Sub ApplyNodeStyle(ByVal _ParentNode As AdvancedDataGridView.TreeGridNode)
         _ParentNode.DefaultCellStyle.BackColor = Color.Yellow
     End Sub
-    Private Sub OnClearNameClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnClearNameClick(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Enter
         WebTextBox1.Text = ""
         WebTextBox1.ForeColor = Color.Black
     End Sub
-    Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnSearchKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles WebTextBox1.KeyDown
         If tgv_Taxonomy.Nodes.Count > 0 Then
             Dim frmselctNode As New Frm_NewSelectNodeNew
             Call frmselctNode.SendOption(_dataSet, Clean(WebTextBox1.Text), _taggingTable)
@@ -231,7 +231,7 @@ Partial Public Class Frm_CstmTaggingWord
             End If
         End If
     End Sub
-    Private Sub OnResetNameClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnResetNameClick(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Leave
         WebTextBox1.Text = "Search"
         WebTextBox1.ForeColor = Color.Gray
     End Sub
@@ -273,7 +273,7 @@ Partial Public Class Frm_CstmTaggingWord
             End If
         End If
     End Sub
-    Private Sub OnSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent)
+    Private Sub OnSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent) Handles ExcelViewer.SheetChange
         ' Protection is re-enabled after every sheet change.
         ExcelViewer.ActiveSheet.Protection.Enabled = True
     End Sub
@@ -298,7 +298,7 @@ Partial Public Class Frm_CstmTaggingWord
             AuditTrailLog(ex)
         End Try
     End Sub
-    Private Sub LoadTaggingData(sender As Object, e As EventArgs)
+    Private Sub LoadTaggingData(sender As Object, e As EventArgs) Handles cmb_Name.SelectedIndexChanged
         ' Cells are cleared first so values from the previously selected name do not remain.
         ClearNodeCells(Nothing)
         Try

@@ -10,7 +10,7 @@ Partial Public Class Frm_CstmTaggingWord
     ''' Interop document for every node. The second reloads the file into the editor and switches
     ''' the button back to the first text.
     ''' </summary>
-    Private Sub OnPreviewClick(sender As Object, e As EventArgs)
+    Private Sub OnPreviewClick(sender As Object, e As EventArgs) Handles btn_preview.Click
         Try
             If btn_preview.Text = ManifestDataHolder.GetString2(384823) Then
                 ' Read once before the loop, so a replacement made for one node is not seen by the
@@ -92,7 +92,7 @@ Partial Public Class Frm_CstmTaggingWord
         End Try
     End Sub
 
-    Private Sub OnSyncClick(sender As Object, e As EventArgs)
+    Private Sub OnSyncClick(sender As Object, e As EventArgs) Handles btn_Sync.Click
     End Sub
 
 #Region "Pasting"

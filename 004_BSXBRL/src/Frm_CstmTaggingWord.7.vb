@@ -46,11 +46,11 @@ Partial Public Class Frm_CstmTaggingWord
                         CType(NC.Tag, TaxonomyNodeBundle).Item("SIGNCONVENTION") = rLineItems.Item("SIGNCONVENTION")
                         CType(NC.Tag, TaxonomyNodeBundle).Item("VALUEOFITEM") = Me.CheckNullDble(drCal.Item("VALUEOFITEM"))
                         CType(NC.Tag, TaxonomyNodeBundle).Item("USERWITHRIGHTS") = GxpLite.BrsGlobals.UserName
-                        CType(NC.Tag, TaxonomyNodeBundle).Item("STARTDATE") = Format(CDate(GxtGlobals.ReportFromPeriod), "yyyy-MM-dd")
-                        CType(NC.Tag, TaxonomyNodeBundle).Item("ENDDATE") = Format(CDate(GxtGlobals.ReportToPeriod), "yyyy-MM-dd")
+                        CType(NC.Tag, TaxonomyNodeBundle).Item("STARTDATE") = Strings.Format(CDate(GxtGlobals.ReportFromPeriod), "yyyy-MM-dd")
+                        CType(NC.Tag, TaxonomyNodeBundle).Item("ENDDATE") = Strings.Format(CDate(GxtGlobals.ReportToPeriod), "yyyy-MM-dd")
                         Dim CurrencyMeasure As String = GxtGlobals.ReportCurrentCurrency
                         CType(NC.Tag, TaxonomyNodeBundle).Item("MEASUREMENT") = CurrencyMeasure
-                        CType(NC.Tag, TaxonomyNodeBundle).Item("CONTEXT") = "D" & Format(CDate(ReportToPeriod), "yyyyMMdd")
+                        CType(NC.Tag, TaxonomyNodeBundle).Item("CONTEXT") = "D" & Strings.Format(CDate(ReportToPeriod), "yyyyMMdd")
 
                         NC.Cells(1).Value = CheckNull(rLineItems.Item("UOM_CODE"))
 
@@ -62,8 +62,8 @@ Partial Public Class Frm_CstmTaggingWord
                             CType(NC.Tag, TaxonomyNodeBundle).Item("SIGNCONVENTION") = "NULL"
                             CType(NC.Tag, TaxonomyNodeBundle).Item("VALUEOFITEM") = 0.0
                             CType(NC.Tag, TaxonomyNodeBundle).Item("USERWITHRIGHTS") = GxpLite.BrsGlobals.UserName
-                            CType(NC.Tag, TaxonomyNodeBundle).Item("STARTDATE") = Format(CDate(ReportFromPeriod), "yyyy-MM-dd")
-                            CType(NC.Tag, TaxonomyNodeBundle).Item("ENDDATE") = Format(CDate(ReportToPeriod), "yyyy-MM-dd")
+                            CType(NC.Tag, TaxonomyNodeBundle).Item("STARTDATE") = Strings.Format(CDate(ReportFromPeriod), "yyyy-MM-dd")
+                            CType(NC.Tag, TaxonomyNodeBundle).Item("ENDDATE") = Strings.Format(CDate(ReportToPeriod), "yyyy-MM-dd")
                             CType(NC.Tag, TaxonomyNodeBundle).Item("MEASUREMENT") = "NULL"
                             CType(NC.Tag, TaxonomyNodeBundle).Item("CONTEXT") = "NULL"
                         End If

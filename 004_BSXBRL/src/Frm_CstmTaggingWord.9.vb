@@ -49,14 +49,14 @@ Partial Public Class Frm_CstmTaggingWord
     ''' <summary>
     ''' Any exception from Dispose is swallowed, so it never stops the form from closing.
     ''' </summary>
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             Me.Dispose(AppHelpers.EnumLookup.GetInt(245964) <> 0)
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
             ' LoadWordData runs first so _dataSet is filled before the steps that follow. It
@@ -179,7 +179,7 @@ Partial Public Class Frm_CstmTaggingWord
     ''' Opens the input dialog that fits the current node's data type. Afterwards it writes the
     ''' entered value back into the node and into HtmlEditor1, then reruns the selection handler.
     ''' </summary>
-    Private Sub OnTaxonomyCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)
+    Private Sub OnTaxonomyCellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles tgv_Taxonomy.CellMouseDown
         Try
             ' e may be Nothing when this is called directly. In that case the last recorded
             ' position is kept.

@@ -35,7 +35,7 @@ Public Class Frm_WhetherMandatory
                 ' Colouring the first column alone takes effect only when the item's own style is
                 ' not applied to every column.
                 Lst_Mandatory.Items(i).UseItemStyleForSubItems = False
-                If Lst_Mandatory.Items(i).SubItems.Count > 1 Then
+                If Lst_Mandatory.Items(i).SubItems.Count > 2 Then
                     If RTrim(Lst_Mandatory.Items(i).SubItems(2).Text) = ConstString.XBRLElementMandate Then
                         Lst_Mandatory.Items(i).SubItems(0).ForeColor = Drawing.Color.Coral
                     ElseIf RTrim(Lst_Mandatory.Items(i).SubItems(2).Text) = ConstString.XBRLElementMandateStr Then

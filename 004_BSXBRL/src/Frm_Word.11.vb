@@ -239,7 +239,7 @@ Partial Public Class Frm_Word
         End Try
     End Sub
 
-    Private Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Exceptions are ignored so a cleanup failure never stops the form from closing.
         Try
             Dispose(True)
@@ -255,7 +255,7 @@ Partial Public Class Frm_Word
     End Sub
 
 
-    Private Sub OnFormLoad2(sender As Object, e As System.EventArgs)
+    Private Sub OnFormLoad2(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Try
             SetYearCol()
             ' Data must load before the tree is built, and LocateNode runs last, because it needs

@@ -11,7 +11,7 @@ Partial Public Class Frm_Word
     ''' grid and the HTML editor. Every exit runs the Finally block: both Exit Sub statements and a
     ''' caught exception.
     ''' </summary>
-    Private Sub OnTaxonomyCellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
+    Private Sub OnTaxonomyCellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles tgv_Taxonomy.CellMouseDown
         Try
             ' Guarded so that a call with Nothing still runs the rest and keeps the earlier
             ' indices.

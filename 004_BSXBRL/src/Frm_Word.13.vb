@@ -113,7 +113,7 @@ Partial Public Class Frm_Word
         End If
     End Sub
 
-    Private Sub ToggleFinancialPanel(sender As Object, e As EventArgs)
+    Private Sub ToggleFinancialPanel(sender As Object, e As EventArgs) Handles Button4.Click
         If AppHelpers.SingletonHolder101.IsCollapsed(SplitContainer4) = False Then
             AppHelpers.PanelCollapser.SetCollapsed(SplitContainer4, AppHelpers.EnumLookup.GetInt(378344) <> 0)
             ' When the panel is collapsed, the button moves to a fixed x. When it is expanded, the
@@ -131,11 +131,11 @@ Partial Public Class Frm_Word
     ''' Keeps Button4 on the splitter while it moves. It uses the same formula as the expanded case
     ''' in ToggleFinancialPanel.
     ''' </summary>
-    Private Sub AlignButton4WithSplitter(sender As Object, e As SplitterEventArgs)
+    Private Sub AlignButton4WithSplitter(sender As Object, e As SplitterEventArgs) Handles SplitContainer4.SplitterMoved
         AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer4)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer4), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
     End Sub
 
-    Private Sub ToggleTaxonomyPanel2(sender As Object, e As EventArgs)
+    Private Sub ToggleTaxonomyPanel2(sender As Object, e As EventArgs) Handles Button5.Click
         If AppHelpers.SingletonHolder2582.IsCollapsed(SplitContainer1) = False Then
             AppHelpers.SharedInstanceType173.SetCollapsed(SplitContainer1, AppHelpers.EnumLookup.GetInt(378356) <> 0)
             ' When the panel is collapsed, Button5 sits at the form's right edge, inset by its
@@ -151,7 +151,7 @@ Partial Public Class Frm_Word
         End If
     End Sub
 
-    Private Sub AlignButton5WithSplitter(sender As Object, e As SplitterEventArgs)
+    Private Sub AlignButton5WithSplitter(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         ' Uses the same formula as the expanded case in ToggleTaxonomyPanel2, so both must change
         ' together.
         AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer1)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer1) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378372), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
@@ -208,7 +208,7 @@ Partial Public Class Frm_Word
     Private Sub OnPlaceholderClick(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub SaveDocumentToDatabase(sender As Object, e As EventArgs)
+    Private Sub SaveDocumentToDatabase(sender As Object, e As EventArgs) Handles btn_Save.Click
 
 
         ' When the flag is off, the document is neither written to disk nor stored.
@@ -384,13 +384,13 @@ Partial Public Class Frm_Word
 
 
 #Region "TextBox"
-    Private Sub ResetWebTextBox(sender As Object, e As EventArgs)
+    Private Sub ResetWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         ' Clears the text and resets the colour. SetWebTextBoxDefault restores both.
         Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
         Call AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
     End Sub
 
-    Private Sub OpenNodeSearch(sender As Object, e As KeyEventArgs)
+    Private Sub OpenNodeSearch(sender As Object, e As KeyEventArgs) Handles WebTextBox1.KeyDown
         ' The search dialog opens only when the taxonomy tree has enough root nodes.
         If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(378588) Then
             Dim fnd = New Frm_NewSelectNodeNew
@@ -426,7 +426,7 @@ Partial Public Class Frm_Word
         End If
     End Sub
 
-    Private Sub SetWebTextBoxDefault(sender As Object, e As EventArgs)
+    Private Sub SetWebTextBoxDefault(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
         Call AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.SingletonHolder276.GetColor())
     End Sub
@@ -511,7 +511,7 @@ Partial Public Class Frm_Word
 
 #Region "Save Excell, Word, Email ..."
 
-    Private Sub OnSpreadsheetSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent)
+    Private Sub OnSpreadsheetSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent) Handles ExcelSpreadsheet.SheetChange
         ' Any change to the sheet sets the flag on the worksheet range.
         Call AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelSpreadsheet)), AppHelpers.EnumLookup.GetInt(378712) <> 0)
     End Sub
@@ -561,7 +561,7 @@ Partial Public Class Frm_Word
     End Sub
 
 
-    Private Sub HtmlEditorKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HtmlEditorKeyDown(sender As Object, e As KeyEventArgs) Handles HtmlEditor1.KeyDown
         ' And evaluates both checks. Only one Ctrl-key combination is suppressed, and other keys
         ' reach the editor.
         If AppHelpers.SingletonHolder2642.IsControl(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(378740) Then

@@ -240,7 +240,7 @@ Partial Public Class Frm_Word
     ''' or the old one was disposed. Otherwise the existing window is brought forward without new
     ''' options.
     ''' </summary>
-    Private Sub OpenWordDocument(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenWordDocument(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_listsofdoc.Click
         Try
             If App.FormRegistry.WorddocForm Is Nothing Then
                 App.FormRegistry.WorddocForm = New Frm_worddoc()
@@ -487,7 +487,7 @@ nn:
     ''' Single instance. If the form is already alive, it is only focused and its list is not
     ''' reloaded from _convertedTable.
     ''' </summary>
-    Private Sub ShowMandatoryForm(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowMandatoryForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_mandatoryelement.Click
         If App.FormRegistry.WhetherMandatoryForm Is Nothing Then
             App.FormRegistry.WhetherMandatoryForm = New Frm_WhetherMandatory()
         ElseIf App.FormOpenChecker.IsDisposed(App.FormRegistry.WhetherMandatoryForm) Then
