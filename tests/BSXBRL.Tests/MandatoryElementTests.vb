@@ -3,7 +3,7 @@ Imports BSXBRL
 Imports Xunit
 
 ''' <summary>The list of mandatory elements the Word screen opens (issue 15).</summary>
-Public Class X3Tests
+Public Class MandatoryElementTests
     <Fact>
     Public Sub MandatoryListShowsEachElementAndMarksTheMandatedOnes()
         Dim t As New DataTable
