@@ -51,7 +51,7 @@ Partial Public Class frm_TagNotes
     ''' Works on the current-period tables (TagTable, DtDel) and queues nothing when the entered
     ''' text is blank.
     ''' </summary>
-    Private Sub RemoveFootNote(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub RemoveFootNote(ByVal e As Object, ByVal f As EventArgs) Handles RemoveFootNoteToolStripMenuItem.Click
         Try
             AxUnprotectAllSheet(AxSpreadsheet1.ActiveSheet)
             FormRegistry.AddFootNoteForm = New frm_AddFootNote
