@@ -131,7 +131,7 @@ Public Class Frm_ErrReport
             ElseIf AppSettings.ReportKind = GetString2(21578) Then
                 drr = AppSettings.ExportData.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             Else
-                drr = FormRegistry.GenerateXml2015Form.ModelDataSet.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
+                drr = CType(FormRegistry.GenerateXml2015Form, Object).ModelDataSet.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             End If
         Else
             drr = pag.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
@@ -150,12 +150,13 @@ Public Class Frm_ErrReport
                     AppSettings.ShowFooters = GetInt(504644) <> 0
                     Me.Hide()
                     SessionState.GetFileName()
+                    ' The generate forms are called late bound: the pieces holding Button3_Click and ModelDataSet are not in the build yet.
                     If AppSettings.ReportKind = GetString2(21567) Then
-                        FormRegistry.GenerateXml2017Form.Button3_Click(Nothing, Nothing)
+                        CType(FormRegistry.GenerateXml2017Form, Object).Button3_Click(Nothing, Nothing)
                     ElseIf AppSettings.ReportKind = GetString2(21578) Then
-                        FormRegistry.GenerateXmlNewCiForm.Button3_Click(Nothing, Nothing)
+                        CType(FormRegistry.GenerateXmlNewCiForm, Object).Button3_Click(Nothing, Nothing)
                     Else
-                        FormRegistry.GenerateXml2015Form.Button3_Click(Nothing, Nothing)
+                        CType(FormRegistry.GenerateXml2015Form, Object).Button3_Click(Nothing, Nothing)
                     End If
                     Me.Close()
                     Exit Sub
