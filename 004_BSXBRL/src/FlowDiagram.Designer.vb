@@ -11,11 +11,11 @@ Partial Class FlowDiagram
     Friend WithEvents ContextMenuStrip3 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ContextMenuStrip4 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ContextMenuStrip5 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents btn_FixedAssets As FormContCS.vSplitButton
-    Friend WithEvents btn_Masters As FormContCS.vSplitButton
-    Friend WithEvents btn_shareCapital As FormContCS.vSplitButton
-    Friend WithEvents btn_Director As FormContCS.vSplitButton
-    Friend WithEvents VButton1 As FormContCS.vSplitButton
+    Friend WithEvents btn_FixedAssets As FormContCS.vButton
+    Friend WithEvents btn_Masters As FormContCS.vButton
+    Friend WithEvents btn_shareCapital As FormContCS.vButton
+    Friend WithEvents btn_Director As FormContCS.vButton
+    Friend WithEvents VButton1 As FormContCS.vButton
     Friend WithEvents VButton3 As FormContCS.vButton
     Friend WithEvents btn_NT As FormContCS.vButton
     Friend WithEvents VSplitButton3 As FormContCS.vButton

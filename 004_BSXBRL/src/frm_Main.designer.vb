@@ -138,7 +138,7 @@ Partial Class frm_Main
         Me.btn_TicketStatus = New FormContCS.ButtonHoverCS()
         Me.Tmr_PatchUpdate = New System.Windows.Forms.Timer(Me._components)
         Me.bkw_PatchUpdate = New System.ComponentModel.BackgroundWorker()
-        Me.DockPanel1 = New WeifenLuo.WinFormsUI.Docking.DockPanel()
+        Me.DockPanel1 = New WebDock.DockPanel()
         Me.Column7 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column8 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column9 = New System.Windows.Forms.DataGridViewTextBoxColumn()

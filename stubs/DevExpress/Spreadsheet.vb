@@ -252,6 +252,13 @@ Namespace DevExpress.XtraSpreadsheet
 
     Public Class SpreadsheetControl
         Inherits UserControl
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designers bracket the settings with these; nothing waits on them here.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private ReadOnly _view As New DataGridView With {.Dock = DockStyle.Fill, .VirtualMode = True, .AllowUserToAddRows = False, .RowCount = 0}
         Public ReadOnly Property Document As New Spreadsheet.Workbook

@@ -5,6 +5,13 @@ Imports System.Text.RegularExpressions
 
 Public Class HtmlEditorBase
     Inherits UserControl
+    Implements System.ComponentModel.ISupportInitialize
+
+    ''' <summary>The designers bracket the settings with these; nothing waits on them here.</summary>
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+    End Sub
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+    End Sub
 
     Protected ReadOnly Source As New TextBox With {.Multiline = True, .ScrollBars = System.Windows.Forms.ScrollBars.Both, .Dock = DockStyle.Fill, .AcceptsReturn = True, .AcceptsTab = True}
     Private _head As String = ""

@@ -78,6 +78,13 @@ Namespace WebControlCS.RegionControl
     ''' </summary>
     Public Class WebGradientPanel
         Inherits Panel
+        Implements System.ComponentModel.ISupportInitialize
+
+        ''' <summary>The designers bracket the settings with these; nothing waits on them here.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private m_Gradient As New GradientColor
         Private m_Corner As CornerType = CornerType.None
