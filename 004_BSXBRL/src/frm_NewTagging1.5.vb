@@ -218,7 +218,7 @@ Partial Public Class frm_NewTagging1
     ''' The editor is unlocked so its content can be set, then locked again. Abstract "False" shows
     ''' as plain text, blank shows as HTML, and anything else is cleared.
     ''' </summary>
-    Private Sub RefreshCellView(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub RefreshCellView(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles AccountTree.CellEnter
         btn_Save.Visible = True
         Try
             Try

@@ -297,7 +297,7 @@ Partial Public Class frm_NewTagging1
         End Try
     End Sub
 
-    Private Sub OnHtmlKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnHtmlKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles HtmlEditorControl1.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' e.Handled is not set, so the editor still receives the Enter key after the message
             ' box closes.

@@ -104,7 +104,7 @@ Partial Public Class frm_NewTagging1
         End If
     End Sub
 
-    Private Sub OnHtmlKeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnHtmlKeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles HtmlEditorControl1.KeyUp
         If e.Control And e.KeyCode = Keys.V Then
         End If
     End Sub
