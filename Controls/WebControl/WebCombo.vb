@@ -33,6 +33,12 @@ Namespace WebControl
                 Dim i As Integer = If(list.Owner Is Nothing, -1, list.Owner.SelectedIndex)
                 Return If(i >= 0 AndAlso i < list.Count, CStr(list(i)), "")
             End Operator
+            Public Shared Operator &(ByVal text As String, ByVal list As ItemDataList) As String
+                Return text & CType(list, String)
+            End Operator
+            Public Shared Operator &(ByVal list As ItemDataList, ByVal text As String) As String
+                Return CType(list, String) & text
+            End Operator
         End Class
 
         Private m_Align As MText_Align = MText_Align.Not_Set

@@ -66,6 +66,11 @@ Namespace DevExpress.Spreadsheet
                 Return Convert.ToString(Value, CultureInfo.CurrentCulture)
             End Get
         End Property
+        ''' <summary>Takes the value and fill of source.</summary>
+        Public Sub CopyFrom(ByVal source As Cell)
+            Value = source.Value
+            If source.Worksheet.Fills.ContainsKey(Tuple.Create(source.RowIndex, source.ColumnIndex)) Then FillColor = source.FillColor
+        End Sub
     End Class
 
     Public Class RowCollection
@@ -110,7 +115,14 @@ Namespace DevExpress.Spreadsheet
                     col = col * 26 + (AscW(Char.ToUpperInvariant(a(i))) - 64)
                     i += 1
                 End While
+                If i = 0 Then Throw New ArgumentException("Invalid cell reference: " & address)
                 Return New Cell(Me, Integer.Parse(a.Substring(i), CultureInfo.InvariantCulture) - 1, col - 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property Cells(ByVal address As String) As Cell
+            Get
+                Return Item(address)
             End Get
         End Property
 
