@@ -290,7 +290,7 @@ Partial Public Class frm_TagTrial
 
                 If _nodeIndexPaths(dr(ManifestDataHolder.GetString2(157765))) IsNot Nothing Then
 
-                    Dim Elementtagbl As String = FindTallyNode(FindOrdinalByCode(StringConverter.ToText(dr(ManifestDataHolder.GetString2(157765)))))
+                    Dim Elementtagbl As String = CStr(FindTallyNode(FindOrdinalByCode(StringConverter.ToText(dr(ManifestDataHolder.GetString2(157765)))))?.Cells(0).Value)
                     Dim allowedValue As Integer = CInt(NumberConverter.Format(SessionState.Clean(dr(ManifestDataHolder.GetString2(219702)))))
 
                     Dim dRows() As DataRow = MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(12669) & SessionState.ToStr(dr(ManifestDataHolder.GetString2(157765))) & ManifestDataHolder.GetString2(12688))
@@ -298,7 +298,7 @@ Partial Public Class frm_TagTrial
                     For Each ddR As DataRow In dRows
                         If _nodeIndexPaths(ddR(ManifestDataHolder.GetString2(21113))) IsNot Nothing Then
 
-                            Dim Element_lbl As String = FindTallyNode(FindOrdinalByCode(StringConverter.ToText(ddR(ManifestDataHolder.GetString2(21113)))))
+                            Dim Element_lbl As String = CStr(FindTallyNode(FindOrdinalByCode(StringConverter.ToText(ddR(ManifestDataHolder.GetString2(21113)))))?.Cells(0).Value)
                             Dim accHeader As Integer = CInt(NumberConverter.Format(SessionState.Clean(ddR(ManifestDataHolder.GetString2(219702)))))
                             ' And binds tighter than Or, so this reads (same label And one header
                             ' value) Or (different label And the other).

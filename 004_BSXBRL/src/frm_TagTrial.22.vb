@@ -199,7 +199,7 @@ Partial Public Class frm_TagTrial
                 If nodePath Is Nothing Then
                     nodePath = CStr(ht_TallyNodePath_New(SessionState.Clean(dr(ManifestDataHolder.GetString2(458796)))))
                 End If
-                tallyNode = FindTallyNode(nodePath, CStr(dr(ManifestDataHolder.GetString2(218258))))
+                tallyNode = FindTallyNodeByPath(nodePath, CStr(dr(ManifestDataHolder.GetString2(218258))))
                 nodeList.Add(tallyNode)
             Next
 
@@ -265,7 +265,7 @@ Partial Public Class frm_TagTrial
                                 nodePath = CStr(ht_TallyNodePath_New(SessionState.Clean(childRow(ManifestDataHolder.GetString2(458796)))))
                             End If
                             If StringConverter2.AsString(SessionState.Clean(nodePath)) <> "" Then
-                                tallyNode = FindTallyNode(nodePath, CStr(childRow(ManifestDataHolder.GetString2(218258))))
+                                tallyNode = FindTallyNodeByPath(nodePath, CStr(childRow(ManifestDataHolder.GetString2(218258))))
                                 nodeList.Add(tallyNode)
                                 valueRows = MainDataSet.Tables("Voucher").Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(childRow(ManifestDataHolder.GetString2(218258))) & ManifestDataHolder.GetString2(218233) & Static_Peri)
                                 For Each valueRow In valueRows

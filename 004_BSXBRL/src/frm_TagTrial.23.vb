@@ -115,7 +115,7 @@ Partial Public Class frm_TagTrial
             ' Single quotes are doubled so the values can sit inside the quoted SQL literals.
             OleDBCmdInsert.CommandText = "Update DefaultTable Set SchNo='" & Replace(SessionState.ToStr(Me.LinkScheduleNodeWith.Tag(0)), "'", "''") & "' where tagging ='" & Replace(SessionState.ToStr(Me.LinkScheduleNode.Tag(0)), "'", "''") & "' And SchNo='" & Replace(SchNo, "'", "''") & "'"
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, ApplicationPath, EnumLookup.GetInt(360168))
-            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, OleDBCmdInsert, AppSettings.ConnectionStatus, CType(Nothing, Byte()))) > 0 Then
+            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, OleDBCmdInsert.CommandText, AppSettings.ConnectionStatus, CType(Nothing, Byte()))) > 0 Then
                 ' The grid cell and DefaultTable change only when at least one row was updated.
                 Me.LinkScheduleNode.Cells(0).Value = SchNo
                 Call ReloadDataSet2()
@@ -132,7 +132,7 @@ Partial Public Class frm_TagTrial
             ' Clears SchNo on every row with this tagging, whatever schedule it held.
             OleDBCmdInsert.CommandText = "Update DefaultTable Set SchNo='' where tagging ='" & Replace(SessionState.ToStr(node.Tag(0)), "'", "''") & "'"
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, ApplicationPath, EnumLookup.GetInt(360192))
-            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, OleDBCmdInsert, AppSettings.ConnectionStatus, CType(Nothing, Byte()))) > 0 Then
+            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, OleDBCmdInsert.CommandText, AppSettings.ConnectionStatus, CType(Nothing, Byte()))) > 0 Then
                 node.Cells(0).Value = ""
                 Call ReloadDataSet2()
             End If
