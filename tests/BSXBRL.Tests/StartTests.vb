@@ -34,7 +34,8 @@ Public Class StartTests
         Using closer As New DialogCloser(main)
             MenuItem(main, "LogOffToolStripMenuItem").PerformClick()
             Assert.Equal(1, closer.Closed.Count)
+            Assert.False(main.IsDisposed)
+            main.Dispose()
         End Using
-        Assert.False(main.IsDisposed)
     End Sub
 End Class
