@@ -116,4 +116,29 @@ Public Class TaggingDialogsTests
             Next
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AccountSearchListsTheRowsWhoseIdHoldsTheTypedText()
+        Dim ds As New DataSet
+        For i As Integer = 0 To 4
+            Dim t As DataTable = ds.Tables.Add("T" & i)
+            For Each c In {"Rowid", "AccountCode", "AccountHead", "ParentCode"}
+                t.Columns.Add(c)
+            Next
+        Next
+        ds.Tables(2).Rows.Add("101", "A101", "Cash", "1")
+        ds.Tables(2).Rows.Add("201", "A201", "Bank", "2")
+        ds.Tables(2).Rows.Add("110", "A110", "Stock", "1")
+        Using f As New Frm_NewSearch()
+            f.SendOption(ds, ConsolidationNode(New TreeGridView, "Other"), 0)
+            Assert.Equal("C1", f.Text)
+            Dim txt = CType(f.Controls.Find("txt_Search", True)(0), TextBox)
+            Dim list = CType(f.Controls.Find("ListView1", True)(0), ListView)
+            txt.Text = "10"
+            Assert.Equal({"A101|Cash", "A110|Stock"}, list.Items.Cast(Of ListViewItem)().Select(Function(it) it.Text & "|" & it.SubItems(1).Text))
+            Assert.True(list.Items(0).Selected)
+            txt.Text = ""
+            Assert.Empty(list.Items)
+        End Using
+    End Sub
 End Class
