@@ -95,10 +95,10 @@ Public NotInheritable Class NodeNo
     Public Const HierarchyID As String = "HierarchyID"
 End Class
 
-''' <summary>Values of the year combo.</summary>
+''' <summary>Values of the year combo, as frm_TagTrial's other pieces compare them.</summary>
 Public NotInheritable Class YearType
-    Public Const CurrentYear As String = "CurrentYear"
-    Public Const LastYear As String = "LastYear"
+    Public Const CurrentYear As String = "Current Year"
+    Public Const LastYear As String = "Prior Year"
 End Class
 
 ''' <summary>The calculation network chosen.</summary>
