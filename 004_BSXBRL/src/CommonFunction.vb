@@ -10,12 +10,15 @@ Public NotInheritable Class CommonFunction
     ''' <summary>Offers to repair (compact) the company database after a failed update; gives the user's answer.</summary>
     Public Shared Function RepairDatabase(ByRef status As String) As DialogResult
         Dim answer As DialogResult = MessageBox.Show(status, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If answer = DialogResult.Yes Then
-            Dim repaired As Boolean = New RemoteClass.RemoteServer().RepairDatabase(IO.Path.GetFileName(AppSettings.SourcePath), status, CInt(Val(AppSettings.DatabaseName)))
-            Dim shown As DialogResult = MessageBox.Show(status, Application.ProductName)
-        End If
+        If answer = DialogResult.Yes Then RepairCompanyDatabase(status)
         Return answer
     End Function
+
+    ''' <summary>Compacts the open company's database of the chosen year and shows the outcome the server reports.</summary>
+    Public Shared Sub RepairCompanyDatabase(ByRef status As String)
+        Dim repaired As Boolean = New RemoteClass.RemoteServer().RepairDatabase(IO.Path.GetFileName(AppSettings.SourcePath), status, CInt(Val(AppSettings.DatabaseName)))
+        Dim shown As DialogResult = MessageBox.Show(status, Application.ProductName)
+    End Sub
 
     ''' <summary>The part of a key from start (1-based) for length characters; without them the whole key.</summary>
     Public Shared Function ActDC(ByVal key As String, Optional ByVal start As Integer = 1, Optional ByVal length As Integer = -1) As String

@@ -156,7 +156,7 @@ End Class
 ''' <summary>Start-up file helpers of the splash.</summary>
 Public NotInheritable Class jt
     Public Shared Sub close_StreamWriter(ByVal writer As IO.StreamWriter)
-        If writer IsNot Nothing Then writer.Close()
+        CloseStreamWriter(writer)
     End Sub
 
     ''' <summary>Makes sure the layout settings file exists; with create it is made empty when missing.</summary>

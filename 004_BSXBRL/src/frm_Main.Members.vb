@@ -43,8 +43,6 @@ Partial Public Class frm_Main
 
     ''' <summary>Utilities, Repair Database: compacts the open company's database of the chosen year and shows the outcome.</summary>
     Private Sub RepairDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RepairDatabaseToolStripMenuItem.Click
-        Dim status As String = ""
-        Dim repaired As Boolean = _remoteServer.RepairDatabase(IO.Path.GetFileName(AppSettings.SourcePath), status, CInt(Val(AppSettings.DatabaseName)))
-        Dim shown As DialogResult = MessageBox.Show(status, Application.ProductName)
+        CommonFunction.RepairCompanyDatabase("")
     End Sub
 End Class
