@@ -149,7 +149,7 @@ Partial Public Class frm_GenerateXml2011
         WaitForm = New frm_wait
         WaitForm.Show()
         Application.DoEvents()
-        ChangeGeneratedXBLGridTitle(_dataSet, CalendarTree)
+        ExportBuffers.ExportGrid(_dataSet, CalendarTree)
         WaitForm.Close()
         Application.DoEvents()
     End Sub

@@ -314,7 +314,7 @@ Partial Public Class frm_GenerateXml2012_14
             ' This state value is the taxonomy row count plus a fixed offset. It must be set after
             ' PopulateReportRows, which may change the rows.
             App.SessionState.gwb(App.ManifestKeyHolder.GetInt(593320), App.RowCounter.wyb(App.RowCollectionProvider.GetRows(dt_taxonomy)) + App.ManifestKeyHolder.GetInt(593324))
-            App.ReportStateOne.sdm(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
+            App.ExportBuffers.ExportGrid(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
         Catch ex As Exception
             ' Database writes made before the failure stay in place, because nothing here rolls
             ' them back. The user sees the formatted exception message.

@@ -119,7 +119,7 @@ Partial Public Class frm_GenerateXml2015
 
                     SessionState.UpdateProgress(ManifestKeyHolder.GetInt(582964), dt_taxonomy.Rows.Count + ManifestKeyHolder.GetInt(582968))
 
-                    ReportStateTwo.Remote_PopulateTree(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
+                    ExportBuffers.ExportGrid(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
 
                 End If
             Else
@@ -131,7 +131,7 @@ Partial Public Class frm_GenerateXml2015
 
                 SessionState.UpdateProgress(ManifestKeyHolder.GetInt(582980), dt_taxonomy.Rows.Count + ManifestKeyHolder.GetInt(582984))
 
-                ReportStateTwo.Remote_PopulateTree(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
+                ExportBuffers.ExportGrid(ModelDataSet, tgv_Taxonomy, dt_taxonomy)
             End If
         Catch ex As Exception
             ' Commands already executed for earlier rows stay executed; nothing in this handler

@@ -65,7 +65,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 Exit Sub
             End If
             If AppHelpers.AppSettings.PageSize = 0 Then
-                If AppHelpers.RemoteServerConnection.CheckDateYear() = True Then
+                If AppHelpers.RemoteServerConnection.IsServerMode() = True Then
                     If CInt(AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(619062), AppHelpers.ManifestDataHolder.GetString2(99458), CType(AppHelpers.EnumLookup.GetInt(569368), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(569372), MessageBoxIcon))) = AppHelpers.EnumLookup.GetInt(569376) Then
                         Exit Sub
                     End If
@@ -180,7 +180,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' The stored count is the taxonomy row count plus a fixed offset, recorded
                     ' before the save.
                     AppHelpers.SessionState.SetValue(AppHelpers.EnumLookup.GetInt(569628), AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy)) + AppHelpers.EnumLookup.GetInt(569632))
-                    AppHelpers.ReportCache.Save(AppHelpers.AppSettings.ExportData, tgv_Taxonomy, dt_taxonomy)
+                    AppHelpers.ExportBuffers.ExportGrid(AppHelpers.AppSettings.ExportData, tgv_Taxonomy, dt_taxonomy)
                 End If
             Else
                 ' ShowFooters is cleared before syncing, so a set value affects only one click.
@@ -200,7 +200,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     End If
                 End If
                 AppHelpers.SessionState.SetValue(AppHelpers.EnumLookup.GetInt(569668), AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy)) + AppHelpers.EnumLookup.GetInt(569672))
-                AppHelpers.ReportCache.Save(AppHelpers.AppSettings.ExportData, tgv_Taxonomy, dt_taxonomy)
+                AppHelpers.ExportBuffers.ExportGrid(AppHelpers.AppSettings.ExportData, tgv_Taxonomy, dt_taxonomy)
             End If
         Catch ex As Exception
             ' Sections already executed in the loop stay written when a later step throws, because

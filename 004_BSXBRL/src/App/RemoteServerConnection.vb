@@ -19,5 +19,10 @@ NotInheritable Class RemoteServerConnection
     Public Shared Function ConnectionStatus(Optional ByVal code As Object = Nothing) As Boolean
         Return IsConnected()
     End Function
+
+    ''' <summary>True when this client works with the XBRL server (the generate forms ask before writing).</summary>
+    Public Shared Function IsServerMode() As Boolean
+        Return IsConnected()
+    End Function
 End Class
 End Namespace
