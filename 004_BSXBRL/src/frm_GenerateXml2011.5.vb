@@ -6,7 +6,7 @@ Imports WebControlCS.UtilHelper
 Partial Public Class frm_GenerateXml2011
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnGenerateXmlClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnGenerateXmlClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         If ScrollOffsetX = 0 Then
             Dim infoResult = MessageBox.Show(HELPMSG, HEADINGMSG, MessageBoxButtons.OK, MessageBoxIcon.Information)
             OtherSettingsForm = New Frm_OtherSettings()
@@ -153,14 +153,14 @@ Partial Public Class frm_GenerateXml2011
         WaitForm.Close()
         Application.DoEvents()
     End Sub
-    Private Sub OnFillTreeClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFillTreeClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Search.Click
         bgw_FillTree.RunWorkerAsync()
     End Sub
-    Private Sub OnClearSearchClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnClearSearchClick(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Click
         WebTextBox1.Text = ""
         WebTextBox1.ForeColor = Color.Black
     End Sub
-    Private Sub OnTreeKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub OnTreeKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles CalendarTree.KeyDown
         If CalendarTree.Nodes.Count > 0 Then
             Dim sp As New Frm_NewSelectNode
             sp.SendOption(_dataSet, CalendarTree.Nodes(0), "Amount", CalendarTree)

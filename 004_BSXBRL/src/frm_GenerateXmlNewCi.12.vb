@@ -137,7 +137,7 @@ Partial Public Class frm_GenerateXmlNewCi
         LabelCol = CInt(Val(dr(ManifestDataHolder.GetString2(32981))))
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Me.Dispose(True)
 
@@ -145,7 +145,7 @@ Partial Public Class frm_GenerateXmlNewCi
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.Control And e.Shift And e.Alt And e.KeyCode = Keys.D Then
             ' Hiding the box also clears its text, so no hidden value remains in it.
             If txt_Prec.Visible = True Then
@@ -185,7 +185,7 @@ Partial Public Class frm_GenerateXmlNewCi
         End Try
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         SetYearCol()
         AddHandler SplitContainer3.Panel2.Resize, AddressOf OnFormResize
 
@@ -200,7 +200,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
     End Sub
 
-    Private Sub OnWorkerDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnWorkerDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If (Me.InvokeRequired = True) Then
             ' Off the UI thread, BeginInvoke queues the tree load and returns at once, so DoWork
             ' ends before the tree exists. On the UI thread, Invoke runs the load to completion

@@ -345,11 +345,11 @@ Partial Public Class frm_GenerateXmlNewCi
             ' two are set the other way.
             If AppSettings.ExportData.Tables(ManifestDataHolder.GetString2(19827)).Select(If(ManifestDataHolder.GetString2(618984) & SessionState.ToStr(txt_Srn1.Tag) & ManifestDataHolder.GetString2(42244) & AppSettings.Original, "")).Length > EnumLookup.GetInt(569172) Then
                 txt_Srn1.Text = SessionState.Clean(AppSettings.ExportData.Tables(ManifestDataHolder.GetString2(19827)).Select(If(ManifestDataHolder.GetString2(618984) & SessionState.ToStr(txt_Srn1.Tag) & ManifestDataHolder.GetString2(42244) & AppSettings.Original, ""))(EnumLookup.GetInt(569176))(ManifestDataHolder.GetString2(19943)))
-                SrnCheckBox.Checked = CBool(EnumLookup.GetInt(569180))
+                chk_srn.Checked = CBool(EnumLookup.GetInt(569180))
                 txt_Srn1.Enabled = CBool(EnumLookup.GetInt(569184))
             Else
                 txt_Srn1.Text = ""
-                SrnCheckBox.Checked = CBool(EnumLookup.GetInt(569188))
+                chk_srn.Checked = CBool(EnumLookup.GetInt(569188))
                 txt_Srn1.Enabled = CBool(EnumLookup.GetInt(569192))
             End If
 

@@ -54,7 +54,7 @@ Partial Public Class frm_GenerateXmlNewCi
         Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569360)), AppHelpers.ManifestDataHolder.GetString2(219702))))
     End Function
 
-    Public Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' The flag is reset at the start of every run. The tolerance prompt below can change it,
         ' and a choice from an earlier click must not carry over.
         AppHelpers.ExportBuffers.ShowHiddenColumns = AppHelpers.EnumLookup.GetInt(569364) <> 0
@@ -323,12 +323,12 @@ Partial Public Class frm_GenerateXmlNewCi
         CheckRoundingTolerance = AppHelpers.EnumLookup.GetInt(569796) <> 0
     End Function
 
-    Private Sub CloseButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CloseButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click
         Call AppHelpers.FormCloser.Close(Me)
     End Sub
 
-    Private Sub HandleSrnToggle(ByVal sender As Object, ByVal e As EventArgs)
-        If AppHelpers.SharedInstanceType057.IsChecked(SrnCheckBox) Then
+    Private Sub HandleSrnToggle(ByVal sender As Object, ByVal e As EventArgs) Handles chk_srn.CheckedChanged
+        If AppHelpers.SharedInstanceType057.IsChecked(chk_srn) Then
             Call AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569800) <> 0)
             ' Unchecking also empties the box, so a stale number is not kept once the field is
             ' disabled.
@@ -340,7 +340,7 @@ Partial Public Class frm_GenerateXmlNewCi
         End If
     End Sub
 
-    Private Sub HandleYrOfOpToggle(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleYrOfOpToggle(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chk_YrOfOp.CheckedChanged
 
         If AppHelpers.SharedInstanceType057.IsChecked(Chk_YrOfOp) Then
             ' Both group boxes follow the checkbox together.
@@ -352,7 +352,7 @@ Partial Public Class frm_GenerateXmlNewCi
         End If
     End Sub
 
-    Private Sub ClearTextBox_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Click
         Call AppHelpers.SingletonHolder438.WriteText(WebTextBox1, "")
         Call AppHelpers.SharedInstanceType014.SetFocus(WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
     End Sub
@@ -397,7 +397,7 @@ Partial Public Class frm_GenerateXmlNewCi
         End If
     End Sub
 
-    Private Sub HandleTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(569876) Then
             Dim frm As New Frm_NewSelectNodeNew
             ' The key code is converted straight to a character. Pressing A seeds the search with
@@ -424,12 +424,12 @@ Partial Public Class frm_GenerateXmlNewCi
         End If
     End Sub
 
-    Private Sub ResetTextBox_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ResetTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Leave
         Call AppHelpers.SingletonHolder438.WriteText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
         Call AppHelpers.SharedInstanceType014.SetFocus(WebTextBox1, AppHelpers.SingletonHolder276.GetValue())
     End Sub
 
-    Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
     End Sub
 
     Private Sub TagNotesMenu_Click(sender As Object, e As EventArgs)
@@ -441,7 +441,7 @@ Partial Public Class frm_GenerateXmlNewCi
         AppHelpers.FormRegistry.LicenseConfig.TagToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub StartBackgroundFill(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StartBackgroundFill(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Call AppHelpers.SingletonHolder3842.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(569892) <> 0)
         If AppHelpers.InvokeChecker.IsInvokeRequired(Me) Then
             ' Either way RunFillTree runs on the UI thread. BeginInvoke returns without waiting,

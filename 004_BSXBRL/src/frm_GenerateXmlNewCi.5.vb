@@ -52,7 +52,7 @@ Partial Public Class frm_GenerateXmlNewCi
       End If
    End Function
 
-   Private Sub ApplyExpandStateFromCombo(ByVal sender As Object, ByVal e As EventArgs)
+   Private Sub ApplyExpandStateFromCombo(ByVal sender As Object, ByVal e As EventArgs) Handles WebCombo1.SelectedIndexChanged
       Dim oTgn_Wkcd As TreeGridNode
       ' Index 2 only resets colours and leaves the current expand state unchanged.
       If WebCombo1.SelectedIndex = 2 Then
