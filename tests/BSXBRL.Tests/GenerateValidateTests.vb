@@ -38,4 +38,19 @@ Public Class GenerateValidateTests
             Assert.Equal(Color.Yellow, list.Items(1).BackColor)
         End Using
     End Sub
+    <Fact>
+    Public Sub GenerateIsRefusedInDemoMode()
+        Dim main As New frm_Main()
+        RemoteClass.XBRL.IsDemo = True
+        Try
+            Using closer As New DialogCloser(main)
+                main.GenerateToolStripMenuItem_Click(Nothing, EventArgs.Empty)
+                Assert.Equal(1, closer.Closed.Count)
+                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) f.Name.StartsWith("frm_GenerateXml"))
+            End Using
+        Finally
+            RemoteClass.XBRL.IsDemo = False
+            main.Dispose()
+        End Try
+    End Sub
 End Class
