@@ -53,4 +53,5 @@ Public Class GenerateValidateTests
             main.Dispose()
         End Try
     End Sub
+
 End Class
