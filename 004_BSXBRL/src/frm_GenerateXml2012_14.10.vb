@@ -159,7 +159,7 @@ Partial Public Class frm_GenerateXml2012_14
         LabelCol = CInt(Val(ltdRow(AppHelpers.ManifestDataHolder.GetString2(32981))))
     End Sub
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dispose(AppHelpers.EnumLookup.GetInt(591900) <> 0)
     End Sub
 
@@ -167,7 +167,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' The three-modifier combination is tested first. Hiding the box also clears it, so no value
     ''' remains in a hidden box.
     ''' </summary>
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.Shift And e.Control And e.Alt And CInt(e.KeyCode) = AppHelpers.EnumLookup.GetInt(591904) Then
             If Not txt_Prec.Visible Then
                 txt_Prec.Visible = AppHelpers.EnumLookup.GetInt(591908) <> 0
@@ -183,8 +183,8 @@ Partial Public Class frm_GenerateXml2012_14
         End If
     End Sub
 
-    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
-        txt_Srn1.Text = AppHelpers.SingletonHolder276.GetValue()
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        txt_Srn1.BackColor = AppHelpers.SingletonHolder276.GetValue()
         YearOfOperationCheckBox.Visible = AppHelpers.EnumLookup.GetInt(591932) <> 0
         Me.WindowState = CType(AppHelpers.EnumLookup.GetInt(591936), FormWindowState)
         AppHelpers.GridRefresher.Apply(Me)
@@ -219,7 +219,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' the UI thread with BeginInvoke and this handler returns at once. The tree is built on the UI
     ''' thread, as its controls require, and the end of DoWork does not mean the tree is finished.
     ''' </summary>
-    Private Sub OnDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub OnDoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If InvokeRequired Then
             Dim asyncResult As IAsyncResult = BeginInvoke(New DoProcess(AddressOf LoadTaxonomyTree))
         Else

@@ -217,7 +217,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' applies the rounding level, rebuilds the report rows and hands the data set, tree and
     ''' taxonomy table on. It exits early on failed input validation or a missing company name.
     ''' </summary>
-    Private Sub SaveAndLoadTaxonomy(ByVal obj As Object, ByVal ars As EventArgs)
+    Private Sub SaveAndLoadTaxonomy(ByVal obj As Object, ByVal ars As EventArgs) Handles Button3.Click
 
         Try
 
@@ -325,7 +325,7 @@ Partial Public Class frm_GenerateXml2012_14
 
     End Sub
 
-    Private Sub CloseForm(ByVal ots As Object, ByVal pre As EventArgs)
+    Private Sub CloseForm(ByVal ots As Object, ByVal pre As EventArgs) Handles btn_Close.Click
         App.FormCloser.vgl(Me)
     End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' Turning the checkbox off clears the registration number, so a disabled box never keeps stale
     ''' text. The back colour shows whether the box is enabled or disabled.
     ''' </summary>
-    Private Sub SrnCheckChanged(sender As Object, e As EventArgs)
+    Private Sub SrnCheckChanged(sender As Object, e As EventArgs) Handles SrnCheckBox.CheckedChanged
         If App.SharedInstanceType057.abvf(SrnCheckBox) Then
             App.SingletonHolder0912.aacn(txt_Srn1, App.ManifestKeyHolder.GetInt(593328) <> 0)
             App.SingletonHolder0972.aadd(txt_Srn1, App.ColorProvider.xbx())
@@ -347,7 +347,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' <summary>
     ''' Both period group boxes are switched together by the year-of-operation checkbox.
     ''' </summary>
-    Private Sub YearOfOperationCheckChanged(sender As Object, e As EventArgs)
+    Private Sub YearOfOperationCheckChanged(sender As Object, e As EventArgs) Handles YearOfOperationCheckBox.CheckedChanged
         If App.SharedInstanceType057.abvf(YearOfOperationCheckBox) Then
             App.SingletonHolder0912.aacn(GroupBox3, App.ManifestKeyHolder.GetInt(593336) <> 0)
             App.SingletonHolder0912.aacn(GroupBox4, App.ManifestKeyHolder.GetInt(593340) <> 0)
@@ -361,7 +361,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' Clears the text and resets the fore colour. SetWebTextBoxDefault sets the fixed default text
     ''' and colour again.
     ''' </summary>
-    Private Sub ClearWebTextBox(sender As Object, e As EventArgs)
+    Private Sub ClearWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         App.SingletonHolder438.xxb(WebTextBox1, "")
         App.SharedInstanceType014.abqp(WebTextBox1, App.ForeColorProvider.abbz())
     End Sub
@@ -415,7 +415,7 @@ Partial Public Class frm_GenerateXml2012_14
     ''' for that key code. When the dialog leaves IsAutoSave set, the stored template name is
     ''' selected and scrolled into view.
     ''' </summary>
-    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         If tgv_Taxonomy.Nodes.Count > App.ManifestKeyHolder.GetInt(593404) Then
 
             Dim pf As New Frm_NewSelectNodeNew
@@ -451,12 +451,12 @@ Partial Public Class frm_GenerateXml2012_14
         End If
     End Sub
 
-    Private Sub SetWebTextBoxDefault(sender As Object, e As EventArgs)
+    Private Sub SetWebTextBoxDefault(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         App.SingletonHolder438.xxb(WebTextBox1, App.ManifestDataHolder.GetString2(217678))
         App.SharedInstanceType014.abqp(WebTextBox1, App.SingletonHolder276.xgh())
     End Sub
 
-    Private Sub OnWorkerCompleted(sdr As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub OnWorkerCompleted(sdr As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
     End Sub
 
 End Class

@@ -48,15 +48,15 @@ Partial Public Class frm_GenerateXml2012_14
             Dim dt_Data As DataTable = DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(AppSettings.ReportSubtitle, DataDictionary.Taxonomy, AppSettings.LastMessage), DataDictionary.PortNumber)
             ' The taxonomy table is keyed on DSM_ID before it joins the model dataset.
             CreatePrimaryKey(dt_Data, DataDictionary.DSM_ID)
-            ' The rename has to come before XbrlDataCleaning. Both steps are skipped when the
+            ' The validation table is removed before the cleaning. Both steps are skipped when the
             ' dataset has no validation table.
             If ChildTableExist(GetDsChildTable(ModelDataSet), DataDictionary.ValidationTable) Then
-                RenameDataTable(GetDsChildTable(ModelDataSet), DataDictionary.ValidationTable)
-                XbrlDataCleaning(ModelDataSet)
+                ColumnRemover.Remove(GetDsChildTable(ModelDataSet).Tables, DataDictionary.ValidationTable)
+                TableCleaner.Clean(ModelDataSet)
             End If
             ' The taxonomy table is added only after cleaning, so the cleaning step never sees it.
             AddTableToDataSet(GetDsChildTable(ModelDataSet), dt_Data)
-            Generatexml_Ind_Common(ModelDataSet, "")
+            SessionState.Prepare(ModelDataSet, "")
         Catch ex As Exception
         End Try
         ' This is outside the Try, so the report period is loaded even when fetching the data

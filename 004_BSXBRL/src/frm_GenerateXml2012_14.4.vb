@@ -3,16 +3,16 @@ Imports AdvancedDataGridView
 Partial Public Class frm_GenerateXml2012_14
     Inherits System.Windows.Forms.Form
 
-    Private Sub ApplyPeriodSelection(ByVal e As Object, ByVal f As EventArgs)
+    Private Sub ApplyPeriodSelection(ByVal e As Object, ByVal f As EventArgs) Handles WebCombo1.SelectedIndexChanged
         If WebCombo1.SelectedIndex = 0 Then
-            Call SuperPeriod(tgv_Taxonomy.Nodes(1), False)
-            ' Index 0 turns the period off for every section, with no attribute check.
+            Call SAction.expandsAll(tgv_Taxonomy.Nodes(1), False)
+            ' Index 0 collapses every section and the nodes under it, with no attribute check.
             For Each oNode As TreeGridNode In tgv_Taxonomy.Nodes(0).Nodes
-                Call SuperPeriod(oNode, False)
+                Call SAction.expandsAll(oNode, False)
 
             Next
         ElseIf WebCombo1.SelectedIndex = 1 Then
-            Call SuperPeriod(tgv_Taxonomy.Nodes(2), False)
+            Call SAction.expandsAll(tgv_Taxonomy.Nodes(2), False)
             ' The root is expanded first so each section under it can then be shown or collapsed
             ' on its own.
             tgv_Taxonomy.Nodes(0).Expand()
@@ -21,24 +21,24 @@ Partial Public Class frm_GenerateXml2012_14
                 ' Val reads only the leading number of the sAttrib cell, so non-numeric text
                 ' reaches getSuperP as 0.
                 If getSuperP(Val(oNode.Cells(tgv_Taxonomy.Columns("sAttrib").Index).Value)) Then
-                    Call SuperPeriod(oNode, True)
+                    Call SAction.expandsAll(oNode, True)
                 Else
-                    ' Sections lacking the chosen period attribute are collapsed as well as having
-                    ' the period turned off.
+                    ' Sections lacking the chosen period attribute are collapsed together with
+                    ' every node under them.
                     oNode.Collapse()
-                    Call SuperPeriod(oNode, False)
+                    Call SAction.expandsAll(oNode, False)
                 End If
             Next
         ElseIf WebCombo1.SelectedIndex = 0 Then
-            Call SuperPeriod(tgv_Taxonomy.Nodes(3), False)
+            Call SAction.expandsAll(tgv_Taxonomy.Nodes(3), False)
             tgv_Taxonomy.Nodes(0).Expand()
             For Each oNode As TreeGridNode In tgv_Taxonomy.Nodes(0).Nodes
 
                 If getSuperP2(Val(oNode.Cells(tgv_Taxonomy.Columns("sAttrib").Index).Value)) Then
-                    Call SuperPeriod(oNode, True)
+                    Call SAction.expandsAll(oNode, True)
                 Else
                     oNode.Collapse()
-                    Call SuperPeriod(oNode, False)
+                    Call SAction.expandsAll(oNode, False)
                 End If
             Next
         End If

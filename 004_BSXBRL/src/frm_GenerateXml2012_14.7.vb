@@ -54,8 +54,8 @@ Partial Public Class frm_GenerateXml2012_14
                             Dim ffff As String
                             ffff = tgv_Taxonomy.FullPath(H, "")
                             H.Cells(7).Value = Trim(CStr(iRow("_deiID"))).ToLower()
-                            If ModelDataSet.Tables("tbl_taxonomy").Select("concept='" & zop(ffff) & "'").Length > 0 Then
-                                Dim infoRow As DataRow = ModelDataSet.Tables("tbl_taxonomy").Select("concept='" & zop(ffff) & "'")(0)
+                            If ModelDataSet.Tables("tbl_taxonomy").Select("concept='" & GetFormat(ffff) & "'").Length > 0 Then
+                                Dim infoRow As DataRow = ModelDataSet.Tables("tbl_taxonomy").Select("concept='" & GetFormat(ffff) & "'")(0)
                                 '-----fill ns prefix -------
                                 If Trim(zc(iRow("nsprefix"))).ToLower() = "i" Then
                                     H.Tag.Add("")
@@ -127,8 +127,8 @@ Partial Public Class frm_GenerateXml2012_14
                                 H.Cells(6).Value = ""
                                 ' Any failure here leaves cell 6 as an empty string instead of
                                 ' stopping the node.
-                                If ModelDataSet.Tables("tbl_label_element").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultDateFormat).Length > 0 Then
-                                    Dim labelRow As DataRow = ModelDataSet.Tables("tbl_label_element").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultDateFormat)(0)
+                                If ModelDataSet.Tables("tbl_label_element").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultDateFormat).Length > 0 Then
+                                    Dim labelRow As DataRow = ModelDataSet.Tables("tbl_label_element").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultDateFormat)(0)
 
                                     H.Cells(6).Value = Trim(zc(labelRow("concept")))
                                 End If
@@ -136,20 +136,20 @@ Partial Public Class frm_GenerateXml2012_14
                             End Try
                             Try
                                 H.Cells(15).Value = ""
-                                If ModelDataSet.Tables("tbl_label_element").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat).Length > 0 Then
-                                    Dim labelRow As DataRow = ModelDataSet.Tables("tbl_label_element").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat)(0)
+                                If ModelDataSet.Tables("tbl_label_element").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat).Length > 0 Then
+                                    Dim labelRow As DataRow = ModelDataSet.Tables("tbl_label_element").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat)(0)
 
                                     H.Cells(15).Value = Trim(zc(labelRow("concept")))
                                 End If
                             Catch ex As Exception
                             End Try
 
-                            For Each nRow As DataRow In ModelDataSet.Tables("tbl_data").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultDateFormat)
+                            For Each nRow As DataRow In ModelDataSet.Tables("tbl_data").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultDateFormat)
                                 ' All matching rows are summed, and non-numeric text counts as 0,
                                 ' e.g. "1200" and "300" give 1500.
                                 H.Cells(4).Value = Val(H.Cells(4).Value) + Val(nRow("concept"))
                             Next
-                            For Each pRow As DataRow In ModelDataSet.Tables("tbl_data").Select("" & zop(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat)
+                            For Each pRow As DataRow In ModelDataSet.Tables("tbl_data").Select("" & GetFormat(H.Tag(0)) & "" & AppSettings.DefaultNumberFormat)
                                 H.Cells(16).Value = Val(H.Cells(16).Value) + Val(pRow("concept"))
                             Next
 
