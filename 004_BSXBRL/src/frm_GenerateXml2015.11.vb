@@ -153,7 +153,7 @@ Partial Public Class frm_GenerateXml2015
         LabelCol = CInt(Val(SettingRow(MstTbl16.LabelColumn)))
     End Sub
 
-    Private Sub close_form(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub close_form(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Me.Dispose(True)
             GC.Collect()
@@ -162,7 +162,7 @@ Partial Public Class frm_GenerateXml2015
 
     End Sub
 
-    Private Sub KeyDown_Formatr(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub KeyDown_Formatr(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         ' Ctrl+Shift+Alt+Tab toggles txt_Prec, and disabling it also clears its text. This check
         ' comes first so that the plain Ctrl+S branch never sees it.
         If e.Control And e.Shift And e.Alt And e.KeyCode = Keys.Tab Then
@@ -187,7 +187,7 @@ Partial Public Class frm_GenerateXml2015
     ''' LoadTaxonomyTree on the UI thread and returns at once, so the worker finishes before the
     ''' tree is built.
     ''' </summary>
-    Private Sub StartBackgroundProcess(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+    Private Sub StartBackgroundProcess(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If Me.InvokeRequired Then
             Dim _DoProcess As New DoProcess(AddressOf LoadTaxonomyTree)
             Dim res As IAsyncResult = Me.BeginInvoke(_DoProcess)

@@ -13,7 +13,7 @@ Partial Public Class frm_GenerateXml2015
     ''' Hidden columns are switched off first so every exit path leaves them off unless a branch
     ''' below sets them again.
     ''' </summary>
-    Public Sub Button3_Click(sender As Object, e As EventArgs)
+    Public Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ExportBuffers.ShowHiddenColumns = False
         Dim strConnection As String
         Dim strDataPath As Object
@@ -140,11 +140,11 @@ Partial Public Class frm_GenerateXml2015
         End Try
     End Sub
 
-    Private Sub CloseForm(sender As Object, e As EventArgs)
+    Private Sub CloseForm(sender As Object, e As EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 
-    Private Sub ToggleSrnInput(sender As Object, e As EventArgs)
+    Private Sub ToggleSrnInput(sender As Object, e As EventArgs) Handles SrnCheckBox.CheckedChanged
         If SrnCheckBox.Checked Then
             txt_Srn1.Enabled = True
             SingletonHolder0972.SetColor(txt_Srn1, ColorProvider.GetColor())
@@ -158,7 +158,7 @@ Partial Public Class frm_GenerateXml2015
         End If
     End Sub
 
-    Private Sub ToggleYearGroups(sender As Object, e As EventArgs)
+    Private Sub ToggleYearGroups(sender As Object, e As EventArgs) Handles YearOfOperationCheckBox.CheckedChanged
         If YearOfOperationCheckBox.Checked Then
 
             GroupBox3.Enabled = True
@@ -170,7 +170,7 @@ Partial Public Class frm_GenerateXml2015
         End If
     End Sub
 
-    Private Sub ClearWebTextBox(sender As Object, e As EventArgs)
+    Private Sub ClearWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         WebTextBox1.Text = ""
         SharedInstanceType014.SetColor(WebTextBox1, ForeColorProvider.GetColor())
     End Sub
@@ -208,7 +208,7 @@ Partial Public Class frm_GenerateXml2015
         End If
     End Sub
 
-    Private Sub ShowSelectNodeDialog(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ShowSelectNodeDialog(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles WebTextBox1.KeyDown
 
         ' The dialog opens only once the tree has nodes, seeded with the pressed key as a
         ' character.
@@ -239,12 +239,12 @@ Partial Public Class frm_GenerateXml2015
 
     End Sub
 
-    Private Sub SetDefaultWebTextBox(sender As Object, e As EventArgs)
+    Private Sub SetDefaultWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         WebTextBox1.Text = ManifestDataHolder.GetString2(217678)
         SharedInstanceType014.SetColor(WebTextBox1, SingletonHolder276.GetColor())
     End Sub
 
-    Private Sub OnBackgroundWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub OnBackgroundWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
 
     End Sub
 
@@ -258,7 +258,7 @@ Partial Public Class frm_GenerateXml2015
 
     End Sub
 
-    Private Sub StartFillTree(sender As Object, e As EventArgs)
+    Private Sub StartFillTree(sender As Object, e As EventArgs) Handles Timer1.Tick
 
         ' The timer is stopped first so one tick starts the load once; running the worker again
         ' while busy would throw.
@@ -315,11 +315,11 @@ Partial Public Class frm_GenerateXml2015
 
     End Sub
 
-    Private Sub RefreshMonetaryLabel(sender As Object, e As EventArgs)
+    Private Sub RefreshMonetaryLabel(sender As Object, e As EventArgs) Handles Me.Load
         Timer1.Enabled = ManifestKeyHolder.GetInt(583148) <> 0
         Call LoadColumnIndexes()
         ' The label shows the same ItemCount value that Button3_Click reads as the rounding level.
-        Dim cmonetary As String = CStr(SessionState.vOneTime(AppSettings.ItemCount))
+        Dim cmonetary As String = CStr(SessionState.Clean(AppSettings.ItemCount))
         lbl_Monetory.Text = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(616350), cmonetary, ManifestDataHolder.GetString2(368099))
     End Sub
 End Class

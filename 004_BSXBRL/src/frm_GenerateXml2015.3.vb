@@ -266,7 +266,7 @@ Partial Public Class frm_GenerateXml2015
         Catch ex As Exception
         End Try
 
-        AppSettingsWriteValue()
+        SessionState.EndProgress()
         AppSettings.ShowHeaders = True
         AppSettings.ShowBorders = False
 
@@ -344,7 +344,7 @@ Partial Public Class frm_GenerateXml2015
 
         Catch ex As Exception
         End Try
-        AppSettingsWriteValue()
+        SessionState.EndProgress()
         AppSettings.ShowHeaders = True
         AppSettings.ShowBorders = False
         ''code end 24/08/2013

@@ -6,7 +6,7 @@ Partial Class frm_GenerateXml2015
     ''' Sets how far the taxonomy tree is opened, following the mode picked in WebCombo1. Only the
     ''' children of one root node are visited; deeper levels are left as they are.
     ''' </summary>
-    Private Sub ApplyExpansionMode(sender As Object, e As System.EventArgs)
+    Private Sub ApplyExpansionMode(sender As Object, e As System.EventArgs) Handles Button1.Click
         Dim rootEnumerator As IEnumerator(Of TreeGridNode) = Nothing, markedEnumerator As IEnumerator(Of TreeGridNode) = Nothing
         Dim node As TreeGridNode
         Dim chainEnumerator As IEnumerator(Of TreeGridNode) = Nothing

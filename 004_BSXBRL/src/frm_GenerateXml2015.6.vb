@@ -27,7 +27,7 @@ Partial Public Class frm_GenerateXml2015
                     Dim addchild As Boolean = True
 
                     ' A row whose statement is "4022" is added whatever the other tests give.
-                    If Not (CDec(drChild("ispure")) = 1 Or (NatureOfReport = "Financial Statements of Companies (other than Banking Companies)" And CDec(drChild("rik")) = 0) Or _columnList = 0) And (WebCombo1 = 1 Or drChild("srno") = "12013") Or drChild("statement") = "4022" Then
+                    If Not (CDec(drChild("ispure")) = 1 Or (NatureOfReport = "Financial Statements of Companies (other than Banking Companies)" And CDec(drChild("rik")) = 0) Or _columnList.Count = 0) And (WebCombo1.SelectedIndex = 1 Or drChild("srno") = "12013") Or drChild("statement") = "4022" Then
                         Dim nn As AdvancedDataGridView.TreeGridNode
                         nn = trg.Nodes.Add("")
                         Dim trgChild As AdvancedDataGridView.TreeGridNode = trg.Nodes(trg.Nodes.Count - 1)

@@ -4,6 +4,8 @@ Partial Class frm_GenerateXml2015
 
     Public Sub New()
         InitializeComponent()
+        YearOfOperationCheckBox = Chk_YrOfOp
+        SrnCheckBox = chk_srn
     End Sub
 
     'Form overrides dispose to clean up the component list.
