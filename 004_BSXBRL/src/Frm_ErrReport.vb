@@ -131,7 +131,7 @@ Public Class Frm_ErrReport
             ElseIf AppSettings.ReportKind = GetString2(21578) Then
                 drr = AppSettings.ExportData.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             Else
-                drr = CType(FormRegistry.GenerateXml2015Form, Object).ModelDataSet.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
+                drr = FormRegistry.GenerateXml2015Form.ModelDataSet.Tables(GetString2(26277)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
             End If
         Else
             drr = pag.Tables(GetString2(20559)).Select(GetString2(359951) & SessionState.ToStr(name) & GetString2(12688))
@@ -154,9 +154,9 @@ Public Class Frm_ErrReport
                     If AppSettings.ReportKind = GetString2(21567) Then
                         CType(FormRegistry.GenerateXml2017Form, Object).Button3_Click(Nothing, Nothing)
                     ElseIf AppSettings.ReportKind = GetString2(21578) Then
-                        CType(FormRegistry.GenerateXmlNewCiForm, Object).Button3_Click(Nothing, Nothing)
+                        FormRegistry.GenerateXmlNewCiForm.Button3_Click(Nothing, Nothing)
                     Else
-                        CType(FormRegistry.GenerateXml2015Form, Object).Button3_Click(Nothing, Nothing)
+                        FormRegistry.GenerateXml2015Form.Button3_Click(Nothing, Nothing)
                     End If
                     Me.Close()
                     Exit Sub
