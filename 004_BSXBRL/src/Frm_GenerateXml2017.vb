@@ -153,6 +153,7 @@ Partial Public Class frm_GenerateXml2017
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        AddTaxonomyColumns()
     End Sub
 
 End Class

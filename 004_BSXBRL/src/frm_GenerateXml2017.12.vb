@@ -195,7 +195,7 @@ Partial Public Class frm_GenerateXml2017
 
 #Region "Close Form"
 
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Me.Dispose(True)
             GC.Collect()
@@ -207,7 +207,7 @@ Partial Public Class frm_GenerateXml2017
 
 #Region "Preview Key Down"
 
-    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         ' Ctrl+Alt+Shift+Esc toggles txt_Prec. Disabling it also clears its text.
         If e.Alt = True And e.Control = True And e.Shift = True And Keys.Escape = e.KeyCode Then
             If txt_Prec.Enabled = False Then
@@ -245,7 +245,7 @@ Partial Public Class frm_GenerateXml2017
 #End Region
 
 #Region "Form Load"
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles Me.Load
 
         SetYearCol()
         ' The resize handler is attached only after SetYearCol has set up the columns.
@@ -264,7 +264,7 @@ Partial Public Class frm_GenerateXml2017
     ''' The tree load always runs on the UI thread because it touches controls. BeginInvoke
     ''' returns without waiting; Invoke blocks until the load is done.
     ''' </summary>
-    Private Sub RunProcessInBackground(sender As Object, e As DoWorkEventArgs)
+    Private Sub RunProcessInBackground(sender As Object, e As DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If Me.InvokeRequired Then
             Dim result As IAsyncResult = Me.BeginInvoke(New DoProcess(AddressOf LoadTaxonomyTreeFromView))
         Else

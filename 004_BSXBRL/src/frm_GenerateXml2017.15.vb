@@ -48,7 +48,7 @@ Partial Public Class frm_GenerateXml2017
         Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555124)), AppHelpers.ManifestDataHolder.GetString2(219702))))
     End Function
 
-    Public Sub Button3_Click(sender As Object, e As EventArgs)
+    Public Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' ShowHiddenColumns is reset at the start of every run. Only the rounding prompt below
         ' changes it afterwards.
         AppHelpers.ExportBuffers.ShowHiddenColumns = AppHelpers.EnumLookup.GetInt(555128) <> 0
@@ -292,11 +292,11 @@ Partial Public Class frm_GenerateXml2017
         Return AppHelpers.EnumLookup.GetInt(555552) <> 0
     End Function
 
-    Private Sub RunFormAction(sender As Object, e As EventArgs)
+    Private Sub RunFormAction(sender As Object, e As EventArgs) Handles btn_Close.Click
         AppHelpers.FormCloser.Close(Me)
     End Sub
 
-    Private Sub SrnCheckChanged(sender As Object, e As EventArgs)
+    Private Sub SrnCheckChanged(sender As Object, e As EventArgs) Handles chk_srn.CheckedChanged
         If AppHelpers.SharedInstanceType057.IsChecked(chk_srn) Then
             AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(555556) <> 0)
             AppHelpers.SingletonHolder0972.SetBackColor(txt_Srn1, AppHelpers.ColorProvider.GetEnabledColor())
@@ -309,7 +309,7 @@ Partial Public Class frm_GenerateXml2017
         End If
     End Sub
 
-    Private Sub YrOfOpCheckChanged(sender As Object, e As EventArgs)
+    Private Sub YrOfOpCheckChanged(sender As Object, e As EventArgs) Handles YearOfOperationCheck.CheckedChanged
         ' Both group boxes follow the check box together.
         If AppHelpers.SharedInstanceType057.IsChecked(YearOfOperationCheck) Then
             AppHelpers.SingletonHolder0912.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(555564) <> 0)
@@ -324,7 +324,7 @@ Partial Public Class frm_GenerateXml2017
     ''' Clears the box and sets the colour from ForeColorProvider. ResetWebTextBox puts back the
     ''' fixed prompt text and the default colour.
     ''' </summary>
-    Private Sub ClearWebTextBox(sender As Object, e As EventArgs)
+    Private Sub ClearWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
         AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
     End Sub
@@ -372,7 +372,7 @@ Partial Public Class frm_GenerateXml2017
         End If
     End Sub
 
-    Private Sub HandleTreeKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub HandleTreeKeyDown(sender As Object, e As KeyEventArgs) Handles WebTextBox1.KeyDown
         ' The search dialog opens only when the tree has nodes. It is seeded with the character of
         ' the key that was pressed.
         If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(555632) Then
@@ -400,15 +400,15 @@ Partial Public Class frm_GenerateXml2017
         End If
     End Sub
 
-    Private Sub ResetWebTextBox(sender As Object, e As EventArgs)
+    Private Sub ResetWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         AppHelpers.SingletonHolder438.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
         AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.SingletonHolder276.GetDefaultColor())
     End Sub
 
-    Private Sub HandleWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub HandleWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
     End Sub
 
-    Private Sub HandleTagNotesClick(sender As Object, e As EventArgs)
+    Private Sub HandleTagNotesClick(sender As Object, e As EventArgs) Handles Button1.Click
         ' The handler is called with Nothing for both sender and arguments, so it must not depend
         ' on either.
         AppHelpers.FormRegistry.LicenseConfig.TagNotesToolStripMenuItem_Click(Nothing, Nothing)
@@ -422,7 +422,7 @@ Partial Public Class frm_GenerateXml2017
     ''' The timer is disabled first so this start-up work runs only once. RunProcess is always run
     ''' on the UI thread: asynchronously when called from another thread, synchronously otherwise.
     ''' </summary>
-    Private Sub StartProcessing(sender As Object, e As EventArgs)
+    Private Sub StartProcessing(sender As Object, e As EventArgs) Handles Timer1.Tick
         AppHelpers.SingletonHolder3842.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(555648) <> 0)
         If AppHelpers.InvokeChecker.IsInvokeRequired(Me) Then
             Dim asyncResult As IAsyncResult = AppHelpers.AsyncInvoker.BeginInvoke(Me, New DoProcess(AddressOf RunProcess))

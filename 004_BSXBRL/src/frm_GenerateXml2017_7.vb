@@ -357,6 +357,7 @@ Partial Public Class frm_GenerateXml2017
                 ' Same replace-after-fetch order as the value table; ProcessNode reads both
                 ' descriptions and codes from this table.
                 Dim dtMapping As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(613658), AppHelpers.AppSettings.ConnectionStatus)
+                dt_mapping = dtMapping
                 AppHelpers.ColumnTagger.SetName(dtMapping, AppHelpers.ManifestDataHolder.GetString2(19827))
                 If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)) Then
                     AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
