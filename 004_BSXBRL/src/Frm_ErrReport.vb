@@ -150,9 +150,8 @@ Public Class Frm_ErrReport
                     AppSettings.ShowFooters = GetInt(504644) <> 0
                     Me.Hide()
                     SessionState.GetFileName()
-                    ' The generate forms are called late bound: the pieces holding Button3_Click and ModelDataSet are not in the build yet.
                     If AppSettings.ReportKind = GetString2(21567) Then
-                        CType(FormRegistry.GenerateXml2017Form, Object).Button3_Click(Nothing, Nothing)
+                        FormRegistry.GenerateXml2017Form.Button3_Click(Nothing, Nothing)
                     ElseIf AppSettings.ReportKind = GetString2(21578) Then
                         FormRegistry.GenerateXmlNewCiForm.Button3_Click(Nothing, Nothing)
                     Else
