@@ -27,7 +27,7 @@ Partial Public Class frm_GenerateXml2015
     ''' prior (cell 21) and current (cell 22) amounts, each with its period, as BuildTaxonomyNodes reads them.
     ''' </summary>
     Private Sub Save_DataInTable(ByVal elementNo As String)
-        For Each dr As DataRow In dt_SaveData.Select("[" & dt_SaveData.Columns(1).ColumnName & "]='" & Replace(elementNo, "'", "''") & "'")
+        For Each dr As DataRow In dt_SaveData.Select("[" & dt_SaveData.Columns(1).ColumnName & "]='" & GetFormat(elementNo) & "'")
             dr.Delete()
         Next
         dt_SaveData.AcceptChanges()

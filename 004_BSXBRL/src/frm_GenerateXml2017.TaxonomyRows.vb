@@ -96,7 +96,7 @@ Partial Public Class frm_GenerateXml2017
     Private Sub FillTaxonomyRowData(ByVal elementId As String, ByVal node As TreeGridNode, ByVal parentRowId As String, ByVal unitKey As String)
         Dim t As DataTable = AppSettings.ExportData.Tables("AmountTable")
         If t Is Nothing Then Return
-        Dim rows As DataRow() = t.Select("KeyColumn='" & Replace(elementId, "'", "''") & "' and UnitColumn='" & Replace(SessionState.ToStr(unitKey), "'", "''") & "'")
+        Dim rows As DataRow() = t.Select("KeyColumn='" & GetFormat(elementId) & "' and UnitColumn='" & GetFormat(SessionState.ToStr(unitKey)) & "'")
         If rows.Length = 1 AndAlso SessionState.Clean(rows(0)("DisplayColumn")) <> "" Then node.Cells(clm_DisplayName.Index).Value = SessionState.Clean(rows(0)("DisplayColumn"))
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public Class frm_GenerateXml2017
     Private Function show_IncompleteRemark(ByVal elementId As String, ByVal nature As String, ByVal nature1 As String, ByVal scoped As Boolean, ByVal dt As DataTable) As String
         Dim text As String = "<font color='red'>Remark :</font>"
         If dt Is Nothing Then Return text
-        Dim filter As String = " High_ConceptName='" & Replace(elementId, "'", "''") & "' and TaxonomyTag='ValuesAndDisclosuresRequirements'" & If(scoped, " and ParentID='" & Replace(dtActualResultContextID, "'", "''") & "'", "")
+        Dim filter As String = " High_ConceptName='" & GetFormat(elementId) & "' and TaxonomyTag='ValuesAndDisclosuresRequirements'" & If(scoped, " and ParentID='" & GetFormat(dtActualResultContextID) & "'", "")
         If General_Class.selectDataRows(dt, filter, "").Length > 0 Then text &= "This is mandatory requirement"
         Return text
     End Function
@@ -166,7 +166,7 @@ Partial Public Class frm_GenerateXml2017
     ''' <summary>The revised ActualResult of the element in context nature|fileNo, or Nothing.</summary>
     Private Function RevisedData(ByVal elementId As String, ByVal nature As String, ByVal fileNo As String) As String
         If dt_VerifiedData_03 Is Nothing Then Return Nothing
-        Dim r As DataRow = General_Class.selectDataRows(dt_VerifiedData_03, "ElementID='" & Replace(elementId, "'", "''") & "' and ContextID like '*" & Replace(nature & "|" & fileNo, "'", "''") & "*'", "").FirstOrDefault()
+        Dim r As DataRow = General_Class.selectDataRows(dt_VerifiedData_03, "ElementID='" & GetFormat(elementId) & "' and ContextID like '*" & GetFormat(nature & "|" & fileNo) & "*'", "").FirstOrDefault()
         Return If(r Is Nothing, Nothing, SessionState.ToStr(r("ActualResult")))
     End Function
 
