@@ -7,6 +7,38 @@ Namespace WebDock
 
     Public Class DockPanel
         Inherits WeifenLuo.WinFormsUI.Docking.DockPanel
+
+        Public Sub New()
+            Theme = New DockTheme()
+            ' The auto-hide strip spans the whole panel and hides through its Region, which Mono's
+            ' child windows ignore: behind the docked windows it covers none of them.
+            For Each strip As WeifenLuo.WinFormsUI.Docking.AutoHideStripBase In Controls.OfType(Of WeifenLuo.WinFormsUI.Docking.AutoHideStripBase)().ToList()
+                strip.SendToBack()
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>The theme the suite's panels dock with: DockPanelSuite's own built-in parts, since the
+    ''' package refuses to show a DockContent in a panel left on its default theme.</summary>
+    Public Class DockTheme
+        Inherits WeifenLuo.WinFormsUI.Docking.ThemeBase
+
+        Public Sub New()
+            Using panel As New WeifenLuo.WinFormsUI.Docking.DockPanel()
+                Dim parts As WeifenLuo.WinFormsUI.Docking.DockPanelExtender = panel.Theme.Extender
+                Extender.AutoHideStripFactory = parts.AutoHideStripFactory
+                Extender.AutoHideWindowFactory = parts.AutoHideWindowFactory
+                Extender.DockIndicatorFactory = parts.DockIndicatorFactory
+                Extender.DockOutlineFactory = parts.DockOutlineFactory
+                Extender.DockPaneCaptionFactory = parts.DockPaneCaptionFactory
+                Extender.DockPaneSplitterControlFactory = parts.DockPaneSplitterControlFactory
+                Extender.DockPaneStripFactory = parts.DockPaneStripFactory
+                Extender.DockWindowFactory = parts.DockWindowFactory
+                Extender.PaneIndicatorFactory = parts.PaneIndicatorFactory
+                Extender.PanelIndicatorFactory = parts.PanelIndicatorFactory
+                Extender.WindowSplitterControlFactory = parts.WindowSplitterControlFactory
+            End Using
+        End Sub
     End Class
 
     Public Enum DockState

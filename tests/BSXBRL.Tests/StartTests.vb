@@ -38,4 +38,30 @@ Public Class StartTests
             main.Dispose()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ExTablesOpensTheTableWindowWithTheDocumentListDockedAtItsBottom()
+        Dim registry As Type = GetType(frm_Main).Assembly.GetType("App.FormRegistry")
+        Dim connection As Reflection.FieldInfo = GetType(frm_Main).Assembly.GetType("App.AppSettings").GetField("ConnectionString")
+        Dim loginConnection As Object = connection.GetValue(Nothing)
+        ' The login sets it from a hidden value; a well-formed connection string stands in for it.
+        connection.SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.Combine(IO.Path.GetTempPath(), "company"))
+        Dim main As New frm_Main()
+        registry.GetField("MainForm").SetValue(Nothing, main)
+        Try
+            Using closer As New DialogCloser(main)
+                MenuItem(main, "ExTables").PerformClick()
+                Dim mdi As frm_MDI = CType(registry.GetField("MdiForm").GetValue(Nothing), frm_MDI)
+                Dim docs As frm_ListOfDocs = CType(registry.GetField("ListOfDocsForm").GetValue(Nothing), frm_ListOfDocs)
+                Assert.Same(mdi.DockPanel1, docs.DockPanel)
+                Assert.Equal(WeifenLuo.WinFormsUI.Docking.DockState.DockBottom, docs.DockState)
+            End Using
+        Finally
+            CType(registry.GetField("MdiForm").GetValue(Nothing), Form)?.Close()
+            registry.GetField("MdiForm").SetValue(Nothing, Nothing)
+            registry.GetField("MainForm").SetValue(Nothing, Nothing)
+            connection.SetValue(Nothing, loginConnection)
+            main.Dispose()
+        End Try
+    End Sub
 End Class
