@@ -44,13 +44,14 @@ Public Class Form1
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim channels As IChannel() = ChannelServices.RegisteredChannels()
-            Dim channel As HttpChannel
+            Dim channel As IChannelReceiver
             For ChK As Integer = channels.Length - 1 To 0 Step -1
 
-                channel = DirectCast(channels(ChK), HttpChannel)
+                channel = TryCast(channels(ChK), IChannelReceiver)
+                If channel Is Nothing Then Continue For
                 Dim urls As String() = channel.GetUrlsForUri("")
                 For Chj As Integer = 0 To urls.Length - 1
-                    If (Microsoft.VisualBasic.Right(urls(Chj), 5) = channelport & "/") Then
+                    If urls(Chj).EndsWith(":" & channelport & "/") Then
                         ChannelServices.UnregisterChannel(channel)
                     End If
 
