@@ -78,7 +78,7 @@ Public Class Web3DProgressBar
 
     Private Sub Web3DProgressBar_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Try
-            Dim Ht As Integer, Led_Ht As Integer, DFV_Int As Integer, Val_Wid As Integer, Max_Min As Integer
+            Dim Ht As Integer, Led_Ht As Integer, DFV_Int As Integer, Val_Wid As Integer, Max_Min As Double
             Ht = Height
 
             ' An even height lets both halves be whole pixels. For example, Height 25 with Fixed3D
@@ -93,24 +93,25 @@ Public Class Web3DProgressBar
                 Ht -= 6
             End If
 
-            ' The range is held as an Integer. A range under 0.5 rounds to 0, and the division
-            ' below then overflows. The catch swallows that, so nothing is drawn.
+            ' The range is held as a Double, so a fractional range scales the bar exactly.
             Max_Min = glb_Max_Double - glb_Min_Double
 
             Val_Wid = Width
-            ' The bar width comes from Value over the range. For example, Value 50, Width 200 and
-            ' range 100 give a 100 pixel bar.
-            DFV_Int = glb_Val_Double * Val_Wid / Max_Min
+            ' The bar width comes from Value less Min over the range. For example, Value 50, Min 0,
+            ' Width 200 and range 100 give a 100 pixel bar.
+            DFV_Int = (glb_Val_Double - glb_Min_Double) * Val_Wid / Max_Min
 
             Dim myRect As System.Drawing.Rectangle = New Rectangle(0, Ht / 2, DFV_Int, Ht / 2)
             Dim myBrush As New System.Drawing.Drawing2D.LinearGradientBrush(myRect, glb_ForeColor2_Color, glb_ForeColor1_Color, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
             e.Graphics.FillRectangle(myBrush, myRect)
+            myBrush.Dispose()
 
             ' The upper band is 2 pixels taller than half and is painted last. It overlaps the
             ' lower band so no seam shows.
             Dim Rect2 As System.Drawing.Rectangle = New Rectangle(0, 0, DFV_Int, Ht / 2 + 2)
             Dim Brush2 As New System.Drawing.Drawing2D.LinearGradientBrush(Rect2, glb_ForeColor1_Color, glb_ForeColor2_Color, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
             e.Graphics.FillRectangle(Brush2, Rect2)
+            Brush2.Dispose()
         Catch ex As Exception
         End Try
     End Sub
