@@ -67,7 +67,7 @@ Module mdl_ClientInstall
                 System.Windows.Forms.Application.DoEvents()
                 If CopyMSIFile() = False Then
                     MsgBox("Error coping file in System - " & Computer, MsgBoxStyle.Critical, "Install Client")
-                    RemoveMSIFileTAX()
+                    RemoveMSIFileABC()
                     removesharing()
                     mdl_Frm_Wait.Close()
                     Continue For
