@@ -73,17 +73,20 @@ Module mdl_Network
                         Dim serverinfo As Computer_info_101
                         For i = 0 To nEntriesRead - 1
                             serverinfo = Marshal.PtrToStructure(New IntPtr(nBufferPtr), GetType(Computer_info_101))
-                            nBufferPtr = nBufferPtr + Len(serverinfo)
+                            nBufferPtr = nBufferPtr + Marshal.SizeOf(GetType(Computer_info_101))
                             CMB.Items.Add(serverinfo.Name.ToUpper)
                         Next
                         NetApiBufferFree(nBufferStart)
                     End If
                 Catch
+                Finally
+                    entry.Dispose()
                 End Try
             Next
         Catch ex As Exception
             MsgBox("Error While Reading Active Directories" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Database SetUp -> NetworkComputer")
         Finally
+            root.Dispose()
             root = Nothing
         End Try
     End Sub
