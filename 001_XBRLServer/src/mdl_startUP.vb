@@ -282,9 +282,11 @@ Module mdl_startUP
     End Function
 
     Public Sub EncryptFile(ByVal sInputFilename As String, ByVal sOutputFilename As String, ByVal sKey As String)
+        Dim fsInput As FileStream = Nothing
+        Dim fsEncrypted As FileStream = Nothing
         Try
-            Dim fsInput As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
-            Dim fsEncrypted As New FileStream(sOutputFilename, FileMode.OpenOrCreate, FileAccess.Write)
+            fsInput = New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            fsEncrypted = New FileStream(sOutputFilename, FileMode.OpenOrCreate, FileAccess.Write)
             Dim DES As New DESCryptoServiceProvider()
             DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
             DES.IV = System.Text.Encoding.ASCII.GetBytes(sKey)
@@ -301,6 +303,11 @@ Module mdl_startUP
             desencrypt = Nothing
             bytearrayinput = Nothing
         Catch ex As Exception
+            Try
+                If fsInput IsNot Nothing Then fsInput.Close()
+                If fsEncrypted IsNot Nothing Then fsEncrypted.Close()
+            Catch
+            End Try
             If System.IO.File.Exists(sInputFilename) Then
                 Try
                     System.IO.File.Delete(sInputFilename)
@@ -309,9 +316,9 @@ Module mdl_startUP
             End If
 
 
-            If System.IO.File.Exists(sInputFilename) Then
+            If System.IO.File.Exists(sOutputFilename) Then
                 Try
-                    System.IO.File.Delete(sInputFilename)
+                    System.IO.File.Delete(sOutputFilename)
                 Catch
                 End Try
             End If
@@ -321,12 +328,12 @@ Module mdl_startUP
     End Sub
 
     Public Sub DecryptFile(ByVal sInputFilename As String, ByVal sOutputFilename As String, ByVal sKey As String)
-
+        Dim fsread As FileStream = Nothing
         Try
             Dim DES As New DESCryptoServiceProvider()
             DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
             DES.IV = System.Text.Encoding.ASCII.GetBytes(sKey)
-            Dim fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            fsread = New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
             Dim desdecrypt As ICryptoTransform = DES.CreateDecryptor()
 
             Dim cryptostreamDecr As New CryptoStream(fsread, desdecrypt, CryptoStreamMode.Read)
@@ -342,17 +349,19 @@ Module mdl_startUP
             cryptostreamDecr = Nothing
 
         Catch ex As Exception
+            If fsread IsNot Nothing Then fsread.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
     Public Function DecryptFile(ByVal sInputFilename As String, ByVal sKey As String) As String
         Dim RetVal As String = ""
+        Dim fsread As FileStream = Nothing
         Try
 
             Dim DES As New DESCryptoServiceProvider()
             DES.Key = System.Text.Encoding.ASCII.GetBytes(sKey)
             DES.IV = System.Text.Encoding.ASCII.GetBytes(sKey)
-            Dim fsread As New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            fsread = New FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
             Dim desdecrypt As ICryptoTransform = DES.CreateDecryptor()
             Dim cryptostreamDecr As New CryptoStream(fsread, desdecrypt, CryptoStreamMode.Read)
             Dim reader As New StreamReader(cryptostreamDecr)
@@ -367,7 +376,7 @@ Module mdl_startUP
 
 
         Catch ex As Exception
-
+            If fsread IsNot Nothing Then fsread.Close()
         End Try
         Return RetVal
 
