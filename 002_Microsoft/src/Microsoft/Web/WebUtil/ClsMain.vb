@@ -481,10 +481,13 @@ End Class
 Public Class webtooltip
     Implements IDisposable
     Private disposed As Boolean = IndexLookup.ps(1636) <> 0
+    Private mToolTip As ToolTip
     Public Sub ShowToolTip(ByRef control As Control, _
                 ByVal _TipTitle As String, ByVal _Message As String, Optional ByVal _Duration As Integer = 2000, Optional ByVal _TipIcon As ToolTipIcon = ToolTipIcon.Info)
 
+        If mToolTip IsNot Nothing Then mToolTip.Dispose()
         Dim toolTip As New ToolTip()
+        mToolTip = toolTip
 
         toolTip.UseAnimation = IndexLookup.ps(1604) <> 0
         toolTip.ToolTipTitle = _TipTitle
@@ -505,6 +508,10 @@ Public Class webtooltip
 
     Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         If Not disposed Then
+            If disposing AndAlso mToolTip IsNot Nothing Then
+                mToolTip.Dispose()
+                mToolTip = Nothing
+            End If
         End If
         disposed = IndexLookup.ps(1628) <> 0
     End Sub
