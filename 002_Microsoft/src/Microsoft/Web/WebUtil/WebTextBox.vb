@@ -509,12 +509,12 @@ Namespace Microsoft.Web.WebUtil
 
                     If IsNumeric(e.KeyChar) Then
 
-                        ' The value tested is the text with the key inserted at the caret.
+                        ' The value tested is the text with the key replacing the selection at the caret.
                         ' Example: text "99", caret at 2, Max 100. Typing "9" tests Val("999") =
                         ' 999, which is above Max.
-                        If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) > Me.m_Max Then e.Handled = CBool(IndexLookup.ps(3776))
+                        If Val(Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, CStr(e.KeyChar))) > Me.m_Max Then e.Handled = CBool(IndexLookup.ps(3776))
 
-                        If Val(Me.Text.Insert(Me.SelectionStart, CStr(e.KeyChar))) < Me.m_Min Then e.Handled = CBool(IndexLookup.ps(3780))
+                        If Me.m_Min < 0 AndAlso Val(Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, CStr(e.KeyChar))) < Me.m_Min Then e.Handled = CBool(IndexLookup.ps(3780))
 
                     End If
 
@@ -535,10 +535,10 @@ Namespace Microsoft.Web.WebUtil
                             Me.m_SplitParts = Split(Me.Text, MethodNameTable.rr(980))
 
                             If Len(Me.m_SplitParts(IndexLookup.ps(3844))) >= Me.m_DecimalPlace Then
-                                ' Only caret positions past Len(Text) - DecimalPlace are refused.
-                                ' Example: text of length 5 with DecimalPlace 2 refuses positions
-                                ' 4 and 5 and still allows typing earlier in the text.
-                                If Me.SelectionStart > Len(Me.Text) - Me.m_DecimalPlace Then
+                                ' Only a caret after the decimal separator with nothing selected is
+                                ' refused, so typing before the separator, or over selected decimals, is
+                                ' still allowed.
+                                If Me.SelectionStart > Me.Text.IndexOf(MethodNameTable.rr(980)) AndAlso Me.SelectionLength = 0 Then
                                     e.Handled = CBool(IndexLookup.ps(3848))
 
                                 End If
