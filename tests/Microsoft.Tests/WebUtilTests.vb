@@ -47,5 +47,15 @@ Public Class WebUtilTests
                    End Sub,
                    Sub() result = frmCalculator.dispalyCal("+"c, 10D))
         Assert.Equal(15.2D, CDec(result))
+
+        ' From the keyboard Shift+8 is "*": with 6 shown, Shift+8, 3, Enter gives 18.
+        WhileModal(Sub()
+                       Dim calc As Form = Application.OpenForms.Cast(Of Form).First(Function(f) TypeOf f Is frmCalculator)
+                       For Each k As Keys In {Keys.D8 Or Keys.Shift, Keys.D3, Keys.Enter}
+                           GetType(Control).GetMethod("OnKeyDown", Global.System.Reflection.BindingFlags.NonPublic Or Global.System.Reflection.BindingFlags.Instance).Invoke(calc, {New KeyEventArgs(k)})
+                       Next
+                   End Sub,
+                   Sub() result = frmCalculator.dispalyCal("="c, 6D))
+        Assert.Equal(18D, CDec(result))
     End Sub
 End Class

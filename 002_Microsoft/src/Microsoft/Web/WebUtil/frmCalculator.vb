@@ -75,7 +75,7 @@ Partial Public Class frmCalculator
         ' are "+", "-", "*", "/" and "=".
         If e.KeyCode = Keys.D7 OrElse e.KeyCode = Keys.NumPad7 Then
             PressKey(Chr(55))
-        ElseIf e.KeyCode = Keys.D8 OrElse e.KeyCode = Keys.NumPad8 Then
+        ElseIf (e.KeyCode = Keys.D8 AndAlso Not e.Shift) OrElse e.KeyCode = Keys.NumPad8 Then
             PressKey(Chr(56))
         ElseIf e.KeyCode = Keys.D9 OrElse e.KeyCode = Keys.NumPad9 Then
             PressKey(Chr(57))
