@@ -21,19 +21,22 @@ Module Glb_Functions
             Dim res As Double = Val(NewVal)
             ' Numbers are rounded to four decimals and trailing zeros dropped, so 3.14159 gives
             ' "3.1416" and 2.5 gives "2.5".
-            res = Val(res.ToString("#0.0000"))
+            res = Val(res.ToString("#0.0000", System.Globalization.CultureInfo.InvariantCulture))
             NullCheckString = res.ToString
+        Else
+            NullCheckString = NewVal.ToString
         End If
     End Function
     Public Sub CompressFolder(ByVal SourceFolder As String, ByVal DestinationPath As String)
         Try
-            Dim zip As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile
+            Using zip As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile
             Dim di As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(SourceFolder)
             ' An empty archive path puts the folder's contents at the archive root.
             zip.AddDirectory(SourceFolder, "")
             zip.Save(DestinationPath)
+            End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     Public Function AssignDatabasepChar(ByVal StrValue) As String
