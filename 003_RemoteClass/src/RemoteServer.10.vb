@@ -21,6 +21,7 @@ Partial Public Class RemoteServer
         Dim NewCon3 As OleDbConnection = Nothing
         NewCon3 = New OleDbConnection(NewConstr)
         NewCon3.Open()
+        Try
         Dim cmd As New OleDbCommand("", NewCon3)
         Dim da As New OleDbDataAdapter("Select * from DetailsOfShareCapital", NewCon3)
         Dim dt As New DataTable
@@ -49,12 +50,15 @@ Partial Public Class RemoteServer
                 cmd.ExecuteNonQuery()
             Next
         End If
-        NewCon3.Close()
+        Finally
+            NewCon3.Close()
+        End Try
     End Sub
     Private Sub AlterColumnsOfShareCapital1(ByVal NewConstr As String)
         Dim NewCon3 As OleDbConnection = Nothing
         NewCon3 = New OleDbConnection(NewConstr)
         NewCon3.Open()
+        Try
         Dim cmd As New OleDbCommand("", NewCon3)
         Dim da As New OleDbDataAdapter("Select * from DetailsOfShareCapital", NewCon3)
         Dim dt As New DataTable
@@ -81,7 +85,9 @@ Partial Public Class RemoteServer
             cmd.CommandText = strcmd
             cmd.ExecuteNonQuery()
         Next
-        NewCon3.Close()
+        Finally
+            NewCon3.Close()
+        End Try
     End Sub
     Private Sub AddTables2012(ByVal NewConstr As String)
         CheckOrgDatabase()
@@ -89,6 +95,7 @@ Partial Public Class RemoteServer
         Dim tmpcon As OleDbConnection = Nothing
         tmpcon = New OleDbConnection(NewConstr)
         tmpcon.Open()
+        Try
         Dim TemplateCon As OleDbConnection = Nothing
         Dim cmd As New OleDbCommand(String.Empty)
         Dim newDB As String = NewConstr.Substring(NewConstr.LastIndexOf("\") + 1)
@@ -228,6 +235,9 @@ Partial Public Class RemoteServer
             TemplateCon.Close()
         End If
 
+        Finally
+            tmpcon.Close()
+        End Try
     End Sub
     Private Sub AddTablesCommon(ByVal NewConstr As String, ByVal CYyear As String)
         CheckOrgDatabase()
@@ -235,6 +245,7 @@ Partial Public Class RemoteServer
         Dim tmpcon As OleDbConnection = Nothing
         tmpcon = New OleDbConnection(NewConstr)
         tmpcon.Open()
+        Try
         Dim TemplateCon As OleDbConnection = Nothing
         Dim cmd As New OleDbCommand(String.Empty)
         Dim newDB As String = NewConstr.Substring(NewConstr.LastIndexOf("\") + 1)
@@ -461,6 +472,9 @@ Partial Public Class RemoteServer
             End Try
 
         End If
+        Finally
+            tmpcon.Close()
+        End Try
     End Sub
     Private Function MakeQueryForComp(ByVal connStr1 As String, ByVal Qury As String) As String
         Dim constr As String = ""
