@@ -165,7 +165,7 @@ Partial Public Class RemoteServer
 
     End Function
     Public Function GetConStringDefault(ByVal NewConstr As String)
-        GetDefaultDatabaseConnString(NewConstr)
+        Return GetDefaultDatabaseConnString(NewConstr)
     End Function
     Public Function GetDataTableDefault(ByVal NewConstr As String, ByVal strSql As String, ByRef msg As String) As DataTable
         Dim Con As OleDbConnection = Nothing
@@ -383,10 +383,6 @@ Partial Public Class RemoteServer
             ad.SelectCommand.CommandText = "Select * from NewNotesTagging"
             MakeQueryForComp(NewConstr, ad)
             ad.Fill(ds, "NewNotesTagging")
-
-            ad.SelectCommand.CommandText = "Select * from DesignTable"
-            MakeQueryForComp(NewConstr, ad)
-            ad.Fill(ds, "DesignTable")
 
             ad.SelectCommand.CommandText = "select * from Schedules"
             MakeQueryForComp(NewConstr, ad)
