@@ -397,6 +397,7 @@ Partial Public Class RemoteServer
     ''' </summary>
     Public Function RepairDatabase(ByVal Cmp As String, ByRef err As String, ByVal yYear As Integer) As Boolean
         err = ""
+        SyncLock RepairLock
         Try
             ' Each year has its own folder. For example, with yYear 2012 and Cmp "A.mdb" the file
             ' is StartupPath\Database(2012)\A.mdb.
@@ -436,6 +437,7 @@ Partial Public Class RemoteServer
                         Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                         File.Delete(Application.StartupPath & "\Database\Old" & Cmp)
                     Catch ex As Exception
+                        If Not File.Exists(dbPath) AndAlso File.Exists(Application.StartupPath & "\Database\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database\Old" & Cmp, dbPath)
                         err = "Problem in repairing Database" & vbCrLf & ex.Message
                         Return False
                     End Try
@@ -452,6 +454,7 @@ Partial Public Class RemoteServer
                     Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                     File.Delete(Application.StartupPath & "\Database\Old" & Cmp)
                 Catch ex As Exception
+                    If Not File.Exists(dbPath) AndAlso File.Exists(Application.StartupPath & "\Database\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database\Old" & Cmp, dbPath)
                     err = "Problem in repairing Database" & vbCrLf & ex.Message
                     Return False
                 End Try
@@ -480,6 +483,7 @@ Partial Public Class RemoteServer
                     Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                     File.Delete(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
                 Catch ex As Exception
+                    If Not File.Exists(yearDbPath) AndAlso File.Exists(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp, yearDbPath)
                     err = "Problem in repairing Database" & vbCrLf & ex.Message
                     Return False
                 End Try
@@ -496,6 +500,7 @@ Partial Public Class RemoteServer
                 Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                 File.Delete(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
             Catch ex As Exception
+                If Not File.Exists(yearDbPath) AndAlso File.Exists(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp, yearDbPath)
                 err = "Problem in repairing Database" & vbCrLf & ex.Message
                 Return False
             End Try
@@ -505,7 +510,10 @@ Partial Public Class RemoteServer
             err = "Problem in repairing Database" & vbCrLf & ex.Message
             Return False
         End Try
+        End SyncLock
     End Function
+
+    Private Shared ReadOnly RepairLock As New Object()
 
     ''' <summary>
     ''' True only if candidate, once resolved to a full path, lies under baseDir. For example, base
