@@ -157,7 +157,7 @@ Partial Public Class RemoteServer
         Dim bytdr As Byte()
         Dim StartupPath As String
         Dim TmpCompId As String
-        TmpCompId = System.DateTime.Now.ToString("ddMMyyy")
+        TmpCompId = System.DateTime.Now.ToString("ddMMyyy") & Guid.NewGuid().ToString("N")
         Dim arrBkpcomp As New ArrayList
         StartupPath = TmpPath & TmpCompId
         If Directory.Exists(StartupPath) = True Then
@@ -279,7 +279,7 @@ Partial Public Class RemoteServer
 
         Dim StartupPath As String
         Dim TmpCompId As String
-        TmpCompId = System.DateTime.Now.ToString("ssddMMyyy")
+        TmpCompId = System.DateTime.Now.ToString("ssddMMyyy") & Guid.NewGuid().ToString("N")
 
         StartupPath = TmpPath & TmpCompId
         err = ""
@@ -349,14 +349,17 @@ Partial Public Class RemoteServer
 
             WriteTextFileButton(StartupPath, CompId)
             WriteLog("Auto Backup...Multiuser Compress")
+            Dim ZipFile As String = StartupPath & ".zip"
             If Directory.Exists(Application.StartupPath & "\Backup") Then
-                Glb_Functions.CompressFolder(StartupPath, Application.StartupPath & "\Backup\FlBkp1.zip")
+                Glb_Functions.CompressFolder(StartupPath, ZipFile)
             Else
                 Directory.CreateDirectory(Application.StartupPath & "\Backup")
-                Glb_Functions.CompressFolder(StartupPath, Application.StartupPath & "\Backup\FlBkp1.zip")
+                Glb_Functions.CompressFolder(StartupPath, ZipFile)
             End If
 
-            Return System.IO.File.ReadAllBytes(Application.StartupPath & "\Backup\FlBkp1.zip")
+            Dim ZipBytes As Byte() = System.IO.File.ReadAllBytes(ZipFile)
+            System.IO.File.Delete(ZipFile)
+            Return ZipBytes
         Catch ex As Exception
             err = ex.Message
             Return Nothing
@@ -382,13 +385,18 @@ Partial Public Class RemoteServer
             Dim FileSize As Byte() = CreateBackup(CompId, errorMessage, False, CurrYear)
             If Not FileSize Is Nothing And errorMessage.Trim = "" Then
                 System.IO.File.WriteAllBytes(FileName, FileSize)
+            Else
+                WriteLog("WriteTo BackUp Server" & ControlChars.NewLine & errorMessage)
+                Return False
             End If
 
             If File.Exists(Application.StartupPath & "\Backup\FlBkp1.zip") Then
                 File.Delete(Application.StartupPath & "\Backup\FlBkp1.zip")
             End If
+            Return True
         Catch ex As Exception
             WriteLog("WriteTo BackUp Server" & ControlChars.NewLine & ex.Message)
+            Return False
         End Try
     End Function
 
