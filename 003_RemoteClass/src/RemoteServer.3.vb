@@ -54,7 +54,7 @@ Partial Public Class RemoteServer
             Next
             WriteLog("Auto Backup...Multiuser Write")
         Catch e As Exception
-
+            Throw
         Finally
             Cn.Close()
 
@@ -96,7 +96,7 @@ Partial Public Class RemoteServer
 
             WriteLog("Auto Backup...Multiuser Write")
         Catch e As Exception
-
+            Throw
         Finally
             Cn.Close()
 
@@ -170,6 +170,9 @@ Partial Public Class RemoteServer
         Dim bytImage() As Byte = Nothing
 
         Try
+            If Not IsUnderStartupPath(SourceFile) Then
+                Throw New UnauthorizedAccessException("Access to the path '" & SourceFile & "' is denied.")
+            End If
             bytImage = Compress(File.ReadAllBytes(SourceFile))
         Catch ex As Exception
             errMsg = ex.Message
@@ -261,9 +264,10 @@ Partial Public Class RemoteServer
                     err = ex.Message
                     Return False
                 End Try
-                Dim zip As New ZipFile(Application.StartupPath + "\Temp\abc.zip")
-                zip.ExtractAll(Application.StartupPath + "\Temp", ExtractExistingFileAction.OverwriteSilently)
-                zip.Dispose()
+                Using zip As New ZipFile(Application.StartupPath + "\Temp\abc.zip")
+                    zip.ExtractAll(Application.StartupPath + "\Temp", ExtractExistingFileAction.OverwriteSilently)
+                    zip.Dispose()
+                End Using
 
                 Try
                     ReadTextFile_ForBulkRestore(Application.StartupPath + "\Temp", htcomp)
@@ -329,9 +333,9 @@ Partial Public Class RemoteServer
                     err = ex.Message
                     Return False
                 End Try
-                Dim zip As New ZipFile(Application.StartupPath + "\Temp\abc.zip")
-                zip.ExtractAll(Application.StartupPath + "\Temp", ExtractExistingFileAction.OverwriteSilently)
-                zip.Dispose()
+                Using zip As New ZipFile(Application.StartupPath + "\Temp\abc.zip")
+                    zip.ExtractAll(Application.StartupPath + "\Temp", ExtractExistingFileAction.OverwriteSilently)
+                End Using
 
                 Try
                     ReadTextFile(ovrwrt)
@@ -377,7 +381,7 @@ Partial Public Class RemoteServer
         Dim Cnt As Integer = 0
         Try
             htcomp = New Hashtable
-            Dim fileReader As StreamReader = New StreamReader(Restorepath + "\Org.txt")
+            Using fileReader As StreamReader = New StreamReader(Restorepath + "\Org.txt")
             Dim s As String
             While fileReader.Peek >= 0
                 s = String.Empty
@@ -391,9 +395,11 @@ Partial Public Class RemoteServer
             End While
             fileReader.Dispose()
             fileReader.Close()
+            End Using
         Catch e As Exception
 
             WriteLog("ReadTextFile ForBulkRestore Server" + e.Message)
+            Throw
         End Try
 
     End Sub
@@ -438,9 +444,9 @@ Partial Public Class RemoteServer
                 Rserver.InitialiseConn(Sql, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb", Application.StartupPath, 0)
                 strupdate = "Insert into Organisation (CompanyID,CompanyName,Del_Flag) values(" & Xcompid & ",'" & CompName.Replace("'", "''") & " [" & Xcompid & "]',0)"
                 If Rserver.ExecuteNonQueryNew(Sql, strupdate, errorMessage, Nothing) > 0 Or errorMessage.Trim = "" Then
+                    CopyMdb(CompId, Xcompid)
+                    copyBackupFile(CompId, Xcompid, "")
                 End If
-                CopyMdb(CompId, Xcompid)
-                copyBackupFile(CompId, Xcompid, "")
             End If
 
         Else
@@ -449,9 +455,9 @@ Partial Public Class RemoteServer
             Rserver.InitialiseConn(Sql, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb", Application.StartupPath, 0)
             strupdate = "Insert into Organisation (CompanyID,CompanyName,Del_Flag) values(" & Xcompid & ",'" & AssignDatabasepChar(CompName) & "',0)"
             If Rserver.ExecuteNonQueryNew(Sql, strupdate, errorMessage, Nothing) > 0 Or errorMessage.Trim = "" Then
+                CopyMdb(CompId, Xcompid)
+                copyBackupFile(CompId, Xcompid, "")
             End If
-            CopyMdb(CompId, Xcompid)
-            copyBackupFile(CompId, Xcompid, "")
         End If
 
     End Sub
@@ -476,7 +482,7 @@ Partial Public Class RemoteServer
 
             End If
 
-            If rslt = MsgBoxResult.Cancel Then
+            If rslt = MsgBoxResult.Cancel OrElse (Not IsExist AndAlso rslt = MsgBoxResult.No) Then
                 Return False
             End If
 
@@ -506,9 +512,9 @@ Partial Public Class RemoteServer
                         SerObj.InitialiseConn(Sql, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb", Application.StartupPath, 0)
                         strupdate = "Insert into Organisation (CompanyID,CompanyName,Del_Flag) values(" & compId & ",'" & dynKey.Value.ToString.Trim.Replace("'", "''") & " [" & compId & "]',0)"
                         If SerObj.ExecuteNonQueryNew(Sql, strupdate, errorMessage, Nothing) > 0 Or errorMessage.Trim = "" Then
+                            CopyMdb_BulkRestore(dynKey.Key.ToString.Trim, compId)
+                            copyBackupFile(dynKey.Key.ToString.Trim, compId, "")
                         End If
-                        CopyMdb_BulkRestore(dynKey.Key.ToString.Trim, compId)
-                        copyBackupFile(dynKey.Key.ToString.Trim, compId, "")
                     End If
                 ElseIf rslt = MsgBoxResult.No Then
                     compId = GetMaxID()
@@ -516,9 +522,9 @@ Partial Public Class RemoteServer
                     SerObj.InitialiseConn(Sql, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb", Application.StartupPath, 0)
                     strupdate = "Insert into Organisation (CompanyID,CompanyName,Del_Flag) values(" & compId & ",'" & dynKey.Value.ToString.Trim.Replace("'", "''") & " [" & compId & "]',0)"
                     If SerObj.ExecuteNonQueryNew(Sql, strupdate, errorMessage, Nothing) > 0 Or errorMessage.Trim = "" Then
+                        CopyMdb_BulkRestore(dynKey.Key.ToString.Trim, compId)
+                        copyBackupFile(dynKey.Key.ToString.Trim, compId, "")
                     End If
-                    CopyMdb_BulkRestore(dynKey.Key.ToString.Trim, compId)
-                    copyBackupFile(dynKey.Key.ToString.Trim, compId, "")
                 End If
 
             Next
@@ -534,14 +540,17 @@ Partial Public Class RemoteServer
             Dim SerObj1 As New RemoteServer
             Dim Cn As String = ""
             SerObj1.InitialiseConn(Cn, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Data Source=" + Application.StartupPath + "\Database\WCORG.mdb", Application.StartupPath, 0)
-            If CInt(SerObj1.executeScalarNew(Cn, "Select * From Organisation where CompanyName='" & AssignDatabasepChar(OrgName) & "' and Del_Flag = 0", "", Nothing)) > 0 Then
+            Dim msg As String = ""
+            Dim found As Object = SerObj1.executeScalarNew(Cn, "Select * From Organisation where CompanyName='" & AssignDatabasepChar(OrgName) & "' and Del_Flag = 0", msg, Nothing)
+            If msg <> "" Then Throw New Exception(msg)
+            If CInt(found) > 0 Then
                 Return True
             Else
                 Return False
             End If
 
         Catch ex As Exception
-
+            Throw
         Finally
 
         End Try
