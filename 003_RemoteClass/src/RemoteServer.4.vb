@@ -22,7 +22,7 @@ Partial Public Class RemoteServer
             Dim di As DirectoryInfo = Directory.CreateDirectory(Application.StartupPath & "\WxbrlTemp\" & uID)
             File.WriteAllBytes(di.FullName + "\abc.zip", bkp)
 
-            Dim objZip As New Ionic.Zip.ZipFile(di.FullName + "\abc.zip")
+            Using objZip As New Ionic.Zip.ZipFile(di.FullName + "\abc.zip")
             Dim extractDir As String = Path.GetFullPath(di.FullName + "\" & "Temp")
             For Each entry As Ionic.Zip.ZipEntry In objZip
                 Dim target As String = Path.GetFullPath(Path.Combine(extractDir, entry.FileName))
@@ -37,7 +37,7 @@ Partial Public Class RemoteServer
                 End If
             Next
             objZip.ExtractAll(di.FullName + "\" & "Temp", Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
-            objZip.Dispose()
+            End Using
 
             ' Org.txt is split on "^" with empty fields dropped, and the last field is taken as
             ' the company name. For example, "7^ABC Ltd^" gives {"7", "ABC Ltd"}, so the name is
@@ -82,6 +82,7 @@ Partial Public Class RemoteServer
             Dim dirFiles As String() = System.IO.Directory.GetFiles(Application.StartupPath & "\Temp")
 
             For Each dirName As String In dirFiles
+                If Not dirName.ToLower.Contains("\unit" & OrgCode & "_") Then Continue For
                 If dirName.ToLower.Contains("\unit" & OrgCode) And dirName.Contains(".mdb(2012)") Then
                     ' The new name keeps the text after the last "_" and drops the trailing 6
                     ' characters, which are the "(yyyy)" tag. For example,
