@@ -134,11 +134,13 @@ Partial Public Class RemoteServer
         Try
             Dim strerr As String = ""
             obj.InitialiseConn(strerr, "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER;Data Source=" & Application.StartupPath & "\Database\WCORG.mdb", Application.StartupPath)
-            Dim chkOrgCode As Integer = CInt(obj.executeScalarNew(strerr, "SELECT MAX(CompanyID) FROM Organisation", errorMessage))
+            Dim maxObj As Object = obj.executeScalarNew(strerr, "SELECT MAX(CompanyID) FROM Organisation", errorMessage)
+            If errorMessage <> "" Then Throw New Exception(errorMessage)
+            Dim chkOrgCode As Integer = If(maxObj Is Nothing OrElse IsDBNull(maxObj), 0, CInt(maxObj))
             If chkOrgCode > 0 Then OrgCode = CInt(Val(chkOrgCode) + 1)
 
         Catch ex As Exception
-
+            Throw
         Finally
         End Try
         Return OrgCode
