@@ -53,6 +53,19 @@ Partial Public Class RemoteServer
 
 
                 Try
+                    Dim dtDataTable As DataTable
+
+                    ' If this year's company table is empty, the search moves to the year before
+                    ' while the current year's tables are still in place.
+                    dbcomptemp.GetDataTable(NewConstr, "select Id from CompanyMas", errorMessage, dtDataTable, "tbl")
+                    If dtDataTable.Rows.Count = 0 Then
+                        Continue While
+                    End If
+                Catch ex As Exception
+
+                End Try
+
+                Try
                     SQLStr = ""
 
                     ' SELECT INTO creates its target table and fails if the table already exists,
@@ -103,17 +116,6 @@ Partial Public Class RemoteServer
 
                 End Try
                 Try
-
-                    Dim dtDataTable As DataTable
-
-
-                    ' The current year's tables are already dropped at this point. If this year's
-                    ' company table is empty, the search moves to the year before, and the tables
-                    ' are recreated from there.
-                    dbcomptemp.GetDataTable(NewConstr, "select Id from CompanyMas", errorMessage, dtDataTable, "tbl")
-                    If dtDataTable.Rows.Count = 0 Then
-                        Continue While
-                    End If
 
                     SQLStr = "select * into [;PWD=<DB_PASSWORD>;DATABASE=" & CurrYearPath & Global_Comp & ".mdb].CompanyMas from CompanyMas"
                     If dbcomptemp.ExecuteNonQueryNew(NewConstr, SQLStr, errorMessage, Nothing) > 0 Or errorMessage.Trim = "" Then
