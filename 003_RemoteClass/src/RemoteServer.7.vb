@@ -273,32 +273,40 @@ Partial Public Class RemoteServer
                 ' The COUNT query always returns one row. The table is refreshed from the template
                 ' unless exactly one such designation row exists, and only when the year and file
                 ' name pass CanEmbedInDatabasePath.
-                If Val(Glb_Functions.NullCheckString(d1.Rows(0)(0))) <> 1 AndAlso CanEmbedInDatabasePath(CYyear, CmpName) Then
+                If Val(Glb_Functions.NullCheckString(d1.Rows(0)(0))) <> 1 AndAlso CanEmbedInDatabasePath(CYyear, CmpName) AndAlso oldCon.DataSource.IndexOfAny(New Char() {"["c, "]"c, ";"c}) < 0 Then
 
                     If oldCon.State <> ConnectionState.Open Then
                         oldCon.Open()
                     End If
-                    ' SELECT INTO creates its target table and fails if it already exists, so the
-                    ' old table is dropped first.
-                    CmdNew.CommandText = "Drop Table DesignationMas"
-                    CmdNew.ExecuteNonQuery()
-
-
                     ' The template for the year, e.g. ConnSTR & "\template(2017).mdb".
                     NewCon = New OleDbConnection(GlobalVar.ConnSTR & "\template(" & CYyear & ").mdb")
 
                     CmdNew.Connection = NewCon
                     ' This runs on the template connection and writes into the external database
-                    ' named in brackets. That target is built from
-                    ' Application.StartupPath\Database(year)\ and CmpName, not from the path in
-                    ' NewConstr.
-                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(" & CYyear & ")\" & CmpName & "].DesignationMas" & " from DesignationMas"
+                    ' named in brackets. That target is the company database file itself, taken
+                    ' from oldCon.DataSource, and the table is first copied under a temporary name.
+                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & oldCon.DataSource & "].DesignationMasTmp" & " from DesignationMas"
 
-                    NewCon.Open()
+                    Try
+                        NewCon.Open()
+                        CmdNew.ExecuteNonQuery()
+                    Finally
+                        NewCon.Close()
+                        NewCon.Dispose()
+                    End Try
+
+                    CmdNew.Connection = oldCon
+                    ' SELECT INTO creates its target table and fails if it already exists, so the
+                    ' old table is dropped once the template copy is in place.
+                    CmdNew.CommandText = "Drop Table DesignationMas"
                     CmdNew.ExecuteNonQuery()
-                    NewCon.Close()
+                    CmdNew.CommandText = "select * into DesignationMas from DesignationMasTmp"
+                    CmdNew.ExecuteNonQuery()
+                    CmdNew.CommandText = "Drop Table DesignationMasTmp"
+                    CmdNew.ExecuteNonQuery()
                 End If
             Catch ex As Exception
+                WriteLog("Exception in Updating DesignationMas..." & vbCrLf & ex.Message)
             End Try
         Else
 
@@ -311,26 +319,35 @@ Partial Public Class RemoteServer
                 ' Compares the first column of the first row of ParticularsNew with 140; any other
                 ' value triggers a refresh from the template. An empty table throws at Rows(0),
                 ' and the refresh is skipped.
-                If Val(Glb_Functions.NullCheckString(t.Rows(0)(0))) <> 140 AndAlso CanEmbedInDatabasePath(CYyear, CmpName) Then
+                If Val(Glb_Functions.NullCheckString(t.Rows(0)(0))) <> 140 AndAlso CanEmbedInDatabasePath(CYyear, CmpName) AndAlso oldCon.DataSource.IndexOfAny(New Char() {"["c, "]"c, ";"c}) < 0 Then
 
                     If oldCon.State <> ConnectionState.Open Then
                         oldCon.Open()
                     End If
-                    CmdNew.CommandText = "Drop Table ParticularsNew"
-                    CmdNew.ExecuteNonQuery()
-
-
                     NewCon = New OleDbConnection(GlobalVar.ConnSTR & "\template(" & CYyear & ").mdb")
 
                     CmdNew.Connection = NewCon
-                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(" & CYyear & ")\" & CmpName & "].ParticularsNew" & " from ParticularsNew"
+                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & oldCon.DataSource & "].ParticularsNewTmp" & " from ParticularsNew"
 
-                    NewCon.Open()
+                    Try
+                        NewCon.Open()
+                        CmdNew.ExecuteNonQuery()
+                    Finally
+                        NewCon.Close()
+                        NewCon.Dispose()
+                    End Try
+
+                    CmdNew.Connection = oldCon
+                    CmdNew.CommandText = "Drop Table ParticularsNew"
                     CmdNew.ExecuteNonQuery()
-                    NewCon.Close()
+                    CmdNew.CommandText = "select * into ParticularsNew from ParticularsNewTmp"
+                    CmdNew.ExecuteNonQuery()
+                    CmdNew.CommandText = "Drop Table ParticularsNewTmp"
+                    CmdNew.ExecuteNonQuery()
 
                 End If
             Catch ex As Exception
+                WriteLog("Exception in Updating ParticularsNew..." & vbCrLf & ex.Message)
             End Try
         End If
         Try
@@ -509,7 +526,7 @@ Partial Public Class RemoteServer
 
                     If Tagdt1.Rows.Count > 0 Then
 
-                        For i As Integer = 0 To Tagdt1.Rows.Count - 2
+                        For i As Integer = 0 To Tagdt1.Rows.Count - 1
                             If Glb_Functions.NullCheckString(Tagdt1.Rows(i)(1)).ToString.Contains("^^Reportable segments 1 [Member]") = True Then
                                 ' Example: "^^A^^Reportable segments 1 [Member]^^B" becomes
                                 ' "^^A^^^^B", then gets the member prefixed as "^^Reportable

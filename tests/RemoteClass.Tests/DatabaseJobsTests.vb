@@ -73,6 +73,13 @@ Public Class DatabaseJobsTests
         Assert.Equal("", msg)
         Assert.True(Server.TableExistOrNot("TableRefresh", con))
         Assert.Equal(1, Query("Database(2012)\Comp1.mdb", "Select * from AdvanceSetting").Rows.Count)
+
+        ' 2015 on refreshes DesignationMas from Template(2015).mdb; with none there the company's rows stay.
+        MakeDb("Database(2015)\Comp1.mdb", "Template", "Delete from DesignationMas",
+               "Insert into DesignationMas (Id, DesignationCode, Designation) values (1, 1, 'Director')",
+               "Insert into DesignationMas (Id, DesignationCode, Designation) values (2, 2, 'Manager')")
+        Server.UpdateDatabaseCommon(Connect("Database(2015)\Comp1.mdb"), msg, "2015")
+        Assert.Equal(2, Query("Database(2015)\Comp1.mdb", "Select * from DesignationMas").Rows.Count)
     End Sub
 
     <Fact>
