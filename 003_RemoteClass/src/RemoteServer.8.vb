@@ -58,7 +58,9 @@ Partial Public Class RemoteServer
             com.ExecuteNonQuery()
             conPrev.Close()
         Catch ex As Exception
-
+            msg = ex.Message
+        Finally
+            conPrev.Close()
         End Try
 
 
@@ -92,7 +94,9 @@ Partial Public Class RemoteServer
             com.ExecuteNonQuery()
             conPrev.Close()
         Catch ex As Exception
-
+            msg = ex.Message
+        Finally
+            conPrev.Close()
         End Try
 
         Dim dtDesign As DataTable
@@ -125,7 +129,9 @@ Partial Public Class RemoteServer
             com.ExecuteNonQuery()
             conPrev.Close()
         Catch ex As Exception
-
+            msg = ex.Message
+        Finally
+            conPrev.Close()
         End Try
 
         Dim dtLabel As DataTable
@@ -158,7 +164,9 @@ Partial Public Class RemoteServer
             com.ExecuteNonQuery()
             conPrev.Close()
         Catch ex As Exception
-
+            msg = ex.Message
+        Finally
+            conPrev.Close()
         End Try
 
     End Sub
