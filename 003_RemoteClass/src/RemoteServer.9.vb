@@ -226,15 +226,15 @@ Partial Public Class RemoteServer
                 ' Cmd is reused from the last block, so it still points at sconn here. The Drop
                 ' has to succeed before the template copy, or the copy fails on the existing
                 ' table.
+                temp_con = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                temp_con.Open()
                 Cmd.CommandText = "Drop Table CustomCal"
                 Cmd.ExecuteNonQuery()
-                temp_con = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = temp_con
                 ' SELECT INTO runs on the template connection and writes into the company file
                 ' through the bracketed external-database path with its password. It fails if the
                 ' target table still exists, which is why the Drop comes first.
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].CustomCal from CustomCal"
-                temp_con.Open()
                 Cmd.ExecuteNonQuery()
                 temp_con.Close()
                 Try
@@ -248,6 +248,9 @@ Partial Public Class RemoteServer
                 Catch ex As Exception
                 End Try
             Else
+                Dt3 = New DataTable
+                da = New OleDbDataAdapter("Select FullPath from CustomCal", sconn)
+                da.Fill(Dt3)
                 If Dt3.Select("FullPath='" & AssignDatabasepChar("^^Good in transit^^Classification of inventories [Table]^^Classification of inventories [Abstract]^^Inventories [Abstract]^^Inventories notes [Abstract]^^Subclassification and notes on liabilities and assets [Abstract]^^Disclosure of subclassification and notes on liabilities and assets explanatory [Text Block]^^Notes - Subclassification and notes on liabilities and assets^^Main") & "'").Length > 0 Then
                     Cmd = New OleDbCommand("Update CustomCal Set FullPath= '" & AssignDatabasepChar("^^Goods in transit^^Classification of inventories [Table]^^Classification of inventories [Abstract]^^Inventories [Abstract]^^Inventories notes [Abstract]^^Subclassification and notes on liabilities and assets [Abstract]^^Disclosure of subclassification and notes on liabilities and assets explanatory [Text Block]^^Notes - Subclassification and notes on liabilities and assets^^Main") & "' where FullPath= '" & AssignDatabasepChar("^^Good in transit^^Classification of inventories [Table]^^Classification of inventories [Abstract]^^Inventories [Abstract]^^Inventories notes [Abstract]^^Subclassification and notes on liabilities and assets [Abstract]^^Disclosure of subclassification and notes on liabilities and assets explanatory [Text Block]^^Notes - Subclassification and notes on liabilities and assets^^Main") & "'", sconn)
                     If sconn.State <> ConnectionState.Open Then sconn.Open()
@@ -256,14 +259,14 @@ Partial Public Class RemoteServer
                 End If
             End If
         Catch ex As Exception
-
+            If temp_con IsNot Nothing Then temp_con.Close()
         End Try
         '--------------------------------------------------------------------------------
 
         '-------------------For Particulars----------------------------------
         Dim particularsDA As OleDbDataAdapter
         Dim particularsTable As DataTable
-        Dim sconn1 As OleDbConnection
+        Dim sconn1 As OleDbConnection = Nothing
         Try
             particularsDA = New OleDbDataAdapter("Select * from ParticularsNew", sconn)
             particularsTable = New DataTable
@@ -272,17 +275,18 @@ Partial Public Class RemoteServer
             ' throws, the Catch swallows it, and the table is left as it is.
             If Val(NullCheckString(particularsTable.Rows(0).Item(0))) <> 140 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
+                Cmd.Connection = sconn
                 Cmd.CommandText = "Drop Table ParticularsNew"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].ParticularsNew from ParticularsNew"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -297,6 +301,8 @@ Partial Public Class RemoteServer
             ' replacement from the template.
             If Val(NullCheckString(DisclosuresTable.Rows(0).Item(0))) <> 3614 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
                 ' Earlier blocks leave Cmd bound to a template connection, so it must be pointed
                 ' back at sconn before the Drops.
                 Cmd.Connection = sconn
@@ -306,17 +312,15 @@ Partial Public Class RemoteServer
                 ' two tables come from the same template.
                 Cmd.CommandText = "Drop Table Calculation"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Presentation from Presentation"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Calculation from Calculation"
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -331,22 +335,22 @@ Partial Public Class RemoteServer
             DisclosureDA1.Fill(DisclosuresTable1)
             If Val(NullCheckString(DisclosuresTable1.Rows(0).Item(0))) = 0 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
                 Cmd.Connection = sconn
                 Cmd.CommandText = "Drop Table Presentation"
                 Cmd.ExecuteNonQuery()
                 Cmd.CommandText = "Drop Table Calculation"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Presentation from Presentation"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Calculation from Calculation"
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -361,22 +365,22 @@ Partial Public Class RemoteServer
             DisclosureDA2.Fill(DisclosuresTable2)
             If Val(NullCheckString(DisclosuresTable2.Rows(0).Item(0))) = 0 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
                 Cmd.Connection = sconn
                 Cmd.CommandText = "Drop Table Presentation"
                 Cmd.ExecuteNonQuery()
                 Cmd.CommandText = "Drop Table Calculation"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Presentation from Presentation"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].Calculation from Calculation"
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -392,18 +396,18 @@ Partial Public Class RemoteServer
             ' touched.
             If Val(NullCheckString(Dt6.Rows(0).Item(0))) = 0 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
                 Cmd.Connection = sconn
                 Cmd.CommandText = "Drop Table TangibleAssets1"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].TangibleAssets1 from TangibleAssets1"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -419,18 +423,18 @@ Partial Public Class RemoteServer
             ' touched.
             If Val(NullCheckString(Dt7.Rows(0).Item(0))) = 0 Then
                 If sconn.State <> ConnectionState.Open Then sconn.Open()
+                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
+                sconn1.Open()
                 Cmd.Connection = sconn
                 Cmd.CommandText = "Drop Table InTangibleAssets1"
                 Cmd.ExecuteNonQuery()
-                sconn1 = New OleDbConnection(ConnSTR & "\template(2012).mdb")
                 Cmd.Connection = sconn1
                 Cmd.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database(2012)\" & dNamespace & "].InTangibleAssets1 from InTangibleAssets1"
-                sconn1.Open()
                 Cmd.ExecuteNonQuery()
                 sconn1.Close()
             End If
         Catch ex As Exception
-
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '-------------------
 
@@ -461,6 +465,7 @@ Partial Public Class RemoteServer
                 sconn1.Close()
             End If
         Catch ex As Exception
+            If sconn1 IsNot Nothing Then sconn1.Dispose()
         End Try
         '----------------------------------------------------------------------------
 
