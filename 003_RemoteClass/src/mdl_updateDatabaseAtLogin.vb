@@ -14,6 +14,7 @@ Module mdl_updateDatabaseAtLogin
     Public Sub UpdateDatabaseSingle(ByVal Global_CompId As Integer)
         Dim StrSql As String = ""
         Dim UpdateTemplate As Boolean = False
+        Dim objConnection As OleDbConnection = Nothing
         ' One Try covers the whole body, so the first statement that throws ends the run and every
         ' later statement is skipped until the next call. An update that matches no row raises no
         ' error and changes nothing.
@@ -23,7 +24,7 @@ Module mdl_updateDatabaseAtLogin
             Dim strConnString As String = _
                 "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER" & ";" & _
                 "Data Source=" & Application.StartupPath & "\Database\Comp" & Global_CompId.ToString & ".mdb"
-            Dim objConnection As New OleDbConnection(strConnString)
+            objConnection = New OleDbConnection(strConnString)
             objConnection.Open()
 
             Dim Objcmd As New OleDbCommand
@@ -597,6 +598,8 @@ Module mdl_updateDatabaseAtLogin
             objConnection = Nothing
 
         Catch ex As Exception
+        Finally
+            If objConnection IsNot Nothing Then objConnection.Close()
 
       
         End Try
@@ -663,11 +666,12 @@ Module mdl_updateDatabaseAtLogin
     ''' company file, as in UpdateDatabaseSingle.
     ''' </summary>
     Private Sub FillMissingTupples(ByVal Strsql As String, ByVal dbRevisionNo As Double, ByVal cid As String, ByVal UpdateTemplate As Boolean)
+        Dim objConnection As OleDbConnection = Nothing
+        Dim objTrans As OleDbTransaction = Nothing
         Try
             Dim strConnString As String = _
    "Provider=Microsoft.Jet.OLEDB.4.0;user id=admin;Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER" & ";" & _
   "Data Source=" & Application.StartupPath & "\Database\Comp" & cid.ToString & ".mdb"
-            Dim objConnection As OleDbConnection
             Dim adp As OleDbDataAdapter
             Dim dt As New DataTable
 
@@ -682,13 +686,15 @@ Module mdl_updateDatabaseAtLogin
             ' leaves here.
             If Val(NullCheckString(dt.Rows(0).Item(0))) <= 4225 Then Exit Sub
 
-            ' Rows are added only when the count is 4226 to 4231. Each pass adds five rows to
+            ' Rows are added only when the count is 4226 to 4230. Each pass adds five rows to
             ' MasterTreeCalNew, so a count of 4228 becomes 4233 and the next login skips this
             ' block. Only MasterTreeCalNew is counted; MasterTree and MasterTreeTemplate get their
             ' rows on the same test.
-            If Val(NullCheckString(dt.Rows(0).Item(0))) <= 4231 Then
+            If Val(NullCheckString(dt.Rows(0).Item(0))) < 4231 Then
                 Dim objcmd As New OleDbCommand
                 objcmd.Connection = objConnection
+                objTrans = objConnection.BeginTransaction()
+                objcmd.Transaction = objTrans
                 ' Five rows per table: three under PatentID 3653 with TagOrder 4, 14 and 15, and
                 ' two under PatentID 3799 with TagOrder 1 and 2. All five have TagWeitht '0' and
                 ' Mandatory '0'.
@@ -713,8 +719,8 @@ Module mdl_updateDatabaseAtLogin
                 objcmd.ExecuteNonQuery()
 
                 ' The same five rows with the same values go into MasterTree and then
-                ' MasterTreeTemplate. An insert that throws stops all the inserts after it, so the
-                ' three tables can end up holding different rows.
+                ' MasterTreeTemplate. An insert that throws stops all the inserts after it, and the
+                ' rows already added in this pass are rolled back.
                 objcmd.CommandText = "insert into MasterTree (PatentID,Name,TagOrder,TagWeitht,Extra3,DataType,PeriodType,Balance,ActualName,ItemType,Mandatory,NameSpace) values (3653,'RevenuesFromSegment',4,'0','SubItem','monetary','duration','credit','Revenues from segment','item','0','in-gaap')"
                 objcmd.CommandType = CommandType.Text
                 objcmd.ExecuteNonQuery()
@@ -747,12 +753,22 @@ Module mdl_updateDatabaseAtLogin
                 objcmd.CommandType = CommandType.Text
                 objcmd.ExecuteNonQuery()
 
+                objTrans.Commit()
+                objTrans = Nothing
             End If
 
             objConnection.Close()
             objConnection = Nothing
             dt = Nothing
         Catch ex As Exception
+            If objTrans IsNot Nothing Then
+                Try
+                    objTrans.Rollback()
+                Catch
+                End Try
+            End If
+        Finally
+            If objConnection IsNot Nothing Then objConnection.Close()
 
         End Try
        
