@@ -61,13 +61,14 @@ Partial Public Class BalanceSheetForm
                     ' flags. Otherwise it falls through to the Else branch.
                     If (If(sa < AppHelpers.EnumLookup.GetInt(158728), 1, 0) = AppHelpers.EnumLookup.GetInt(158732) And If(sa > AppHelpers.EnumLookup.GetInt(158736), 1, 0) = AppHelpers.EnumLookup.GetInt(158740)) Then
                     Else
-                        ' On a rejected character, AccessibleName gets the text held from the
+                        ' On a rejected character, the text is restored to the text held from the
                         ' previous check.
-                        _dragSourceControl.AccessibleName = _selectionKey
+                        _dragSourceControl.Text = _selectionKey
+                        Exit Sub
                     End If
                 Next
 
-                ' This runs after the loop whether or not any character was rejected.
+                ' This runs after the loop only when no character was rejected.
                 _selectionKey = _dragSourceControl.Text
             End If
 
