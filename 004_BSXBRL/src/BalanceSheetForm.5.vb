@@ -14,6 +14,7 @@ Partial Public Class BalanceSheetForm
         Dim ss As Excel.Workbook
         Dim sss As Excel.Worksheet
         Dim n As Integer
+        Dim leftEnd As Integer
         Dim zz As Double
         Dim srow As Excel.Range
         Dim aak As TreeGridNode
@@ -36,7 +37,7 @@ Partial Public Class BalanceSheetForm
             ss = excelApp.Workbooks.Add()
             sss = excelApp.Worksheets(1)
             sss.Select()
-            sss.Range("B:D").Merge(False)
+            sss.Range("B1:D1").Merge(False)
 
             If _openType = 1 Then
                 sss.Range("B1").Value = "RECORD GUIDE"
@@ -87,9 +88,8 @@ Partial Public Class BalanceSheetForm
                         ' Only children with their own sub-accounts get a detail block further
                         ' down.
                         If bank.Nodes.Count > 0 Then
-                            ' Hashtable.Add throws on a duplicate or Nothing Tag. The empty Catch
-                            ' below swallows that, so the export stops with no file saved and no
-                            ' message.
+                            ' Hashtable.Add throws on a duplicate or Nothing Tag. The Catch
+                            ' below reports that, and the export stops with no file saved.
                             banks.Add(bank.Tag, bank)
                         End If
                         n = n + 1
@@ -110,8 +110,9 @@ Partial Public Class BalanceSheetForm
             Next
 
             ' Both trees start at row 5: the left tree in B-D, the right tree in F-H. After this
-            ' loop n holds the row after the right-hand tree only, and every block below is placed
-            ' from it.
+            ' loop n holds the row after the longer of the two trees, and every block below is
+            ' placed from it.
+            leftEnd = n
             n = 5
             For Each noduser As TreeGridNode In TreeGridView1.Nodes
                 If CStr(noduser.Cells(0).Value) <> "" Then
@@ -144,6 +145,7 @@ Partial Public Class BalanceSheetForm
                 End If
             Next
 
+            n = Math.Max(n, leftEnd)
             ' The border rows at n+2 through n+12 are fixed offsets. They must stay in step with
             ' the rows Function_Fund writes starting at n + 1.
             Call Function_Fund(n + 1, sss)
@@ -245,7 +247,7 @@ Partial Public Class BalanceSheetForm
 
             sss = excelApp.Worksheets(2)
             sss.Select()
-            sss.Range("B:D").Merge(False)
+            sss.Range("B1:D1").Merge(False)
 
             If _openType = 1 Then
                 sss.Range("B1").Value = "RECORD GUIDE"
@@ -307,6 +309,7 @@ Partial Public Class BalanceSheetForm
                 End If
             Next
 
+            leftEnd = n
             n = 5
             For Each noduser As TreeGridNode In TreeGridView1.Nodes
                 If CStr(noduser.Cells(0).Value) <> "" Then
@@ -339,6 +342,7 @@ Partial Public Class BalanceSheetForm
                 End If
             Next
 
+            n = Math.Max(n, leftEnd)
             Call Function_Fund(n + 1, sss)
             srow = sss.Range("D" & n + 2)
             SetRangeBorder(srow, Excel.XlBordersIndex.xlEdgeBottom, Excel.XlLineStyle.xlContinuous, Excel.XlBorderWeight.xlThin)
@@ -427,6 +431,12 @@ Partial Public Class BalanceSheetForm
             ' Excel is shown only after every earlier step, including the save, has succeeded.
             ss.Application.Visible = True
         Catch ex As Exception
+            If excelApp IsNot Nothing Then
+                If ss IsNot Nothing Then ss.Close(False)
+                excelApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(excelApp)
+            End If
+            MessageBox.Show(ex.Message)
         End Try
         ' EndWait runs on success as well, so the success path calls it twice. After an exception
         ' this is the only call.
