@@ -41,7 +41,7 @@ Partial Public Class BalanceSheetForm
                 grid = TreeGridView2
             End If
             ' Only rows whose cell is empty open the ledger lookup.
-            If grid.CurrentNode.Cells(GetInt(160920)).Value Is Nothing Then
+            If grid.CurrentNode IsNot Nothing AndAlso grid.CurrentNode.Cells(GetInt(160920)).Value Is Nothing Then
                 If If(CInt(e.KeyCode) < GetInt(160924), 1, 0) = GetInt(160928) And If(CInt(e.KeyCode) > GetInt(160932), 1, 0) = GetInt(160936) Or If(CInt(e.KeyCode) < GetInt(160940), 1, 0) = GetInt(160944) And If(CInt(e.KeyCode) > GetInt(160948), 1, 0) = GetInt(160952) Or CInt(e.KeyCode) = GetInt(160956) Then
                     grid.CurrentCell = grid.CurrentRow.Cells(GetInt(160960))
                     Dim cellWidth, positionX, positionY As Integer
@@ -120,7 +120,7 @@ Partial Public Class BalanceSheetForm
     End Sub
 
     Private Sub ShowNodeContextMenu(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles TreeGridView1.CellMouseClick, TreeGridView2.CellMouseClick
-        If CInt(e.Button) = GetInt(161028) Then
+        If CInt(e.Button) = GetInt(161028) AndAlso e.RowIndex >= 0 Then
             Dim mouseNode As TreeGridNode = CType(sender, TreeGridView).GetNodeForRow(e.RowIndex)
             CType(sender, TreeGridView).CurrentCell = mouseNode.Cells(GetInt(161032))
             If CStr(SessionState.Clean(mouseNode.Cells(GetInt(161036)).Value)) = "" Then
@@ -143,9 +143,9 @@ Partial Public Class BalanceSheetForm
             _dragLevel = CType(sender, TreeGridView).HitTest(pt.X, pt.Y).RowIndex
             Dim targetIndex As Integer = CType(sender, TreeGridView).GetNodeForRow(_dragLevel).Index
             Dim targetNode As TreeGridNode = CType(sender, TreeGridView).GetNodeForRow(_dragLevel)
-            ' Moving is limited to rows of the same level as the dragged row. Other drops are
-            ' refused with a message.
-            If CDbl(targetNode.Cells(GetInt(161052)).FormattedValue) <> _dragColumnIndex Then
+            ' Moving is limited to rows of the same level and parent as the dragged row. Other
+            ' drops are refused with a message.
+            If CDbl(targetNode.Cells(GetInt(161052)).FormattedValue) <> _dragColumnIndex OrElse targetNode.Parent IsNot CType(sender, TreeGridView).GetNodeForRow(_dragRowIndex).Parent Then
                 Dim dresult As DialogResult = MessageBox.Show(GetString2(266327))
                 Return
             End If
@@ -220,7 +220,11 @@ Partial Public Class BalanceSheetForm
         Try
             If e.Node.Nodes.Count > GetInt(161108) Then
                 ' Work is done on a copy, so _dataSet itself is not changed here.
-                table = _dataSet.Tables(_assetsSourceTable).Copy()
+                If e.Node.DataGridView Is TreeGridView2 Then
+                    table = _dataSet.Tables(_liabilitiesSourceTable).Copy()
+                Else
+                    table = _dataSet.Tables(_assetsSourceTable).Copy()
+                End If
                 If Trim(CType(e.Node.DataGridView, TreeGridView).Name) = GetString2(265244) Then
                     For Each childNode As TreeGridNode In e.Node.Nodes
                         If CStr(SessionState.Clean(childNode.Cells(GetInt(161116)).Value)) <> "" Then
@@ -264,6 +268,7 @@ Partial Public Class BalanceSheetForm
                 RecordNodeKeys(TreeGridView2)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
