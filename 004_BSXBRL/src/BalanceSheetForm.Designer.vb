@@ -154,7 +154,7 @@ Partial Class BalanceSheetForm
         Me.SplitContainer3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer3.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer3.Name = "SplitContainer3"
-        Me.SplitContainer3.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainer3.Orientation = System.Windows.Forms.Orientation.Vertical
         '
         'SplitContainer3.Panel1
         '
