@@ -61,9 +61,9 @@ Partial Public Class ReoGridForm
                         End If
                     End If
                 Next
-                ' The sum is written only when a non-empty cell was found and SaveWhenNoData is
+                ' The sum is written when a non-empty cell was found or SaveWhenNoData is
                 ' set; otherwise the first cell is cleared.
-                If Zero_Exists And mSaveWhenNodata Then
+                If Zero_Exists Or mSaveWhenNodata Then
                     writeReoValue(beginCell, SaveValue(mSum_PreAdjust))
                 Else
                     writeReoValue(beginCell, "")
@@ -105,7 +105,7 @@ Partial Public Class ReoGridForm
             If _viewMode = 1 Then
                 ' In view mode 1 the element is read from row 26, in the column that getTotalDate
                 ' gives for this cell.
-                Return CType(getArrayListfromDatamember(ReoGridControl1.CurrentWorksheet.Cells(26, getTotalDate(currentcell))), ElementNode)
+                Return CType(getArrayListfromDatamember(ReoGridControl1.CurrentWorksheet.Cells(26, getTotalDate(currentcell)))(0)(0), ElementNode)
             Else
                 Return CType(getArrayListfromDatamember(currentcell)(0)(0), ElementNode)
             End If
