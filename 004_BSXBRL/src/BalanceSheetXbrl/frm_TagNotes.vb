@@ -133,6 +133,9 @@ Partial Public Class frm_TagNotes
                                 End If
                             Next j
                             Dim searchNodeTotal As AdvancedDataGridView.TreeGridNode = GetNodeByName("Total", ResolveTargetNode(CalendarTree.CurrentNode), True)
+                            If searchNodeCB Is Nothing OrElse searchNodeTotal Is Nothing Then
+                                Exit For
+                            End If
                             searchNodeBL.Cells(1).Value = CDbl(AddApostrophe(DelApostrophe(searchNodeCB.Cells(1).Value))) + CDbl(AddApostrophe(DelApostrophe(searchNodeTotal.Cells(1).Value)))
                             searchNodeBL.Cells(2).Value = CDbl(AddApostrophe(DelApostrophe(searchNodeCB.Cells(2).Value))) + CDbl(AddApostrophe(DelApostrophe(searchNodeTotal.Cells(2).Value)))
 
@@ -187,6 +190,7 @@ Partial Public Class frm_TagNotes
             End If
 
         Catch ex As Exception
+            Dim dlrErr As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -229,6 +233,7 @@ Partial Public Class frm_TagNotes
                 SetRegularFontSpecific(CalendarTree.CurrentNode, 0)
             End If
         Catch ex As Exception
+            Dim dlrErr As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
