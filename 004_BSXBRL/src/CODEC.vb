@@ -16,7 +16,7 @@ Public Class CODEC
             cs.FlushFinalBlock()
             Return Convert.ToBase64String(ms.ToArray())
         Catch ex As Exception
-            Return ex.Message
+            Throw
         End Try
     End Function
     Public Shared Function Decrypt(ByVal strText As String, ByVal sDecrKey As String) As String
@@ -34,7 +34,7 @@ Public Class CODEC
             Dim encoding As System.Text.Encoding = System.Text.Encoding.UTF8
             Return encoding.GetString(ms.ToArray())
         Catch ex As Exception
-            Return ex.Message
+            Throw
         End Try
     End Function
 End Class
