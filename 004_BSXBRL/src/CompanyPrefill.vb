@@ -47,7 +47,7 @@ Public Class CompanyPrefill
             req = CType(WebRequest.Create("https://www.mca.gov.in/mcafoportal/viewCompanyMasterData.do"), HttpWebRequest)
             req.Host = strHost
             req.UserAgent = strUserAgent
-            req.ContentType = "text/html;"
+            req.ContentType = "application/x-www-form-urlencoded"
             req.Referer = "http://mca.gov.in/mcafoportal/viewCompanyMasterData.do"
             ' Same jar the captcha image was fetched with; a jar from an earlier call would send a
             ' different session and the answer would not match.
@@ -69,10 +69,9 @@ Public Class CompanyPrefill
             End Using
             resp = CType(req.GetResponse(), HttpWebResponse)
             Dim validStream As System.IO.StreamReader
-            ' Read with the machine's ANSI code page, not the page's declared charset.
-            ' Non-breaking spaces sent as UTF-8 then arrive as "Â" followed by another character,
-            ' which is why several values below strip "Â".
-            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.Default)
+            ' Read as UTF-8, the page's charset. Non-breaking spaces then arrive as one character,
+            ' and the "Â" stripping below is kept for any text that still carries it.
+            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.UTF8)
             responseData = validStream.ReadToEnd
             validStream.Close()
             Dim ss As New HtmlDocument()
@@ -137,7 +136,7 @@ Public Class CompanyPrefill
                                         ElseIf StringValue = " NUMBER OF MEMBERS (APPLICABLE IN CASE OF NBFC(non-govt) ETC. AND COMPANY NOT HAVING SHARE CAPITAL)" Then ' NUMBER OF MEMBERS (APPLICABLE IN CASE OF NBFC(non-govt) ETC. AND COMPANY NOT HAVING SHARE CAPITAL)
                                             comPrefil.Number_of_Members = CellValue.ToInt
                                         ElseIf StringValue = " DATE OF INCORPORATION" Then 'DATE OF INCORPORATION
-                                            ' Only the "Â" is removed; the character after it
+                                            ' Only "Â" is removed; a non-breaking space still
                                             ' stays in the value handed to ToDate.
                                             If CellValue.Contains("Â") Then
                                                 CellValue = CellValue.Replace("Â", "")
@@ -175,9 +174,9 @@ Public Class CompanyPrefill
                                         End If
                                         ' The address label is handled at once from the label
                                         ' cell, not through the pending-value path. Any exception
-                                        ' in this slicing ends the whole lookup through the outer
-                                        ' Catch.
+                                        ' in this slicing is swallowed and the lookup goes on.
                                         If StringValue.Contains(" Registered Office Address of the Company") Then
+                                            Try
                                             Dim td_Address As String = StringValue.Substring(3, CellLength)
                                             comPrefil.Registered_Address = td_Address
                                             Dim Add1 As String = td_Address
@@ -233,6 +232,8 @@ Public Class CompanyPrefill
                                             If comPrefil.AddLine2.Chars(0).ToString.Contains("</br>") Then
                                                 comPrefil.AddLine2 = comPrefil.AddLine2.Substring(3, comPrefil.AddLine2.Length)
                                             End If
+                                            Catch ex As Exception
+                                            End Try
                                         ElseIf [String].Compare(StringValue, "", True) <> 0 Then
                                             tempVar = True
                                         End If
@@ -334,6 +335,7 @@ Public Class CompanyPrefill
                                             Label_Name = Label_Name.Replace("Â", "")
                                         End If
                                         If Label_Name.Contains(" Registered Office Address of the Company") Then
+                                            Try
                                             Dim td_Address As String = Label_Name.Substring(3, CellLength)
                                             comPrefil.Registered_Address = td_Address
                                             Dim Add1 As String = td_Address
@@ -378,6 +380,8 @@ Public Class CompanyPrefill
                                             If comPrefil.AddLine2.Chars(0).ToString.Contains("</br>") Then
                                                 comPrefil.AddLine2 = comPrefil.AddLine2.Substring(3, comPrefil.AddLine2.Length)
                                             End If
+                                            Catch ex As Exception
+                                            End Try
                                         ElseIf [String].Compare(Label_Name, "", True) <> 0 Then
                                             tempVar = True
                                         End If
@@ -426,9 +430,10 @@ Public Class CompanyPrefill
                 CapchaText = ObjfmtResponce.CaptchaText.ToCStr
             End If
         Catch ex As Exception
-            ' On failure the exception message is returned in place of an answer, and callers post
-            ' it unchanged as the captcha text.
-            CapchaText = ex.Message
+            ' On failure an empty answer is returned.
+            CapchaText = String.Empty
+        Finally
+            If responsestream IsNot Nothing Then responsestream.Close()
         End Try
         Return CapchaText
     End Function
@@ -444,10 +449,10 @@ Public Class CompanyPrefill
         Try
             sslkeepAliveCookieJar = New CookieContainer()
             req = CType(WebRequest.Create("https://www.icai.org/captcha.php"), HttpWebRequest)
-            req.Host = strHost
+            req.Host = req.RequestUri.Host
             req.UserAgent = strUserAgent
             req.ContentType = "image/png"
-            req.Referer = "https://www.icai.org/captcha.php"
+            req.Referer = refererurl
             req.CookieContainer = sslkeepAliveCookieJar
             resp = CType(req.GetResponse(), HttpWebResponse)
 
@@ -462,7 +467,9 @@ Public Class CompanyPrefill
                 CapchaText = ObjfmtResponce.CaptchaText.ToCStr
             End If
         Catch ex As Exception
-            CapchaText = ex.Message
+            CapchaText = String.Empty
+        Finally
+            If responsestream IsNot Nothing Then responsestream.Close()
         End Try
         Return CapchaText
     End Function
@@ -558,7 +565,7 @@ ReEnter:
             req = CType(WebRequest.Create("https://www.mca.gov.in/mcafoportal/membershipSearch.do"), HttpWebRequest)
             req.Host = "www.mca.gov.in"
             req.UserAgent = strUserAgent
-            req.ContentType = "text/html;"
+            req.ContentType = "application/x-www-form-urlencoded"
             req.Referer = "https://www.mca.gov.in/mcafoportal/membershipSearch.do"
             ' Must be the jar just created by GetCapchaText_Member, since it carries the captcha
             ' session.
@@ -581,7 +588,7 @@ ReEnter:
             End Using
             resp = CType(req.GetResponse(), HttpWebResponse)
             Dim validStream As System.IO.StreamReader
-            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.Default)
+            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.UTF8)
             responseData = validStream.ReadToEnd
             validStream.Close()
             Dim ss As New HtmlDocument()
@@ -621,10 +628,10 @@ ReEnter:
                 Exit Try
             End If
             ' Reached only when no result table came back. Outside silent mode a new captcha is
-            ' requested; in silent mode no retry is made.
+            ' requested if the user agrees; in silent mode no retry is made.
             If Not AppSettings.IsSilentMode Then
                 Dim str As DialogResult = Msg.MsgBoxQuestion("Invalid Capcha !!" & vbNewLine & "Retry ?", "Retry")
-                GoTo ReEnter
+                If str = DialogResult.Yes Then GoTo ReEnter
             End If
             ' The silent flag is cleared after one silent attempt that found no table, so the next
             ' call prompts again unless the flag is set again.
@@ -655,7 +662,7 @@ ReEnter:
             req = CType(WebRequest.Create("https://www.mca.gov.in/mcafoportal/showDirectorMasterData.do"), HttpWebRequest)
             req.Host = "www.mca.gov.in"
             req.UserAgent = strUserAgent
-            req.ContentType = "text/html;"
+            req.ContentType = "application/x-www-form-urlencoded"
             req.Referer = "https://www.mca.gov.in/mcafoportal/viewCompanyMasterData.do"
             req.CookieContainer = sslkeepAliveCookieJar
             req.Accept = "text/html, */*; q=0.01"
@@ -674,7 +681,7 @@ ReEnter:
             End Using
             resp = CType(req.GetResponse(), HttpWebResponse)
             Dim validStream As System.IO.StreamReader
-            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.Default)
+            validStream = New System.IO.StreamReader(resp.GetResponseStream, System.Text.Encoding.UTF8)
             responseData = validStream.ReadToEnd
             validStream.Close()
             Dim ss As New HtmlDocument()
@@ -712,9 +719,10 @@ ReEnter:
                                         If CellValue.Length = 7 Then
                                             Director.DIN_DPIN_PAN = CellValue 'DIN
                                             ' Issues up to three further requests per director. If
-                                            ' that lookup returns Nothing, the field reads below
-                                            ' throw and stop the whole listing.
+                                            ' that lookup returns Nothing, the record keeps only its
+                                            ' DIN.
                                             Dim CompDir As Cls_SignatoriesPrefil = GetSignatoryByDINPrefil(CellValue)
+                                            If CompDir IsNot Nothing Then
                                             Director.First_Name = CompDir.First_Name
                                             Director.Middle_Name = CompDir.Middle_Name
                                             Director.Last_Name = CompDir.Last_Name
@@ -730,6 +738,7 @@ ReEnter:
                                             Director.State = CompDir.State
                                             Director.Country = CompDir.Country
                                             Director.PinCode = CompDir.PinCode
+                                            End If
                                         ElseIf CellValue.Length = 10 Then
                                             Director.DIN_DPIN_PAN = CellValue 'PAN
                                             Try
@@ -843,7 +852,7 @@ ReEnter:
             If Not MytTable Is Nothing Then
                 lst_CompDir.Date_of_Birth = MytTable.Attributes("value").Value.ToDate()
             End If
-            MytTable = GetTR_WithBalue(ss, "DIN/PAN Details of Director")
+            MytTable = GetTR_WithBalue(ss, "First Name")
             If Not MytTable Is Nothing Then
                 lst_CompDir.First_Name = MytTable.Attributes("value").Value
             End If

@@ -64,7 +64,7 @@ Public Class CompanyMastersTests
     Public Sub PrefillReadsTheCompanyFromThePortalPageAfterTheCaptcha()
         Dim portal As New PortalStandIn With {.Page =
             "<html><body><table><tr><td>City or Town</td></tr></table><table><tr>" &
-            "<td> Registered Office Address of the Company</td><td> CORPORATE IDENTITY NUMBER</td><td>U72200MH2009PTC123456</td>" &
+            "<td>x</td><td> CORPORATE IDENTITY NUMBER</td><td>U72200MH2009PTC123456</td><td> Registered Office Address of the Company</td>" &
             "<td> BASIC DETAILS OF COMPANY</td><td>ACME PRIVATE LIMITED</td><td> CLASS OF COMPANY</td><td>Private</td>" &
             "</tr></table></body></html>"}
         portal.Start()
