@@ -230,7 +230,7 @@ Public Class ConClass
     ''' <param name="Password">Database Password</param>
     ''' <returns>True : Success,False : Failure</returns>
     Public Shared Function CreateAccessConnection(ByVal Path As String, ByVal UserName As String, ByVal Password As String, ByVal DatabaseName As String) As Boolean
-        Return SaveConnectionString("Provider=Microsoft.ACE.OLEDB.12.0;User Id=" & UserName & ";Password=" & Password & ";Data Source=" & Path & ";" & DatabaseName, Path & "_" & DatabaseName)
+        Return SaveConnectionString("Provider=Microsoft.ACE.OLEDB.12.0;User Id=" & UserName & ";Password=" & Password & ";Data Source=" & Path & DatabaseName & ";", Path & "_" & DatabaseName)
     End Function
 
     ''' <summary>
@@ -239,7 +239,7 @@ Public Class ConClass
     ''' <param name="Path">DataSource Name with mdb or accdb</param>
     ''' <returns>True : Success,False : Failure</returns>
     Public Shared Function CreateAccessConnectionNew(ByVal Path As String, ByVal DatabaseName As String) As Boolean
-        Return SaveConnectionString("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Path & ";" & DatabaseName & "_", Path & "_" & DatabaseName)
+        Return SaveConnectionString("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Path & DatabaseName & ";", Path & "_" & DatabaseName)
     End Function
 
     ''' <summary>

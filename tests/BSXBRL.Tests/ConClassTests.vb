@@ -8,11 +8,12 @@ Public Class ConClassTests
     Public Sub RowWrittenInATransactionIsGoneAfterRollBackAndKeptAfterCommit()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
-        Dim mdb As String = Path.Combine(dir, "Comp1.mdb")
+        Dim folder As String = dir & Path.DirectorySeparatorChar
+        Dim mdb As String = folder & "Comp1.mdb"
         File.WriteAllBytes(mdb, New Byte() {})
         Try
-            Assert.True(ConClass.CreateAccessConnection(mdb, "", "", "Persist Security Info=False"))
-            Dim db As New ConClass("Persist Security Info=False", mdb)
+            Assert.True(ConClass.CreateAccessConnection(folder, "", "", "Comp1.mdb"))
+            Dim db As New ConClass("Comp1.mdb", folder)
             Assert.True(db.Open())
             db.ExecuteNonQuery(New OleDbCommand("CREATE TABLE Notes (Id AUTOINCREMENT, Txt TEXT(50))"))
             For Each keep As Boolean In {False, True}
