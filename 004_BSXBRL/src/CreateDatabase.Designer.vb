@@ -65,7 +65,7 @@ Partial Class CreateDatabase
         '
         'Clm_PrvYear
         '
-        Me.Clm_PrvYear.HeaderText = "Currency Year"
+        Me.Clm_PrvYear.HeaderText = "Previous Year"
         Me.Clm_PrvYear.Name = "Clm_PrvYear"
         Me.Clm_PrvYear.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
         '
