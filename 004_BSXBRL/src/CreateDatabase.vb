@@ -18,12 +18,13 @@ Public Class CreateDatabase
             PutData_Into_TreeView_Root()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
 
     Private Sub PutData_Into_TreeView_Root()
-        Dim str_filter As String = "PAR_PTI_ID='', RID, 0"
+        Dim str_filter As String = "PAR_PTI_ID=''"
 
 
         Dim dr_SubMeta As DataRow() = dtbl_FormList.Select(str_filter)
@@ -39,12 +40,12 @@ Public Class CreateDatabase
     End Sub
 
     ''' <summary>
-    ''' Children are rows whose PAR_PTI_ID ends with the parent's RID. Each child's subtree is
+    ''' Children are rows whose PAR_PTI_ID equals the parent's RID. Each child's subtree is
     ''' filled before its next sibling is added.
     ''' </summary>
     Private Sub Fill_Nested_Folders(ByVal ParentFolderNode As AdvancedDataGridView.TreeGridNode)
 
-        Dim str_filter As String = "PAR_PTI_ID like " & "'%" & IsNull(ParentFolderNode.Tag) & "'"
+        Dim str_filter As String = "PAR_PTI_ID = " & "'" & IsNull(ParentFolderNode.Tag) & "'"
         Dim dr_SubMeta As DataRow() = dtbl_FormList.Select(str_filter)
 
 
