@@ -57,7 +57,7 @@ Public Class DownloadProcess
             ProgressBar1.Value = KbCount \ (10 * 1024)
             Me.Refresh()
 
-            Me.Text = "Downloaded " & ProgressBar1.Value & " KB of " & ProgressBar1.Maximum & " KB solved."
+            Me.Text = "Downloaded " & ProgressBar1.Value * 10 & " KB of " & ProgressBar1.Maximum * 10 & " KB solved."
         End If
     End Sub
 
@@ -103,7 +103,7 @@ Public Class DownloadProcess
                     DD = CLICore.GetDownloader(SiteLoader.NormalSiteLoader, rl, Nothing, destPath, GetDayForTrial, False)
 
                     DD.ResponseTimeout = 0
-                    Dim ds As BrasatiaDownload.Core.RemoteFileInfo
+                    Dim ds As BrasatiaDownload.Core.RemoteFileInfo = Nothing
                     Do
                         DD.ResponseTimeout = 0
                         If DD.State = Downloader.DownloadState.Completed Or DD.State = Downloader.DownloadState.Failed Then
@@ -112,13 +112,14 @@ Public Class DownloadProcess
                             ds = DD.RemoteFileInfo
                         End If
                     Loop Until ds IsNot Nothing
+                    If DD.RemoteFileInfo Is Nothing Then Exit While
                     ProgressBar1.Maximum = CInt(DD.RemoteFileInfo.Size) \ (10 * 1024)
                     Do
                         Try
                             ProgressBar1.Value = CInt(DD.DownloadedBytesCount) \ (10 * 1024)
                             Dim cc As Boolean = Me.IsShowSuccessMsg
                             Application.DoEvents()
-                            Me.Text = "Downloaded " & ProgressBar1.Value & " KB of " & ProgressBar1.Maximum & " KB solved."
+                            Me.Text = "Downloaded " & ProgressBar1.Value * 10 & " KB of " & ProgressBar1.Maximum * 10 & " KB solved."
                             If DD.State = Downloader.DownloadState.Completed Or DD.State = Downloader.DownloadState.Failed Then
                                 Exit Do
                             End If
@@ -266,6 +267,10 @@ Public Class DownloadProcess
                     Me.Close()
                 End If
 
+            Else
+                frm_wait.Close_FrmWait(dlgWait)
+                MessageBox.Show("Updates failed." & vbCrLf & "The update file could not be downloaded.", "Product Update Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Me.Close()
             End If
 
 
