@@ -118,11 +118,11 @@ Public Class ExecuteHttpRequest
         End If
 
         ' Every named header of the stored previous response is added to this request; entries
-        ' with an empty name are skipped.
+        ' with an empty or restricted name are skipped.
         If prevResponseHeader IsNot Nothing Then
             If prevResponseHeader.Keys IsNot Nothing Then
                 For Each strKey As String In prevResponseHeader.Keys
-                    If Not System.String.IsNullOrEmpty(strKey) Then
+                    If Not System.String.IsNullOrEmpty(strKey) AndAlso Not WebHeaderCollection.IsRestricted(strKey) Then
                         request.Headers.Add(strKey, prevResponseHeader.Item(strKey))
                     End If
 
@@ -154,10 +154,8 @@ Public Class ExecuteHttpRequest
             responseStream.Close()
         End If
         responseStream = response.GetResponseStream()
-        Using sr As Object = New StreamReader(responseStream)
-            html = CStr(sr.Open)
-            sr.Charset()
-            sr.ContentType()
+        Using sr As StreamReader = New StreamReader(responseStream)
+            html = sr.ReadToEnd()
         End Using
         Return html
     End Function
@@ -165,7 +163,7 @@ Public Class ExecuteHttpRequest
     Public Function GetResponseStream(ByVal imgUrl As String, ByVal Method As String, ByVal KeepAlive As Boolean, ByVal Referer As String, ByVal PostData As String) As Stream
         Try
             request = CType(WebRequest.Create(imgUrl), HttpWebRequest)
-            request.KeepAlive = False
+            request.KeepAlive = KeepAlive
             If Not String.IsNullOrEmpty(Method) Then
                 request.Method = Method
             End If
@@ -189,7 +187,7 @@ Public Class ExecuteHttpRequest
             If prevResponseHeader IsNot Nothing Then
                 If prevResponseHeader.Keys IsNot Nothing Then
                     For Each strKey As String In prevResponseHeader.Keys
-                        If Not System.String.IsNullOrEmpty(strKey) Then
+                        If Not System.String.IsNullOrEmpty(strKey) AndAlso Not WebHeaderCollection.IsRestricted(strKey) Then
                             request.Headers.Add(strKey, prevResponseHeader.Item(strKey))
                         End If
                     Next
