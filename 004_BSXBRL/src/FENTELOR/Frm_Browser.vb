@@ -65,6 +65,10 @@ Public Class Frm_Browser
             ohouse = CType(ox.getElementById("btn-search"), HTMLAnchorElement)
             ohouse.click()
             Application.DoEvents()
+            Dim clickTime As Date = Now
+            While (webBrowser1.Document Is Nothing OrElse webBrowser1.Document.DomDocument Is ox) AndAlso Now < clickTime.AddSeconds(30)
+                Application.DoEvents()
+            End While
 
 
             ' The click starts a new navigation, so this waits again for the result page before
@@ -72,8 +76,10 @@ Public Class Frm_Browser
             While webBrowser1.IsBusy Or webBrowser1.ReadyState <> WebBrowserReadyState.Complete
                 Application.DoEvents()
             End While
+            ox = CType(webBrowser1.Document.DomDocument, HTMLDocument)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
         GetDirectiors()
@@ -84,7 +90,7 @@ Public Class Frm_Browser
 
         Try
 
-            ' Errors are swallowed, so a missing table or a bad row ends reading and keeps the
+            ' A missing table or a bad row ends reading with a message and keeps the
             ' directors found so far.
             Dim tb = CType(ox.getElementsByName("maca-director-list").item(0), HTMLTable)
             ' With ix starting at 5, only the first (header) row gives 7 and is skipped; later
@@ -99,10 +105,11 @@ Public Class Frm_Browser
 
                 Dim dd As New DirectorRecord
                 ' The array has eight slots (0 to 7). Cell 0 is never stored, and a row with more
-                ' than eight cells throws.
+                ' than eight cells keeps only the first eight.
                 Dim listCell As String() = New String(7) {}
                 Dim i = 0
                 For Each cell As HTMLTableCell In row.cells
+                    If i > 7 Then Exit For
 
                     listCell(i) = cell.innerText
 
@@ -121,6 +128,7 @@ Public Class Frm_Browser
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
