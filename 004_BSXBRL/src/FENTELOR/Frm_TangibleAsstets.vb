@@ -138,8 +138,14 @@ Partial Public Class Frm_TangibleAsstets
 
             CommandDisposer.Release(_command)
             _command = Nothing
+            Return Output
         Catch ex As Exception
             Dim Msg As MsgBoxResult = MessageBoxHelper.Show(ExceptionFormatter.FormatMessage(ex), ManifestKeyHolder.GetInt(43336), Nothing)
+        Finally
+            If _command IsNot Nothing Then
+                CommandDisposer.Release(_command)
+                _command = Nothing
+            End If
         End Try
     End Function
 
@@ -220,6 +226,7 @@ Partial Public Class Frm_TangibleAsstets
                 Dim Msg As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            Dim ErrMsg As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
