@@ -31,13 +31,14 @@ Imports App
                                 Dim swriter As New StringBuilder
                                 writer = New HtmlWriter(swriter)
                                 writer.FilterOutput = EnumLookup.GetInt(308664) <> 0
-                                ' A failure partway through leaves whatever was already written in
-                                ' swriter, and that partial text is still stored below.
+                                ' A failure partway through is passed on, so partial text in
+                                ' swriter is never stored.
                                 Try
                                     While Not rdr.EOF
                                         writer.WriteNode(rdr, EnumLookup.GetInt(308668) <> 0)
                                     End While
                                 Catch ex As Exception
+                                    Throw
                                 End Try
                                 If swriter IsNot Nothing Then
                                     AccountTree.CurrentNode.Cells(EnumLookup.GetInt(308672)).Value = swriter.ToString()
@@ -47,6 +48,7 @@ Imports App
                             Catch ex As Exception
                                 rdr = Nothing
                                 writer = Nothing
+                                Throw
                             End Try
 
                             ' Clears the editor and reloads it from the stored cell, so the editor
@@ -134,10 +136,10 @@ Imports App
                     Dim it As New Frm_NewSelectNode
                     it.SendOption(_dataSet, AccountTree.Nodes(EnumLookup.GetInt(308804)), ManifestDataHolder.GetString2(76296), AccountTree)
                     it.Location = New Point(SplitContainer1.Panel1.Width + WebTextBox1.Location.X, WebTextBox1.Location.Y)
-                    ' The virtual key code is used as a character. Letter keys arrive as uppercase
-                    ' letters and digit keys as digits, while other keys produce non-printing
-                    ' characters.
-                    it.txt_Search.Text = ChrW(e.KeyCode).ToString()
+                    ' The virtual key code is turned into search text. Letter keys arrive as uppercase
+                    ' letters and digit keys, including the numeric keypad, as digits, while other
+                    ' keys produce no text.
+                    it.txt_Search.Text = KeyToSearchText(e.KeyCode)
 
                     Dim res As DialogResult = it.ShowDialog()
                     ' Focus returns to the tree however the dialog closed.
@@ -146,6 +148,16 @@ Imports App
             Catch ex As Exception
             End Try
         End Sub
+
+        Private Function KeyToSearchText(ByVal key As Keys) As String
+            If key >= Keys.NumPad0 AndAlso key <= Keys.NumPad9 Then
+                Return ChrW(AscW("0"c) + (CInt(key) - CInt(Keys.NumPad0))).ToString()
+            End If
+            If (key >= Keys.A AndAlso key <= Keys.Z) OrElse (key >= Keys.D0 AndAlso key <= Keys.D9) OrElse key = Keys.Space Then
+                Return ChrW(CInt(key)).ToString()
+            End If
+            Return ""
+        End Function
 
         Private Sub OnSearchClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Search.Click
             Try
@@ -252,6 +264,7 @@ Imports App
                 form_column.Show()
 
             Catch ex As Exception
+                Dim result As DialogResult = MessageBox.Show(ex.Message)
             End Try
         End Sub
 
@@ -315,6 +328,7 @@ Imports App
                     BuildReportText(node)
                 Next
             Catch ex As Exception
+                Throw
             End Try
 
             ' The report is built in _reportBuilder. The return value is always Nothing.
@@ -377,8 +391,11 @@ Imports App
             ' Lets the wait form paint before the blocking expansion starts.
             Application.DoEvents()
             ' Expansion starts at the current node, so one must be selected.
-            ExpandAllNodes(AccountTree.CurrentNode)
-            AppSettings.WaitForm.Close()
+            Try
+                ExpandAllNodes(AccountTree.CurrentNode)
+            Finally
+                AppSettings.WaitForm.Close()
+            End Try
             Application.DoEvents()
             SingletonHolder213.wzz()
         End Sub
