@@ -751,7 +751,7 @@ Partial Class FlowDiagram
         'PictureBox2
         '
         Me.PictureBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
-        Me.PictureBox2.Image = Global.BSXBRL.My.Resources.Resources.Horizontal_connecting__arrow_7_01
+        Me.PictureBox2.Image = Global.BSXBRL.My.Resources.Resources.vertical_arrow_midum_4_01
         Me.PictureBox2.Location = New System.Drawing.Point(123, 2)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(20, 42)
