@@ -33,9 +33,9 @@ Partial Public Class FlowDiagram
     End Sub
     ''' <summary>
     ''' Loads the generated statement data and the error master table into _dataStore, then sets
-    ''' _isInitialized from the company master. Any exception is swallowed. Because _dataStore is
-    ''' replaced first, an early failure leaves an empty or partly filled DataSet, and
-    ''' _isInitialized keeps its previous value.
+    ''' _isInitialized from the company master. Any exception is shown in a message. Because
+    ''' _dataStore is replaced first, an early failure leaves an empty or partly filled DataSet,
+    ''' and _isInitialized keeps its previous value.
     ''' </summary>
     Public Sub GetData()
         Try
@@ -84,13 +84,12 @@ Partial Public Class FlowDiagram
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
     ''' Copies the top-level items of mnu into ContextMenuStrip5 and nests one level of sub-items.
-    ''' Every top-level item must be a ToolStripMenuItem. Otherwise the cast throws, the catch ends
-    ''' the copy, and VButton1 keeps its previous strip.
+    ''' Top-level items that are not ToolStripMenuItems are copied by text only, without sub-items.
     ''' </summary>
     Public Sub FillTbleMenu(ByVal mnu As ToolStripMenuItem)
         Try
@@ -98,7 +97,7 @@ Partial Public Class FlowDiagram
             ContextMenuStrip5.Items.Clear()
             For Each mnuItm As ToolStripItem In mnu.DropDownItems
                 nmy = ContextMenuStrip5.Items.Add(mnuItm.Text)
-                If CType(mnuItm, ToolStripMenuItem).DropDownItems.Count > 0 Then
+                If TypeOf mnuItm Is ToolStripMenuItem AndAlso CType(mnuItm, ToolStripMenuItem).DropDownItems.Count > 0 Then
                     AddSubMenuItems(mnuItm, nmy)
                     nmy.Name = mnuItm.Name
                 End If
@@ -116,7 +115,8 @@ Partial Public Class FlowDiagram
     Private Sub AddSubMenuItems(ByVal mnu As ToolStripMenuItem, ByVal nMnu As ToolStripMenuItem)
         Try
             Dim subMnu As ToolStripItem
-            For Each mnuItm As ToolStripMenuItem In mnu.DropDownItems
+            For Each mnuItm As ToolStripItem In mnu.DropDownItems
+                If Not TypeOf mnuItm Is ToolStripMenuItem Then Continue For
                 subMnu = nMnu.DropDownItems.Add(mnuItm.Text, Nothing, AddressOf OpenMenuReport)
                 subMnu.ToolTipText = mnuItm.ToolTipText
                 subMnu.Tag = mnuItm.Tag
@@ -248,7 +248,7 @@ Partial Public Class FlowDiagram
     End Sub
 
     ''' <summary>
-    ''' The globals are reset before GetData. GetData swallows its own errors, so BuildFlowRecords
+    ''' The globals are reset before GetData. GetData catches its own errors, so BuildFlowRecords
     ''' still runs after a failed load. The error form opens only when ReportPublicTable has rows.
     ''' </summary>
     Private Sub LoadAndReportErrors(sender As Object, e As EventArgs) Handles VSplitButton4.Click
@@ -367,8 +367,8 @@ Partial Public Class FlowDiagram
         FormRegistry.MainForm.AdditionalDetailsOfIntangibleAssetsToolStripMenuItem_Click(Nothing, Nothing)
     End Sub
     ''' <summary>
-    ''' ShiftShorz moves the balloon right and ShiftVert moves it up from ctrl.Location. For
-    ''' example, a Location of (100, 40) with the defaults gives (120, 40).
+    ''' ShiftShorz moves the balloon right and ShiftVert moves it up from the control's top-left
+    ''' corner. For example, the defaults give (20, 0) in the control's own coordinates.
     ''' </summary>
     Private Sub ShowValidationError(ByVal msg As String, ByVal ctrl As Control, Optional icon As ToolTipIcon = ToolTipIcon.Info, Optional msgTitle As String = "Input Validation Error..!!", Optional ShiftShorz As Integer = 20, Optional ShiftVert As Integer = 0)
 
@@ -377,7 +377,7 @@ Partial Public Class FlowDiagram
         _helpTips.ToolTipIcon = icon
         _helpTips.ShowAlways = True
         _helpTips.UseAnimation = True
-        _helpTips.Show(msg, ctrl, ctrl.Location.X + ShiftShorz, ctrl.Location.Y - ShiftVert, 1)
+        _helpTips.Show(msg, ctrl, ShiftShorz, -ShiftVert)
     End Sub
 
     Private Sub OpenExternalLink1(ByVal sender As Object, ByVal e As EventArgs)
