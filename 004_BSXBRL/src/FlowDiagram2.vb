@@ -24,7 +24,7 @@ Public Class FlowDiagram2
 
     ''' <summary>
     ''' Loads everything the check needs into TDS: the generated data set, SCHMT stored as DEXCH,
-    ''' and the SME flag. Every exception is swallowed. A failure part way leaves TDS partly filled,
+    ''' and the SME flag. Every exception is shown as a warning. A failure part way leaves TDS partly filled,
     ''' and IsSme keeps its earlier value.
     ''' </summary>
     Public Sub GetData()
@@ -71,21 +71,22 @@ Public Class FlowDiagram2
                 IsSme = False
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 48 + 0)
         End Try
     End Sub
 
     ''' <summary>
     ''' Rebuilds the View Financials menu from the top level of mnu, replacing the designer items.
     ''' Only entries that have children get a submenu, copied one level deep; entries without
-    ''' children are added with no click handler. A non-menu entry such as a separator fails the
-    ''' cast, which ends the copy and leaves the button's menu unassigned.
+    ''' children are added with no click handler. A non-menu entry such as a separator is copied
+    ''' by text only, and non-menu children are skipped.
     ''' </summary>
     Public Sub FillExplicitTbleMenu(mnu As ToolStripMenuItem)
         Try
             ContextMenuStrip2.Items.Clear()
             For Each tmnu As ToolStripItem In mnu.DropDownItems
                 Dim NewItm As ToolStripItem = ContextMenuStrip2.Items.Add(tmnu.Text)
-                If CType(tmnu, ToolStripMenuItem).DropDownItems.Count > 0 Then
+                If TypeOf tmnu Is ToolStripMenuItem AndAlso CType(tmnu, ToolStripMenuItem).DropDownItems.Count > 0 Then
                     ContextMenuStrip2_ItemClicked(CType(tmnu, ToolStripMenuItem), CType(NewItm, ToolStripMenuItem))
                     NewItm.ToolTipText = tmnu.ToolTipText
                 End If
@@ -104,7 +105,7 @@ Public Class FlowDiagram2
             ContextMenuStrip5.Items.Clear()
             For Each tmnu As ToolStripItem In mnu.DropDownItems
                 Dim NewItm As ToolStripItem = ContextMenuStrip5.Items.Add(tmnu.Text)
-                If CType(tmnu, ToolStripMenuItem).DropDownItems.Count > 0 Then
+                If TypeOf tmnu Is ToolStripMenuItem AndAlso CType(tmnu, ToolStripMenuItem).DropDownItems.Count > 0 Then
                     ContextMenuStrip2_ItemClicked(CType(tmnu, ToolStripMenuItem), CType(NewItm, ToolStripMenuItem))
                     NewItm.ToolTipText = tmnu.ToolTipText
                 End If
@@ -121,7 +122,8 @@ Public Class FlowDiagram2
     ''' </summary>
     Private Sub ContextMenuStrip2_ItemClicked(e As ToolStripMenuItem, f As ToolStripMenuItem)
         Try
-            For Each tmnu As ToolStripMenuItem In e.DropDownItems
+            For Each tmnu As ToolStripItem In e.DropDownItems
+                If Not TypeOf tmnu Is ToolStripMenuItem Then Continue For
                 Dim NewItm As ToolStripItem = f.DropDownItems.Add(tmnu.Text, Nothing, AddressOf ContextMenuStrip2_ItemClicked)
                 NewItm.Name = tmnu.Name
                 NewItm.Tag = tmnu.Tag
@@ -239,7 +241,7 @@ Public Class FlowDiagram2
 
     ''' <summary>
     ''' The company and user variables have to exist before GetData and the check run, and the user
-    ''' variables are freed afterwards. GetData and Get_Previous_Changes swallow their own errors,
+    ''' variables are freed afterwards. GetData and Get_Previous_Changes catch their own errors,
     ''' so the free step is still reached when loading fails.
     ''' </summary>
     Private Sub VSplitButton4_Click(sender As Object, e As EventArgs) Handles VSplitButton4.Click
@@ -347,14 +349,16 @@ Public Class FlowDiagram2
         ToolTip1.ToolTipIcon = Icon
         ToolTip1.ShowAlways = False
         ToolTip1.UseAnimation = True
-        ToolTip1.Show(ToolTipMsg, btn, MousePosition.X + Ypos, MousePosition.Y - Xpos, 2000)
+        Dim pt As Point = btn.PointToClient(MousePosition)
+        ToolTip1.Show(ToolTipMsg, btn, pt.X + Ypos, pt.Y - Xpos, 2000)
 
     End Sub
 
     Private Sub btn_Excel_Click(sender As Object, e As EventArgs) Handles btn_Excel.Click
         Try
-            Dim ExcelApp As Process = Process.Start("explorer.exe glsset=firsttask")
+            Dim ExcelApp As Process = Process.Start("explorer.exe", "glsset=firsttask")
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 48 + 0)
         End Try
 
     End Sub
@@ -364,6 +368,7 @@ Public Class FlowDiagram2
             Dim ExcelApp As Process = Process.Start("http://docs.google.com/viewer?url=http://www.training-manuals.example/wp-content/uploads/2012/04/Sample-Training-Manual.pdf&embedded=true")
 
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 48 + 0)
         End Try
     End Sub
 
@@ -373,9 +378,10 @@ Public Class FlowDiagram2
 
     Private Sub btn_Calc_Click(sender As Object, e As EventArgs) Handles btn_Calc.Click
         Try
-            ' A failure to start the calculator is ignored silently.
+            ' A failure to start the calculator is shown as a warning.
             Dim Calc As Process = Process.Start("calc.exe")
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 48 + 0)
         End Try
 
     End Sub
@@ -415,7 +421,7 @@ Public Class FlowDiagram2
     ''' <summary>
     ''' Rebuilds the mismatch list from TDS in three passes: node rows, element rows, then company
     ''' rows, with the period-total comparisons in between. TDS must already hold the generated
-    ''' tables and DEXCH, so GetData has to run first. Any failure is swallowed and leaves whatever
+    ''' tables and DEXCH, so GetData has to run first. Any failure is shown as a warning and leaves whatever
     ''' rows were added so far.
     ''' </summary>
     Private Sub Get_Previous_Changes()
@@ -752,6 +758,7 @@ Public Class FlowDiagram2
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, 0 + 48 + 0)
         End Try
 
     End Sub
