@@ -8,9 +8,10 @@ Partial Public Class FlowDiagram3
     End Sub
 
     Public Sub GetData()
+        Dim previousSet As DataSet = _dataSet
         Try
-            ' The set is replaced before any fetch. If a later step throws, the panel is left
-            ' holding a partly filled set, because the catch only logs.
+            ' The set is replaced before any fetch. If a later step throws, the catch puts the
+            ' earlier set back and clears the ready flag.
             _dataSet = New DataSet()
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.GetClientId(), 114)
             If XBRL.Type = 1 Then
@@ -42,7 +43,7 @@ Partial Public Class FlowDiagram3
             Dim byt As Byte() = _remoteServer.GetDataTableNew(AppSettings.Connection, "SafeHarbour", AppSettings.ConnectionStatus)
             ' SafeHarbour comes from the first row only, and after cleaning it must equal "1"
             ' exactly. An empty table throws on Rows(0). Any exception lands in the catch, and
-            ' _isReady keeps its previous value.
+            ' _isReady is set to False.
             If CStr(SessionState.Clean(DataSetCodec.DecompressDataTable(byt, 1).Rows(0)("SafeHarbour"))) = "1" Then
                 _isReady = True
             Else
@@ -50,6 +51,8 @@ Partial Public Class FlowDiagram3
             End If
         Catch ex As Exception
             LogException(ex)
+            _dataSet = If(previousSet, New DataSet())
+            _isReady = False
         End Try
 
     End Sub
@@ -69,7 +72,7 @@ Partial Public Class FlowDiagram3
             ' entries are added as plain text with no click handler.
             For Each child In mnu.DropDownItems
                 Dim existchild As ToolStripItem = menu_Tables.Items.Add(child.Text)
-                If CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
+                If TypeOf child Is ToolStripMenuItem AndAlso CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
                     AddSubMenuItems(CType(child, ToolStripMenuItem), CType(existchild, ToolStripMenuItem))
                     existchild.ToolTipText = child.ToolTipText
                     existchild.Tag = child.Tag
@@ -86,13 +89,15 @@ Partial Public Class FlowDiagram3
 
     ''' <summary>
     ''' Copies the tree below mnu into existchild recursively and stops at items with no children.
+    ''' Items that are not menu items, such as separators, are skipped.
     ''' Every copied item, including ones that have their own submenu, gets OpenTableReport, and
     ''' Name, Tag and ToolTipText are copied because that handler reads them.
     ''' </summary>
     Private Sub AddSubMenuItems(mnu As ToolStripMenuItem, existchild As ToolStripMenuItem)
         Try
-            Dim subChild As ToolStripMenuItem
+            Dim subChild As ToolStripItem
             For Each subChild In mnu.DropDownItems
+                If Not TypeOf subChild Is ToolStripMenuItem Then Continue For
                 Dim existSubChild As ToolStripItem = existchild.DropDownItems.Add(subChild.Text, Nothing, AddressOf OpenTableReport)
                 existSubChild.Name = subChild.Name
                 existSubChild.Tag = subChild.Tag
@@ -115,7 +120,7 @@ Partial Public Class FlowDiagram3
             For Each child In mnu.DropDownItems
                 Dim existchild As ToolStripItem = menu_StaticTables.Items.Add(child.Text)
                 ' The threshold here is 50 children, not the 20 used by the other menus.
-                If CType(child, ToolStripMenuItem).DropDownItems.Count > 50 Then
+                If TypeOf child Is ToolStripMenuItem AndAlso CType(child, ToolStripMenuItem).DropDownItems.Count > 50 Then
                     AddSubMenuItems(CType(child, ToolStripMenuItem), CType(existchild, ToolStripMenuItem))
                     existchild.ToolTipText = child.ToolTipText
                     existchild.Tag = child.Tag
@@ -142,7 +147,7 @@ Partial Public Class FlowDiagram3
                 ' Unlike the table menus, every top-level entry here is clickable. Name, Tag and
                 ' tooltip are copied for all entries, not just for those with submenus.
                 Dim existchild As ToolStripItem = menu_Director.Items.Add(child.Text, Nothing, AddressOf OpenTableReport)
-                If CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
+                If TypeOf child Is ToolStripMenuItem AndAlso CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
                     AddSubMenuItems(CType(child, ToolStripMenuItem), CType(existchild, ToolStripMenuItem))
                 End If
                 existchild.Name = child.Name
@@ -163,7 +168,7 @@ Partial Public Class FlowDiagram3
             Dim child As ToolStripItem
             For Each child In mnu.DropDownItems
                 Dim existchild As ToolStripItem = menu_Auditor.Items.Add(child.Text, Nothing, AddressOf OpenTableReport)
-                If CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
+                If TypeOf child Is ToolStripMenuItem AndAlso CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
                     AddSubMenuItems(CType(child, ToolStripMenuItem), CType(existchild, ToolStripMenuItem))
                 End If
                 existchild.Name = child.Name
@@ -184,7 +189,7 @@ Partial Public Class FlowDiagram3
             Dim child As ToolStripItem
             For Each child In mnu.DropDownItems
                 Dim existchild As ToolStripItem = menu_ShareCapital.Items.Add(child.Text, Nothing, AddressOf OpenTableReport)
-                If CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
+                If TypeOf child Is ToolStripMenuItem AndAlso CType(child, ToolStripMenuItem).DropDownItems.Count > 20 Then
                     AddSubMenuItems(CType(child, ToolStripMenuItem), CType(existchild, ToolStripMenuItem))
                 End If
                 existchild.Name = child.Name
