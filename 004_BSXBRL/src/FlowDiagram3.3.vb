@@ -21,14 +21,15 @@ Partial Public Class FlowDiagram3
         _toolTip.ShowAlways = True
         ' With the defaults, x is the pointer X plus 20 and y is the pointer Y. The tip closes
         ' after 2500 ms.
-        _toolTip.Show(DoToolTip, ctrl, Cursor.Position.X + xoff, Cursor.Position.Y - yoff, 2500)
+        _toolTip.Show(DoToolTip, ctrl, ctrl.PointToClient(Cursor.Position).X + xoff, ctrl.PointToClient(Cursor.Position).Y - yoff, 2500)
     End Sub
 
     Private Sub LaunchFirstTool(sender As Object, e As EventArgs) Handles btn_Excel.Click
-        ' Any failure to start the process is caught and dropped, so the click shows nothing.
+        ' Any failure to start the process is caught and shown to the user.
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12456))
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -36,6 +37,7 @@ Partial Public Class FlowDiagram3
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12475))
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -44,6 +46,7 @@ Partial Public Class FlowDiagram3
         Try
             Process.Start(App.ManifestDataHolder.GetString2(12498))
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
