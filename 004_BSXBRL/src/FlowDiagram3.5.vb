@@ -30,11 +30,11 @@ Partial Public Class FlowDiagram3
     ''' </summary>
     Private Function JoinRowValues(ByVal e As String, ByVal f As String) As String
         Dim str As String
-        Dim dataFill1 As System.Data.DataRow() = _dataSet.Tables("ElementType").Select("ETypeCode='" & e & "'" & f)
+        Dim dataFill1 As System.Data.DataRow() = _dataSet.Tables("ElementType").Select("ETypeCode='" & e & "'")
         If dataFill1.Length > 0 Then
             str = CStr(dataFill1(0)("ETypeName"))
         End If
-        dataFill1 = _dataSet.Tables("ElementField").Select("ETypeCode='" & e & "' and CodeRes='" & f)
+        dataFill1 = _dataSet.Tables("ElementField").Select("ETypeCode='" & e & "' and CodeRes='" & f & "'")
         If dataFill1.Length > 0 Then
             For Each dataRow As System.Data.DataRow In dataFill1
                 str = String.Concat(str, CStr(dataRow("CodeVal")))
