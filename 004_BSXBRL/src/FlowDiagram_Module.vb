@@ -140,8 +140,8 @@ Public Class ShortListView
                 ' The text is read as day in characters 1-2, month in 4-5 and year in the last
                 ' four, then joined as year, month, day. For example, "25/12/2023" becomes
                 ' 20231225, so numeric order matches date order.
-                Dim intX As Double = CDbl(Right(CType(lvX, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvX, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvX, ListViewItem).SubItems(col).Text, 2))
-                Dim intY As Double = CDbl(Right(CType(lvY, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvY, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvY, ListViewItem).SubItems(col).Text, 2))
+                Dim intX As Double = Val(Right(CType(lvX, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvX, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvX, ListViewItem).SubItems(col).Text, 2))
+                Dim intY As Double = Val(Right(CType(lvY, ListViewItem).SubItems(col).Text, 4) & Mid(CType(lvY, ListViewItem).SubItems(col).Text, 4, 2) & Left(CType(lvY, ListViewItem).SubItems(col).Text, 2))
                 If _order = System.Windows.Forms.SortOrder.Ascending Then
                     If CInt(intX) > CInt(intY) Then
                         returnValue = 1
