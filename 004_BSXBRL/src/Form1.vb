@@ -38,7 +38,7 @@ Public Class Form1
                 Dim command As OleDbCommand = New OleDbCommand
                 Dim adapter As OleDbDataAdapter = New OleDbDataAdapter
                 Dim connstring As String = ManifestDataHolder.GetString2(563685) & sourcePath & ManifestDataHolder.GetString2(563778)
-                Dim conn As OleDbConnection = New OleDbConnection(connstring)
+                Using conn As OleDbConnection = New OleDbConnection(connstring)
                 conn.Open()
                 Dim schemaTable As DataTable = conn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
 
@@ -51,6 +51,7 @@ Public Class Form1
 
                 Dim result As Integer = adapter.Fill(dt)
                 Return dt
+                End Using
 
             Catch ex As Exception
                 SessionState.ShowError(ManifestDataHolder.GetString2(563845) & ExceptionFormatter.FormatMessage(ex))
@@ -78,6 +79,8 @@ Public Class Form1
                     Dim hashFields As FieldInfo() = oTaxonomy.GetType().GetFields(CType(ManifestKeyHolder.GetInt(484092), BindingFlags))
                     UtilHelper.ParseTx(CType(hashFields.Single(Function(fi As FieldInfo) String.Compare(fi.Name, ManifestDataHolder.GetString2(806260), ManifestKeyHolder.GetInt(765364) <> 0) = ManifestKeyHolder.GetInt(765368)).GetValue(oTaxonomy), Hashtable))
                 Catch ex As Exception
+                    SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
+                    Exit Sub
                 End Try
 
                 Dim taxonomyFields As FieldInfo() = oTaxonomy.GetType().GetFields(CType(ManifestKeyHolder.GetInt(484096), BindingFlags))
@@ -168,6 +171,7 @@ Public Class Form1
             node.Cells(ManifestKeyHolder.GetInt(484216)).Value = PathStr
 
         Catch ex As Exception
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -284,8 +288,9 @@ Public Class Form1
     Private Sub SaveTaxonomy()
         Try
             AppSettings.ReportFolder = StringReplacer.Replace(AppSettings.ReportFolder, ManifestDataHolder.GetString2(117717), ManifestDataHolder.GetString2(117789))
-            Dim oCon As OleDbConnection = New OleDbConnection(AppSettings.ReportFolder)
+            Using oCon As OleDbConnection = New OleDbConnection(AppSettings.ReportFolder)
             oCon.Open()
+            End Using
             Dim num As Double = ManifestKeyHolder.GetConstant(484440)
             Dim command As OleDbCommand = New OleDbCommand
 
@@ -410,6 +415,8 @@ Public Class Form1
                     remote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFolder, AppPaths2.GetConnectionName(), ManifestKeyHolder.GetInt(484828))
                     iChildCounter = CInt(Val(SessionState.Clean(remote.executeScalarNew(AppSettings.ReportSubtitle, command.CommandText, AppSettings.LastMessage, Nothing))))
                 Catch ex As Exception
+                    MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
+                    Continue For
                 End Try
 
                 InsertChildNodeIntoTable(command, nodeChild, msg, num, iChildCounter)
@@ -512,7 +519,7 @@ Public Class Form1
                     If Not CBool(BoolConverter.Combine(String.Compare(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(484932) <> 0) <> ManifestKeyHolder.GetInt(484936), SingletonHolder208.Compare(oResult, ManifestKeyHolder.GetInt(484940), ManifestKeyHolder.GetInt(484944) <> 0))) Then
                         Exit For
                     End If
-                    Return
+                    Continue For
                 End If
             Next
         End If
@@ -557,6 +564,7 @@ Public Class Form1
 
     Private Sub btn_save_all_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim dt As DataTable = GetFileTaxonomy()
+        If dt Is Nothing Then Return
         remote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFolder, AppPaths2.GetConnectionName(), ManifestKeyHolder.GetInt(485000))
 
         Dim msgstr As String = ManifestDataHolder.GetString2(566361)
@@ -575,6 +583,7 @@ Public Class Form1
 
             Dim numcmd As Object = remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, msgstr & SessionState.Clean(dr(ManifestDataHolder.GetString2(26016))), AppSettings.LastMessage, SessionState.GetParameters(cmd))
             Dim iResult As Integer = String.Compare(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(485028) <> 0)
+            If iResult <> 0 Then MessageBox.Show(AppSettings.LastMessage)
         Next
 
         SessionState.EndProgress()
