@@ -89,7 +89,7 @@ Public Class frm_AddElement
 
     Private Sub txt_DisplayName_KeyDown(ByVal e As Object, ByVal f As KeyEventArgs) Handles txt_DisplayName.KeyDown
         If Lst_Elements.Visible = True And Lst_Elements.SelectedItems.Count > 0 And f.KeyCode = Keys.Enter Then
-            txt_DisplayName.Text = Lst_Elements.SelectedItems(0).Text
+            txt_DisplayName.Text = Lst_Elements.SelectedItems(0).SubItems(1).Text
             txt_LabelName.Text = Lst_Elements.SelectedItems(0).SubItems(2).Text
             cmb_BalType.Text = Lst_Elements.SelectedItems(0).SubItems(3).Text
             cmb_DataType.Text = Lst_Elements.SelectedItems(0).SubItems(4).Text
@@ -100,7 +100,7 @@ Public Class frm_AddElement
 
     Private Sub txt_DisplayName_LostFocus(ByVal e As Object, ByVal f As EventArgs) Handles txt_DisplayName.LostFocus
         If Chk_Abs.Checked = True Then
-            If Not txt_DisplayName.Text.Trim().Contains("[Text Block]") Then
+            If Not txt_DisplayName.Text.Trim().Contains("[Abstract]") Then
                 txt_DisplayName.Text = txt_DisplayName.Text & " [Abstract]"
             End If
         End If
@@ -181,9 +181,9 @@ Public Class frm_AddElement
 
     Private Function GetAbstract() As String
         If Chk_Abs.Checked = True Then
-            Return 0
+            Return "1"
         Else
-            Return "MissingAbstract"
+            Return "0"
         End If
     End Function
 
@@ -202,6 +202,7 @@ Public Class frm_AddElement
                                      & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv.Nodes(0).Nodes.Count & ",'" _
                                      & IIf(AddElment, "Y", "N") & "'," & getWeightValue() & ",'" & GetAbstract() & "'," & GroupId.ToString & ")"
             MyConn.Open()
+            Try
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
@@ -282,7 +283,9 @@ Public Class frm_AddElement
             PresLineNode.Tag.Add("String")
             PresLineNode.Tag.Add(trv.SelectedNode.Tag(5))
             PresLineNode.Tag.Add(trv.SelectedNode.Tag(6))
-            MyConn.Close()
+            Finally
+                MyConn.Close()
+            End Try
             Me.Close()
         Else
             ''Check If Saving in Company Information or Custom Element
@@ -307,7 +310,7 @@ Public Class frm_AddElement
                     Dim MsgRslt As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                 End If
                 MyAdp = New OleDbDataAdapter("Select * From " & ElmntTp, MyConn)
-                remoteInterface.GetDataTable(AppSettings.Connection, "Select * From " & ElmntTp, AppSettings.ConnectionStatus, dtResult, "Table")
+                remoteInterface.GetDataTable(AppSettings.Connection, "Select Max(EntMSC_Id) From " & ElmntTp, AppSettings.ConnectionStatus, dtResult, "Table")
                 If Result > 0 Then
                     Dim NewNode As TreeNode = trv.SelectedNode.Nodes.Add(txt_DisplayName.Text)
                     NewNode.Tag = New ArrayList
@@ -322,6 +325,7 @@ Public Class frm_AddElement
                 Me.Close()
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
