@@ -34,13 +34,13 @@ Public Class Frm_AdvanceSettings
 
 
     ''' <summary>
-    ''' Only 1 and 0 are matched. Any other stored value leaves the designer default, No, checked
+    ''' The saved codes are matched. Any other stored value leaves the designer default, No, checked
     ''' for that option.
     ''' </summary>
     Private Sub loaddef()
-        If AppSettings.PageNumber = 1 Then
+        If AppSettings.PageNumber = 2 Then
             RadBtn_Alb_Yes.Checked = True
-        ElseIf AppSettings.PageNumber = 0 Then
+        ElseIf AppSettings.PageNumber = 3 Then
             RadBtn_Alb_No.Checked = True
         End If
         If AppSettings.TotalPages = 1 Then
@@ -53,9 +53,9 @@ Public Class Frm_AdvanceSettings
         ElseIf AppSettings.CopyCount = 0 Then
             RadBtn_Bold_No.Checked = True
         End If
-        If AppSettings.SelectedIndex = 1 Then
+        If AppSettings.SelectedIndex = 3 Then
             RadBtn_Space_Yes.Checked = True
-        ElseIf AppSettings.SelectedIndex = 0 Then
+        ElseIf AppSettings.SelectedIndex = 4 Then
             RadBtn_Space_No.Checked = True
         End If
 
@@ -107,11 +107,12 @@ Public Class Frm_AdvanceSettings
             Cmd.CommandType = CommandType.Text
             _remoteServer.InitialiseConn(AppSettings.Connection, FilterBuilder.BuildFilter(AppSettings.ConnectionString, AppSettings.SourcePath), AppPaths2.Decrypt(), 0)
             ' The message shows unless exactly one row was affected and ConnectionStatus is empty.
-            ' Either way the code goes on to apply the values in memory and close the form.
+            ' In that case the form stays open and AppSettings keeps its old values.
             If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, Cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And CStr(AppSettings.ConnectionStatus) = "") Then
                 Dim remoteSync As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
+                Exit Sub
             End If
-            ' Reached only if the update call did not throw. On an exception the form stays open
+            ' Reached only if the update succeeded. On an exception the form stays open
             ' and AppSettings keeps its old values.
             AppSettings.PageNumber = p
             AppSettings.TotalPages = q

@@ -130,5 +130,10 @@ Public Class CompanyMastersTests
             Assert.Equal({2, 2, 1, 4}, Enumerable.Range(0, 4).Select(Function(i) CInt(r(i))).ToArray())
             r.Close()
         End Using
+        ' Opened again, the form shows the saved choice.
+        Dim again As New Frm_AdvanceSettings()
+        again.Show()
+        Assert.True(CType(again.Controls.Find("RadBtn_Alb_Yes", True)(0), RadioButton).Checked)
+        again.Close()
     End Sub
 End Class
