@@ -509,7 +509,7 @@ Partial Class Frm_AuditMaster
         Me.txt_City.LeaveFocusColor = System.Drawing.Color.WhiteSmoke
         Me.txt_City.LeaveForeColor = System.Drawing.Color.Black
         Me.txt_City.ListView = Nothing
-        Me.txt_City.Location = New System.Drawing.Point(376, 76)
+        Me.txt_City.Location = New System.Drawing.Point(69, 100)
         Me.txt_City.MandatoryColor = System.Drawing.Color.DimGray
         Me.txt_City.MandatoryField = False
         Me.txt_City.Max = CType(0, Long)
@@ -529,7 +529,7 @@ Partial Class Frm_AuditMaster
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(358, 81)
+        Me.Label9.Location = New System.Drawing.Point(38, 105)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(15, 13)
         Me.Label9.TabIndex = 66
