@@ -68,8 +68,8 @@ Public Class Frm_AuditMaster
                 txt_AddLine2.Text = CStr(dset.Tables(0).Rows(0)("addline2"))
                 txt_City.Text = CStr(dset.Tables(0).Rows(0)("city"))
                 txt_PinCode.Text = CStr(dset.Tables(0).Rows(0)("PINCODE"))
-                cmb_state.Text = CStr(dset.Tables(0).Rows(0)("state"))
                 cmb_country.Text = CStr(dset.Tables(0).Rows(0)("country"))
+                cmb_state.Text = CStr(dset.Tables(0).Rows(0)("state"))
                 txt_Email.Text = CStr(dset.Tables(0).Rows(0)("EmailID"))
                 txt_Phone.Text = CStr(dset.Tables(0).Rows(0)("Phone"))
                 txt_membership.Text = CStr(dset.Tables(0).Rows(0)("Membershipno"))
@@ -86,6 +86,7 @@ Public Class Frm_AuditMaster
     Private Sub btn_save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_save.Click
         If valid_detail() Then
             If Not update_status Then
+                result = False
                 save_detail()
                 ' The form is cleared only after save_detail sets result.
                 If result Then
@@ -93,8 +94,9 @@ Public Class Frm_AuditMaster
                     cmb_state.Text = "Select"
                 End If
             ElseIf update_status Then
-                update_detail()
-                MessageBox.Show("Record Updated Successfully", "Auditor")
+                If update_detail() Then
+                    MessageBox.Show("Record Updated Successfully", "Auditor")
+                End If
                 ' Reset so the next save inserts unless another row is double-clicked.
                 update_status = False
             End If
@@ -224,20 +226,24 @@ Public Class Frm_AuditMaster
                     RObj.InitialiseConn(AppSettings.ReportSubtitle, full_connstr, Application.StartupPath, 0)
                     Dim FYI2 As Integer = CInt(RObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_link.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd_link)))
 
-                    If FYI1 > 0 Or AppSettings.LastMessage.Trim() = "" And FYI2 > 0 Or AppSettings.LastMessage.Trim() = "" Then
+                    If FYI1 > 0 And FYI2 > 0 Then
                         result = True
                     End If
                     If result = False Then
                         Dim failedMsg = MsgBox("Record Updation Failed", MsgBoxStyle.Information)
+                    Else
+                        MessageBox.Show("Records Saved successfully", "Auditor")
                     End If
                 End If
-                MessageBox.Show("Records Saved successfully", "Auditor")
             End If
         Catch ex As Exception
+            result = False
+            Dim failedMsg = MsgBox("Record Updation Failed", MsgBoxStyle.Information)
+            Exit Function
         End Try
 
-        ' This runs after the Try block, so SaveFlag is set whether the writes succeeded or
-        ' raised.
+        ' This runs only when the Try block completes, so SaveFlag is not set when the writes
+        ' raise.
         AppSettings.SaveFlag = True
     End Function
 
@@ -308,7 +314,10 @@ Public Class Frm_AuditMaster
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
             End If
+            update_detail = True
         Catch ex As Exception
+            update_detail = False
+            MessageBox.Show("Record Updation Failed", "Auditor")
         End Try
     End Function
 
@@ -514,8 +523,8 @@ Public Class Frm_AuditMaster
                 txt_AddLine1.Text = CStr(dset.Tables(0).Rows(0)("addline1"))
                 txt_AddLine2.Text = CStr(dset.Tables(0).Rows(0)("addline2"))
                 txt_City.Text = CStr(dset.Tables(0).Rows(0)("city"))
-                cmb_state.Text = CStr(dset.Tables(0).Rows(0)("state"))
                 cmb_country.Text = CStr(dset.Tables(0).Rows(0)("country"))
+                cmb_state.Text = CStr(dset.Tables(0).Rows(0)("state"))
                 txt_Phone.Text = CStr(dset.Tables(0).Rows(0)("Phone"))
                 txt_PinCode.Text = CStr(dset.Tables(0).Rows(0)("PINCODE"))
                 txt_membership.Text = CStr(dset.Tables(0).Rows(0)("Membershipno"))
