@@ -17,8 +17,8 @@ Public Class Frm_AutoFilDetaill
             If Not (CInt(RemoteSerObj1.ExecuteNonQueryNew(Connection, "update TblStandardTrad Set LabelCol = " & CStr(Val(Trim(txt_LblCol.Text))) & ",AfRw = " & CStr(Val(Trim(txt_Row.Text))) & ",AfCl = " & CStr(Val(Trim(txt_Col.Text))) & ",AfC2 = " & Val(txt_AftrCol2.Text).ToString(), ConnectionStatus)) > 0 Or Trim(ConnectionStatus) = "") Then
                 Dim myResult1 As DialogResult = MessageBox.Show(ConnectionStatus)
             End If
-            ' Only the row whose srno equals the chosen level (index + 1) gets the PyLevel value.
-            If Not (CInt(RemoteSerObj1.ExecuteNonQueryNew(Connection, "update TblStandardTrad Set PyLevel = " & CStr(Val(Trim(txt_PyTag.Text))) & "where srno = " & CStr(WebCombo1.SelectedIndex + 1), ConnectionStatus)) > 0 Or Trim(ConnectionStatus) = "") Then
+            ' Every row gets the PyLevel value and the chosen level (index + 1) as AutoFillId.
+            If Not (CInt(RemoteSerObj1.ExecuteNonQueryNew(Connection, "update TblStandardTrad Set PyLevel = " & CStr(Val(Trim(txt_PyTag.Text))) & ",AutoFillId = " & CStr(WebCombo1.SelectedIndex + 1), ConnectionStatus)) > 0 Or Trim(ConnectionStatus) = "") Then
                 Dim myResult2 As DialogResult = MessageBox.Show(ConnectionStatus)
             End If
             RefreshInterval = CInt(Val(Trim(txt_PyTag.Text)))
@@ -54,6 +54,7 @@ Public Class Frm_AutoFilDetaill
             ' the value 1 still holds.
             ShowSaveDialog = 1
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
 
@@ -101,13 +102,18 @@ Public Class Frm_AutoFilDetaill
                 End If
             Next
 
-            ' txt_PyTag and txt_AftrCol2 are not filled on this path. They keep their designer
-            ' "0", which Save then writes.
+            ' On this path txt_PyTag and txt_AftrCol2 are filled from the first stored row.
             If AllOk Then
                 WebCombo1.SelectedIndex = TagNotesForm.LvlOfRounding - 1
                 txt_Col.Text = TagNotesForm.AfCl.ToString()
                 txt_Row.Text = TagNotesForm.AfRw.ToString()
                 txt_LblCol.Text = TagNotesForm.LabelCol.ToString()
+                Dim DtStd As DataSet = New DataSet()
+                RemoteSerObj1.InitialiseConn(Connection, BuildFilter(ConnectionString, CompanyId), SvrLctn, gTimeOut)
+                RemoteSerObj1.GetDataSet(Connection, "select * from TblStandardTrad", ConnectionStatus, DtStd, "TblStandardTrad")
+                Dim drStd As DataRow = DtStd.Tables("TblStandardTrad").Rows(0)
+                txt_PyTag.Text = CStr(Val(Clean(CStr(drStd("PyLevel")))))
+                txt_AftrCol2.Text = CStr(Val(Clean(drStd("AfC2"))))
             Else
 
                 Dim DtSt As DataSet = New DataSet()
@@ -132,6 +138,7 @@ Public Class Frm_AutoFilDetaill
                 txt_AftrCol2.Text = CStr(Val(Clean(drColObj("AfC2"))))
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
