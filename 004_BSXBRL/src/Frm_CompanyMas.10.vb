@@ -155,6 +155,8 @@ Partial Public Class Frm_CompanyMas
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                 Catch ex2 As Exception
+                    result = False
+                    MsgBox(ex2.Message, MsgBoxStyle.Critical)
                 End Try
                 Return result
             Catch ex As Exception
@@ -311,6 +313,8 @@ Partial Public Class Frm_CompanyMas
                         Dim rc As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                 Catch ex2 As Exception
+                    result = False
+                    MsgBox(ex2.Message, MsgBoxStyle.Critical)
                 End Try
                 Return result
             Catch ex As Exception
