@@ -22,7 +22,7 @@ Partial Public Class Frm_CompanyMas
                 _remoteServer.InitialiseConn(App.AppSettings.Connection, connString, Application.StartupPath, 0)
                 Dim rowsAffected As Object = _remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, mcaCommand.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.GetParameterValues(mcaCommand))
                 If rowsAffected = 1 And Trim(App.AppSettings.ConnectionStatus) = "" Then
-                    Exit Function
+                    saved = True
                 Else
                     Dim answer As System.Windows.Forms.DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                 End If
@@ -179,7 +179,7 @@ Partial Public Class Frm_CompanyMas
                     End If
 
                     dataConnString = Application.StartupPath & "\Data.mdb" & _accessDatabasePath
-                    Dim localUserConnString As String = "Data Source=" & dataConnString
+                    Dim localUserConnString As String = localConnString
                     Dim localUserCommand As OleDbCommand = New OleDbCommand()
                     localUserCommand.CommandText = "Update USER_DET SET Login=@Login,Passwrd=@USERPWD,Name=@name"
                     Dim localLoginParam As OleDbParameter = localUserCommand.Parameters.AddWithValue("@Login", Trim(txt_Login.Text))
@@ -193,6 +193,8 @@ Partial Public Class Frm_CompanyMas
                         Dim localUserAnswer As System.Windows.Forms.DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Dim innerAnswer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
                 saved = result
 
