@@ -7,8 +7,8 @@ Partial Public Class Frm_CompanyMas
 
     ''' <summary>
     ''' Saves the company master in four writes, in this order: the utility database, the company
-    ''' record, the director login in the company database, then the director login in the utility
-    ''' database. A failed write shows ConnectionStatus and the next write still runs. Nothing
+    ''' record, the director login in the company database, then the director login in the company
+    ''' file in the utility folder. A failed write shows ConnectionStatus and the next write still runs. Nothing
     ''' written earlier is undone.
     ''' </summary>
     Private Function SaveCompanyByCode() As Boolean
@@ -16,7 +16,7 @@ Partial Public Class Frm_CompanyMas
         ' Nothing is saved unless this check passes. In that case the function ends without Return
         ' and gives False, the default for Boolean.
         If _remoteServer.CheckIfExists(AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.FilterBuilder2.BuildFilter(_companyCode, AppHelpers.ManifestDataHolder.GetString2(98329), AppHelpers.IndexFormatter.ToText(AppHelpers.AppSettings.CompanyName2), AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppSettings.ConnectionStatus) Then
-            ' Declared outside the Try so the later director write to the utility database can
+            ' Declared outside the Try so the later director write to the utility folder can
             ' rebuild it from the same variable.
             Dim utilityPath As String = ""
             Try
@@ -228,8 +228,8 @@ Partial Public Class Frm_CompanyMas
                     AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
                     AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
 
-                    ' Switches the shared connection from the scheme database to the utility
-                    ' database for the last write.
+                    ' Switches the shared connection from the scheme database to the company file
+                    ' in the utility folder for the last write.
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, customerConnString, AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.EnumLookup.GetInt(99488))
 
                     If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBCommand_cus), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand_cus)), AppHelpers.EnumLookup.GetInt(99492), AppHelpers.EnumLookup.GetInt(99496) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99500) <> 0) = AppHelpers.EnumLookup.GetInt(99504))) Then
@@ -241,6 +241,8 @@ Partial Public Class Frm_CompanyMas
                     End If
 
                 Catch exp As Exception
+                    AppHelpers.MessageBoxHelper.Show(AppHelpers.SingletonHolder228.GetMessage(exp), AppHelpers.EnumLookup.GetInt(99512), Nothing)
+                    result = False
                 End Try
                 Return result
             Catch op As Exception
