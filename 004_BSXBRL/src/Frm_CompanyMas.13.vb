@@ -86,9 +86,8 @@ Partial Public Class Frm_CompanyMas
             Dim rs1 As Object = If(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(57823), strval), "")
 
             ' Every step from here on runs inside this inner Try. Its Catch does not rethrow, so
-            ' an exception in a company step never reaches the outer Catch and no message box is
-            ' shown for it. In that case the function ends with whatever value the last successful
-            ' step assigned, or False if none had.
+            ' an exception in a company step never reaches the outer Catch. The inner Catch shows
+            ' the message itself, and the function then returns False.
             Try
 
                 '###CashFlow Statement
@@ -565,6 +564,8 @@ Partial Public Class Frm_CompanyMas
                 ' formatted ff and GetString2(45517). GetString2(45517) is the same suffix that
                 ' ends the company database path.
                 Call FileDeleter.DeleteFile(FilterBuilder2.Concat(AppPaths2.GetAppPath(), ManifestDataHolder.GetString2(108621), DoubleFormatter.Format(ff), ManifestDataHolder.GetString2(45517)))
+                SaveCompanyDetails2 = False
+                Dim innerMsgResult As MsgBoxResult = MessageBoxHelper.Show(SingletonHolder228.GetMessage(ex), CType(ManifestKeyHolder.GetInt(100388), MsgBoxStyle), Nothing)
             End Try
 
         Catch ex As Exception
