@@ -585,6 +585,7 @@ Partial Public Class Frm_CompanyMas
         Dim AuthoCapital As Double
         Dim nominalValue As Double
         Try
+            AuthoCapital = App.Converter.ToDouble(TextBoxReader.GetText(txt_PrefNo))
             nominalValue = App.Converter.ToDouble(TextBoxReader.GetText(txt_PrefNominal))
             SingletonHolder438.SetText(txt_PrefTotal, DoubleBoxer.ToText(AuthoCapital * nominalValue))
         Catch ex As Exception
