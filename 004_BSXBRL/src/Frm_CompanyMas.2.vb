@@ -31,6 +31,7 @@ Partial Public Class Frm_CompanyMas
                 AppSettings.IconName = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), EnumLookup.GetInt(95340))), EnumLookup.GetInt(95344)), ManifestDataHolder.GetString2(108551)))
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -96,9 +97,10 @@ Partial Public Class Frm_CompanyMas
                 _intValue2 = code
             End If
         Catch ex As Exception
-            ' The exception is swallowed, so on failure the caller gets whatever _intValue2 last
-            ' held, possibly from an earlier call.
+            ' The exception is passed on, so on failure the caller never gets whatever _intValue2
+            ' last held from an earlier call.
             Dim ht As String = ExceptionFormatter.FormatMessage(ex)
+            Throw
         End Try
         Return _intValue2
     End Function
