@@ -65,6 +65,7 @@ Partial Public Class Frm_CompanyMas
                 SessionState.ShowError(ArrayJoiner.JoinValues(logParts))
             Else
                 Dim copyResult As DialogResult = MessageDisplayer.Show(AppSettings.ConnectionStatus)
+                Return returnValue
             End If
 
             DataAccessHelper.InitialiseConn(AppSettings.Connection, Nothing, AppPaths2.GetPath(), EnumLookup.GetInt(95504))
@@ -430,6 +431,7 @@ Partial Public Class Frm_CompanyMas
                 End If
                 returnValue = saved
             Catch innerEx As Exception
+                Throw
             End Try
         Catch ex As Exception
             Dim msgResult As MsgBoxResult = MessageBoxHelper.Show(SingletonHolder228.GetMessage(ex), CType(EnumLookup.GetInt(96240), MsgBoxStyle), Nothing)
