@@ -108,6 +108,7 @@ Partial Public Class Frm_CompanyMas
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96680) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = AppHelpers.EnumLookup.GetInt(96696) <> 0
                     Else
+                        result = False
                         Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                     If _dataSet.Tables(AppHelpers.EnumLookup.GetInt(96700)).Rows.Count > AppHelpers.EnumLookup.GetInt(96704) Then
@@ -118,8 +119,9 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96708))
                         If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96712) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                            result = AppHelpers.EnumLookup.GetInt(96728) <> 0
+                            result = result AndAlso AppHelpers.EnumLookup.GetInt(96728) <> 0
                         Else
+                            result = False
                             Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     Else
@@ -129,8 +131,9 @@ Partial Public Class Frm_CompanyMas
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96732))
                         If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96736) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                            result = AppHelpers.EnumLookup.GetInt(96752) <> 0
+                            result = result AndAlso AppHelpers.EnumLookup.GetInt(96752) <> 0
                         Else
+                            result = False
                             Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     End If
@@ -144,11 +147,14 @@ Partial Public Class Frm_CompanyMas
                     Dim vaultName As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, vaultConnection, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96756))
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96760) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                        result = AppHelpers.EnumLookup.GetInt(96776) <> 0
+                        result = result AndAlso AppHelpers.EnumLookup.GetInt(96776) <> 0
                     Else
+                        result = False
                         Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Throw
                 End Try
                 Return result
             Catch ex As Exception
@@ -264,6 +270,7 @@ Partial Public Class Frm_CompanyMas
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96888) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = AppHelpers.EnumLookup.GetInt(96904) <> 0
                     Else
+                        result = False
                         Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                     If _dataSet.Tables(AppHelpers.EnumLookup.GetInt(96908)).Rows.Count > AppHelpers.EnumLookup.GetInt(96912) Then
@@ -274,8 +281,9 @@ Partial Public Class Frm_CompanyMas
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96916))
                         If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96920) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                            result = AppHelpers.EnumLookup.GetInt(96936) <> 0
+                            result = result AndAlso AppHelpers.EnumLookup.GetInt(96936) <> 0
                         Else
+                            result = False
                             Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     Else
@@ -285,8 +293,9 @@ Partial Public Class Frm_CompanyMas
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96940))
                         If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96944) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                            result = AppHelpers.EnumLookup.GetInt(96960) <> 0
+                            result = result AndAlso AppHelpers.EnumLookup.GetInt(96960) <> 0
                         Else
+                            result = False
                             Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     End If
@@ -300,11 +309,14 @@ Partial Public Class Frm_CompanyMas
                     Dim vaultName As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, vaultConnection, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96964))
                     If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96968) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
-                        result = AppHelpers.EnumLookup.GetInt(96984) <> 0
+                        result = result AndAlso AppHelpers.EnumLookup.GetInt(96984) <> 0
                     Else
+                        result = False
                         Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Throw
                 End Try
                 Return result
             Catch ex As Exception
