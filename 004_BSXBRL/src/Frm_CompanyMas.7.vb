@@ -152,6 +152,8 @@ Partial Public Class Frm_CompanyMas
                         Dim dres3 As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Dim innerMsg As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.OkOnly)
                 End Try
 
                 SaveCompanyPrimary2 = result
@@ -311,6 +313,8 @@ Partial Public Class Frm_CompanyMas
                         Dim dres3 As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Dim innerMsg As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.OkOnly)
                 End Try
 
                 SaveCompanySecondary2 = result
