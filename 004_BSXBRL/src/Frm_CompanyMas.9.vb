@@ -213,6 +213,8 @@ Partial Public Class Frm_CompanyMas
                         MessageBox.Show(AppSettings.LastMessage)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Throw
                 End Try
                 ' This is reached after all four steps, whichever of them failed. The returned
                 ' value is whatever result holds at this point.
@@ -386,6 +388,8 @@ Partial Public Class Frm_CompanyMas
                         MessageBox.Show(AppSettings.LastMessage)
                     End If
                 Catch ex As Exception
+                    result = False
+                    Throw
                 End Try
                 Return result
             Catch ex As Exception
