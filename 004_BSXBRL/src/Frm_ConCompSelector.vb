@@ -71,13 +71,15 @@ Public Class Frm_ConCompSelector
 
         Dim newItem As ListViewItem = ItemList.Items.Add(StrItem)
 
-        For Each dr As DataRow In dsValid.Tables(SAW_INVALID_TABLE).Select("hd_ValidType='C'")
-            StrItem = New ListViewItem(CStr(dr.Item("hd_UnitPath")))
-            subItem = StrItem.SubItems.Add("Path")
-            StrItem.SubItems.Add("Path" & CompanyName2 & "\" & dr.Item("hd_UnitPath") & UNIT_DTL_FILE)
+        If dsValid IsNot Nothing AndAlso dsValid.Tables.Contains(SAW_INVALID_TABLE) Then
+            For Each dr As DataRow In dsValid.Tables(SAW_INVALID_TABLE).Select("hd_ValidType='C'")
+                StrItem = New ListViewItem(CStr(dr.Item("hd_UnitPath")))
+                subItem = StrItem.SubItems.Add("Path")
+                StrItem.SubItems.Add("Path" & CompanyName2 & "\" & dr.Item("hd_UnitPath") & UNIT_DTL_FILE)
 
-            newItem = ItemList.Items.Add(StrItem)
-        Next
+                newItem = ItemList.Items.Add(StrItem)
+            Next
+        End If
 
     End Sub
 
@@ -94,13 +96,13 @@ Public Class Frm_ConCompSelector
         ' CheckedItems follows list order, so the Ctrl+Up/Down reordering sets the order in which
         ' each unit's tables are appended to the shared datasets.
         For Each itm As ListViewItem In ItemList.CheckedItems
-            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(1)), getPwd, serverModeRemote)
+            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(2)), getPwd, serverModeRemote)
             objRemoteServer.GetDataSet(Connection, sCon_Type_Saw_Tran, ConnectionStatus, ds1, uniqId(itm))
 
-            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(1)), getPwd, serverModeRemote)
+            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(2)), getPwd, serverModeRemote)
             objRemoteServer.GetDataSet(Connection, sCon_Type_DEI, ConnectionStatus, ds2, uniqId(itm))
 
-            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(1)), getPwd, serverModeRemote)
+            objRemoteServer.InitialiseConn(Connection, ConnectionString & ReplSpcToUndScr(itm.SubItems(2)), getPwd, serverModeRemote)
             objRemoteServer.GetDataSet(Connection, sCon_Type_Serv, ConnectionStatus, ds3, uniqId(itm))
         Next
 
