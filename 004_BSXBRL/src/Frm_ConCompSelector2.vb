@@ -38,7 +38,7 @@ Public Class Frm_ConCompSelector2
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub fillListView()
@@ -59,6 +59,8 @@ Public Class Frm_ConCompSelector2
 
         End If
 
+
+        If ds_TempAdrs Is Nothing OrElse ds_TempAdrs.Tables("DS_ConComp") Is Nothing Then Exit Sub
 
         For Each drw As DataRow In ds_TempAdrs.Tables("DS_ConComp").Select("")
 
