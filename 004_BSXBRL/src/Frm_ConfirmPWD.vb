@@ -39,6 +39,9 @@ Public Class Frm_ConfirmPWD
             ELACCOUNTCMD.CommandTimeout = 30
             ELACCOUNTCMD.CommandType = CommandType.Text
             ELACCOUNTCMD.Parameters.AddWithValue("@pwda", AppSettings.LeftMargin)
+            ELACCOUNTCMD.Parameters.AddWithValue("@COMPANY_ID", AppSettings.LeftMargin)
+            ELACCOUNTCMD.Parameters.AddWithValue("@uid", Trim(txt_uid.Text))
+            ELACCOUNTCMD.Parameters.AddWithValue("@pwd", txt_pwd.Text)
 
             Remote.InitialiseConn(AppSettings.ReportSubtitle, sqlStrUpdate, AppPaths2.GetServerName(), 8 * 20)
 
