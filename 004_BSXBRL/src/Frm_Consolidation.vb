@@ -35,8 +35,7 @@ Public Class Frm_Consolidation
     Dim Childs As StringBuilder
     Dim ParenNode_Details As ArrayList
     ''' <summary>
-    ''' Shared by every recursion level and every root, so values set in one branch are still seen
-    ''' by the next.
+    ''' Shared by every recursion level and every root.
     ''' </summary>
     Dim lastnode_ As Boolean = False
     Dim LastLevel As Integer = 0
@@ -53,6 +52,7 @@ Public Class Frm_Consolidation
         ' The order matters. LoadToPrintSetting fills DstParent, which FillTaxonomyTree reads.
         ' Fill_Reports must create the columns before any node cell is written by index.
         LoadToPrintSetting()
+        If DstParent Is Nothing OrElse DstParent.Tables("TblTree") Is Nothing Then Exit Sub
         Fill_Reports()
         FillTaxonomyTree()
         ' Nodes(0) throws when no root was built. That happens if TblTree has no one-character
@@ -97,7 +97,7 @@ Public Class Frm_Consolidation
 
             End If
         Else
-            NumText = CStr(Val(NumText) * 1000000)
+            NumText = CStr(CDec(Val(NumText) * 1000000))
             If NumText.Contains(".") Then
                 If Val(NumText) >= 1000000000 Then
                     If Val(NumText.Substring(NumText.IndexOf("."))) >= 1000000000000 Then
@@ -238,14 +238,14 @@ Public Class Frm_Consolidation
         tgv_Taxonomy.Nodes.Clear()
         hashtblTreeNode = New Hashtable
         hashnode = New Hashtable
-        ' This Select sits outside the per-row Try. If the server load failed and DstParent is
-        ' Nothing, the exception leaves sendOption.
+        ' This Select sits outside the per-row Try. sendOption does not call this when the server
+        ' load failed and DstParent or its TblTree is missing.
         Dim rows() As DataRow = DstParent.Tables("TblTree").Select("LEN(DeepLevel)=1")
         For Each DA As DataRow In rows
             Try
                 Childs = New StringBuilder
                 Dim ptp As TreeGridNode = tgv_Taxonomy.Nodes.Add("")
-                Dim pn As TreeGridNode = tgv_Taxonomy.Nodes(0)
+                Dim pn As TreeGridNode = ptp
                 Dim pnNode As New System.Windows.Forms.TreeNode
                 pn.Tag = New ArrayList
                 pn.Tag.Add(DA("Value"))
@@ -402,22 +402,22 @@ Public Class Frm_Consolidation
                                 ' throws for non-integer text.
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
                                 ' The running total reads back the displayed cell text, so it
                                 ' depends on what ChangeNumber_ wrote there.
-                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -540,20 +540,20 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -681,20 +681,20 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -756,6 +756,7 @@ Public Class Frm_Consolidation
                     Next
                     ' Exit Try jumps past End Try to the end of the Sub, so RowChild is not
                     ' walked.
+                    lastnode_ = False
                     Exit Try
                 End If
                 If Val(SessionState.Clean(rowchidParent("LevelType"))) = 2 Then
@@ -838,20 +839,20 @@ Public Class Frm_Consolidation
                                         nde.Cells(StartCol).Value = ""
                                         For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                             HasValue = True
-                                            nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                            nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                        SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                                         StartCol = StartCol + 1
                                         nde.Cells(StartCol).Value = ""
                                         For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                             HasValue = True
-                                            nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                            nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                                        SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                                     Next
                                     If HasValue Then
                                         StartCol = StartCol + 1
@@ -868,6 +869,7 @@ Public Class Frm_Consolidation
                             LoadUnitNodes(nde, CInt(dd("Value")), dttable, UnitCode, row_Index_Hasstelement, "", CStr(rowchidParent("NameTitle")))
                         Next
                     Next
+                    lastnode_ = False
                     Exit Try
                 End If
                 lastnode_ = False
@@ -875,9 +877,8 @@ Public Class Frm_Consolidation
             For Each cmd As DataRow In RowChild
                 Try
                     ' HIDDEN titles are skipped only while lastnode_ is False. It is a form field
-                    ' that becomes True at the first CONS row and is cleared only by a CONS row
-                    ' whose LevelType is neither 1 nor 2. After that, hidden rows show in every
-                    ' later branch, including other roots.
+                    ' that a CONS row sets True and clears again before its own build returns,
+                    ' so later branches and roots still skip hidden rows.
                     If UCase(SessionState.Clean(cmd("NameTitle"))).Contains("HIDDEN") And lastnode_ = False Then
                         Continue For
                     End If
@@ -964,20 +965,20 @@ Public Class Frm_Consolidation
                                 com.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(com.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    com.Cells(StartCol).Value = Val(com.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                    com.Cells(StartCol).Value = Val(Replace(CStr(com.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)))
+                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)), ",", ""))
                                 StartCol = StartCol + 1
                                 com.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(com.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    com.Cells(StartCol).Value = Val(com.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                    com.Cells(StartCol).Value = Val(Replace(CStr(com.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)))
+                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)), ",", ""))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -1048,20 +1049,20 @@ Public Class Frm_Consolidation
                             nde.Cells(StartCol).Value = ""
                             For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(title) & "' AND Unit = '" & SessionState.ToStr(DTBCLICK) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                 HasValue = True
-                                nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowPrev("HTM"))
+                                nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                            SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                             StartCol = StartCol + 1
                             nde.Cells(StartCol).Value = ""
                             For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(title) & "' AND Unit = '" & SessionState.ToStr(DTBCLICK) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                 HasValue = True
-                                nde.Cells(StartCol).Value = Val(nde.Cells(StartCol).Value) + Val(rowCur("HTM"))
+                                nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
+                            SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
                         Next
                         If HasValue Then
                             StartCol = StartCol + 1
@@ -1089,7 +1090,9 @@ Public Class Frm_Consolidation
             ConnFormReg = New RemoteClass.RemoteServer
             ConnFormReg.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, Application.StartupPath, 0)
             DstParent = ConnFormReg.GetConsolData(AppSettings.ReportSubtitle, AppSettings.LastMessage)
+            If AppSettings.LastMessage <> "" Then MessageBox.Show(AppSettings.LastMessage)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -1110,14 +1113,15 @@ Public Class Frm_Consolidation
     End Sub
 
     Private Sub ExpandAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpandAllToolStripMenuItem.Click
+        Dim ocurr As Object = Cursor
         Try
-            Dim ocurr As Object = Cursor
             Cursor = Cursors.WaitCursor
             ' If CurrentNode is Nothing the call throws, the catch ends the handler, and the
-            ' cursor stays on WaitCursor.
+            ' Finally block restores the cursor.
             ExpandAnode(tgv_Taxonomy.CurrentNode)
-            Cursor = ocurr
         Catch ex As Exception
+        Finally
+            Cursor = ocurr
         End Try
 
     End Sub
@@ -1143,9 +1147,9 @@ Public Class Frm_Consolidation
                 ds.AcceptChanges()
                 FormRegistry.ShowDetailsConsolidationForm = New Frm_ShowDetailsConsolidation()
                 ' Only the per-table headers built in Fill_Reports reach here, and their suffix is
-                ' fixed. So the branch depends on the table name containing this text after
-                ' upper-casing.
-                If UCase(tgv_Taxonomy.Columns(e.ColumnIndex).HeaderText).Contains("F*=") Then
+                ' fixed. So the branch matches the previous-year suffix, or a table name containing
+                ' this text after upper-casing.
+                If UCase(tgv_Taxonomy.Columns(e.ColumnIndex).HeaderText).Contains("F*=") OrElse tgv_Taxonomy.Columns(e.ColumnIndex).HeaderText.EndsWith(" - سال قبل") Then
                     FormRegistry.ShowDetailsConsolidationForm.SendOption(ds, tgv_Taxonomy.CurrentNode, CInt(AppSettings.DefaultDateFormat))
                 Else
                     FormRegistry.ShowDetailsConsolidationForm.SendOption(ds, tgv_Taxonomy.CurrentNode, CInt(AppSettings.DefaultNumberFormat))
