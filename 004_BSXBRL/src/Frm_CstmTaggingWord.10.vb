@@ -288,6 +288,9 @@ Partial Public Class Frm_CstmTaggingWord
     End Sub
 
     Private Sub OnTaxonomyMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tgv_Taxonomy.MouseDown
+        If tgv_Taxonomy.CurrentNode Is Nothing Then
+            Return
+        End If
         If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetImage()) Then
             Dim dgv As DataGridView.HitTestInfo = SingletonHolder0994.HitTest(tgv_Taxonomy, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
             If SingletonHolder2603.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(246912) Then
@@ -348,6 +351,9 @@ Partial Public Class Frm_CstmTaggingWord
     End Sub
 
     Private Sub OnFinancialMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tgv_Financial.MouseDown
+        If tgv_Financial.CurrentNode Is Nothing OrElse tgv_Financial.Nodes.Count <= ManifestKeyHolder.GetInt(247000) Then
+            Return
+        End If
         If RangeEquality.Compare(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(246996))), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.Nodes(ManifestKeyHolder.GetInt(247000)).Cells, ManifestKeyHolder.GetInt(247004))), ManifestKeyHolder.GetInt(247008) <> 0) Then
             If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Financial.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
                 SingletonHolder0222.Run()
