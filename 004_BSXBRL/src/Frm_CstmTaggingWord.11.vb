@@ -106,11 +106,13 @@ Partial Public Class Frm_CstmTaggingWord
                 Catch ex As Exception
                     AuditTrailLog(ex)
                     Try
-                        ' The retry ends every process named winword on the machine, not only ones
-                        ' this form started, and then tries the delete once more.
+                        ' The retry ends winword processes that have no main window, so instances
+                        ' the user is working in are kept, and then tries the delete once more.
                         Dim proc() = Process.GetProcessesByName("winword")
                         For i As Integer = 0 To proc.Length - 1
-                            KillAllProcesses(proc(i))
+                            If proc(i).MainWindowHandle = IntPtr.Zero Then
+                                KillAllProcesses(proc(i))
+                            End If
                         Next
                         If IO.File.Exists(str_SourceFileNameNew) = True Then
                             DeleteFiles(str_SourceFileNameNew)
@@ -397,10 +399,11 @@ Partial Public Class Frm_CstmTaggingWord
             Dim dr As DataRow = dtPath.Rows(0)
             Call ToStr("Opening document...", 2, 3)
             ' FileMode.Create overwrites any file of the same name.
-            Dim fstr As New System.IO.FileStream(CStr(svRepName & "\" & dr("WordName") & ".doc"), System.IO.FileMode.Create)
-            Dim BinaryData As Byte() = CType(dr("WordData"), Byte())
-            fstr.Write(BinaryData, 0, BinaryData.Length)
-            fstr.Close()
+            Using fstr As New System.IO.FileStream(CStr(svRepName & "\" & dr("WordName") & ".doc"), System.IO.FileMode.Create)
+                Dim BinaryData As Byte() = CType(dr("WordData"), Byte())
+                fstr.Write(BinaryData, 0, BinaryData.Length)
+                fstr.Close()
+            End Using
             Dim str As String = GetFileNameFromPath(Trim(CStr(svRepName & "\" & dr("WordName") & ".doc")))
             FormRegistry.CustomTaggingForm = New frm_cstmTagging
             FormRegistry.CustomTaggingForm.MdiParent = FormRegistry.MainForm
