@@ -156,6 +156,7 @@ Partial Public Class Frm_CstmTaggingWord
                         ' This blocks the form until the converter exits, which guarantees its
                         ' output is complete before it is checked.
                         p1.WaitForExit()
+                        p1.Dispose()
 
                         ' If the converter produced no file, nothing is loaded and nothing is
                         ' written to the database.
@@ -212,7 +213,7 @@ Partial Public Class Frm_CstmTaggingWord
             opnfrm.DefaultExt = ManifestDataHolder.GetString2(386232)
             Dim path As String = ""
             ' Cancelling the dialog leaves the current document and state unchanged. Any exception
-            ' in this method is swallowed.
+            ' in this method is shown to the user.
             If opnfrm.ShowDialog = DialogResult.OK Then
                 path = opnfrm.FileName
                 WordDocumentControl.Open(path)
@@ -220,6 +221,7 @@ Partial Public Class Frm_CstmTaggingWord
                 ResetState()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
