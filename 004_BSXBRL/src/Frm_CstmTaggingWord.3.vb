@@ -74,12 +74,14 @@ Partial Public Class Frm_CstmTaggingWord
                 SessionState.EndStatus()
             ElseIf btn_preview.Text = ManifestDataHolder.GetString2(386363) Then
                 Try
-                    ' A load failure is swallowed, but the layout below is still toggled and the
-                    ' button text still switches back.
+                    ' A load failure is reported and the method returns, so the layout and the
+                    ' button text stay as they are.
                     Dim loaded As Boolean = SharedInstance42.LoadDocument(WordEditor, _currentPath)
                     _document = WordEditor.Document
                     ResetState()
                 Catch ex As Exception
+                    SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
+                    Exit Sub
                 End Try
                 ToggleSplitter(sender, e)
                 PositionButtons(sender, e)
@@ -163,11 +165,12 @@ Partial Public Class Frm_CstmTaggingWord
                     End If
 
                 Next i
-                ' Any exception in the loop jumps past this save, because the catch below is
-                ' empty.
+                ' Any exception in the loop jumps past this save and is reported by the catch
+                ' below.
                 OnSaveClick(Nothing, Nothing)
 
             Catch ex As Exception
+                SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
             End Try
         Else
             Dim dr As DialogResult = MessageService.Show(ManifestDataHolder.GetString2(386400), ManifestDataHolder.GetString2(8274))
@@ -293,13 +296,13 @@ Partial Public Class Frm_CstmTaggingWord
     End Function
 
     Private Sub HandleTaxonomyCellClick(sender As Object, e As DataGridViewCellEventArgs)
-        ' VB's And does not short-circuit. ConfirmDuplicateTag runs, and can show its message,
-        ' even when none of the kind checks match.
+        ' AndAlso short-circuits, so ConfirmDuplicateTag runs, and can show its message, only
+        ' when one of the kind checks matches.
         If (StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239336)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478))) Or
             StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239348)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129496))) Or
             StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239360)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386971))) Or
             StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239372)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386992))) Or
-            StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239384)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509)))) And
+            StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239384)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509)))) AndAlso
             ConfirmDuplicateTag(CStr(Val(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239396))))) Then
 
             Dim cellIndex As Integer = ManifestKeyHolder.GetInt(239400)
@@ -392,6 +395,7 @@ Partial Public Class Frm_CstmTaggingWord
                         OnSaveClick(Nothing, EventArgs.Empty)
                     End If
                 Catch ex As Exception
+                    SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
                 End Try
             Else
                 ' The spreadsheet tag key is the document id, a separator, the current cell's
@@ -413,7 +417,7 @@ Partial Public Class Frm_CstmTaggingWord
                                               TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478))) Then
                         content = CStr(SessionState.Clean(HtmlTextReader.ReadText(HtmlEditor1)))
                     Else
-                        content = CStr(SessionState.Clean(HtmlTextReader.ReadText(HtmlEditor1)))
+                        content = CStr(SessionState.Clean(HtmlSourceReader.ReadSource(HtmlEditor1)))
                     End If
 
                     If RowIndexer.GetIndex(SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239616) Then
