@@ -319,17 +319,21 @@ Partial Public Class Frm_CstmTaggingWord
                     cellArgs(AppHelpers.EnumLookup.GetInt(242136)) = AppHelpers.EnumLookup.GetInt(242140)
                     ' The first node to produce a given key keeps its index path. Later nodes
                     ' with the same key do not replace it.
+                    Dim indexKey As Object = Nothing
                     If AppHelpers.HashLookup.GetValue(_indexByPath, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))) Is Nothing Then
                         cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242144) - 1) {}
                         cellArgs(AppHelpers.EnumLookup.GetInt(242148)) = AppHelpers.EnumLookup.GetInt(242152)
                         AppHelpers.HashAdder.AddEntry(_indexByPath, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
+                        indexKey = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))
                     End If
                     ' The first node seen for an element key is stored in _fieldMap. On every
                     ' later node with the same key, a line is appended to _pathBuilder
                     ' instead.
+                    Dim fieldKey As Object = Nothing
                     If AppHelpers.HashLookup.GetValue(_fieldMap, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                         AppHelpers.HashAdder.AddEntry(_fieldMap, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(newNode))
+                        fieldKey = AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
                     Else
                         ' The appended text holds the element key, a separator, the name
                         ' column, another separator, a cell of the parent node and a
@@ -420,10 +424,11 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The row is added before the node's children are built. A parent's row
                     ' therefore always comes before its descendants' rows in the table.
                     AppHelpers.RowAdder.AddRow(tagRows, tagValues)
+                    Dim tagRow As DataRow = tagRows(tagRows.Count - 1)
                     ' The cell text combines serialPrefix, a fixed string and the element name
                     ' column.
                     AppHelpers.CellSetter.zip(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242360)), AppHelpers.StringJoiner2.Join(AppHelpers.FilterBuilder.BuildFilter(serialPrefix, AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))))
-                    ' The table is saved once per node, before recursing. The rows of
+                    ' The table is saved for each node before recursing. The rows of
                     ' completed nodes are persisted even if a deeper level later fails.
                     AppHelpers.TableRefresher.SaveTable(_taggingTable)
                     ' The child level is built from this row's parent key, under the same
@@ -436,6 +441,10 @@ Partial Public Class Frm_CstmTaggingWord
                         AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(newNode), AppHelpers.SingletonHolder2922.CreateDefault())
                     ElseIf removeIfEmpty Then
                         parentNode.Nodes.Remove(newNode)
+                        If indexKey IsNot Nothing Then _indexByPath.Remove(indexKey)
+                        If fieldKey IsNot Nothing Then _fieldMap.Remove(fieldKey)
+                        tagRow.Delete()
+                        AppHelpers.TableRefresher.SaveTable(_taggingTable)
                     End If
                 Catch ex As Exception
                 End Try
