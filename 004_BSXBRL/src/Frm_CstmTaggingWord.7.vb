@@ -167,6 +167,7 @@ Partial Public Class Frm_CstmTaggingWord
                         End If
                     End If
                 Catch ex As System.Exception
+                    AuditTrailLog(ex)
                 End Try
 
             Next
