@@ -64,13 +64,14 @@ Partial Public Class Frm_CstmTaggingWord
             LoadWordData()
             ProcessTagging()
             LoadTaxonomyNodes()
-            ' Any failure in this handler is swallowed, so the form still opens, possibly with
-            ' only part of its data loaded.
+            ' Any failure in this handler is shown to the user, and the form still opens, possibly
+            ' with only part of its data loaded.
             If AppHelpers.SingletonHolder2123.uwg(AppHelpers.ComboItemsProvider.aawb(cmb_Name)) > AppHelpers.EnumLookup.GetInt(245968) Then
                 AppHelpers.ComboRefresher.wqv(cmb_Name, AppHelpers.EnumLookup.GetInt(245972))
             End If
             Dim HideComboValue As Boolean = AppHelpers.ComboValueReader2.vks(tgv_Taxonomy)
         Catch ex As Exception
+            Dim d2 As DialogResult = AppHelpers.MessageDisplayer.yel(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -288,7 +289,7 @@ Partial Public Class Frm_CstmTaggingWord
                 AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246160))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItem"))) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246160))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItem"))) AndAlso Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246200))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItemS"))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.TextNormalizer.NormalizeKey("TextItem"), "Word", Nothing)
