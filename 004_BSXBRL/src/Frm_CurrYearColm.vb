@@ -1,5 +1,6 @@
 Public Class Frm_CurrYearColm
     Public Property Num As Integer
+    Private insertedRow As Integer = 0
     Public Sub sendopton(ByVal path As String)
 
     End Sub
@@ -8,16 +9,21 @@ Public Class Frm_CurrYearColm
         ' Stays 1 when the text is empty or not a number, as the parse error is swallowed.
         Num = 1 '只有一列的区域
         Try
+            If insertedRow > 0 Then
+                excelobj.ActiveSheet.Rows(insertedRow).Delete()
+                insertedRow = 0
+            End If
             If Trim(txt_colnum.Text).Length > 0 Then
                 Dim firstcell As Integer = CInt(CStr(txt_colnum.Text))
                 Dim chartemp As Char = Chr(firstcell)
                 ' Shows the character after the typed code, e.g. 65 shows B.
                 Label2.Text = Chr(firstcell + 1)
                 Num = CInt(CStr(txt_colnum.Text))
-                ' Runs on every text change, so typing 2010 inserts rows at 2, 20, 201 and 2010.
+                ' Runs on every text change; the row added for the previous value is removed first.
                 excelobj.ActiveSheet.Rows(firstcell).Insert() '添加新行
+                insertedRow = firstcell
                 '格式化大分類首行
-                excelobj.ActiveSheet.Rows(firstcell).Font.Name = System.Drawing.Color.FromArgb(CType(CType(213, Byte), Integer), CType(CType(16, Byte), Integer), CType(CType(7, Byte), Integer))
+                excelobj.ActiveSheet.Rows(firstcell).Font.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.FromArgb(CType(CType(213, Byte), Integer), CType(CType(16, Byte), Integer), CType(CType(7, Byte), Integer)))
             Else
                 Label2.Text = ""
 
