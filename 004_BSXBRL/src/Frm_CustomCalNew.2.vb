@@ -53,7 +53,7 @@ Partial Public Class Frm_CustomCalNew
                     _logBuffer = New StringBuilder
                     tgv_taxonomy.Nodes.Add("")
                     Dim NM As AdvancedDataGridView.TreeGridNode
-                    NM = tgv_taxonomy.Nodes(0)
+                    NM = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - 1)
                     Dim sd As New System.Windows.Forms.TreeNode
                     ' Element code goes at Tag index 0; the lookup below reads it back from there.
                     NM.Tag = New ArrayList
@@ -93,9 +93,8 @@ Partial Public Class Frm_CustomCalNew
             Next
 
             Dim Flg As Boolean
-            ' With no 'Lvl0' rows there is no Nodes(0), and this line throws before the wait
-            ' window is closed.
-            Flg = tgv_taxonomy.Nodes(0).Expand
+            ' With no 'Lvl0' rows there is no Nodes(0), so no node is expanded.
+            If tgv_taxonomy.Nodes.Count > 0 Then Flg = tgv_taxonomy.Nodes(0).Expand
             Try
                 ' Any error while closing the wait window is ignored, so it cannot undo a
                 ' completed build.
@@ -122,7 +121,7 @@ Partial Public Class Frm_CustomCalNew
 
                     tgv_taxonomy.Nodes.Add("")
                     Dim NM As AdvancedDataGridView.TreeGridNode
-                    NM = tgv_taxonomy.Nodes(0)
+                    NM = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - 1)
                     Dim sd As New System.Windows.Forms.TreeNode
                     NM.Tag = New ArrayList
                     NM.Tag.Add(dr.Item("clm_Nme"))
@@ -152,7 +151,8 @@ Partial Public Class Frm_CustomCalNew
                 End Try
 
             Next
-            Dim Flg As Boolean = tgv_taxonomy.Nodes(0).Expand
+            Dim Flg As Boolean
+            If tgv_taxonomy.Nodes.Count > 0 Then Flg = tgv_taxonomy.Nodes(0).Expand
             Try
                 WaitForm.Close()
             Catch ex As Exception
