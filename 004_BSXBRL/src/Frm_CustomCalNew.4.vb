@@ -16,7 +16,7 @@ Partial Public Class Frm_CustomCalNew
         ' being added under the parent.
         If parentNode.HasChildren Then
             For Each child As AdvancedDataGridView.TreeGridNode In parentNode.Nodes
-                AddChildTaxonomyNodes(child, agId, dtDataQuery, parentKey, groupOption)
+                AddChildTaxonomyNodes(child, agId, dtDataQuery, parentKey, groupOption, parentCateId, parentLn, parentCid)
                 If (child.HasChildren) Then
                     NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(child), SingletonHolder2922.CreateDefault())
                 End If
