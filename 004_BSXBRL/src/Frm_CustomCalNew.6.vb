@@ -53,7 +53,10 @@ Partial Public Class Frm_CustomCalNew
                         _pathKeys = New ArrayList()
                         Dim drArr = g.Select("calendar_area='" & row.Item("prefix") & "'", "order_no")
                         For Each eledr As DataRow In drArr
-                            Dim serchreturn_3 As Integer = _pathKeys.IndexOf(eledr.Item("prefix"))
+                            Dim serchreturn_3 As Integer = _pathKeys.IndexOf(CInt(eledr.Item("prefix")))
+                            If serchreturn_3 = -1 Then
+                                _pathKeys.Add(CInt(eledr.Item("prefix")))
+                            End If
                         Next
 
                         For Each serint_3 As Integer In _pathKeys
@@ -131,8 +134,8 @@ Partial Public Class Frm_CustomCalNew
             For Each dr As DataRow In dr_array
                 Try
                     ' _leafOnly is a field, not a local, so the value set by the last "V" node
-                    ' carries into nested calls and later siblings until another "V" node resets
-                    ' it.
+                    ' carries into nested calls until another "V" node resets it. It is restored
+                    ' after each child's subtree, so later siblings see the same value.
                     If LCase(CStr(dr.Item("eadd"))).Contains("entd_core_mgnl_pay_list_axis") And _leafOnly = True Then
                         Continue For
                     End If
@@ -191,7 +194,9 @@ Partial Public Class Frm_CustomCalNew
                     _taxonomyTable.AcceptChanges()
                     ' Recurses with no prefix. Recursion ends only when a node's prefix has no
                     ' rows in calendar_area.
+                    Dim savedLeafOnly As Boolean = _leafOnly
                     AddLeafTaxonomyRow(dr, n, g, "", _nodeSequence)
+                    _leafOnly = savedLeafOnly
                     If n.HasChildren Then
                         FullExpandTreeView(n)
                     End If
