@@ -129,7 +129,7 @@ Partial Public Class Frm_CustomCalNew
                 ' If every segment is empty, nd_CurSelne stays Nothing when the match test below
                 ' runs.
                 If nd_CurSelne IsNot Nothing Then
-                    If nd_CurSelne.IsLeaf = False Then
+                    If nd_CurSelne.IsLeaf Then
                         Dim ans As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(454713))
                     Else
                         Dim blexpanded As Boolean = nd_CurSelne.Expand()
@@ -167,8 +167,8 @@ Partial Public Class Frm_CustomCalNew
                 Try
                     ' The inserts run only if this statement reports more affected rows than the
                     ' threshold, or if the comparison of ConnectionStatus with the empty string
-                    ' returns the expected result. Otherwise nothing is written and no message
-                    ' appears.
+                    ' returns the expected result. Otherwise nothing is written and the
+                    ' connection status is shown.
                     If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(543188) & SessionState.ToStr(_voucherId) & ManifestDataHolder.GetString2(12688), AppSettings.ConnectionStatus, Nothing)) > EnumLookup.GetInt(439336) Or AppHelpers.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", CBool(EnumLookup.GetInt(439340))) = EnumLookup.GetInt(439344) Then
                         For Each rw As DataGridViewRow In CalendarGrid.Rows
                             If CBool(BoolConverter.Combine(SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439348)).Value, CBool(EnumLookup.GetInt(439352)), CBool(EnumLookup.GetInt(439356))), SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439360)).Value, CBool(EnumLookup.GetInt(439364)), CBool(EnumLookup.GetInt(439368))))) Then
@@ -202,6 +202,8 @@ Partial Public Class Frm_CustomCalNew
                         If intloc > EnumLookup.GetInt(439436) Then
                             Dim ans As MsgBoxResult = MsgBox(ManifestDataHolder.GetString2(102209), CType(EnumLookup.GetInt(439440), MsgBoxStyle))
                         End If
+                    Else
+                        Dim ans As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, CType(EnumLookup.GetInt(439432), MsgBoxStyle))
                     End If
                     ' Jumping to Frm_Load skips the second insert loop, so grid rows are written
                     ' once: by this loop when stored rows exist, by the loop below when none do.
