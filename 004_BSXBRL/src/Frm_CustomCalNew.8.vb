@@ -59,7 +59,9 @@ Partial Public Class Frm_CustomCalNew
                     If Super.GetCurrectFormat(dr(ManifestDataHolder.GetString2(219576))).ToLower = ManifestDataHolder.GetString2(19952) Then
                         _parentName = CStr(dr(DN.PRESENTATION))
                         ' Keeps the text after the first ": ", e.g. "A: Sales" becomes "Sales".
-                        StrTaxonomy = StrTaxonomy.Substring(StrTaxonomy.IndexOf(": ") + 2)
+                        If StrTaxonomy.IndexOf(": ") >= 0 Then
+                            StrTaxonomy = StrTaxonomy.Substring(StrTaxonomy.IndexOf(": ") + 2)
+                        End If
                     End If
 
                     objTreeNode.Cells(0).Value = StrTaxonomy
@@ -101,7 +103,7 @@ Partial Public Class Frm_CustomCalNew
                     Catch ex As Exception
                     End Try
 
-                    If objTreeNode.HasChildren Then
+                    If isTag Then
                         objTreeNode.Nodes.Add(SingletonHolder2922.CreateDefault())
                         ' The Hashtable indexer gives Nothing for a missing key. This check keeps
                         ' the first node for a key and stops Add from throwing on duplicates.
