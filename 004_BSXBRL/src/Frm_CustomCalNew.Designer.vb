@@ -183,7 +183,7 @@ Partial Class Frm_CustomCalNew
         Me.SplitContainer2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer2.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer2.Name = "SplitContainer2"
-        Me.SplitContainer2.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.SplitContainer2.Orientation = System.Windows.Forms.Orientation.Vertical
         '
         'SplitContainer2.Panel1
         '
