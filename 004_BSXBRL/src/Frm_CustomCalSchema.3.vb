@@ -47,7 +47,7 @@ Partial Public Class Frm_CustomCalSchema
                     ' this row.
                     _duplicateBuilder = New Text.StringBuilder
                     tgv_taxonomy.Nodes.Add("")
-                    nde_Tree = tgv_taxonomy.Nodes(0)
+                    nde_Tree = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - 1)
                     ' The Tag list holds SecID at index 0, and the _expandedNodes key below
                     ' depends on it.
                     nde_Tree.Tag = New ArrayList
@@ -79,9 +79,11 @@ Partial Public Class Frm_CustomCalSchema
                 Catch ex As Exception
                 End Try
             Next
-            ' This line is outside the per-row Try and expects at least one root. An empty Nodes
-            ' collection makes Item(0) throw before the wait form is closed.
-            tgv_taxonomy.Nodes.Item(0).Expand()
+            ' This line is outside the per-row Try, so the first root is expanded only when at
+            ' least one root was added.
+            If tgv_taxonomy.Nodes.Count > 0 Then
+                tgv_taxonomy.Nodes.Item(0).Expand()
+            End If
             ' Any error while closing the wait form is ignored, so the tree that was built stays
             ' in place.
             Try
@@ -101,7 +103,7 @@ Partial Public Class Frm_CustomCalSchema
                     _duplicateBuilder = New Text.StringBuilder
                     tgv_taxonomy.Nodes.Add("")
 
-                    nde_Tree = tgv_taxonomy.Nodes(0)
+                    nde_Tree = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - 1)
                     nde_Tree.Tag = New ArrayList
                     nde_Tree.Tag.Add(dr_Rows.Item(Constants.SecID))
                     nde_Tree.DefaultCellStyle.Font = New Font("Tahoma", 8)
@@ -123,7 +125,9 @@ Partial Public Class Frm_CustomCalSchema
                 Catch ex As Exception
                 End Try
             Next
-            tgv_taxonomy.Nodes.Item(0).Expand()
+            If tgv_taxonomy.Nodes.Count > 0 Then
+                tgv_taxonomy.Nodes.Item(0).Expand()
+            End If
             Try
                 App.AppSettings.WaitForm.Close()
             Catch ex As Exception

@@ -12,6 +12,7 @@ Public Class WordDesignTests
         t.Columns.Add("SecID")
         t.Columns.Add("Element_Name")
         t.Rows.Add("7", "RevenueFromOperations")
+        t.Rows.Add("8", "OtherIncome")
         Dim links As DataTable = ds.Tables.Add("Element_List")
         links.Columns.Add("schema") : links.Columns.Add("element_name") : links.Columns.Add("role_id", GetType(Integer)) : links.Columns.Add("link")
         links.Rows.Add("7", "OtherIncome", 1, "L1")
@@ -20,8 +21,9 @@ Public Class WordDesignTests
         parent.Tag = New ArrayList From {"7", "Revenue"}
         f.SendOption(ds, parent)
         Dim tree As TreeGridView = CType(f.Controls.Find("tgv_taxonomy", True)(0), TreeGridView)
-        Assert.Equal(1, tree.Nodes.Count)
+        Assert.Equal(2, tree.Nodes.Count)
         Assert.Equal("RevenueFromOperations", CStr(tree.Nodes(0).Cells(1).Value))
+        Assert.Equal("OtherIncome", CStr(tree.Nodes(1).Cells(1).Value))
         ' The calculation saved for the element is listed for editing, header rows ticked.
         Dim calc As DataGridView = CType(f.Controls.Find("grd_Cal", True)(0), DataGridView)
         Assert.Equal("OtherIncome", CStr(calc.Rows(0).Cells(0).Value))
