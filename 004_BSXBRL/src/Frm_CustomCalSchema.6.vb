@@ -13,8 +13,8 @@ Partial Public Class Frm_CustomCalSchema
     ''' children load under it. _int_Sno is the parent row's counter value.
     ''' </summary>
     Private Sub LoadChildNodes(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal level As Integer, ByVal dt_json As DataTable, Optional ByVal _int_Sno As Integer = 0, Optional ByVal ptr_Label As String = "", Optional ByVal pbk_Label As String = "")
-        If dt_json.Select("WHERE_CLAUSE:ParentId='" & level).Length > 0 Then
-            Dim aRows() As DataRow = dt_json.Select("WHERE_CLAUSE:ParentId='" & level)
+        If dt_json.Select("ParentId='" & level & "'").Length > 0 Then
+            Dim aRows() As DataRow = dt_json.Select("ParentId='" & level & "'")
             For index = 0 To aRows.Length - 1
                 Dim aRow As DataRow = CType(aRows(index), DataRow)
                 ' An exception skips the rest of this row and its children; anything already added
