@@ -241,9 +241,9 @@ Partial Public Class Frm_CustomCalSchema
                 ' A failure anywhere in one child skips the rest of that child, including its
                 ' schema row and subtree, but the loop carries on with the next sibling.
                 Try
-                    ' _hideInactive is a shared field that recursive calls also set, so the value
-                    ' tested here can be the one left by the previous sibling's subtree. And does
-                    ' not short-circuit, so the label test always runs.
+                    ' _hideInactive is a shared field that recursive calls also set; it is restored
+                    ' after each child's subtree, so every sibling is tested against the same
+                    ' value. And does not short-circuit, so the label test always runs.
                     If StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)))), ManifestDataHolder.GetString2(334142)) And If(_hideInactive, 1, 0) = ManifestKeyHolder.GetInt(426388) Then
                         Continue For
                     End If
@@ -381,7 +381,9 @@ Partial Public Class Frm_CustomCalSchema
                     ' number just given to this child's schema row. Every row added by the
                     ' recursive call therefore records its parent's row number as its level: a
                     ' child added as row 5 passes 5, and each of its own children stores 5.
+                    Dim savedHideInactive As Boolean = _hideInactive
                     AddTaxonomyNodes(childRow, childNode, taxonomyTable, "", _rowCounter)
+                    _hideInactive = savedHideInactive
 
                     If childNode.HasChildren Then
                         NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
