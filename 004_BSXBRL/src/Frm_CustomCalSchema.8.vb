@@ -29,11 +29,11 @@ Partial Public Class Frm_CustomCalSchema
 
 #Region "Add Mapping Information"
     ''' <summary>
-    ''' Returns True only when the loop finishes without finding a conflict. An empty grid returns
-    ''' False, so the mouse-down handler adds nothing until the grid holds at least one row.
+    ''' Returns True unless the loop finds a conflict. An empty grid returns True, so the
+    ''' mouse-down handler can add the first row.
     ''' </summary>
     Private Function HasConflictingRows() As Boolean
-        Dim CanAdd As Boolean = False
+        Dim CanAdd As Boolean = True
 
         For Each r As DataGridViewRow In CalculationGrid.Rows
             'check if given tag node is repeating 
@@ -159,6 +159,7 @@ Partial Public Class Frm_CustomCalSchema
     End Sub
 
     Private Sub ReloadDataSet()
+        Dim previousDataSet As DataSet = _dataSet
         _dataSet = New DataSet
 
         If AppSettings.Original = "ACCESS" Then
@@ -168,6 +169,14 @@ Partial Public Class Frm_CustomCalSchema
         End If
 
         _remoteServer.GetDataSet(AppSettings.Connection, "GetElementlistToMapCal", AppSettings.ConnectionStatus, _dataSet, "Element_List")
+        ' Tables other than Element_List are carried over from the previous set.
+        If Not previousDataSet Is Nothing Then
+            For Each tbl As DataTable In previousDataSet.Tables
+                If tbl.TableName <> "Element_List" AndAlso Not _dataSet.Tables.Contains(tbl.TableName) Then
+                    _dataSet.Tables.Add(tbl.Copy())
+                End If
+            Next
+        End If
     End Sub
 
     Private Sub SelectNodeByPath(ByVal NodeTag As String, ByVal HeadingNode As String, Optional ByVal SetFocusOnNode As Boolean = False,
@@ -241,18 +250,17 @@ Partial Public Class Frm_CustomCalSchema
                         Or NoString(AppSettings.ConnectionStatus) = "" Then
 
                         For Each brow As DataGridViewRow In CalculationGrid.Rows
-                            If brow.Cells(0).Value = True Or brow.Cells(1).Value = True Then
+                            If NoString(brow.Cells(0).Value) <> "" Or brow.Cells(1).Value = True Then
 
                                 _command = New OleDbCommand
                                 _command.CommandText = "insert into Cust_Cal_Link (Schema, Link, Role_Id) values (@A,@B,@C)"
-                                Dim A As OleDbParameter = _command.Parameters.Add("@A", brow.Cells(0).Value)
+                                Dim A As OleDbParameter = _command.Parameters.Add("@A", _calendarId)
                                 Dim B As OleDbParameter = _command.Parameters.Add("@B", brow.Tag)
                                 If brow.Cells(1).Value = True Then
                                     Dim C As OleDbParameter = _command.Parameters.Add("@C", "header")
                                 ElseIf brow.Cells(1).Value = False Then
                                     Dim C As OleDbParameter = _command.Parameters.Add("@C", "element")
                                 End If
-                                Dim D As OleDbParameter = _command.Parameters.Add("@F0", _calendarId)
 
 
                                 ' count keeps only the last insert's result, so the refresh and
@@ -271,6 +279,8 @@ Partial Public Class Frm_CustomCalSchema
                             Dim rs As MsgBoxResult = MsgBox(RM.GetString("msg_mapmodified"))
 
                         End If
+                    Else
+                        Dim rs As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus)
                     End If
 
                 Catch ex As Exception
@@ -278,18 +288,17 @@ Partial Public Class Frm_CustomCalSchema
                 End Try
             Else
                 For Each brow As DataGridViewRow In CalculationGrid.Rows
-                    If brow.Cells(0).Value = True Or brow.Cells(1).Value = True Then
+                    If NoString(brow.Cells(0).Value) <> "" Or brow.Cells(1).Value = True Then
 
                         _command = New OleDbCommand
                         _command.CommandText = "insert into Cust_Cal_Link (Schema, Link, Role_Id) values (@A,@B,@C)"
-                        Dim A As OleDbParameter = _command.Parameters.Add("@A", brow.Cells(0).Value)
+                        Dim A As OleDbParameter = _command.Parameters.Add("@A", _calendarId)
                         Dim B As OleDbParameter = _command.Parameters.Add("@B", brow.Tag)
                         If brow.Cells(1).Value = True Then
                             Dim C As OleDbParameter = _command.Parameters.Add("@C", "header")
                         ElseIf brow.Cells(1).Value = False Then
                             Dim C As OleDbParameter = _command.Parameters.Add("@C", "element")
                         End If
-                        Dim D As OleDbParameter = _command.Parameters.Add("@F0", _calendarId)
 
                         count = CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, _command.CommandText, AppSettings.ConnectionStatus, GetOleDBParameterValues(_command)))
                         If Not (count > 0 Or NoString(AppSettings.ConnectionStatus) = "") Then
@@ -310,8 +319,8 @@ Partial Public Class Frm_CustomCalSchema
 
         End Try
 
-        ' Runs after both success and failure. _dataSet is replaced by a new set that holds only
-        ' Element_List.
+        ' Runs after both success and failure. _dataSet is replaced by a new set with a freshly
+        ' loaded Element_List and copies of the other tables.
         ReloadDataSet()
     End Sub
 
@@ -321,9 +330,12 @@ Partial Public Class Frm_CustomCalSchema
 
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, GetAppPath(), 0)
 
-            ' With no Where clause this removes every row of Cust_Cal_Link, for all ids. The
+            ' This removes the rows of Cust_Cal_Link for the current id. The
             ' reload and close that follow run whatever the result.
-            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, "Delete From Cust_Cal_Link ", AppSettings.ConnectionStatus, Nothing)) > 0 Or NoString(AppSettings.ConnectionStatus) = "" Then
+            Dim deleteCommand As New OleDbCommand
+            deleteCommand.CommandText = "Delete From Cust_Cal_Link Where Schema = @A"
+            deleteCommand.Parameters.AddWithValue("@A", ToStr(_calendarId))
+            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, deleteCommand.CommandText, AppSettings.ConnectionStatus, GetOleDBParameterValues(deleteCommand))) > 0 Or NoString(AppSettings.ConnectionStatus) = "" Then
 
             Else
                 Dim rs As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus)
@@ -418,7 +430,7 @@ Partial Public Class Frm_CustomCalSchema
             ' If the tag cannot convert below, _parentNode already points to the new node while
             ' _calendarId keeps its old value.
             _parentNode = tgv_taxonomy.CurrentNode
-            _calendarId = CStr(tgv_taxonomy.CurrentNode.Tag)
+            _calendarId = CStr(tgv_taxonomy.CurrentNode.Tag(0))
             Label1.Text = LS(44) & _calendarId
 
         Catch ex As System.Exception
