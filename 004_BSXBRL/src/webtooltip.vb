@@ -1,8 +1,10 @@
 Public Class webtooltip
+    Private ttip As ToolTip
     Public Sub ShowToolTip(ByRef control As Control, ByVal _TipTitle As String, ByVal _Message As String, _
                            Optional ByVal _Duration As Integer = 2000, Optional ByVal _TipIcon As ToolTipIcon = ToolTipIcon.Info)
 
-        Dim ttip As New ToolTip
+        If ttip IsNot Nothing Then ttip.Dispose()
+        ttip = New ToolTip
         ttip.ShowAlways = False
         ttip.ToolTipTitle = _TipTitle
         ttip.ToolTipIcon = _TipIcon
@@ -12,8 +14,8 @@ Public Class webtooltip
         ttip.IsBalloon = False
 
 
-        ' Each call builds a new ToolTip and shows it 25 pixels right of and below the control's
-        ' top-left corner, for _Duration milliseconds.
+        ' Each call disposes the last ToolTip, builds a new one and shows it 25 pixels right of and
+        ' below the control's top-left corner, for _Duration milliseconds.
         ttip.Show(_Message, control, 25, 25, _Duration)
     End Sub
 End Class
