@@ -257,17 +257,19 @@ Partial Public Class Frm_WordRev
                     If fileExists Then
                         Dim objproc() As Process
                         Dim objprocess As Process
-                        ' If the copy is locked, every running WINWORD process is killed, not only
-                        ' the one holding the file, and the delete is retried once. A second
-                        ' failure reaches the outer handler and shows the "Can not Delete"
-                        ' message.
+                        ' If the copy is locked, the WINWORD processes with no main window are
+                        ' killed, so instances the user is working in are kept, and the delete is
+                        ' retried once. A second failure reaches the outer handler and shows the
+                        ' "Can not Delete" message.
                         Try
                             File.Delete(str2)
                         Catch ex As Exception
                             WriteErrorLog(ex)
                             objproc = Process.GetProcessesByName("WINWORD")
                             For Each objprocess In objproc
-                                objprocess.Kill()
+                                If objprocess.MainWindowHandle = IntPtr.Zero Then
+                                    objprocess.Kill()
+                                End If
                             Next
                             fileExists = File.Exists(str2)
                             If fileExists Then
