@@ -182,12 +182,13 @@ Partial Public Class frm_Main
     'Decrypt File
     Public Function DecryptFile(ByVal sInputFilename As String,
     ByVal sKey As String) As String
+        Dim fsread As FileStream = Nothing
         Try
             Dim DES As New System.Security.Cryptography.DESCryptoServiceProvider()
 
             DES.Key = ASCIIEncoding.ASCII.GetBytes(sKey)
             DES.IV = ASCIIEncoding.ASCII.GetBytes(sKey)
-            Dim fsread As New FileStream(sInputFilename,
+            fsread = New FileStream(sInputFilename,
             FileMode.Open,
             FileAccess.Read)
 
@@ -199,6 +200,7 @@ Partial Public Class frm_Main
 
             Return New StreamReader(cryptostreamDecr).ReadToEnd
         Catch ex As Exception
+            If fsread IsNot Nothing Then fsread.Close()
         End Try
 
     End Function
