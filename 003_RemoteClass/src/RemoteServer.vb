@@ -320,10 +320,12 @@ Partial Public Class RemoteServer
     End Function
 
     Private Sub EncryptFile(ByVal sInputFilename As String, ByVal sOutputFilename As String, ByVal sKey As String)
+        Dim fsInput As System.IO.FileStream = Nothing
+        Dim fsEncrypted As System.IO.FileStream = Nothing
         Try
-            Dim fsInput As System.IO.FileStream = New System.IO.FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
+            fsInput = New System.IO.FileStream(sInputFilename, FileMode.Open, FileAccess.Read)
 
-            Dim fsEncrypted As System.IO.FileStream = New System.IO.FileStream(sOutputFilename, FileMode.OpenOrCreate, FileAccess.Write)
+            fsEncrypted = New System.IO.FileStream(sOutputFilename, FileMode.OpenOrCreate, FileAccess.Write)
             Dim DES As New System.Security.Cryptography.DESCryptoServiceProvider()
 
             'A 64 bit key and IV is required for this provider.
@@ -362,15 +364,20 @@ Partial Public Class RemoteServer
             bytearrayinput = Nothing
 
         Catch ex As Exception
+            Try
+                If fsInput IsNot Nothing Then fsInput.Close()
+                If fsEncrypted IsNot Nothing Then fsEncrypted.Close()
+            Catch
+            End Try
             If (File.Exists(sInputFilename)) Then
                 Try
                     File.Delete(sInputFilename)
                 Catch
                 End Try
             End If
-            If (File.Exists(sInputFilename)) Then
+            If (File.Exists(sOutputFilename)) Then
                 Try
-                    File.Delete(sInputFilename)
+                    File.Delete(sOutputFilename)
                 Catch
                 End Try
             End If
@@ -378,6 +385,7 @@ Partial Public Class RemoteServer
     End Sub
 
     Public Sub DecryptFile(ByVal sInputFilename As String, ByVal sOutputFilename As String, ByVal sKey As String)
+        Dim fsread As System.IO.FileStream = Nothing
         Try
 
             'Create a instance of Cryptography Provider
@@ -391,7 +399,7 @@ Partial Public Class RemoteServer
 
 
             'Create a file stream To read the encrypted file back.
-            Dim fsread As New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            fsread = New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
             'Create a DES decryptor from this provider
             Dim ct As System.Security.Cryptography.ICryptoTransform
@@ -422,12 +430,14 @@ Partial Public Class RemoteServer
             cs = Nothing
 
         Catch ex As Exception
+            If fsread IsNot Nothing Then fsread.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
 
     Private Function DecryptFile(ByVal sInputFilename As String, ByVal sKey As String) As String
         Dim strReadData As String = ""
+        Dim fsread As System.IO.FileStream = Nothing
         Try
 
             'Create a instance of Cryptography Provider
@@ -441,7 +451,7 @@ Partial Public Class RemoteServer
 
 
             'Create a file stream to read the encrypted file back.
-            Dim fsread As New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            fsread = New System.IO.FileStream(sInputFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
             'Create a DES decryptor from this provider
             Dim ct As System.Security.Cryptography.ICryptoTransform
@@ -465,6 +475,7 @@ Partial Public Class RemoteServer
             cs = Nothing
 
         Catch ex As Exception
+            If fsread IsNot Nothing Then fsread.Close()
             WriteLog("Error occurs in decrypt File : " & ex.Message)
         End Try
         Return strReadData
