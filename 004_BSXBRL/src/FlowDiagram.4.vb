@@ -5,15 +5,15 @@ Partial Public Class FlowDiagram
     ''' Fills the issue table of AppHelpers.ReportStateOne.Connection in four passes: entries
     ''' with special keys, label-pair comparisons, flow rows and connector rows. Each issue row
     ''' holds five values: a message, a kind, a key, a level and a status. No error ever reaches
-    ''' the caller, because every failure is caught and dropped.
+    ''' the caller: failures inside a pass are caught and dropped, and one that ends the build is
+    ''' shown in a message.
     ''' </summary>
     Private Sub BuildFlowRecords()
         Dim targetRows As DataRowCollection
         Dim rowValues As Object()
         Dim addedRow As DataRow
-        ' Any exception that escapes the inner Try blocks ends the whole build without a
-        ' message. Rows added before the failure stay in the issue table, and the caller
-        ' cannot tell the list is incomplete.
+        ' Any exception that escapes the inner Try blocks ends the whole build and is shown in
+        ' a message. Rows added before the failure stay in the issue table.
         Try
             ' This must run before the column setup and before every AddRow below, since all
             ' of them go through this Connection. Each call replaces it with a new object from
@@ -759,6 +759,7 @@ Partial Public Class FlowDiagram
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
