@@ -13,13 +13,39 @@ Partial Public Class RemoteServer
 
 
     ''' <summary>
+    ''' Replaces Table in the company database (oldCon, open) with the one in the year's template,
+    ''' e.g. ConnSTR & "\template(2017).mdb". The template connection writes into the external
+    ''' database named in brackets, the company file itself, under Table & "Tmp". SELECT INTO fails
+    ''' if its target exists, so the company's table is dropped only once that copy is in place.
+    ''' </summary>
+    Private Sub RefreshTableFromTemplate(ByVal oldCon As OleDbConnection, ByVal CmdNew As OleDbCommand, ByVal CYyear As String, ByVal Table As String)
+        Dim NewCon As New OleDbConnection(GlobalVar.ConnSTR & "\template(" & CYyear & ").mdb")
+        CmdNew.Connection = NewCon
+        CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & oldCon.DataSource & "]." & Table & "Tmp from " & Table
+        Try
+            NewCon.Open()
+            CmdNew.ExecuteNonQuery()
+        Finally
+            NewCon.Close()
+            NewCon.Dispose()
+        End Try
+
+        CmdNew.Connection = oldCon
+        CmdNew.CommandText = "Drop Table " & Table
+        CmdNew.ExecuteNonQuery()
+        CmdNew.CommandText = "select * into " & Table & " from " & Table & "Tmp"
+        CmdNew.ExecuteNonQuery()
+        CmdNew.CommandText = "Drop Table " & Table & "Tmp"
+        CmdNew.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>
     ''' Brings the company's database up to the current schema for the given year. Each step sits in
     ''' its own Try so that a failure leaves the remaining steps to run. Only some steps write the
     ''' exception to the log. msg is set only when no connection is registered.
     ''' </summary>
     Public Sub UpdateDatabaseCommon(ByVal NewConstr As String, ByRef msg As String, ByVal CYyear As String)
         Dim oldCon As OleDbConnection = Nothing
-        Dim NewCon As OleDbConnection = Nothing
         Dim CmdNew As OleDbCommand
         ' The text after the last backslash, e.g. "C:\Data\Sample.mdb" gives "Sample.mdb". With no
         ' backslash, LastIndexOf returns -1 and the whole string is used.
@@ -278,32 +304,7 @@ Partial Public Class RemoteServer
                     If oldCon.State <> ConnectionState.Open Then
                         oldCon.Open()
                     End If
-                    ' The template for the year, e.g. ConnSTR & "\template(2017).mdb".
-                    NewCon = New OleDbConnection(GlobalVar.ConnSTR & "\template(" & CYyear & ").mdb")
-
-                    CmdNew.Connection = NewCon
-                    ' This runs on the template connection and writes into the external database
-                    ' named in brackets. That target is the company database file itself, taken
-                    ' from oldCon.DataSource, and the table is first copied under a temporary name.
-                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & oldCon.DataSource & "].DesignationMasTmp" & " from DesignationMas"
-
-                    Try
-                        NewCon.Open()
-                        CmdNew.ExecuteNonQuery()
-                    Finally
-                        NewCon.Close()
-                        NewCon.Dispose()
-                    End Try
-
-                    CmdNew.Connection = oldCon
-                    ' SELECT INTO creates its target table and fails if it already exists, so the
-                    ' old table is dropped once the template copy is in place.
-                    CmdNew.CommandText = "Drop Table DesignationMas"
-                    CmdNew.ExecuteNonQuery()
-                    CmdNew.CommandText = "select * into DesignationMas from DesignationMasTmp"
-                    CmdNew.ExecuteNonQuery()
-                    CmdNew.CommandText = "Drop Table DesignationMasTmp"
-                    CmdNew.ExecuteNonQuery()
+                    RefreshTableFromTemplate(oldCon, CmdNew, CYyear, "DesignationMas")
                 End If
             Catch ex As Exception
                 WriteLog("Exception in Updating DesignationMas..." & vbCrLf & ex.Message)
@@ -324,27 +325,7 @@ Partial Public Class RemoteServer
                     If oldCon.State <> ConnectionState.Open Then
                         oldCon.Open()
                     End If
-                    NewCon = New OleDbConnection(GlobalVar.ConnSTR & "\template(" & CYyear & ").mdb")
-
-                    CmdNew.Connection = NewCon
-                    CmdNew.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & oldCon.DataSource & "].ParticularsNewTmp" & " from ParticularsNew"
-
-                    Try
-                        NewCon.Open()
-                        CmdNew.ExecuteNonQuery()
-                    Finally
-                        NewCon.Close()
-                        NewCon.Dispose()
-                    End Try
-
-                    CmdNew.Connection = oldCon
-                    CmdNew.CommandText = "Drop Table ParticularsNew"
-                    CmdNew.ExecuteNonQuery()
-                    CmdNew.CommandText = "select * into ParticularsNew from ParticularsNewTmp"
-                    CmdNew.ExecuteNonQuery()
-                    CmdNew.CommandText = "Drop Table ParticularsNewTmp"
-                    CmdNew.ExecuteNonQuery()
-
+                    RefreshTableFromTemplate(oldCon, CmdNew, CYyear, "ParticularsNew")
                 End If
             Catch ex As Exception
                 WriteLog("Exception in Updating ParticularsNew..." & vbCrLf & ex.Message)
