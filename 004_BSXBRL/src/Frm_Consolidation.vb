@@ -402,22 +402,22 @@ Public Class Frm_Consolidation
                                 ' throws for non-integer text.
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
                                 ' The running total reads back the displayed cell text, so it
                                 ' depends on what ChangeNumber_ wrote there.
-                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -540,20 +540,20 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -681,20 +681,20 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                    nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -839,20 +839,20 @@ Public Class Frm_Consolidation
                                         nde.Cells(StartCol).Value = ""
                                         For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                             HasValue = True
-                                            nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                            nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                        SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                                         StartCol = StartCol + 1
                                         nde.Cells(StartCol).Value = ""
                                         For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                             HasValue = True
-                                            nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                            nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                                        SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                                     Next
                                     If HasValue Then
                                         StartCol = StartCol + 1
@@ -965,20 +965,20 @@ Public Class Frm_Consolidation
                                 com.Cells(StartCol).Value = ""
                                 For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(com.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                     HasValue = True
-                                    com.Cells(StartCol).Value = Val(Replace(CStr(com.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                    com.Cells(StartCol).Value = Val(CommaCodeRemove(com.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)), ",", ""))
+                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value))))
                                 StartCol = StartCol + 1
                                 com.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(com.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                     HasValue = True
-                                    com.Cells(StartCol).Value = Val(Replace(CStr(com.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                    com.Cells(StartCol).Value = Val(CommaCodeRemove(com.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)), ",", ""))
+                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value))))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -1049,20 +1049,20 @@ Public Class Frm_Consolidation
                             nde.Cells(StartCol).Value = ""
                             For Each rowPrev As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(title) & "' AND Unit = '" & SessionState.ToStr(DTBCLICK) & "' AND ValueType = " & AppSettings.DefaultDateFormat)
                                 HasValue = True
-                                nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowPrev("HTM"))
+                                nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowPrev("HTM"))
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumPrevious += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                            SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                             StartCol = StartCol + 1
                             nde.Cells(StartCol).Value = ""
                             For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(title) & "' AND Unit = '" & SessionState.ToStr(DTBCLICK) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
                                 HasValue = True
-                                nde.Cells(StartCol).Value = Val(Replace(CStr(nde.Cells(StartCol).Value), ",", "")) + Val(rowCur("HTM"))
+                                nde.Cells(StartCol).Value = Val(CommaCodeRemove(nde.Cells(StartCol).Value)) + Val(rowCur("HTM"))
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumCurrent += Val(Replace(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)), ",", ""))
+                            SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
                         Next
                         If HasValue Then
                             StartCol = StartCol + 1
