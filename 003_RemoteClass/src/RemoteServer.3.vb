@@ -266,7 +266,6 @@ Partial Public Class RemoteServer
                 End Try
                 Using zip As New ZipFile(Application.StartupPath + "\Temp\abc.zip")
                     zip.ExtractAll(Application.StartupPath + "\Temp", ExtractExistingFileAction.OverwriteSilently)
-                    zip.Dispose()
                 End Using
 
                 Try
