@@ -14,8 +14,8 @@ Partial Public Class Frm_CustomCalSchema
     Private Sub BuildTaxonomyTree(eltCOA As DataTable)
 
 
-        ' This outer Try covers LoadSchemaTables and the setup. A failure there ends the build
-        ' with no message and can leave the grid empty.
+        ' This outer Try covers LoadSchemaTables and the setup. A failure there ends the build,
+        ' shows its message and can leave the grid empty.
         Try
             LoadSchemaTables()
 
@@ -27,6 +27,7 @@ Partial Public Class Frm_CustomCalSchema
 
             Dim foundNode() As DataRow
             foundNode = AppHelpers.RowSelector2.Select(eltCOA, "")
+            Dim failedRows As Integer = 0
 
 
             For i1 As Integer = AppHelpers.EnumLookup.GetInt(427404) To foundNode.Length - 1 Step AppHelpers.EnumLookup.GetInt(427808)
@@ -220,10 +221,15 @@ Partial Public Class Frm_CustomCalSchema
 
                     End If
                 Catch ex As Exception
+                    failedRows += 1
                 End Try
 
             Next
+            If failedRows > 0 Then
+                MessageBox.Show(failedRows & " row(s) could not be loaded into the taxonomy.")
+            End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -237,22 +243,26 @@ Partial Public Class Frm_CustomCalSchema
     Private Sub LoadTaxonomy(xml As XmlDocument)
 
 
-        ' A single Try covers the whole loop, so one failing top-level item stops all the items
-        ' after it. LoadChildNodes, by contrast, catches errors for each child separately.
+        ' Each top-level item has its own Try, so one failing item is reported and the items
+        ' after it are still loaded, as LoadChildNodes does for each child.
         Try
             tgv_taxonomy.Nodes.Clear()
             For Each oItem As XmlNode In AppHelpers.SingletonHolder0722.GetChildNodes(xml)
-                Dim intt1 As TreeGridNode = tgv_taxonomy.Nodes.Add(New Object(AppHelpers.EnumLookup.GetInt(427812) - 1) {}) 'Barameter is array of element in treegridview
+                Try
+                    Dim intt1 As TreeGridNode = tgv_taxonomy.Nodes.Add(New Object(AppHelpers.EnumLookup.GetInt(427812) - 1) {}) 'Barameter is array of element in treegridview
 
-                Dim intt2 As TreeGridNode
-                intt2 = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - AppHelpers.EnumLookup.GetInt(427816))
-                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427820)), AppHelpers.SingletonHolder0682.GetNodeText(oItem))
+                    Dim intt2 As TreeGridNode
+                    intt2 = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - AppHelpers.EnumLookup.GetInt(427816))
+                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427820)), AppHelpers.SingletonHolder0682.GetNodeText(oItem))
 
-                ' Top-level nodes are styled from FullPathSpecial. Deeper nodes use FullPath
-                ' instead.
-                AppHelpers.NodeStyler.ApplyStyle(intt2, tgv_taxonomy.FullPathSpecial(intt2))
+                    ' Top-level nodes are styled from FullPathSpecial. Deeper nodes use FullPath
+                    ' instead.
+                    AppHelpers.NodeStyler.ApplyStyle(intt2, tgv_taxonomy.FullPathSpecial(intt2))
 
-                LoadChildNodes(intt2, oItem)
+                    LoadChildNodes(intt2, oItem)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
+                End Try
 
             Next
         Catch ex As Exception
@@ -291,9 +301,8 @@ Partial Public Class Frm_CustomCalSchema
         ' After its children are handled, a node whose XML node has no child nodes removes itself
         ' from its parent. The result of Remove is not checked.
         If Not AppHelpers.SingletonHolder0562.HasChildNodes(current_xml) Then
-            ' This depends on current_item.Parent being set. For any node it is not, the exception
-            ' is not caught inside this method; the caller's Try handles it.
-            Dim isDelete As Boolean = current_item.Parent.Nodes.Remove(current_item)
+            ' A top-level node has no Parent, so it is removed from the grid's own Nodes.
+            Dim isDelete As Boolean = If(current_item.Parent Is Nothing, tgv_taxonomy.Nodes, current_item.Parent.Nodes).Remove(current_item)
         End If
 
     End Sub
@@ -304,17 +313,18 @@ Partial Public Class Frm_CustomCalSchema
         ' cancels.
         Me.ReloadDataSet()
 
-        Dim openFileDialog1 As OpenFileDialog = AppHelpers.OpenFileDialogFactory.Create()
-        Dim ReturnValue As DialogResult = AppHelpers.DialogRunner2.Run(openFileDialog1)
-        ' Whether the file is loaded depends on the file name, not on ReturnValue.
-        If AppHelpers.StringComparer.CompareString(AppHelpers.FileNameReader.GetFileName(openFileDialog1), "", AppHelpers.EnumLookup.GetInt(427840) <> 0) <> 0 Then
-            Dim xmlDoc As XmlDocument = AppHelpers.SingletonHolder274.CreateXmlDocument()
-            ' Errors from reading or parsing the file are not caught here, because LoadTaxonomy's
-            ' Try covers only the tree building.
-            AppHelpers.XmlLoader.Load(xmlDoc, AppHelpers.FileNameReader.GetFileName(openFileDialog1))
+        Using openFileDialog1 As OpenFileDialog = AppHelpers.OpenFileDialogFactory.Create()
+            Dim ReturnValue As DialogResult = AppHelpers.DialogRunner2.Run(openFileDialog1)
+            ' Whether the file is loaded depends on the file name, not on ReturnValue.
+            If AppHelpers.StringComparer.CompareString(AppHelpers.FileNameReader.GetFileName(openFileDialog1), "", AppHelpers.EnumLookup.GetInt(427840) <> 0) <> 0 Then
+                Dim xmlDoc As XmlDocument = AppHelpers.SingletonHolder274.CreateXmlDocument()
+                ' Errors from reading or parsing the file are not caught here, because LoadTaxonomy's
+                ' Try covers only the tree building.
+                AppHelpers.XmlLoader.Load(xmlDoc, AppHelpers.FileNameReader.GetFileName(openFileDialog1))
 
-            Call LoadTaxonomy(xmlDoc)
-        End If
+                Call LoadTaxonomy(xmlDoc)
+            End If
+        End Using
 
         ' Visibility is set whether or not a file was loaded.
         AppHelpers.VisibilitySetter.SetVisible(tgv_taxonomy, AppHelpers.EnumLookup.GetInt(427844) <> 0)
