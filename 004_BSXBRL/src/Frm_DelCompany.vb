@@ -127,6 +127,10 @@ Public Class Frm_DelCompany
             getdelcomp_list()
 
         Catch ex As Exception
+            Dim _MsgResult As MsgBoxResult
+            _MsgResult = MsgBox(ex.Message, MsgBoxStyle.Critical)
+            getdelcomp()
+            getdelcomp_list()
         End Try
     End Sub
     Private Sub btn_restore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_restore.Click
@@ -172,12 +176,16 @@ Public Class Frm_DelCompany
                     _diaresult = MessageBox.Show(ConnectionStatus)
                 End If
             Next
-            ' An exception inside the loop skips the remaining rows and this reload, with no
-            ' message.
+            ' An exception inside the loop skips the remaining rows and this reload; the catch
+            ' below shows the message and reloads the lists.
             getdelcomp()
             getdelcomp_list()
 
         Catch ex As Exception
+            Dim _MsgResult As MsgBoxResult
+            _MsgResult = MsgBox(ex.Message, MsgBoxStyle.Critical)
+            getdelcomp()
+            getdelcomp_list()
         End Try
     End Sub
 
