@@ -19,8 +19,8 @@ Partial Public Class Frm_Design
         _connection2 = New OleDbConnection(AppSettings.ConnectionString & AppSettings.SourcePath)
         Try
             ' Every selected cell must be a DataGridViewTextBoxCell, or the loop cast throws. Any
-            ' exception, whether from the cast, Open or ExecuteNonQuery, reaches the empty Catch
-            ' and ends the loop, so the remaining cells are skipped and nothing is reported.
+            ' exception, whether from the cast, Open or ExecuteNonQuery, reaches the Catch, which
+            ' reports it and ends the loop, so the remaining cells are skipped.
             For Each row As DataGridViewTextBoxCell In Me.tgv_Taxonomy.SelectedCells
                 ' A new command for each cell keeps the parameters of one cell from adding to
                 ' those of the next. The UPDATE path uses its own command, and only the INSERT
@@ -37,11 +37,10 @@ Partial Public Class Frm_Design
                 Select Case langindex
                     Case 2, 21
                         Dim dr As DataRow()
-                        ' The cached table is searched on dei_element, but the UPDATE matches
-                        ' Element_id, so both columns must hold the same value for an existing row
-                        ' to be updated. When no cached row matches, the INSERT branch runs
+                        ' The cached table is searched on Element_id, the same column the UPDATE
+                        ' matches. When no cached row matches, the INSERT branch runs
                         ' instead.
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabic=1 where Element_id=@Element_id"
@@ -75,7 +74,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 82
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabicAddress=1 where Element_id=@Element_id"
@@ -99,7 +98,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 31
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set AuditorArabicNameOfAuditingFirm=1 where Element_id=@Element_id"
@@ -125,6 +124,9 @@ Partial Public Class Frm_Design
 
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            _connection2.Close()
         End Try
     End Sub
 
@@ -145,7 +147,7 @@ Partial Public Class Frm_Design
                 Select Case langindex
                     Case 2, 21
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabic=2 where Element_id=@Element_id"
@@ -169,7 +171,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 82
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabicAddress=2 where Element_id=@Element_id"
@@ -193,7 +195,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 31
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set AuditorArabicNameOfAuditingFirm=2 where Element_id=@Element_id"
@@ -219,6 +221,9 @@ Partial Public Class Frm_Design
 
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            _connection2.Close()
         End Try
     End Sub
 
@@ -239,7 +244,7 @@ Partial Public Class Frm_Design
                 Select Case langindex
                     Case 2, 21
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabic=3 where Element_id=@Element_id"
@@ -263,7 +268,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 82
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabicAddress=3 where Element_id=@Element_id"
@@ -287,7 +292,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 31
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set AuditorArabicNameOfAuditingFirm=3 where Element_id=@Element_id"
@@ -312,6 +317,9 @@ Partial Public Class Frm_Design
                 End Select
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            _connection2.Close()
         End Try
     End Sub
 
@@ -338,7 +346,7 @@ Partial Public Class Frm_Design
                 Select Case langindex
                     Case 2, 21
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             ' e is an Integer, so concatenating it can only add digits, with a
@@ -373,7 +381,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 82
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set EntityArabicAddressLevel=" & e & " where Element_id=@Element_id"
@@ -396,7 +404,7 @@ Partial Public Class Frm_Design
                         End If
                     Case 31
                         Dim dr As DataRow()
-                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("dei_element='" & SessionState.ToStr(prop) & "'")
+                        dr = _dataSet.Tables("BSXBRL_Entity_Info").Select("Element_id='" & SessionState.ToStr(prop) & "'")
                         If dr.Length > 0 Then
                             Dim qry As String
                             qry = "Update BSXBRL_Entity_Info set AuditorArabicNameOfAuditingFirmLevel=" & e & " where Element_id=@Element_id"
@@ -420,6 +428,7 @@ Partial Public Class Frm_Design
                 End Select
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -507,7 +516,7 @@ Partial Public Class Frm_Design
         Try
             ' _matchingRows is a shared field that every lookup overwrites, so do not rely on its
             ' contents after another lookup runs.
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
@@ -524,7 +533,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetRowDepth(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
@@ -540,7 +549,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetSubtreeCount(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan1")))))
             Else
@@ -556,7 +565,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetNodeLevel(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)) & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan2")))))
             Else
