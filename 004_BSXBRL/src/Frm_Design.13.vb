@@ -158,7 +158,7 @@ Partial Public Class Frm_Design
                             dh.Nodes(inx - 1).Nodes.Add(dg)
                             Call AssignChildIndexes(dh.Nodes(inx - 1))
                             Dim dj As Boolean = dh.Expand()
-                            tgv_Taxonomy.CurrentCell = dh.Nodes(inx).Cells(0)
+                            tgv_Taxonomy.CurrentCell = dh.Nodes(Math.Min(inx, dh.Nodes.Count - 1)).Cells(0)
                             Exit Sub
                         End If
                     End If
@@ -194,8 +194,13 @@ Partial Public Class Frm_Design
                     dk = di.Collapse()
                     Call AssignChildIndexes(di)
                     dk = di.Expand()
-                    ' Selects the former parent's new last child.
-                    tgv_Taxonomy.CurrentCell = dh.Nodes(dh.Nodes.Count - 1).Cells(0)
+                    ' Selects the former parent's new last child, or the former parent when it has
+                    ' no children left.
+                    If dh.Nodes.Count > 0 Then
+                        tgv_Taxonomy.CurrentCell = dh.Nodes(dh.Nodes.Count - 1).Cells(0)
+                    Else
+                        tgv_Taxonomy.CurrentCell = dh.Cells(0)
+                    End If
                 Else
 
                     Dim dk As TreeGridNode = tgv_Taxonomy.CurrentNode
@@ -381,7 +386,7 @@ Partial Public Class Frm_Design
                         Dim id As DataTable = _dataSet.Tables("TaxonomyData")
                         ' A match on both ParentName and RootValue means this child has taxonomy
                         ' rows of its own.
-                        If id.Select("ParentName = '" & ToStr(df.Cells(0).Value) & "' and RootValue = '" & ToStr(GetAncestorCellValue(df)) & "'").Length > 0 Then
+                        If id.Select("ParentName = '" & ToStr(df.Cells(0).Value).Replace("'", "''") & "' and RootValue = '" & ToStr(GetAncestorCellValue(df)).Replace("'", "''") & "'").Length > 0 Then
                             df.Nodes.Add(New TreeGridNode())
                             Continue For
                         End If
@@ -469,6 +474,7 @@ Partial Public Class Frm_Design
                 Call RefreshTaxonomyData()
             End If
         Catch oqa As Exception
+            MsgBox(oqa.Message)
         End Try
     End Sub
     ''' <summary>
@@ -498,6 +504,7 @@ Partial Public Class Frm_Design
                 Call RefreshTaxonomyData()
             End If
         Catch oqa As Exception
+            MsgBox(oqa.Message)
         End Try
     End Sub
 
@@ -529,6 +536,7 @@ Partial Public Class Frm_Design
 
             End If
         Catch oqa As Exception
+            MsgBox(oqa.Message)
         End Try
     End Sub
     ''' <summary>
