@@ -5,6 +5,7 @@ Partial Public Class Frm_Design
 
     Dim _isDragging As Boolean
     Dim _insertChildren As Boolean
+    Dim _insertFailed As Boolean
 
 
 #Region "Role Enable and Disable"
@@ -69,22 +70,21 @@ Partial Public Class Frm_Design
                 ' The flag must stay set for the whole recursive call, because each nested
                 ' InsertNodeRecord reads it.
                 _insertChildren = True
-                ' The label comes from column 2 and the ELR from the first cell, but the
-                ' definition comes from whichever cell is current. This makes the result depend on
-                ' the selected column.
-                Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+                ' The label comes from column 2, the ELR from the first cell, and the definition
+                ' from the same looked-up column used for children, whichever column is selected.
+                Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
             ElseIf result = Windows.Forms.DialogResult.No Then
-                Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+                Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
             End If
         Else
-            Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+            Call InsertNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
         End If
         ' Cleared after every answer so that a later single-node action does not recurse.
         _insertChildren = False
     End Sub
 
     Private Sub OnAddChildClick(sender As Object, e As EventArgs)
-        Call ReplaceNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+        Call ReplaceNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.ManifestKeyHolder.GetInt(456424)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
     End Sub
 
     ''' <summary>
@@ -96,31 +96,35 @@ Partial Public Class Frm_Design
             Dim result As DialogResult = MessageBox.Show("Please check whether the member(s) have child members. Do you want to Delete the parent node alone (still the child member(s) associated with the parent will not get deleted) or Delete the selected parent node and all its child members?", "Delete Bulk Member", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
             If result = Windows.Forms.DialogResult.Yes Then
                 _isDragging = True
-                Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+                Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.ManifestKeyHolder.GetInt(456424)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
             ElseIf result = Windows.Forms.DialogResult.No Then
-                Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+                Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.ManifestKeyHolder.GetInt(456424)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
             End If
         Else
-            Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+            Call UpdateNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.ManifestKeyHolder.GetInt(456424)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
         End If
         _isDragging = False
     End Sub
 
     Private Sub OnInsertAfterClick(sender As Object, e As EventArgs)
-        Call RemoveNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+        Call RemoveNodeRecord(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.ManifestKeyHolder.GetInt(456424)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
     End Sub
 
     Private Sub OnSaveClick(sender As Object, e As EventArgs)
-        ' InsertNode catches its own exceptions, so the cell below is set even when the hide
-        ' failed.
-        Call InsertNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
-        tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455812)).Value = AppHelpers.ManifestDataHolder.GetString2(554536)
+        ' InsertNode catches its own exceptions, so the cell below is set only when no
+        ' exception was reported.
+        Call InsertNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+        If Not _insertFailed Then
+            tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455812)).Value = AppHelpers.ManifestDataHolder.GetString2(554536)
+        End If
     End Sub
 
     Private Sub OnSaveAsClick(sender As Object, e As EventArgs)
-        Call AddNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentCell.Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
-        ' Set after AddNode returns whether or not the restore succeeded.
-        tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455832)).Value = ""
+        Call AddNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
+        ' Set only when AddNode reported no exception.
+        If Not _insertFailed Then
+            tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455832)).Value = ""
+        End If
     End Sub
 
 
@@ -200,6 +204,7 @@ Partial Public Class Frm_Design
             ' edits.
             _dataSet.AcceptChanges()
         Catch ex As Exception
+            MsgBox("Error reloading the role details: " & ex.Message)
         End Try
     End Sub
 
@@ -208,6 +213,7 @@ Partial Public Class Frm_Design
     ''' the cache has its RoleDetails row deleted, matched on all four columns.
     ''' </summary>
     Private Sub InsertNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String)
+        _insertFailed = False
         Try
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, Application.StartupPath, AppHelpers.EnumLookup.GetInt(455836))
@@ -238,6 +244,7 @@ Partial Public Class Frm_Design
                 End If
             End If
         Catch ex As Exception
+            _insertFailed = True
             Dim x As System.Windows.Forms.DialogResult = MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(555997))
         End Try
     End Sub
@@ -249,6 +256,7 @@ Partial Public Class Frm_Design
     ''' This mirrors InsertNode except that a cached role is restored with Hidden set to '0'.
     ''' </summary>
     Private Sub AddNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String)
+        _insertFailed = False
         Try
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, Application.StartupPath, AppHelpers.EnumLookup.GetInt(455936))
@@ -277,6 +285,7 @@ Partial Public Class Frm_Design
                 End If
             End If
         Catch ex As Exception
+            _insertFailed = True
             Dim x As System.Windows.Forms.DialogResult = MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(555997))
         End Try
     End Sub
