@@ -265,6 +265,7 @@ Partial Public Class Frm_Design
                 RefreshTaxonomyData()
             End If
         Catch ex As Exception
+            Dim result As DialogResult = MessageDisplayer.Display(ex.Message)
         End Try
     End Sub
 
@@ -303,6 +304,7 @@ Partial Public Class Frm_Design
                 RefreshTaxonomyData()
             End If
         Catch ex As Exception
+            Dim result As DialogResult = MessageDisplayer.Display(ex.Message)
         End Try
     End Sub
 
@@ -355,6 +357,7 @@ Partial Public Class Frm_Design
             selectForm.SendOption(_dataSet, CharToString.Convert(keyChar), TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ComboSelection.GetText(WebCombo1), _elementNodes)
             SingletonHolder4283.SetLocation(selectForm, New System.Drawing.Point(PointX.GetPoint(PanelLocator.GetScreenLocation(Panel1Accessor.GetPanel1(SplitContainer1)))))
             result = DialogRunner.ShowDialog(selectForm)
+            selectForm.Dispose()
             Dim focused As Boolean
             focused = ComboValueReader2.FocusControl(tgv_Taxonomy)
             If AppSettings.IsAutoSave Then
@@ -418,6 +421,7 @@ Partial Public Class Frm_Design
             editForm.SendOption(tgv_Taxonomy.CurrentNode, CodeConverter.ToCode(AppSettings.DefaultDateFormat))
             Dim result As DialogResult
             result = DialogRunner.ShowDialog(editForm)
+            editForm.Dispose()
             If App.StringComparer.CompareString(AppSettings.ViewName, ManifestDataHolder.GetString2(37706), ManifestKeyHolder.GetInt(457016) <> 0) <> 0 Then
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457020)), AppSettings.ViewName)
             End If
@@ -431,6 +435,7 @@ Partial Public Class Frm_Design
             editForm.SendOption(tgv_Taxonomy.CurrentNode, CodeConverter.ToCode(AppSettings.DefaultDateFormat))
             Dim result As DialogResult
             result = DialogRunner.ShowDialog(editForm)
+            editForm.Dispose()
             If App.StringComparer.CompareString(AppSettings.ViewName, ManifestDataHolder.GetString2(37706), ManifestKeyHolder.GetInt(457024) <> 0) <> 0 Then
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457028)), AppSettings.ViewName)
             End If
@@ -468,6 +473,7 @@ Partial Public Class Frm_Design
                 SharedInstanceType171.DrawBackground(e)
                 SingletonHolder099.DrawString(GraphicsGetter.GetGraphics(e), KeyConverter.ToKey(SingletonHolder056.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), itemFont, brush, BoundsConverter.ToRectangleF(RectangleGetter.GetBounds(e)))
                 SingletonHolder1372.DrawFocusRectangle(e)
+                itemFont.Dispose()
             End Using
         Catch ex As Exception
         End Try
@@ -482,9 +488,11 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub OnClearSelectionClick(ByVal sender As Object, ByVal e As EventArgs)
-        TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457068)))
-        Dim editing As Boolean
-        editing = SingletonHolder3502.BeginEdit(tgv_Taxonomy, ManifestKeyHolder.GetInt(457072) <> 0)
+        If tgv_Taxonomy.CurrentNode IsNot Nothing Then
+            TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457068)))
+            Dim editing As Boolean
+            editing = SingletonHolder3502.BeginEdit(tgv_Taxonomy, ManifestKeyHolder.GetInt(457072) <> 0)
+        End If
     End Sub
 
     Private Sub ApplyMenuSelection(ByVal sender As Object, ByVal e As EventArgs)
