@@ -85,8 +85,8 @@ Partial Public Class Frm_Design
                     Dim isTotal As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(label), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(219589)))
                     Dim indexArgs As Object()
 
-                    ' Failures from here to the indexing step are caught on their own. The period
-                    ' text and amount section below still runs for this node.
+                    ' Failures from here to the indexing step are caught on their own and traced. The
+                    ' period text and amount section below still runs for this node.
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(442664)), label)
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(442668)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(27604))))))
@@ -334,6 +334,7 @@ Partial Public Class Frm_Design
                             App.HashAdder.AddEntry(_elementNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)), _currentLabel)
                         End If
                     Catch ex As Exception
+                        System.Diagnostics.Trace.TraceError("PopulateNodes: node " & label & " was not fully filled or indexed. " & ex.ToString())
                     End Try
 
                     Try
@@ -427,6 +428,7 @@ Partial Public Class Frm_Design
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443416)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443420))))))
                         End If
                     Catch ex As Exception
+                        System.Diagnostics.Trace.TraceError("PopulateNodes: amounts of node " & label & " were not fully loaded. " & ex.ToString())
                     End Try
 
                     ' The counter is incremented before the work row is built. The row's id
