@@ -148,7 +148,9 @@ Partial Public Class Frm_Design
             index += App.ManifestKeyHolder.GetInt(443728)
         Loop
         App.SessionState.ToStr(App.ManifestDataHolder.GetString2(219363), App.ManifestKeyHolder.GetInt(443732), App.ManifestKeyHolder.GetInt(443736))
-        tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(443740)).Expand()
+        If tgv_Taxonomy.Nodes.Count > App.ManifestKeyHolder.GetInt(443740) Then
+            tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(443740)).Expand()
+        End If
 
         App.SessionState.CloseProgress()
     End Sub
