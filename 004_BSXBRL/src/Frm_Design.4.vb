@@ -60,8 +60,8 @@ Partial Public Class Frm_Design
             ' The Select runs once for the whole loop. Rows come in the order the filter returns
             ' them.
             For Each r As DataRow In dtR.Select(ManifestDataHolder.GetString2(26021) & IndexFormatter.ToText(idN))
-                ' A failure on one row only ends work on that row. Any node already added for it
-                ' stays in the grid, and the loop continues with the next row.
+                ' A failure on one row only ends work on that row and is traced. Any node
+                ' already added for it stays in the grid, and the loop continues with the next row.
                 Try
                     Dim nr = e.Nodes.Add(r(ManifestDataHolder.GetString2(21130)))
                     ' Nodes.Add appends, so the last entry is the node just created.
@@ -273,6 +273,7 @@ Partial Public Class Frm_Design
                         NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(NewNode), SingletonHolder2922.CreateDefault())
                     End If
                 Catch ex As Exception
+                    System.Diagnostics.Trace.TraceError("PopulateNodes: a row under key " & idN.ToString() & " was not fully loaded. " & ex.ToString())
                 End Try
             Next
 
