@@ -38,7 +38,7 @@ Partial Public Class Frm_Design
             ' depends on those values and not only on lstnode.Length.
             For i As Integer = App.ManifestKeyHolder.GetInt(444628) To lstnode.Length - 1 Step App.ManifestKeyHolder.GetInt(445392)
                 Dim nd As DataRow = lstnode(i)
-                ' The Catch is empty, so a failure at any step ends only this row's work and
+                ' The Catch traces a failure at any step, which ends only this row's work, and
                 ' the loop moves on. The node already added by Nodes.Add stays in the tree
                 ' with whatever cells were set before the failure, and no row is added to
                 ' _dataTable for it.
@@ -410,6 +410,7 @@ Partial Public Class Frm_Design
                     End If
 
                 Catch ex As Exception
+                    System.Diagnostics.Trace.TraceError("LoadNodes: row " & i.ToString() & " under key " & ns.ToString() & " was not fully loaded. " & ex.ToString())
                 End Try
             Next
         Else
