@@ -196,6 +196,7 @@ Partial Class Frm_Design
                         currNode.Nodes.Add(New TreeGridNode)
                     End If
                 Catch ex As Exception
+                    System.Diagnostics.Trace.TraceError("LoadNodes: row " & counter.ToString() & " under parent " & parentEntityId.ToString() & " was not fully loaded. " & ex.ToString())
                 End Try
             Next
         End If
