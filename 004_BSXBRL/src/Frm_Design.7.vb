@@ -9,8 +9,8 @@ Partial Public Class Frm_Design
     ''' _dataTable before the method recurses into it. The method reads and changes the form fields
     ''' _isFilling, _fillDepth, _childRows, _currentName and _rowCounter, so results depend on the
     ''' order of calls. It touches grid cells, so it must run on the thread that owns tgv_Taxonomy.
-    ''' The outer Try swallows every exception: a failure stops the walk silently, and nodes already
-    ''' added stay in the grid.
+    ''' The outer Try traces every exception: a failure stops the walk, and nodes already added
+    ''' stay in the grid.
     ''' </summary>
     Private Sub PopulateTreeNodes(ByVal row As DataRow, ByVal parentnode As AdvancedDataGridView.TreeGridNode, ByVal dsGet As DataTable, Optional ByVal strParent As String = "", Optional ByVal Indentnation As Integer = 0)
         Dim sourceRow As DataRow
@@ -809,6 +809,7 @@ Partial Public Class Frm_Design
                 End Try
             Next
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError("PopulateTreeNodes: the walk under " & strParent & " stopped early. " & ex.ToString())
         End Try
     End Sub
 
