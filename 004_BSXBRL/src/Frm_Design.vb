@@ -115,7 +115,7 @@ Partial Public Class Frm_Design
                 _pathBuilder = New System.Text.StringBuilder
 
                 Dim ytn As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
-                Dim tn As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(0)
+                Dim tn As AdvancedDataGridView.TreeGridNode = ytn
                 Dim xtn As TreeNode
 
                 xtn = New TreeNode
@@ -168,7 +168,7 @@ Partial Public Class Frm_Design
 
 
         debug_print("End    Fill_Form_Grid", 0, 3)
-        tgv_Taxonomy.Nodes(0).Expand()
+        If tgv_Taxonomy.Nodes.Count > 0 Then tgv_Taxonomy.Nodes(0).Expand()
         Application.DoEvents()
 
         WebCombo1.SelectedIndex = 0
