@@ -41,17 +41,19 @@ Public Class Frm_Designationmas
                     dtActiveSchedulerDetails = New DataTable
                     oRemoteServer.InitialiseConn(AppSettings.Connection, sqlstr, Application.StartupPath, 0)
                     oRemoteServer.GetDataTable(AppSettings.Connection, "Select * From Designation WHERE [isDeleted] = 0", AppSettings.ConnectionStatus, dtActiveSchedulerDetails, "Bsxbrl")
-                    ' The new ID is row 0's ID plus one: if row 0 has ID 7, the new designation
-                    ' gets 8. An empty table throws here, and the outer Try ends the add with no
-                    ' message.
-                    CGST_SchedulerFrequencyDesignation = CDbl(dtActiveSchedulerDetails.Rows(0)("ID"))
+                    ' The new ID is the highest active ID plus one: if the highest is 7, the new
+                    ' designation gets 8. An empty table gives 1.
+                    CGST_SchedulerFrequencyDesignation = 0
+                    For Each dr As DataRow In dtActiveSchedulerDetails.Rows
+                        If CDbl(dr("ID")) > CGST_SchedulerFrequencyDesignation Then CGST_SchedulerFrequencyDesignation = CDbl(dr("ID"))
+                    Next
                     CGST_SchedulerFrequencyDesignation += 1
                     oRemoteServer.InitialiseConn(AppSettings.Connection, sqlstr, Application.StartupPath, 0)
                     ' Single quotes are doubled so a name with an apostrophe stays inside the SQL
                     ' literal.
                     oRemoteServer.GetDataSet(AppSettings.Connection, "SELECT * FROM Designation WHERE UCASE(DesignationName)= '" & Replace(txt_Desiname.Text, "'", "''") & "'", AppSettings.ConnectionStatus, ds, "SchedulerFrequency")
                     If ds.Tables(0).Rows.Count = 0 Then
-                        If dtActiveSchedulerDetails.Rows.Count > 0 Then
+                        If CGST_SchedulerFrequencyDesignation > 0 Then
                             cmd.CommandText = "Designation_ADD"
                             cmd.CommandTimeout = 0
                             cmd.CommandType = CommandType.StoredProcedure
@@ -92,6 +94,7 @@ Public Class Frm_Designationmas
             End Select
             fill()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub fill()
@@ -112,20 +115,22 @@ Public Class Frm_Designationmas
                     ' The first column holds the 1-based list position j + 1, not a stored value,
                     ' so the first row shows 1 whatever its ID.
                     lvi = lst_designation.Items.Add(CStr(j + 1))
+                    lvi.Tag = dsSheedetails.Tables(0).Rows(j)("ID")
                     lvi.SubItems.Add(dsSheedetails.Tables(0).Rows(j)("Designation"))
                     lvi.SubItems.Add(dsSheedetails.Tables(0).Rows(j)("Zone"))
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub lst_designation_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_designation.SelectedIndexChanged
         ' This event also fires when the selection is cleared, and SelectedItems(0) would then
         ' throw.
         If lst_designation.SelectedItems.Count = 0 Then Exit Sub
-        ' This reads the position text from column 0, so designationID is the row's place in the
-        ' list.
-        designationID = CInt(lst_designation.SelectedItems(0).SubItems(0).Text)
+        ' This reads the stored ID kept in the item's Tag; column 0 shows only the list
+        ' position.
+        designationID = CInt(lst_designation.SelectedItems(0).Tag)
         txt_Desiname.Text = lst_designation.SelectedItems(0).SubItems(1).Text
         btn_add.Text = "Edit"
     End Sub
@@ -134,8 +139,8 @@ Public Class Frm_Designationmas
             ' Only Ctrl+Delete deletes. With no row selected, SelectedItems(0) throws and the Try
             ' ignores the key press.
             If e.Control And e.KeyCode = Keys.Delete Then
-                ' Val turns non-numeric text into 0 instead of throwing.
-                CurrentID = CInt(Val(lst_designation.SelectedItems(0).SubItems(0).Text))
+                ' The item's Tag holds the stored ID set by fill.
+                CurrentID = CInt(lst_designation.SelectedItems(0).Tag)
 
                 ' True means no USER row has this Designationid, so deletion is offered only when
                 ' the function returns True.
@@ -167,6 +172,7 @@ Public Class Frm_Designationmas
                 Dim answer As DialogResult = MessageBox.Show("Error in deleting Designation...", "LORVOLIA", MessageBoxButtons.OK)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "LORVOLIA", MessageBoxButtons.OK)
         End Try
     End Sub
     Private Function Designationuse(ByVal ID As Integer, ByVal DBConnStr As String) As Boolean
@@ -189,10 +195,11 @@ Public Class Frm_Designationmas
             Else
                 UseStatus = True
             End If
-            ' If the query throws, the function falls through and returns False, so the user sees
-            ' the "assigned to User" message.
+            ' If the query throws, the exception is passed on to the caller, which shows it, so
+            ' no delete is offered.
             Return UseStatus
         Catch ex As Exception
+            Throw
         End Try
     End Function
 End Class
