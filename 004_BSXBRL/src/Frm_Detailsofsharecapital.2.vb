@@ -30,7 +30,7 @@ Partial Public Class Frm_Detailsofsharecapital
             Retvalue = EncodeString(cmb_AuthShareType.SelectedItem) + vbCrLf + "memid=" + lbl_memid.Text + vbCrLf + "Memfld=" + _currentKeyText + vbCrLf + "##Document"
             ' With no key text there is nothing to attach a footnote to, so no dialog opens.
             If Len(_currentKeyText) > 0 Then
-                Dim tempresult As String = LookupShareDetail(Retvalue)
+                Dim tempresult As String = LookupShareDetail(lbl_memid.Text)
                 AddTrailFootNoteForm = New frm_AddTrailFootNote
                 AddTrailFootNoteForm.SendOption(Retvalue, scale, "N", tempresult, 0)
                 AddTrailFootNoteForm.setclr(Retvalue)
@@ -38,7 +38,7 @@ Partial Public Class Frm_Detailsofsharecapital
                 ' The table is reloaded after the dialog so later lookups see footnotes saved in
                 ' it.
                 LoadShareTable()
-                tempresult = LookupShareDetail(Retvalue)
+                tempresult = LookupShareDetail(lbl_memid.Text)
             End If
         End If
     End Sub
@@ -64,16 +64,19 @@ Partial Public Class Frm_Detailsofsharecapital
     Private Function LookupShareDetail(ByVal ReturnValueUpto As String) As String
         Try
             Dim scale As Integer = 0
+            Dim contextyearvalue As String = ""
             If CheckCaroursel(MainInterface.cmb_year.SelectedItem, _currentYearCode, takeprevyear) = False Then
                 scale = CInt(VAL(GetThousandSeprator(_currentYearCode)))
+                contextyearvalue = CStr(_currentYearCode)
             Else
                 scale = CInt(VAL(GetThousandSeprator(Original)))
+                contextyearvalue = CStr(Original)
             End If
 
 
             ' contextyear is compared with the year value chosen above, not with a thousands
             ' scale.
-            Dim dr() As DataRow = _shareDataTable.Select(("memid = " & ReturnValueUpto & " and contextyear=" & scale))
+            Dim dr() As DataRow = _shareDataTable.Select(("memid = '" & ReturnValueUpto & "' and contextyear=" & contextyearvalue))
             Dim base64encodedtext As String
             If dr.Length > 0 Then
                 base64encodedtext = CStr((dr(0)(5)))
@@ -121,17 +124,17 @@ Partial Public Class Frm_Detailsofsharecapital
             ' scaling by 100 and unscaling after. Comparisons with a String rely on implicit
             ' numeric conversion, so text that is not a number throws and ends in the Catch.
             If contentid = 1903 Then
-                ' At 1 or more, a fraction of 50 or more adds one (7.80 gives 8). Below 1 it
+                ' At 0 or more, a fraction of half or more adds one (7.80 gives 8). Below 0 it
                 ' subtracts one instead, so negative halves round away from zero (-7.80 gives -8).
-                If nominalvalue >= 1 Then
-                    If Mid(nominalvalue, (InStr(nominalvalue, ".") + 1)) >= 50 Then
+                If nominalvalue >= 0 Then
+                    If VAL("0." & Mid(nominalvalue, (InStr(nominalvalue, ".") + 1))) >= 0.5 Then
                         convertstring = (VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)) + 1)
                     Else
                         convertstring = (VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)))
                         Return convertstring
                     End If
                 Else
-                    If Mid(nominalvalue, (InStr(nominalvalue, ".") + 1)) >= 50 Then
+                    If VAL("0." & Mid(nominalvalue, (InStr(nominalvalue, ".") + 1))) >= 0.5 Then
                         convertstring = (VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)) - 1)
                     Else
                         convertstring = (VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)))
@@ -146,14 +149,14 @@ Partial Public Class Frm_Detailsofsharecapital
                 nominalvalue = (nominalvalue * 100)
                 If InStr(nominalvalue, ".") = 0 Then nominalvalue &= ".00"
 
-                If nominalvalue >= 1 Then
-                    If Mid(nominalvalue, (InStr(nominalvalue, ".") + 1)) >= 50 Then
+                If nominalvalue >= 0 Then
+                    If VAL("0." & Mid(nominalvalue, (InStr(nominalvalue, ".") + 1))) >= 0.5 Then
                         convertstring = ((VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)) + 1) / 100)
                     Else
                         convertstring = ((VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1))) / 100)
                     End If
                 Else
-                    If Mid(nominalvalue, (InStr(nominalvalue, ".") + 1)) >= 50 Then
+                    If VAL("0." & Mid(nominalvalue, (InStr(nominalvalue, ".") + 1))) >= 0.5 Then
                         convertstring = ((VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1)) - 1) / 100)
                     Else
                         convertstring = ((VAL(Microsoft.VisualBasic.Left(nominalvalue, InStr(nominalvalue, ".") - 1))) / 100)
