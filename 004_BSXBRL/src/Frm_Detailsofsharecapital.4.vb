@@ -140,22 +140,22 @@ Partial Public Class Frm_Detailsofsharecapital
         If CInt(CheckNullNum(txt_AuthNominalvalue.Text)) = 0 Or CInt(CheckNullNum(txt_AuthShareNum.Text)) = 0 Then
             Dim result = MsgBox("Please Enter Authorised Share Number and Nominal Value", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_IssuedNominalvalue.Text) > CDec(txt_AuthNominalvalue.Text) Then
+        ElseIf CDec(CheckNullNum(txt_IssuedNominalvalue.Text)) > CDec(CheckNullNum(txt_AuthNominalvalue.Text)) Then
             Dim result = MsgBox("Values of Issued Shares-Nominal value should not be greater than Authorised Shares-Nominal value", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_IssuedShareNum.Text) > CDec(txt_AuthShareNum.Text) Then
+        ElseIf CDec(CheckNullNum(txt_IssuedShareNum.Text)) > CDec(CheckNullNum(txt_AuthShareNum.Text)) Then
             Dim result = MsgBox("Values of Issued Shares-Number  should not be greater than Authorised Shares-Number", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_subpaidupnominal.Text) > CDec(txt_IssuedNominalvalue.Text) Then
+        ElseIf CDec(CheckNullNum(txt_subpaidupnominal.Text)) > CDec(CheckNullNum(txt_IssuedNominalvalue.Text)) Then
             Dim result = MsgBox("Values of Subscribed Paid up-Nominal value   should not be greater than Issued Shares-Nominal value ", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_subnotpaidupnominal.Text) > CDec(txt_IssuedNominalvalue.Text) And CDec(txt_subpaidupnominal.Text) = 0 Then
+        ElseIf CDec(CheckNullNum(txt_subnotpaidupnominal.Text)) > CDec(CheckNullNum(txt_IssuedNominalvalue.Text)) And CDec(CheckNullNum(txt_subpaidupnominal.Text)) = 0 Then
             Dim result = MsgBox("Values of Subscribed- Nominal value (Not Paidup)  should not be greater than Issued Shares-Nominal value  ", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_SubscribedShareNum.Text) > CDec(txt_IssuedShareNum.Text) Then
+        ElseIf CDec(CheckNullNum(txt_SubscribedShareNum.Text)) > CDec(CheckNullNum(txt_IssuedShareNum.Text)) Then
             Dim result = MsgBox("Values of Subscribed  - Number should not be greater than Issued Shares-Number ", MsgBoxStyle.OkOnly)
             Exit Function
-        ElseIf CDec(txt_PaidupShareNum.Text) > CDec(txt_SubscribedShareNum.Text) Then
+        ElseIf CDec(CheckNullNum(txt_PaidupShareNum.Text)) > CDec(CheckNullNum(txt_SubscribedShareNum.Text)) Then
             Dim result = MsgBox("Values of Paid up - Number should not be greater than Subscribed  - Number ", MsgBoxStyle.OkOnly)
             Exit Function
         Else
