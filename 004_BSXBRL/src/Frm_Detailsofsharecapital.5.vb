@@ -2,6 +2,8 @@ Partial Class Frm_Detailsofsharecapital
     Inherits System.Windows.Forms.Form
 
     Private Sub LoadShareDetails(ByVal e As Object, ByVal f As System.EventArgs) Handles lst_sharedetails.SelectedIndexChanged
+        ' A selection that is only being cleared loads nothing.
+        If lst_sharedetails.SelectedItems.Count = 0 Then Exit Sub
         Try
             ' Column 1 holds the record number used later for deletion. Zero means no entry is
             ' loaded, and the update shortcut then reports nothing to update.
@@ -58,14 +60,18 @@ Partial Class Frm_Detailsofsharecapital
             ' will not be found.
             lbl_memid.Text = "A" + lst_sharedetails.SelectedItems(0).SubItems(40).Text
             btn_save.Text = "&Update"
-            ' Any exception in this block, such as an empty selection or non-numeric text here, is
-            ' swallowed by the empty Catch. The remaining steps are then skipped without notice.
+            ' Any exception in this block, such as non-numeric text here, is reported by the
+            ' Catch, which clears the form. The remaining steps are then skipped.
             _currentYearCode = CType(lst_sharedetails.SelectedItems(0).SubItems(42).Text, Int32)
 
             ' The table must be loaded before RefreshShareDetails filters it.
             LoadShareTable()
             RefreshShareDetails()
         Catch ex As Exception
+            ClearInputFields()
+            btn_save.Text = "&Save"
+            _pageCount = 0
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -91,9 +97,9 @@ Partial Class Frm_Detailsofsharecapital
             ElseIf CStr(dtr(ii).Item("rowname")) = Trim(cmb_AuthShareType.Text) & "_" & lbl_memid.Text & "_issued_total_value_dm" Then
                 txt_IssuedTotalvalue.ForeColor = Color.Blue
             ElseIf CStr(dtr(ii).Item("rowname")) = Trim(cmb_AuthShareType.Text) & "_" & lbl_memid.Text & "_amt_of_share_in_case_of_force_fed_shares_dm" Then
-                txt_subpaiduptotal.ForeColor = Color.Blue
+                txt_amtofshare.ForeColor = Color.Blue
             ElseIf CStr(dtr(ii).Item("rowname")) = Trim(cmb_AuthShareType.Text) & "_" & lbl_memid.Text & "_description_of_force_fed_shares_dm" Then
-                txt_subnotpaiduptotal.ForeColor = Color.Blue
+                txt_despofshare.ForeColor = Color.Blue
             ElseIf CStr(dtr(ii).Item("rowname")) = Trim(cmb_AuthShareType.Text) & "_" & lbl_memid.Text & "_subscribed_share_num_dm" Then
                 txt_SubscribedShareNum.ForeColor = Color.Blue
             ElseIf CStr(dtr(ii).Item("rowname")) = Trim(cmb_AuthShareType.Text) & "_" & lbl_memid.Text & "_subscribed_total_value_dm" Then
@@ -144,6 +150,7 @@ Partial Class Frm_Detailsofsharecapital
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
