@@ -28,7 +28,7 @@ Partial Public Class Frm_Detailsofsharecapital
 
         If String.IsNullOrEmpty(txt_IssuedNominalvalue.Text) Then txt_IssuedNominalvalue.Text = txt_AuthNominalvalue.Text
         If String.IsNullOrEmpty(txt_SubscribedNominalvalue.Text) Then txt_SubscribedNominalvalue.Text = txt_IssuedNominalvalue.Text
-        If String.IsNullOrEmpty(txt_subpaidupnominal.Text) Then txt_subpaidupnominal.Text = txt_IssuedNominalvalue.Text
+        If String.IsNullOrEmpty(txt_subpaidupnominal.Text) Then txt_subpaidupnominal.Text = txt_SubscribedNominalvalue.Text
 
     End Sub
 
