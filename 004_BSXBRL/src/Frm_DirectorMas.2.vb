@@ -116,6 +116,7 @@ Partial Public Class Frm_DirectorMas
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -127,6 +128,8 @@ Partial Public Class Frm_DirectorMas
         If ValidateInput() = True Then
             ' Status False means adding a new director, and True means updating the one being
             ' edited.
+            din_exist = False
+            result = False
             If Status = False Then
                 Dim isSaved As Boolean = SaveNewDirector()
                 ' When the DIN already exists, no further message is shown here.
@@ -140,7 +143,7 @@ Partial Public Class Frm_DirectorMas
                 End If
             ElseIf Status = True Then
                 Dim isUpdated As Boolean = UpdateDirector()
-                ' On a DIN clash during update, only the button caption is reset.
+                ' When a duplicate DIN is declined during update, only the button caption is reset.
                 If din_exist = True Then
                     btnSave.Text = App.ManifestDataHolder.GetString2(26170)
                 ElseIf result = True Then
@@ -233,9 +236,9 @@ Partial Public Class Frm_DirectorMas
                 txt_Pan.Focus()
                 Exit Function
             End If
-            ' Comparison is by formatted date only, so any time today is rejected. ClearInputs
+            ' Any time today, compared by formatted date, or a later date is rejected. ClearInputs
             ' resets the picker to Now, which means an untouched DOB always fails here.
-            If DobPicker.Value.ToString(App.ManifestDataHolder.GetString2(124384)) = Now.ToString(App.ManifestDataHolder.GetString2(124384)) Then
+            If DobPicker.Value.ToString(App.ManifestDataHolder.GetString2(124384)) = Now.ToString(App.ManifestDataHolder.GetString2(124384)) OrElse DobPicker.Value.Date > Now.Date Then
                 Dim iResp As MsgBoxResult = MsgBox("DOB cannot be more than Today's Date", MsgBoxStyle.Exclamation, "Missing Field Check")
                 DobPicker.Focus()
                 Exit Function
@@ -277,7 +280,7 @@ Partial Public Class Frm_DirectorMas
                 ' matched row's Credit is 1 and the entered DIN is not blank. Setting din_exist
                 ' makes HandleSaveClick skip its own message, since this one has already been
                 ' shown.
-                If CBool(DS.Tables(0).Rows(0).Item("Credit") = 1 And CStr(txt_Din.Text) <> "") Then
+                If DS.Tables(0).Rows.Count > 0 AndAlso CBool(DS.Tables(0).Rows(0).Item("Credit") = 1 And CStr(txt_Din.Text) <> "") Then
                     din_exist = True
                     Dim iResp As MsgBoxResult = MsgBox("DIN already exist", MsgBoxStyle.OkOnly)
                     Exit Function
@@ -346,6 +349,7 @@ Partial Public Class Frm_DirectorMas
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Function
 
