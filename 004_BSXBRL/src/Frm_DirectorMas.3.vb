@@ -18,11 +18,14 @@ Partial Public Class Frm_DirectorMas
             scmd.CommandText = "SELECT * FROM TBL_DIRECTOR_MASTER WHERE SDM_DIN='" & Trim(txt_Din.Text).Replace("'", "''") & "' AND SDM_ID<>" & CStr(DirID)
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & "", Application.StartupPath, 12)
             _remoteServer.GetDataSet(AppSettings.ReportSubtitle, scmd.CommandText, AppSettings.LastMessage, adp, "tblStock")
-            If adp.Tables(0).Rows(0).Item("SDM_PAN") = 0 Or Trim(txt_Din.Text) <> "" Then
-                din_exist = True
+            If adp.Tables(0).Rows.Count > 0 And Trim(txt_Din.Text) <> "" Then
                 Dim answer As MsgBoxResult = MsgBox("Director Details is already available in the system" & vbCrLf &
                 "Do you want to create duplicate entry", MsgBoxStyle.YesNo)
-            Else
+                If answer <> MsgBoxResult.Yes Then
+                    din_exist = True
+                    Return False
+                End If
+            End If
                 Dim cmd As OleDbCommand = New OleDbCommand
                 cmd.CommandText = "USP_INSERT_DIRECTOR"
                 cmd.CommandTimeout = 0
@@ -65,8 +68,8 @@ Partial Public Class Frm_DirectorMas
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & "", Application.StartupPath, 12)
                 If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.SerializeParameters(cmd))) > 0 Or Trim(AppSettings.LastMessage) = "" Then
                     result = True
+                    Return True
                 End If
-            End If
 
         Catch ex As Exception
             Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
@@ -136,6 +139,7 @@ Partial Public Class Frm_DirectorMas
 
         Catch ex As Exception
             AppSettings.WaitForm.Close()
+            Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -157,6 +161,7 @@ Partial Public Class Frm_DirectorMas
             cmb_country.SelectedIndex = 0
 
         Catch ex As Exception
+            Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -181,6 +186,7 @@ Partial Public Class Frm_DirectorMas
 
             cmb_state.SelectedIndex = 0
         Catch ex As Exception
+            Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -210,6 +216,7 @@ Partial Public Class Frm_DirectorMas
             cmb_designation.SelectedIndex = 0
 
         Catch ex As Exception
+            Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -223,6 +230,8 @@ Partial Public Class Frm_DirectorMas
         Dim ConsKey As Object = "" & AssetKey
 
         Try
+            ' A selection that is only being cleared loads nothing.
+            If LstDetail.SelectedItems.Count = 0 Then Exit Sub
             DirID = CInt(LstDetail.SelectedItems(0).SubItems(0).Text)
             Cmd.CommandText = "SELECT * FROM TBL_DIRECTOR_MASTER WHERE SDM_ID=" & CStr(DirID)
 
@@ -241,6 +250,12 @@ Partial Public Class Frm_DirectorMas
                 txt_MName.Text = adp.Tables(0).Rows(0).Item("BDM_MIDDLE").ToString
                 txt_LName.Text = adp.Tables(0).Rows(0).Item("BDM_LAST").ToString
                 cmb_designation.Text = adp.Tables(0).Rows(0).Item("SDM_DESIGNATION").ToString
+                For iDes As Integer = 0 To cmb_designation.Items.Count - 1
+                    If Convert.ToString(cmb_designation.ItemData(iDes)) = adp.Tables(0).Rows(0).Item("SDM_DESIGNATION").ToString Then
+                        cmb_designation.SelectedIndex = iDes
+                        Exit For
+                    End If
+                Next
                 txt_AddLine1.Text = adp.Tables(0).Rows(0).Item("BDM_ADD1").ToString
                 txt_AddLine2.Text = adp.Tables(0).Rows(0).Item("BDM_ADD2").ToString
                 cmb_Gender.Text = adp.Tables(0).Rows(0).Item("BDM_CATEGORY").ToString
@@ -270,11 +285,11 @@ Partial Public Class Frm_DirectorMas
                     chk_signedbs.Checked = False
                 End If
             End If
-
-        Catch ex As Exception
-        Finally
             Status = True
             btnSave.Text = "SAVE"
+
+        Catch ex As Exception
+            Dim answer As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 End Class
