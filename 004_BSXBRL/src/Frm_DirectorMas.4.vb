@@ -57,6 +57,7 @@ Partial Public Class Frm_DirectorMas
                 Dim errorResult As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            Dim exResult As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -75,8 +76,11 @@ Partial Public Class Frm_DirectorMas
                 FormRegistry.MainForm.downlodeClient(clientPath, zipFileName)
                 SessionState.ShowError(ManifestDataHolder.GetString2(803858))
                 Dim zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(Application.StartupPath & ManifestDataHolder.GetString2(3019) & zipFileName)
-                zip.ExtractAll(Application.StartupPath, CType(EnumLookup.GetInt(762128), Ionic.Zip.ExtractExistingFileAction))
-                zip.Dispose()
+                Try
+                    zip.ExtractAll(Application.StartupPath, CType(EnumLookup.GetInt(762128), Ionic.Zip.ExtractExistingFileAction))
+                Finally
+                    zip.Dispose()
+                End Try
                 SessionState.ShowError(ManifestDataHolder.GetString2(804001))
                 Await Task.Delay(EnumLookup.GetInt(762132))
                 btn_Auto.Enabled = (EnumLookup.GetInt(762144) <> 0)
