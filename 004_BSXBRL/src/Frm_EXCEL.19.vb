@@ -44,8 +44,11 @@ Partial Public Class Frm_Excel
             ' Each row whose parent key equals parentKey becomes a new child node, in the order
             ' the row selector returns them.
             For Each row As DataRow In App.RowSelector.SelectRows(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey)), App.ManifestDataHolder.GetString2(128608))
-                ' An exception while filling one row ends work on that row only. Its node may
-                ' already be in the grid, and the loop goes on with the next sibling row.
+                ' An exception while filling one row is logged. A node whose dt_taxonomy row was
+                ' not stored yet is removed from the grid again, and the loop goes on with the
+                ' next sibling row.
+                Dim addedAt As Integer = node.Nodes.Count
+                Dim rowStored As Boolean = False
                 Try
                     Dim values As Object() = New Object(App.ManifestKeyHolder.GetInt(218404) - 1) {}
                     values(App.ManifestKeyHolder.GetInt(218408)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
@@ -321,6 +324,7 @@ Partial Public Class Frm_Excel
                     rowValues(App.ManifestKeyHolder.GetInt(219204)) = App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219208))))))
                     rowValues(App.ManifestKeyHolder.GetInt(219212)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(27604))
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
+                    rowStored = True
                     App.TableRefresher.SaveTable(dt_taxonomy)
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219216) - 1) {}
@@ -334,6 +338,11 @@ Partial Public Class Frm_Excel
                         App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(newNode), App.SingletonHolder2922.CreateDefault())
                     End If
                 Catch ex As Exception
+                    App.ErrorLogger.LogException(ex)
+                    App.ErrorHandler.Recover()
+                    If Not rowStored AndAlso node.Nodes.Count > addedAt Then
+                        node.Nodes.RemoveAt(addedAt)
+                    End If
                 End Try
             Next
         End If
