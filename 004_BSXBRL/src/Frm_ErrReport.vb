@@ -111,11 +111,11 @@ Public Class Frm_ErrReport
                 Lst.Items.Add("")
 
                 For Each dr As DataRow In pad.Rows
-                    Dim lstItem1 As New ListViewItem(CStr(dr(GetString2(25774))))
+                    Dim lstItem1 As New ListViewItem(StringConverter2.AsString(SessionState.Clean(dr(GetString2(25774)))))
                     lstItem1.Tag = Nothing
-                    lstItem1.SubItems.Add(CStr(dr(GetString2(42025))))
-                    lstItem1.SubItems.Add(CStr(dr(GetString2(349754))))
-                    lstItem1.SubItems.Add(CStr(dr(GetString2(573560))))
+                    lstItem1.SubItems.Add(StringConverter2.AsString(SessionState.Clean(dr(GetString2(42025)))))
+                    lstItem1.SubItems.Add(StringConverter2.AsString(SessionState.Clean(dr(GetString2(349754)))))
+                    lstItem1.SubItems.Add(StringConverter2.AsString(SessionState.Clean(dr(GetString2(573560)))))
                     Lst.Items.Add(lstItem1)
                 Next
             End If
@@ -166,7 +166,7 @@ Public Class Frm_ErrReport
                     SessionState.ShowError(GetString2(573629) & Path.GetFullPath(dlg.InitialDirectory))
                 Catch ex As Exception
                 End Try
-                SessionState.ShowError(GetString2(573629) & Path.GetFullPath(dlg.InitialDirectory))
+                SessionState.ShowError(GetString2(573629) & dlg.InitialDirectory)
                 dlg.DefaultExt = GetString2(454230)
                 dlg.Filter = GetString2(573654)
                 Dim filePath As String = ""
@@ -222,7 +222,7 @@ Public Class Frm_ErrReport
                     SessionState.ShowError(GetString2(573629) & Path.GetFullPath(dlg.InitialDirectory))
                 Catch ex As Exception
                 End Try
-                SessionState.ShowError(GetString2(573629) & Path.GetFullPath(dlg.InitialDirectory))
+                SessionState.ShowError(GetString2(573629) & dlg.InitialDirectory)
                 dlg.DefaultExt = GetString2(454230)
                 dlg.Filter = GetString2(573654)
                 Dim filePath As String = ""
@@ -723,7 +723,7 @@ Public Class Frm_ErrReport
         End If
 
         If e.KeyCode = GetInt(506336) Or e.KeyCode = GetInt(506340) Then
-            If Lst.SelectedItems(GetInt(506344)).Tag IsNot Nothing Then
+            If Lst.SelectedItems.Count > 0 AndAlso Lst.SelectedItems(GetInt(506344)).Tag IsNot Nothing Then
                 If Lst.SelectedItems(GetInt(506348)).Tag(GetInt(506360)) = GetString2(20197) Then
                     Dim fieldType As String = PopulateFieldType(CStr(Lst.SelectedItems(GetInt(506368)).Tag(GetInt(506380))))
                     Dim FmtTextBox As String = ""
@@ -740,7 +740,7 @@ Public Class Frm_ErrReport
                 End If
             End If
         ElseIf e.KeyCode = GetInt(506420) Or e.KeyCode = GetInt(506424) Then
-            If Lst.SelectedItems(GetInt(506428)).Tag IsNot Nothing Then
+            If Lst.SelectedItems.Count > 0 AndAlso Lst.SelectedItems(GetInt(506428)).Tag IsNot Nothing Then
                 If Lst.SelectedItems(GetInt(506432)).Tag(GetInt(506444)) = GetString2(20197) Then
                     Dim fieldType As String = PopulateFieldType(CStr(Lst.SelectedItems(GetInt(506452)).Tag(GetInt(506464))))
                     Dim FmtTextBox As String = ""
@@ -758,7 +758,7 @@ Public Class Frm_ErrReport
                 End If
             End If
         ElseIf e.KeyCode = GetInt(506508) Or e.KeyCode = GetInt(506512) Or e.KeyCode = GetInt(506516) Then
-            If Lst.SelectedItems(GetInt(506520)).Tag IsNot Nothing Then
+            If Lst.SelectedItems.Count > 0 AndAlso Lst.SelectedItems(GetInt(506520)).Tag IsNot Nothing Then
                 If Lst.SelectedItems(GetInt(506524)).Tag(GetInt(506536)) = GetString2(20197) Then
                     Dim fieldType As String = PopulateFieldType(CStr(Lst.SelectedItems(GetInt(506544)).Tag(GetInt(506556))))
                     Dim FmtTextBox As String = ""
@@ -1123,6 +1123,7 @@ Public Class Frm_ErrReport
                 MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
