@@ -423,6 +423,7 @@ Public Class Frm_ErrorDescription
             ListView1.Sorting = Forms.SortOrder.Ascending
         End If
         LVSort.SetSortIcons(ListView1, iCount, e.Column)
+        iCount = e.Column
 
         ' The column is set before the sorter is assigned, because assigning ListViewItemSorter
         ' re-sorts the list at once.
@@ -471,7 +472,7 @@ Public Class Frm_ErrorDescription
         TaxonomyPath = TaxonomyPath & AppSettings.CompanyId & ".mdb"
 
         Dim calcQuery As String
-        ' An exception anywhere ends the apply without a message. Statements already executed stay
+        ' An exception anywhere ends the apply and shows its message. Statements already executed stay
         ' applied, and DictInsertQue keeps what was queued, so closing still saves the sheet.
         Try
             ' Loops over every row, not only ticked ones. Every type 8 row is deleted from
@@ -641,6 +642,7 @@ Public Class Frm_ErrorDescription
                 Dim msg As DialogResult = BSMessageBox.ShowMessage("Updation Completed Successfully.. !!!", "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
+            Dim msg As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -746,7 +748,7 @@ Public Class Frm_ErrorDescription
         For i As Integer = 0 To ListView1.Items.Count - 1
             currentUID = CInt(Val(ListView1.Items(i).SubItems(12).Text))
             yearID = CInt(Val(ListView1.Items(i).SubItems(13).Text))
-            If previousUID = currentUID Then
+            If i > 0 AndAlso previousUID = currentUID Then
                 ' Both rows take the text chosen by the later row's year id; a year id other than
                 ' 1 or 2 leaves the text unchanged but still colours the rows.
                 If yearID = 1 Then
