@@ -169,8 +169,9 @@ Partial Public Class Frm_Excel
                 End If
             End If
         Catch ex As Exception
-            ' Errors are logged and swallowed, so callers get no signal that rows are missing.
+            ' Errors are logged and then passed on to the caller.
             clsGlobalFuncs.fcExceptionLogs(clsGlobalFuncs.fcHIENCOMMA("Tạo dữ liệu dòng", clsGlobalFuncs.fcExceptionToString(ex)))
+            Throw
         End Try
     End Sub
 
