@@ -275,8 +275,8 @@ Partial Public Class Frm_Excel
 
     Private Function ReadLabelText(ByVal e As Object) As String
         Dim labelText As String = ""
-        ' Here LabelCol is passed directly as the zero-based column index.
-        labelText = Trim(NodeDoublequte(Spreadsheet.ActiveWorksheet.Cells(CType(e, DevExpress.Spreadsheet.Cell).RowIndex, LabelCol).DisplayText))
+        ' Here LabelCol - 1 is passed as the zero-based column index.
+        labelText = Trim(NodeDoublequte(Spreadsheet.ActiveWorksheet.Cells(CType(e, DevExpress.Spreadsheet.Cell).RowIndex, LabelCol - 1).DisplayText))
         Return labelText
     End Function
 
