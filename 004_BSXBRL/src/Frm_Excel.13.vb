@@ -169,6 +169,7 @@ Partial Public Class Frm_Excel
             Dim arp_Id = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(363517), ManifestKeyHolder.GetInt(215392))
             CommandTextSetter.SetText(cmd, ManifestDataHolder.GetString2(363536))
             Dim msi_Admin_save = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetText(cmd), AppSettings.LastMessage, SessionState.GetParameterData(cmd))) > ManifestKeyHolder.GetInt(215396) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(215400) <> 0) = ManifestKeyHolder.GetInt(215404)
+            If Not msi_Admin_save Then MessageBoxHelper.Show(AppSettings.LastMessage, MsgBoxStyle.Critical, Nothing)
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(363738), ExceptionFormatter.FormatMessage(ex)))
@@ -257,8 +258,8 @@ Partial Public Class Frm_Excel
         Next
         TableRefresher.SaveTable(dt_SaveData)
         AddReportRow(key, AppSettings.DefaultDateFormat)
-
         AddReportRow(key, AppSettings.DefaultNumberFormat)
+        AddReportRow(key, AppSettings.DefaultCurrencyFormat)
         CellWriter.SetValue(CellCollectionAccessor.GetCell(Parent.Cells, ManifestKeyHolder.GetInt(215480)), "")
         CellWriter.SetValue(CellCollectionAccessor.GetCell(Parent.Cells, ManifestKeyHolder.GetInt(215484)), "")
         CellWriter.SetValue(CellCollectionAccessor.GetCell(Parent.Cells, ManifestKeyHolder.GetInt(215488)), "")
