@@ -301,6 +301,9 @@ Partial Public Class Frm_Excel
     End Sub
     Private Sub OnCellContentClick(sender As Object, e As DataGridViewCellEventArgs)
 
+        ' A click on a header has no cell to read.
+        If e.RowIndex < 0 Then Return
+
         ' Decimal = Nothing starts at 0.
         Dim d As Decimal = Nothing
         Dim boolvalue As String = ""
