@@ -125,7 +125,7 @@ Partial Public Class Frm_Excel
                 ' so those fields must already hold the intended position when this handler runs.
                 AppHelpers.ContextMenuShower.Show(ContextMenuStrip1, tgv_Taxonomy, _contextMenuX, _columnIndex)
             End If
-        ElseIf CInt(AppHelpers.SingletonHolder0352.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216436) Then
+        ElseIf CInt(AppHelpers.SingletonHolder0352.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216436) AndAlso tgv_Taxonomy.CurrentNode IsNot Nothing Then
             Dim isEditableCell As Object = (AppHelpers.SingletonHolder3743.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216440) And tgv_Taxonomy.CurrentNode.ImageIndex = AppHelpers.EnumLookup.GetInt(216444))
             Dim isSameLevel As Object = (_maxLevel = AppHelpers.EnumLookup.GetInt(216448))
             ' When the combined test fails, _maxLevel is reset instead of RefreshTimer being
