@@ -261,6 +261,7 @@ Partial Public Class Frm_Excel
                         App.SharedInstanceType066.Close(logWriter)
                     End If
                 Catch ex As Exception
+                    App.SessionState.ShowError(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(367924), App.ExceptionFormatter.FormatMessage(ex)))
                 End Try
             Next
             App.SessionState.ShowError(App.ManifestDataHolder.GetString2(368281))
