@@ -146,8 +146,10 @@ Partial Public Class Frm_Excel
             End Try
         Next
 
-        ' This runs outside any Try, so Nodes must hold an entry at this index when the loop ends.
-        Dim bool As Boolean = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(218340)).Expand()
+        ' This runs outside any Try, so the node is expanded only when Nodes holds an entry at this index.
+        If tgv_Taxonomy.Nodes.Count > App.ManifestKeyHolder.GetInt(218340) Then
+            Dim bool As Boolean = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(218340)).Expand()
+        End If
         _isInitialized = App.ManifestKeyHolder.GetInt(218344) <> 0
         ShowDifferenceMessage()
 
