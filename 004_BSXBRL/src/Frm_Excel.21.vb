@@ -35,7 +35,7 @@ Partial Public Class Frm_Excel
                     ' dei_ elements outside this list are blocked: they are skipped entirely
                     ' unless dt_Sql_Temp holds a stored value for them, and they later get no
                     ' footnotes.
-                    If (Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "dei_") = 1 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "DocumentAndEntityInformation") = 0 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "AmendmentFlag") = 0 _
+                    If (Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "dei_") = True And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "DocumentAndEntityInformation") = 0 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "AmendmentFlag") = 0 _
       And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "EntityCommonStockSharesOutstanding") = 0 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "AmendmentDescription") = 0 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "EntityVoluntaryFilers") = 0 And Regex.IsMatch(cls_change_cod.cls_change_name(drrr("elementName")), "EntityFilerCategory") = 0) Then
                         bo_block = 1
                         If frm_main.dt_Sql_Temp.Select("xbrl_elements_id = '" + cls_change_cod.cls_change_str(drrr("xbrl_elements_id")) + "'").Length = 0 Then
