@@ -14,7 +14,7 @@ Partial Public Class Frm_Excel
             If searchtext = "" Then
                 dr_list = dt.Select(CStr("Parent=" & row.Item("ID")), "Order1")
             Else
-                dr_list = dt.Select(CStr("Label like '%" & searchtext & "%' and Parent=" & row.Item("ID")), "Order1")
+                dr_list = dt.Select(CStr("Label like '%" & Replace(searchtext, "'", "''") & "%' and Parent=" & row.Item("ID")), "Order1")
             End If
             For Each row_c As DataRow In dr_list
                 Try
@@ -124,7 +124,7 @@ Partial Public Class Frm_Excel
                                 If Trim(SessionState.Clean(dr.Item("Label"))) <> "" Then
                                     ntr.Cells.Item(2).Value = Trim(SessionState.Clean(dr.Item("Label")))
                                 Else
-                                    ntr.Cells.Item(2).Value = Replace(Replace(Replace(Replace(Replace(Trim(SessionState.Clean(ntr.Cells.Item(1).Value)), "table.", ""), "styles.", ""), ".Text", ""), ".description", ""), "Impairments", "")
+                                    ntr.Cells.Item(2).Value = Replace(Replace(Replace(Replace(Replace(Trim(SessionState.Clean(ntr.Cells.Item(1).Value)), "table.", ""), "styles.", ""), ".text", ""), ".description", ""), "impairments", "")
                                 End If
                             Else
                                 If LCase(Trim(SessionState.Clean(row_c.Item("Balance")))) = "debit" Then
@@ -141,7 +141,7 @@ Partial Public Class Frm_Excel
                                 ntr.Tag.Add(row_c.Item("Type"))
                                 ntr.Tag.Add(row_c.Item("Balance"))
                                 ntr.Tag.Add(0)
-                                ntr.Cells.Item(2).Value = Replace(Replace(Replace(Replace(Replace(Trim(SessionState.Clean(ntr.Cells.Item(1).Value)), "table.", ""), "styles.", ""), ".Text", ""), ".description", ""), "Impairments", "")
+                                ntr.Cells.Item(2).Value = Replace(Replace(Replace(Replace(Replace(Trim(SessionState.Clean(ntr.Cells.Item(1).Value)), "table.", ""), "styles.", ""), ".text", ""), ".description", ""), "impairments", "")
                             End If
                             LoadNodeValue(ntr)
                         End If
