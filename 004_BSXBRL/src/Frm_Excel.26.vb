@@ -390,6 +390,7 @@ Partial Public Class Frm_Excel
             End If
             ' An empty selection adds no nodes, and the call returns with nothing logged.
             Dim rowsToAdd As DataRow() = childRows
+            Dim conceptDirty As Boolean = _isDirty
             For rowIndex As Integer = App.ManifestKeyHolder.GetInt(224256) To rowsToAdd.Length - 1 Step App.ManifestKeyHolder.GetInt(225072)
                 Dim childRow As DataRow = rowsToAdd(rowIndex)
                 ' An exception in the counting, logging or recursion below skips the rest of this
@@ -398,10 +399,10 @@ Partial Public Class Frm_Excel
                 Try
                     ' _isDirty is a form field, not a local. The recursive call further down can
                     ' set it again for a child concept that passes the GetString2(79502) test, so
-                    ' siblings handled after that call are filtered with the value the last such
-                    ' descendant left, not the one set for this concept. The text tested here is
+                    ' siblings are filtered with conceptDirty, the value copied for this concept
+                    ' before the loop. The text tested here is
                     ' also one of the patterns stripped from the cell value further down.
-                    If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(218134)) And (If(_isDirty, 1, 0) = App.ManifestKeyHolder.GetInt(224260)) Then
+                    If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(218134)) And (If(conceptDirty, 1, 0) = App.ManifestKeyHolder.GetInt(224260)) Then
                         Continue For
                     End If
                     Dim isSpecialRow As Boolean = (App.ManifestKeyHolder.GetInt(224264) And &HFF) <> 0
@@ -601,9 +602,9 @@ Partial Public Class Frm_Excel
                         ' keep what LoadNodeValue and the styling left. In the list path, by
                         ' contrast, the blanking is done for every item.
                         If Not isSpecialRow Then
-                            ' A failure while blanking or totalling is swallowed here. The cells
-                            ' keep any partial sum already written, and the row is still counted,
-                            ' logged and recursed into.
+                            ' A failure while blanking or totalling is swallowed here. Any partial
+                            ' sum already written is cleared from the total cells, and the row is
+                            ' still counted, logged and recursed into.
                             Try
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224836)), "")
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224840)), "")
@@ -661,6 +662,8 @@ Partial Public Class Frm_Excel
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224976)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224980))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
                                 Next
                             Catch ex As Exception
+                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224948)), "")
+                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224976)), "")
                             End Try
                         End If
                     Catch ex As Exception
