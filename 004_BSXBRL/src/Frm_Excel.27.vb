@@ -23,6 +23,7 @@ Partial Public Class Frm_Excel
                 node.Cells(ManifestKeyHolder.GetInt(225100)).Value = ""
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
@@ -160,10 +161,11 @@ Partial Public Class Frm_Excel
                 End If
             End If
             ' Save and sync run once, after all refreshes. An exception before this point is
-            ' swallowed, and nothing is saved.
+            ' reported, and nothing is saved.
             SaveTaxonomyData()
             SyncNodeRows(tgv_Taxonomy.CurrentNode)
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
@@ -225,7 +227,7 @@ Partial Public Class Frm_Excel
                     Next
                     ' This save happens inside the loop. Deletions from rows handled before an
                     ' exception have already been passed to SaveTable, even though the catch
-                    ' at the end hides the failure.
+                    ' at the end reports the failure.
                     TableRefresher.SaveTable(dt_SaveData)
                 Next
                 ' This cell is emptied even when no taxonomy row matched.
@@ -329,6 +331,7 @@ Partial Public Class Frm_Excel
             ' All period arguments are empty here, so SaveNodeRows receives no period value.
             SaveNodeRows(node, value, "", "", "")
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
