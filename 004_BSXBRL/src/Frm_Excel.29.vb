@@ -100,7 +100,7 @@ Partial Public Class Frm_Excel
 
                 Dim linkedSameAsNode = FindNodeByPath(CStr(linkedRows(ManifestKeyHolder.GetInt(227008))(ManifestDataHolder.GetString2(12743))))
                 Dim linkedSectionNode = FindNodeByPath(CStr(linkedRows(ManifestKeyHolder.GetInt(227012))(ManifestDataHolder.GetString2(12887))))
-                If node IsNot Nothing AndAlso (App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227016)).Value)), "", ManifestKeyHolder.GetInt(227020) <> 0) = ManifestKeyHolder.GetInt(227024) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227028)).Value)), "", ManifestKeyHolder.GetInt(227032) <> 0) = ManifestKeyHolder.GetInt(227036) And App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227040)).Value)), "", ManifestKeyHolder.GetInt(227044) <> 0) = ManifestKeyHolder.GetInt(227048) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227052)).Value)), "", ManifestKeyHolder.GetInt(227056) <> 0) = ManifestKeyHolder.GetInt(227060)) Then
+                If linkedSameAsNode IsNot Nothing AndAlso (App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227016)).Value)), "", ManifestKeyHolder.GetInt(227020) <> 0) = ManifestKeyHolder.GetInt(227024) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227028)).Value)), "", ManifestKeyHolder.GetInt(227032) <> 0) = ManifestKeyHolder.GetInt(227036) And App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227040)).Value)), "", ManifestKeyHolder.GetInt(227044) <> 0) = ManifestKeyHolder.GetInt(227048) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227052)).Value)), "", ManifestKeyHolder.GetInt(227056) <> 0) = ManifestKeyHolder.GetInt(227060)) Then
                     ToggleNodeFontFallback(linkedSectionNode)
                     If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSectionNode)(ManifestKeyHolder.GetInt(227072))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227076) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSectionNode)(ManifestKeyHolder.GetInt(227088))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227092) Or linkedSectionNode.HasChildren Then
                         linkedSectionNode.Cells(ManifestKeyHolder.GetInt(227096)).Style.BackColor = SingletonHolder2922.CreateDefault()
@@ -115,8 +115,8 @@ Partial Public Class Frm_Excel
                     End If
                     Exit Sub
                 End If
-                If node Is Nothing Then
-                    ReconcileGridNodes(linkedSectionNode, linkedSameAsNode)
+                If linkedSameAsNode Is Nothing Then
+                    ReconcileGridNodes(linkedSectionNode, node)
                     Exit Sub
                 End If
                 ToggleNodeFont(linkedSameAsNode)
