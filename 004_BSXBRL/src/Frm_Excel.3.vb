@@ -94,6 +94,7 @@ Partial Public Class Frm_Excel
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show("重排节点错误: " & ex.Message)
             End Try
         End If
     End Sub
