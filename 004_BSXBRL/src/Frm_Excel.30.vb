@@ -154,7 +154,9 @@ Partial Public Class Frm_Excel
                         ' parentNode stays the same. That node is therefore reconciled and
                         ' coloured against the original parent, and its totals and cell
                         ' amounts are recomputed from scratch.
-                        node = FindNodeByPath(nextPath)
+                        Dim nextNode As TreeGridNode = FindNodeByPath(nextPath)
+                        If nextNode Is node Then Exit Do
+                        node = nextNode
                         Continue Do
                     End If
 
