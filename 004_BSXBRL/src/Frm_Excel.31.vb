@@ -219,9 +219,9 @@ Partial Public Class Frm_Excel
                 ' column secondNode used.
                 Dim detailNode As AdvancedDataGridView.TreeGridNode = FindNodeByPath(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(detailRows(ManifestKeyHolder.GetInt(228504)), ManifestDataHolder.GetString2(12743)))))
                 Dim ownerNode As AdvancedDataGridView.TreeGridNode = FindNodeByPath(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(detailRows(ManifestKeyHolder.GetInt(228508)), ManifestDataHolder.GetString2(12887)))))
-                ' This guard tests e, not the nodes found above. Emptiness is checked on
+                ' This guard tests detailNode, not ownerNode. Emptiness is checked on
                 ' detailNode and e, while ownerNode and detailNode are the ones restyled.
-                If e IsNot Nothing Then
+                If detailNode IsNot Nothing Then
                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228512)))))), "", ManifestKeyHolder.GetInt(228516) <> 0) = ManifestKeyHolder.GetInt(228520) And
                         App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228524)))))), "", ManifestKeyHolder.GetInt(228528) <> 0) = ManifestKeyHolder.GetInt(228532) And
                         App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228536)))))), "", ManifestKeyHolder.GetInt(228540) <> 0) = ManifestKeyHolder.GetInt(228544) And
@@ -255,9 +255,10 @@ Partial Public Class Frm_Excel
                         Return
                     End If
                 End If
-                ' ReconcileGridNodes receives ownerNode first and detailNode second here.
-                If e Is Nothing Then
-                    ReconcileGridNodes(ownerNode, detailNode)
+                ' Without detailNode, ReconcileGridNodes receives ownerNode first and e second,
+                ' as the parent branch does.
+                If detailNode Is Nothing Then
+                    ReconcileGridNodes(ownerNode, e)
                     Return
                 End If
                 ToggleNodeFont(detailNode)
