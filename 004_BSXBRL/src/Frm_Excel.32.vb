@@ -302,6 +302,7 @@ Partial Public Class Frm_Excel
             ' Runs even when the dialog closes without a change.
             ReloadTaxonomy3()
         Catch ex As Exception
+            Dim Adt_msg As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -336,6 +337,7 @@ Partial Public Class Frm_Excel
             End If
             ReloadTaxonomy3()
         Catch ex As Exception
+            Dim Adt_msg As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
