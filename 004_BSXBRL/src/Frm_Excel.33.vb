@@ -140,6 +140,7 @@ Partial Public Class Frm_Excel
                 End If
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
@@ -211,6 +212,7 @@ Partial Public Class Frm_Excel
 
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
 
     End Sub
@@ -223,6 +225,7 @@ Partial Public Class Frm_Excel
                 Dim dlgResult As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
@@ -305,7 +308,7 @@ Partial Public Class Frm_Excel
             Dim dlgResult As DialogResult
             Dim fr As New Frm_NewSelectNodeNew
             With fr
-                .SendOption(AppSettings.ExportData, ChrW(e.KeyData).ToString, dt_taxonomy)
+                .SendOption(AppSettings.ExportData, ChrW(e.KeyCode).ToString, dt_taxonomy)
             End With
             fr.Location = New Point(Spreadsheet.Location)
             dlgResult = fr.ShowDialog
