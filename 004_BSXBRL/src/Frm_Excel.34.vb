@@ -55,7 +55,7 @@ Partial Public Class Frm_Excel
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -75,7 +75,7 @@ Partial Public Class Frm_Excel
                 SessionState.ToStr(CStr(child.Cells(ManifestKeyHolder.GetInt(230128)).Value & ManifestDataHolder.GetString2(378962)), ManifestKeyHolder.GetInt(230132), ManifestKeyHolder.GetInt(230136))
 
                 If chk = False Then
-                    Dim i As Integer = _linkedItems.IndexOf(child)
+                    Dim i As Integer = _linkedItems.Add(child)
                     chk = True
                 End If
 
@@ -139,10 +139,11 @@ Partial Public Class Frm_Excel
             Dim selIndex As Integer = ManifestKeyHolder.GetInt(230304)
             Try
                 If File.Exists(Application.StartupPath & ManifestDataHolder.GetString2(367195)) Then
-                    Dim reader As StreamReader = New StreamReader(Application.StartupPath & ManifestDataHolder.GetString2(367195))
-                    ' Val of a non-numeric line yields 0.
-                    selIndex = CInt(Val(SessionState.Clean(reader.ReadLine())))
-                    reader.Close()
+                    Using reader As StreamReader = New StreamReader(Application.StartupPath & ManifestDataHolder.GetString2(367195))
+                        ' Val of a non-numeric line yields 0.
+                        selIndex = CInt(Val(SessionState.Clean(reader.ReadLine())))
+                        reader.Close()
+                    End Using
                 End If
             Catch ex As Exception
                 selIndex = ManifestKeyHolder.GetInt(230308)
@@ -332,7 +333,7 @@ Partial Public Class Frm_Excel
             Dim celval As Decimal = 0
             Dim celval1 As Decimal = 0
             Dim celval2 As Decimal = 0
-            Dim bcheck As Object = True
+            Dim bcheck As Object = False
 
             snode.Cells(3).Value = ""
             snode.Cells(12).Value = ""
