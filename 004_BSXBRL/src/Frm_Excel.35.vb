@@ -139,10 +139,10 @@ Partial Public Class Frm_Excel
                             ' dt_tmp2 yields one set of subtotal rows.
                             Dim dt_tmp2 As DataTable = App.SingletonHolder178.ToTable(dt_tmp, CBool(App.ManifestKeyHolder.GetInt(231104)), New String() {App.ManifestDataHolder.GetString2(135666), App.ManifestDataHolder.GetString2(362086)})
 
-                            ' Any exception inside this loop ends the loop without a message,
-                            ' including indexing an empty Select result at the element lookup
-                            ' below. Rows already added to dt_SaveData and _sourceTable stay. The
-                            ' two calls after End Try still run on node_min.
+                            ' Any exception inside this loop ends the loop and is logged, including
+                            ' indexing an empty Select result at the element lookup below. Rows
+                            ' already added to dt_SaveData and _sourceTable stay. The two calls
+                            ' after End Try then do not run on node_min.
                             Try
                                 For Each dr_tmp1 As DataRow In App.RowCollectionProvider.GetRows(dt_tmp2)
                                     ' These totals restart for every dt_tmp2 row. If no sub-item
@@ -186,6 +186,7 @@ Partial Public Class Frm_Excel
                                     st1_tmp = App.StringReplacer.Replace(App.KeyConverter.ToKey(App.StringJoiner.Join(st1_tmp_kj, App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node_min), New Object() {App.ManifestKeyHolder.GetInt(231156)}, Nothing))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultDateFormat)
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultNumberFormat)
+                                    AddReportRow(st1_tmp, App.AppSettings.DefaultCurrencyFormat)
 
                                     '数据更新
                                     Dim new_ele As DataRow = App.SingletonHolder4402.NewRow(dt_SaveData)
@@ -229,6 +230,8 @@ Partial Public Class Frm_Excel
                                     Call App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
                                 Next
                             Catch ex As Exception
+                                App.SessionState.ShowError(ex.Message)
+                                Return
                             End Try
                             ' This must run after the rows above are appended. LoadNodeCells sums
                             ' node_min's entries from dt_SaveData and would otherwise miss the new
