@@ -150,8 +150,8 @@ Partial Public Class Frm_Excel
 
             Using fs As FileStream = FileOpener.Open(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)), CType(ManifestKeyHolder.GetInt(231884), FileMode))
                 SingletonHolder2593.SaveDocument(Spreadsheet, fs, DevExpress.Spreadsheet.DocumentFormat.Xlsx)
-                ProcessStarter.Start(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))
             End Using
+            ProcessStarter.Start(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))
         End If
     End Sub
     ''' <summary>
@@ -345,6 +345,7 @@ Partial Public Class Frm_Excel
                 End If
             End If
         Catch ex As Exception
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
