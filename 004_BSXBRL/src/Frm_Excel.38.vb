@@ -167,8 +167,8 @@ Partial Public Class Frm_Excel
     ''' <summary>
     ''' Clears a node's stored data. For each export row whose prefix column matches the node's
     ''' value, it may clear a linked cell, appends three rows to _sourceTable, and deletes and saves
-    ''' the node's rows in dt_SaveData. Exceptions are swallowed, so rows added before a failure
-    ''' remain.
+    ''' the node's rows in dt_SaveData. Exceptions are shown to the user, and rows added before a
+    ''' failure remain.
     ''' </summary>
     Private Sub ClearNodeData(dg As AdvancedDataGridView.TreeGridNode)
         Try
@@ -258,6 +258,7 @@ Partial Public Class Frm_Excel
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(dg.Cells, App.ManifestKeyHolder.GetInt(232700)), "")
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -288,13 +289,14 @@ Partial Public Class Frm_Excel
 
     End Sub
     ''' <summary>
-    ''' Any error from LoadDataSetFromServer is swallowed, so a failed reload leaves the current
-    ''' data and shows no message.
+    ''' Any error from LoadDataSetFromServer is shown in a message, and a failed reload leaves the
+    ''' current data.
     ''' </summary>
     Private Sub OnSafeRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
             LoadDataSetFromServer()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
