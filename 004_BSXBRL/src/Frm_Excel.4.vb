@@ -51,19 +51,24 @@ Partial Public Class Frm_Excel
 
                         If Not childNode Is Nothing Then
                             ' A child whose Tag cannot be turned into a Double is caught here,
-                            ' so the other children are still summed. If only a later cell
-                            ' fails, the amounts already added for that child stay in the
-                            ' totals.
+                            ' so the other children are still summed. A child's amounts are
+                            ' added to the totals only after all three cells have converted.
                             Try
                                 '符号を確認する
                                 If SessionState.Clean(childRow.Item(ManifestDataHolder.GetString2(219702))) = 1 Then
-                                    initialDebitSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206988)).Tag)
-                                    debitSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206992)).Tag)
-                                    creditSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206996)).Tag)
+                                    Dim childInitial As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206988)).Tag)
+                                    Dim childDebit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206992)).Tag)
+                                    Dim childCredit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(206996)).Tag)
+                                    initialDebitSum += childInitial
+                                    debitSum += childDebit
+                                    creditSum += childCredit
                                 ElseIf SessionState.Clean(childRow.Item(ManifestDataHolder.GetString2(219702))) = -1 Then
-                                    initialDebitSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207008)).Tag)
-                                    debitSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207012)).Tag)
-                                    creditSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207016)).Tag)
+                                    Dim childInitial As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207008)).Tag)
+                                    Dim childDebit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207012)).Tag)
+                                    Dim childCredit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207016)).Tag)
+                                    initialDebitSum -= childInitial
+                                    debitSum -= childDebit
+                                    creditSum -= childCredit
                                 End If
                             Catch ex As Exception
                             End Try
@@ -81,9 +86,9 @@ Partial Public Class Frm_Excel
                         End If
                     Next
 
-                    ' creditSum is not tested here. With opening 0, period debit 0, credit 50
-                    ' and no input flag, the cells are cleared and the saved rows are removed.
-                    If Not initialDebitSum = 0 Or Not debitSum = 0 Or flg Then
+                    ' The cells are cleared and the saved rows are removed only when all three
+                    ' sums are zero and no input flag is set.
+                    If Not initialDebitSum = 0 Or Not debitSum = 0 Or Not creditSum = 0 Or flg Then
                         matTreeNode.Cells(ManifestKeyHolder.GetInt(207132)).Value = initialDebitSum
                         matTreeNode.Cells(ManifestKeyHolder.GetInt(207136)).Value = debitSum
                         matTreeNode.Cells(ManifestKeyHolder.GetInt(207140)).Value = creditSum
@@ -183,26 +188,33 @@ Partial Public Class Frm_Excel
                         Dim childNode As AdvancedDataGridView.TreeGridNode = FindNodeByPath(CStr(dt_taxonomy.Select(ManifestDataHolder.GetString2(28307) & SessionState.ToStr(childParentId) & ManifestDataHolder.GetString2(28143) & SessionState.ToStr(taxrItemNo) & ManifestDataHolder.GetString2(359900) & jtiTaxNo & ManifestDataHolder.GetString2(12688))(0).Item(ManifestDataHolder.GetString2(21113))))
 
                         If Not childNode Is Nothing Then
-                            ' Here a single Try covers both the sums and the input check. A
-                            ' conversion error therefore also skips the flag for that child.
+                            ' The Try covers only the sums, so a conversion error does not
+                            ' skip the input check for that child. As in the first phase, a
+                            ' child's amounts are added only after all three cells converted.
                             Try
                                 '符号を確認する
                                 If SessionState.Clean(childRow.Item(ManifestDataHolder.GetString2(219702))) = 1 Then
-                                    initialDebitSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207768)).Tag)
-                                    debitSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207772)).Tag)
-                                    creditSum += CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207776)).Tag)
+                                    Dim childInitial As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207768)).Tag)
+                                    Dim childDebit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207772)).Tag)
+                                    Dim childCredit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207776)).Tag)
+                                    initialDebitSum += childInitial
+                                    debitSum += childDebit
+                                    creditSum += childCredit
                                 ElseIf SessionState.Clean(childRow.Item(ManifestDataHolder.GetString2(219702))) = -1 Then
-                                    initialDebitSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207788)).Tag)
-                                    debitSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207792)).Tag)
-                                    creditSum -= CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207796)).Tag)
-                                End If
-
-                                '入力項目フラグチェック
-                                If dt_SaveData.Select(ManifestDataHolder.GetString2(13509) & SessionState.ToKeyText(childNode.Tag(ManifestKeyHolder.GetInt(207808))) & ManifestDataHolder.GetString2(12688)).Length > 0 Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207816)).Tag)) = "" Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207828)).Tag)) = "" Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207840)).Tag)) = "" Then
-                                    inputFlg = True
+                                    Dim childInitial As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207788)).Tag)
+                                    Dim childDebit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207792)).Tag)
+                                    Dim childCredit As Double = CDbl(childNode.Cells(ManifestKeyHolder.GetInt(207796)).Tag)
+                                    initialDebitSum -= childInitial
+                                    debitSum -= childDebit
+                                    creditSum -= childCredit
                                 End If
                             Catch ex As Exception
                             End Try
+
+                            '入力項目フラグチェック
+                            If dt_SaveData.Select(ManifestDataHolder.GetString2(13509) & SessionState.ToKeyText(childNode.Tag(ManifestKeyHolder.GetInt(207808))) & ManifestDataHolder.GetString2(12688)).Length > 0 Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207816)).Tag)) = "" Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207828)).Tag)) = "" Or Not StringConverter2.AsString(SessionState.Clean(childNode.Cells(ManifestKeyHolder.GetInt(207840)).Tag)) = "" Then
+                                inputFlg = True
+                            End If
                         End If
                     End If
                 Next
@@ -226,7 +238,7 @@ Partial Public Class Frm_Excel
 
                         If Not targetNode Is Nothing Then
 
-                            ' Unlike the first phase, a nonzero creditSum on its own is enough
+                            ' As in the first phase, a nonzero creditSum on its own is enough
                             ' to keep the values.
                             If Not initialDebitSum = 0 Or Not debitSum = 0 Or Not creditSum = 0 Or inputFlg Then
                                 targetNode.Cells(ManifestKeyHolder.GetInt(208032)).Value = initialDebitSum
@@ -253,6 +265,7 @@ Partial Public Class Frm_Excel
                             Else
                                 targetNode.Cells(ManifestKeyHolder.GetInt(208292)).Value = ""
                                 targetNode.Cells(ManifestKeyHolder.GetInt(208296)).Value = ""
+                                targetNode.Cells(ManifestKeyHolder.GetInt(208040)).Value = ""
 
                                 _sourceTable.Rows.Add("", targetNode.Tag(ManifestKeyHolder.GetInt(208320)), "", "", AppSettings.DefaultDateFormat)
                                 _sourceTable.Rows.Add("", targetNode.Tag(ManifestKeyHolder.GetInt(208356)), "", "", AppSettings.DefaultNumberFormat)
