@@ -124,7 +124,7 @@ Partial Public Class Frm_Excel
                             End If
                         Next
                     End If
-                    If (Parenttgn_10 < 0 Or Parenttgn_15) And (CStr(ParentTgn.Cells(1).Value).ToUpper = UCase("") Or CStr(ParentTgn.Cells(5).Value).ToUpper = UCase("")) Then
+                    If (Parenttgn_10 < 0 Or Parenttgn_15 < 0) And (CStr(ParentTgn.Cells(1).Value).ToUpper = UCase("") Or CStr(ParentTgn.Cells(5).Value).ToUpper = UCase("")) Then
                         ' The parent is only changed when at least one child row was counted.
                         If arr.Count > 0 Then
                             ParentTgn.Cells(2).Value = ""
@@ -143,9 +143,9 @@ Partial Public Class Frm_Excel
                             Next
                         End If
                     ElseIf arr.Count > 0 Then
-                        ' A zero first-period sum blanks all three cells, even when the other
-                        ' periods are not zero. For example, 0 and 400 both come out blank.
-                        If Parenttgn_10 <> 0 Then
+                        ' The three cells are blanked only when every period sum is zero. For
+                        ' example, 0 and 400 are both written.
+                        If Parenttgn_10 <> 0 Or Parenttgn_15 <> 0 Or Parenttgn_20 <> 0 Then
                             ParentTgn.Cells(2).Value = Parenttgn_10.ToString()
                             ParentTgn.Cells(4).Value = Parenttgn_15.ToString()
                             ParentTgn.Cells(6).Value = Parenttgn_20.ToString()
