@@ -32,6 +32,9 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Function LookupValue(ByVal elementCode As String, ByVal dataValue As String, Optional ByVal columnNo As String = "", Optional ByVal typeKind As String = "") As Object
         Try
+            elementCode = Replace(elementCode, "'", "''")
+            dataValue = Replace(dataValue, "'", "''")
+            columnNo = Replace(columnNo, "'", "''")
             If columnNo <> "" Then
 
                 If AppSettings.ExportData.Tables("Excel_Map").Select("Column_NO='" & columnNo & "' AND Data_Value='" & dataValue & "'").Length > 0 Then
@@ -166,9 +169,9 @@ Partial Public Class Frm_Excel
 
             ' With auto-tag on, only mappings of the Original type kind count toward the node.
             If chk_AutoTag.Checked Then
-                oRow = AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & CStr(currentNode.Tag(1)) & "' AND Type_Kind=" & AppSettings.Original)
+                oRow = AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & CStr(currentNode.Tag(1)).Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Original)
             Else
-                oRow = AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & CStr(currentNode.Tag(1)) & "'")
+                oRow = AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & CStr(currentNode.Tag(1)).Replace("'", "''") & "'")
             End If
 
             If isCellTagged And oRow.Length > 0 Then
@@ -228,7 +231,7 @@ Partial Public Class Frm_Excel
 
             End Try
 
-            If node.Tag(1) = path Then
+            If node IsNot Nothing AndAlso node.Tag(1) = path Then
                 Return node
             Else
                 Return Nothing
@@ -242,6 +245,7 @@ Partial Public Class Frm_Excel
 
             If AppSettings.ExportData.Tables("COMT_CellType").Select("Cell_No='" & BuildCellReference(cell) & "'").Length > 0 Then
                 Dim node As TreeGridNode = Nothing
+                Dim sourceRowsAdded As Boolean = False
 
                 For Each oRow As DataRow In AppSettings.ExportData.Tables("COMT_CellType").Select("Cell_No='" & BuildCellReference(cell) & "'")
 
@@ -262,18 +266,21 @@ Partial Public Class Frm_Excel
 
                     ' Column 2 is recomputed as the highest remaining Column_Name among Original
                     ' rows for this path. It is blank when none remain.
-                    node.Cells(2).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath & "' AND Type_Kind=" & AppSettings.Original))
+                    node.Cells(2).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Original))
 
                     ' The column 4 flag is cleared only when it was 1 and no Original mapping is
                     ' left for the path.
-                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath & "' AND Type_Kind=" & AppSettings.Original).Length = 0 Then
+                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Original).Length = 0 Then
                         node.Cells(4).Value = ""
                     End If
 
                     ' One empty source row is added per type kind, so the cell reappears as
                     ' unmapped for both.
-                    _sourceTable.Rows.Add(New Object() {BuildCellReference(cell), "", "", "", AppSettings.Original})
-                    _sourceTable.Rows.Add(New Object() {BuildCellReference(cell), "", "", "", AppSettings.Current})
+                    If Not sourceRowsAdded Then
+                        _sourceTable.Rows.Add(New Object() {BuildCellReference(cell), "", "", "", AppSettings.Original})
+                        _sourceTable.Rows.Add(New Object() {BuildCellReference(cell), "", "", "", AppSettings.Current})
+                        sourceRowsAdded = True
+                    End If
 
                     For Each dr As DataRow In dt_SaveData.Select("Cell_No='" & BuildCellReference(cell) & "'")
                         dr.Delete()
@@ -307,15 +314,15 @@ Partial Public Class Frm_Excel
 
                     End If
 
-                Next oRow
+                    ' This runs for every row, as in the offset block below.
+                    SyncNodeRows(node)
 
-                ' This runs once, after the loop, for the last node found. The offset block below
-                ' instead runs it for every row.
-                SyncNodeRows(node)
+                Next oRow
 
             End If
 
             If AppSettings.ExportData.Tables("COMT_CellType").Select("Cell_No='" & BuildOffsetCellReference1(cell) & "'").Length > 0 Then
+                Dim offsetRowsAdded As Boolean = False
 
                 For Each oRowA As DataRow In AppSettings.ExportData.Tables("COMT_CellType").Select("Cell_No='" & BuildOffsetCellReference1(cell) & "'")
 
@@ -334,15 +341,18 @@ Partial Public Class Frm_Excel
 
                     ' The offset reference is tracked under the Current type kind. When its flag
                     ' is cleared, column 3 is emptied as well.
-                    node.Cells(2).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath & "' AND Type_Kind=" & AppSettings.Current))
+                    node.Cells(3).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Current))
 
-                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath & "' AND Type_Kind=" & AppSettings.Current).Length = 0 Then
+                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Current).Length = 0 Then
                         node.Cells(4).Value = ""
                         node.Cells(3).Value = ""
                     End If
 
-                    _sourceTable.Rows.Add(New Object() {BuildOffsetCellReference1(cell), "", "", "", AppSettings.Original})
-                    _sourceTable.Rows.Add(New Object() {BuildOffsetCellReference1(cell), "", "", "", AppSettings.Current})
+                    If Not offsetRowsAdded Then
+                        _sourceTable.Rows.Add(New Object() {BuildOffsetCellReference1(cell), "", "", "", AppSettings.Original})
+                        _sourceTable.Rows.Add(New Object() {BuildOffsetCellReference1(cell), "", "", "", AppSettings.Current})
+                        offsetRowsAdded = True
+                    End If
 
                     For Each dr As DataRow In dt_SaveData.Select("Cell_No='" & BuildOffsetCellReference1(cell) & "'")
                         dr.Delete()
@@ -391,12 +401,12 @@ Partial Public Class Frm_Excel
                 ReloadTaxonomy2()
                 MessageBox.Show("Saved successfully.", "Message")
             Else
-                ' AppSettings.ConnectionStatus is shown as the message. Exceptions end the method
-                ' without any message.
+                ' AppSettings.ConnectionStatus is shown as the message. Exceptions show their own
+                ' message.
                 MessageBox.Show(AppSettings.ConnectionStatus, "Message")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Message")
         End Try
     End Sub
 
