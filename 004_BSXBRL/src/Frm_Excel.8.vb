@@ -102,11 +102,13 @@ Partial Public Class Frm_Excel
                             If kod._SaveFlg Then
                                 OpenConditionalTags(CStr(dr(App.ManifestDataHolder.GetString2(361113))))
                             End If
+                            kod.Dispose()
                         End If
                     End If
                 Next
             End If
         Catch ex As Exception
+            Dim em As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -126,7 +128,7 @@ Partial Public Class Frm_Excel
 L201:
         ' With fewer than two collected ids, _elementNodes stays empty and the context menu has no
         ' items.
-        If _indexList.Count > 1 Then
+        If coo < _indexList.Count Then
             Dim df As Integer = CInt(_indexList(coo))
 L202:
             rowbh = _
@@ -303,11 +305,11 @@ L3:
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.EnumLookup.GetInt(212328), App.EnumLookup.GetInt(212332))
                     ' FileMode.Create overwrites an earlier file for the same Pid. The stream must
                     ' be closed before the path is read back on the next line.
-                    Dim ms As System.IO.FileStream = New System.IO.FileStream( _
+                    Using ms As System.IO.FileStream = New System.IO.FileStream( _
                         CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
-                    Dim docbyte As Byte() = rw("Value")
-                    ms.Write(docbyte, 0, docbyte.Length)
-                    ms.Close()
+                        Dim docbyte As Byte() = rw("Value")
+                        ms.Write(docbyte, 0, docbyte.Length)
+                    End Using
                     Dim tempr As String = App.SessionState.addo(App.Base64Encoder.vzx( _
                         CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
@@ -321,11 +323,11 @@ L3:
             App.TextNormalizer.Normalize(CStr(rw("MimeType"))) = App.ManifestDataHolder.GetString2(275017) Or _
                      App.TextNormalizer.Normalize(CStr(rw("MimeType"))) = App.ManifestDataHolder.GetString2(38302) Then
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.EnumLookup.GetInt(212380), App.EnumLookup.GetInt(212384))
-                    Dim ms As System.IO.FileStream = New System.IO.FileStream( _
+                    Using ms As System.IO.FileStream = New System.IO.FileStream( _
                         CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
-                    Dim docbyte As Byte() = rw("Value")
-                    ms.Write(docbyte, 0, docbyte.Length)
-                    ms.Close()
+                        Dim docbyte As Byte() = rw("Value")
+                        ms.Write(docbyte, 0, docbyte.Length)
+                    End Using
                     Dim tempr As String = App.SessionState.addo(App.Base64Encoder.vzx( _
                         CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
