@@ -198,6 +198,7 @@ Partial Public Class Frm_Excel
                 End If
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
