@@ -58,9 +58,9 @@ Partial Public Class Frm_FillTypedTable
     End Sub
 
     ''' <summary>
-    ''' Returns True when a sign-marked row disagrees with a "#ROW#" cell. The first mismatch
-    ''' selects that cell, shows a message and stops the scan. If an exception is thrown before the
-    ''' result is assigned, False comes back.
+    ''' Returns True when a label cell is not numeric or a sign-marked row disagrees with a
+    ''' "#ROW#" cell. The first mismatch selects that cell, shows a message and stops the scan.
+    ''' If an exception is thrown before the result is assigned, False comes back.
     ''' </summary>
     Private Function ScanSpreadsheetCells() As Boolean
 
@@ -75,7 +75,7 @@ Partial Public Class Frm_FillTypedTable
                         ' Row 12 holds the markers; matching ignores case.
                         If UCase(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(counter + rowCounter) & "12").Value)).Contains(UCase("#LABEL#")) Then
                             Dim FormulaSign As String = ""
-                            If VarType(Val(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(counter + rowCounter) & ClmCounter.ToString).Formula))) = VariantType.Double Then
+                            If IsNumeric(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(counter + rowCounter) & ClmCounter.ToString).Formula)) Then
                                 ' Only the first character of the label cell's formula is kept as
                                 ' the sign.
                                 FormulaSign = Mid(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(counter + rowCounter) & ClmCounter.ToString).Formula), 1, 1)
