@@ -99,6 +99,7 @@ Partial Public Class Frm_FillTypedTable
                     actRowIndex += 1
                 Next rowdt
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf _reportType = "Typed" Then
             Try
@@ -154,6 +155,7 @@ Partial Public Class Frm_FillTypedTable
                     actRowIndex += 1
                 Next rowdt
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
 
