@@ -81,6 +81,9 @@ Partial Public Class Frm_FillTypedTable
                             End If
                         Next
                     Catch ex As Exception
+                        SessionState.EndWait()
+                        MessageDisplayer.Show(ex.Message)
+                        Exit Sub
                     End Try
                     SessionState.ToStr(ManifestDataHolder.GetString2(140710), EnumLookup.GetInt(113880), EnumLookup.GetInt(113884))
                     Try
@@ -89,6 +92,9 @@ Partial Public Class Frm_FillTypedTable
                         UpdateSheetRules()
                         RefreshSheetLayout()
                     Catch ex As Exception
+                        SessionState.EndWait()
+                        MessageDisplayer.Show(ex.Message)
+                        Exit Sub
                     End Try
                     SessionState.EndWait()
                     MessageDisplayer.Show(ManifestDataHolder.GetString2(140735))
@@ -135,6 +141,7 @@ Partial Public Class Frm_FillTypedTable
                             sequence = sequence + EnumLookup.GetInt(113944)
                         Next
                     Catch ex As Exception
+                        MessageDisplayer.Show(ex.Message)
                     End Try
                 End If
             End If
@@ -148,27 +155,32 @@ Partial Public Class Frm_FillTypedTable
         Dim bodyBytes As Byte() = TextEncoder.GetBytes(Utf8Provider.GetEncoding(), body)
         ContentTypeSetter.SetContentType(request, ManifestDataHolder.GetString2(141816))
         Dim requestStream As Stream = RequestStreamGetter.GetStream(request)
-        SingletonHolder1383.Write(requestStream, bodyBytes, EnumLookup.GetInt(113952), bodyBytes.Length)
-        FileCloser.Close(requestStream)
+        Try
+            SingletonHolder1383.Write(requestStream, bodyBytes, EnumLookup.GetInt(113952), bodyBytes.Length)
+        Finally
+            FileCloser.Close(requestStream)
+        End Try
         SingletonHolder0333.SetProperty(request, ManifestDataHolder.GetString2(119255))
         SingletonHolder1493.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119262), "")
         RequestPropertySetter.Apply(request, ManifestDataHolder.GetString2(119283))
         SingletonHolder1493.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119374), ManifestDataHolder.GetString2(119387))
         Try
-            Dim response As WebResponse = SingletonHolder3224.GetResponse(request)
-            If SingletonHolder3663.GetStatusCode(CType(response, HttpWebResponse)) = EnumLookup.GetInt(113956) Then
-                Dim responseStream As Stream = InstanceHolder136.GetResponseStream(response)
-                Dim responseText As String = LineReader.ReadToEnd(SingletonHolder2634.CreateReader(responseStream))
-                If AppHelpers.StringComparer.CompareString(responseText, "", EnumLookup.GetInt(113960) <> 0) <> 0 Then
-                    Dim document As XmlDocument = SingletonHolder274.CreateDocument()
-                    document.XmlResolver = Nothing
-                    SingletonHolder3862.LoadXml(document, responseText)
-                    Dim nodes As XmlNodeList = XmlQuery.SelectNodes(document, ManifestDataHolder.GetString2(119404))
-                    If NodeCounter.Count(nodes) > EnumLookup.GetInt(113964) Then
-                        Return Decoder.GetText(NodeAccessor2.Item(nodes, EnumLookup.GetInt(113968)))
-                    End If
+            Using response As WebResponse = SingletonHolder3224.GetResponse(request)
+                If SingletonHolder3663.GetStatusCode(CType(response, HttpWebResponse)) = EnumLookup.GetInt(113956) Then
+                    Using responseStream As Stream = InstanceHolder136.GetResponseStream(response)
+                        Dim responseText As String = LineReader.ReadToEnd(SingletonHolder2634.CreateReader(responseStream))
+                        If AppHelpers.StringComparer.CompareString(responseText, "", EnumLookup.GetInt(113960) <> 0) <> 0 Then
+                            Dim document As XmlDocument = SingletonHolder274.CreateDocument()
+                            document.XmlResolver = Nothing
+                            SingletonHolder3862.LoadXml(document, responseText)
+                            Dim nodes As XmlNodeList = XmlQuery.SelectNodes(document, ManifestDataHolder.GetString2(119404))
+                            If NodeCounter.Count(nodes) > EnumLookup.GetInt(113964) Then
+                                Return Decoder.GetText(NodeAccessor2.Item(nodes, EnumLookup.GetInt(113968)))
+                            End If
+                        End If
+                    End Using
                 End If
-            End If
+            End Using
         Catch ex As Exception
         End Try
         Return ""
@@ -219,6 +231,9 @@ Partial Public Class Frm_FillTypedTable
                     End If
                 Next
             Catch ex As Exception
+                SessionState.EndWait()
+                MessageDisplayer.Show(ex.Message)
+                Exit Sub
             End Try
             SessionState.EndWait()
             If hasUnresolved Then
