@@ -12,9 +12,9 @@ Partial Public Class Frm_FillTypedTable
         If e.Control = True And e.KeyCode = Keys.A Then
             Try
                 Dim nType As Integer = 0
-                ' Original is used when "Prior" is the selected text or the year group is shown;
+                ' Original is used when "Prior" is the chosen year or the year group is shown;
                 ' otherwise Current.
-                If cmb_year.SelectedText = "Prior" Or grp_year.Visible = True Then
+                If cmb_year.Text = "Prior" Or grp_year.Visible = True Then
                     nType = AppSettings.Original
                 Else
                     nType = AppSettings.Current
@@ -178,11 +178,11 @@ Partial Public Class Frm_FillTypedTable
             ' Matches are found by TYP_KEY against the id passed in. Each match is then checked
             ' for rows keyed by its own colname value, which decides whether it is a leaf or has
             ' children.
-            Dim foundrows() As System.Data.DataRow = _dataSet.Tables(DOCTYP).[Select]("TYP_KEY" & " ='" & _currentRecordId, "")
+            Dim foundrows() As System.Data.DataRow = _dataSet.Tables(DOCTYP).[Select]("TYP_KEY" & " ='" & _currentRecordId & "'", "")
 
             For Each dr1 As DataRow In foundrows
                 ' A row with no child rows is a leaf and is always copied.
-                If _dataSet.Tables(DOCTYP).[Select]("TYP_KEY" & " ='" & dr1.Item(colname) & "").Length = 0 Then
+                If _dataSet.Tables(DOCTYP).[Select]("TYP_KEY" & " ='" & dr1.Item(colname) & "'").Length = 0 Then
                     Dim dr As DataRow
                     dr = _dataTable.NewRow()
                     ' Inserting at Count - 1 keeps the existing last row at the end, so Count - 2
