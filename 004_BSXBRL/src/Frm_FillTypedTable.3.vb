@@ -172,7 +172,7 @@ Partial Public Class Frm_FillTypedTable
     End Sub
 
     ''' <summary>
-    ''' Errors are swallowed. _monetaryTable then keeps its earlier contents, or Nothing if it never
+    ''' Errors are reported. _monetaryTable then keeps its earlier contents, or Nothing if it never
     ''' loaded.
     ''' </summary>
     Private Sub LoadDataTable()
@@ -183,6 +183,7 @@ Partial Public Class Frm_FillTypedTable
             _monetaryTable = WebControlCS.DataSetCodec.DecompressDataTable(fillingArray, 0)
 
         Catch ex As Exception
+            MSGError(ManifestDataHolder.GetString2(128712) & ex.Message)
         End Try
 
     End Sub
