@@ -129,8 +129,8 @@ Partial Public Class Frm_FillTypedTable
         gstrUnit = ""
         intNewCount1 = AppHelpers.EnumLookup.GetInt(110208)
         Try
-            ' Any exception inside these loops ends the fill silently. Cells written so far stay
-            ' in the sheet.
+            ' Any exception inside these loops ends the fill and is shown to the user. Cells
+            ' written so far stay in the sheet.
             For intRow = AppHelpers.EnumLookup.GetInt(110212) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(110256)
                 For intNewcount = AppHelpers.EnumLookup.GetInt(110220) To _columnSpan Step AppHelpers.EnumLookup.GetInt(110248)
                     Dim intPrevRow As Integer = intRow - AppHelpers.EnumLookup.GetInt(110224)
@@ -172,6 +172,7 @@ Partial Public Class Frm_FillTypedTable
                 intSerialNo += AppHelpers.EnumLookup.GetInt(110252)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
