@@ -86,15 +86,15 @@ Partial Public Class Frm_FillTypedTable
                 Return AppHelpers.EnumLookup.GetInt(110368) <> 0
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110372))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129509)) Then
-                ' value is passed ByVal, so removing this substring changes only the local
-                ' copy the checks below see, not the caller's string.
-                If AppHelpers.StringMatcher.Contains(value, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
-                    value = AppHelpers.StringReplacer.Replace(value, AppHelpers.ManifestDataHolder.GetString2(4555), "")
-                End If
                 If AppHelpers.StringMatcher.Contains(value, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
                     ' This writes the stripped text back into the sheet cell, so the sheet
                     ' shows the same text that is checked.
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value), System.Reflection.Missing.Value, AppHelpers.StringReplacer.Replace(value, AppHelpers.ManifestDataHolder.GetString2(4555), ""))
+                End If
+                ' value is passed ByVal, so removing this substring changes only the local
+                ' copy the checks below see, not the caller's string.
+                If AppHelpers.StringMatcher.Contains(value, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
+                    value = AppHelpers.StringReplacer.Replace(value, AppHelpers.ManifestDataHolder.GetString2(4555), "")
                 End If
                 ' AppSettings.ItemCount decides whether the value must pass Check_ItemValue or
                 ' Check_NumericValue. Or evaluates both comparisons.
