@@ -118,7 +118,7 @@ Partial Public Class Frm_FillTypedTable
                                     yu = "0"
                                 End If
                             Else
-                                yu = CStr(Val(CStr(SessionState.Clean(ExcelObj.ActiveSheet.Range(ColumnLetter(bi + d) & i).Text))) - ta)
+                                yu = CStr(Val(CStr(SessionState.Clean(ExcelObj.ActiveSheet.Range(ColumnLetter(bi + d) & i).Text))))
                             End If
                         Else
                             ' Cells that are not Double or Decimal are saved as their text.
@@ -175,7 +175,7 @@ Partial Public Class Frm_FillTypedTable
         _helpToolTip.UseFading = True
         ' Balloon opens at the mouse, offset right and up by the given amounts, and closes after
         ' 3000 ms. _helpToolTip must already be assigned.
-        _helpToolTip.Show(_Message, _Control, MousePosition.X + addXaXIS, MousePosition.Y - addyaXIS, 3000)
+        _helpToolTip.Show(_Message, _Control, _Control.PointToClient(MousePosition).X + addXaXIS, _Control.PointToClient(MousePosition).Y - addyaXIS, 3000)
     End Sub
 
     Private Sub RefreshSheetStatus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExcelObj.SelectionChange
@@ -223,7 +223,7 @@ Partial Public Class Frm_FillTypedTable
                         End If
                         Label2.Visible = True
                         Label2.Refresh()
-                        Label2.Location = New Point(CInt(MousePosition.X), CInt(MousePosition.Y))
+                        Label2.Location = Label2.Parent.PointToClient(MousePosition)
                     Catch ex As Exception
 
                     End Try
@@ -233,7 +233,7 @@ Partial Public Class Frm_FillTypedTable
                 m = ExcelObj.ActiveCell.Address(, , OWC11.XlReferenceStyle.xlA1).Substring(1)
                 m = m.Substring(0, m.IndexOf("$"))
 
-                ml = New Point(MousePosition.X, MousePosition.Y)
+                ml = ExcelObj.PointToClient(MousePosition)
                 Dim cm As String = CStr(SessionState.Clean(GetValidationMessage()))
 
                 ' The success text is shown only for report type 3.
