@@ -108,12 +108,11 @@ Partial Public Class Frm_FillTypedTable
             End If
             Dim e As Integer
             If _isExporting Then
-                ' Unlike WriteRowFormulas, reaching an empty key cell uses Exit Sub. The
-                ' report-type block after the loops then runs only when no row up to
-                ' AppSettings.ScrollOffsetY has an empty key cell, or when neither mode is on.
+                ' As in WriteRowFormulas, reaching an empty key cell uses Exit For, so the
+                ' report-type block after the loops still runs.
                 For e = ManifestKeyHolder.GetInt(111900) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112028)
                     If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(111904) <> 0) = 0 Then
-                        Exit Sub
+                        Exit For
                     End If
                     ' Each of the four columns gets its own formula, and all four end with text
                     ' 134306 and the factor. They differ only in the fixed texts around the row
@@ -170,11 +169,10 @@ Partial Public Class Frm_FillTypedTable
                     End If
                 Next
             ElseIf _isAutoFilling Then
-                ' The same empty-key-cell rule as above applies, and this loop also exits the
-                ' whole method.
+                ' An empty key cell also ends this loop with Exit For.
                 For e = ManifestKeyHolder.GetInt(112032) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112092)
                     If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(112036) <> 0) = 0 Then
-                        Exit Sub
+                        Exit For
                     End If
                     ' The total formula refers to its own row five times and has no factor. Its
                     ' result does not depend on _fillStep, only its format does.
