@@ -72,6 +72,7 @@ Partial Class Frm_FillTypedTable
         Me.TableLayoutPanel1.Controls.Add(Me.GroupBox4, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.GroupBox2, 1, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.GroupBox3, 0, 1)
+        Me.TableLayoutPanel1.SetColumnSpan(Me.GroupBox3, 2)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
