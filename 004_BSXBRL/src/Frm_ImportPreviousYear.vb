@@ -171,6 +171,7 @@ Public Class Frm_ImportPreviousYear
 
         Catch ex As Exception
             SessionState.ShowError("Error while checking the import options: " & ex.Message)
+            Return False
         End Try
         Return True
     End Function
@@ -474,7 +475,7 @@ Public Class Frm_ImportPreviousYear
             Dim value As OleDbParameter = cmdOleDbCommand.Parameters.Add("@value", OleDbType.Double, 8)
             Dim Index_row As OleDbParameter = cmdOleDbCommand.Parameters.Add("@Index_row", OleDbType.Double, 8)
             Dim Row_key As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Row_key", "")
-            SessionState.ShowError("Importing the financial statements")
+            SessionState.ToStr("Importing the financial statements", 0, 0)
             For Each financialRow As DataRow In financialRows
                 If Not LCase(CStr(financialRow("CurrentYear_Layer"))).Contains("StartPreviousReport".ToLower()) Then
                     SessionState.ToStr("Importing all data...", 0, 0)
@@ -504,7 +505,7 @@ Public Class Frm_ImportPreviousYear
             Dim notes_id As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Concept_Id", "")
             Dim contextRef As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@contextRef", "")
             Dim value1 As OleDbParameter = cmdOleDbCommand.Parameters.Add("@value", OleDbType.Double, 8)
-            SessionState.ShowError("Importing the notes")
+            SessionState.ToStr("Importing the notes", 0, 0)
             Dim sqlNotes As String
             For Each noteRow As DataRow In Dtcurrentnote
                 SessionState.ToStr("Importing all data...", 0, 0)
@@ -532,7 +533,7 @@ Public Class Frm_ImportPreviousYear
             Dim value_decimal2 As OleDbParameter = cmdOleDbCommand.Parameters.Add("@value_decimal", OleDbType.Decimal, 18)
             Dim Index_row2 As OleDbParameter = cmdOleDbCommand.Parameters.Add("@Index_row", OleDbType.Double, 8)
             Dim Row_key2 As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Row_key", "")
-            SessionState.ShowError("Importing the static tables")
+            SessionState.ToStr("Importing the static tables", 0, 0)
             For Each staticRow As DataRow In DtcurrentFormshow2
                 SessionState.ToStr("Importing all data...", 0, 0)
                 ' Static rows are filtered on Usecode against ImportOptions.
@@ -556,7 +557,7 @@ Public Class Frm_ImportPreviousYear
 
             ' Tables
             Dim DtcurrentFormshow1() As DataRow = CurrentDataSet.Tables("DimensionTexts").Select("current_Datasheet_Id='Tables'", "Order_Row_Converted Asc")
-            SessionState.ShowError("Importing the tables")
+            SessionState.ToStr("Importing the tables", 0, 0)
             Dim Tablelocation_MAin1 As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Tablelocation_MAin", "")
             Dim instanceid11 As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@instanceid", "")
             Dim Dim_Base11 As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Dim_Base", "")
@@ -592,7 +593,7 @@ Public Class Frm_ImportPreviousYear
             Dim signe5 As OleDbParameter = cmdOleDbCommand.Parameters.Add("@signe5", OleDbType.Double, 8)
             Dim decimal5 As OleDbParameter = cmdOleDbCommand.Parameters.Add("@decimal5", OleDbType.Double, 8)
             Dim Sheet_5 As OleDbParameter = cmdOleDbCommand.Parameters.AddWithValue("@Sheet5", "")
-            SessionState.ShowError("Importing the dimension tables")
+            SessionState.ToStr("Importing the dimension tables", 0, 0)
             For Each dimensionRow As DataRow In dyclose5
                 SessionState.ToStr("Importing all data...", 0, 0)
                 cmdOleDbCommand.Parameters("@Tablelocation_MAin").Value = CStr(dimensionRow("CurrentYear_Layer5"))
