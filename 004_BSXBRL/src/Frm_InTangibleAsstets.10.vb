@@ -65,6 +65,7 @@ Partial Public Class Frm_InTangibleAsstets
 
             _dataServer.GetDataSet(AppSettings.Connection, usrParams, AppSettings.ConnectionStatus, _depreciationTable, _reportTitle)
         Catch ex As Exception
+            Dim Mss As MsgBoxResult = MsgBox(ExceptionFormatter.FormatMessage(ex), EnumLookup.GetInt(32324))
         End Try
 
     End Sub
@@ -169,6 +170,7 @@ Partial Public Class Frm_InTangibleAsstets
             End If
 
         Catch ex As Exception
+            Dim Mss As MsgBoxResult = MsgBox(ExceptionFormatter.FormatMessage(ex), EnumLookup.GetInt(32324))
         End Try
     End Sub
     Private Sub LoadLookupData(ByVal objRem As RemoteClass.RemoteServer)
@@ -187,6 +189,7 @@ Partial Public Class Frm_InTangibleAsstets
 
             objRem.GetDataSet(AppSettings.Connection, qur, AppSettings.ConnectionStatus, _assetDataSet, ManifestDataHolder.GetString2(45816))
         Catch ex As Exception
+            Dim Mss As MsgBoxResult = MsgBox(ExceptionFormatter.FormatMessage(ex), EnumLookup.GetInt(32324))
         End Try
     End Sub
 
