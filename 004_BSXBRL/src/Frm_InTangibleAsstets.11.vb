@@ -5,7 +5,7 @@ Partial Public Class Frm_InTangibleAsstets
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Any exception stops the remaining load steps and is discarded. Later settings such as
+    ''' Any exception stops the remaining load steps and is reported. Later settings such as
     ''' sheet protection and the timer state are then not applied.
     ''' </summary>
     Private Sub OnFormLoad4(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -32,6 +32,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' The timer state is set last, after its interval and the sheet setup above.
             SingletonHolder3842.SetEnabled(Timer1, ManifestKeyHolder.GetInt(32968) <> 0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -161,11 +162,12 @@ Partial Public Class Frm_InTangibleAsstets
         Try
             ' The name read before saving is handed back to the control afterwards, so the
             ' save leaves it in the same state. If Save throws, the restore is skipped and the
-            ' failure is not reported.
+            ' failure is reported.
             Dim BookMark As String = SingletonHolder378.GetName(ExcelObj)
             WorkbookSaver.Save(ExcelObj, FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(44455)))
             SingletonHolder162.Restore(ExcelObj, BookMark)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -174,7 +176,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' every other non-empty cell is rewritten as a formatted amount.
     ''' </summary>
     Private Sub ProcessSheetRows()
-        ' An exception anywhere ends the whole pass without notice. Rows already cleared or
+        ' An exception anywhere ends the whole pass and is reported. Rows already cleared or
         ' rewritten stay changed, and later rows are not processed.
         Try
             ' The sheet flag is changed before any cell is touched, so every clear and rewrite
@@ -422,6 +424,7 @@ Partial Public Class Frm_InTangibleAsstets
                 End If
             Next
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
