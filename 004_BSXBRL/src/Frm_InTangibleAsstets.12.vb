@@ -4,7 +4,7 @@ Partial Public Class Frm_InTangibleAsstets
     Inherits Form
 
     Private Sub SubmitAssetReport()
-        ' Any exception ends the method without a message and without writing the selection. This
+        ' Any exception ends the method with its message shown and without writing the selection. This
         ' includes an index into a Select result that matched no row. AppSettings.SelectedName is
         ' then left as it was.
         Try
@@ -127,7 +127,7 @@ Partial Public Class Frm_InTangibleAsstets
             cellAddress = App.StringSlicer.Substring(App.SingletonHolder216.GetAddress(addressCell, value4, value3, CType(addressStyle, OWC11.XlReferenceStyle), value2, value1), App.ManifestKeyHolder.GetInt(34116))
             ' The text after the configured separator is parsed as the row number. The text before
             ' it is kept as the column part. An address without the separator fails here and is
-            ' swallowed by the outer Catch.
+            ' reported by the outer Catch.
             rowNumber = App.CodeConverter.ToInteger(App.StringSlicer.Substring(cellAddress, App.CharIndexFinder.Find(cellAddress, App.ManifestDataHolder.GetString2(58819)) + App.ManifestKeyHolder.GetInt(34120)))
             cellAddress = App.StringReplacer2.Extract(cellAddress, App.ManifestKeyHolder.GetInt(34124), App.IndexFinder.IndexOf(cellAddress, App.ManifestDataHolder.GetString2(58819)))
 
@@ -154,6 +154,7 @@ Partial Public Class Frm_InTangibleAsstets
             App.AppSettings.SelectedName = ""
 
         Catch ex As Exception
+            Dim errorResult As DialogResult = App.MessageDisplayer.Show(ex.Message)
         End Try
     End Sub
 
@@ -287,6 +288,7 @@ Partial Public Class Frm_InTangibleAsstets
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(AxSpreadsheet1), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(columnIndex)), App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))))), App.ManifestDataHolder.GetString2(6934), App.ManifestKeyHolder.GetInt(34236) <> 0) = 0 Then
                         App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(AxSpreadsheet1), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(columnIndex)), App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), "")
 
+                        columnIndex = columnIndex + App.ManifestKeyHolder.GetInt(34252)
                         Continue For
                     End If
 
