@@ -40,6 +40,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' The grid is reset after the copy so the new values are included.
             ResetGrid(ManifestKeyHolder.GetInt(34668))
         Catch ex As Exception
+            Dim rs As DialogResult = MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
 
         ' The panel is hidden even when the copy threw.
@@ -78,10 +79,10 @@ Partial Public Class Frm_InTangibleAsstets
                                 Excel_AI.ActiveSheet.Range("D" & i).Value = ""
                                 Excel_AI.ActiveSheet.Range("E" & i).Value = ""
                             Next
-                            ' Clearing the panel also blanks AC and AG in main rows 10 to 14.
-                            For i As Integer = 10 To 14
-                                ExcelObj.ActiveSheet.Range("AC" & i).Value = ""
-                                ExcelObj.ActiveSheet.Range("AG" & i).Value = ""
+                            ' Clearing the panel also blanks the copied target cells in main rows 16 to 20.
+                            For i As Integer = 16 To 20
+                                ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(44554) & i).Value = ""
+                                ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43833) & i).Value = ""
                             Next
                         End If
                         ' The checkbox is reset from the key whether the user answered Yes or No.
@@ -137,10 +138,16 @@ Partial Public Class Frm_InTangibleAsstets
 #End Region
 
 #Region "Defined sub Excel handlers= Event Declarations "
+    ' Set while OnActivated rebuilds. A message shown then re-activates the form when it closes,
+    ' and that activation must not start the rebuild (and its message) again.
+    Private _rebuilding As Boolean
+
     Private Sub OnActivated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If _rebuilding Then Return
         If _isLoaded Then
-            ConnectServer()
+            _rebuilding = True
             Try
+                ConnectServer()
                 ' Clears the main range and the whole panel sheet so values from an earlier load
                 ' do not survive the rewrite.
                 ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(57809), ManifestDataHolder.GetString2(59018)).Value = ""
@@ -157,6 +164,9 @@ Partial Public Class Frm_InTangibleAsstets
                     CopyAiSheetToMain(sender, e)
                 End If
             Catch ex As Exception
+                Dim rs As DialogResult = MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
+            Finally
+                _rebuilding = False
             End Try
         Else
             ' The first activation only sets the flag. Later activations, once the flag is true,
@@ -355,7 +365,7 @@ Partial Public Class Frm_InTangibleAsstets
 
             Dim i As Integer
             ' At most 7 columns are checked, whatever the used range reports.
-            For i = 1 To CInt(ExcelObj.ActiveSheet.UsedRange.Rows.Count)
+            For i = 1 To CInt(ExcelObj.ActiveSheet.UsedRange.Columns.Count)
                 If i > 7 Then
                     Exit For
                 End If
