@@ -9,7 +9,7 @@ Partial Public Class Frm_InTangibleAsstets
 
     ''' <summary>
     ''' The title stays unchanged when ProviderName matches none of the three values. LoadDataTable
-    ''' then builds "Select * From  Order By col01", the error is swallowed and _dataTable keeps its
+    ''' then builds "Select * From  Order By col01", the error is shown and _dataTable keeps its
     ''' earlier value.
     ''' </summary>
     Sub sendOption()
@@ -29,6 +29,7 @@ Partial Public Class Frm_InTangibleAsstets
         Try
             Me._dataTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(AppSettings.Connection, "Select * From " & _reportTitle & " Order By col01", AppSettings.ConnectionStatus), 0)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -233,8 +234,12 @@ Partial Public Class Frm_InTangibleAsstets
             sqlstr = "UPDATE t SET t.col78 = v.Amount FROM View_p_14000 t INNER JOIN (SELECT '" & cp_Remaining & "' AS col02, '" & (cp_StartPP + cp_AddPP) & "' AS Amount) v ON t.col02 = v.col02"
 
             Dim result As Object = _dataServer.ExecuteNonQueryNew(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, Nothing)
+            If Not CBool(result = 0 And Trim(AppSettings.ConnectionStatus) = "") Then
+                Dim msg As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
+            End If
 
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
