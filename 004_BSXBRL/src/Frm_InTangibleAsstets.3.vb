@@ -84,6 +84,7 @@ Partial Public Class Frm_InTangibleAsstets
             RangeValueWriter.SetRangeValues(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), ManifestDataHolder.GetString2(44345), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(44350))
             RangeValueWriter.SetRangeValues(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), ManifestDataHolder.GetString2(1189), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(44369))
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -92,11 +93,13 @@ Partial Public Class Frm_InTangibleAsstets
     ''' Excel instance. It then writes a formula across pairs of columns.
     ''' </summary>
     Private Sub CopyTemplateSheet()
+        Dim excelApp As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim template As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Try
             ' The object created from this CLSID must be an Excel Application, or the cast
             ' throws and nothing is copied.
-            Dim excelApp As Microsoft.Office.Interop.Excel.Application = CType(SingletonHolder157.CreateInstance(SingletonHolder373.GetTypeFromClsid(New Guid(ManifestDataHolder.GetString2(44382)))), Microsoft.Office.Interop.Excel.Application)
-            Dim template As Microsoft.Office.Interop.Excel.Workbook = excelApp.Workbooks.Open(FilterBuilder.BuildFilter(AppPaths2.GetAppPath(), ManifestDataHolder.GetString2(44455)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), EnumLookup.GetInt(27344) <> 0, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), EnumLookup.GetInt(27348) <> 0, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+            excelApp = CType(SingletonHolder157.CreateInstance(SingletonHolder373.GetTypeFromClsid(New Guid(ManifestDataHolder.GetString2(44382)))), Microsoft.Office.Interop.Excel.Application)
+            template = excelApp.Workbooks.Open(FilterBuilder.BuildFilter(AppPaths2.GetAppPath(), ManifestDataHolder.GetString2(44455)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), EnumLookup.GetInt(27344) <> 0, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), EnumLookup.GetInt(27348) <> 0, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
             ' Copy with no destination puts the template's used range on the clipboard. The
             ' paste into the OWC sheet therefore has to run before the template is closed and
             ' Excel quits.
@@ -110,10 +113,12 @@ Partial Public Class Frm_InTangibleAsstets
             ComReleaser.Release(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             SingletonHolder0222.Run()
             DirectCast(template, Microsoft.Office.Interop.Excel._Workbook).Close(ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+            template = Nothing
             excelApp.Quit()
-            ' The loop bound is the row count of the used range. The cap below stops the loop
+            excelApp = Nothing
+            ' The loop bound is the column count of the used range. The cap below stops the loop
             ' earlier when that count is larger.
-            For column As Integer = EnumLookup.GetInt(27360) To SingletonHolder3792.GetCount(RowCountProvider.GetRows(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) Step EnumLookup.GetInt(27432)
+            For column As Integer = EnumLookup.GetInt(27360) To SingletonHolder3792.GetCount(ColumnsAccessor.GetColumns(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) Step EnumLookup.GetInt(27432)
                 If column > EnumLookup.GetInt(27364) Then
                     Exit For
                 End If
@@ -138,6 +143,14 @@ Partial Public Class Frm_InTangibleAsstets
                 End If
             Next
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            If template IsNot Nothing Then
+                DirectCast(template, Microsoft.Office.Interop.Excel._Workbook).Close(ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+            End If
+            If excelApp IsNot Nothing Then
+                excelApp.Quit()
+            End If
         End Try
     End Sub
 
@@ -178,7 +191,8 @@ Partial Public Class Frm_InTangibleAsstets
         ' below.
         Dim saveResult As Object = SaveAssets(_dataServer)
         ' Any exception in this block skips everything after it at once: the remaining rows,
-        ' the export, the reloads, ConnectServer, closing the wait form and the message.
+        ' the export, the reloads, ConnectServer and the message. The wait form is closed and
+        ' the error shown instead.
         Try
             Dim query As String
             Dim changed As Boolean = EnumLookup.GetInt(27484) <> 0
@@ -293,6 +307,8 @@ Partial Public Class Frm_InTangibleAsstets
             Dim answer As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(45201), CType(EnumLookup.GetInt(27576), MsgBoxStyle), Nothing)
             AppSettings.SaveFlag = EnumLookup.GetInt(27580) <> 0
         Catch ex As Exception
+            FormCloser.Close(AppSettings.WaitForm)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
