@@ -8,7 +8,7 @@ Partial Public Class Frm_InTangibleAsstets
 
     ''' <summary>
     ''' Clears earlier entries, saves every value column of the original rows and then of the
-    ''' current rows, and posts balances last. An exception at any step ends the method silently, so
+    ''' current rows, and posts balances last. An exception at any step ends the method with a message, so
     ''' PostBalances is skipped.
     ''' </summary>
     Private Sub LoadAssets()
@@ -67,12 +67,13 @@ Partial Public Class Frm_InTangibleAsstets
             PostBalances()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
     ''' <summary>
     ''' Writes one value for every lookup row in the group that ResolveRecordStatus yields for pbc,
-    ''' field and code level, then syncs depreciation rows. Errors are swallowed.
+    ''' field and code level, then syncs depreciation rows. Errors are passed to the caller.
     ''' </summary>
     Private Sub SyncAssetRecords(_value As Double, pbc As String, field As String, ByRef comm As OleDbCommand, _CodeLevel As String)
 
@@ -101,6 +102,9 @@ Partial Public Class Frm_InTangibleAsstets
                     If _ShortDesc = ManifestDataHolder.GetString2(45917) Then
                         If CStr(row(ManifestDataHolder.GetString2(45964))).Contains(ManifestDataHolder.GetString2(45917)) Then
                             sql = ManifestDataHolder.GetString2(45985) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016)))
+                            If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
+                                MessageBox.Show(AppSettings.ConnectionStatus)
+                            End If
                             ServerProxy.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetProviderName(), EnumLookup.GetInt(27856))
                             sql = ManifestDataHolder.GetString2(46066) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
@@ -153,6 +157,7 @@ Partial Public Class Frm_InTangibleAsstets
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
