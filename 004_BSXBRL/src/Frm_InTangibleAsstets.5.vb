@@ -58,8 +58,8 @@ Partial Public Class Frm_InTangibleAsstets
 
                             If type = CLIENT_VAL Then
                                 ' A non-numeric amount or multiplier throws inside CDbl. The outer
-                                ' Catch then silently ends the pass for every remaining row, and
-                                ' writes already sent stay on the server.
+                                ' Catch then shows the error and ends the pass for every remaining
+                                ' row, and writes already sent stay on the server.
                                 If RemoteResult.Tables(DETAILS_TABLE).Select(COL_Details_TEMPLATE_FIELD_ROW & " = " & CStr(drw)).Length > INT_DIV_ZERO AndAlso CDbl(SessionState.Clean(RemoteResult.Tables(DETAILS_TABLE).Select(COL_Details_TEMPLATE_FIELD_ROW & " = " & CStr(drw))(INT_DIV_ZERO)(COL_Details_FromColumn))) * CDbl(SessionState.Clean(drwDetail(COL_Details_ROLE_MULTIPLIER))) <> INT_DIV_ZERO Then
                                     CompVal += CDbl(SessionState.Clean(RemoteResult.Tables(DETAILS_TABLE).Select(COL_Details_TEMPLATE_FIELD_ROW & " = " & CStr(drw))(INT_DIV_ZERO)(COL_Details_FromColumn))) * CDbl(SessionState.Clean(drwDetail(COL_Details_ROLE_MULTIPLIER)))
                                     Exit For
@@ -121,6 +121,7 @@ Partial Public Class Frm_InTangibleAsstets
                     Next
                 Next xmp
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf level = CInt(AppSettings.Current) Then
             Try
@@ -181,6 +182,7 @@ Partial Public Class Frm_InTangibleAsstets
                 Next
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -252,7 +254,7 @@ Partial Public Class Frm_InTangibleAsstets
 
     ''' <summary>
     ''' Writes pathValue to the lookup rows under the path returned for role, then rolls totals up
-    ''' unless role is SlashAddOn. All exceptions are swallowed.
+    ''' unless role is SlashAddOn. All exceptions are shown in a message box and not rethrown.
     ''' </summary>
     Private Sub SynchronizeRecords(pathValue As Double, role As String, shortPath As String, ByRef cmd As OleDbCommand, calType As String)
         Dim strMDBRowill As String = ""
@@ -328,6 +330,7 @@ Partial Public Class Frm_InTangibleAsstets
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
