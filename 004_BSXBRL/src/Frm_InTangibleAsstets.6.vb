@@ -463,7 +463,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' <summary>
     ''' Runs _reportTitle with a party number appended. The first combo entry selects Current and
     ''' any other entry selects Original. Errors reported by the remote call are shown to the user,
-    ''' and exceptions inside the Try are swallowed.
+    ''' and exceptions inside the Try are shown to the user as well.
     ''' </summary>
     Private Function SaveAssets(ByVal remoteObj As RemoteClass.RemoteServer)
         Dim memParty As Integer
@@ -494,6 +494,7 @@ Partial Public Class Frm_InTangibleAsstets
 
 
         Catch ex As Exception
+            Dim exmsg As DialogResult = ClsInformationMsg.ShowMsg(ex.Message)
         End Try
 
 
