@@ -5,7 +5,7 @@ Partial Public Class Frm_InTangibleAsstets
     Inherits System.Windows.Forms.Form
 
     Private Function IsDelimitedNumbers(ByVal str As String) As Boolean
-        If Trim(UCase(str)) = UCase("null") And InStr(str, CharMultilineAlphabetic) = UCase("VBNullString") Or Trim(UCase(str)) = UCase("NULL") Then
+        If Trim(UCase(str)) = UCase("null") And CStr(InStr(str, CharMultilineAlphabetic)) = UCase("VBNullString") Or Trim(UCase(str)) = UCase("NULL") Then
             IsDelimitedNumbers = True
         Else
             Try
@@ -36,7 +36,7 @@ Partial Public Class Frm_InTangibleAsstets
     End Function
 
     Private Function IsDelimitedValues(ByVal str As String) As Boolean
-        If Trim(UCase(str)) = UCase("null") And InStr(str, CharMultilineAlphabetic) = UCase("VBNullString") Or Trim(UCase(str)) = UCase("NULL") Then
+        If Trim(UCase(str)) = UCase("null") And CStr(InStr(str, CharMultilineAlphabetic)) = UCase("VBNullString") Or Trim(UCase(str)) = UCase("NULL") Then
             IsDelimitedValues = True
         Else
             Try
@@ -83,6 +83,7 @@ Partial Public Class Frm_InTangibleAsstets
                 MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -213,6 +214,7 @@ Partial Public Class Frm_InTangibleAsstets
                 MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 End Class
