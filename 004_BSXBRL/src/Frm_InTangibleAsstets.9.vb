@@ -96,6 +96,7 @@ Partial Public Class Frm_InTangibleAsstets
                                 Dim answer As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message)
                         End Try
 
                     End If
@@ -107,6 +108,7 @@ Partial Public Class Frm_InTangibleAsstets
                 GlobalService.GetDataSet(AppSettings.Connection, queryText, AppSettings.ConnectionStatus, resultData, _reportTitle)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
