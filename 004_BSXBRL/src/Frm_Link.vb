@@ -23,6 +23,7 @@ Public Class Frm_Link
             svr.InitialiseConn(Connection, BuildFilter(ConnectionString, SourcePath), ServerIP, TimeOut)
             svr.GetDataSet(Connection, "SELECT * FROM LINKMASTER Order by docid ", ConnectionStatus, ds, "LINKMASTER")
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         End Try
     End Sub
 
@@ -35,6 +36,7 @@ Public Class Frm_Link
                 Dim msgResult As MsgBoxResult = MsgBox(ConnectionStatus, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
         End Try
     End Sub
 
