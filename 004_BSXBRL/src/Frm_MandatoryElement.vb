@@ -63,7 +63,7 @@ Public Class Frm_MandatoryElement
                 Dim DgvRow As DataGridViewRow = Grd_TableName.Rows(Grd_TableName.Rows.Count - 1)
                 DgvRow.Cells(DataGridViewTextBoxColumn5.Index).Value = dw(TableName)
                 DgvRow.Tag = New ArrayList
-                DgvRow.Cells(DataGridViewTextBoxColumn5.Index).Tag = dw("FieldValue") & " ( " & dw(cName)
+                DgvRow.Cells(DataGridViewTextBoxColumn5.Index).Tag = dw("FieldValue") & "|" & dw(cName)
             Next
         Catch ex As Exception
             Dim Result As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.OkOnly)
@@ -126,7 +126,7 @@ Public Class Frm_MandatoryElement
             End If
             ' Rows are appended only after filtering has finished.
             For Each dw As DataRow In dicChild
-                DtLinkBase.Tables(0).Rows.Add(dw)
+                DtLinkBase.Tables(0).ImportRow(dw)
             Next
         Catch ex As Exception
             Dim Result As MsgBoxResult = MsgBox(ex.Message, MsgBoxStyle.OkOnly)
@@ -140,7 +140,7 @@ Public Class Frm_MandatoryElement
             oRemote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFolder, Application.StartupPath, 0)
             If Grd_Lineitems.Rows.Count > 0 Then
                 ' Anything other than True, including an unset cell, clears the flag.
-                If DgvRow.Cells(clm_Add1.Index).Value = True Then
+                If DgvRow.Cells(clm_Add1.Index).EditedFormattedValue = True Then
                     ' Single quotes are doubled so a label or name with an apostrophe stays inside
                     ' the SQL string literal, e.g. O'Neil becomes O''Neil. Every Fieldentry row
                     ' that matches both Label and Name gets the flag.
@@ -184,7 +184,7 @@ Public Class Frm_MandatoryElement
             Grd_Lineitems.Rows.Clear()
             If AppSettings.Encoding = "2016" Then
                 Dim dtAppendix As DataTable = DtLinkBase.Tables("Constants")
-                Dim query As String = "TableID=" & TextConverter.Normalize(aryElement(0)) & "' AND FieldName='" & TextConverter.Normalize(aryElement(1)) & "' "
+                Dim query As String = "TableID='" & TextConverter.Normalize(aryElement(0)) & "' AND FieldName='" & TextConverter.Normalize(aryElement(1)) & "' "
                 Dim dwAppendix() As DataRow = dtAppendix.Select(query, cRDor)
                 If dwAppendix.Length > 0 Then
                     ' Only the first matching row's ID is used as the root.
@@ -201,7 +201,7 @@ Public Class Frm_MandatoryElement
             ' This is a prefix match, so a name like "Assets" also picks up rows whose RoleInfo
             ' starts with "Assets Held". Any exception is swallowed, leaving whatever rows were
             ' already added.
-            Dim dwAppendix() As DataRow = DtLinkBase.Tables("Constants").Select("RoleInfo LIKE '" & UINdoeName & "%'", "FieldName")
+            Dim dwAppendix() As DataRow = DtLinkBase.Tables("Constants").Select("RoleInfo LIKE '" & Replace(UINdoeName, "'", "''") & "%'", "FieldName")
             If dwAppendix.Length > 0 Then
                 For i As Integer = 0 To dwAppendix.Length - 1
                     Dim rowIndex As Integer = Grd_Lineitems.Rows.Add()
