@@ -156,7 +156,7 @@ Partial Class Frm_Members
         '
         'btn_Close
         '
-        Me.btn_Close.Location = New System.Drawing.Point(0, 0)
+        Me.btn_Close.Location = New System.Drawing.Point(81, 0)
         Me.btn_Close.Name = "btn_Close"
         Me.btn_Close.Size = New System.Drawing.Size(75, 23)
         Me.btn_Close.TabIndex = 1
