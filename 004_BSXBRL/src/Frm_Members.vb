@@ -88,18 +88,19 @@ Public Class Frm_Members
             Else
                 ' More than four entries shows this message and skips the lookup.
                 Dim result As DialogResult = MessageBox.Show("Please Contact Administration")
+                MemDataBinding.Remove(TreeNode.Tag(1))
                 Exit Sub
             End If
             MemDataBinding.Remove(TreeNode.Tag(1))
 
             ' Original labels fill column 1 and Current labels fill column 2. If several rows
             ' match, the last one wins.
-            Dim lblDtRowCol1() As DataRow = ds.Tables("Columns").Select("Tax_Line_Item='" & AppSettings.Original & "' and Column_Path='" & lblSide & ParentPath.Substring(1, ParentPath.Length - 1))
+            Dim lblDtRowCol1() As DataRow = ds.Tables("Columns").Select("Tax_Line_Item='" & AppSettings.Original & "' and Column_Path='" & lblSide & ParentPath.Substring(1, ParentPath.Length - 1) & "'")
             For Each Colrow As DataRow In lblDtRowCol1
                 TreeNode.Cells(1).Value = CStr(Colrow.Item("Column_Label"))
             Next
 
-            Dim lblDtRowCol As DataRow() = ds.Tables("Columns").Select("Tax_Line_Item='" & AppSettings.Current & "' and Column_Path='" & lblSide & ParentPath.Substring(1, ParentPath.Length - 1))
+            Dim lblDtRowCol As DataRow() = ds.Tables("Columns").Select("Tax_Line_Item='" & AppSettings.Current & "' and Column_Path='" & lblSide & ParentPath.Substring(1, ParentPath.Length - 1) & "'")
             For Each Colrow As DataRow In lblDtRowCol
                 TreeNode.Cells(2).Value = CStr(Colrow.Item("Column_Label"))
             Next
@@ -190,6 +191,7 @@ Public Class Frm_Members
 
                 If DimeRows.Length > 0 Then
                     Node.Cells(1).Value = GetMemberPath(CStr(DimeRows(0)("msh_name")))
+                    Node.Cells(1).Tag = CStr(DimeRows(0)("msh_name"))
                 Else
                     ' "/Root" marks a dimension with no members. CellClick skips it and Save
                     ' rejects it.
@@ -325,6 +327,7 @@ Public Class Frm_Members
             Next
         Else
             Dim result As DialogResult = MessageBox.Show("Please Contact Administration")
+            MemDataBinding.Remove(tgv_Taxonomy.CurrentNode.Tag(1))
             Exit Sub
         End If
 
