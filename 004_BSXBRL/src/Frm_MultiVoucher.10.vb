@@ -146,7 +146,7 @@ Partial Public Class Frm_MultiVoucher
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218210)
                                 End If
 
-                                dr("Amount") = Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text))
+                                dr("Amount") = If(Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit", Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text)), Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text)))
 
                                 dr("Id") = CStr(grp_Voucher.Controls("Acc" & Format(counter, "00")).Text)
                                 dt.Rows.Add(dr)
@@ -216,7 +216,7 @@ Partial Public Class Frm_MultiVoucher
                             ' _optionValue.
                             If DeleteDT.Select(AppHelpers.ManifestDataHolder.GetString2(595758)).Length > 0 Then
                                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetDataPath(), AppHelpers.EnumLookup.GetInt(532028))
-                                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(595839) & difference & AppHelpers.ManifestDataHolder.GetString2(595904) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(595937) & _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason = "") Then
+                                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(595839) & difference.ToString(System.Globalization.CultureInfo.InvariantCulture) & AppHelpers.ManifestDataHolder.GetString2(595904) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(595937) & _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason = "") Then
                                     Dim msgResult = MessageBox.Show(_deleteReason)
                                 End If
 
@@ -226,7 +226,7 @@ Partial Public Class Frm_MultiVoucher
                                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetDataPath(), AppHelpers.EnumLookup.GetInt(532076))
                                 ' This check has no _deleteReason = "" term, so any result of 0 or
                                 ' less shows the message, even with empty text.
-                                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(596056) & difference & AppHelpers.ManifestDataHolder.GetString2(447955) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(596276) & _optionValue & AppHelpers.ManifestDataHolder.GetString2(43345), _deleteReason, Nothing) > 0) Then
+                                If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(596056) & difference.ToString(System.Globalization.CultureInfo.InvariantCulture) & AppHelpers.ManifestDataHolder.GetString2(447955) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(596276) & _optionValue & AppHelpers.ManifestDataHolder.GetString2(43345), _deleteReason, Nothing) > 0) Then
                                     Dim msgResult = MessageBox.Show(_deleteReason)
                                 End If
 
@@ -350,7 +350,7 @@ Partial Public Class Frm_MultiVoucher
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218210)
                                 End If
 
-                                dr("Amount") = Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text))
+                                dr("Amount") = If(Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit", Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text)), Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text)))
 
                                 dr("Id") = CStr(grp_Voucher.Controls("Acc" & Format(counter, "00")).Text)
                                 dt.Rows.Add(dr)
@@ -411,14 +411,14 @@ Partial Public Class Frm_MultiVoucher
 
                         If DeleteDT.Select(AppHelpers.ManifestDataHolder.GetString2(595758)).Length > 0 Then
                             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetDataPath(), AppHelpers.EnumLookup.GetInt(532364))
-                            If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(595839) & difference & AppHelpers.ManifestDataHolder.GetString2(595904) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(595937) & _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason = "") Then
+                            If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(595839) & difference.ToString(System.Globalization.CultureInfo.InvariantCulture) & AppHelpers.ManifestDataHolder.GetString2(595904) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(595937) & _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason = "") Then
                                 Dim msgResult = MessageBox.Show(_deleteReason)
                             End If
 
                         Else
 
                             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetDataPath(), AppHelpers.EnumLookup.GetInt(532412))
-                            If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(596056) & difference & AppHelpers.ManifestDataHolder.GetString2(447955) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(596276) & _optionValue & AppHelpers.ManifestDataHolder.GetString2(43345), _deleteReason, Nothing) > 0) Then
+                            If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(596056) & difference.ToString(System.Globalization.CultureInfo.InvariantCulture) & AppHelpers.ManifestDataHolder.GetString2(447955) & debitorCredit & AppHelpers.ManifestDataHolder.GetString2(596276) & _optionValue & AppHelpers.ManifestDataHolder.GetString2(43345), _deleteReason, Nothing) > 0) Then
                                 Dim msgResult = MessageBox.Show(_deleteReason)
                             End If
 
