@@ -15,11 +15,12 @@ Partial Public Class Frm_MultiVoucher
                 Dim CreditNos As Int32
                 For CreditNos = ManifestKeyHolder.GetInt(532504) To ManifestKeyHolder.GetInt(532512) Step ManifestKeyHolder.GetInt(532508)
                     ' ControlCollection's string indexer returns Nothing for a name it lacks, so
-                    ' gaps in the numbered boxes are skipped. Because of the ElseIf, each index
-                    ' adds to one total only.
+                    ' gaps in the numbered boxes are skipped. Each index adds its credit box and
+                    ' its debit box, when present, to their own totals.
                     If Not IsNothing(grp_Voucher.Controls(ManifestDataHolder.GetString2(601047) & Format(CreditNos, ManifestDataHolder.GetString2(150242)))) Then
                         MaxCreTot = MaxCreTot + Val(grp_Voucher.Controls(ManifestDataHolder.GetString2(601047) & Format(CreditNos, ManifestDataHolder.GetString2(150242))).Text)
-                    ElseIf Not IsNothing(grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CreditNos, ManifestDataHolder.GetString2(150242)))) Then
+                    End If
+                    If Not IsNothing(grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CreditNos, ManifestDataHolder.GetString2(150242)))) Then
                         MaxDebTot = MaxDebTot + Val(grp_Voucher.Controls(ManifestDataHolder.GetString2(601068) & Format(CreditNos, ManifestDataHolder.GetString2(150242))).Text)
                     End If
                 Next
@@ -176,10 +177,10 @@ Partial Public Class Frm_MultiVoucher
                     AmtControl = grp_Voucher.Controls(ManifestDataHolder.GetString2(601047) & Format(CDbl(number - ManifestKeyHolder.GetInt(532752)), ManifestDataHolder.GetString2(150242)))
                 End If
 
-                ' And binds tighter than Or, so the trimmed-text test qualifies only the last
-                ' openfile comparison. The first two openfile values enter the balancing fill
-                ' whatever the box holds. VB And/Or also evaluate every operand.
-                If openfile = ManifestKeyHolder.GetInt(532756) Or openfile = ManifestKeyHolder.GetInt(532760) Or openfile = ManifestKeyHolder.GetInt(532764) And App.StringComparer.CompareString(Trim(textBox.Text), "", ManifestKeyHolder.GetInt(532768) <> 0) = ManifestKeyHolder.GetInt(532772) Then
+                ' The openfile comparisons are grouped, so the trimmed-text test qualifies all
+                ' three openfile values before the balancing fill. VB And/Or also evaluate every
+                ' operand.
+                If (openfile = ManifestKeyHolder.GetInt(532756) Or openfile = ManifestKeyHolder.GetInt(532760) Or openfile = ManifestKeyHolder.GetInt(532764)) And App.StringComparer.CompareString(Trim(textBox.Text), "", ManifestKeyHolder.GetInt(532768) <> 0) = ManifestKeyHolder.GetInt(532772) Then
                     If textBox.Name.Contains(ManifestDataHolder.GetString2(266866)) And Val(txt_DebTotal.Text) < Val(txt_CreTotal.Text) Then
                         textBox.Text = (Val(txt_CreTotal.Text) - Val(txt_DebTotal.Text))
                     ElseIf textBox.Name.Contains(ManifestDataHolder.GetString2(266877)) And Val(txt_DebTotal.Text) > Val(txt_CreTotal.Text) Then
