@@ -15,7 +15,7 @@ Partial Public Class Frm_MultiVoucher
             i = 2
             Dim Arr1 As New ArrayList
             For Each b As Control In grp_Voucher.Controls
-                If (b.Name Like "txt_Amount" And b.Enabled = True And b.Tag <> "1" And b.Visible = True) Then
+                If (b.Name Like "txt_Amount*" And b.Enabled = True And b.Tag <> "1" And b.Visible = True) Then
                     i = ReadControlNumber(b)
                     ' Only rows 1, 2 and 8 get a ledger combo. Each qualifying row adds five
                     ' controls to Arr1 in a fixed order: the matched amount box, combo, cheque
@@ -60,7 +60,7 @@ Partial Public Class Frm_MultiVoucher
             ii = 2
             Dim Arr1 As New ArrayList
             For Each b As Control In grp_Voucher.Controls
-                If (b.Name Like "txt_Amount" And b.Enabled = True And b.Tag <> "1" And b.Visible = True) Then
+                If (b.Name Like "txt_Amount*" And b.Enabled = True And b.Tag <> "1" And b.Visible = True) Then
                     ii = ReadControlNumber(b)
                     If (ii = 1 Or ii = 2 Or ii = 8) Then
                         cb1 = CType(grp_Voucher.Controls("WebCombo" & (ii & "")), WebControl.WebCombo)
