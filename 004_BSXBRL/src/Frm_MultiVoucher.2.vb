@@ -111,6 +111,7 @@ Partial Public Class Frm_MultiVoucher
                 End If
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
