@@ -158,21 +158,25 @@ Partial Public Class Frm_MultiVoucher
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                         ' The message in _deleteReason is shown only when no row was affected and
                         ' the text is not empty.
-                        If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd3.CommandText, _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
+                        Dim vaucrEntry1 As Integer = CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd3.CommandText, _deleteReason, Nothing))
+                        If Not (vaucrEntry1 > 0 Or _deleteReason.ToString = "") Then
                             Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
                         End If
 
 
                         cmd4.CommandText = SQL_INSERT_DBIT_EXCESS_EXPENSE & CStr(_debitTotalAmount)
 
-                        _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
-                        Dim vaucrEntry2 As Integer = CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd4.CommandText, _deleteReason, Nothing))
-                        If Not (vaucrEntry2 > 0 Or _deleteReason.ToString = "") Then
-                            Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
+                        Dim vaucrEntry2 As Integer = 0
+                        If vaucrEntry1 > 0 Then
+                            _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
+                            vaucrEntry2 = CInt(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, cmd4.CommandText, _deleteReason, Nothing))
+                            If Not (vaucrEntry2 > 0 Or _deleteReason.ToString = "") Then
+                                Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
+                            End If
                         End If
 
                         ' Only the debit insert's result decides whether the account codes are
-                        ' recorded. A credit insert that affected no rows does not stop this step.
+                        ' recorded. The debit insert is skipped when the credit insert affected no rows.
                         If vaucrEntry2 > 0 Then
                             Dim a As Integer = 0
                             Dim tbl_transactionentry As DataSet = New DataSet()
@@ -200,16 +204,15 @@ Partial Public Class Frm_MultiVoucher
                             ApplyAutoFillSetting(sender, e)
                         End If
 
-                        ' From here to the end, any exception is swallowed by the empty Catch. The
-                        ' credit and debit entries inserted above stay in place, and no message is
-                        ' shown.
+                        ' From here to the end, any exception is caught and its message shown. The
+                        ' credit and debit entries inserted above stay in place.
                         Try
 
                             Dim dt_tbl_exps As DataTable = New DataTable()
 
                             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                             _remoteServer.GetDataTable(AppHelpers.AppSettings.Connection, "Select * from tbl_bsfi5_1_exps_ineco where JVDATE Between #" & _
-                                         _optionValue & "# and #" & _optionValue, _deleteReason, dt_tbl_exps, TABLE)
+                                         _optionValue & "# and #" & _optionValue & "#", _deleteReason, dt_tbl_exps, TABLE)
 
                             Dim value_sumdb As Double = 0
                             Dim value_sumcr As Double = 0
@@ -248,15 +251,15 @@ Partial Public Class Frm_MultiVoucher
 
                                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                                 _remoteServer.GetDataTable(AppHelpers.AppSettings.Connection, "Select * from tbl_bsfi5_1_interestexps_ineco where JVDATE = #" & _
-                                             _optionValue, _deleteReason, dt_tbl_interestexps, TABLE)
+                                             _optionValue & "#", _deleteReason, dt_tbl_interestexps, TABLE)
 
 
                                 If dt_tbl_interestexps.Select(INTEREST_EXPS_FILTER).Length > 0 Then
 
                                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                                     If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, "Update tbl_bsfi5_1_interestexps_ineco set AMOUNT=" & _
-                                                 net_balance & "," & TALLYTYPE & "='" & netbal_fortallytype & "' where JVDATE = #" & _
-                                                 _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
+                                                 net_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & TALLYTYPE & "='" & netbal_fortallytype & "' where JVDATE = #" & _
+                                                 _optionValue & "#", _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
 
                                         Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
                                     End If
@@ -265,7 +268,7 @@ Partial Public Class Frm_MultiVoucher
 
                                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                                     If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, "Insert into tbl_bsfi5_1_interestexps_ineco values(" & _
-                                                 net_balance & ",'" & netbal_fortallytype & "',#" & _optionValue & "#, " & ADDITIONMODE, _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
+                                                 net_balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",'" & netbal_fortallytype & "',#" & _optionValue & "#, " & ADDITIONMODE, _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
 
                                         Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
                                     End If
@@ -274,7 +277,7 @@ Partial Public Class Frm_MultiVoucher
 
                                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, GetSAppPath, 10111)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, "Delete from tbl_bsfi5_1_interestexps_ineco where JVDATE = #" & _
-                                                 _optionValue, _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
+                                                 _optionValue & "#", _deleteReason, Nothing) > 0 Or _deleteReason.ToString = "") Then
 
                                     Dim rslt As DialogResult = MessageBox.Show(_deleteReason)
                                 End If
@@ -285,6 +288,7 @@ Partial Public Class Frm_MultiVoucher
                             AppHelpers.AppSettings.SettingsMap.Add(VIEW_BSFI5, VIEW_BSFI5)
 
                         Catch ex As Exception
+                            Dim rslt As DialogResult = MessageBox.Show(ex.Message)
                         End Try
 
                     End If
