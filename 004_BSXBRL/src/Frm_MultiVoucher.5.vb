@@ -79,7 +79,9 @@ Partial Class Frm_MultiVoucher
             ' After the shift, the opened row keeps its own copied values, but its combo takes
             ' the selection of the row above it. With TotalCalculated = 3, rows 4..799 move to
             ' 5..800, and combo 4 then shows combo 3's selection.
-            CType(grp_Voucher.Controls("cmb_GLCode" & CStr(TotalCalculated + 1)), WebControl.WebCombo).SelectedIndex = CType(grp_Voucher.Controls("cmb_GLCode" & CStr(TotalCalculated)), WebControl.WebCombo).SelectedIndex
+            If grp_Voucher.Controls("cmb_GLCode" & CStr(TotalCalculated + 1)) IsNot Nothing Then
+                CType(grp_Voucher.Controls("cmb_GLCode" & CStr(TotalCalculated + 1)), WebControl.WebCombo).SelectedIndex = CType(grp_Voucher.Controls("cmb_GLCode" & CStr(TotalCalculated)), WebControl.WebCombo).SelectedIndex
+            End If
 
         Else
             ' Runs from the top down so that row i + 1 is read before it is overwritten on the
