@@ -25,7 +25,7 @@ Partial Public Class Frm_MultiVoucher
             Dim dtgstrate As DataTable = dtGstDetails.Tables(0)
             ' Any failure here, including a missing table or no matching row, is swallowed and
             ' yields a rate of 0.
-            GstRate = dtgstrate.Select("Application = 'High Sea Sale' AND Date='" & CStr(WebControlCS.UtilHelper.DateToNumber(Me.dtp_JournalDate.Value)) & "' AND InvDate ='" & CStr(WebControlCS.UtilHelper.DateToNumber(Me.dtp_JournalDate.Value)))(0).Item("TODOGRATE")
+            GstRate = dtgstrate.Select("Application = 'High Sea Sale' AND Date='" & CStr(WebControlCS.UtilHelper.DateToNumber(Me.dtp_JournalDate.Value)) & "' AND InvDate ='" & CStr(WebControlCS.UtilHelper.DateToNumber(Me.dtp_JournalDate.Value)) & "'")(0).Item("TODOGRATE")
         Catch ex As Exception
             GstRate = 0.0
         End Try
@@ -140,7 +140,7 @@ Partial Public Class Frm_MultiVoucher
 
         ' Only the first two particular combos are checked.
         For i = 1 To 2 Step 1
-            If grp_Voucher.Controls("cmb_Particular_" & i) IsNot Nothing And
+            If grp_Voucher.Controls("cmb_Particular_" & i) IsNot Nothing AndAlso
                     CType(grp_Voucher.Controls("cmb_Particular_" & i), Microsoft.Web.WebUtil.WebComboBox).GetValue(0) IsNot Nothing Then
                 If CType(grp_Voucher.Controls("cmb_Particular_" & i), Microsoft.Web.WebUtil.WebComboBox) _
               .GetValue(0).Item1 = id Then
