@@ -27,11 +27,12 @@ Partial Public Class Frm_MultiVoucher
             MessageBox.Show(MsgDebitWrong, gMessageCaption, gbtnok, gstop)
             Return True
         ElseIf AppSettings.IsOffline And CheckDate(dtp_JournalDate.Value) Then
-            MessageBox.Show(Msgdates, MsgDateTitle, gyesno, gQuestion)
-            dtp_JournalDate.Value =
-                WebControlCS.UtilHelper.NumberToDate(
-                    dtp_JournalDate.Value.Year.ToString(GDateYearMonthFormat) &
-                    dtp_JournalDate.Value.Month.ToString(GDateDayFormat) & gFirstDayOfMonth)
+            If MessageBox.Show(Msgdates, MsgDateTitle, gyesno, gQuestion) = DialogResult.Yes Then
+                dtp_JournalDate.Value =
+                    WebControlCS.UtilHelper.NumberToDate(
+                        dtp_JournalDate.Value.Year.ToString(GDateYearMonthFormat) &
+                        dtp_JournalDate.Value.Month.ToString(GDateDayFormat) & gFirstDayOfMonth)
+            End If
             validateRet = funcWebControls.setFocus(dtp_JournalDate)
             Return True
         End If
