@@ -10,8 +10,8 @@ Public Class Frm_NewSearch
         Me.Text = RootNode.Cells(1).Value
         dsXBRLSearch = ds
         rowroot = RootNode
-        selectDefault()
         tempSelectedAccCode = id
+        selectDefault()
 
     End Sub
     ''' <summary>
@@ -35,9 +35,10 @@ Public Class Frm_NewSearch
         Next
     End Sub
     Private Sub Search()
-        ' Doubling single quotes lets the typed text sit inside a quoted Select filter. For
-        ' example, O'Neil becomes O''Neil.
-        Dim searchText As String = txt_Search.Text.Replace("'", "''")
+        ' Doubling single quotes lets the typed text sit inside a quoted Select filter, and
+        ' wildcards are bracketed so they are searched for as text. For example, O'Neil becomes
+        ' O''Neil.
+        Dim searchText As String = SessionState.ToLikeStr(txt_Search.Text)
         ' The leading and trailing % match the text anywhere in Rowid.
         Dim FoundRows() As DataRow = dsXBRLSearch.Tables(2).Select("Rowid like '%" & searchText & "%' ")
 
@@ -45,6 +46,7 @@ Public Class Frm_NewSearch
             Dim lvItem As New ListViewItem(CStr(row("AccountCode")))
             Dim lvSrn As ListViewItem.ListViewSubItem = lvItem.SubItems.Add(CStr(row("AccountHead")))
             Dim lvAct As ListViewItem.ListViewSubItem = lvItem.SubItems.Add(CStr(row("ParentCode")))
+            lvItem.SubItems.Add(CStr(row("Rowid")))
             lvItem.Text = row("AccountCode")
             Dim shad As ListViewItem = ListView1.Items.Add(lvItem)
         Next
