@@ -20,9 +20,9 @@ Public Class Frm_NewSelectNode
             IsJournal = False
             IsTrail = True
         ElseIf FormType = "JL_ID" Then
-            IsDealerModel = True
+            IsDealerModel = False
             IsTrail = False
-            IsJournal = False
+            IsJournal = True
         ElseIf FormType = "DL_ID" Then
             IsDealerModel = True
             IsJournal = False
@@ -181,11 +181,11 @@ Public Class Frm_NewSelectNode
     Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
         If Me.ListView1.SelectedItems.Count > 0 Then
             If IsDealerModel = True Then
-                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsJournal = True Then
-                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsTrail = True Then
-                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             End If
             Me.Close()
 
@@ -200,11 +200,11 @@ Public Class Frm_NewSelectNode
     Private Sub ListView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Search.KeyUp
         If e.KeyCode = Keys.Enter And ListView1.SelectedItems.Count > 0 Then
             If IsJournal = True Then
-                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsDealerModel = True Then
-                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsTrail = True Then
-                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             End If
             Me.Close()
             Exit Sub
@@ -243,11 +243,11 @@ Public Class Frm_NewSelectNode
 
         If e.KeyCode = Keys.Enter And ListView1.SelectedItems.Count > 0 Then
             If IsDealerModel = True Then
-                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.TagNotesForm.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsJournal = True Then
-                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.NewTagging1Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             ElseIf IsTrail = True Then
-                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(1).Text)))
+                App.FormRegistry.GenerateXml2011Form.FocusNode(CInt(Val(ListView1.SelectedItems(0).SubItems(2).Text)))
             End If
             Me.Close()
             Exit Sub
