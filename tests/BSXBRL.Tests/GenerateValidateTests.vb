@@ -39,6 +39,15 @@ Public Class GenerateValidateTests
         End Using
     End Sub
     <Fact>
+    Public Sub ErrorDescriptionListsAFirstDiffWithoutUidWithoutError()
+        Using form As New Frm_ErrorDescription(), closer As New DialogCloser(form)
+            Dim list As ListView = LoadDiffs(form, New cls_Diff With {.DiffType = 1, .Amount_CYT = 1500, .Relation_CYAT = "0!3,2", .Relation_CYLT = "0!7,2"})
+            Assert.Empty(closer.Closed)
+            Assert.Equal(Color.LightCoral, list.Items(0).BackColor)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GenerateIsRefusedInDemoMode()
         Dim main As New frm_Main()
         RemoteClass.XBRL.IsDemo = True
