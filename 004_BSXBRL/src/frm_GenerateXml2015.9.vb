@@ -91,7 +91,7 @@ Partial Public Class frm_GenerateXml2015
                     FillRootNodeCells(childNode)
                     ' An empty default child is added only when the mapping contains all three
                     ' words: balance, credit and debit.
-                    If StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "balance") = 1 And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "credit") = 1 And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "debit") = 1 Then
+                    If StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "balance") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "credit") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "debit") = True Then
                         NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
                     End If
                     ' Keeps the first index path recorded for a tag.
