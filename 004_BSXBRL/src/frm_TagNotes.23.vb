@@ -134,7 +134,7 @@ Partial Public Class frm_TagNotes
 
     ''' <summary>
     ''' Show treats the point as relative to _Control's client area, and the balloon hides after
-    ''' 1000 ms. With the mouse at (300, 400), the defaults give (320, 380) and the cell-click call
+    ''' 1000 ms. With the mouse at (300, 400) in that area, the defaults give (320, 380) and the cell-click call
     ''' with 600 and 50 gives (900, 350).
     ''' </summary>
     Public Sub PopupBalloon(ByVal _Message As String, ByVal _Control As Control, Optional ByVal _TipIcon As ToolTipIcon = ToolTipIcon.Info, Optional ByVal _TipTitle As String = "Input Validation Error..!!", Optional ByVal addXaXIS As Integer = 20, Optional ByVal addyaXIS As Integer = 20)
@@ -143,7 +143,7 @@ Partial Public Class frm_TagNotes
         _toolTip.ToolTipIcon = _TipIcon
         _toolTip.ShowAlways = True
         _toolTip.UseFading = True
-        _toolTip.Show(_Message, _Control, MousePosition.X + addXaXIS, MousePosition.Y - addyaXIS, 1000)
+        _toolTip.Show(_Message, _Control, _Control.PointToClient(MousePosition).X + addXaXIS, _Control.PointToClient(MousePosition).Y - addyaXIS, 1000)
     End Sub
 
     Private Sub OnCalendarCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles CalendarTree.CellClick
