@@ -276,7 +276,7 @@ Partial Public Class frm_TagTrial
         _helpToolTip.IsBalloon = True
         _helpToolTip.UseAnimation = True
         ' The tip sits x pixels right of and y pixels above the pointer and stays for 3000 ms.
-        _helpToolTip.Show(ValidationMsg, ctl, MousePosition.X + x, MousePosition.Y - y, 3000)
+        _helpToolTip.Show(ValidationMsg, ctl, ctl.PointToClient(MousePosition).X + x, ctl.PointToClient(MousePosition).Y - y, 3000)
     End Sub
     Private Sub InitializeTaxonomyTree(ByVal sender As Object, ByVal e As EventArgs)
         ' The progress maximum is the number of indexed node paths. The tree must have at least
