@@ -178,7 +178,7 @@ Partial Public Class frm_cstmTagging
         _toolTip.ShowAlways = False
         ' Stays up for 10000 ms, that is 10 seconds. With the default offsets of 20, a mouse at
         ' (500, 300) gives (520, 280).
-        _toolTip.Show(_Message, _Control, MousePosition.X + addXaXIS, MousePosition.Y - addyaXIS, 10000)
+        _toolTip.Show(_Message, _Control, _Control.PointToClient(MousePosition).X + addXaXIS, _Control.PointToClient(MousePosition).Y - addyaXIS, 10000)
     End Sub
     ''' <summary>
     ''' Branches are tried top to bottom, so each Ctrl or Ctrl+Shift combination must stay above the
