@@ -245,15 +245,14 @@ Partial Public Class Frm_TangibleAsstets
             End If
             Dim ColIdx As Integer = ManifestKeyHolder.GetInt(46308)
             ' RowIdx2 only counts passes and never appears in an address. The loop walks one fixed
-            ' row across columns, with ColIdx moving on each pass. 100 − 9 + 1 gives 92 passes,
-            ' fewer columns if any cell is blanked.
+            ' row across columns, with ColIdx moving on each pass. 100 − 9 + 1 gives 92 passes.
             For RowIdx2 As Integer = 9 To 100
                 If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(ColIdx)), ManifestDataHolder.GetString2(12221)), Reflection.Missing.Value)))), "", ManifestKeyHolder.GetInt(46316) <> 0) <> 0 Then
                     If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(ColIdx)), ManifestDataHolder.GetString2(12221)), Reflection.Missing.Value)))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(46320) <> 0) = 0 Then
                         RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(ColIdx)), ManifestDataHolder.GetString2(12221)), Reflection.Missing.Value), Reflection.Missing.Value, "")
                         ' Continue For skips the column advance at the bottom of the loop, so the
-                        ' next pass reads this same cell again, now blanked. Each blanked cell
-                        ' therefore uses up two of the pass count.
+                        ' column is advanced here.
+                        ColIdx += ManifestKeyHolder.GetInt(46336)
                         Continue For
                     End If
                     ' The number format depends on the default date format and, for one format, on
