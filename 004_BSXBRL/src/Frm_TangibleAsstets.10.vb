@@ -20,10 +20,10 @@ Partial Public Class Frm_TangibleAsstets
                 colToUnlock = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Current)
             End If
             ' VB evaluates the To and Step expressions once at loop entry, so the bound is the
-            ' used-range row count as it stood then. The check inside also caps x, so the
-            ' effective end is the smaller of the two. For example, with 40 used rows and a cap of
-            ' 10, x stops after 10.
-            For x As Integer = AppHelpers.EnumLookup.GetInt(44136) To AppHelpers.SingletonHolder3792.ToCount(AppHelpers.RowCountProvider.GetRows(AppHelpers.UsedRangeProvider.GetUsedRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)))) Step AppHelpers.EnumLookup.GetInt(44232)
+            ' used-range column count as it stood then. The check inside also caps x, so the
+            ' effective end is the smaller of the two. For example, with 40 used columns and a cap
+            ' of 10, x stops after 10.
+            For x As Integer = AppHelpers.EnumLookup.GetInt(44136) To AppHelpers.SingletonHolder3792.ToCount(AppHelpers.ColumnsAccessor.GetColumns(AppHelpers.UsedRangeProvider.GetUsedRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)))) Step AppHelpers.EnumLookup.GetInt(44232)
                 If x > AppHelpers.EnumLookup.GetInt(44140) Then
                     Exit For
                 End If
