@@ -29,6 +29,9 @@ Partial Public Class Frm_TangibleAsstets
                     If like_html = "Member" Then
                         If CStr(rowmain.Item("concept")).Contains("Member") Then
                             sql = App.ManifestDataHolder.GetString2(45985) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016)))
+                            If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
+                                Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
+                            End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39800))
                             sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value & App.ManifestDataHolder.GetString2(46171)
                             ' An error is shown only when no row was affected and the status text
