@@ -125,6 +125,7 @@ Partial Public Class Frm_TangibleAsstets
             ExcelObj.Export(Application.StartupPath & "\TangibleAssets.xls")
             ExcelObj.XMLData = xmlData
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

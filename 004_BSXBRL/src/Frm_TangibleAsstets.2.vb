@@ -49,6 +49,7 @@ Partial Public Class Frm_TangibleAsstets
             _assetTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(42161), AppSettings.LastMessage), ManifestKeyHolder.GetInt(38148))
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -243,10 +244,13 @@ Partial Public Class Frm_TangibleAsstets
             End If
 
             strSQL = ManifestDataHolder.GetString2(43348) & codeA & ManifestDataHolder.GetString2(43338) & (valueB + valueC) & ManifestDataHolder.GetString2(43345)
-            ' This last statement is sent without the message-box check used for the earlier ones.
             Dim result As Object = _remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing)
+            If Trim(AppSettings.LastMessage) <> "" Then
+                MessageBox.Show(AppSettings.LastMessage)
+            End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

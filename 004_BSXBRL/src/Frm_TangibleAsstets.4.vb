@@ -39,8 +39,8 @@ Partial Public Class Frm_TangibleAsstets
         RowIndexes = AppHelpers.ListFactory.CreateStyle()
         ' The update runs before any row is sent through ExecuteReport.
         ExecuteUpdate(_remoteServer2)
-        ' Any exception in this block is swallowed. The steps after the one that failed do not
-        ' run, including closing the wait form, the completion message and setting SaveFlag.
+        ' Any exception in this block is shown after the wait form is closed. The steps after the
+        ' one that failed do not run, including the completion message and setting SaveFlag.
         Try
             Dim query As String
             Dim pendingExport As Boolean = AppHelpers.EnumLookup.GetInt(39400) <> 0
@@ -170,6 +170,8 @@ Partial Public Class Frm_TangibleAsstets
             ' SaveFlag is set only when every earlier step finished without an exception.
             AppHelpers.AppSettings.SaveFlag = AppHelpers.EnumLookup.GetInt(39524) <> 0
         Catch ex As Exception
+            AppHelpers.FormCloser.CloseForm(AppHelpers.AppSettings.WaitForm)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -246,7 +248,7 @@ Partial Public Class Frm_TangibleAsstets
     ''' <summary>
     ''' Runs two statements built from the key filter. It then applies the original-period and
     ''' current-period movements column by column and finally sends the sheet values. Exceptions are
-    ''' swallowed, so a failure part way through skips everything after it.
+    ''' shown, and a failure part way through skips everything after it.
     ''' </summary>
     Private Sub ImportTangibleAssets()
         ' The connection string is built from the configured string, the company id and a fixed
@@ -311,6 +313,7 @@ Partial Public Class Frm_TangibleAsstets
             ' This runs only when both period loops finished without an exception.
             ExportSheetValuesToServer()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -8,8 +8,8 @@ Partial Public Class Frm_TangibleAsstets
     ''' <summary>
     ''' Writes an entered amount into the acquisition rows selected through LookupValue, reloads the
     ''' cached table that was written, then rolls totals up the asset tree. Any exception ends the
-    ''' whole loop silently. Rows already written stay written and the roll-up for the rest is
-    ''' skipped.
+    ''' whole loop and is passed to the caller. Rows already written stay written and the roll-up
+    ''' for the rest is skipped.
     ''' </summary>
     Private Sub ProcessAssetTree(ByVal value As Double, ByVal conceptid As String, ByVal nod As String, ByRef Command As OleDbCommand, ByVal dimension As String)
         Dim like_html As String = ""
@@ -89,6 +89,7 @@ Partial Public Class Frm_TangibleAsstets
                 Next
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -200,6 +201,7 @@ Partial Public Class Frm_TangibleAsstets
                     Next
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf mode = App.AppSettings.Current Then
             Try
@@ -255,6 +257,7 @@ Partial Public Class Frm_TangibleAsstets
                     Next
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub

@@ -489,6 +489,7 @@ Partial Public Class Frm_TangibleAsstets
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
 

@@ -23,8 +23,8 @@ Partial Public Class Frm_TangibleAsstets
 
         Try
 
-            ' Any exception that escapes a row ends the whole loop silently through the outer
-            ' Catch. Later indexes are then neither saved nor looked up.
+            ' Any exception that escapes a row ends the whole loop through the outer Catch, which
+            ' shows it. Later indexes are then neither saved nor looked up.
             For CntQ1 = 0 To RowIndexes.Count - 1
                 Dim qry As String = ctrl.MyRep.Sheet101(RowIndexes.Item(CntQ1), ReportName)
 
@@ -44,8 +44,8 @@ Partial Public Class Frm_TangibleAsstets
                     Dim rowDetail = ctrl.oRead.RS(dtb:=DsMaster, Row:=0, field:="table", filter:=ctrl.MyRep.Filter_101(101, RowIndexes.Item(CntQ1), TypeCurrency))
 
                     If rowDetail.Length > 0 Then
-                        ' A failure while building or running one row's insert is swallowed here,
-                        ' so the loop moves on to the next index.
+                        ' A failure while building or running one row's insert is shown here, and
+                        ' the loop moves on to the next index.
                         Try
                             Dim Row As DataRow = rowDetail(0)
                             If ctrl.oRead.RS(dtb:=DsMaster, Row:=0, field:="table", filter:=ctrl.MyRep.Filter_101(101, RowIndexes.Item(CntQ1), TypeCurrency)).Length > 0 Then
@@ -162,6 +162,7 @@ Partial Public Class Frm_TangibleAsstets
                             End If
 
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message)
                         End Try
                     End If
 
@@ -179,6 +180,7 @@ Partial Public Class Frm_TangibleAsstets
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
