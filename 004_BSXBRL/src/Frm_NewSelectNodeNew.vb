@@ -350,7 +350,7 @@ Public Class Frm_NewSelectNodeNew
 
 
 
-            For Each dr As DataRow In dtColumn.Select("ColumnName like '%" & Replace(txt_Search.Text, "'", "''") & "%'")
+            For Each dr As DataRow In dtColumn.Select("ColumnName like '%" & App.SessionState.ToLikeStr(txt_Search.Text) & "%'")
 
                 If Not ((hs.Item(dr.Item("Label")) Is Nothing) = False _
                    Or App.SessionState.Clean(dr.Item("Label")).Contains("_a_") _
@@ -375,7 +375,7 @@ Public Class Frm_NewSelectNodeNew
             Next
 
 
-            For Each dr As DataRow In dtColumn.Select("Label like '%" & Replace(txt_Search.Text, "'", "''") & "%'")
+            For Each dr As DataRow In dtColumn.Select("Label like '%" & App.SessionState.ToLikeStr(txt_Search.Text) & "%'")
 
                 If Not ((hs.Item(dr.Item("Label")) Is Nothing) = False _
                    Or App.SessionState.Clean(dr.Item("Label")).Contains("_a_") _
@@ -401,7 +401,7 @@ Public Class Frm_NewSelectNodeNew
             Next
 
 
-            For Each dr As DataRow In dtColumn.Select("Path like '%" & Replace(txt_Search.Text, "'", "''") & "%'")
+            For Each dr As DataRow In dtColumn.Select("Path like '%" & App.SessionState.ToLikeStr(txt_Search.Text) & "%'")
 
                 If Not ((hs.Item(dr.Item("Label")) Is Nothing) = False _
                    Or App.SessionState.Clean(dr.Item("Label")).Contains("_a_") _
@@ -441,7 +441,7 @@ Public Class Frm_NewSelectNodeNew
 
             If Trim(App.SessionState.Clean(s_ColumnName)) <> "" Then
 
-                For Each dr As DataRow In dtColumn.Select("ColumnName like '%" & Replace(s_ColumnName, "'", "''") & "%'")
+                For Each dr As DataRow In dtColumn.Select("ColumnName like '%" & App.SessionState.ToLikeStr(s_ColumnName) & "%'")
 
                     If Not ((hs.Item(dr.Item("Label")) Is Nothing) = False _
                        Or App.SessionState.Clean(dr.Item("Label")).Contains("_a_") _
@@ -465,7 +465,7 @@ Public Class Frm_NewSelectNodeNew
 
                 Next
 
-                For Each dr As DataRow In dtColumn.Select("Label like '%" & Replace(s_ColumnName, "'", "''") & "%'")
+                For Each dr As DataRow In dtColumn.Select("Label like '%" & App.SessionState.ToLikeStr(s_ColumnName) & "%'")
 
                     If Not ((hs.Item(dr.Item("Label")) Is Nothing) = False _
                        Or App.SessionState.Clean(dr.Item("Label")).Contains("_a_") _
