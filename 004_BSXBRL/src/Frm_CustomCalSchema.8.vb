@@ -394,7 +394,7 @@ Partial Public Class Frm_CustomCalSchema
         ' column by column.
         _dataTable6 = _dataSet.Tables("ReferenceCells").Clone()
 
-        Dim nds() As DataRow = _dataSet.Tables("ReferenceCells").Select("rname Like '%" & ToStr(NoString(TextBox1.Text)) & "%' or rname Like '%" & ToFilterText(TextBox2.Text) & "%' or rname like '%" & ToFilterText(TextBox3.Text) & "%' or rname like '%" & ToFilterText(TextBox4.Text) & "%'", "ReferenceID")
+        Dim nds() As DataRow = _dataSet.Tables("ReferenceCells").Select("rname Like '%" & ToLikeStr(NoString(TextBox1.Text)) & "%' or rname Like '%" & ToLikeStr(TextBox2.Text) & "%' or rname like '%" & ToLikeStr(TextBox3.Text) & "%' or rname like '%" & ToLikeStr(TextBox4.Text) & "%'", "ReferenceID")
 
 
         For Each ndr As DataRow In nds 'start of the main loop
