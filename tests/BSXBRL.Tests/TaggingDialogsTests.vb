@@ -137,6 +137,11 @@ Public Class TaggingDialogsTests
             txt.Text = "10"
             Assert.Equal({"A101|Cash", "A110|Stock"}, list.Items.Cast(Of ListViewItem)().Select(Function(it) it.Text & "|" & it.SubItems(1).Text))
             Assert.True(list.Items(0).Selected)
+            ' Enter and a double click open the row by the id kept in the fourth column.
+            Assert.Equal("101", list.Items(0).SubItems(3).Text)
+            ' A typed wildcard is searched for as text.
+            txt.Text = "1*"
+            Assert.Empty(list.Items)
             txt.Text = ""
             Assert.Empty(list.Items)
         End Using
