@@ -516,7 +516,7 @@ Partial Public Class Frm_Design
         Try
             ' _matchingRows is a shared field that every lookup overwrites, so do not rely on its
             ' contents after another lookup runs.
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToText(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
@@ -533,7 +533,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetRowDepth(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToText(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan")))))
             Else
@@ -549,7 +549,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetSubtreeCount(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToText(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan1")))))
             Else
@@ -565,7 +565,7 @@ Partial Public Class Frm_Design
     ''' </summary>
     Private Function GetNodeLevel(ByVal e As TreeGridNode) As Integer
         Try
-            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToStr(NodeAccessor.GetCells(e)(0)).Replace("'", "''") & "'")
+            _matchingRows = _dataSet.Tables("BSXBRL_Entity_Info").Select("EntityHeading='" & SessionState.ToText(NodeAccessor.GetCells(e)(0)) & "'")
             If _matchingRows.Length > 0 Then
                 Return CInt(Math.Abs(Val(SessionState.Clean(_matchingRows(0)("ColumnSpan2")))))
             Else

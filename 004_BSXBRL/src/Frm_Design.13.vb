@@ -386,7 +386,7 @@ Partial Public Class Frm_Design
                         Dim id As DataTable = _dataSet.Tables("TaxonomyData")
                         ' A match on both ParentName and RootValue means this child has taxonomy
                         ' rows of its own.
-                        If id.Select("ParentName = '" & ToStr(df.Cells(0).Value).Replace("'", "''") & "' and RootValue = '" & ToStr(GetAncestorCellValue(df)).Replace("'", "''") & "'").Length > 0 Then
+                        If id.Select("ParentName = '" & SessionState.ToText(df.Cells(0).Value) & "' and RootValue = '" & SessionState.ToText(GetAncestorCellValue(df)) & "'").Length > 0 Then
                             df.Nodes.Add(New TreeGridNode())
                             Continue For
                         End If
