@@ -142,7 +142,6 @@ Partial Public Class Frm_Excel
                     Using reader As StreamReader = New StreamReader(Application.StartupPath & ManifestDataHolder.GetString2(367195))
                         ' Val of a non-numeric line yields 0.
                         selIndex = CInt(Val(SessionState.Clean(reader.ReadLine())))
-                        reader.Close()
                     End Using
                 End If
             Catch ex As Exception
