@@ -93,7 +93,7 @@ Public Class Frm_NewSelectNode2013
 
         Try
 
-            Dim dr As DataRow = ARDT.[Select]("Path='" & SessionState.ToStr(AccountName) & "'")(0)
+            Dim dr As DataRow = ARDT.[Select]("Path='" & EscapeFilterValue(SessionState.ToStr(AccountName)) & "'")(0)
 
             If Trim(SessionState.Clean(dr("dm_label"))) <> "" Then
                 If Trim(SessionState.Clean(dr("dm_el_po_shortname"))) <> "" Then
@@ -131,7 +131,7 @@ Public Class Frm_NewSelectNode2013
             ' Each row uses the first non-empty value of Parent, ac_dm_Member and
             ' ac_dm_Member_FRD. Rows whose cleaned text is already in dt_tuple are skipped, so one
             ' item is added per distinct text.
-            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & SessionState.ToStr(AccountCode) & "'")
+            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & EscapeFilterValue(SessionState.ToStr(AccountCode)) & "'")
 
                 If SessionState.Clean(dr("Parent")) <> "" Then
                     strpost = Trim(CStr(dr("Parent"))).Replace("?", "").Replace("[Table]", "").Replace("[Abstract]", "").Replace("[Member]", "").Replace("[Axis]", "")
@@ -197,7 +197,7 @@ Public Class Frm_NewSelectNode2013
         Dim dt_tuple As New System.Collections.Hashtable
         Dim IsSingle As Boolean = False
         Try
-            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & SessionState.ToStr(parentCode) & "' and ac_dm_Member='" & SessionState.ToStr(accountcode) & "'")
+            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & EscapeFilterValue(SessionState.ToStr(parentCode)) & "' and ac_dm_Member='" & EscapeFilterValue(SessionState.ToStr(accountcode)) & "'")
 
                 ' The child is the path segment just before strText. Rows where no such segment
                 ' exists are skipped.
@@ -226,7 +226,7 @@ Public Class Frm_NewSelectNode2013
                 Exit Sub
             End If
 
-            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & SessionState.ToStr(parentCode) & "' and ac_dm_Member_FRD='" & SessionState.ToStr(accountcode) & "'")
+            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & EscapeFilterValue(SessionState.ToStr(parentCode)) & "' and ac_dm_Member_FRD='" & EscapeFilterValue(SessionState.ToStr(accountcode)) & "'")
 
                 Dim l_Str As String = GetChildPath(CStr(dr("Path")), strText)
 
@@ -250,7 +250,7 @@ Public Class Frm_NewSelectNode2013
                 Exit Sub
             End If
 
-            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & SessionState.ToStr(parentCode) & "' and Parent='" & SessionState.ToStr(accountcode) & "'")
+            For Each dr As DataRow In ARDT.[Select]("ac_parent='" & EscapeFilterValue(SessionState.ToStr(parentCode)) & "' and Parent='" & EscapeFilterValue(SessionState.ToStr(accountcode)) & "'")
 
                 Dim l_Str As String = GetChildPath(CStr(dr("Path")), strText)
 
@@ -517,7 +517,7 @@ Public Class Frm_NewSelectNode2013
 
                 ' The Tag holds the raw dm_member_name. A menu is offered only when some row names
                 ' it as ac_parent. Otherwise the row itself is the choice.
-                If ARDT.[Select]("ac_parent='" & SessionState.ToStr(ListView1.SelectedItems(0).Tag) & "'").Length > 0 Then
+                If ARDT.[Select]("ac_parent='" & EscapeFilterValue(SessionState.ToStr(ListView1.SelectedItems(0).Tag)) & "'").Length > 0 Then
                     Try
                         ' BuildTreeView catches its own errors, so only a failure in cm.Show falls
                         ' through to the direct pick below.
