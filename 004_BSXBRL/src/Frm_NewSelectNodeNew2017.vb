@@ -239,14 +239,15 @@ Public Class Frm_NewSelectNodeNew2017
                     ' A row is listed only if its RoleId has not been listed yet and its label
                     ' does not contain the gcms role prefix.
                     If Not ((dt_temp.Item(dr(Messages.RoleId)) Is Nothing) = False Or SessionState.Clean(dr("LabelName")).Contains("http://www.gcms.com/role/")) Then
-                        strLabel = CStr(dr("LabelName")).Trim
+                        strLabel = SessionState.Clean(dr("LabelName")).Trim
                         Dim item As New ListViewItem(strLabel)
                         item.Tag = dr("LabelName")
+                        item.Name = SessionState.Clean(dr(Messages.RoleId))
                         item.SubItems.Add(dr("DocumentName"))
                         item.SubItems.Add(dr("ModuleName"))
                         item.SubItems.Add("")
                         item.SubItems.Add(dr("ItemType"))
-                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType"))))
+                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType")))) & ""
                         ' Keeps the text after the first dash, so "3-Balance Sheet" gives "Balance
                         ' Sheet". With no dash, IndexOf returns -1 and the whole name is kept.
                         roleName = roleName.Substring(roleName.IndexOf("-") + 1)
@@ -261,14 +262,15 @@ Public Class Frm_NewSelectNodeNew2017
                 ' dt_temp already holds their RoleIds, so they are not repeated.
                 For Each dr As DataRow In dt_roles.Select("AccountName like '" & SessionState.ToLikeStr(txt_Search.Text) & "%' or LabelName like '" & SessionState.ToLikeStr(txt_Search.Text) & "%'")
                     If Not ((dt_temp.Item(dr(Messages.RoleId)) Is Nothing) = False Or SessionState.Clean(dr("LabelName")).Contains("http://www.gcms.com/role/")) Then
-                        strLabel = CStr(dr("LabelName")).Trim
+                        strLabel = SessionState.Clean(dr("LabelName")).Trim
                         Dim item As New ListViewItem(strLabel)
                         item.Tag = dr("LabelName")
+                        item.Name = SessionState.Clean(dr(Messages.RoleId))
                         item.SubItems.Add(dr("DocumentName"))
                         item.SubItems.Add(dr("ModuleName"))
                         item.SubItems.Add("")
                         item.SubItems.Add(dr("ItemType"))
-                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType"))))
+                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType")))) & ""
                         roleName = roleName.Substring(roleName.IndexOf("-") + 1)
                         item.SubItems.Add(roleName)
                         item.SubItems.Add(SessionState.Clean(dr("PeriodType")))
@@ -279,14 +281,15 @@ Public Class Frm_NewSelectNodeNew2017
                 Next
                 For Each dr As DataRow In dt_roles.Select("AccountName like '%" & SessionState.ToLikeStr(txt_Search.Text) & "%' or LabelName like '%" & SessionState.ToLikeStr(txt_Search.Text) & "%'")
                     If Not ((dt_temp.Item(dr(Messages.RoleId)) Is Nothing) = False Or SessionState.Clean(dr("LabelName")).Contains("http://www.gcms.com/role/")) Then
-                        strLabel = CStr(dr("LabelName")).Trim
+                        strLabel = SessionState.Clean(dr("LabelName")).Trim
                         Dim item As New ListViewItem(strLabel)
                         item.Tag = dr("LabelName")
+                        item.Name = SessionState.Clean(dr(Messages.RoleId))
                         item.SubItems.Add(dr("DocumentName"))
                         item.SubItems.Add(dr("ModuleName"))
                         item.SubItems.Add("")
                         item.SubItems.Add(dr("ItemType"))
-                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType"))))
+                        Dim roleName As String = CStr(FormRegistry.MainForm.GetRoleDisplayName(SessionState.Clean(dr("RoleType")))) & ""
                         roleName = roleName.Substring(roleName.IndexOf("-") + 1)
                         item.SubItems.Add(roleName)
                         item.SubItems.Add(SessionState.Clean(dr("PeriodType")))
@@ -415,10 +418,9 @@ Public Class Frm_NewSelectNodeNew2017
     Private Sub SendOBJ()
         Try
             If ListView1.SelectedItems.Count > 0 Then
-                ' SubItems follow the order of the Columns collection, not DisplayIndex, so index
-                ' 1 is the Document column filled from DocumentName. Val turns non-numeric text
-                ' into 0, so such a row selects node 0.
-                SessionState.SelectNode(CInt(Val(SessionState.Clean(ListView1.SelectedItems(0).SubItems(1).Text))))
+                ' Name holds the row's RoleId, set when the row was listed. Val turns non-numeric
+                ' text into 0, so such a row selects node 0.
+                SessionState.SelectNode(CInt(Val(SessionState.Clean(ListView1.SelectedItems(0).Name))))
             End If
         Catch ex As Exception
         End Try
