@@ -45,20 +45,22 @@ Public Class Frm_Opacity
             If thanks = False Then
                 thanks = True
 
-                Select Case FormType
-                    Case "Export"
-                        App.FormRegistry.PropertyForm.TopMost = True
-                        Dim dr As DialogResult = App.FormRegistry.PropertyForm.ShowDialog()
-                    Case "Import"
-                        App.FormRegistry.AddFootNoteForm.TopMost = True
-                        Dim dr As DialogResult = App.FormRegistry.AddFootNoteForm.ShowDialog()
-                    Case "About"
-                        App.SessionState.UserData.ConstructTemplate = False
-                        App.SessionState.UserData.Run()
-                    Case Else
-                        App.FormRegistry.ShowControlForm.TopMost = True
-                        Dim dr As DialogResult = App.FormRegistry.ShowControlForm.ShowDialog()
-                End Select
+                Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+                    Select Case FormType
+                        Case "Export"
+                            App.FormRegistry.PropertyForm.TopMost = True
+                            Dim dr As DialogResult = App.FormRegistry.PropertyForm.ShowDialog()
+                        Case "Import"
+                            App.FormRegistry.AddFootNoteForm.TopMost = True
+                            Dim dr As DialogResult = App.FormRegistry.AddFootNoteForm.ShowDialog()
+                        Case "About"
+                            App.SessionState.UserData.ConstructTemplate = False
+                            App.SessionState.UserData.Run()
+                        Case Else
+                            App.FormRegistry.ShowControlForm.TopMost = True
+                            Dim dr As DialogResult = App.FormRegistry.ShowControlForm.ShowDialog()
+                    End Select
+                End Sub))
             End If
         Catch ex As Exception
         End Try
