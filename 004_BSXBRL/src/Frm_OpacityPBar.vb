@@ -37,7 +37,6 @@ Public Class Frm_OpacityPBar
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        MsgBox(Integer.Parse("1"))
         ' Runs on the UI thread, so closing here is allowed; FormClosing then disposes the form.
         Me.Close()
     End Sub
