@@ -146,7 +146,7 @@ Partial Class Frm_OtherSettings
         Me.GradientPanel1.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
         Me.GradientPanel1.Location = New System.Drawing.Point(-1, 32)
         Me.GradientPanel1.Name = "GradientPanel1"
-        Me.GradientPanel1.Size = New System.Drawing.Size(550, 551)
+        Me.GradientPanel1.Size = New System.Drawing.Size(550, 640)
         Me.GradientPanel1.TabIndex = 108
         '
         'Btn_Select
@@ -204,7 +204,7 @@ Partial Class Frm_OtherSettings
         '
         Me.btn_Close.Image = CType(resources.GetObject("btn_Close.Image"), System.Drawing.Image)
         Me.btn_Close.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btn_Close.Location = New System.Drawing.Point(435, 558)
+        Me.btn_Close.Location = New System.Drawing.Point(435, 604)
         Me.btn_Close.Name = "btn_Close"
         Me.btn_Close.Size = New System.Drawing.Size(76, 25)
         Me.btn_Close.TabIndex = 113
@@ -215,7 +215,7 @@ Partial Class Frm_OtherSettings
         '
         Me.btn_Save.Image = CType(resources.GetObject("btn_Save.Image"), System.Drawing.Image)
         Me.btn_Save.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.btn_Save.Location = New System.Drawing.Point(347, 558)
+        Me.btn_Save.Location = New System.Drawing.Point(347, 604)
         Me.btn_Save.Name = "btn_Save"
         Me.btn_Save.Size = New System.Drawing.Size(82, 25)
         Me.btn_Save.TabIndex = 112
@@ -631,7 +631,7 @@ Partial Class Frm_OtherSettings
         '
         Me.RadBtn_No.AutoSize = True
         Me.RadBtn_No.Checked = True
-        Me.RadBtn_No.Location = New System.Drawing.Point(3, 16)
+        Me.RadBtn_No.Location = New System.Drawing.Point(56, 16)
         Me.RadBtn_No.Name = "RadBtn_No"
         Me.RadBtn_No.Size = New System.Drawing.Size(105, 17)
         Me.RadBtn_No.TabIndex = 111
@@ -708,7 +708,7 @@ Partial Class Frm_OtherSettings
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(549, 583)
+        Me.ClientSize = New System.Drawing.Size(549, 672)
         Me.Controls.Add(Me.FormCaption1)
         Me.Controls.Add(Me.GradientPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
