@@ -74,7 +74,7 @@ Public Class Frm_OtherSettings
         End If
         If AppSettings.WindowHeight = 1 Then
             RadBtn_IYes.Checked = True
-        ElseIf AppSettings.WindowWidth = 0 Then
+        ElseIf AppSettings.WindowHeight = 0 Then
             RadBtn_INo.Checked = True
         End If
         ' A stored 2 shows as Not Taken, and saving then writes 0, so the 2 does not survive a
