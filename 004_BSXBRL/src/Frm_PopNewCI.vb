@@ -33,6 +33,7 @@ Public Class frm_PopNewCI
             Dim webAddress As String = "http://www.xbrl-vendor.example/index.php/xbrl-iam"
             Dim proc As Diagnostics.Process = Diagnostics.Process.Start(webAddress)
         Catch expMsg As Exception
+            MessageBox.Show("Unable to open the web link." & Environment.NewLine & expMsg.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 End Class
