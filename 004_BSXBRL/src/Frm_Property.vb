@@ -29,7 +29,7 @@ Public Class Frm_Property
 
 
                 ' Only the first row matching id is used. If no row matches, indexing (0) throws,
-                ' the Catch swallows it, and the labels keep the text they already had.
+                ' the Catch handles it, and the labels are cleared.
                 view = mdl.GetView(FormRegistry.NewTagging1Form.ds.Tables(mdl_crypt.Decrypt("瓃਎‰ⱊ")), mdl.BuildFilterString("ⴅㄖひㅗ㙑", Str(id)))(0)
 
             ElseIf ((frmType = mdl_crypt.Decrypt("瓘਎″ⱇ"))) Then
@@ -112,6 +112,15 @@ Public Class Frm_Property
 
             Lbl_TagWeight.Text = CStr(mdl.ConvertStr(mdl.GetValueFromView(view, ("Formula_Aritmatika"))))
         Catch ex As Exception
+            System.Diagnostics.Debug.WriteLine(ex.Message)
+            txt_Desc.Text = ""
+            lbl_Name.Text = ""
+            lbl_DataType.Text = ""
+            Lbl_PeriodType.Text = ""
+            lbl_BalanceType.Text = ""
+            lbl_NameSpace.Text = ""
+            lbl_StdLabel.Text = ""
+            Lbl_TagWeight.Text = ""
         End Try
 
     End Sub
