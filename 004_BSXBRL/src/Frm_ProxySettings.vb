@@ -34,7 +34,7 @@ Public Class Frm_ProxySettings
         End Try
     End Sub
     Private Function validateIP(ByVal str As String) As Boolean
-        If Regex.IsMatch(str, "^(\d{1,2}|1\d\d|2[0-4]\d|25[0-5]).(\d{1,2}|1\d\d|2[0-4]\d|25[0-5]).(\d{1,2}|1\d\d|2[0-4]\d|25[0-5]).(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])$") Then
+        If Regex.IsMatch(str, "^(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\.(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\.(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\.(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])$") Then
             Return True
         Else
             Return False
@@ -91,6 +91,7 @@ Public Class Frm_ProxySettings
             sw.Dispose()
         Catch ex As Exception
             MessageBox.Show("<KEY_PROXY_FILE_CREATION_ERROR>")
+            Throw
         End Try
 
     End Sub
