@@ -43,7 +43,7 @@ Public Class Frm_SearchTaxTag
         Try
             ' Only the first row whose Tag matches is used. If none match, the index throws, the
             ' exception is swallowed, and the function returns Nothing.
-            Dim dr As DataRow = _dtDocumentMapping.Select("[Tag]=" & SessionState.ToStr(vconceptName) & "")(0)
+            Dim dr As DataRow = _dtDocumentMapping.Select("[Tag]='" & SessionState.ToText(vconceptName) & "'")(0)
             ' Rows with an LP_Level_0 value prefer LP_Level_7, then LP_Level_6, then LinkElement.
             ' Rows without one use the normalised LinkElement.
             If Trim(SessionState.Clean(dr.Item("LP_Level_0"))) <> "" Then
@@ -269,7 +269,7 @@ Public Class Frm_SearchTaxTag
 
     ''' <summary>
     ''' Refills the list in a fixed order: Account, LP_Level_5, LP_Level_6, LP_Level_7, then the
-    ''' dotted prefix. The typed text goes into each filter as it stands. Any exception, including a
+    ''' dotted prefix. The typed text goes into each filter as a quoted string. Any exception, including a
     ''' filter that does not parse, stops the search with whatever rows were already listed.
     ''' </summary>
     Private Sub SearchTag()
@@ -283,7 +283,7 @@ Public Class Frm_SearchTaxTag
             Dim nameWithoutPoint As String
 
             '///////////////////////////////search in Account
-            Dim dr() As DataRow = _dtDocumentMapping.Select(" [Account]=" & txt_Search.Text & "")
+            Dim dr() As DataRow = _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(txt_Search.Text) & "'")
 
             For Each dritem As DataRow In dr
 
@@ -299,7 +299,7 @@ Public Class Frm_SearchTaxTag
 
                     ' The subitem order is relied on by SelectItem. Index 1 is the label, shown
                     ' under "Label"; index 2 is TagName, under "STD Label1"; index 3 is Hierarchy.
-                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                     item.SubItems.Add(dritem.Item("TagName"))
                     item.SubItems.Add(dritem.Item("Hierarchy"))
 
@@ -312,7 +312,7 @@ Public Class Frm_SearchTaxTag
 
 
             '///////////////////////////////search in LP_Level_5
-            Dim dr1() As DataRow = _dtDocumentMapping.Select("[LP_Level_5] like " & txt_Search.Text & "")
+            Dim dr1() As DataRow = _dtDocumentMapping.Select("[LP_Level_5] like '" & SessionState.ToLikeStr(txt_Search.Text) & "'")
 
             For Each dritem As DataRow In dr1
 
@@ -322,7 +322,7 @@ Public Class Frm_SearchTaxTag
                     Dim item As ListViewItem = New ListViewItem(tmppath)
                     item.Tag = dritem("Tag")
 
-                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                     item.SubItems.Add(dritem.Item("TagName"))
                     item.SubItems.Add(CStr(dritem.Item("Hierarchy")))
 
@@ -332,7 +332,7 @@ Public Class Frm_SearchTaxTag
 
             Next
             '///////////////////////////////search in LP_Level_6
-            Dim dr2() As DataRow = _dtDocumentMapping.Select("[LP_Level_6] like " & txt_Search.Text & "")
+            Dim dr2() As DataRow = _dtDocumentMapping.Select("[LP_Level_6] like '" & SessionState.ToLikeStr(txt_Search.Text) & "'")
 
             For Each dritem As DataRow In dr2
 
@@ -342,7 +342,7 @@ Public Class Frm_SearchTaxTag
                     Dim item As ListViewItem = New ListViewItem(tmppath)
                     item.Tag = dritem("Tag")
 
-                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                     item.SubItems.Add(dritem.Item("TagName"))
                     item.SubItems.Add(CStr(dritem.Item("Hierarchy")))
 
@@ -353,7 +353,7 @@ Public Class Frm_SearchTaxTag
             Next
 
             '///////////////////////////////search in LP_Level_7
-            Dim dr3() As DataRow = _dtDocumentMapping.Select("[LP_Level_7] like " & txt_Search.Text & "")
+            Dim dr3() As DataRow = _dtDocumentMapping.Select("[LP_Level_7] like '" & SessionState.ToLikeStr(txt_Search.Text) & "'")
 
             For Each dritem As DataRow In dr3
 
@@ -364,7 +364,7 @@ Public Class Frm_SearchTaxTag
                     Dim item As ListViewItem = New ListViewItem(tmppath)
                     item.Tag = dritem("Tag")
 
-                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                    item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                     item.SubItems.Add(dritem.Item("TagName"))
                     item.SubItems.Add(CStr(dritem.Item("Hierarchy")))
 
@@ -389,7 +389,7 @@ Public Class Frm_SearchTaxTag
 
             If Trim(SessionState.Clean(nameWithoutPoint)) <> "" Then
 
-                Dim dr4() As DataRow = _dtDocumentMapping.Select("[LP_Level_5] like " & nameWithoutPoint & "")
+                Dim dr4() As DataRow = _dtDocumentMapping.Select("[LP_Level_5] like '" & SessionState.ToLikeStr(nameWithoutPoint) & "'")
 
                 For Each dritem As DataRow In dr4
 
@@ -399,7 +399,7 @@ Public Class Frm_SearchTaxTag
                         Dim item As ListViewItem = New ListViewItem(tmppath)
                         item.Tag = dritem("Tag")
 
-                        item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                        item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                         item.SubItems.Add(dritem.Item("TagName"))
                         item.SubItems.Add(CStr(dritem.Item("Hierarchy")))
 
@@ -410,7 +410,7 @@ Public Class Frm_SearchTaxTag
 
                 Next
 
-                Dim dr5() As DataRow = _dtDocumentMapping.Select("[LP_Level_6] like " & nameWithoutPoint & "")
+                Dim dr5() As DataRow = _dtDocumentMapping.Select("[LP_Level_6] like '" & SessionState.ToLikeStr(nameWithoutPoint) & "'")
 
                 For Each dritem As DataRow In dr5
 
@@ -420,7 +420,7 @@ Public Class Frm_SearchTaxTag
                         Dim item As ListViewItem = New ListViewItem(tmppath)
                         item.Tag = dritem("Tag")
 
-                        item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Hierarchy"))))
+                        item.SubItems.Add(GetLabelTax(CStr(dritem.Item("Tag"))))
                         item.SubItems.Add(dritem.Item("TagName"))
                         item.SubItems.Add(CStr(dritem.Item("Hierarchy")))
 
