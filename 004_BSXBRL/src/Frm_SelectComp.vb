@@ -28,7 +28,7 @@ Public Class Frm_SelectComp
     Public Sub SendOption()
         Me.StartPosition = FormStartPosition.CenterScreen
         Fill_CompList()
-        Fill_Addresslist()
+        If para_IsBranch Then Fill_Addresslist()
 
     End Sub
     Private Sub Fill_CompList()
@@ -132,6 +132,8 @@ Public Class Frm_SelectComp
                 End If
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
             App.SessionState.ToStr("", 1, 2)
 
