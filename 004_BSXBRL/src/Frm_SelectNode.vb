@@ -29,6 +29,7 @@ Public Class Frm_SelectNode
         ' Depth-first walk. Pointing _TreeNodeRoot_ at the child before recursing makes the call
         ' walk that child's subtree, and the loop keeps enumerating the collection it started
         ' with.
+        Dim savedRoot As TreeNode = _TreeNodeRoot_
         For Each nd As TreeNode In _TreeNodeRoot_.Nodes
             ' Tag must be indexable with a numeric first element. Val gives 0 for text that does
             ' not start with a number.
@@ -36,6 +37,7 @@ Public Class Frm_SelectNode
             _TreeNodeRoot_ = nd
             setChild()
         Next
+        _TreeNodeRoot_ = savedRoot
     End Sub
     Private Sub txt_Search_TextChanged(sender As Object, e As EventArgs) Handles txt_Search.TextChanged
         ' With fewer than two characters the list stays empty rather than showing every row.
@@ -129,9 +131,9 @@ Public Class Frm_SelectNode
     End Sub
 
     ''' <summary>
-    ''' Follows Prt_Value links from Value up to 0, collecting ancestor keys root-first, then
+    ''' Follows Prt_Value links from Value up to 0, collecting Value and its ancestor keys root-first, then
     ''' follows those Name keys down from the first top node. E.g. 120→100→10→0 gives the path
-    ''' "10","100". A value with no GE_Value row throws.
+    ''' "10","100","120". A value with no GE_Value row throws.
     ''' </summary>
     Private Sub ListView1_KeyDown(Value As Integer)
         Dim tn_Of_Frm As TreeNode = _TreeView_.Nodes(0)
@@ -141,11 +143,11 @@ Public Class Frm_SelectNode
         Dim iii As Integer = test.IndexOf(gecode)
 
         Do
+            test.Insert(0, gecode)
             gecode = CStr(_DataOption_.Tables(0).Select("GE_Value = " & gecode)(0)("Prt_Value"))
             If gecode = "0" Then
                 Exit Do
             End If
-            test.Insert(0, gecode)
         Loop
 
 
