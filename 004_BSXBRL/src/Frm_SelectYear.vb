@@ -155,6 +155,8 @@ Public Class Frm_SelectYear
             Me.cmb_Year.SelectedIndex = 0
         ElseIf App.AppSettings.DefaultDateFormat = "2016" Then
             Me.cmb_Year.SelectedIndex = 1
+        Else
+            SendOption()
         End If
 
         Me.StartPosition = FormStartPosition.CenterParent
