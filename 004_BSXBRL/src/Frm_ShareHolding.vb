@@ -79,7 +79,7 @@ Public Class Frm_ShareHolding
             Dim fin = cmb_Type.Focus()
             Exit Sub
         End If
-        If ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "'").Length = 0 Then
+        If ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "' and Org_Id='" & CStr(org_id) & "'").Length = 0 Then
             InsertData()
         Else
             UpdateData()
@@ -202,8 +202,8 @@ Public Class Frm_ShareHolding
 
             Label11.Text = acc_discr & ""
             If ds_RsName.Tables.Count > 0 Then
-                If ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "'").Length > 0 Then
-                    Dim dtrows As DataRow() = ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "'")
+                If ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "' and Org_Id='" & CStr(org_id) & "'").Length > 0 Then
+                    Dim dtrows As DataRow() = ds_RsName.Tables("EZC_NO_RPT_FORM_MAP").Select("Account_Id='" & cmb_Type.ItemData(cmb_Type.SelectedIndex) & "' and Org_Id='" & CStr(org_id) & "'")
 
                     ' If several saved rows match, the last one's values stay in the boxes.
                     For Each dr As DataRow In dtrows
@@ -217,6 +217,7 @@ Public Class Frm_ShareHolding
                     Next
                 Else
                     ClearDataControl()
+                    txt_Total.Text = ""
                 End If
             Else
                 ClearDataControl()
