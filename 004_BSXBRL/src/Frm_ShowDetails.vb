@@ -87,6 +87,8 @@ Public Class Frm_ShowDetails
                 dgv_Detail.Rows(rowIndex).Cells(7).Value = dr("Label")
                 dgv_Detail.Rows(rowIndex).Cells(8).Value = dr("tag_name")
                 dgv_Detail.Rows(rowIndex).Cells(9).Value = dr("FootNote")
+                Dim prevRows As DataRow() = privDt.Select("Label='" & CStr(dr("Label")).Replace("'", "''") & "' AND tag_name = '" & CStr(dr("tag_name")).Replace("'", "''") & "'")
+                If prevRows.Length > 0 Then dgv_Detail.Rows(rowIndex).Cells(10).Value = prevRows(0)("FootNote")
                 rowIndex = rowIndex + 1
             Next
 
@@ -239,10 +241,10 @@ Public Class Frm_ShowDetails
                         SecondVa = CStr(rw.Cells(8).Value)
                     End If
 
-                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim Then
+                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
                         currValue = CDbl(Convert.ToString(rw.Cells(1).Value).ToString.Trim)
                         Cunits = ""
-                    Else
+                    ElseIf IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
                         currValue = CDbl(Convert.ToString(rw.Cells(4).Value).ToString.Trim)
                         Cunits = CStr(rw.Cells(3).Value)
                         Call Get_Unit(CStr(rw.Cells(3).Value))
@@ -251,17 +253,17 @@ Public Class Frm_ShowDetails
                     ' lists in their place.
                     Lblstr = Convert.ToString(rw.Cells(9).Value).ToString
                     prevlblstr = Convert.ToString(rw.Cells(10).Value).ToString
-                    CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
+                    If IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
 
-                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim Then
+                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
                         preValue = CDbl(Convert.ToString(rw.Cells(2).Value).ToString.Trim)
                         Pvunits = ""
-                    Else
+                    ElseIf IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
                         preValue = CDbl(Convert.ToString(rw.Cells(6).Value).ToString.Trim)
                         Pvunits = CStr(rw.Cells(5).Value)
                         Call Get_Unit(CStr(rw.Cells(5).Value))
                     End If
-                    privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
+                    If IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
                 Catch ex As Exception
                 End Try
             Next
@@ -335,10 +337,10 @@ Public Class Frm_ShowDetails
                     ' Cell 4 holds the value as loaded. When the user changed the value, the cell
                     ' reference is dropped, so the saved row keeps no spreadsheet link and its
                     ' cell is not marked.
-                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim Then
+                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
                         currValue = CDbl(Convert.ToString(rw.Cells(1).Value).ToString.Trim)
                         Cunits = ""
-                    Else
+                    ElseIf IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
                         currValue = CDbl(Convert.ToString(rw.Cells(4).Value).ToString.Trim)
                         Cunits = CStr(rw.Cells(3).Value)
                         Call Get_Unit(CStr(rw.Cells(3).Value))
@@ -352,34 +354,34 @@ Public Class Frm_ShowDetails
                         ' The last grid row is left out. It is the blank new-row entry when the
                         ' grid allows adding rows.
                         If dr.Index <> dgv_Detail.Rows.Count - 1 Then
-                            If dr.Index > 0 Then
-                                curNotes = curNotes & ","
-                                prevNotes = prevNotes & ","
-                            End If
-                            ' Every row but the last is read here, so each must hold numeric
-                            ' current and previous values. An empty or non-numeric one makes CDbl
-                            ' throw, and the inner Catch drops the row being saved. With rows Cash
+                            ' Every row but the last is read here. An empty or non-numeric current
+                            ' or previous value is left out of its list. With rows Cash
                             ' 100 and Bank 50 the lists read "Cash=100,Bank=50".
-                            curNotes = curNotes & CStr(dr.Cells(0).Value) & "=" & CStr(CDbl(CStr(dr.Cells(1).Value)))
-                            prevNotes = prevNotes & CStr(dr.Cells(0).Value) & "=" & CStr(CDbl(CStr(dr.Cells(2).Value)))
+                            If IsNumeric(CStr(dr.Cells(1).Value)) Then
+                                If curNotes <> "" Then curNotes = curNotes & ","
+                                curNotes = curNotes & CStr(dr.Cells(0).Value) & "=" & CStr(CDbl(CStr(dr.Cells(1).Value)))
+                            End If
+                            If IsNumeric(CStr(dr.Cells(2).Value)) Then
+                                If prevNotes <> "" Then prevNotes = prevNotes & ","
+                                prevNotes = prevNotes & CStr(dr.Cells(0).Value) & "=" & CStr(CDbl(CStr(dr.Cells(2).Value)))
+                            End If
                         End If
                     Next
                     Lblstr = curNotes
                     prevlblstr = prevNotes
                     ' The array is positional and must follow the column order of the table.
-                    CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
+                    If IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
 
-                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim Then
+                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
                         preValue = CDbl(Convert.ToString(rw.Cells(2).Value).ToString.Trim)
                         Pvunits = ""
-                    Else
+                    ElseIf IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
                         preValue = CDbl(Convert.ToString(rw.Cells(6).Value).ToString.Trim)
                         Pvunits = CStr(rw.Cells(5).Value)
                         Call Get_Unit(CStr(rw.Cells(5).Value))
                     End If
-                    ' The current-period row is already added above, so a previous value that
-                    ' fails to parse leaves the two tables with different row counts.
-                    privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
+                    ' A blank or non-numeric value leaves only that period's row out.
+                    If IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
                 Catch ex As Exception
                 End Try
             Next
