@@ -120,8 +120,9 @@ Public Class Frm_ShowDetails2013
 
                 dgv_Detail.Rows(xRow).Cells(Column2.Index).Value = CDbl(GetAccountvalValue(CStr(dr.Item(strGoogleAccountValue))))
                 dgv_Detail.Rows(xRow).Cells(Column3.Index).Value = CDbl(GetAccountvalValue(CStr(dr.Item(strGoogleAccountValue))))
+                dgv_Detail.Rows(xRow).Cells(Column5.Index).Value = CDbl(GetAccountvalValue(CStr(dr.Item(strGoogleAccountValue))))
                 dgv_Detail.Rows(xRow).Cells(CurrFootNote.Index).Value = CStr(dr.Item(strSummaryFootnote))
-                dgv_Detail.Rows(xRow).Cells(PrevFootNote.Index).Value = _replaceValueAccountFootNote(Trim(CStr(dr.Item(strGoogleAccountKey))))
+                dgv_Detail.Rows(xRow).Cells(PrevFootNote.Index).Value = ""
                 dgv_Detail.Rows(xRow).Cells(Column7.Index).Value = CStr(dr.Item(strAccountKey))
 
 
@@ -163,6 +164,7 @@ Public Class Frm_ShowDetails2013
 NextRow:
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
 
         End Try
 
@@ -216,7 +218,7 @@ NextRow:
                 ' row yields a current-year row (cnsST, from Column3) and a prior-year row (pyST,
                 ' from Column2), all keyed by the display label, the node's context and the
                 ' Column7 account key.
-                If datagrid_row.Cells(Column3.Index).Value = datagrid_row.Cells(Column5.Index).Value Or datagrid_row.Cells(Column2.Index).Value = datagrid_row.Cells(Column4.Index).Value Then
+                If datagrid_row.Cells(Column3.Index).Value = datagrid_row.Cells(Column5.Index).Value And datagrid_row.Cells(Column2.Index).Value = datagrid_row.Cells(Column4.Index).Value Then
                     Dim data_row As DataRow
                     Dim data_row2 As DataRow
                     data_row = frm_Home.dt_SaveData.NewRow
@@ -238,7 +240,7 @@ NextRow:
                     data_row2.Item(strFilingIndicator) = pyST
                     data_row2.Item(strAccountKey) = datagrid_row.Cells(Column7.Index).Value
                     frm_Home.dt_SaveData.Rows.Add(data_row2)
-                ElseIf datagrid_row.Cells(Column3.Index).Value <> datagrid_row.Cells(Column5.Index).Value Or datagrid_row.Cells(Column2.Index).Value = datagrid_row.Cells(Column4.Index).Value Then
+                ElseIf datagrid_row.Cells(Column3.Index).Value = datagrid_row.Cells(Column5.Index).Value And datagrid_row.Cells(Column2.Index).Value <> datagrid_row.Cells(Column4.Index).Value Then
                     Dim data_row As DataRow
                     Dim data_row2 As DataRow
                     data_row = frm_Home.dt_SaveData.NewRow
@@ -261,7 +263,7 @@ NextRow:
                     data_row2.Item(strAccountKey) = datagrid_row.Cells(Column7.Index).Value
                     frm_Home.dt_SaveData.Rows.Add(data_row2)
 
-                ElseIf datagrid_row.Cells(Column3.Index).Value = datagrid_row.Cells(Column5.Index).Value Or datagrid_row.Cells(Column2.Index).Value <> datagrid_row.Cells(Column4.Index).Value Then
+                ElseIf datagrid_row.Cells(Column3.Index).Value <> datagrid_row.Cells(Column5.Index).Value And datagrid_row.Cells(Column2.Index).Value = datagrid_row.Cells(Column4.Index).Value Then
                     Dim data_row As DataRow
                     Dim data_row2 As DataRow
                     data_row = frm_Home.dt_SaveData.NewRow
@@ -283,7 +285,7 @@ NextRow:
                     data_row2.Item(strAccountKey) = datagrid_row.Cells(Column7.Index).Value
                     frm_Home.dt_SaveData.Rows.Add(data_row2)
 
-                ElseIf datagrid_row.Cells(Column3.Index).Value <> datagrid_row.Cells(Column5.Index).Value Or datagrid_row.Cells(Column2.Index).Value <> datagrid_row.Cells(Column4.Index).Value Then
+                ElseIf datagrid_row.Cells(Column3.Index).Value <> datagrid_row.Cells(Column5.Index).Value And datagrid_row.Cells(Column2.Index).Value <> datagrid_row.Cells(Column4.Index).Value Then
                     Dim data_row As DataRow
                     Dim data_row2 As DataRow
                     data_row = frm_Home.dt_SaveData.NewRow
@@ -309,16 +311,22 @@ NextRow:
                 End If
             Next
             ' These are set only if the loop ends without an exception. After a failure,
-            ' dt_SaveData may be partly filled while the footnote strings keep their old values.
+            ' dt_SaveData, the footnote strings and both save flags are cleared.
             frm_Home.CurrYrFootNote = strCurrFootNote
             frm_Home.PrvYrFootNote = strPrevFootNote
         Catch ex As Exception
+            frm_Home.dt_SaveData.Rows.Clear()
+            frm_Home.CurrYrFootNote = ""
+            frm_Home.PrvYrFootNote = ""
+            frm_Home.Save_Flag = False
+            frm_Home.SaveWidFootNote_Flag = False
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub
     Private Sub btn_SaveFootnote_Click(sender As Object, e As EventArgs) Handles btn_SaveFootnote.Click
-        ' The flag stays set on frm_Home after the dialog closes. Only VisibleChanged with
-        ' OpenType 0 resets it.
+        ' The flag stays set on frm_Home after the dialog closes. Only a failed SaveData or
+        ' VisibleChanged with OpenType 0 resets it.
         frm_Home.SaveWidFootNote_Flag = True
         SaveData()
         ResourceControl(Me)
@@ -326,7 +334,7 @@ NextRow:
     End Sub
 
     Private Sub btn_Save_Click_1(sender As Object, e As EventArgs) Handles btn_Save.Click
-        ' The flag is set before SaveData, so it is already set even if saving fails partway.
+        ' The flag is set before SaveData, which clears it again if saving fails partway.
         frm_Home.Save_Flag = True
         SaveData()
         ResourceControl(Me)
