@@ -137,9 +137,11 @@ Again:
 
                         sqlCommand = enm_CommonFields.SegmentId & " ='" & Replace(Trim(CStr(Rowss(enm_CommonFields.SegmentId))), "'", "''") & "' AND " & enm_xBRLartifacts.conProvisionalNonProvisional & " = '" & enm_PostPre.Pre & "'"
 
-                        ' Select(...)(0) throws if no Pre row exists for the segment. Nothing
-                        ' catches it here, so the error leaves this method.
-                        Dim segmentRow As DataRow = dsInstanceMaster.Tables(enm_xBRLartifacts.tblMatrix).Select(sqlCommand)(0)
+                        ' Select(...) may return no Pre row for the segment; such segments
+                        ' are skipped.
+                        Dim segmentRows() As DataRow = dsInstanceMaster.Tables(enm_xBRLartifacts.tblMatrix).Select(sqlCommand)
+                        If segmentRows.Length = 0 Then Continue For
+                        Dim segmentRow As DataRow = segmentRows(0)
 
                         Dim nRow As Integer = grd_AdjstmntEntries.Rows.Add()
                         grd_AdjstmntEntries.Rows(rIndx).Cells(0).Value = segmentRow(enm_CommonFields.BranchName)
@@ -160,7 +162,9 @@ Again:
                         'Query Data
                         sqlCommand = enm_CommonFields.SegmentId & " ='" & Replace(Trim(CStr(Rowss(enm_CommonFields.SegmentId))), "'", "''") & "' AND " & enm_xBRLartifacts.conProvisionalNonProvisional & " = '" & enm_PostPre.Post & "'"
 
-                        Dim segmentRow As DataRow = dsInstanceMaster.Tables(enm_xBRLartifacts.tblMatrix).Select(sqlCommand)(0)
+                        Dim segmentRows() As DataRow = dsInstanceMaster.Tables(enm_xBRLartifacts.tblMatrix).Select(sqlCommand)
+                        If segmentRows.Length = 0 Then Continue For
+                        Dim segmentRow As DataRow = segmentRows(0)
 
                         Dim nRow As Integer = grd_AdjstmntEntries.Rows.Add()
                         grd_AdjstmntEntries.Rows(rIndx).Cells(0).Value = segmentRow(enm_CommonFields.BranchName)
