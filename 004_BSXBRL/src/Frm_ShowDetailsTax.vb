@@ -93,7 +93,7 @@ Public Class Frm_ShowDetailsTax
     End Function
     ''' <summary>
     ''' Rows are filled in the order they were added, so rwCount stays equal to newIdx. Any
-    ''' exception stops the fill and leaves the rows added so far.
+    ''' exception stops the fill, is reported, and hides the Save button.
     ''' </summary>
     Private Sub ShowDetails()
         Try
@@ -115,6 +115,9 @@ Public Class Frm_ShowDetailsTax
                 rwCount += 1
             Next
         Catch ex As Exception
+            Me.OpenType = 0
+            Me.btn_Save.Visible = False
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -133,9 +136,10 @@ Public Class Frm_ShowDetailsTax
     End Sub
     ''' <summary>
     ''' Replaces the whole pending-save table with this grid's rows. A failure partway through
-    ''' leaves only the rows written so far.
+    ''' restores the previous rows and is raised to the caller.
     ''' </summary>
     Private Sub SaveData()
+        Dim backup As DataTable = FormRegistry.TaxTagForm.dt_SaveData.Copy()
         Try
             FormRegistry.TaxTagForm.dt_SaveData.Rows.Clear()
             Dim idx As Integer = 0
@@ -225,6 +229,9 @@ Public Class Frm_ShowDetailsTax
                 End If
             Next
         Catch ex As Exception
+            FormRegistry.TaxTagForm.dt_SaveData.Clear()
+            FormRegistry.TaxTagForm.dt_SaveData.Merge(backup)
+            Throw
         End Try
     End Sub
 
@@ -233,7 +240,12 @@ Public Class Frm_ShowDetailsTax
     ''' </summary>
     Private Sub btn_Save_Click(sender As Object, e As EventArgs) Handles btn_Save.Click
         If Not FormRegistry.TaxTagForm Is Nothing Then FormRegistry.TaxTagForm.Save_Flag = True
-        SaveData()
+        Try
+            SaveData()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
         Call CloseForm(Me)
     End Sub
 
