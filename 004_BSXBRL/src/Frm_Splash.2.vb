@@ -248,8 +248,8 @@ StartActivation:
             alldirectories = New String() {AppPath & "LibraryOnline", AppPath & "Bin", AppPath & "DCT"}
             For count As Integer = 0 To alldirectories.Length - 1
                 Try
-                    If File.Exists(alldirectories(count)) Then
-                        File.Delete(alldirectories(count))
+                    If Directory.Exists(alldirectories(count)) Then
+                        Directory.Delete(alldirectories(count), True)
                     End If
                 Catch ex As Exception
                     SessionState.ShowError("First Directory.Delete   : " & ex.Message)
@@ -262,7 +262,7 @@ StartActivation:
                 SessionState.ToStr("Step 101 - Its Step 101 Step : ", 0, 0)
                 ' A failure on one entry is logged and the loop moves on to the next.
                 Try
-                    If File.Exists(alldirectories(count)) And
+                    If Directory.Exists(alldirectories(count)) And
                         (TextNormalizer.Normalize(alldirectories(count)).Contains("LibraryOnline") Or
                          TextNormalizer.Normalize(alldirectories(count)).Contains("Bin") Or
                          TextNormalizer.Normalize(alldirectories(count)).Contains("DCT") Or
@@ -270,7 +270,7 @@ StartActivation:
                          TextNormalizer.Normalize(alldirectories(count)).Contains("RTXBRL") Or
                          TextNormalizer.Normalize(alldirectories(count)).Contains("Setting") Or
                          TextNormalizer.Normalize(alldirectories(count)).Contains("SS")) Then
-                        File.Delete(alldirectories(count))
+                        Directory.Delete(alldirectories(count), True)
                     End If
                 Catch ex As Exception
                     SessionState.ShowError("Second Directory.Delete   : " & ex.Message)
