@@ -15,8 +15,8 @@ Partial Public Class Frm_Splash
         ' processed.
         Try
             If System.IO.Directory.Exists(RootPath & "\LiveUpdate") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\LiveUpdate", RootPath & "\ZipFiles", True)
-                ' The delete runs only after CopyFile returns. If the copy throws, the old folder
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\LiveUpdate", RootPath & "\ZipFiles", True)
+                ' The delete runs only after CopyDirectory returns. If the copy throws, the old folder
                 ' is kept and the error is logged.
                 clsCommon.DeleteFolder(RootPath & "\LiveUpdate")
             End If
@@ -26,7 +26,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\Temp") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Temp", RootPath & "\EMD2012", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Temp", RootPath & "\EMD2012", True)
                 clsCommon.DeleteFolder(RootPath & "\Temp")
             End If
         Catch ex As Exception
@@ -35,7 +35,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\Download") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Download", RootPath & "\Entity", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Download", RootPath & "\Entity", True)
                 clsCommon.DeleteFolder(RootPath & "\Download")
             End If
         Catch ex As Exception
@@ -44,7 +44,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\Import") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Import", RootPath & "\Error Trace", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Import", RootPath & "\Error Trace", True)
                 clsCommon.DeleteFolder(RootPath & "\Import")
             End If
         Catch ex As Exception
@@ -53,7 +53,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\Reports") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Reports", RootPath & "\Statndards", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Reports", RootPath & "\Statndards", True)
                 clsCommon.DeleteFolder(RootPath & "\Reports")
             End If
         Catch ex As Exception
@@ -62,7 +62,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\User_Instances") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\User_Instances", RootPath & "\UserData", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\User_Instances", RootPath & "\UserData", True)
                 clsCommon.DeleteFolder(RootPath & "\User_Instances")
             End If
         Catch ex As Exception
@@ -71,7 +71,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\TEMPLATE") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\TEMPLATE", RootPath & "\Templates", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\TEMPLATE", RootPath & "\Templates", True)
                 clsCommon.DeleteFolder(RootPath & "\TEMPLATE")
             End If
         Catch ex As Exception
@@ -80,7 +80,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\Net_Connection") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Net_Connection", RootPath & "\Connectivity", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Net_Connection", RootPath & "\Connectivity", True)
                 clsCommon.DeleteFolder(RootPath & "\Net_Connection")
             End If
         Catch ex As Exception
@@ -89,7 +89,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\IMPORT_EXPORT_DTS") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\IMPORT_EXPORT_DTS", RootPath & "\DTS", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\IMPORT_EXPORT_DTS", RootPath & "\DTS", True)
                 clsCommon.DeleteFolder(RootPath & "\IMPORT_EXPORT_DTS")
             End If
         Catch ex As Exception
@@ -98,7 +98,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\SXBRL_TOOL") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\SXBRL_TOOL", RootPath & "\ToolSetting_SXBRL", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\SXBRL_TOOL", RootPath & "\ToolSetting_SXBRL", True)
                 clsCommon.DeleteFolder(RootPath & "\SXBRL_TOOL")
             End If
         Catch ex As Exception
@@ -107,7 +107,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\New_Import_Files") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\New_Import_Files", RootPath & "\SXBRL_Input_File", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\New_Import_Files", RootPath & "\SXBRL_Input_File", True)
                 clsCommon.DeleteFolder(RootPath & "\New_Import_Files")
             End If
         Catch ex As Exception
@@ -116,7 +116,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\ExcelExport") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\ExcelExport", RootPath & "\ExcelExports", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\ExcelExport", RootPath & "\ExcelExports", True)
                 clsCommon.DeleteFolder(RootPath & "\ExcelExport")
             End If
         Catch ex As Exception
@@ -125,7 +125,7 @@ Partial Public Class Frm_Splash
 
         Try
             If System.IO.Directory.Exists(RootPath & "\EMD_XVIIEW_STYLE_SHEET") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\EMD_XVIIEW_STYLE_SHEET", RootPath & "\Schemas", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\EMD_XVIIEW_STYLE_SHEET", RootPath & "\Schemas", True)
                 clsCommon.DeleteFolder(RootPath & "\EMD_XVIIEW_STYLE_SHEET")
             End If
         Catch ex As Exception
@@ -136,85 +136,83 @@ Partial Public Class Frm_Splash
         ' skips every later folder in this group until MoveFiles runs again.
         Try
             If System.IO.Directory.Exists(RootPath & "\Delete") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Delete", RootPath & "\Recycle.Bin", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Delete", RootPath & "\Recycle.Bin", True)
                 clsCommon.DeleteFolder(RootPath & "\Delete")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\CA_ENTITIY_STYLE") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\CA_ENTITIY_STYLE", RootPath & "\EntityData", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\CA_ENTITIY_STYLE", RootPath & "\EntityData", True)
                 clsCommon.DeleteFolder(RootPath & "\CA_ENTITIY_STYLE")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\VaultFiles") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\VaultFiles", RootPath & "\AllFiles", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\VaultFiles", RootPath & "\AllFiles", True)
                 clsCommon.DeleteFolder(RootPath & "\VaultFiles")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\SHARE_DATA") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\SHARE_DATA", RootPath & "\ShareData", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\SHARE_DATA", RootPath & "\ShareData", True)
                 clsCommon.DeleteFolder(RootPath & "\SHARE_DATA")
             End If
             If System.IO.Directory.Exists(RootPath & "\TAXONOMY_DATA") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\TAXONOMY_DATA", RootPath & "\TaxonomyData", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\TAXONOMY_DATA", RootPath & "\TaxonomyData", True)
                 clsCommon.DeleteFolder(RootPath & "\TAXONOMY_DATA")
             End If
-            If System.IO.Directory.Exists(RootPath & "\Setting") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Setting", RootPath & "\Settings", True)
-                clsCommon.DeleteFolder(RootPath & "\Setting")
-            End If
+            ' Setting is not moved: CreateFolderStructure makes it on every start and
+            ' frm_ReportVars keeps its files there.
             If System.IO.Directory.Exists(RootPath & "\TEMP_STORAGE") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\TEMP_STORAGE", RootPath & "\StorageTemp", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\TEMP_STORAGE", RootPath & "\StorageTemp", True)
                 clsCommon.DeleteFolder(RootPath & "\TEMP_STORAGE")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\Schema") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Schema", RootPath & "\Taxonomy", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Schema", RootPath & "\Taxonomy", True)
                 clsCommon.DeleteFolder(RootPath & "\Schema")
             End If
             If System.IO.Directory.Exists(RootPath & "\Data_Store") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Data_Store", RootPath & "\Upload_Data", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Data_Store", RootPath & "\Upload_Data", True)
                 clsCommon.DeleteFolder(RootPath & "\Data_Store")
             End If
             If System.IO.Directory.Exists(RootPath & "\Local_Data") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Local_Data", RootPath & "\LocalData", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Local_Data", RootPath & "\LocalData", True)
                 clsCommon.DeleteFolder(RootPath & "\Local_Data")
             End If
             If System.IO.Directory.Exists(RootPath & "\LocalDismeData") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\LocalDismeData", RootPath & "\Dramformat_Dime", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\LocalDismeData", RootPath & "\Dramformat_Dime", True)
                 clsCommon.DeleteFolder(RootPath & "\LocalDismeData")
             End If
             If System.IO.Directory.Exists(RootPath & "\Error_Log") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Error_Log", RootPath & "\Db_Generator", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Error_Log", RootPath & "\Db_Generator", True)
                 clsCommon.DeleteFolder(RootPath & "\Error_Log")
             End If
             If System.IO.Directory.Exists(RootPath & "\XVIEW_FILES") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\XVIEW_FILES", RootPath & "\XVIEV_FILES", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\XVIEW_FILES", RootPath & "\XVIEV_FILES", True)
                 clsCommon.DeleteFolder(RootPath & "\XVIEW_FILES")
             End If
             If System.IO.Directory.Exists(RootPath & "\XBRL_DOCUMENTS") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\XBRL_DOCUMENTS", RootPath & "\XBRL_Documents", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\XBRL_DOCUMENTS", RootPath & "\XBRL_Documents", True)
                 clsCommon.DeleteFolder(RootPath & "\XBRL_DOCUMENTS")
             End If
             If System.IO.Directory.Exists(RootPath & "\IFRS") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\IFRS", RootPath & "\IFRS_IN_XBRL", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\IFRS", RootPath & "\IFRS_IN_XBRL", True)
                 clsCommon.DeleteFolder(RootPath & "\IFRS")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\SXBRL_INPUT") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\SXBRL_INPUT", RootPath & "\Vault", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\SXBRL_INPUT", RootPath & "\Vault", True)
                 clsCommon.DeleteFolder(RootPath & "\SXBRL_INPUT")
             End If
             If System.IO.Directory.Exists(RootPath & "\SXBRL_OUTPUT") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\SXBRL_OUTPUT", RootPath & "\SXBRL_OUTPUT1", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\SXBRL_OUTPUT", RootPath & "\SXBRL_OUTPUT1", True)
                 clsCommon.DeleteFolder(RootPath & "\SXBRL_OUTPUT")
             End If
 
             If System.IO.Directory.Exists(RootPath & "\Excel_Boilerplate") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Excel_Boilerplate", RootPath & "\Excel_Boilerplate1", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Excel_Boilerplate", RootPath & "\Excel_Boilerplate1", True)
                 clsCommon.DeleteFolder(RootPath & "\Excel_Boilerplate")
             End If
             If System.IO.Directory.Exists(RootPath & "\Word_Boilerplate") Then
-                My.Computer.FileSystem.CopyFile(RootPath & "\Word_Boilerplate", RootPath & "\Word_Boilerplate1", True)
+                My.Computer.FileSystem.CopyDirectory(RootPath & "\Word_Boilerplate", RootPath & "\Word_Boilerplate1", True)
                 clsCommon.DeleteFolder(RootPath & "\Word_Boilerplate")
             End If
         Catch ex As Exception
@@ -317,7 +315,7 @@ Partial Public Class Frm_Splash
                 ' The inner catch logs copy or delete failures and the outer one covers the
                 ' existence check, so either way processing continues to the next folder.
                 Try
-                    My.Computer.FileSystem.CopyFile(RootPath & "\SXBRL_Taxonomy", RootPath & "\TaxonomySchema", True)
+                    My.Computer.FileSystem.CopyDirectory(RootPath & "\SXBRL_Taxonomy", RootPath & "\TaxonomySchema", True)
                     clsCommon.DeleteFolder(RootPath & "\SXBRL_Taxonomy")
                 Catch ex As Exception
                     clsCatchException.WriteErrLog()
@@ -329,7 +327,7 @@ Partial Public Class Frm_Splash
         Try
             If System.IO.Directory.Exists(RootPath & "\New_Taxonomy") Then
                 Try
-                    My.Computer.FileSystem.CopyFile(RootPath & "\New_Taxonomy", RootPath & "\TaxonomySchemaXbrl", True)
+                    My.Computer.FileSystem.CopyDirectory(RootPath & "\New_Taxonomy", RootPath & "\TaxonomySchemaXbrl", True)
                     clsCommon.DeleteFolder(RootPath & "\New_Taxonomy")
                 Catch ex As Exception
                     clsCatchException.WriteErrLog()
@@ -344,7 +342,7 @@ Partial Public Class Frm_Splash
                     ' User_Instances is itself a source folder in MoveFiles, so whether content
                     ' placed here reaches UserData depends on the order in which these two methods
                     ' run.
-                    My.Computer.FileSystem.CopyFile(RootPath & "\New_Instances", RootPath & "\User_Instances", True)
+                    My.Computer.FileSystem.CopyDirectory(RootPath & "\New_Instances", RootPath & "\User_Instances", True)
                     clsCommon.DeleteFolder(RootPath & "\New_Instances")
                 Catch ex As Exception
                     clsCatchException.WriteErrLog()
@@ -399,9 +397,11 @@ Partial Public Class Frm_Splash
 
         Try
             Dim strLines = strBuilderPool.Pop
+            Dim Mainnode = strBuilderPool.Push(strLines, "<LiveUpdate>")
             Dim HelpVersion = strBuilderPool.Push(strLines, "<HelpVersion>Help File TaxDoc 1</HelpVersion>")
             Dim BtnHelp = strBuilderPool.Push(strLines, "<BtnHelp>Help</BtnHelp>")
             Dim BtnPatch = strBuilderPool.Push(strLines, "<BtnPatch>Patch 1</BtnPatch>")
+            Dim MainEndnode = strBuilderPool.Push(strLines, "</LiveUpdate>")
             Dim objWriter As New System.IO.StreamWriter(RootPath & "\Assembly\HelpUpdate.xml")
 
             AppendToFile(objWriter, strBuilderPool.ToString(strLines))
@@ -417,7 +417,7 @@ Partial Public Class Frm_Splash
             ' Chr(34) supplies the double quotes around the declaration's attribute values.
             Dim Doc = strBuilderPool.Push(strLines, "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "ISO-8859-1" & Chr(34) & " ?>")
             Dim Mainnode = strBuilderPool.Push(strLines, "<Patchversion>")
-            Dim node = strBuilderPool.Push(strLines, "<Patch64ValueList>")
+            Dim node = strBuilderPool.Push(strLines, "<Patch64ValueList></Patch64ValueList>")
             Dim MainEndnode = strBuilderPool.Push(strLines, "</Patchversion>")
 
             Dim objWriter As New System.IO.StreamWriter(RootPath & "\PatchUpdate.xml")
@@ -456,12 +456,14 @@ Partial Public Class Frm_Splash
 
         Try
             Dim strLines = strBuilderPool.Pop
+            Dim Mainnode = strBuilderPool.Push(strLines, "<LiveUpdate>")
             Dim HelpVersion = strBuilderPool.Push(strLines, "<HelpVersion>Help File TaxDoc 1</HelpVersion>")
             ' For a converted version string of "3", this line reads
             ' <HelpVersion>TaxDoc_V3.LiveUpdate</HelpVersion> and follows the fixed HelpVersion
             ' line.
             Dim NewHelpVersion = strBuilderPool.Push(strLines, "<HelpVersion>TaxDoc_V" & ConvertTostring(dBnEWvERSION) & ".LiveUpdate</HelpVersion>")
             Dim PatchBtn = strBuilderPool.Push(strLines, "<BtnPatch>Patch 1</BtnPatch>")
+            Dim MainEndnode = strBuilderPool.Push(strLines, "</LiveUpdate>")
 
             Dim objWriter As New System.IO.StreamWriter(RootPath & "\Assembly\HelpUpdate.xml")
 
