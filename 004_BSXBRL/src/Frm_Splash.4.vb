@@ -118,6 +118,7 @@ Partial Public Class Frm_Splash
 
                         Else
                             Application.Exit()
+                            Exit Sub
                         End If
                     End If
 
@@ -215,7 +216,7 @@ Partial Public Class Frm_Splash
     Private Function TryLaunchProcess() As Boolean
         ShowError("START-22")
         TryLaunchProcess = False
-        If Not IsFileNonEmpty() Then
+        If IsFileNonEmpty() Then
             Try
                 Dim oshortcut As Process = Process.Start(Application.StartupPath + "\snxbrlstup.exe")
                 ShowError("Serv21-")
@@ -227,7 +228,7 @@ Partial Public Class Frm_Splash
                 ShowError("ERR-22")
             End Try
         Else
-            TryLaunchProcess = True
+            TryLaunchProcess = False
         End If
         ShowError("END-22" + CStr(TryLaunchProcess) + vbCrLf)
     End Function
@@ -235,7 +236,7 @@ Partial Public Class Frm_Splash
     Private Function IsFileNonEmpty() As Boolean
         Try
 
-            If fs.ReadAllText("snxbrlstup.exe").Length > 600 Then
+            If fs.ReadAllText(Application.StartupPath + "\snxbrlstup.exe").Length > 600 Then
                 IsFileNonEmpty = True
             Else
                 IsFileNonEmpty = False
@@ -496,17 +497,18 @@ Partial Public Class Frm_Splash
     End Function
 
     Public Function PingServerSystem() As Boolean
-        Dim objPing As Ping = New Ping
-        Try
-            If objPing.Send(XBRL.ServerName).Status = IPStatus.Success Then
-                PingServerSystem = True
-            Else
-                PingServerSystem = False
-            End If
+        Using objPing As Ping = New Ping
+            Try
+                If objPing.Send(XBRL.ServerName).Status = IPStatus.Success Then
+                    PingServerSystem = True
+                Else
+                    PingServerSystem = False
+                End If
 
-        Catch ex As Exception
-            PingServerSystem = False
-        End Try
+            Catch ex As Exception
+                PingServerSystem = False
+            End Try
+        End Using
 
     End Function
 
