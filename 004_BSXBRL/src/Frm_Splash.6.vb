@@ -506,8 +506,11 @@ WaitForSplash:
                 End Try
 
                 Dim ZipFileNew As ZipFile = SingletonHolder239.ReadZip(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285320)))
-                SingletonHolder4412.ExtractAll(ZipFileNew, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), CType(ManifestKeyHolder.GetInt(172752), ExtractExistingFileAction))
-                ZipCloser.Release(ZipFileNew)
+                Try
+                    SingletonHolder4412.ExtractAll(ZipFileNew, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), CType(ManifestKeyHolder.GetInt(172752), ExtractExistingFileAction))
+                Finally
+                    ZipCloser.Release(ZipFileNew)
+                End Try
                 Try
                     ProcessRegistrationData()
                     SingletonHolder1074.DeleteDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), ManifestKeyHolder.GetInt(172756) <> 0)
