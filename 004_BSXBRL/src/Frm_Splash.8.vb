@@ -13,95 +13,95 @@ Partial Public Class Frm_Splash
                 Select Case (1 = 1)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\DISCLOSURE_LIST.XML")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\EmpConfig.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_DISCLOSURE_LIST.XML")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\DetailStatement.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_DetailStatement.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\FiscalYear.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_FiscalYear.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\CalculationLinkbase.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_CalculationLinkbase.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\CostCenter.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_CostCenter.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Locale.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_Locale.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\NameSpace.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                     Case UCase(File).Contains("\INSTALLDIR\TEMP\" & CStr(Index)) And File.Contains("\Conso_NameSpace.xml")
                         Dim filedata As String = gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\" & Mid(File, InStrRev(File, "\") + 1)
-                        _fileSystem.CopyFile(File, Mid(filedata, 0, Len(filedata) - 1), True)
+                        _fileSystem.CopyFile(File, filedata, True)
                 End Select
             Next
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DISCLOSURE_LIST.XML") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DISCLOSURE_LIST.XML", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DISCLOSURE_LIST.XML", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\DISCLOSURE_LIST.XML", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\EmpConfig.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\EmpConfig.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\EmpConfig.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\EmpConfig.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DISCLOSURE_LIST.XML") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DISCLOSURE_LIST.XML", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DISCLOSURE_LIST.XML", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_DISCLOSURE_LIST.XML", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DetailStatement.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DetailStatement.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\DetailStatement.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\DetailStatement.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DetailStatement.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DetailStatement.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_DetailStatement.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_DetailStatement.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\FiscalYear.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\FiscalYear.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\FiscalYear.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\FiscalYear.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_FiscalYear.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_FiscalYear.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_FiscalYear.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_FiscalYear.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CalculationLinkbase.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CalculationLinkbase.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CalculationLinkbase.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\CalculationLinkbase.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CalculationLinkbase.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CalculationLinkbase.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CalculationLinkbase.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_CalculationLinkbase.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CostCenter.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CostCenter.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\CostCenter.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\CostCenter.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CostCenter.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CostCenter.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_CostCenter.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_CostCenter.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Locale.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Locale.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Locale.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Locale.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_Locale.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_Locale.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_Locale.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_Locale.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\NameSpace.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\NameSpace.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\NameSpace.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\NameSpace.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_NameSpace.xml") Then
-                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_NameSpace.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
+                _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\Conso_NameSpace.xml", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\Conso_NameSpace.xml", True)
             End If
             If File_Exists(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\UserDefine.XML") Then
                 _fileSystem.CopyFile(gUserAppDataPath & "\InstallDir\Temp" & "\" & CStr(Index) & "\UserDefine.XML", gUserAppDataPath & "\InstallDir" & "\" & CStr(OLDIndex) & "\UserDefine.XML", True)
