@@ -196,19 +196,24 @@ Partial Public Class Frm_Splash
                 End Try
             End If
             Try
-                Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName)
+                Using createdKey As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName)
+                End Using
             Catch ex As Exception
                 MsgBox("< bksplfll 01 > Exception : " & ex.Message)
             End Try
-            Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName).SetValue("", keyName, RegistryValueKind.String)
-            Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName & "\FOLDER").SetValue("", Application.StartupPath & "\", RegistryValueKind.String)
+            Using rootKey As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName)
+                rootKey.SetValue("", keyName, RegistryValueKind.String)
+            End Using
+            Using folderKey As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\iXBRL\" & keyName & "\FOLDER")
+                folderKey.SetValue("", Application.StartupPath & "\", RegistryValueKind.String)
+            End Using
         Catch ex As Exception
             MsgBox("< bksplfll 02 > Exception : " & ex.Message)
         End Try
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dispose(True)
+        BeginInvoke(New System.Windows.Forms.MethodInvoker(Sub() Dispose(True)))
     End Sub
 
     Private Sub ApplyCulture()
