@@ -138,7 +138,7 @@ Partial Public Class Frm_TangibleAsstets
             AppSettings.SelectedName = ""
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -273,7 +273,7 @@ Partial Public Class Frm_TangibleAsstets
                 ColIdx += ManifestKeyHolder.GetInt(46336)
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This sits outside the Try, so the headers are refilled even when the column pass throws
         ' part way.
