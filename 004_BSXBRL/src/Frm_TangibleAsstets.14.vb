@@ -216,6 +216,7 @@ Partial Public Class Frm_TangibleAsstets
                 Next
             End If
         Catch ex As Exception
+            Dim dr As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
 
     End Sub
@@ -284,6 +285,7 @@ Partial Public Class Frm_TangibleAsstets
                     SyncAiSheetRows(sender, e)
                 End If
             Catch ex As Exception
+                Dim dr As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
             End Try
         Else
             _isLoaded = ManifestKeyHolder.GetInt(46916) <> 0
