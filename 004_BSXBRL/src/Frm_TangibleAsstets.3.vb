@@ -102,7 +102,7 @@ Partial Public Class Frm_TangibleAsstets
     End Function
     ''' <summary>
     ''' Fills each of rows 11 to 20 with text built from fragments joined to the row number. If
-    ''' anything fails, the method ends without any message.
+    ''' anything fails, the method shows the error through Msg.err and ends.
     ''' </summary>
     Private Sub FillReportHeaders(Optional ByVal ROW As Integer = 1)
         Try
@@ -121,6 +121,7 @@ Partial Public Class Frm_TangibleAsstets
             AxSpreadsheet1.ActiveSheet.Range("N78").Value = Langno.lbl1189 '"NOTE ON PRIOR PERIOD (ST)""
 
         Catch ex As Exception
+            Msg.err()
         End Try
 
     End Sub
@@ -131,10 +132,11 @@ Partial Public Class Frm_TangibleAsstets
     ''' otherwise.
     ''' </summary>
     Private Sub CopyUsedRangeFromWorkbook()
+        Dim wb As Microsoft.Office.Interop.Excel.Application = Nothing
+        Dim ExcelBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Try
-            Dim wb As Microsoft.Office.Interop.Excel.Application
             wb = CType(CreateObject("Excel.Application"), Excel.Application)
-            Dim ExcelBook As Microsoft.Office.Interop.Excel.Workbook = wb.Workbooks.Open(ApplicationPath & "\Temp.xls", True)
+            ExcelBook = wb.Workbooks.Open(ApplicationPath & "\Temp.xls", True)
             Dim ExcelSh As Microsoft.Office.Interop.Excel.Worksheet = CType(ExcelBook.Sheets(1), Microsoft.Office.Interop.Excel.Worksheet)
             Dim Rw As Object
             ' Copy places the range on the clipboard, and the paste below reads it while the
@@ -149,7 +151,9 @@ Partial Public Class Frm_TangibleAsstets
             ' Formatting runs again after the paste, so it also covers the pasted cells.
             FormatReportSheet()
             ExcelBook.Close()
+            ExcelBook = Nothing
             wb.Quit()
+            wb = Nothing
             For cnt As Integer = 9 To XBRL.chklnt(ExcelObj.ActiveSheet.usedrange.columns.count)
                 If (cnt > 10) Then Exit For
                 If cnt > 12 And cnt < 19 Then
@@ -166,6 +170,8 @@ Partial Public Class Frm_TangibleAsstets
             ' The exception text is shown after the Langno.rdgng prefix, and then Msg.err runs.
             MsgBox(Langno.rdgng + ex.Message)
             Msg.err()
+            If ExcelBook IsNot Nothing Then ExcelBook.Close(False)
+            If wb IsNot Nothing Then wb.Quit()
             Return
         End Try
     End Sub
