@@ -167,7 +167,7 @@ Partial Class Frm_UnitMaster
         Me.btn_Save.Font = New System.Drawing.Font("Verdana", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btn_Save.Image = Global.App.ImageResources.save1
         Me.btn_Save.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.btn_Save.Location = New System.Drawing.Point(326, 207)
+        Me.btn_Save.Location = New System.Drawing.Point(245, 207)
         Me.btn_Save.Name = "btn_Save"
         Me.btn_Save.Size = New System.Drawing.Size(157, 35)
         Me.btn_Save.TabIndex = 28
