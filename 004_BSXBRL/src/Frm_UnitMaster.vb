@@ -47,10 +47,13 @@ Public Class Frm_UnitMaster
                 If Not uploaddata.CopyFile(Application.StartupPath, Application.StartupPath, Application.StartupPath & "Versioning", Application.StartupPath & ReplicateFolder & AppSettings.DefaultDateFormat & tbname & AppSettings.SessionTimeout & "_" & CStr(dt.Rows(0)(0)) & EXTABSE, AppSettings.LastMessage, False) Then
                     Dim dr As DialogResult = MessageBox.Show(AppSettings.LastMessage)
                 End If
+                Clear()
+                Dim drl As DialogResult = MessageBox.Show("Success")
+            Else
+                Dim drm As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
-            Clear()
-            Dim drl As DialogResult = MessageBox.Show("Success")
         Catch ex As Exception
+            Dim dre As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -66,6 +69,7 @@ Public Class Frm_UnitMaster
         ListView1.Items.Clear()
         ' This needs FillListView to have run first so ds holds the "General" table. Only rows
         ' with isActive '1' are listed.
+        If ds Is Nothing OrElse Not ds.Tables.Contains("General") Then Exit Sub
         Dim drop() As DataRow = ds.Tables("General").Select("isActive ='1'")
         For Each rdeals As DataRow In drop
             Dim a1 As New ListViewItem(CStr(rdeals("UnitName")))
@@ -103,17 +107,21 @@ Public Class Frm_UnitMaster
             uploaddata.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & EXTABSE, Application.StartupPath, 1)
             ' The service message is shown only when no row was affected and the message is not
             ' blank.
-            If Not (CInt(uploaddata.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.GetCmd(cmd))) > 0 Or Trim(AppSettings.LastMessage) = "") Then
+            Dim rows As Integer = CInt(uploaddata.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd.CommandText, AppSettings.LastMessage, SessionState.GetCmd(cmd)))
+            If Not (rows > 0 Or Trim(AppSettings.LastMessage) = "") Then
                 Dim dr As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            If flag <> 0 Then
-                Dim ds As DialogResult = MessageBox.Show("Updated Successfully!")
-            Else
-                Dim ds As DialogResult = MessageBox.Show("Deleted Successfully")
+            If rows > 0 Then
+                If flag <> 0 Then
+                    Dim ds As DialogResult = MessageBox.Show("Updated Successfully!")
+                Else
+                    Dim ds As DialogResult = MessageBox.Show("Deleted Successfully")
+                End If
             End If
             Clear()
         Catch ex As Exception
+            Dim dre As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
