@@ -131,7 +131,7 @@ Partial Public Class Frm_Word
             End If
             ' The aliases set the column names of the URL table: column_name, N, D, colunm_cn, and
             ' the rest as selected.
-            Dim DocInfoByteArr() As Byte = _remoteServer.GetDataTableNew(AppSettings.Connection, "select datatable_name as column_name,nmtable as N,dmtable as D, case colunm_cn when null then datatable_name else colunm_cn  end as colunm_cn,block,style,FY,type from DataTable_List", AppSettings.ConnectionStatus)
+            Dim DocInfoByteArr() As Byte = _remoteServer.GetDataTableNew(AppSettings.Connection, "select datatable_name as column_name,nmtable as N,dmtable as D, case when colunm_cn is null then datatable_name else colunm_cn  end as colunm_cn,block,style,FY,type from DataTable_List", AppSettings.ConnectionStatus)
             Dim DocInfoDt As DataTable = WebControlCS.DataSetCodec.DecompressDataTable(DocInfoByteArr)
             DocInfoDt.TableName = "URL"
             ' DataSet.Tables.Add throws DuplicateNameException if a table of the same name exists.
