@@ -275,8 +275,12 @@ Partial Public Class Frm_Word
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377324)))))), ManifestDataHolder.GetString2(132732)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
+                FormRegistry.OpacityForm = New Frm_Opacity()
                 FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132732), ManifestDataHolder.GetString2(388341), Nothing)
                 FormStartPositionSetter.SetStartPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(377328), FormStartPosition))
+                Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
+                Dim rr12 As System.Windows.Forms.DialogResult
+                rr12 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
                 If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377332) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377336)), Value_frmCtrl)
                 ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377340) Then
