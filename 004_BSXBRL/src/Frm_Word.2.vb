@@ -74,8 +74,8 @@ Partial Public Class Frm_Word
                                 Dim Adj_FileName1 As String = FilePath
                                 ' Takes the text after the last "~" and splits it on ".". For
                                 ' "~report.xls" this gives "report". For "~a.report.xls" it gives
-                                ' the second part, "report". A name with no "." throws here, the
-                                ' Catch below swallows it and xng stays empty.
+                                ' the second part, "report". A name with no "." throws here, and
+                                ' the Catch below passes it on to the outer handler.
                                 Dim tmp0 = Adj_FileName1.Split(New String() {"~"}, StringSplitOptions.None)
                                 Dim tmp = tmp0.Last
                                 Dim m0 = New String() {"."}
@@ -95,6 +95,7 @@ Partial Public Class Frm_Word
                                 FilePath = gen_GetTempPath_User & "~" & xng & ".xls"
                                 SetExcelActiveSheetName(ExcelSpreadsheet, "")
                             Catch ex As Exception
+                                Throw
                             End Try
 
                             ' A local path needs at least four "\" segments and an "http:" path at
@@ -127,6 +128,7 @@ Partial Public Class Frm_Word
                             Dim p As New Process
                             p.StartInfo = p1
                             Dim chk4 As Boolean = p.Start()
+                            If chk4 Then p.WaitForExit()
                             ' Close only releases the process handle. It does not wait for the
                             ' process to finish.
                             p.Close()
