@@ -373,6 +373,7 @@ Partial Public Class Frm_Word
             RefreshData()
             RemoveMatchingEntry(nodeName, App.CodeConverter.ToInt(noteType), content)
         Catch ex As Exception
+            App.SessionState.ShowError(App.ExceptionFormatter.FormatMessage(ex))
         End Try
         ' Set after the Try, so the flag is updated even when a statement or the refresh failed.
         App.AppSettings.SaveFlag = App.ManifestKeyHolder.GetInt(369188) <> 0
