@@ -274,11 +274,15 @@ Partial Public Class Frm_Word
                     m3c.Cells(mgb("cdr_FactType")).Value = kii("cdr_facttype")
                     m3c.Cells(mgb("cdr_sno")).Value = kii("cdr_sno")
 
+                    Dim pathAdded As Boolean = False
+                    Dim lookupAdded As Boolean = False
                     If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))) Is Nothing) Then
                         NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
+                        pathAdded = True
                     End If
                     If _elementLookup(Trim(kr("cdr_AccountSno"))) Is Nothing Then
                         _elementLookup.Add(Trim(kr("cdr_AccountSno")), tgv_Taxonomy.FullIndexPath(m3c))
+                        lookupAdded = True
                     Else
                         Dim ik2 As New Text.StringBuilder
                         ik2 = _logBuilder.Append(Trim(kr("cdr_AccountSno")) & m5.m1 & Trim(kr("sno")) & m5.m1 & CStr(CType(CType(CType(m3c.Parent, DataGridViewRow).Cells(mgb("cdr_Fact")), DataGridViewCell).Value, String).Replace("<m>", "").Replace("</m>", "")) & vbNewLine)
@@ -329,6 +333,9 @@ Partial Public Class Frm_Word
                     If m3c.HasChildren = True Then
                         CType(m3c, DataGridViewRow).DefaultCellStyle.BackColor = Nothing
                     ElseIf m3b = True Then
+                        If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))
+                        If lookupAdded Then _elementLookup.Remove(Trim(kr("cdr_AccountSno")))
+                        ResultTable.Rows.Remove(nR)
                         parentNode.Nodes.Remove(m3c)
                     End If
                 Catch ex As Exception
