@@ -457,10 +457,11 @@ Partial Public Class Frm_WordRev
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(n.Cells, EnumLookup.GetInt(475148)), "")
                 Call HtmlEditorClearer.SetText(HtmlEditor1, "")
             End If
-            ' Saving runs last. An exception earlier in the method skips it, because the Catch
-            ' swallows everything.
+            ' Saving runs last. An exception earlier in the method skips it, and the Catch
+            ' shows the error message.
             Call SaveDocumentToServer(Nothing, Nothing)
         Catch ex As Exception
+            Dim result As DialogResult = MessageDisplayer.Show(ex.Message)
         End Try
     End Sub
 
