@@ -373,6 +373,7 @@ Partial Public Class Frm_WordRev
                 Dim answer As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus)
                 Return False
             Catch ex As Exception
+                WriteErrorLog(ex)
             End Try
         Catch ex As Exception
             WriteErrorLog(ex)
