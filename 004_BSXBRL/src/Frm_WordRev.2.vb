@@ -36,9 +36,11 @@ Partial Public Class Frm_WordRev
             Catch ex As Exception
             End Try
             Try
-                ' A failed load is silent, and ExportBookmarks still runs afterwards.
+                ' A failed load is shown to the user, and ExportBookmarks does not run.
                 WordControl.LoadDocument(_currentKey, CType(My.Settings.DEFAULTREVWORDVIEW, Word.WdViewType))
             Catch ex As Exception
+                MessageBox.Show(StringModule.StringAppend("Some error is occured while processing the document, Error message returned from the program is ", ex.ToString()))
+                Exit Sub
             End Try
 
             ExportBookmarks()
@@ -149,8 +151,9 @@ Partial Public Class Frm_WordRev
             End If
 
         Catch ex As Exception
-            ' A failed run logs the same message as a successful one.
-            ConsoleWrite("Search Complete")
+            ' A failed run is logged as a failure and shown to the user.
+            ConsoleWrite("Search Failed:" + ex.Message)
+            MessageBox.Show(StringModule.StringAppend("Some error is occured while processing the document, Error message returned from the program is ", ex.ToString()))
         End Try
     End Sub
 
