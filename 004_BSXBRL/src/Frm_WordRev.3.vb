@@ -106,6 +106,7 @@ Partial Public Class Frm_WordRev
 
             Next
         Catch ex As Exception
+            Return Nothing
         End Try
 
         ' The path alone is not trusted; it must land on a node whose code cell equals the
@@ -242,6 +243,7 @@ Partial Public Class Frm_WordRev
 
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         Else
