@@ -214,9 +214,8 @@ Partial Public Class Frm_WordRev
         For Each row As DataRow In rowL0
             Try
                 Dim node As TreeGridNode = tgv_Taxonomy.Nodes.Add("Taxonomy")
-                ' All writes for this row go to the first top-level node, whichever row is being
-                ' processed.
-                Dim trNode As TreeGridNode = tgv_Taxonomy.Nodes(0)
+                ' All writes for this row go to the top-level node just added for it.
+                Dim trNode As TreeGridNode = node
                 Dim tn As TreeNode = TreeNodeFactory.Create()
                 TreeNodeBinder.SetText(tn, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                 SingletonHolder277.SetName(tn, NodeKeyProvider.GetText(tn))
