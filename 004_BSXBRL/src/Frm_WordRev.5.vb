@@ -418,6 +418,7 @@ Partial Public Class Frm_WordRev
                         NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(child), SingletonHolder2922.CreateDefault())
                     End If
                 Catch ex As Exception
+                    WriteErrorLog(ex)
                 End Try
             Next
         End If
