@@ -124,7 +124,6 @@ Partial Public Class Frm_WordRev
                         ' exist.
                         Try
 
-                            fx.Cells(17).Value = ""
                             If _dataSet.Tables("Labels").Select("lable='" & CStr(fx.Tag(0)) & "' AND MLANG=" & AppHelpers.AppSettings.Current).Length > 0 Then
                                 dr = _dataSet.Tables("Labels").Select("lable='" & CStr(fx.Tag(0)) & "' AND MLANG=" & AppHelpers.AppSettings.Current)(0)
                                 fx.Cells(17).Value = Trim(CStr(dr.Item("text")))
