@@ -170,6 +170,7 @@ Partial Public Class Frm_WordRev
                     values(App.ManifestKeyHolder.GetInt(474392)) = App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474396))))))
                     values(App.ManifestKeyHolder.GetInt(474400)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(27604))
                     App.RowAdder.AddRow(rows, values)
+                    Dim nodeTitle As String = _currentTitle
                     ' Passing RowCounter as the Level argument means every child row records its
                     ' parent's row number in that column. That number is what links a row in
                     ' _resultTable back to its parent row. The empty KeyText means only the
@@ -192,13 +193,13 @@ Partial Public Class Frm_WordRev
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474428) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474432)) = App.ManifestKeyHolder.GetInt(474436)
-                        ' _currentTitle here is the last non-empty title seen in walk order, not
-                        ' necessarily this row's own title. Like NodeIndex, the first node with a
+                        ' nodeTitle is the title in force when this row was read, before its
+                        ' child rows were walked. Like NodeIndex, the first node with a
                         ' given key keeps its entry.
                         If App.HashLookup.GetValue(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474440) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474444)) = App.ManifestKeyHolder.GetInt(474448)
-                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), _currentTitle)
+                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), nodeTitle)
                         End If
                     Else
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474452) - 1) {}
