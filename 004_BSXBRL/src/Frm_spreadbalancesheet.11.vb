@@ -396,6 +396,7 @@ Partial Public Class Frm_spreadbalancesheet
         ' closed.
         pendingIssuesForm.SendOption(_moduleName)
         Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(pendingIssuesForm)
+        pendingIssuesForm.Dispose()
     End Sub
 
     Private Sub OnBlankEvent(ByVal sender As Object, ByVal e As EventArgs)
