@@ -120,7 +120,7 @@ Partial Public Class Frm_spreadbalancesheet
     Private Function LookupNameByCode(ByVal handle As String) As String
 
         Dim SQLFilter As String
-        SQLFilter = ManifestDataHolder.GetString2(28257) & handle.ToString() & ManifestDataHolder.GetString2(12688)
+        SQLFilter = ManifestDataHolder.GetString2(28257) & SessionState.ToText(handle.ToString()) & ManifestDataHolder.GetString2(12688)
         Dim ArrayOfRows() As DataRow
         ArrayOfRows = _dataSet.Tables(ManifestDataHolder.GetString2(36402)).Select(SQLFilter)
         If ArrayOfRows.Length > ManifestKeyHolder.GetInt(316376) Then
@@ -168,6 +168,7 @@ Partial Public Class Frm_spreadbalancesheet
                     FormRegistry.AddTrailFootNoteForm.SendOption(sechandle, lines, ManifestDataHolder.GetString2(13180), handl, ManifestKeyHolder.GetInt(316396))
 
                     Dim ri As DialogResult = FormRegistry.AddTrailFootNoteForm.ShowDialog
+                    FormRegistry.AddTrailFootNoteForm.Dispose()
                     ' The handle is looked up again after LoadLookupTable. The underline is set
                     ' from that second lookup, whatever DialogResult the dialog returned.
                     LoadLookupTable()
@@ -204,6 +205,7 @@ Partial Public Class Frm_spreadbalancesheet
                     If FormRegistry.TextBlockForm.TxtBlockSaved() Then
                         ExcelObj.ActiveCell.Value = FormRegistry.TextBlockForm.htmltext()
                     End If
+                    FormRegistry.TextBlockForm.Dispose()
 
                 Catch ex As Exception
                     Debug.WriteLine(ex.Message)
