@@ -6,8 +6,8 @@ Partial Public Class Frm_spreadbalancesheet
 #Region "Other Functions"
     ''' <summary>
     ''' Loads both data sets, builds the two root nodes with their child trees, sets the layout
-    ''' cursors and fills the sheet. The whole body sits in one Try with an empty Catch. Any failure
-    ''' stops the build where it is, with no message, leaving the grid and sheet partly filled.
+    ''' cursors and fills the sheet. The whole body sits in one Try whose Catch shows the error
+    ''' message. Any failure stops the build where it is, leaving the grid and sheet partly filled.
     ''' </summary>
     Public Sub AddTables(ByVal id As Integer, ByVal tbname As String, Optional ByVal DispTyp As Integer = -1, Optional ByVal modName As String = "")
         Try
@@ -191,6 +191,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' Runs last, after the layout block has set StartColumn and EndColumn.
             PopulateSheet()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -211,7 +212,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' <summary>
     ''' Two chained lookups. A value read from the current period's row becomes the key for a second
     ''' row, whose column 96981 value is returned and used as the second node's parent key. There is
-    ''' no Try here, so a missing row raises an index error that AddTables' handler absorbs.
+    ''' no Try here, so a missing row raises an index error that AddTables' handler catches and reports.
     ''' </summary>
     Private Function ComputeNodeOffset() As Integer
         Dim ldgValue As Integer
@@ -270,33 +271,38 @@ Partial Public Class Frm_spreadbalancesheet
     ''' </summary>
     Private Sub WriteSheetRows(ByVal e As Integer, ByVal lev As Integer, ByVal rn As Integer)
         Dim flref As Integer = App.ManifestKeyHolder.GetInt(316892)
-        ' As in WriteValueRows, a failure ends only this level's loop. Cells already written stay
-        ' on the sheet.
+        ' A failure ends only the current row, and the loop moves on to the next sibling. Cells
+        ' already written stay on the sheet.
         Try
             Dim Tnode As DataRow()
             Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e)))
             For Each drr As DataRow In Tnode
-                _childCount = App.ManifestKeyHolder.GetInt(316900)
-                ' When flref is 0, the column moves by the fixed step. When it equals the value at
-                ' 316908, rn stays put. Otherwise rn moves by flref.
-                If flref = 0 Then
-                    rn = rn + App.ManifestKeyHolder.GetInt(316904)
-                ElseIf flref <> App.ManifestKeyHolder.GetInt(316908) Then
-                    rn = rn + flref
-                End If
-                Dim c1 As Integer = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e))).Length
+                Try
+                    _childCount = App.ManifestKeyHolder.GetInt(316900)
+                    ' When flref is 0, the column moves by the fixed step. When it equals the value at
+                    ' 316908, rn stays put. Otherwise rn moves by flref.
+                    If flref = 0 Then
+                        rn = rn + App.ManifestKeyHolder.GetInt(316904)
+                    ElseIf flref <> App.ManifestKeyHolder.GetInt(316908) Then
+                        rn = rn + flref
+                    End If
+                    Dim c1 As Integer = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e))).Length
 
-                Dim sheet As OWC11.Worksheet = App.SheetAccessor.GetWorksheet(ExcelObj)
-                ' rn becomes the column letter. The sheet row is lev plus a fixed offset, so each
-                ' deeper level sits one step lower on the sheet.
-                Dim columnName As String = App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(rn))
-                Dim rowIndex As Integer = lev + App.ManifestKeyHolder.GetInt(316912)
-                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(sheet, App.FilterBuilder.BuildFilter(columnName, App.IndexBoxer.ToText(rowIndex)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128651))))
-                WriteSheetRows(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))), lev + App.ManifestKeyHolder.GetInt(316916), rn)
-                ' The descendant count of this row becomes the step for the next sibling, so the
-                ' next name lands past the columns this subtree used. For example, a row whose
-                ' subtree holds 3 rows pushes its next sibling 3 columns right.
-                flref = CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))))
+                    Dim sheet As OWC11.Worksheet = App.SheetAccessor.GetWorksheet(ExcelObj)
+                    ' rn becomes the column letter. The sheet row is lev plus a fixed offset, so each
+                    ' deeper level sits one step lower on the sheet.
+                    Dim columnName As String = App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(rn))
+                    Dim rowIndex As Integer = lev + App.ManifestKeyHolder.GetInt(316912)
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(sheet, App.FilterBuilder.BuildFilter(columnName, App.IndexBoxer.ToText(rowIndex)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128651))))
+                    WriteSheetRows(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))), lev + App.ManifestKeyHolder.GetInt(316916), rn)
+                    ' The descendant count of this row becomes the step for the next sibling, so the
+                    ' next name lands past the columns this subtree used. For example, a row whose
+                    ' subtree holds 3 rows pushes its next sibling 3 columns right.
+                    _childCount = App.ManifestKeyHolder.GetInt(316900)
+                    flref = CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))))
+                Catch rowEx As Exception
+                    flref = 0
+                End Try
             Next
         Catch ex As Exception
         End Try
