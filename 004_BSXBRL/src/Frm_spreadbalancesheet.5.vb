@@ -185,11 +185,9 @@ Partial Public Class Frm_spreadbalancesheet
                 End Select
                 Try
                     elementType = AppHelpers.EnumLookup.GetInt(317476)
-                    ' Unlike AddFirstNode, the element-type lookup and font colouring here run
-                    ' when UseMemberFilter is False.
-                    If Not UseMemberFilter Then
-                        elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToStr(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317480)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317484))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
-                    End If
+                    ' The element-type lookup and font colouring run whatever UseMemberFilter is, as
+                    ' GetSecondnodes does for the deeper items of this axis.
+                    elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToStr(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317480)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317484))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                     If Not temnd2.HasChildren Then
                         ColumnHeaders.Add(_currentRow, temnd2.Cells(AppHelpers.EnumLookup.GetInt(317488)).Value)
                     End If
@@ -206,12 +204,10 @@ Partial Public Class Frm_spreadbalancesheet
                     ' in _cellValues skips the label, the colour and the recursion for this
                     ' child.
                     ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Value = temnd2.Cells(AppHelpers.EnumLookup.GetInt(317592)).Value
-                    If Not UseMemberFilter Then
-                        If elementType = AppHelpers.EnumLookup.GetInt(317596) Or elementType = AppHelpers.EnumLookup.GetInt(317600) Then
-                            ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Font.Color = AppHelpers.ManifestDataHolder.GetString2(43772)
-                        Else
-                            ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Font.Color = AppHelpers.ManifestDataHolder.GetString2(128697)
-                        End If
+                    If elementType = AppHelpers.EnumLookup.GetInt(317596) Or elementType = AppHelpers.EnumLookup.GetInt(317600) Then
+                        ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Font.Color = AppHelpers.ManifestDataHolder.GetString2(43772)
+                    Else
+                        ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Font.Color = AppHelpers.ManifestDataHolder.GetString2(128697)
                     End If
                     _endColumnText = _currentRow.ToString()
                     ' GetSecondnodes takes rw and Col ByVal, so the recursion leaves
