@@ -4,6 +4,7 @@ Partial Public Class Frm_spreadbalancesheet
     Inherits System.Windows.Forms.Form
 
     Private Sub PopulateSheet()
+        Dim waitForm As frm_wait = Nothing
         Try
             ' YearMode is checked first and overrides the combo text. If neither combo string
             ' matches, PeriodYear keeps whatever value it already had.
@@ -15,7 +16,7 @@ Partial Public Class Frm_spreadbalancesheet
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Current)
             End If
 
-            Dim waitForm As New frm_wait()
+            waitForm = New frm_wait()
             AppHelpers.FormShower.Show(waitForm)
             AppHelpers.ApplicationExiter.Run()
 
@@ -216,10 +217,18 @@ Partial Public Class Frm_spreadbalancesheet
                                 totalColumnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.IndexBoxer.ToText(totalColumn))), AppHelpers.ByRefReader.Read(colEntry))))
                             Next
 
-                            ' Here the filter decoration is applied to the row label before
-                            ' the row search runs. In the detail branch it is applied to the
-                            ' column label after both searches. As a result, the search below
-                            ' tests the decorated label.
+                            ' Same row-label walk as in the detail branch. The end value is
+                            ' fixed on entry and is always 0 or -1.
+                            For totalRow = AppHelpers.CodeConverter.ToInteger(EndColumn) To -If(CLng(If(totalRow = AppHelpers.EnumLookup.GetInt(318028), 1, 0)) > (CLng(AppHelpers.EnumLookup.GetInt(318032)) And &HFFFFFFFFL), 1, 0) Step AppHelpers.EnumLookup.GetInt(318040)
+                                If AppHelpers.StringComparer.CompareString(totalRowLabel, "", AppHelpers.EnumLookup.GetInt(318036) <> 0) <> 0 Then
+                                    Exit For
+                                End If
+                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
+                            Next
+
+                            ' Here the filter decoration is applied to the row label after
+                            ' the row search. In the detail branch it is applied to the
+                            ' column label after both searches.
                             If UseMemberFilter Then
                                 Dim labelParts As String() = New String(AppHelpers.EnumLookup.GetInt(318004) - 1) {}
                                 labelParts(AppHelpers.EnumLookup.GetInt(318008)) = totalRowLabel
@@ -231,16 +240,6 @@ Partial Public Class Frm_spreadbalancesheet
                             ElseIf TypeFilterEnabled Or MemberTypeEnabled Then
                                 totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.FilterBuilder.BuildFilter(totalRowLabel, AppHelpers.ManifestDataHolder.GetString2(12799)), AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_TypMembers))))
                             End If
-
-                            ' Because the row label may already carry the filter suffix, this
-                            ' walk tests the decorated text. When the walk reads a new label,
-                            ' the decoration is lost.
-                            For totalRow = AppHelpers.CodeConverter.ToInteger(EndColumn) To -If(CLng(If(totalRow = AppHelpers.EnumLookup.GetInt(318028), 1, 0)) > (CLng(AppHelpers.EnumLookup.GetInt(318032)) And &HFFFFFFFFL), 1, 0) Step AppHelpers.EnumLookup.GetInt(318040)
-                                If AppHelpers.StringComparer.CompareString(totalRowLabel, "", AppHelpers.EnumLookup.GetInt(318036) <> 0) <> 0 Then
-                                    Exit For
-                                End If
-                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
-                            Next
 
                             ' This key is row label then column label, and it is not
                             ' normalized. The detail branch uses column label then row label,
@@ -323,6 +322,9 @@ Partial Public Class Frm_spreadbalancesheet
         Catch ex As Exception
             ' Any failure outside the per-cell Try, including during the connection or fetch,
             ' ends the whole fill and shows the connection status.
+            If waitForm IsNot Nothing Then
+                AppHelpers.FormCloser.Close(waitForm)
+            End If
             AppHelpers.SessionState.ShowError(AppHelpers.AppSettings.ConnectionStatus)
         End Try
     End Sub
