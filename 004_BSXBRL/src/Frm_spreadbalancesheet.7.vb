@@ -7,33 +7,34 @@ Partial Public Class Frm_spreadbalancesheet
     Inherits Form
 
     Public Sub Getnodes(ByVal nd As AdvancedDataGridView.TreeGridNode, ByVal rw As Integer, Col As Integer)
-        Dim xxx As Integer = 0
+        Dim xxx As Integer = -1
         Try
 
             Dim cnt1 As Integer = 0
 
             For Each lrno As AdvancedDataGridView.TreeGridNode In nd.Nodes
 
-                If xxx = 0 Then
+                If xxx = -1 Then
 
                     Col = Col + cnt1
-                ElseIf xxx <> 1 Then
-                    Col = Col + (xxx - 1)
+                Else
+                    Col = Col + xxx + 1
                 End If
 
                 Dim xh = 2
 
 
                 If UseMemberFilter = True Then
-                    ' Throws if no row matches the node's ID. The outer Catch then silently skips
-                    ' this node and all of its remaining siblings.
-                    xh = CInt(Val(CStr(_dataSet.Tables(tno).Select(xbrlxml.DataSetIDColumn & "='" & CStr(lrno.Cells(0).Value) & "'")(0)(xbrlxml.isEnableColumn))))
+                    ' Keeps the default when no row matches the node's ID.
+                    Dim xmatch() As DataRow = _dataSet.Tables(tno).Select(xbrlxml.DataSetIDColumn & "='" & CStr(lrno.Cells(0).Value) & "'")
+                    If xmatch.Length > 0 Then
+                        xh = CInt(Val(CStr(xmatch(0)(xbrlxml.isEnableColumn))))
+                    End If
                 End If
 
                 If lrno.HasChildren = False Then
-                    ' Hashtable.Add throws on a duplicate key. A second leaf landing on the same
-                    ' column ends this level's loop through the outer Catch.
-                    RowHeaders.Add(Val(Col), lrno.Cells(9).Value)
+                    ' A second leaf landing on the same column replaces the earlier header.
+                    RowHeaders(Val(Col)) = lrno.Cells(9).Value
                 End If
                 ' ReportMode must equal exactly 6.1 as a Double, or no cell value is recorded.
                 If LayoutMode = 1 And ReportMode = 6.1 Then
@@ -79,8 +80,8 @@ Partial Public Class Frm_spreadbalancesheet
                 xxx = CountLeafNodes(lrno)
                 ' This inner Try lets a failed merge or format leave the sibling loop running.
                 Try
-                    If xxx > 1 Then
-                        xxx = xxx - 1
+                    If xxx < 0 Then
+                        xxx = 0
                     End If
                     ExcelObj.ActiveSheet.Range(ColumnLetter(Col) & CStr(rw + 7), ColumnLetter(Col + xxx) & CStr(rw + 7)).Merge()
                     FormatRangeStyles(ExcelObj.ActiveSheet.Range(ColumnLetter(Col) & CStr(rw + 7), ColumnLetter(Col + xxx) & CStr(rw + 7)))
@@ -161,7 +162,7 @@ Partial Public Class Frm_spreadbalancesheet
 
                 For Each drow In cdt.Rows
                     ' An empty cell leaves the result unchanged and is never flagged. A DBNull
-                    ' Code fails in CStr, and the Catch returns the value reached so far.
+                    ' Code fails in CStr, and the Catch returns False.
                     If Trim(CStr(ExcelObj.ActiveSheet.Range("D" & tcounter).Value)) <> "" Then
                         If Trim(CStr(ExcelObj.ActiveSheet.Range("D" & tcounter).Value)) = Trim(CStr(drow("Code"))) Then
                             ExcelObj.ActiveSheet.Range("D" & tcounter).Interior.Color = RGB(255, 255, 255)
@@ -185,7 +186,7 @@ Partial Public Class Frm_spreadbalancesheet
                 ValidateWorksheet = False
             End If
         Catch ex As Exception
-
+            ValidateWorksheet = False
         End Try
 
     End Function
