@@ -28,8 +28,8 @@ Partial Public Class Frm_spreadbalancesheet
                 ' Contains is case-sensitive, so a lower-case "context" is not matched.
                 If Convert.ToString(CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & rownum), "FORMULA", VbGet)).Contains("Context") Then
                     If Convert.ToString(CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & rownum), "FORMULA", VbGet)) <> "" Then
-                        CallByName(CallByName(ExcelObj, "Sheets", VbGet).Range("C" & rownum), "Select", VbMethod, New Object() {})
-                        CallByName(CallByName(ExcelObj, "Sheets", VbGet).Range("C" & rownum), "AddComment", VbMethod, New Object() {"namespaceauthor:" & CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & 6), "FORMULA", VbGet)})
+                        CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & rownum), "Select", VbMethod, New Object() {})
+                        CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & rownum), "AddComment", VbMethod, New Object() {"namespaceauthor:" & CallByName(CallByName(ExcelObj, "ActiveSheet", VbGet).Range("C" & 6), "FORMULA", VbGet)})
                         ' Leaving here keeps any later "Context" row from getting a second note.
                         Exit For
                     Else
