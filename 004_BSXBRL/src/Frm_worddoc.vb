@@ -76,12 +76,12 @@ Public Class Frm_worddoc
             If Me.FormNo = 1 Then
                 op.Filter = ("Word Document |*.doc")
             ElseIf Me.FormNo = 2 Then
-                op.Filter = ("Image file |'*.jpg")
+                op.Filter = ("Image file |*.jpg")
             End If
             If op.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 str = op.FileName
                 Me.txt_doc.Text = str
-                c = op.FileName.Substring(op.FileName.LastIndexOf("."), op.FileName.Length - op.FileName.LastIndexOf("."))
+                c = op.FileName.Substring(op.FileName.LastIndexOf(".") + 1, op.FileName.Length - op.FileName.LastIndexOf(".") - 1)
 
                 If UCase(c) = "DOC" Or UCase(c) = "DOCX" Or UCase(c) = "RTF" Or UCase(c) = "XLSX" Then
                     Dim Command As OleDbCommand = New OleDbCommand
@@ -478,7 +478,7 @@ Public Class Frm_worddoc
 
                     Dim ds As New DataSet
                     rmv.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, RootPath, 0)
-                    rmv.GetDataSet_Word(AppSettings.ReportSubtitle, "Select Document_Path from tbl_uploaddocument where Document_ID='" & Replace(Lst_Doc.SelectedItems(0).SubItems(1).Text, "'", "''") & "'", AppSettings.LastMessage, ds, "tbl_uploaddocument")
+                    rmv.GetDataSet_Word(AppSettings.ReportSubtitle, "Select Document_ID, Document, Document_Path from tbl_uploaddocument where Document_ID='" & Replace(Lst_Doc.SelectedItems(0).SubItems(1).Text, "'", "''") & "'", AppSettings.LastMessage, ds, "tbl_uploaddocument")
 
                     ' The folder is recreated so that it holds only the current document. If it
                     ' cannot be deleted because a file is still open, the old folder is reused and
