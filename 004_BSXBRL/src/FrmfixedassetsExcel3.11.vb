@@ -165,8 +165,8 @@ Partial Public Class FrmfixedassetsExcel3
         End If
     End Sub
     Private Sub ImportCellValues()
-        ' Any exception ends the whole pass silently. Cells already processed keep their changes
-        ' and the rest stay as they were.
+        ' Any exception ends the whole pass and is passed on to the caller. Cells already
+        ' processed keep their changes and the rest stay as they were.
         Try
             ' The flag is written only when it currently reads true; otherwise it is left as it
             ' is.
@@ -314,6 +314,7 @@ Partial Public Class FrmfixedassetsExcel3
                 End If
             Next
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
@@ -331,8 +332,14 @@ Partial Public Class FrmfixedassetsExcel3
                 Next
             End If
             ' Values are normalized first, then headers are rewritten, then sheets are formatted.
-            ' All three run whether or not any column was cleared.
-            ImportCellValues()
+            ' All three run whether or not any column was cleared. A failure in the first is shown
+            ' and the other two are skipped.
+            Try
+                ImportCellValues()
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
+                Exit Sub
+            End Try
             WriteSheetHeaders(App.ManifestKeyHolder.GetInt(70480))
             FormatSheets()
         End If
