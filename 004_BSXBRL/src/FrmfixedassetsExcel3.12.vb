@@ -59,10 +59,11 @@ Partial Public Class FrmfixedassetsExcel3
                             v(2) = "With Value -"
                             v(3) = LabelText
                             v(4) = "Do You Want To Bypass"
-                            ' The dialog shows only OK, so the method returns without writing
-                            ' whatever is clicked.
-                            Dim s1 As DialogResult = MessageBox.Show(String.Join(Environment.NewLine, v))
-                            Exit Sub
+                            ' The method returns without writing unless Yes is clicked.
+                            Dim s1 As DialogResult = MessageBox.Show(String.Join(Environment.NewLine, v), "XBRL", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                            If s1 <> DialogResult.Yes Then
+                                Exit Sub
+                            End If
                         End If
 
                     Next
@@ -89,9 +90,11 @@ Partial Public Class FrmfixedassetsExcel3
                             v(3) = LabelText1
                             v(4) = "Do You Want To Bypass"
 
-                            ' Same as above: returns on any dialog result.
-                            Dim s1 As DialogResult = MessageBox.Show(String.Join(Environment.NewLine, v))
-                            Exit Sub
+                            ' Same as above: returns unless Yes is clicked.
+                            Dim s1 As DialogResult = MessageBox.Show(String.Join(Environment.NewLine, v), "XBRL", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                            If s1 <> DialogResult.Yes Then
+                                Exit Sub
+                            End If
 
                         End If
                     Next
@@ -239,17 +242,18 @@ Partial Public Class FrmfixedassetsExcel3
                     ' A division error is blanked instead of reformatted.
                     If CStr(AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Text) = "#DIV/0!" Then
                         AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value = ""
+                        columncount = columncount + 1
                         Continue For
                     End If
                     ' Modes 3 and 4 show negatives with two decimals; other modes show them with
                     ' one.
                     If _assetMode = 3 Or _assetMode = 4 Then
                         AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).NumberFormat = ("#,##,##0.00_);(#,##,##0.00)")
-                        ' The value is written back as formatted text, not as a number.
-                        AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value = Format(ParseCellValue(CStr(AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value)), "#,##,##0.00_);(#,##,##0.00)")
+                        ' The value is written back as a number; NumberFormat controls its display.
+                        AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value = ParseCellValue(CStr(AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value))
                     Else
                         AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).NumberFormat = ("#,##,##0.00_);(#,##,##0.0)")
-                        AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value = Format(ParseCellValue(CStr(AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value)), "#,##,##0.00_);(#,##,##0.0)")
+                        AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value = ParseCellValue(CStr(AxSpreadsheet1.ActiveSheet.Range(CStr(CoreComponent.ColId(columncount)) & "3", Missing.Value).Value))
                     End If
                 End If
                 columncount = columncount + 1
