@@ -150,11 +150,12 @@ End Function
 
                 End If
             Next
-            ' A failure on any row skips the rest of the rows and this refresh, because the Catch
-            ' swallows it. The group box is still hidden below, since those lines are outside the
+            ' A failure on any row skips the rest of the rows and this refresh, and the Catch
+            ' shows the error. The group box is still hidden below, since those lines are outside the
             ' Try.
             RefreshLabelsForIndex(App.ManifestKeyHolder.GetInt(71484))
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
         ' These lines always run, even after an exception, so the main sheet is brought back to
         ' the front.
@@ -214,6 +215,7 @@ End Function
 
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -267,7 +269,7 @@ End Function
         ' The first activation only sets _isLoaded. Later activations reload everything.
         If _isLoaded Then
             ' LoadDataSets is outside the Try, so its exceptions reach the caller. Failures in the
-            ' steps below are swallowed and stop the remaining steps.
+            ' steps below are shown and stop the remaining steps.
             LoadDataSets()
             Try
                 ' Both sheets are cleared before the check box is reset and the report is rebuilt,
@@ -286,6 +288,10 @@ End Function
                     CopyAiRows(sender, e)
                 End If
             Catch ex As Exception
+                ' Closing the message activates the form again; that activation only re-arms the
+                ' reload, as the first one does, so a lasting failure is not shown over and over.
+                _isLoaded = False
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         Else
             _isLoaded = App.ManifestKeyHolder.GetInt(71648) <> 0
