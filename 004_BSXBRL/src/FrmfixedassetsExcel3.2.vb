@@ -2,8 +2,8 @@ Partial Class FrmfixedassetsExcel3
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Posts two PY rows and four CY rows to ANNEXURE_TABLES_DATA_LAYERWISE. Any exception ends the
-    ''' method silently, and rows already inserted stay in place.
+    ''' Posts two PY rows and two CY rows to ANNEXURE_TABLES_DATA_LAYERWISE. Any exception ends the
+    ''' method with a message, and rows already inserted stay in place.
     ''' </summary>
     Private Sub WriteAssetSummary()
         Try
@@ -81,11 +81,6 @@ Partial Class FrmfixedassetsExcel3
                 MessageBox.Show(App.AppSettings.ConnectionStatus)
             End If
 
-            query = "INSERT INTO ANNEXURE_TABLES_DATA_LAYERWISE (LOOK_ID, LABEL_ID, COL_VAL) VALUES ('CY', " & gross_pos_prev_year & ", " & (init_bal + gross_init_bal) & ")"
-            If Not (_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, query, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
-                MessageBox.Show(App.AppSettings.ConnectionStatus)
-            End If
-
             query = "INSERT INTO ANNEXURE_TABLES_DATA_LAYERWISE (LOOK_ID, LABEL_ID, COL_VAL) VALUES ('CY', " & Init_pos_Current_year & ", " & (addition_val + deletion_val) & ")"
             If Not (_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, query, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                 MessageBox.Show(App.AppSettings.ConnectionStatus)
@@ -93,25 +88,25 @@ Partial Class FrmfixedassetsExcel3
 
             ' This second pass reuses the same variables for the CY rows. The PY inserts above
             ' must run before it, or they would post these values instead.
-            If _categoryData.Tables(ConstFinal).Select("LABEL_ID=" & Init_pos_prev_year).Length > 0 Then
+            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & Init_pos_prev_year).Length > 0 Then
                 init_bal = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & Init_pos_prev_year)(0)("COL_VAL")))
             Else
                 init_bal = 0
             End If
 
-            If _categoryData.Tables(ConstFinal).Select("LABEL_ID=" & gross_pos_Current_year).Length > 0 Then
+            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & gross_pos_Current_year).Length > 0 Then
                 gross_init_bal = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & gross_pos_Current_year)(0)("COL_VAL")))
             Else
                 gross_init_bal = 0
             End If
 
-            If _categoryData.Tables(ConstFinal).Select("LABEL_ID=" & add_row_pos).Length > 0 Then
+            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & add_row_pos).Length > 0 Then
                 depreciation_amt_cy = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & add_row_pos)(0)("COL_VAL")))
             Else
                 depreciation_amt_cy = 0
             End If
 
-            If _categoryData.Tables(ConstFinal).Select("LABEL_ID=" & dep_row_pos).Length > 0 Then
+            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & dep_row_pos).Length > 0 Then
                 depreciation_amt_py = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & dep_row_pos)(0)("COL_VAL")))
             Else
                 depreciation_amt_py = 0
@@ -122,10 +117,8 @@ Partial Class FrmfixedassetsExcel3
                 MessageBox.Show(App.AppSettings.ConnectionStatus)
             End If
 
-            query = "INSERT INTO ANNEXURE_TABLES_DATA_LAYERWISE (LOOK_ID, LABEL_ID, COL_VAL) VALUES ('CY', " & Init_pos_Current_year & ", " & (init_bal + gross_init_bal) & ")"
-            _remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, query, App.AppSettings.ConnectionStatus, Nothing)
-
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
