@@ -179,7 +179,7 @@ Partial Public Class FrmfixedassetsExcel3
                         ' The values are added by position, and this order is the row layout
                         ' passed to ExecuteAssetReport. Adding or moving one field shifts every
                         ' field after it.
-                        Dim Ci1 As Integer = arr1.Add(FILTER_Part(StrConv(CStr(ExcelObj.ActiveSheet.Range("E" & gr).Value), VbStrConv.Wide + VbStrConv.Narrow)))
+                        Dim Ci1 As Integer = arr1.Add(FILTER_Part(StrConv(CStr(ExcelObj.ActiveSheet.Range("E" & gr).Value), VbStrConv.Wide)))
 
                         ' "合計" (total) is removed from the column B label before it is sent.
                         Dim C2 As Integer = arr1.Add(NormalizeText(Replace(CStr(ExcelObj.ActiveSheet.Range("B" & gr).Value), "合計", "")))
@@ -209,7 +209,7 @@ Partial Public Class FrmfixedassetsExcel3
                         Dim arr2 = New ArrayList
                         ' Two entries from LoadDropdownItems are appended. If it returns fewer
                         ' than two, the exception goes to the outer Try, which skips the remaining
-                        ' rows and every later step, including closing the wait form.
+                        ' rows and every later step, then closes the wait form and shows the error.
                         arr2 = LoadDropdownItems(CStr(ExcelObj.ActiveSheet.Range("E" & gr).Value))
                         Dim d1 As Integer = arr1.Add(arr2(0))
                         Dim d5 As Integer = arr1.Add(arr2(1))
@@ -310,6 +310,10 @@ Partial Public Class FrmfixedassetsExcel3
             AppSettings.ShowHeaders = True
 
         Catch ex As Exception
+            If AppSettings.WaitForm IsNot Nothing Then
+                AppSettings.WaitForm.Close()
+            End If
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly)
         End Try
 
     End Sub
