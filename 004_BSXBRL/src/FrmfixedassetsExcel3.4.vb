@@ -47,10 +47,10 @@ Partial Public Class FrmfixedassetsExcel3
                 End If
             Next
         Catch ex As Exception
+            Throw
         End Try
-        ' The suffix is appended even when no row matched or the query threw part way through.
-        ' Callers therefore always get at least this suffix, plus any ids collected before a
-        ' failure.
+        ' The suffix is appended even when no row matched. A failure in the query is passed on
+        ' to the caller. Callers therefore always get at least this suffix.
         ids = App.FilterBuilder.BuildFilter(ids, App.ManifestDataHolder.GetString2(45514))
         Return ids
     End Function
@@ -103,16 +103,17 @@ Partial Public Class FrmfixedassetsExcel3
             Next
 
             ' This is reached only if nothing above threw. Any exception skips the remaining rows
-            ' and this summary, and shows no message.
+            ' and this summary, and shows its message.
             WriteAssetSummary()
         Catch ex As Exception
+            App.MessageDisplayer.Show(ex.Message)
         End Try
     End Sub
 
     ''' <summary>
     ''' Writes one amount for one asset code, column and category. Nothing happens unless matchKey
-    ''' is non-empty after FindAssetValue. All exceptions are swallowed, so a failure on one row
-    ''' silently skips the remaining matched rows.
+    ''' is non-empty after FindAssetValue. A failure on one row skips the remaining matched rows,
+    ''' and its message is shown.
     ''' </summary>
     Private Sub InsertAssetRow(ByVal amount As Double, ByVal assetCode As String, ByVal columnName As String, ByRef command As OleDbCommand, ByVal category As String)
         Dim flag As String = ""
@@ -227,6 +228,7 @@ Partial Public Class FrmfixedassetsExcel3
 
             End If
         Catch ex As Exception
+            App.MessageDisplayer.Show(ex.Message)
         End Try
     End Sub
 
