@@ -12,8 +12,8 @@ Partial Public Class FrmfixedassetsExcel3
 		' Any Schedule value other than these two does nothing beyond opening the connection.
 		If Schedule = AppHelpers.CommandTypeLookup.GetCode(AppHelpers.AppSettings.Original) Then
 
-			' Any other exception ends this level silently. Rows already written stay written, and
-			' the caller gets no signal.
+			' Any other exception ends this level and is shown in a message box. Rows already
+			' written stay written.
 			Try
 				' _assetData and _assetDataSet are never reloaded in this file, so the tree shape
 				' stays as it was loaded before the first call, whatever the writes change.
@@ -128,6 +128,7 @@ Partial Public Class FrmfixedassetsExcel3
 					Next
 				Next
 			Catch ex As Exception
+				MessageBox.Show(ex.Message)
 			End Try
 
 		ElseIf Schedule = AppHelpers.CommandTypeLookup.GetCode(AppHelpers.AppSettings.Current) Then
@@ -189,6 +190,7 @@ Partial Public Class FrmfixedassetsExcel3
 					Next
 				Next
 			Catch ex As Exception
+				MessageBox.Show(ex.Message)
 			End Try
 
 		End If
@@ -257,7 +259,7 @@ Partial Public Class FrmfixedassetsExcel3
 	''' <summary>
 	''' Writes Amount for the rows under the qualifier placeholder that FindAssetValue reports,
 	''' reloads the addition data, and then recomputes the tree below each row. Any exception ends
-	''' the method silently.
+	''' the method and is shown in a message box.
 	''' </summary>
 	Private Sub UpdateAssetValues(ByVal Amount As Double, ByVal PlaceHolderId As String, ByVal ParentPlaceholderId As String, ByRef cmd As OleDbCommand, ByVal Updatetype As String)
 
@@ -330,6 +332,7 @@ Partial Public Class FrmfixedassetsExcel3
 
 			End If
 		Catch ex As Exception
+			MessageBox.Show(ex.Message)
 		End Try
 
 	End Sub
