@@ -198,12 +198,15 @@ Partial Public Class FrmfixedassetsExcel3
 
                 Call AddParameter(_dbCommand, ManifestDataHolder.GetString2(45859), ManifestDataHolder.GetString2(44227), ManifestKeyHolder.GetInt(67992), ManifestKeyHolder.GetInt(67996))
 
-                ' The three additions run in order. If a later conversion throws, the earlier
-                ' totals have already grown, the message is shown, and the row is still sent.
+                ' The three values are converted first and then added together. If a conversion
+                ' throws, no total grows, the message is shown, and the row is still sent.
                 Try
-                    _leftMargin += NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68000))))
-                    _depreciationTotal += NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68004))))
-                    _netTotal += NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68008))))
+                    Dim addLeft As Double = NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68000))))
+                    Dim addDepreciation As Double = NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68004))))
+                    Dim addNet As Double = NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68008))))
+                    _leftMargin += addLeft
+                    _depreciationTotal += addDepreciation
+                    _netTotal += addNet
                 Catch ex As Exception
                     Dim rec As DialogResult = MessageDisplayer.yel(ManifestDataHolder.GetString2(53892))
                 End Try
@@ -225,6 +228,11 @@ Partial Public Class FrmfixedassetsExcel3
             _dbCommand = Nothing
         Catch ex As Exception
             Dim rec As MsgBoxResult = MessageBoxHelper.win(ExceptionFormatter.FormatMessage(ex), ManifestKeyHolder.GetInt(68068), Nothing)
+        Finally
+            If _dbCommand IsNot Nothing Then
+                CommandDisposer.acgw(_dbCommand)
+                _dbCommand = Nothing
+            End If
         End Try
 
     End Function
@@ -248,7 +256,7 @@ Partial Public Class FrmfixedassetsExcel3
     ''' <summary>
     ''' Builds one text command from the form's label figures, isLoc and the running totals, and
     ''' runs it on the remote server. Any exception, including a failed label conversion, ends the
-    ''' export with no message.
+    ''' export and shows its message.
     ''' </summary>
     Private Sub ExportAssetSummary(ByVal server As RemoteClass.RemoteServer)
 
@@ -269,7 +277,7 @@ Partial Public Class FrmfixedassetsExcel3
 
         Try
             ' Slot positions come from the index lookups, not from line order. An index outside
-            ' the array size throws, and the empty Catch below then drops the whole export.
+            ' the array size throws, and the Catch below then ends the whole export with a message.
             Dim AR(ManifestKeyHolder.GetInt(68084) - 1) As String
 
             ' Starts with the same text and _assetKey that begin the query in ExecuteAssetReport.
@@ -339,6 +347,7 @@ Partial Public Class FrmfixedassetsExcel3
             End If
 
         Catch ex As Exception
+            Dim recErr As DialogResult = MessageDisplayer.yel(ExceptionFormatter.FormatMessage(ex))
         End Try
 
     End Sub
