@@ -20,6 +20,7 @@ Partial Public Class FrmfixedassetsExcel3
         Dim i As Integer
         Dim v_str As String = ""
         Dim pr_rs As DataSet = New DataSet
+        Dim saveFailed As Boolean = False
         Try
             For i = 0 To _assetList.Count - 1
                 ' The sheet is re-read on every pass, so a target row inserted on an earlier pass
@@ -73,7 +74,7 @@ Partial Public Class FrmfixedassetsExcel3
                             , ", Column24=", CDbl(CStr(dr("Column24"))) _
                             , ", Column25=", CDbl(CStr(dr("Column25"))) _
                             , ", Column26=", CDbl(CStr(dr("Column26"))) _
-                            , " where SLNO='", CMAX _
+                            , " where Sheet_Name='", Replace(_assetKey, "'", "''"), "' and SLNO='", CMAX _
                             , "' and Year=", CV.ToString()}
                                 v_str = String.Concat(F)
                             Else
@@ -118,16 +119,22 @@ Partial Public Class FrmfixedassetsExcel3
                                 Dim Result As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
                         Catch ex As Exception
+                            saveFailed = True
+                            MessageBox.Show(ex.Message)
                         End Try
                     End If
 
                 End If
-                ' The saved flag is set for every item, even when nothing was written for it.
+            Next
+            ' The saved flag is set once every item has been through, unless a write has failed;
+            ' items with nothing to write still count.
+            If Not saveFailed And _assetList.Count > 0 Then
                 strSQL = "update Main_DETAIL set [Error_Flag]='Data saved successfully' where Sheet_Name='" & Replace(_assetKey, "'", "''") & "' and [Year]=" & CV
                 pr_rs = New DataSet
                 s.GetDataSet(AppSettings.Connection, strSQL, AppSettings.ConnectionStatus, pr_rs, _assetKey)
-            Next
+            End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
