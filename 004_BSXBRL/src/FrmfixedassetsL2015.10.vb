@@ -21,11 +21,12 @@ Partial Class FrmfixedassetsL2015
         Try
             CategoryDataSet = New DataSet
             Dim connstr As String = "SELECT * FROM CFCellTable where ReportID = " & FieldLabel & ""
-            ' Any failure is caught here and not reported, so callers go on with whatever
+            ' Any failure is caught here and shown to the user, and callers go on with whatever
             ' CategoryDataSet holds.
             DataServer.GetDataSet(AppSettings.ReportSubtitle, connstr, AppSettings.LastMessage, CategoryDataSet, FieldLabel)
         Catch ex As Exception
             Dim e11 As Exception = ex
+            MsgBox(e11.Message)
         End Try
     End Sub
 
@@ -116,6 +117,7 @@ Partial Class FrmfixedassetsL2015
             End If
         Catch ex As Exception
             Dim e11 As Exception = ex
+            MsgBox(e11.Message)
         End Try
     End Sub
 
@@ -133,6 +135,7 @@ Partial Class FrmfixedassetsL2015
             server.GetDataSet(AppSettings.ReportSubtitle, connstr, AppSettings.LastMessage, AssetDataSet, "Index_defaut")
         Catch ex As Exception
             Dim e11 As Exception = ex
+            MsgBox(e11.Message)
         End Try
 
     End Sub
@@ -382,6 +385,7 @@ Partial Class FrmfixedassetsL2015
             Timer1.Enabled = True
         Catch ex As Exception
             Dim e11 As Exception = ex
+            MsgBox(e11.Message)
         End Try
 
     End Sub
