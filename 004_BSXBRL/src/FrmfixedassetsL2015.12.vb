@@ -312,6 +312,7 @@ Partial Public Class FrmfixedassetsL2015
                     If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(columnIndex)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(58856) <> 0) = 0 Then
 
                         RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(columnIndex)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), "")
+                        columnIndex += ManifestKeyHolder.GetInt(58868)
                         Continue For
 
                     End If
