@@ -439,6 +439,9 @@ Partial Public Class FrmfixedassetsL2015
                     End If
                     ' A new dialog is made every time and replaces the one held in
                     ' App.FormRegistry.
+                    If App.FormRegistry.AddTrailFootNoteForm IsNot Nothing Then
+                        App.FormRegistry.AddTrailFootNoteForm.Dispose()
+                    End If
                     App.FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
                     Dim noteText As String = ReadNoteText(App.ActiveRangeGetter.GetActiveCell(ExcelObj))
                     Dim cellValue As String = GetAssetValue(noteText)
