@@ -75,7 +75,7 @@ Public Class Frm_SearchTaxTag
 
             Dim ParentConcept As String = ""
 
-            Dim dr As DataRow() = _dtDocumentMapping.Select(" [Account]=" & SessionState.ToStr(account) & "")
+            Dim dr As DataRow() = _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(account) & "'")
             For Each drItem As DataRow In dr
 
 
@@ -155,7 +155,7 @@ Public Class Frm_SearchTaxTag
         Dim pass As Boolean = False
         Try
 
-            Dim dr() As DataRow = _dtDocumentMapping.Select(" [Account]=" & SessionState.ToStr(account) & " and [Tag]=" & SessionState.ToStr(tag) & "")
+            Dim dr() As DataRow = _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(account) & "' and [Tag]='" & SessionState.ToText(tag) & "'")
             For Each drItem As DataRow In dr
 
                 Dim labelText As String = CreateMenuLabel(CStr(drItem.Item("Hierarchy")), taglabel)
@@ -183,7 +183,7 @@ Public Class Frm_SearchTaxTag
             Next
             If pass Then Exit Sub
             '///////////////////////////////////////////
-            Dim dr1() As DataRow = _dtDocumentMapping.Select(" [Account]=" & SessionState.ToStr(account) & " and [Tag1]=" & SessionState.ToStr(tag) & "")
+            Dim dr1() As DataRow = _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(account) & "' and [Tag1]='" & SessionState.ToText(tag) & "'")
             For Each drItem As DataRow In dr1
 
                 Dim labelText As String = CreateMenuLabel(CStr(drItem.Item("Hierarchy")), taglabel)
@@ -209,7 +209,7 @@ Public Class Frm_SearchTaxTag
             Next
             If pass Then Exit Sub
             '/////////////////////////////
-            Dim dr2() As DataRow = _dtDocumentMapping.Select(" [Account]=" & SessionState.ToStr(account) & " and [Tag2]=" & SessionState.ToStr(tag) & "")
+            Dim dr2() As DataRow = _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(account) & "' and [Tag2]='" & SessionState.ToText(tag) & "'")
             For Each drItem As DataRow In dr2
 
                 Dim labelText As String = CreateMenuLabel(CStr(drItem.Item("Hierarchy")), taglabel)
@@ -555,7 +555,7 @@ Public Class Frm_SearchTaxTag
     Private Sub SelectItem()
         Try
             If ListView1.SelectedItems.Count > 0 Then
-                If _dtDocumentMapping.Select(" [Account]=" & SessionState.ToStr(ListView1.SelectedItems(0).Tag) & "").Length > 0 Then
+                If _dtDocumentMapping.Select(" [Account]='" & SessionState.ToText(ListView1.SelectedItems(0).Tag) & "'").Length > 0 Then
 
                     Try
                         BuildTreeFromAccount(CStr(ListView1.SelectedItems(0).Tag))
