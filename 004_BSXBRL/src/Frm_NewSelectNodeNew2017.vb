@@ -235,7 +235,7 @@ Public Class Frm_NewSelectNodeNew2017
                 exactdatamatch = False
             End If
             If exactdatamatch Then
-                For Each dr As DataRow In dt_roles.Select("AccountName = '" & SessionState.ToStr(txt_Search.Text) & "' or LabelName = '" & SessionState.ToStr(txt_Search.Text) & "'")
+                For Each dr As DataRow In dt_roles.Select("AccountName = '" & SessionState.ToText(txt_Search.Text) & "' or LabelName = '" & SessionState.ToText(txt_Search.Text) & "'")
                     ' A row is listed only if its RoleId has not been listed yet and its label
                     ' does not contain the gcms role prefix.
                     If Not ((dt_temp.Item(dr(Messages.RoleId)) Is Nothing) = False Or SessionState.Clean(dr("LabelName")).Contains("http://www.gcms.com/role/")) Then
