@@ -41,7 +41,7 @@ Public Class Frm_NewSelectNodeNew
     ''' </summary>
     Private Function GetReference_New(ByVal it As String) As String
         Try
-            Dim _row As DataRow = dtColumn.Select("ID='" & App.SessionState.ToStr(it) & "'")(0)
+            Dim _row As DataRow = dtColumn.Select("ID='" & App.SessionState.ToText(it) & "'")(0)
 
             If Trim(App.SessionState.Clean(_row.Item("M1"))) <> "" Then
 
@@ -79,7 +79,7 @@ Public Class Frm_NewSelectNodeNew
             Dim Item As ToolStripMenuItem
             Dim str As String = ""
 
-            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToStr(str_Path) & "'")
+            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToText(str_Path) & "'")
 
                 If App.SessionState.Clean(dr.Item("_7")) <> "" Then
 
@@ -177,7 +177,7 @@ Public Class Frm_NewSelectNodeNew
         Dim r As String
 
         Try
-            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToStr(str_Path) & "' and _5='" & App.SessionState.ToStr(ReferenceA) & "'")
+            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToText(str_Path) & "' and _5='" & App.SessionState.ToText(ReferenceA) & "'")
 
                 r = cm_Opening_New(CStr(dr.Item("Path")), Reference)
 
@@ -209,7 +209,7 @@ Public Class Frm_NewSelectNodeNew
                 Exit Sub
             End If
 
-            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToStr(str_Path) & "' and _6='" & App.SessionState.ToStr(ReferenceA) & "'")
+            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToText(str_Path) & "' and _6='" & App.SessionState.ToText(ReferenceA) & "'")
 
                 r = cm_Opening_New(CStr(dr.Item("Path")), Reference)
 
@@ -241,7 +241,7 @@ Public Class Frm_NewSelectNodeNew
                 Exit Sub
             End If
 
-            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToStr(str_Path) & "' and _7='" & App.SessionState.ToStr(ReferenceA) & "'")
+            For Each dr As DataRow In dtColumn.Select("Path='" & App.SessionState.ToText(str_Path) & "' and _7='" & App.SessionState.ToText(ReferenceA) & "'")
 
                 Dim r7 As String = cm_Opening_New(CStr(dr.Item("Path")), Reference)
 
@@ -590,7 +590,7 @@ Public Class Frm_NewSelectNodeNew
         Try
             If ListView1.SelectedItems.Count > 0 Then
 
-                If dtColumn.Select("Path='" & App.SessionState.ToStr(ListView1.SelectedItems(0).Tag) & "'").Length > 0 Then
+                If dtColumn.Select("Path='" & App.SessionState.ToText(ListView1.SelectedItems(0).Tag) & "'").Length > 0 Then
 
                     Try
                         cm_Opening(CStr(ListView1.SelectedItems(0).Tag))
