@@ -179,7 +179,7 @@ Public Class Frm_ShareHolding
     End Sub
 
     ''' <summary>
-    ''' txt_Total keeps its value until the next Leave recalculates it.
+    ''' Clears the six inputs and the grand total, so a cleared form saves no earlier total.
     ''' </summary>
     Private Sub ClearDataControl()
         txt_AsOfHolding.Text = ""
@@ -188,6 +188,7 @@ Public Class Frm_ShareHolding
         txt_SubOfHolding.Text = ""
         txt_SubOfUltimate.Text = ""
         txt_Ultimate.Text = ""
+        txt_Total.Text = ""
     End Sub
 
     ''' <summary>
@@ -217,7 +218,6 @@ Public Class Frm_ShareHolding
                     Next
                 Else
                     ClearDataControl()
-                    txt_Total.Text = ""
                 End If
             Else
                 ClearDataControl()
