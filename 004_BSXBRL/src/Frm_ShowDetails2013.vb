@@ -154,11 +154,12 @@ Public Class Frm_ShowDetails2013
                     End If
                 Next
                 ' A prior-year account with no current-year row gets its own row with only Column2
-                ' filled. Its saved current-year value will be empty.
+                ' and its loaded copy Column4 filled. Its saved current-year value will be empty.
                 dgv_Detail.Rows.Add()
                 dgv_Detail.Rows(xRow).Cells(Column1.Index).Value = _replaceValueAccountFootNote(Trim(CStr(dr.Item(strGoogleAccountKey))))
                 dgv_Detail.Rows(xRow).Cells(Column2.Index).Value = CDbl(GetAccountvalValue(CStr(dr.Item(strGoogleAccountValue))))
-                dgv_Detail.Rows(xRow).Cells(PrevFootNote.Index).Value = _replaceValueAccountFootNote(Trim(CStr(dr.Item(strGoogleAccountKey))))
+                dgv_Detail.Rows(xRow).Cells(Column4.Index).Value = CDbl(GetAccountvalValue(CStr(dr.Item(strGoogleAccountValue))))
+                dgv_Detail.Rows(xRow).Cells(PrevFootNote.Index).Value = CStr(dr.Item(strSummaryFootnote))
                 dgv_Detail.Rows(xRow).Cells(Column7.Index).Value = CStr(dr.Item(strAccountKey))
                 xRow = xRow + 1
 NextRow:
