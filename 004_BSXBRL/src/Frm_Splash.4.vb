@@ -113,6 +113,7 @@ Partial Public Class Frm_Splash
                             If ShowDatabaseSetup() = False Then
                                 Dim result As MsgBoxResult = MsgBox("Oops!.. DataBASE Not Found On XBRL Server..Please Define With Proper Configurations !" + vbCrLf + "Progarm Will Restart For Proper Configurations (Note:-If Restart Is Not Possible ..Define DB Connection In Your XBRL Server or Copy DB In Your XBRL Server and Run Program with Your XBRL Setup Setting)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                                 Application.Exit()
+                                Exit Sub
                             End If
 
 
@@ -126,6 +127,7 @@ Partial Public Class Frm_Splash
                     If ShowDatabaseSetup() = False Then
                         Dim result As MsgBoxResult = MsgBox("Oops!.. DataBASE Not Found On XBRL Server..Please Define With Proper Configurations !" + vbCrLf + "Progarm Will Restart For Proper Configurations (Note:-If Restart Is Not Possible ..Define DB Connection In Your XBRL Server or Copy DB In Your XBRL Server and Run Program with Your XBRL Setup Setting)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
                         Application.Exit()
+                        Exit Sub
                     End If
 
                 End If
@@ -146,6 +148,7 @@ Partial Public Class Frm_Splash
                         Dim decs As DialogResult = MessageBox.Show("Server Not Responsed On Network.." + XBRL.ServerName + MsgBox_SystemShut2)
 
                         Application.Exit()
+                        Exit Sub
                     End If
                 Else
 
@@ -153,6 +156,7 @@ Partial Public Class Frm_Splash
 
                         Dim decs As DialogResult = MessageBox.Show("Server Not Responsed On Network.." + XBRL.ServerName + MsgBox_SystemShut2)
                         Application.Exit()
+                        Exit Sub
                     End If
 
 
