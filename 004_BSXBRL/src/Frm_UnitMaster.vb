@@ -118,8 +118,8 @@ Public Class Frm_UnitMaster
                 Else
                     Dim ds As DialogResult = MessageBox.Show("Deleted Successfully")
                 End If
+                Clear()
             End If
-            Clear()
         Catch ex As Exception
             Dim dre As DialogResult = MessageBox.Show(ex.Message)
         End Try
