@@ -152,6 +152,7 @@ Partial Public Class Frm_TangibleAsstets
             Next
             ResetStep(ManifestKeyHolder.GetInt(46752))
         Catch ex As Exception
+            Dim dr As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
         ' These steps sit outside the Try, so the group box is hidden and the sheet refreshed even
         ' when copying fails part-way. Rows copied before the failure stay.
