@@ -127,6 +127,7 @@ Partial Public Class Frm_TangibleAsstets
             CommFunc.LockFile(ExcelObj)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Restoring the cursor here means it returns to default even when a step fails.
             Me.Cursor = Cursors.Default
@@ -188,62 +189,62 @@ Partial Public Class Frm_TangibleAsstets
                 summaryB = ManifestKeyHolder.GetConstant(38432)
             End If
 
-            ' Numeric sums are concatenated into the statement text using the current culture's
+            ' Numeric sums are concatenated into the statement text using the invariant culture's
             ' number format.
             Dim strSQL As String = ""
 
-            strSQL = ManifestDataHolder.GetString2(43233) & codeD & ManifestDataHolder.GetString2(43338) & (valueE + valueF) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43233) & codeD & ManifestDataHolder.GetString2(43338) & (valueE + valueF).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             ' And is not short-circuited, so both tests run. The message box appears when the
             ' return value differs from the expected one or when LastMessage is not blank.
             If Not CBool(_remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(38464) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            strSQL = ManifestDataHolder.GetString2(43233) & codeA & ManifestDataHolder.GetString2(43338) & (valueB + valueC) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43233) & codeA & ManifestDataHolder.GetString2(43338) & (valueB + valueC).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not CBool(_remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(38504) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            strSQL = ManifestDataHolder.GetString2(43348) & codeD & ManifestDataHolder.GetString2(43338) & (valueB + valueC) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43348) & codeD & ManifestDataHolder.GetString2(43338) & (valueB + valueC).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not CBool(_remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(38544) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            strSQL = ManifestDataHolder.GetString2(43348) & codeA & ManifestDataHolder.GetString2(43338) & (summaryB + summaryC) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43348) & codeA & ManifestDataHolder.GetString2(43338) & (summaryB + summaryC).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not CBool(_remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(38584) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            ' From here on, row presence is checked in _currentData while the amount is read from
-            ' _summaryDataSet. Both must hold a row for the code, or the indexer throws and the
-            ' remaining writes are skipped.
-            If _currentData.Tables(ManifestKeyHolder.GetInt(38600)).Select(ManifestDataHolder.GetString2(43199) & codeB).Length > ManifestKeyHolder.GetInt(38604) Then
+            ' From here on, row presence is checked in _currentData and _summaryDataSet while the
+            ' amount is read from _summaryDataSet. The fallback is used unless both hold a row
+            ' for the code.
+            If _currentData.Tables(ManifestKeyHolder.GetInt(38600)).Select(ManifestDataHolder.GetString2(43199) & codeB).Length > ManifestKeyHolder.GetInt(38604) AndAlso _summaryDataSet.Tables(ManifestKeyHolder.GetInt(38608)).Select(ManifestDataHolder.GetString2(43199) & codeB).Length > ManifestKeyHolder.GetInt(38604) Then
                 valueB = ComputeAdjustedValue(SessionState.Clean(_summaryDataSet.Tables(ManifestKeyHolder.GetInt(38608)).Select(ManifestDataHolder.GetString2(43199) & codeB)(ManifestKeyHolder.GetInt(38612)).Item(ManifestDataHolder.GetString2(43218))))
             Else
                 valueB = ManifestKeyHolder.GetConstant(38616)
             End If
-            If _currentData.Tables(ManifestKeyHolder.GetInt(38624)).Select(ManifestDataHolder.GetString2(43199) & codeC).Length > ManifestKeyHolder.GetInt(38628) Then
+            If _currentData.Tables(ManifestKeyHolder.GetInt(38624)).Select(ManifestDataHolder.GetString2(43199) & codeC).Length > ManifestKeyHolder.GetInt(38628) AndAlso _summaryDataSet.Tables(ManifestKeyHolder.GetInt(38632)).Select(ManifestDataHolder.GetString2(43199) & codeC).Length > ManifestKeyHolder.GetInt(38628) Then
                 valueC = ComputeAdjustedValue(SessionState.Clean(_summaryDataSet.Tables(ManifestKeyHolder.GetInt(38632)).Select(ManifestDataHolder.GetString2(43199) & codeC)(ManifestKeyHolder.GetInt(38636)).Item(ManifestDataHolder.GetString2(43218))))
             Else
                 valueC = ManifestKeyHolder.GetConstant(38640)
             End If
-            If _currentData.Tables(ManifestKeyHolder.GetInt(38648)).Select(ManifestDataHolder.GetString2(43199) & codeE).Length > ManifestKeyHolder.GetInt(38652) Then
+            If _currentData.Tables(ManifestKeyHolder.GetInt(38648)).Select(ManifestDataHolder.GetString2(43199) & codeE).Length > ManifestKeyHolder.GetInt(38652) AndAlso _summaryDataSet.Tables(ManifestKeyHolder.GetInt(38656)).Select(ManifestDataHolder.GetString2(43199) & codeE).Length > ManifestKeyHolder.GetInt(38652) Then
                 valueE = ComputeAdjustedValue(SessionState.Clean(_summaryDataSet.Tables(ManifestKeyHolder.GetInt(38656)).Select(ManifestDataHolder.GetString2(43199) & codeE)(ManifestKeyHolder.GetInt(38660)).Item(ManifestDataHolder.GetString2(43218))))
             Else
                 valueE = ManifestKeyHolder.GetConstant(38664)
             End If
-            If _currentData.Tables(ManifestKeyHolder.GetInt(38672)).Select(ManifestDataHolder.GetString2(43199) & codeF).Length > ManifestKeyHolder.GetInt(38676) Then
+            If _currentData.Tables(ManifestKeyHolder.GetInt(38672)).Select(ManifestDataHolder.GetString2(43199) & codeF).Length > ManifestKeyHolder.GetInt(38676) AndAlso _summaryDataSet.Tables(ManifestKeyHolder.GetInt(38680)).Select(ManifestDataHolder.GetString2(43199) & codeF).Length > ManifestKeyHolder.GetInt(38676) Then
                 valueF = ComputeAdjustedValue(SessionState.Clean(_summaryDataSet.Tables(ManifestKeyHolder.GetInt(38680)).Select(ManifestDataHolder.GetString2(43199) & codeF)(ManifestKeyHolder.GetInt(38684)).Item(ManifestDataHolder.GetString2(43218))))
             Else
                 valueF = ManifestKeyHolder.GetConstant(38688)
             End If
 
-            strSQL = ManifestDataHolder.GetString2(43348) & codeD & ManifestDataHolder.GetString2(43338) & (valueE + valueF) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43348) & codeD & ManifestDataHolder.GetString2(43338) & (valueE + valueF).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not CBool(_remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(38720) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            strSQL = ManifestDataHolder.GetString2(43348) & codeA & ManifestDataHolder.GetString2(43338) & (valueB + valueC) & ManifestDataHolder.GetString2(43345)
+            strSQL = ManifestDataHolder.GetString2(43348) & codeA & ManifestDataHolder.GetString2(43338) & (valueB + valueC).ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             Dim result As Object = _remoteServer2.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strSQL, AppSettings.LastMessage, Nothing)
             If Trim(AppSettings.LastMessage) <> "" Then
                 MessageBox.Show(AppSettings.LastMessage)
