@@ -447,6 +447,7 @@ Partial Public Class Frm_TangibleAsstets
 
             Answer = arr
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Return Answer
     End Function
