@@ -33,7 +33,7 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39800))
-                            sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             ' An error is shown only when no row was affected and the status text
                             ' is not empty. Zero rows with an empty status passes silently, as
                             ' does any positive count.
@@ -53,7 +53,7 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39864))
-                            sql = App.ManifestDataHolder.GetString2(46273) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46273) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
@@ -70,7 +70,7 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39968))
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
@@ -167,7 +167,7 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40152))
-                            sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
@@ -186,7 +186,7 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40216))
-                            sql = App.ManifestDataHolder.GetString2(46066) & assetId & App.ManifestDataHolder.GetString2(43338) & total & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46066) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
@@ -242,7 +242,7 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40376))
-                            sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total & App.ManifestDataHolder.GetString2(46171)
+                            sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
