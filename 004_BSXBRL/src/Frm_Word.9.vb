@@ -122,10 +122,13 @@ Partial Public Class Frm_Word
                             m3c.Cells(mgb("cdr_Fact")).Value = kii("cdr_fact")
                             m3c.Cells(mgb("cdr_FactType")).Value = kii("cdr_facttype")
                             m3c.Cells(mgb("cdr_sno")).Value = kii("cdr_sno")
+                            Dim pathAdded As Boolean = False
+                            Dim lookupAdded As Boolean = False
                             ' Only the first node with a given name records its path. Later nodes
                             ' with the same name keep the earlier path.
                             If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))) Is Nothing) Then
                                 NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
+                                pathAdded = True
                             End If
 
                             ' The first occurrence of an account sno owns the lookup entry. Each
@@ -134,6 +137,7 @@ Partial Public Class Frm_Word
                             ' line.
                             If _elementLookup(Trim(kr("cdr_AccountSno"))) Is Nothing Then
                                 _elementLookup.Add(Trim(kr("cdr_AccountSno")), tgv_Taxonomy.FullIndexPath(m3c))
+                                lookupAdded = True
                             Else
                                 Dim ik2 As New Text.StringBuilder
                                 ' This needs the parent row's cdr_Fact to hold a string. Otherwise
@@ -197,6 +201,9 @@ Partial Public Class Frm_Word
                             If m3c.HasChildren = True Then
                                 CType(m3c, DataGridViewRow).DefaultCellStyle.BackColor = Nothing
                             ElseIf m3b = True Then
+                                If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))
+                                If lookupAdded Then _elementLookup.Remove(Trim(kr("cdr_AccountSno")))
+                                ResultTable.Rows.Remove(nR)
                                 parentNode.Nodes.Remove(m3c)
                             End If
                         Next
