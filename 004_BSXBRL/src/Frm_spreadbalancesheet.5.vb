@@ -85,7 +85,7 @@ Partial Public Class Frm_spreadbalancesheet
                         ' cell value, indexing it throws and the inner Try skips the rest of
                         ' this child (value, label, recursion, merge). The column cursor has
                         ' already moved by then.
-                        elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToStr(temnd.Cells(AppHelpers.EnumLookup.GetInt(317228)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317232))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
+                        elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToText(temnd.Cells(AppHelpers.EnumLookup.GetInt(317228)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317232))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                     End If
                     If LayoutMode = AppHelpers.EnumLookup.GetInt(317236) And ReportMode = AppHelpers.EnumLookup.GetConstant(317240) Then
                         _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd.Cells(AppHelpers.EnumLookup.GetInt(317248))), New Object() {AppHelpers.EnumLookup.GetInt(317260)}, Nothing))
@@ -187,7 +187,7 @@ Partial Public Class Frm_spreadbalancesheet
                     elementType = AppHelpers.EnumLookup.GetInt(317476)
                     ' The element-type lookup and font colouring run whatever UseMemberFilter is, as
                     ' GetSecondnodes does for the deeper items of this axis.
-                    elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToStr(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317480)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317484))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
+                    elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToText(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317480)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317484))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                     If Not temnd2.HasChildren Then
                         ColumnHeaders.Add(_currentRow, temnd2.Cells(AppHelpers.EnumLookup.GetInt(317488)).Value)
                     End If
@@ -255,7 +255,7 @@ Partial Public Class Frm_spreadbalancesheet
                 ' This lookup has no Try of its own. When no row matches, the exception
                 ' reaches the outer Try and stops the remaining siblings at this level, while
                 ' the caller continues with its own next child.
-                Dim elementType As Integer = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToStr(node.Cells(AppHelpers.EnumLookup.GetInt(317644)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317648))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
+                Dim elementType As Integer = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToText(node.Cells(AppHelpers.EnumLookup.GetInt(317644)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317648))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                 If LayoutMode = AppHelpers.EnumLookup.GetInt(317652) And ReportMode = AppHelpers.EnumLookup.GetConstant(317656) Then
                     _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317664)) & rw.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(node.Cells(AppHelpers.EnumLookup.GetInt(317668))), New Object() {AppHelpers.EnumLookup.GetInt(317680)}, Nothing))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317684) And ReportMode = AppHelpers.EnumLookup.GetConstant(317688) Then
