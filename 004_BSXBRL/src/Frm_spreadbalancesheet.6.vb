@@ -114,13 +114,13 @@ Partial Public Class Frm_spreadbalancesheet
                             ' branches below. A change to the filter has to be repeated in
                             ' every copy, or the count test and the value read will look at
                             ' different rows.
-                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(317892) Then
-                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
-                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(317896) Then
+                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(317892) Then
+                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(317896) Then
                                 ' Reached only when the match count equals the second
                                 ' constant. The value comes from one fixed row of the selected
                                 ' set rather than through the column filter used above.
-                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(317900)), AppHelpers.ManifestDataHolder.GetString2(21383)))
+                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(317900)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                             End If
 
                             ' Alignment is set only in the detail branch; the totals branch
@@ -177,9 +177,9 @@ Partial Public Class Frm_spreadbalancesheet
                                 Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
                                 Dim filterParts As String() = New String(AppHelpers.EnumLookup.GetInt(317944) - 1) {}
                                 filterParts(AppHelpers.EnumLookup.GetInt(317948)) = AppHelpers.ManifestDataHolder.GetString2(441670)
-                                filterParts(AppHelpers.EnumLookup.GetInt(317952)) = AppHelpers.SessionState.ToStr(memberCode)
+                                filterParts(AppHelpers.EnumLookup.GetInt(317952)) = AppHelpers.SessionState.ToText(memberCode)
                                 filterParts(AppHelpers.EnumLookup.GetInt(317956)) = AppHelpers.ManifestDataHolder.GetString2(377651)
-                                filterParts(AppHelpers.EnumLookup.GetInt(317960)) = AppHelpers.SessionState.ToStr(prefCode)
+                                filterParts(AppHelpers.EnumLookup.GetInt(317960)) = AppHelpers.SessionState.ToText(prefCode)
                                 filterParts(AppHelpers.EnumLookup.GetInt(317964)) = AppHelpers.ManifestDataHolder.GetString2(12688)
                                 ' A colouring error is caught on its own so the cell still
                                 ' reaches SavedValues.
@@ -269,9 +269,9 @@ Partial Public Class Frm_spreadbalancesheet
                                 Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
                                 Dim filterParts As String() = New String(AppHelpers.EnumLookup.GetInt(318076) - 1) {}
                                 filterParts(AppHelpers.EnumLookup.GetInt(318080)) = AppHelpers.ManifestDataHolder.GetString2(441670)
-                                filterParts(AppHelpers.EnumLookup.GetInt(318084)) = AppHelpers.SessionState.ToStr(totalMemberCode)
+                                filterParts(AppHelpers.EnumLookup.GetInt(318084)) = AppHelpers.SessionState.ToText(totalMemberCode)
                                 filterParts(AppHelpers.EnumLookup.GetInt(318088)) = AppHelpers.ManifestDataHolder.GetString2(377651)
-                                filterParts(AppHelpers.EnumLookup.GetInt(318092)) = AppHelpers.SessionState.ToStr(totalPrefCode)
+                                filterParts(AppHelpers.EnumLookup.GetInt(318092)) = AppHelpers.SessionState.ToText(totalPrefCode)
                                 filterParts(AppHelpers.EnumLookup.GetInt(318096)) = AppHelpers.ManifestDataHolder.GetString2(12688)
                                 If AppHelpers.RowSelector2.[Select](lookupTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(318100) Then
                                     Try
@@ -283,10 +283,10 @@ Partial Public Class Frm_spreadbalancesheet
                                 End If
                             End If
 
-                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(318104) Then
-                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
-                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(318108) Then
-                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToStr(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(318112)), AppHelpers.ManifestDataHolder.GetString2(21383)))
+                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(318104) Then
+                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(318108) Then
+                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(318112)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                             End If
 
                             ' The total is written after the highlight step. A failed
@@ -373,7 +373,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The filter pairs the code with the year as text. yearValue has already been
             ' truncated to a whole number, so it matches the stored year only if that is
             ' stored as an integer.
-            Dim rows As DataRow() = AppHelpers.RowSelector2.[Select](_equityTable, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(code), AppHelpers.ManifestDataHolder.GetString2(42244), AppHelpers.IndexBoxer.ToText(yearValue)))
+            Dim rows As DataRow() = AppHelpers.RowSelector2.[Select](_equityTable, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToText(code), AppHelpers.ManifestDataHolder.GetString2(42244), AppHelpers.IndexBoxer.ToText(yearValue)))
             If rows.Length > AppHelpers.EnumLookup.GetInt(318136) Then
                 result = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(318140)), AppHelpers.ManifestDataHolder.GetString2(42269)))
             Else
