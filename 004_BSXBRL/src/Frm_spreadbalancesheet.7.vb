@@ -26,7 +26,7 @@ Partial Public Class Frm_spreadbalancesheet
 
                 If UseMemberFilter = True Then
                     ' Keeps the default when no row matches the node's ID.
-                    Dim xmatch() As DataRow = _dataSet.Tables(tno).Select(xbrlxml.DataSetIDColumn & "='" & CStr(lrno.Cells(0).Value) & "'")
+                    Dim xmatch() As DataRow = _dataSet.Tables(tno).Select(xbrlxml.DataSetIDColumn & "='" & SessionState.ToText(lrno.Cells(0).Value) & "'")
                     If xmatch.Length > 0 Then
                         xh = CInt(Val(CStr(xmatch(0)(xbrlxml.isEnableColumn))))
                     End If
