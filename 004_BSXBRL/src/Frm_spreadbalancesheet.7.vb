@@ -104,13 +104,14 @@ Partial Public Class Frm_spreadbalancesheet
         For Each lrno As AdvancedDataGridView.TreeGridNode In nd.Nodes
 
             If lrno.HasChildren = True Then
-                xmlvl = xmlvl + CountLeafNodes(lrno)
+                xmlvl = xmlvl + CountLeafNodes(lrno) + 1
             Else
                 xmlvl = xmlvl + 1
             End If
             Dim kk = CountLeafNodes(lrno)
         Next
-        ' A node with no children returns -1. A node with two leaf children returns 1.
+        ' One less than the leaves under the node, at any depth: a node with no children
+        ' returns -1, a node with two leaf children returns 1.
         xmlvl = xmlvl - 1
         Return xmlvl
 
