@@ -18,7 +18,9 @@ Partial Public Class FrmfixedassetsL2015
             ' the scan.
             Dim i As Integer = ManifestKeyHolder.GetInt(58460)
 
-            Dim particularsResult As DialogResult = DialogRunner.Run(New frm_Particulars())
+            Using particularsForm As New frm_Particulars()
+                Dim particularsResult As DialogResult = DialogRunner.Run(particularsForm)
+            End Using
             ' An empty selection ends the method before the sheet is read or written.
             If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.SelectedName), "", ManifestKeyHolder.GetInt(58464) <> 0) = 0 Then
                 Exit Sub
