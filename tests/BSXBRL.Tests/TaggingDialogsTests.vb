@@ -53,6 +53,17 @@ Public Class TaggingDialogsTests
     End Sub
 
     <Fact>
+    Public Sub ConsolidationAdjustmentWhoseSegmentHasNoRowIsLeftOut()
+        Dim ds As DataSet = ConsolidationData()
+        Dim orphan As DataRow = ds.Tables("tblMatrix").NewRow()
+        orphan.ItemArray = New Object() {"North", "Previous", "S9", "", "5", 2020}
+        ds.Tables("tblMatrix").Rows.InsertAt(orphan, 1)
+        Dim f As New Frm_ShowDetailsConsolidation()
+        f.SendOption(ds, ConsolidationNode(New TreeGridView, "Other"), 2020)
+        Assert.Equal({"Seg A=-40", "Seg B=-25"}, GridValues(f, "grd_AdjstmntEntries"))
+    End Sub
+
+    <Fact>
     Public Sub RedeemableKeepsThePreviousSignAndNegatesTheCurrent()
         Dim f As New Frm_ShowDetailsConsolidation()
         f.SendOption(ConsolidationData(), ConsolidationNode(New TreeGridView, "Redeemable"), 2020)
