@@ -233,6 +233,9 @@ Public Class Frm_ShowDetails
         Try
             For Each rw As DataGridViewRow In dgv_Detail.Rows
                 Try
+                    ' A blank or non-numeric value leaves that period's row out.
+                    Dim hasCurrent As Boolean = IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim)
+                    Dim hasPrevious As Boolean = IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim)
                     If Convert.ToString(rw.Cells(7).Value).ToString.Trim <> Convert.ToString(rw.Cells(0).Value).ToString.Trim Then
                         variable = Convert.ToString(rw.Cells(0).Value).ToString.Trim
                         SecondVa = ""
@@ -241,10 +244,10 @@ Public Class Frm_ShowDetails
                         SecondVa = CStr(rw.Cells(8).Value)
                     End If
 
-                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
+                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso hasCurrent Then
                         currValue = CDbl(Convert.ToString(rw.Cells(1).Value).ToString.Trim)
                         Cunits = ""
-                    ElseIf IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
+                    ElseIf hasCurrent Then
                         currValue = CDbl(Convert.ToString(rw.Cells(4).Value).ToString.Trim)
                         Cunits = CStr(rw.Cells(3).Value)
                         Call Get_Unit(CStr(rw.Cells(3).Value))
@@ -253,17 +256,17 @@ Public Class Frm_ShowDetails
                     ' lists in their place.
                     Lblstr = Convert.ToString(rw.Cells(9).Value).ToString
                     prevlblstr = Convert.ToString(rw.Cells(10).Value).ToString
-                    If IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
+                    If hasCurrent Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
 
-                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
+                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso hasPrevious Then
                         preValue = CDbl(Convert.ToString(rw.Cells(2).Value).ToString.Trim)
                         Pvunits = ""
-                    ElseIf IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
+                    ElseIf hasPrevious Then
                         preValue = CDbl(Convert.ToString(rw.Cells(6).Value).ToString.Trim)
                         Pvunits = CStr(rw.Cells(5).Value)
                         Call Get_Unit(CStr(rw.Cells(5).Value))
                     End If
-                    If IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
+                    If hasPrevious Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
                 Catch ex As Exception
                 End Try
             Next
@@ -325,6 +328,9 @@ Public Class Frm_ShowDetails
         Try
             For Each rw As DataGridViewRow In dgv_Detail.Rows
                 Try
+                    ' A blank or non-numeric value leaves that period's row out.
+                    Dim hasCurrent As Boolean = IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim)
+                    Dim hasPrevious As Boolean = IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim)
                     ' Cell 7 holds the label as loaded. A renamed label drops the tag name.
                     If Convert.ToString(rw.Cells(7).Value).ToString.Trim <> Convert.ToString(rw.Cells(0).Value).ToString.Trim Then
                         variable = Convert.ToString(rw.Cells(0).Value).ToString.Trim
@@ -337,10 +343,10 @@ Public Class Frm_ShowDetails
                     ' Cell 4 holds the value as loaded. When the user changed the value, the cell
                     ' reference is dropped, so the saved row keeps no spreadsheet link and its
                     ' cell is not marked.
-                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
+                    If Convert.ToString(rw.Cells(1).Value).ToString.Trim <> Convert.ToString(rw.Cells(4).Value).ToString.Trim AndAlso hasCurrent Then
                         currValue = CDbl(Convert.ToString(rw.Cells(1).Value).ToString.Trim)
                         Cunits = ""
-                    ElseIf IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then
+                    ElseIf hasCurrent Then
                         currValue = CDbl(Convert.ToString(rw.Cells(4).Value).ToString.Trim)
                         Cunits = CStr(rw.Cells(3).Value)
                         Call Get_Unit(CStr(rw.Cells(3).Value))
@@ -370,18 +376,17 @@ Public Class Frm_ShowDetails
                     Lblstr = curNotes
                     prevlblstr = prevNotes
                     ' The array is positional and must follow the column order of the table.
-                    If IsNumeric(Convert.ToString(rw.Cells(1).Value).Trim) Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
+                    If hasCurrent Then CurrentDt.Rows.Add(New Object() {0, lnkId, currValue, Cunits, variable, SecondVa, Lblstr})
 
-                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
+                    If Convert.ToString(rw.Cells(2).Value).ToString.Trim <> Convert.ToString(rw.Cells(6).Value).ToString.Trim AndAlso hasPrevious Then
                         preValue = CDbl(Convert.ToString(rw.Cells(2).Value).ToString.Trim)
                         Pvunits = ""
-                    ElseIf IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then
+                    ElseIf hasPrevious Then
                         preValue = CDbl(Convert.ToString(rw.Cells(6).Value).ToString.Trim)
                         Pvunits = CStr(rw.Cells(5).Value)
                         Call Get_Unit(CStr(rw.Cells(5).Value))
                     End If
-                    ' A blank or non-numeric value leaves only that period's row out.
-                    If IsNumeric(Convert.ToString(rw.Cells(2).Value).Trim) Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
+                    If hasPrevious Then privDt.Rows.Add(New Object() {0, lnkId, preValue, Pvunits, variable, SecondVa, prevlblstr})
                 Catch ex As Exception
                 End Try
             Next
