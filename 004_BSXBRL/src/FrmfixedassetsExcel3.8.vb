@@ -224,8 +224,6 @@ Partial Public Class FrmfixedassetsExcel3
 
             Dim RowIndex As Integer = ListIndexer.zrl(_assetList, NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.xkv(assetValues, ManifestKeyHolder.GetInt(68064)))))
 
-            CommandDisposer.acgw(_dbCommand)
-            _dbCommand = Nothing
         Catch ex As Exception
             Dim rec As MsgBoxResult = MessageBoxHelper.win(ExceptionFormatter.FormatMessage(ex), ManifestKeyHolder.GetInt(68068), Nothing)
         Finally
