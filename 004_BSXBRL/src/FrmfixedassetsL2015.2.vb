@@ -1,4 +1,5 @@
 Imports App
+Imports System.Globalization
 
 Partial Public Class FrmfixedassetsL2015
     Inherits System.Windows.Forms.Form
@@ -25,6 +26,7 @@ Partial Public Class FrmfixedassetsL2015
             ' has succeeded yet.
             _resultTable = WebControlCS.DataSetCodec.DecompressDataTable(_assetServer.GetDataTableNew(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(42161), AppSettings.LastMessage), ManifestKeyHolder.GetInt(50048))
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -95,6 +97,7 @@ Partial Public Class FrmfixedassetsL2015
             Call AuditWinXP(AiGroupBox)
             Call protectSheet(ExcelObj)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Finally closes the process form even when a step throws. A thrown step skips every
             ' later one, including protectSheet.
@@ -103,11 +106,11 @@ Partial Public Class FrmfixedassetsL2015
     End Sub
 
     Private Sub SaveAssetDepreciation()
-        ' An exception at any step ends the method silently, and nothing here undoes statements
-        ' already sent before it.
+        ' An exception at any step ends the method with its message shown, and nothing here
+        ' undoes statements already sent before it.
         Try
             ' Each row index is the first row of a Select on _assetData. If a Select finds
-            ' nothing, indexing throws, the catch swallows it and no statement is sent. A stored
+            ' nothing, indexing throws, the catch shows its message and no statement is sent. A stored
             ' "12.0" becomes 12 through CInt(CDbl(...)).
             Dim rowindex1 As Integer = CInt(CDbl(_assetData.Tables(ManifestKeyHolder.GetInt(50100)).Select(ManifestDataHolder.GetString2(42329))(ManifestKeyHolder.GetInt(50104))(ManifestDataHolder.GetString2(26016))))
             Dim rowindex2 As Integer = CInt(CDbl(_assetData.Tables(ManifestKeyHolder.GetInt(50108)).Select(ManifestDataHolder.GetString2(42505))(ManifestKeyHolder.GetInt(50112))(ManifestDataHolder.GetString2(26016))))
@@ -159,63 +162,66 @@ Partial Public Class FrmfixedassetsL2015
             End If
 
             Dim [cstr] As String = ""
-            ' The sum is a Double joined into the statement text with the current culture's
-            ' formatting. A5 = 1200.5 and A6 = 300 give "1500.5", or "1500,5" under a culture that
-            ' uses a decimal comma.
-            [cstr] = ManifestDataHolder.GetString2(43233) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A5 + A6) & ManifestDataHolder.GetString2(43345)
+            ' The sum is a Double joined into the statement text with invariant-culture
+            ' formatting. A5 = 1200.5 and A6 = 300 give "1500.5" under any culture.
+            [cstr] = ManifestDataHolder.GetString2(43233) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A5 + A6).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             ' A write counts as successful only when the returned value equals the expected count
             ' and LastMessage is blank. Otherwise LastMessage is shown as it stands, so the box
             ' can be empty when only the count differs.
             If Not (DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(50364) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
-            [cstr] = ManifestDataHolder.GetString2(43233) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A1 + A2) & ManifestDataHolder.GetString2(43345)
+            [cstr] = ManifestDataHolder.GetString2(43233) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A1 + A2).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not (DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(50404) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
             ' This pair uses the other statement prefix on the same two rows. A1 + A2 now goes
             ' with rowindex4 and A3 + A4 with rowindex1.
-            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A1 + A2) & ManifestDataHolder.GetString2(43345)
+            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A1 + A2).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not (DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(50444) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
-            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A3 + A4) & ManifestDataHolder.GetString2(43345)
+            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A3 + A4).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not (DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(50484) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
 
-            If PostingSet.Tables(ManifestKeyHolder.GetInt(50500)).Select(ManifestDataHolder.GetString2(43199) & rowindex2).Length > ManifestKeyHolder.GetInt(50504) Then
+            If PostingSet.Tables(ManifestKeyHolder.GetInt(50500)).Select(ManifestDataHolder.GetString2(43199) & rowindex2).Length > ManifestKeyHolder.GetInt(50504) AndAlso ClassDataSet.Tables(ManifestKeyHolder.GetInt(50508)).Select(ManifestDataHolder.GetString2(43199) & rowindex2).Length > ManifestKeyHolder.GetInt(50504) Then
                 A1 = ParseAssetValue(SessionState.Clean(ClassDataSet.Tables(ManifestKeyHolder.GetInt(50508)).Select(ManifestDataHolder.GetString2(43199) & rowindex2)(ManifestKeyHolder.GetInt(50512))(ManifestDataHolder.GetString2(43218))))
             Else
                 A1 = ManifestKeyHolder.GetConstant(50516)
             End If
-            If PostingSet.Tables(ManifestKeyHolder.GetInt(50524)).Select(ManifestDataHolder.GetString2(43199) & rowindex3).Length > ManifestKeyHolder.GetInt(50528) Then
+            If PostingSet.Tables(ManifestKeyHolder.GetInt(50524)).Select(ManifestDataHolder.GetString2(43199) & rowindex3).Length > ManifestKeyHolder.GetInt(50528) AndAlso ClassDataSet.Tables(ManifestKeyHolder.GetInt(50532)).Select(ManifestDataHolder.GetString2(43199) & rowindex3).Length > ManifestKeyHolder.GetInt(50528) Then
                 A2 = ParseAssetValue(SessionState.Clean(ClassDataSet.Tables(ManifestKeyHolder.GetInt(50532)).Select(ManifestDataHolder.GetString2(43199) & rowindex3)(ManifestKeyHolder.GetInt(50536))(ManifestDataHolder.GetString2(43218))))
             Else
                 A2 = ManifestKeyHolder.GetConstant(50540)
             End If
-            If PostingSet.Tables(ManifestKeyHolder.GetInt(50548)).Select(ManifestDataHolder.GetString2(43199) & rowindex5).Length > ManifestKeyHolder.GetInt(50552) Then
+            If PostingSet.Tables(ManifestKeyHolder.GetInt(50548)).Select(ManifestDataHolder.GetString2(43199) & rowindex5).Length > ManifestKeyHolder.GetInt(50552) AndAlso ClassDataSet.Tables(ManifestKeyHolder.GetInt(50556)).Select(ManifestDataHolder.GetString2(43199) & rowindex5).Length > ManifestKeyHolder.GetInt(50552) Then
                 A5 = ParseAssetValue(SessionState.Clean(ClassDataSet.Tables(ManifestKeyHolder.GetInt(50556)).Select(ManifestDataHolder.GetString2(43199) & rowindex5)(ManifestKeyHolder.GetInt(50560))(ManifestDataHolder.GetString2(43218))))
             Else
                 A5 = ManifestKeyHolder.GetConstant(50564)
             End If
-            If PostingSet.Tables(ManifestKeyHolder.GetInt(50572)).Select(ManifestDataHolder.GetString2(43199) & rowindex6).Length > ManifestKeyHolder.GetInt(50576) Then
+            If PostingSet.Tables(ManifestKeyHolder.GetInt(50572)).Select(ManifestDataHolder.GetString2(43199) & rowindex6).Length > ManifestKeyHolder.GetInt(50576) AndAlso ClassDataSet.Tables(ManifestKeyHolder.GetInt(50580)).Select(ManifestDataHolder.GetString2(43199) & rowindex6).Length > ManifestKeyHolder.GetInt(50576) Then
                 A6 = ParseAssetValue(SessionState.Clean(ClassDataSet.Tables(ManifestKeyHolder.GetInt(50580)).Select(ManifestDataHolder.GetString2(43199) & rowindex6)(ManifestKeyHolder.GetInt(50584))(ManifestDataHolder.GetString2(43218))))
             Else
                 A6 = ManifestKeyHolder.GetConstant(50588)
             End If
 
-            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A5 + A6) & ManifestDataHolder.GetString2(43345)
+            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex4 & ManifestDataHolder.GetString2(43338) & (A5 + A6).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
             If Not (DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing) = ManifestKeyHolder.GetInt(50620) And Trim(AppSettings.LastMessage) = "") Then
                 MessageBox.Show(AppSettings.LastMessage)
             End If
-            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A1 + A2) & ManifestDataHolder.GetString2(43345)
-            ' Unlike the writes above, the result of this last statement is not checked, so a
-            ' failure here shows no message.
+            [cstr] = ManifestDataHolder.GetString2(43348) & rowindex1 & ManifestDataHolder.GetString2(43338) & (A1 + A2).ToString(CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(43345)
+            ' Unlike the writes above, only LastMessage is checked for this last statement, so a
+            ' failure that leaves it blank shows no message.
             DataServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, [cstr], AppSettings.LastMessage, Nothing)
+            If Trim(AppSettings.LastMessage) <> "" Then
+                MessageBox.Show(AppSettings.LastMessage)
+            End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
