@@ -8,8 +8,8 @@ Partial Public Class FrmfixedassetsL2015
     ''' <summary>
     ''' Sets up the sheets and shows the wait form. It then sends one value list per qualifying
     ''' sheet row. When the original period matches, it reloads the lookup tables and re-posts the
-    ''' detail values. Any exception inside the Try skips every later step, including closing the
-    ''' wait form and the final message.
+    ''' detail values. Any exception inside the Try skips every later step and the final message;
+    ''' the Catch closes the wait form and shows the error.
     ''' </summary>
     Private Sub FormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_save.Click
         ToleranceLow = EnumLookup.GetConstant(52140)
@@ -180,6 +180,8 @@ Partial Public Class FrmfixedassetsL2015
             ' Reached only when every earlier step in the Try completed.
             Dim msgResult As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(45201), EnumLookup.GetInt(52308), Nothing)
         Catch ex As Exception
+            FormCloser.CloseForm(AppSettings.WaitForm)
+            Dim objUserMessage_err As DialogResult = MessageDisplayer.ShowWarning(ex.Message)
         End Try
 
     End Sub
@@ -323,6 +325,7 @@ Partial Public Class FrmfixedassetsL2015
             ' Called only after both loops finish, so it sees every value posted above.
             SaveAssetDepreciation()
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 End Class
