@@ -42,6 +42,10 @@ Partial Public Class FrmfixedassetsL2015
 
                             sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
 
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
+                                Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
+                            End If
+
                             WriteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSecurityKey(), AppHelpers.EnumLookup.GetInt(52584))
 
                             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(52588) - 1) {}
