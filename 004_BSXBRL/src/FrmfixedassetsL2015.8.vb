@@ -114,9 +114,12 @@ Partial Public Class FrmfixedassetsL2015
                 AddCommandParameter(Command, App.ManifestDataHolder.GetString2(47531), App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(55976)))), CType(App.ManifestKeyHolder.GetInt(55980), OleDbType), CType(App.ManifestKeyHolder.GetInt(55984), ParameterDirection))
                 AddCommandParameter(Command, App.ManifestDataHolder.GetString2(45859), App.ManifestDataHolder.GetString2(44227), CType(App.ManifestKeyHolder.GetInt(55988), OleDbType), CType(App.ManifestKeyHolder.GetInt(55992), ParameterDirection))
                 Try
-                    ToleranceLow = ToleranceLow + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(55996))))
-                    ToleranceMid = ToleranceMid + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56000))))
-                    ToleranceHigh = ToleranceHigh + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56004))))
+                    Dim newLow As Double = ToleranceLow + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(55996))))
+                    Dim newMid As Double = ToleranceMid + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56000))))
+                    Dim newHigh As Double = ToleranceHigh + App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56004))))
+                    ToleranceLow = newLow
+                    ToleranceMid = newMid
+                    ToleranceHigh = newHigh
                 Catch ex As Exception
                     App.ErrorLogger.LogException(ex)
                     Dim ae As DialogResult = App.MessageDisplayer.Show(App.ManifestDataHolder.GetString2(53892))
@@ -133,8 +136,10 @@ Partial Public Class FrmfixedassetsL2015
             End If
             Dim sd As Integer = App.ListIndexer.IndexOf(RowList, App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56084)))))
             App.CommandDisposer.Release(Command) : Command = Nothing
+            Return sd
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
+            If Command IsNot Nothing Then App.CommandDisposer.Release(Command) : Command = Nothing
             Dim bh As MsgBoxResult = App.MessageBoxHelper.Show(App.ExceptionFormatter.FormatMessage(ex), CType(App.ManifestKeyHolder.GetInt(56088), MsgBoxStyle), Nothing)
             App.ErrorHandler.Recover()
         End Try
@@ -152,6 +157,7 @@ Partial Public Class FrmfixedassetsL2015
             App.ErrorLogger.LogException(ex)
             Dim cm As MsgBoxResult = App.MessageBoxHelper.Show(App.ExceptionFormatter.FormatMessage(ex), CType(App.ManifestKeyHolder.GetInt(56092), MsgBoxStyle), Nothing)
             App.ErrorHandler.Recover()
+            Throw
         End Try
     End Sub
 
