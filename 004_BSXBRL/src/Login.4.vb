@@ -221,6 +221,7 @@ Partial Public Class login
                 Dim oVal As Object = _remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, sQueryString, App.AppSettings.LastMessage, Nothing)
             End If
         Catch ex As Exception
+            App.SessionState.ShowError(App.TextConverter.Normalize(App.ExceptionFormatter.FormatMessage(ex)))
         End Try
         App.SessionState.EndProgress()
     End Sub
