@@ -49,6 +49,7 @@ Partial Public Class login
                 End If
             End If
         Catch ex As Exception
+            SessionState.ShowError("Record Error : " & ex.Message)
         End Try
     End Sub
 
@@ -451,7 +452,7 @@ Partial Public Class login
 
             Dim logFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
             Dim logName As String = Date.Now.ToString("yyyyMMdd_HHmmss")
-            logName = logFolder & logName
+            logName = Path.Combine(logFolder, logName)
             SessionState.ShowError("Backup started " & logName & ".zip")
 
             Dim backupBytes As Byte() = _remoteServer.CreateBackup(AppSettings.CompanyName2.ToString(), AppSettings.ConnectionStatus, True, AppSettings.Original)
@@ -466,6 +467,9 @@ Partial Public Class login
             Dim uu As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Backup Error")
             Return False
         Catch ex As Exception
+            If AppSettings.WaitForm IsNot Nothing AndAlso Not AppSettings.WaitForm.IsDisposed Then
+                AppSettings.WaitForm.Close()
+            End If
             SessionState.ShowError("Error while Backing up : " & ex.Message)
             Return False
         End Try
