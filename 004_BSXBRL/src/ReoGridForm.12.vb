@@ -46,7 +46,7 @@ Partial Public Class ReoGridForm
                 Next
             ElseIf _viewMode = 2 Then
                 ' Each column is limited to the selected rows but always starts at column A.
-                For Cl As Integer = 1 To _selectedRange.EndCol
+                For Cl As Integer = 1 To _selectedRange.EndCol + 1
                     Dim bf As String = ToColumnName(Cl)
                     Dim Se = Me.ReoGridControl1.CurrentWorksheet.Ranges
                     Dim Rn As ReferenceRange = Se(bf & (_selectedRange.StartPos.Row + 1) & ":" & bf & (_selectedRange.EndPos.Row + 1))
@@ -58,11 +58,12 @@ Partial Public Class ReoGridForm
                                 Dim Cc As Integer = k.Count - 1
                                 For l As Integer = 0 To Cc
                                     Dim Abb As Boolean = False
-                                    ' A matching cell qualifies only if no cell in its row, from
-                                    ' column A up to the loop limit, holds text.
-                                    For Sf As Integer = 1 To _selectedRange.EndCol
+                                    ' A matching cell qualifies only if no other cell in its row,
+                                    ' from column A up to the loop limit, holds text.
+                                    For Sf As Integer = 1 To _selectedRange.EndCol + 1
                                         Dim Sc As String = ToColumnName(Sf)
-                                        If CStr(Me.ReoGridControl1.CurrentWorksheet.Cells(Sc & (k(l).Row + 1)).Data) <> "" Then
+                                        Dim Sv As Object = Me.ReoGridControl1.CurrentWorksheet.Cells(Sc & (k(l).Row + 1)).Data
+                                        If Sf <> k(l).Column + 1 AndAlso CStr(Sv) <> "" AndAlso Not IsNumeric(Sv) Then
                                             Abb = True
                                         End If
                                     Next
@@ -122,7 +123,7 @@ Partial Public Class ReoGridForm
     Private Sub CollectMismatchedCells()
         Try
             If _viewMode = 2 Then
-                For Cl As Integer = 1 To _selectedRange.EndCol
+                For Cl As Integer = 1 To _selectedRange.EndCol + 1
                     Dim bf As String = ToColumnName(Cl)
                     Dim Se = Me.ReoGridControl1.CurrentWorksheet.Ranges
                     Dim Rn As ReferenceRange = Se(bf & (_selectedRange.StartPos.Row + 1) & ":" & bf & (_selectedRange.EndPos.Row + 1))
