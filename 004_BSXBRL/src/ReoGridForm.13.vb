@@ -74,6 +74,7 @@ Partial Public Class ReoGridForm
                                 ' unchanged.
                                 ReoGridControl1.Worksheets(0).DeleteRows(ps - EnumLookup.GetInt(409268), EnumLookup.GetInt(409272))
                                 ReoGridControl1.Worksheets(0).AppendRows(EnumLookup.GetInt(409276))
+                                ke -= EnumLookup.GetInt(409272)
                                 ' Skips the increment because the rows below have shifted up into
                                 ' index ps and still need checking.
                                 Continue Do
@@ -87,7 +88,7 @@ Partial Public Class ReoGridForm
             ElseIf _viewMode = EnumLookup.GetInt(409284) Then
                 ' Each pass builds a one-column range from the column name of nm, spanning the
                 ' selection's rows.
-                For nm As Integer = EnumLookup.GetInt(409288) To _selectedRange.Rows Step EnumLookup.GetInt(409344)
+                For nm As Integer = EnumLookup.GetInt(409288) To _selectedRange.EndPos.Col + EnumLookup.GetInt(409160) Step EnumLookup.GetInt(409344)
 
                     Dim gc2 As String = ToColumnName(nm)
 
@@ -166,6 +167,7 @@ Partial Public Class ReoGridForm
             Dim by As Cell
             For cd As Integer = EnumLookup.GetInt(409408) To _currentColumn Step EnumLookup.GetInt(409436)
                 Dim ew As Cell = ReoGridControl1.Worksheets(0).Cells(_currentRow2 - EnumLookup.GetInt(409412), cd)
+                by = ew
 
                 ' Scans upward and stops at the first cell whose cleaned display text is not
                 ' empty.
@@ -262,7 +264,7 @@ Partial Public Class ReoGridForm
 
         Dim gf As Integer
         For gf = EnumLookup.GetInt(409524) To e.Count() - EnumLookup.GetInt(409520) Step EnumLookup.GetInt(409564)
-            ReoGridControl1.Worksheets(0).RowHeaders(_currentColumn).Height =
+            ReoGridControl1.Worksheets(0).RowHeaders(f).Height =
                                        CUShort(_rowHeight)
 
             ReoGridControl1.Worksheets(0).Cells(f, _currentColumn).IsReadOnly = EnumLookup.GetInt(409528) <> 0
@@ -296,7 +298,7 @@ Partial Public Class ReoGridForm
             End If
 
 
-            ReoGridControl1.Worksheets(0).RowHeaders(_currentColumn).IsAutoHeight = EnumLookup.GetInt(409540) <> 0
+            ReoGridControl1.Worksheets(0).RowHeaders(f).IsAutoHeight = EnumLookup.GetInt(409540) <> 0
             by = ReoGridControl1.Worksheets(0).Cells(f, _currentColumn)
             ' Children are written before the parent's merge so _currentColumn already shows how
             ' far they reached.
@@ -364,7 +366,7 @@ Partial Public Class ReoGridForm
                     StyleCell(by)
                 End If
             End If
-            ReoGridControl1.Worksheets(0).ColumnHeaders(_currentRow2).IsAutoWidth = EnumLookup.GetInt(409596) <> 0
+            ReoGridControl1.Worksheets(0).ColumnHeaders(by.Column).IsAutoWidth = EnumLookup.GetInt(409596) <> 0
 
             ' Advanced before recursing so the first child lands on the row below its parent.
             _currentRow2 += EnumLookup.GetInt(409600)
