@@ -269,7 +269,7 @@ NextChild:
                 End If
             Next j
 GetData:
-            If _formulaItems.Count > 0 Then
+            If i < _formulaItems.Count Then
                 Dim nCode As Integer = CInt(_formulaItems(i))
 GotoAper:
                 Dim drCOR As DataRow() = App.AppSettings.ImportData.Tables("COA").Select("Guid_Version_Members = " & nCode.ToString, "")
@@ -323,7 +323,7 @@ GotoAper:
                         nef.Indent = 0
                         nef.FullPath = CStr("/" & drCOR(j)("ElementName") & "/")
                         nef.FullPathLabels = "/" & nef.LabelName & "/"
-                        nef.ChildNodes = BuildDisplayChildren(nef, nef.Id, i)
+                        nef.ChildNodes = BuildDisplayChildren(nef, nef.Id, nef.FullPath)
                         nef.ParentNode = nec
                         nef.TagWeight = CInt(drCOR(j)("TagAdd_Domain"))
                         _allNodes.Add(nef)
@@ -354,7 +354,7 @@ GotoAper:
             _formulaItems.Add(drMem(j)("TagAdd_Domain_Member"))
         Next j
 GetData:
-        If _formulaItems.Count > 0 Then
+        If i < _formulaItems.Count Then
             Dim nCode As Integer = CInt(_formulaItems(i))
 GotoAper:
             Dim drCOR As DataRow() = App.AppSettings.ImportData.Tables("COA").Select("Guid_Version_Members = " & nCode.ToString, "")
@@ -380,7 +380,7 @@ GotoAper:
                     nec.Indent = 0
                     nec.FullPath = CStr("/" & drCOR(j)("ElementName") & "/")
                     nec.FullPathLabels = "/" & nec.LabelName & "/"
-                    nec.ChildNodes = BuildDisplayChildren(nec, nec.Id, i)
+                    nec.ChildNodes = BuildDisplayChildren(nec, nec.Id, nec.FullPath)
                     ' When a member has no display children, nodes are collected instead from the
                     ' root's domain member. The row's TagAdd_Domain is used as Flag_N1.
                     If nec.ChildNodes.Count = 0 Then
