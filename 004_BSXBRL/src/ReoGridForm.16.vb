@@ -224,6 +224,7 @@ Partial Public Class ReoGridForm
             ' starting value.
             result = matched
         Catch ex As Exception
+            App.SessionState.ShowError(App.ExceptionFormatter.FormatMessage(ex))
         End Try
         Return result
     End Function
