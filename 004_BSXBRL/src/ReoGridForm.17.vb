@@ -295,9 +295,8 @@ Partial Public Class ReoGridForm
                         End If
                     Next
                 End If
-                ' Any exception while collecting source and detail rows is swallowed here. The
-                ' save then goes on with only the rows added before the failure, and no
-                ' message is shown.
+                ' Any exception while collecting source and detail rows is reported here, and
+                ' the save is abandoned through EnableSave.
                 Try
                     ' LINQ ordering is stable, so cells are grouped by column while keeping
                     ' CellCollector's order within each column. Rows are added to SourceTable
@@ -385,8 +384,8 @@ Partial Public Class ReoGridForm
                         ' Only the first detail entry without the marker, and whose split
                         ' gives more than the threshold number of parts, produces a
                         ' DetailTable row. The Exit For ignores later entries. An entry whose
-                        ' inner split is shorter than expected throws, and the empty catch
-                        ' then stops collection for all remaining cells.
+                        ' inner split is shorter than expected throws, and the catch then
+                        ' reports it and abandons the save.
                         For partIndex As Integer = ManifestKeyHolder.GetInt(411604) To ListCounter.vxz(
                             CellDataAccessor.ujj(sourceCell)) - ManifestKeyHolder.GetInt(411600)
                             If Not StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(sourceCell), New Object() {partIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
@@ -425,6 +424,10 @@ Partial Public Class ReoGridForm
                         Next
                     Next
                 Catch ex As Exception
+                    SessionState.ShowError(FilterBuilder.BuildFilter(
+                            ManifestDataHolder.GetString2(499161),
+                            ExceptionFormatter.FormatMessage(ex)))
+                    GoTo EnableSave
                 End Try
             Else
 
