@@ -71,7 +71,7 @@ Partial Public Class ReoGridForm
                     SingletonHolder444.AddItem(highlightedKeys, ExtractFirstGroup(TextConverter.Normalize(ItemKeyResolver.Resolve(SingletonHolder0062.GetItem(_highlightedCells, index)))))
                 Next
 
-                For index As Integer = ManifestKeyHolder.GetInt(412116) To ListCounter3.Count(_highlightedCells) - ManifestKeyHolder.GetInt(412112) Step ManifestKeyHolder.GetInt(412120)
+                For index As Integer = ManifestKeyHolder.GetInt(412116) To ListCounter3.Count(_editedCells) - ManifestKeyHolder.GetInt(412112) Step ManifestKeyHolder.GetInt(412120)
                     SingletonHolder444.AddItem(editedKeys, ExtractFirstGroup(TextConverter.Normalize(ItemKeyResolver.Resolve(SingletonHolder0062.GetItem(_editedCells, index)))))
                 Next
 
