@@ -28,6 +28,19 @@ Partial Public Class ReoGridForm
         Return SharedInstanceType045.ToText(text)
     End Function
 
+    Private Shared Function LabelFromCharCode(code As Integer) As String
+        Dim index As Integer = code - AscW("A"c)
+        If index < 0 Then
+            Return ChrW(code).ToString()
+        End If
+        Dim label As String = String.Empty
+        Do
+            label = ChrW(AscW("A"c) + index Mod 26) & label
+            index = index \ 26 - 1
+        Loop While index >= 0
+        Return label
+    End Function
+
     Private Function ValidateColumns() As Boolean
         Dim result As Boolean
         Dim columnName As String
@@ -61,10 +74,10 @@ Partial Public Class ReoGridForm
                     ' The element node comes from the tag of a fixed header row. A column with no
                     ' tagged header cell gets no check.
                     node = CType(CellDataAccessor.GetTag(SingletonHolder303.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), ManifestKeyHolder.GetInt(413096), col)), ElementNode)
-                    ' The column letter is one character, found by adding col to a fixed character
-                    ' code, so each address built here has a one-character column part.
+                    ' The column label is found by adding col to a fixed character code, and
+                    ' continues past the last letter as two or more letters.
                     letter = CharConverter.ToChar(ManifestKeyHolder.GetInt(413100) + col)
-                    columnName = CharToString.Convert(letter)
+                    columnName = LabelFromCharCode(AscW(letter))
                     If node IsNot Nothing Then
                         dataType = StringConverter2.AsString(TextNormalizer.Normalize(node.DataType))
                         ' A data type with an entry in FilterMap is checked against that list.
