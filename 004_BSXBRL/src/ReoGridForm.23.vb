@@ -109,8 +109,10 @@ Partial Class ReoGridForm
                             App.ErrorHandler.Recover()
                         End Try
                     End If
-                    dataType = App.StringConverter2.AsString(App.TextNormalizer.Normalize(node.DataType))
-                    elementName = App.StringConverter2.AsString(App.TextNormalizer.Normalize(node.ElementName))
+                    If node IsNot Nothing Then
+                        dataType = App.StringConverter2.AsString(App.TextNormalizer.Normalize(node.DataType))
+                        elementName = App.StringConverter2.AsString(App.TextNormalizer.Normalize(node.ElementName))
+                    End If
                     If If(node Is Nothing, 1, 0) = App.ManifestKeyHolder.GetInt(414336) And If(showDetails, 1, 0) = App.ManifestKeyHolder.GetInt(414340) Then
                         Dim yearKind As String = ""
                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(509064))
@@ -265,7 +267,7 @@ Partial Class ReoGridForm
                                     ' the Catch below after the clicked cell has already been
                                     ' rewritten.
                                     App.SharedInstanceType047.SetValue(App.SingletonHolder309.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131761), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414576)), App.ManifestDataHolder.GetString2(131780))))
-                                    Value_frmReo = ""
+                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
                                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131803))) Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510683))
@@ -276,7 +278,7 @@ Partial Class ReoGridForm
                                     Dim secondResult As DialogResult = App.DialogRunner.Run(App.FormRegistry.OpacityForm)
                                     App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
                                     App.SharedInstanceType047.SetValue(App.SingletonHolder309.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131917), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414588)), App.ManifestDataHolder.GetString2(131944))))
-                                    Value_frmReo = ""
+                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
                                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510716))) Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510819))
