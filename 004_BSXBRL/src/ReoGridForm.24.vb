@@ -26,10 +26,12 @@ Partial Public Class ReoGridForm
                 ' 6 this gives "A5:Z7", and the second range covers rows 1 to 4, above the
                 ' selection.
                 CopyReferenceRange = ReoGridControl1.CurrentWorksheet.Ranges("A" & CStr(_selectedRange.Row + 1) & ":Z" & CStr(_selectedRange.EndRow + 1))
-                Dim CopySelectedRange As ReferenceRange = ReoGridControl1.CurrentWorksheet.Ranges("A1:" & qq & CStr(_selectedRange.Row))
                 ReferenceCells = (From c In CopyReferenceRange.Cells Where c IsNot Nothing AndAlso c.DisplayText <> "" Select c).ToList
-                SelectedCells = (From c In CopySelectedRange.Cells Where c IsNot Nothing AndAlso c.DisplayText <> "" Select c).ToList
-                ReferenceCells.AddRange(SelectedCells)
+                If _selectedRange.Row > 0 Then
+                    Dim CopySelectedRange As ReferenceRange = ReoGridControl1.CurrentWorksheet.Ranges("A1:" & qq & CStr(_selectedRange.Row))
+                    SelectedCells = (From c In CopySelectedRange.Cells Where c IsNot Nothing AndAlso c.DisplayText <> "" Select c).ToList
+                    ReferenceCells.AddRange(SelectedCells)
+                End If
             End If
 
         Catch ex As Exception
