@@ -31,11 +31,11 @@ Partial Public Class ReoGridForm
             If _viewMode = 1 Then
 
                 If PendingItems.Count > 0 Then
-                    If (UCase(CStr(PendingItems(0))) = "301" Or UCase(CStr(PendingItems(1))) = "501") And AppSettings.Encoding = "" Then
+                    If (UCase(CStr(PendingItems(0))) = "301" Or (PendingItems.Count > 1 AndAlso UCase(CStr(PendingItems(1))) = "501")) And AppSettings.Encoding = "" Then
                         lbl_Amount.Visible = False
                         GroupBox3.Visible = False
                         GroupBox3.Refresh()
-                    ElseIf UCase(CStr(PendingItems(0))) = "301" Or UCase(CStr(PendingItems(1))) = "501" Or AppSettings.Encoding = "Classified statement of financial position" Then
+                    ElseIf UCase(CStr(PendingItems(0))) = "301" Or (PendingItems.Count > 1 AndAlso UCase(CStr(PendingItems(1))) = "501") Or AppSettings.Encoding = "Classified statement of financial position" Then
                         lbl_Amount.Visible = False
                         GroupBox3.Visible = False
                         GroupBox3.Refresh()
