@@ -25,10 +25,10 @@ Partial Public Class ReoGridForm
             ElseIf e.Control And e.KeyCode = Keys.X Then
                 ExportGrid()
 
-            ElseIf e.Control And e.KeyCode = Keys.V Then
-                ApplyLayout()
             ElseIf e.Control And e.Alt = True And e.KeyCode = Keys.V Then
                 SyncAllCells()
+            ElseIf e.Control And e.KeyCode = Keys.V Then
+                ApplyLayout()
 
             Else
                 If e.Control And e.KeyCode = Keys.S Then
@@ -108,8 +108,7 @@ Partial Public Class ReoGridForm
                                         End If
                                         m_in.Data = prvtxt
                                     ElseIf prvtxt.Contains("•") Then
-                                        prvtxt = Trim(prvtxt.Replace("·", "<nbsp/>"))
-                                        prvtxt = Trim(prvtxt.Replace("·", "<nbsp/>"))
+                                        prvtxt = Trim(prvtxt.Replace("•", "<nbsp/>"))
                                         m_in.Data = prvtxt
                                     Else
                                         m_in.Data = prvtxt
@@ -126,6 +125,7 @@ Partial Public Class ReoGridForm
                                 If FormRegistry.TextBlockForm.TxtBlockSaved() Then m_in.Data = FormRegistry.TextBlockForm.htmltext()
                             End If
                         Catch Ex As Exception
+                            MessageBox.Show(Ex.Message)
                         End Try
                     End If
                 ElseIf e.Control And e.KeyCode = Keys.Q And (ReoGridControl1.CurrentWorksheet.SelectionRange.Row < 5) = True Then
@@ -153,6 +153,7 @@ Partial Public Class ReoGridForm
                         End If
 
                         'Execute only if it is for footnote
+                        If FormRegistry.AddTrailFootNoteForm IsNot Nothing Then FormRegistry.AddTrailFootNoteForm.Dispose()
                         FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote()
                         Dim ElId As String = ""
                         ElId = BuildSelectionText(ReoGridControl1.CurrentWorksheet.Ranges(ReoGridControl1.CurrentWorksheet.SelectionRange))
