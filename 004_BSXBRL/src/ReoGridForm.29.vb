@@ -179,7 +179,7 @@ Partial Public Class ReoGridForm
 
             ' Reselect the previous value only when the rebuilt source still holds a matching row;
             ' otherwise the combo keeps its default selection.
-            If Not HeadSg Is Nothing Then
+            If Not HeadSg Is Nothing AndAlso TypeOf SingletonHolder2933.GetDataSource(ComboBox2) Is DataTable Then
 
                 Dim dr() As DataRow = DirectCast(SingletonHolder2933.GetDataSource(ComboBox2), DataTable).Select(ManifestDataHolder.GetString2(515198) & CStr(HeadSg) & ManifestDataHolder.GetString2(12688))
 
@@ -320,6 +320,8 @@ Partial Public Class ReoGridForm
 
             _isDesignMode = ManifestKeyHolder.GetInt(417496) <> 0
         Catch ex As Exception
+            _isDesignMode = ManifestKeyHolder.GetInt(417496) <> 0
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -345,7 +347,7 @@ Partial Public Class ReoGridForm
     Private Sub SaveRowsToDatabase()
         Try
             ' An empty table exits before any command is built; an exception later in the loop
-            ' ends it, so rows after the failing one are not written and no error is shown.
+            ' ends it, so rows after the failing one are not written and the error is shown.
             If _dataTable.Rows.Count = 0 Then Exit Sub
             Dim myCommand As OleDbCommand = New OleDbCommand()
             myCommand.CommandText = ManifestDataHolder.GetString2(485438)
@@ -376,6 +378,7 @@ Partial Public Class ReoGridForm
                 End If
             Next
         Catch ex As Exception
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
