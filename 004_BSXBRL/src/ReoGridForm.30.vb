@@ -365,8 +365,8 @@ Partial Public Class ReoGridForm
                             End If
                         End If
                     Next
-                    If _horizontalCellRefs.Count > 5 Then
-                        For refIndex As Integer = 5 To _horizontalCellRefs.Count - 4 Step 3
+                    If _horizontalCellRefs.Count > 0 Then
+                        For refIndex As Integer = 0 To _horizontalCellRefs.Count - 1
                             ReoGridControl1.CurrentWorksheet.Cells(_horizontalCellRefs(refIndex)).Style.BackColor = SolidColor.Red
 
                         Next
