@@ -29,44 +29,44 @@ Partial Public Class ReoGridForm
                 Dim st_indx As Integer = st1.Row + 1
                 Dim en1 As CellPosition = _selectedRange.EndPos
                 Dim en_indx As Integer = en1.Row + 1
-                ' Each pass overwrites tben and tcls, so the checks below use only the
-                ' addresses found for the selection's last row.
+                ' Each pass sets tben and tcls for one row of the selection, and the checks
+                ' below run on that row's addresses.
                 For r2 = st_indx To en_indx
                     ' This sits outside the Try, so a list shorter than 11 items throws out of
                     ' the method.
                     tben = FindColumnAddress(mylist(8), r2)
                     tcls = FindColumnAddress(mylist(10), r2)
+                    Try
+                        For r1 = 0 To 25
+                            Dim myCol As String = Chr(Asc("A") + r1)
+                            If CStr(myCol) = CStr(mysel) Then
+                                Exit For
+                            End If
+                            If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data) <> "" Then
+                                ' A cell holding exactly "FD" is skipped: it is never marked and
+                                ' never reset.
+                                If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data) <> "FD" Then
+                                    If Not IsNumeric(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) Then
+                                        Dim ss As Integer = _tempItems.Add(myCol & tben)
+                                    ElseIf ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.Red Then
+                                        ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.White
+                                    End If
+                                End If
+                            End If
+                            If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data) <> "" Then
+                                If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data) <> "FD" Then
+                                    If Not IsNumeric(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) Then
+                                        Dim ss As Integer = _tempItems.Add(myCol & tcls)
+                                    ElseIf ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.Red Then
+                                        ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.White
+                                    End If
+                                End If
+                            End If
+                        Next
+                    Catch ex As Exception
+                        MessageBox.Show("Error in " & ex.Message)
+                    End Try
                 Next
-                Try
-                    For r1 = 0 To 25
-                        Dim myCol As String = Chr(Asc("A") + r1)
-                        If CStr(myCol) = CStr(mysel) Then
-                            Exit For
-                        End If
-                        If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data) <> "" Then
-                            ' A cell holding exactly "FD" is skipped: it is never marked and
-                            ' never reset.
-                            If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data) <> "FD" Then
-                                If Not IsNumeric(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) Then
-                                    Dim ss As Integer = _tempItems.Add(myCol & tben)
-                                ElseIf ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.Red Then
-                                    ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.White
-                                End If
-                            End If
-                        End If
-                        If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data) <> "" Then
-                            If CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data) <> "FD" Then
-                                If Not IsNumeric(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) Then
-                                    Dim ss As Integer = _tempItems.Add(myCol & tcls)
-                                ElseIf ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.Red Then
-                                    ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.White
-                                End If
-                            End If
-                        End If
-                    Next
-                Catch ex As Exception
-                    MessageBox.Show("Error in " & ex.Message)
-                End Try
             Else
                 ben = FindCellAddressByText(mylist(8))
                 cls = FindCellAddressByText(mylist(10))
@@ -173,6 +173,7 @@ Partial Public Class ReoGridForm
                         Next
                     Next
                 Catch ex As Exception
+                    MessageBox.Show("Error in " & ex.Message)
                 End Try
             Else
                 ben = FindCellAddressByText(mylist(8))
@@ -183,7 +184,7 @@ Partial Public Class ReoGridForm
                             ' The later row must be non-empty, so two blank cells never count
                             ' as duplicates. For example, rows 3 and 7 both holding "100"
                             ' marks row 7.
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Data)) > 0 Then
+                            If ben <> "" AndAlso Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Data)) > 0 Then
                                 If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r1).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Data)) Then
                                     ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Style.BackColor = Color.Red
                                     vRet = True
@@ -265,6 +266,7 @@ Partial Public Class ReoGridForm
                         Next
                     Next
                 Catch ex As Exception
+                    MessageBox.Show("Error in " & ex.Message)
                 End Try
             Else
                 ben = FindCellAddressByText(mylist(8))
