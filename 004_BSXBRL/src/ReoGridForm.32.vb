@@ -238,6 +238,8 @@ Partial Public Class ReoGridForm
                 Next
             Catch ex As Exception
                 SessionState.StopProgress()
+                SessionState.ShowError(ex.Message)
+                Return
             End Try
             SessionState.StopProgress()
             MessageBoxPresenter.Show(ManifestDataHolder.GetString2(141940), ManifestDataHolder.GetString2(499049), CType(EnumLookup.GetInt(418768), MessageBoxButtons), CType(EnumLookup.GetInt(418772), MessageBoxIcon))
@@ -275,6 +277,9 @@ Partial Public Class ReoGridForm
                     End If
                 Next
             Catch ex As Exception
+                SessionState.StopProgress()
+                SessionState.ShowError(ex.Message)
+                Return
             End Try
             SessionState.StopProgress()
             MessageBoxPresenter.Show(ManifestDataHolder.GetString2(141940), ManifestDataHolder.GetString2(499049), CType(EnumLookup.GetInt(418820), MessageBoxButtons), CType(EnumLookup.GetInt(418824), MessageBoxIcon))
