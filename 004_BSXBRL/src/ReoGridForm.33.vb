@@ -83,6 +83,9 @@ Partial Public Class ReoGridForm
                             End If
                         Next
                     Catch ex As Exception
+                        SessionState.HideProgress()
+                        SessionState.ShowError(ex.Message)
+                        Exit Sub
                     End Try
                 Else
                     SubValue = FindCellAddressByText(ArrValue(0))
@@ -115,10 +118,13 @@ Partial Public Class ReoGridForm
                             End If
                         Next
                     Catch ex As Exception
+                        SessionState.HideProgress()
+                        SessionState.ShowError(ex.Message)
+                        Exit Sub
                     End Try
                 End If
                 SessionState.HideProgress()
-                ' This appears even when the loop stopped early on an exception.
+                ' This appears only when the loop ran without an exception.
                 Dim statusBoxRes As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(141940), ManifestDataHolder.GetString2(499049), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
@@ -228,7 +234,7 @@ Partial Public Class ReoGridForm
 
             ObjhttpWebRequest = CType(WebRequest.Create("https://ws-in.verifyi.com/api/v1/simple/search"), HttpWebRequest)
             ObjhttpWebRequest.Method = "POST"
-            Dim pinrestreq As String = "{""company_name"":""" & s_url & """,""countries"":[""india""]}"
+            Dim pinrestreq As String = "{""company_name"":""" & EscapeJsonText(s_url) & """,""countries"":[""india""]}"
             Dim bytedata() As Byte = Encoding.UTF8.GetBytes(pinrestreq)
             ObjhttpWebRequest.UserAgent = ManifestDataHolder.GetString2(531696)
             ObjhttpWebRequest.ContentType = ManifestDataHolder.GetString2(3415)
@@ -431,6 +437,13 @@ Partial Public Class ReoGridForm
     Private Sub ShowContextMenu()
         ContextMenuStrip2.Show(MousePosition)
     End Sub
+
+    Private Shared Function EscapeJsonText(ByVal value As String) As String
+        If value Is Nothing Then
+            Return ""
+        End If
+        Return value.Replace("\", "\\").Replace("""", "\""")
+    End Function
 
     ''' <summary>
     ''' A blank value is ignored, and the cell and its audit list stay unchanged.
