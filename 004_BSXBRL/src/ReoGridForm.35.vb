@@ -162,6 +162,8 @@ Partial Class ReoGridForm
                     _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(534417))
                 End If
             Catch ex As Exception
+                AppHelpers.SessionState.ShowError(AppHelpers.ExceptionFormatter.FormatMessage(ex))
+                Exit Sub
             End Try
             columnMap = AppHelpers.HashtableFactory.Create()
             AppHelpers.HashAdder.AddEntry(columnMap, AppHelpers.ManifestDataHolder.GetString2(493419), AppHelpers.ManifestDataHolder.GetString2(535156))
@@ -210,6 +212,7 @@ Partial Class ReoGridForm
                     Next
                 End If
             Catch ex As Exception
+                AppHelpers.SessionState.ShowError(AppHelpers.ExceptionFormatter.FormatMessage(ex))
             End Try
         Catch ex As Exception
         End Try
@@ -281,6 +284,7 @@ Partial Class ReoGridForm
                 End If
             End If
         Catch ex As Exception
+            AppHelpers.SessionState.ShowError(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
