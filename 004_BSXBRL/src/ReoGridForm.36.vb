@@ -26,7 +26,7 @@ Partial Public Class ReoGridForm
                         If UCase(CStr(data)).Contains(UCase(CStr(searchText))) Then
                             If sheet.Cells(i, j).Style.BackColor = _highlightColor2 Then
                                 sheet.Cells(i, j).Style.BackColor = Color.White
-                            ElseIf Not sheet.Cells(i, j).Style.BackColor = Color.White Then
+                            ElseIf sheet.Cells(i, j).Style.BackColor = Color.MistyRose Then
                                 sheet.Cells(i, j).Style.BackColor = Color.Empty
                             End If
 
