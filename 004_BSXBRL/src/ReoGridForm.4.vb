@@ -379,96 +379,99 @@ Partial Public Class ReoGridForm
                 Dim selection As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(scope.RangeArgs))
                 Dim selectionCells As Worksheet.CellCollection = App.CellCollector.Collect(selection)
                 Dim cellsToUpdate As List(Of Cell) = selectionCells.Where(New Func(Of Cell, Boolean)(AddressOf CellSelectorCache.Instance.GetCellIndex)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
-                ' The batch total is the number of cells to update. EndBatch below closes it
-                ' only after the display has moved.
+                ' The batch total is the number of cells to update. EndBatch in the Finally
+                ' below closes it after the display has moved, or when a cell throws.
                 App.SessionState.BeginBatch(App.ManifestKeyHolder.GetInt(404344), App.ListCounter3.Count(cellsToUpdate))
-                For Each targetCell As Cell In cellsToUpdate
-                    ' This block is outside the Try, so a cell whose data does not yield an
-                    ' ElementNode raises from here and leaves the handler.
-                    Dim statusPrefix As String = App.ManifestDataHolder.GetString2(343146)
-                    Dim nameData As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim nameArgs1(App.ManifestKeyHolder.GetInt(404348) - 1) As Object
-                    nameArgs1(App.ManifestKeyHolder.GetInt(404352)) = App.ManifestKeyHolder.GetInt(404356)
-                    Dim nameValue As Object = App.MethodInvoker.InvokeGet(nameData, nameArgs1, Nothing)
-                    Dim nameArgs2(App.ManifestKeyHolder.GetInt(404360) - 1) As Object
-                    nameArgs2(App.ManifestKeyHolder.GetInt(404364)) = App.ManifestKeyHolder.GetInt(404368)
-                    ' The status text is built from the stored prefix, the cell's element name
-                    ' and a stored suffix. It is issued once per cell before the type checks.
-                    App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(statusPrefix, CType(App.MethodInvoker.InvokeGet(nameValue, nameArgs2, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(404372), App.ManifestKeyHolder.GetInt(404376))
+                Try
+                    For Each targetCell As Cell In cellsToUpdate
+                        ' This block is outside the copy step's Try, so a cell whose data does not
+                        ' yield an ElementNode raises from here and leaves the handler.
+                        Dim statusPrefix As String = App.ManifestDataHolder.GetString2(343146)
+                        Dim nameData As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim nameArgs1(App.ManifestKeyHolder.GetInt(404348) - 1) As Object
+                        nameArgs1(App.ManifestKeyHolder.GetInt(404352)) = App.ManifestKeyHolder.GetInt(404356)
+                        Dim nameValue As Object = App.MethodInvoker.InvokeGet(nameData, nameArgs1, Nothing)
+                        Dim nameArgs2(App.ManifestKeyHolder.GetInt(404360) - 1) As Object
+                        nameArgs2(App.ManifestKeyHolder.GetInt(404364)) = App.ManifestKeyHolder.GetInt(404368)
+                        ' The status text is built from the stored prefix, the cell's element name
+                        ' and a stored suffix. It is issued once per cell before the type checks.
+                        App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(statusPrefix, CType(App.MethodInvoker.InvokeGet(nameValue, nameArgs2, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(404372), App.ManifestKeyHolder.GetInt(404376))
 
-                    ' The element is read five times, once per stored data type name, each
-                    ' through the same late-bound path.
-                    Dim typeData1 As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim typeArgs1a(App.ManifestKeyHolder.GetInt(404380) - 1) As Object
-                    typeArgs1a(App.ManifestKeyHolder.GetInt(404384)) = App.ManifestKeyHolder.GetInt(404388)
-                    Dim typeValue1 As Object = App.MethodInvoker.InvokeGet(typeData1, typeArgs1a, Nothing)
-                    Dim typeArgs1b(App.ManifestKeyHolder.GetInt(404392) - 1) As Object
-                    typeArgs1b(App.ManifestKeyHolder.GetInt(404396)) = App.ManifestKeyHolder.GetInt(404400)
-                    ' A type matches when CompareString returns a configured value. That value
-                    ' need not be zero, as the report branches above require.
-                    Dim typeMatch1 As Boolean = App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue1, typeArgs1b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(404404) <> 0) = App.ManifestKeyHolder.GetInt(404408)
+                        ' The element is read five times, once per stored data type name, each
+                        ' through the same late-bound path.
+                        Dim typeData1 As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim typeArgs1a(App.ManifestKeyHolder.GetInt(404380) - 1) As Object
+                        typeArgs1a(App.ManifestKeyHolder.GetInt(404384)) = App.ManifestKeyHolder.GetInt(404388)
+                        Dim typeValue1 As Object = App.MethodInvoker.InvokeGet(typeData1, typeArgs1a, Nothing)
+                        Dim typeArgs1b(App.ManifestKeyHolder.GetInt(404392) - 1) As Object
+                        typeArgs1b(App.ManifestKeyHolder.GetInt(404396)) = App.ManifestKeyHolder.GetInt(404400)
+                        ' A type matches when CompareString returns a configured value. That value
+                        ' need not be zero, as the report branches above require.
+                        Dim typeMatch1 As Boolean = App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue1, typeArgs1b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(404404) <> 0) = App.ManifestKeyHolder.GetInt(404408)
 
-                    Dim typeData2 As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim typeArgs2a(App.ManifestKeyHolder.GetInt(404412) - 1) As Object
-                    typeArgs2a(App.ManifestKeyHolder.GetInt(404416)) = App.ManifestKeyHolder.GetInt(404420)
-                    Dim typeValue2 As Object = App.MethodInvoker.InvokeGet(typeData2, typeArgs2a, Nothing)
-                    Dim typeArgs2b(App.ManifestKeyHolder.GetInt(404424) - 1) As Object
-                    typeArgs2b(App.ManifestKeyHolder.GetInt(404428)) = App.ManifestKeyHolder.GetInt(404432)
-                    ' Or evaluates both sides in Visual Basic, so all five reads and
-                    ' comparisons run for every cell even after an earlier match, and any of
-                    ' them can throw.
-                    Dim typeMatch2 As Boolean = typeMatch1 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue2, typeArgs2b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(133761), App.ManifestKeyHolder.GetInt(404436) <> 0) = App.ManifestKeyHolder.GetInt(404440)
+                        Dim typeData2 As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim typeArgs2a(App.ManifestKeyHolder.GetInt(404412) - 1) As Object
+                        typeArgs2a(App.ManifestKeyHolder.GetInt(404416)) = App.ManifestKeyHolder.GetInt(404420)
+                        Dim typeValue2 As Object = App.MethodInvoker.InvokeGet(typeData2, typeArgs2a, Nothing)
+                        Dim typeArgs2b(App.ManifestKeyHolder.GetInt(404424) - 1) As Object
+                        typeArgs2b(App.ManifestKeyHolder.GetInt(404428)) = App.ManifestKeyHolder.GetInt(404432)
+                        ' Or evaluates both sides in Visual Basic, so all five reads and
+                        ' comparisons run for every cell even after an earlier match, and any of
+                        ' them can throw.
+                        Dim typeMatch2 As Boolean = typeMatch1 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue2, typeArgs2b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(133761), App.ManifestKeyHolder.GetInt(404436) <> 0) = App.ManifestKeyHolder.GetInt(404440)
 
-                    Dim typeData3 As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim typeArgs3a(App.ManifestKeyHolder.GetInt(404444) - 1) As Object
-                    typeArgs3a(App.ManifestKeyHolder.GetInt(404448)) = App.ManifestKeyHolder.GetInt(404452)
-                    Dim typeValue3 As Object = App.MethodInvoker.InvokeGet(typeData3, typeArgs3a, Nothing)
-                    Dim typeArgs3b(App.ManifestKeyHolder.GetInt(404456) - 1) As Object
-                    typeArgs3b(App.ManifestKeyHolder.GetInt(404460)) = App.ManifestKeyHolder.GetInt(404464)
-                    Dim typeMatch3 As Boolean = typeMatch2 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue3, typeArgs3b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135410), App.ManifestKeyHolder.GetInt(404468) <> 0) = App.ManifestKeyHolder.GetInt(404472)
+                        Dim typeData3 As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim typeArgs3a(App.ManifestKeyHolder.GetInt(404444) - 1) As Object
+                        typeArgs3a(App.ManifestKeyHolder.GetInt(404448)) = App.ManifestKeyHolder.GetInt(404452)
+                        Dim typeValue3 As Object = App.MethodInvoker.InvokeGet(typeData3, typeArgs3a, Nothing)
+                        Dim typeArgs3b(App.ManifestKeyHolder.GetInt(404456) - 1) As Object
+                        typeArgs3b(App.ManifestKeyHolder.GetInt(404460)) = App.ManifestKeyHolder.GetInt(404464)
+                        Dim typeMatch3 As Boolean = typeMatch2 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue3, typeArgs3b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135410), App.ManifestKeyHolder.GetInt(404468) <> 0) = App.ManifestKeyHolder.GetInt(404472)
 
-                    Dim typeData4 As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim typeArgs4a(App.ManifestKeyHolder.GetInt(404476) - 1) As Object
-                    typeArgs4a(App.ManifestKeyHolder.GetInt(404480)) = App.ManifestKeyHolder.GetInt(404484)
-                    Dim typeValue4 As Object = App.MethodInvoker.InvokeGet(typeData4, typeArgs4a, Nothing)
-                    Dim typeArgs4b(App.ManifestKeyHolder.GetInt(404488) - 1) As Object
-                    typeArgs4b(App.ManifestKeyHolder.GetInt(404492)) = App.ManifestKeyHolder.GetInt(404496)
-                    Dim typeMatch4 As Boolean = typeMatch3 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue4, typeArgs4b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135176), App.ManifestKeyHolder.GetInt(404500) <> 0) = App.ManifestKeyHolder.GetInt(404504)
+                        Dim typeData4 As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim typeArgs4a(App.ManifestKeyHolder.GetInt(404476) - 1) As Object
+                        typeArgs4a(App.ManifestKeyHolder.GetInt(404480)) = App.ManifestKeyHolder.GetInt(404484)
+                        Dim typeValue4 As Object = App.MethodInvoker.InvokeGet(typeData4, typeArgs4a, Nothing)
+                        Dim typeArgs4b(App.ManifestKeyHolder.GetInt(404488) - 1) As Object
+                        typeArgs4b(App.ManifestKeyHolder.GetInt(404492)) = App.ManifestKeyHolder.GetInt(404496)
+                        Dim typeMatch4 As Boolean = typeMatch3 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue4, typeArgs4b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135176), App.ManifestKeyHolder.GetInt(404500) <> 0) = App.ManifestKeyHolder.GetInt(404504)
 
-                    Dim typeData5 As Object = App.CellDataAccessor.GetData(targetCell)
-                    Dim typeArgs5a(App.ManifestKeyHolder.GetInt(404508) - 1) As Object
-                    typeArgs5a(App.ManifestKeyHolder.GetInt(404512)) = App.ManifestKeyHolder.GetInt(404516)
-                    Dim typeValue5 As Object = App.MethodInvoker.InvokeGet(typeData5, typeArgs5a, Nothing)
-                    Dim typeArgs5b(App.ManifestKeyHolder.GetInt(404520) - 1) As Object
-                    typeArgs5b(App.ManifestKeyHolder.GetInt(404524)) = App.ManifestKeyHolder.GetInt(404528)
-                    ' A cell of one of the five data types goes down the amount path. Every
-                    ' other cell goes to ProcessCell.
-                    If typeMatch4 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue5, typeArgs5b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(404532) <> 0) = App.ManifestKeyHolder.GetInt(404536) Then
-                        ' Among typed cells, only those with the highlight colour update
-                        ' totals. A typed cell with any other colour gets neither a totals
-                        ' update nor ProcessCell.
-                        If App.ContainsChecker.IsEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(targetCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404540), App.ManifestKeyHolder.GetInt(404544), App.ManifestKeyHolder.GetInt(404548), App.ManifestKeyHolder.GetInt(404552))) Then
-                            ' Totals take the cell's extracted value. SumMatchingCells runs
-                            ' only after that update, and only while _autoHighlight is on.
-                            UpdateRowTotals(targetCell, ExtractCellValue(targetCell))
-                            If _autoHighlight Then
-                                SumMatchingCells(targetCell)
+                        Dim typeData5 As Object = App.CellDataAccessor.GetData(targetCell)
+                        Dim typeArgs5a(App.ManifestKeyHolder.GetInt(404508) - 1) As Object
+                        typeArgs5a(App.ManifestKeyHolder.GetInt(404512)) = App.ManifestKeyHolder.GetInt(404516)
+                        Dim typeValue5 As Object = App.MethodInvoker.InvokeGet(typeData5, typeArgs5a, Nothing)
+                        Dim typeArgs5b(App.ManifestKeyHolder.GetInt(404520) - 1) As Object
+                        typeArgs5b(App.ManifestKeyHolder.GetInt(404524)) = App.ManifestKeyHolder.GetInt(404528)
+                        ' A cell of one of the five data types goes down the amount path. Every
+                        ' other cell goes to ProcessCell.
+                        If typeMatch4 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeValue5, typeArgs5b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(404532) <> 0) = App.ManifestKeyHolder.GetInt(404536) Then
+                            ' Among typed cells, only those with the highlight colour update
+                            ' totals. A typed cell with any other colour gets neither a totals
+                            ' update nor ProcessCell.
+                            If App.ContainsChecker.IsEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(targetCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404540), App.ManifestKeyHolder.GetInt(404544), App.ManifestKeyHolder.GetInt(404548), App.ManifestKeyHolder.GetInt(404552))) Then
+                                ' Totals take the cell's extracted value. SumMatchingCells runs
+                                ' only after that update, and only while _autoHighlight is on.
+                                UpdateRowTotals(targetCell, ExtractCellValue(targetCell))
+                                If _autoHighlight Then
+                                    SumMatchingCells(targetCell)
+                                End If
                             End If
+                        Else
+                            ProcessCell(targetCell)
                         End If
-                    Else
-                        ProcessCell(targetCell)
+                    Next
+                    ' This display rule matches the other view mode but does not return, so
+                    ' EndBatch is still reached.
+                    If App.ListCounter3.Count(cellsToUpdate) > App.ManifestKeyHolder.GetInt(404556) Then
+                        App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.SingletonHolder0062.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
+                    ElseIf App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
+                        App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
                     End If
-                Next
-                ' This display rule matches the other view mode but does not return, so
-                ' EndBatch is still reached.
-                If App.ListCounter3.Count(cellsToUpdate) > App.ManifestKeyHolder.GetInt(404556) Then
-                    App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.SingletonHolder0062.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
-                ElseIf App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
-                    App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
-                End If
-                ' The batch opened above is closed here, after all cells are handled and the
-                ' display has moved.
-                App.SessionState.EndBatch()
+                Finally
+                    ' The batch opened above is closed here, after all cells are handled and the
+                    ' display has moved, or when a cell throws.
+                    App.SessionState.EndBatch()
+                End Try
             End If
         End If
     End Sub
