@@ -100,6 +100,10 @@ Public Class UpdateFlash
 
     Private Sub UpdateFlash_Load()
         Try
+            If Me.InvokeRequired Then
+                Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
+                Return
+            End If
             Dim FileName As String = Get_AppSettings_Path & "\startappdata.dat"
             If IO.File.Exists(FileName) Then
                 Dim sDateString As String = IO.File.ReadAllText(FileName)
