@@ -110,6 +110,7 @@ Public Class Vouchers_BLL
             obj_DALC = Nothing
             rem_object = Nothing
         Catch ex As Exception
+            errorMessage = ex.Message
         End Try
     End Sub
 
