@@ -83,6 +83,7 @@ Public Class frm_AddElement2
 
         If Me.txt_DisplayName.ListView Is Nothing Then
             Me.Lst_Elements.Visible = False
+            txt_LabelName_TextChanged(sender, e)
         Else
             Me.Lst_Elements.Visible = True
             Try
@@ -174,9 +175,9 @@ Public Class frm_AddElement2
             cmd2.Parameters.AddWithValue("@Elementid", SessionState.ToStr(convvalue(Me.txt_DisplayName.Text)))
             cmd2.Parameters.AddWithValue("@ParentElementid", SessionState.ToStr(Me.txt_ParentName.Text))
             cmd2.Parameters.AddWithValue("@plabel", SessionState.ToStr(convvalue1(Me.txt_LabelName.Text)))
-            cmd2.Parameters.AddWithValue("@datatype", SessionState.ToStr(Me.cmb_DataType.SelectedText))
-            cmd2.Parameters.AddWithValue("@balance", SessionState.ToStr(Me.cmb_BalType.SelectedText))
-            cmd2.Parameters.AddWithValue("@periodtype", SessionState.ToStr(Me.cmb_PeriodType.SelectedText))
+            cmd2.Parameters.AddWithValue("@datatype", SessionState.ToStr(Me.cmb_DataType.Text))
+            cmd2.Parameters.AddWithValue("@balance", SessionState.ToStr(Me.cmb_BalType.Text))
+            cmd2.Parameters.AddWithValue("@periodtype", SessionState.ToStr(Me.cmb_PeriodType.Text))
             cmd2.Parameters.AddWithValue("@RoleDes", SessionState.ToStr(Me.txt_RoleName.Text))
             ' SortNo is one-based, so Node_Index 2 is stored as 3, and an append (-1) is stored as
             ' 0.
@@ -220,7 +221,7 @@ Public Class frm_AddElement2
                 ' Tag order is relied on elsewhere. Tag(0) is used as the ID in the SortNo update,
                 ' Tag(1) is the key in ht_TaxonomyNodePath, and Tag(2) holds the data type code.
                 trndnd.Tag = New ArrayList()
-                trndnd.Tag.Add(dt.Rows(0)(0))
+                trndnd.Tag.Add(dt.Compute("Max([" + dt.Columns(0).ColumnName + "])", ""))
                 trndnd.Tag.Add(trvw.FullPath(trndnd, ""))
                 If Trim(SessionState.Clean(Me.cmb_DataType.SelectedText)).Trim() = "monetary" Then
                     trndnd.Tag.Add("2")
@@ -297,9 +298,10 @@ Public Class frm_AddElement2
             End If
 
             ' Close is inside the Try. Any exception above leaves the dialog open and shows
-            ' nothing.
+            ' the error message.
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -375,7 +377,7 @@ Public Class frm_AddElement2
 
             ' The duplicate check runs only when adding new, and dtsets must contain a
             ' tbl_ElementListing table.
-            Dim clmRule As String = "ElementPath = '" + SessionState.ToStr(convvalue(Me.txt_DisplayName.Text) + trvw.FullPath(ParentNode, "")) + "'"
+            Dim clmRule As String = "ElementPath = '" + SessionState.ToText(convvalue(Me.txt_DisplayName.Text) + trvw.FullPath(ParentNode, "")) + "'"
             Dim drRes() As DataRow = dtsets.Tables(compPrefix).Select(clmRule)
             If drRes.Length > 0 Then
                 Dim result As DialogResult = MessageBox.Show("Same display name present in file at the same level in file.")
