@@ -97,8 +97,10 @@ Public Class frm_AddTrailFootNote
                                 FormRegistry.CustomTaggingForm.FutNteFlg = True
                             End If
                         End If
+                        closefun(Me)
+                    Else
+                        Dim resutl As MsgBoxResult = MsgBox("Error when inserting !", MsgBoxStyle.Critical)
                     End If
-                    closefun(Me)
                 Else
                     closefun(Me)
                 End If
@@ -122,9 +124,9 @@ Public Class frm_AddTrailFootNote
                 If tble_neload.Tables(0).Rows.Count > 0 Then
                     num_of_char = CInt(tble_neload.Tables(0).Rows(0).Item(0))
                 End If
-                ' Any positive dup_max_len blocks the insert. A missing row or a zero value lets
-                ' it proceed.
-                If num_of_char > 0 Then
+                ' A positive dup_max_len blocks the insert when the text is longer. A missing row or
+                ' a zero value lets it proceed.
+                If num_of_char > 0 AndAlso Microsoft.VisualBasic.Len(note_txt) > num_of_char Then
                     Dim resutl As MsgBoxResult = MsgBox("Text length exceeds Max Trail Note number -", MsgBoxStyle.Critical)
                 Else
                     ins_cmd.CommandText = "insert into TRAIL_FOOT_NOTE (STD_DTL_CDE,dtl_rend,dtl_yyr,ins_gmt,usr_id,chng_gmt,FF_RND_VAL) values(@tcon1,@tcon2,@tcon3,@tcon4,@tcon5,@tcon6,@tcon7)"
@@ -156,6 +158,7 @@ Public Class frm_AddTrailFootNote
                     End If
                 End If
             Catch ex As Exception
+                Dim result As MsgBoxResult = MsgBox("Error when inserting !", MsgBoxStyle.Critical)
             End Try
         End If
     End Sub
