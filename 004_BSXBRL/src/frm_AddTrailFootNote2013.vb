@@ -137,6 +137,8 @@ Public Class frm_AddTrailFootNote2013
                 End If
 
             Catch ex As Exception
+                Dim msg As MsgBoxResult
+                msg = MsgBox(ex.Message, MsgBoxStyle.OkOnly)
             End Try
 
 
