@@ -244,6 +244,7 @@ Public Class frm_AppMoney
             ' written.
             UpdateList()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -365,7 +366,8 @@ Public Class frm_AppMoney
                 End If
             End If
         Catch ex As Exception
-
+            controlclear()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
