@@ -259,16 +259,20 @@ Public Class frm_Captcha_New
             If response.Success AndAlso response.Result IsNot Nothing Then
                 Dim cin As String = CStr(response.Result)
                 ' A result without a comma, or with bad Base64, throws here, and the catch leaves
-                ' the picture empty with no message.
+                ' the picture empty and shows a message.
                 Dim imageBytes As Byte() = Convert.FromBase64String(cin.Split(","c)(1))
-                Using imageStream As New MemoryStream(imageBytes, 0, imageBytes.Length)
-                    PictureBox1.BackgroundImage = Image.FromStream(imageStream, True)
-                End Using
+                ' The stream stays open for the image's lifetime, as Image.FromStream requires.
+                Dim imageStream As New MemoryStream(imageBytes, 0, imageBytes.Length)
+                PictureBox1.BackgroundImage = Image.FromStream(imageStream, True)
+            Else
+                Throw New Exception("No captcha image returned " & CStr(response.Message))
             End If
             Application.DoEvents()
             Txt_Captch.Focus()
         Catch ex As Exception
             PictureBox1.BackgroundImage = Nothing
+            SessionState.ShowError("LoadCaptcha " & ex.Message)
+            MessageBox.Show("Unable to load the captcha image. Please close this form and try again.", "Captch Form", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -462,6 +466,7 @@ Public Class frm_Captcha_New
                         SetFieldValue("CaptchaCode", Txt_Captch.Text)
                         SessionState.ShowError("First Time Try CaptchaCode")
                         view_set("btnSubmit")
+                        Await Task.Delay(3000)
                         Dim firstSource As Object = bw.GetBrowser().MainFrame.GetSourceAsync().Result
                         Dim firstDocument As Object = New HtmlAgilityPack.HtmlDocument()
                         firstDocument.LoadHtml(firstSource)
@@ -581,8 +586,8 @@ Public Class frm_Captcha_New
                     End If
                     SessionState.ShowError("Table Count : " & tableCount)
                     Try
-                        If tables.Count > 0 Then
-                            DatamapCode()
+                        DatamapCode()
+                        If tableCount > 0 Then
                             ' The last table on the page fills the summary rows. Each row must
                             ' have at least five td cells, with a whole number in the first, or
                             ' the read stops in the catch below.
@@ -610,10 +615,9 @@ Public Class frm_Captcha_New
                             LabelRow = RoleLabelDataset.NewRow()
                             For Each rowNode As HtmlNode In table.SelectNodes(".//tr")
                                 Dim cells As Object = rowNode.SelectNodes("td")
-                                ' The label cell is normalized but not trimmed, so surrounding
-                                ' spaces stop it from matching a Case. Only the value cell is
-                                ' trimmed.
-                                Dim labelName As String = CStr(cells(0).InnerText).Normalize().Replace("&nbsp;", "").ToString()
+                                ' The label cell is normalized and trimmed, like the value cell,
+                                ' so surrounding spaces do not stop it from matching a Case.
+                                Dim labelName As String = CStr(cells(0).InnerText).Normalize().Replace("&nbsp;", "").Trim()
                                 Dim cellValue As String = CStr(cells(1).InnerText.Replace("&nbsp;", "").Trim())
                                 Select Case labelName
                                     Case "Role ID"
