@@ -556,6 +556,8 @@ Public Class frm_CompBackup
             Next
         Catch ex As Exception
             SessionState.ShowError(ex.Message & ManifestDataHolder.GetString2(327975) & Me.Name)
+        Finally
+            cn.Close()
         End Try
 
     End Sub
@@ -669,11 +671,12 @@ Public Class frm_CompBackup
                     Try
                         ' The chosen archive is copied to a fixed name and then to a second fixed
                         ' name, and only the second copy is opened. A failed copy shows its
-                        ' message, and the next lines still run.
+                        ' message and ends the restore.
                         IO.File.Copy(fileName, AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285305), ManifestKeyHolder.GetInt(502156) <> 0)
                         IO.File.Copy(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285305), AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285320), ManifestKeyHolder.GetInt(502160) <> 0)
                     Catch ex As Exception
                         Dim Res As DialogResult = MessageBox.Show(Trim(ex.Message))
+                        Exit Sub
                     End Try
                     Dim zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285320))
                     ExtractZipInto(zip, AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(158596), CType(ManifestKeyHolder.GetInt(502164), Ionic.Zip.ExtractExistingFileAction))
@@ -1315,6 +1318,7 @@ Public Class frm_CompBackup
             If reader IsNot Nothing Then
                 reader.Close()
             End If
+            codeCon.Close()
         End Try
         Return code
     End Function
