@@ -24,9 +24,13 @@ Public Class frm_CreateAccount
             If UpdateAccount = False Then
                 'Create a new account.
                 SaveAccount()
-                ' The form stays in create mode and dt is not reloaded, so CheckAccount will not
-                ' see the new name until the next reload.
-                Dim DR As DialogResult = MessageBox.Show("This Parent Account has been added. Do you want to add parent account again?")
+                ' The form stays in create mode and re-reads dt, so CheckAccount sees the new name.
+                txt_AccName.Text = ""
+                Account_Creation()
+                Dim DR As DialogResult = MessageBox.Show("This Parent Account has been added. Do you want to add parent account again?", "XBRL", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                If DR = DialogResult.No Then
+                    Me.Close()
+                End If
             Else
                 'Update existing account.
                 UpdateExistingAccount()
@@ -192,15 +196,16 @@ Public Class frm_CreateAccount
         Dim OldName As OleDbParameter = cmd.Parameters.AddWithValue("Old_Account_Name", OldAccountName)
 
         cmd.CommandText = "UPDATE Customize_BalanceSheet SET Account_Name=?, Parent_Group=?, Account_Type=?, Balance_Type=?, Item_Type=?, End_Dt=?, Is_MasterData=? WHERE Account_Name=?"
-        ' Any count other than exactly one affected row shows the server message.
-        If Not (_IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, cmd.CommandText, App.AppSettings.LastMessage, App.SessionState.GetData(cmd)) = 1) Then
+        ' A count of no affected rows shows the server message.
+        If Not (_IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, cmd.CommandText, App.AppSettings.LastMessage, App.SessionState.GetData(cmd)) > 0) Then
             Dim dr As DialogResult = MessageBox.Show(App.AppSettings.LastMessage)
         End If
 
         ' Reuses the same parameters, so a rename is applied to the income statement table as
-        ' well.
+        ' well. An account may have no rows there, so only a failure (a server message) is shown.
         cmd.CommandText = "UPDATE Customize_IncomeStatement SET Account_Name=?, Parent_Group=?, Account_Type=?, Balance_Type=?, Item_Type=?, End_Dt=?, Is_MasterData=? WHERE Account_Name=?"
-        If Not (_IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, cmd.CommandText, App.AppSettings.LastMessage, App.SessionState.GetData(cmd)) = 1) Then
+        Dim incomeRows As Object = _IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, cmd.CommandText, App.AppSettings.LastMessage, App.SessionState.GetData(cmd))
+        If App.AppSettings.LastMessage <> "" Then
             Dim dr As DialogResult = MessageBox.Show(App.AppSettings.LastMessage)
         End If
     End Sub
@@ -212,7 +217,7 @@ Public Class frm_CreateAccount
             cmb_BalType.Enabled = True
             cmb_ItemType.Enabled = True
         Else
-            Dim rows() As DataRow = dt.Select("Account_Name like '" & cmb_ParentGroup.Text & "'")
+            Dim rows() As DataRow = dt.Select("Account_Name like '" & App.SessionState.ToLikeStr(cmb_ParentGroup.Text) & "'")
             ' An unknown name leaves the controls as they were.
             If rows.Length = 0 Then
                 Exit Sub
@@ -232,7 +237,7 @@ Public Class frm_CreateAccount
     Private Function CheckAccount_s(Str As String) As Boolean
         ' Uses the BalanceSheet table of the dataset given to SendOption; a name found there
         ' blocks deletion.
-        If AccountData.Tables("BalanceSheet").Select("Account_Name like '" & Str.Trim() & "'").Length > 0 Then
+        If AccountData.Tables("BalanceSheet").Select("Account_Name like '" & App.SessionState.ToLikeStr(Str.Trim()) & "'").Length > 0 Then
             Return True
         Else
             Return False
@@ -250,9 +255,9 @@ Public Class frm_CreateAccount
                     Dim cmd As OleDbCommand = New OleDbCommand()
                     Dim AcName As OleDbParameter = cmd.Parameters.AddWithValue("Account_Name", OldAccountName)
                     Dim strQuery As String = "DELETE FROM Customize_BalanceSheet WHERE Account_Name=?"
-                    ' The form resets only when the server reports exactly one deleted row; only
+                    ' The form resets only when the server reports deleted rows; only
                     ' Customize_BalanceSheet is touched.
-                    If _IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, strQuery, App.AppSettings.LastMessage, App.SessionState.GetData(cmd)) = 1 Then
+                    If _IFRSXBRLRemote.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, strQuery, App.AppSettings.LastMessage, App.SessionState.GetData(cmd)) > 0 Then
                         Dim dr As DialogResult = MessageBox.Show("Account deleted successfully.")
                         txt_AccName.Text = ""
                         btn_Save.Text = "  Save"
@@ -286,7 +291,12 @@ Public Class frm_CreateAccount
             ' Switches to update mode. OldAccountName becomes the WHERE key for update and delete,
             ' and the rename check compares against it.
             txt_AccName.Text = Lst_Account.SelectedItems(0).Text
-            cmb_AccType.SelectedItem = Lst_Account.SelectedItems(0).SubItems(2).Text
+            For Each RR As DataRow In dt.Rows
+                If App.SessionState.Clean(RR.Item("Account_Name")) = Lst_Account.SelectedItems(0).Text Then
+                    cmb_AccType.SelectedItem = App.SessionState.Clean(RR.Item("Account_Type"))
+                    Exit For
+                End If
+            Next
             If Trim(Lst_Account.SelectedItems(0).SubItems(1).Text) = "" Then
                 cmb_ParentGroup.SelectedItem = "Parent Account"
             Else
