@@ -31,6 +31,7 @@ Public Class frm_Definitions
     ''' </summary>
     Dim Members As String = ""
     Dim Is_Shw_Mnu As Boolean = False
+    Dim searchColours As New Dictionary(Of TreeNode, Color)
 
     Private Sub bindELR()
         dt = New DataSet()
@@ -91,7 +92,7 @@ Public Class frm_Definitions
         dgr_Tables.Refresh()
         If dgr_Tables.Rows.Count > 0 Then
             bindAxis(CInt(dgr_Tables.Rows(0).Tag))
-            bindLineItems(CInt(dgr_Tables.Rows(0).Tag))
+            bindLineItems(CInt(dgr_Tables.Rows(0).Cells(0).Tag))
         End If
     End Sub
 
@@ -289,8 +290,10 @@ Public Class frm_Definitions
             listnodes = New List(Of TreeNode)
             listnodes.Add(e.Node)
             saveAxis()
-            isInitialSetting = True
         Catch ex As Exception
+            SessionState.ShowError("" & ex.Message)
+        Finally
+            isInitialSetting = True
         End Try
     End Sub
 
@@ -532,18 +535,23 @@ Public Class frm_Definitions
             checkChildNodes(e.Node)
             findMembers(e.Node)
             If Members <> "" Then
-                ' Needs at least one line-item root and, when a link exists, a parent on e.Node.
-                bindSubTree(trv_LineItems.Nodes(0), e.Node.Checked)
-                Dim isAnyChecked As Boolean = False
-                For Each childNode As TreeNode In e.Node.Parent.Nodes
-                    isAnyChecked = childNode.Checked
-                    If isAnyChecked Then
-                        Exit For
+                ' Line items are set only when a line-item root exists, and the parent is checked
+                ' only when e.Node has one.
+                If trv_LineItems.Nodes.Count > 0 Then
+                    bindSubTree(trv_LineItems.Nodes(0), e.Node.Checked)
+                End If
+                If e.Node.Parent IsNot Nothing Then
+                    Dim isAnyChecked As Boolean = False
+                    For Each childNode As TreeNode In e.Node.Parent.Nodes
+                        isAnyChecked = childNode.Checked
+                        If isAnyChecked Then
+                            Exit For
+                        End If
+                    Next
+                    If Not isAnyChecked Then
+                        e.Node.Parent.Checked = False
+                        listnodes.Add(e.Node.Parent)
                     End If
-                Next
-                If Not isAnyChecked Then
-                    e.Node.Parent.Checked = False
-                    listnodes.Add(e.Node.Parent)
                 End If
                 Members = ""
             End If
@@ -848,7 +856,7 @@ Public Class frm_Definitions
                     Exit Sub
                 End If
             End If
-            If e.Node.BackColor <> Color.Tan And e.Node.Checked Then
+            If markerColour(e.Node) <> Color.Tan And e.Node.Checked Then
                 e.Cancel = True
             End If
         End If
@@ -901,25 +909,42 @@ Public Class frm_Definitions
 
     ''' <summary>
     ''' Only descendants of the top-level nodes are recoloured. An empty search box clears every
-    ''' highlight. Recolouring replaces the Pink and Tan that the BeforeCheck handlers read.
+    ''' highlight. A highlighted node's own colour is kept and restored when its highlight clears.
     ''' </summary>
     Private Sub Filter_Tree(ByVal ndParent As TreeNode)
         Try
             For Each ndChild As TreeNode In ndParent.Nodes
                 If UCase(ndChild.Text).Contains(UCase(txt_serarch.Text)) Then
                     If txt_serarch.Text = "" Then
-                        ndChild.BackColor = Color.White
+                        restoreSearchColour(ndChild)
                     Else
+                        If Not searchColours.ContainsKey(ndChild) Then
+                            searchColours.Add(ndChild, ndChild.BackColor)
+                        End If
                         ndChild.BackColor = Color.Yellow
                     End If
                 Else
-                    ndChild.BackColor = Color.White
+                    restoreSearchColour(ndChild)
                 End If
                 Filter_Tree(ndChild)
             Next
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Sub restoreSearchColour(ByVal node As TreeNode)
+        If searchColours.ContainsKey(node) Then
+            node.BackColor = searchColours(node)
+            searchColours.Remove(node)
+        End If
+    End Sub
+
+    Private Function markerColour(ByVal node As TreeNode) As Color
+        If searchColours.ContainsKey(node) Then
+            Return searchColours(node)
+        End If
+        Return node.BackColor
+    End Function
 
     Private Sub txt_serarch_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_serarch.KeyDown
         If e.KeyCode = Keys.Enter Then
