@@ -100,6 +100,7 @@ Public Class frm_DirectorTuple
             Call LoadHistory()
 
         Catch ee As Exception
+            MessageBox.Show(ee.Message)
         End Try
         AppSettings.WaitForm.Hide()
     End Sub
@@ -131,8 +132,8 @@ Public Class frm_DirectorTuple
     Private Sub LoadHistory()
         Try
             Call RS.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", Application.StartupPath, 0)
-            sColValue = sColValue.Substring(0, sColValue.LastIndexOf(""))
-            Dim sqlEx As String = "" & sColValue & ""
+            Dim sCols As String = sColValue.Substring(0, sColValue.LastIndexOf(""))
+            Dim sqlEx As String = "" & sCols & ""
             If dsCommon.Tables.Contains("") Then
                 dsCommon.Tables("").Clear()
             End If
@@ -442,6 +443,7 @@ Public Class frm_DirectorTuple
             MessageBox.Show("변경된 데이타가 적용되었습니다.")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
 
