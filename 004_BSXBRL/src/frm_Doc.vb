@@ -31,7 +31,7 @@ Public Class frm_Doc
     Private Sub Content_to_grid()
         Dim Item As DataRow
         For Each Item In ds_AA.Tables("12642").Rows
-            SetColor(Clean(Item("2")), 43844.5)
+            SetColor(Clean(Item("2")), 43844)
         Next
         For Each Item In ds_AA.Tables("12683").Rows
             SetColor(Clean(Item("2")), 53844.5)
@@ -161,7 +161,7 @@ Public Class frm_Doc
                 ' A match is the amount or its negation against either the cell value or its
                 ' display text with commas and dots removed, so a display of "1,234.50" compares
                 ' as 123450.
-                If amnt = zVal(Clean(exlnew.ActiveWorksheet(CStr(ro)).Worksheet.Cells(col, rangenameStartPos).Value)) Or amnt = -zVal(Clean(exlnew.ActiveWorksheet(CStr(ro)).Worksheet.Cells(col, rangenameStartPos).Value)) Or amnt = zVal(Clean(exlnew.ActiveWorksheet(CStr(ro)).Worksheet.Cells(col, rangenameStartPos).DisplayText).Replace(",", "").Replace(".", "")) Or amnt = -zVal(Clean(exlnew.ActiveWorksheet(CStr(ro)).Worksheet.Cells(col, rangenameStartPos).DisplayText).Replace(",", "").Replace(".", "")) Then
+                If amnt = zVal(Clean(exlnew.Document.Worksheets(ro).Cells(col, rangenameStartPos).Value)) Or amnt = -zVal(Clean(exlnew.Document.Worksheets(ro).Cells(col, rangenameStartPos).Value)) Or amnt = zVal(Clean(exlnew.Document.Worksheets(ro).Cells(col, rangenameStartPos).DisplayText).Replace(",", "").Replace(".", "")) Or amnt = -zVal(Clean(exlnew.Document.Worksheets(ro).Cells(col, rangenameStartPos).DisplayText).Replace(",", "").Replace(".", "")) Then
                     exlnew.Document.Worksheets(ro).Cells(col, rangenameStartPos).FillColor = Color.BurlyWood
                 End If
             Else
@@ -177,6 +177,7 @@ Public Class frm_Doc
         Try
             Return CInt(zVal(Relat.Substring(Relat.IndexOf(",") + 1, Relat.LastIndexOf("") - (Relat.IndexOf(",") + 1))) - 1)
         Catch ex As Exception
+            Return -1
         End Try
     End Function
     ''' <summary>
@@ -187,6 +188,7 @@ Public Class frm_Doc
         Try
             Return CInt(zVal(Relat.Substring(Relat.LastIndexOf("") + 1)) - 1)
         Catch ex As Exception
+            Return -1
         End Try
     End Function
     ''' <summary>
@@ -197,6 +199,7 @@ Public Class frm_Doc
         Try
             Return CInt(zVal(Relat.Substring(Relat.IndexOf("!") + 1, Relat.IndexOf(",") - (Relat.IndexOf("!") + 1))) - 1)
         Catch ex As Exception
+            Return -1
         End Try
     End Function
     Public Sub RemoveColor(Relat As String)
@@ -220,7 +223,7 @@ Public Class frm_Doc
         End If
     End Sub
 
-    Private Sub exlnew_KeyUp(sender As Object, e As KeyEventArgs) Handles exlnew.KeyUp
+    Private Sub exlnew_KeyDown(sender As Object, e As KeyEventArgs) Handles exlnew.KeyDown
         ' 45 is Keys.Insert, so Ctrl+Insert is suppressed.
         If e.Control And CInt(e.KeyCode) = 45 Then
             e.SuppressKeyPress = True
