@@ -148,6 +148,8 @@ Public Class frm_ErrorLocator
         ElseIf strFile.Contains(AppHelpers.AppSettings.ElapsedSeconds) Then
             strPath = "Green"
         End If
+        ' Markup characters in the pasted text are shown as literal text in the report.
+        strFile = strFile.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
         Dim strHref As String = AppHelpers.SessionState.Clean(strFile)
         ' Ten delimiters. The first five are the ones the double-click handler splits on.
         Dim aryRights() As String = {AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.ManifestDataHolder.GetString2(4555), AppHelpers.ManifestDataHolder.GetString2(26361), AppHelpers.ManifestDataHolder.GetString2(26358), AppHelpers.ManifestDataHolder.GetString2(12688), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.ManifestDataHolder.GetString2(80676), AppHelpers.ManifestDataHolder.GetString2(80679), AppHelpers.ManifestDataHolder.GetString2(43345), AppHelpers.ManifestDataHolder.GetString2(80682)}
