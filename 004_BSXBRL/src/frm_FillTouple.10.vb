@@ -40,7 +40,7 @@ Partial Public Class frm_FillTouple
                 If MyCommon.ConvertSCW(MyCommon.RemoveLastslash(CStr(.Range(address & AppHelpers.ManifestDataHolder.GetString2(128674)).Value))).Contains(AppHelpers.ManifestDataHolder.GetString2(119540)) _
                 Or MyCommon.ConvertSCW(MyCommon.RemoveLastslash(CStr(.Range(address & AppHelpers.ManifestDataHolder.GetString2(12221)).Value))).Contains(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(403110))) Then
                     ' SetCtrl reads _resultDataSet.Tables(0), so the data set must be loaded
-                    ' first. If it is not, the exception is swallowed by the Catch below, the cell
+                    ' first. If it is not, the Catch below shows the error to the user, the cell
                     ' is left unchanged and the function returns Nothing.
                     If _isReady Then
                         'フォーム表示　連結個別
@@ -296,12 +296,13 @@ Partial Public Class frm_FillTouple
                 End If
             End With
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Cleared on every exit, so the dialog branches show a dialog only while this call is
             ' running.
             _isReady = False
             ' Disposing in Finally covers every path out of the method: the early exit, each
-            ' Return and any swallowed exception. The next call creates fresh dialog instances, so
+            ' Return and any caught exception. The next call creates fresh dialog instances, so
             ' no dialog state carries over between calls.
             frm_ShowCtlr.Dispose()
             Frm_Opacity.Dispose()
