@@ -303,7 +303,14 @@ Partial Public Class frm_FillTouple
             If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
                 ' Strips the row digits from the active cell's address, leaving just the column id
                 ' used to find the header cell.
-                Dim coldid As String = StringReplacer2.acdx(SingletonHolder216.xaf(ActiveRangeGetter.xcx(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283132), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
+                Dim cellAddress As String = SingletonHolder216.xaf(ActiveRangeGetter.xcx(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283132), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+                Dim coldid As String = StringReplacer2.acdx(cellAddress, ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
+                ' A column id of two letters runs past the fixed cut, so the letters that follow
+                ' it are kept too.
+                For Each ch As Char In cellAddress.Substring(ManifestKeyHolder.GetInt(283136) + ManifestKeyHolder.GetInt(283140))
+                    If Not Char.IsLetter(ch) Then Exit For
+                    coldid &= ch
+                Next
                 If NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(283144) <> 0) = True Then
 
                     If _errorCount = ManifestKeyHolder.GetInt(283148) Or _errorCount = ManifestKeyHolder.GetInt(283152) Then
@@ -411,10 +418,11 @@ Partial Public Class frm_FillTouple
         ApplicationExiter.ylp()
         Dim m As Integer = ManifestKeyHolder.GetInt(283260)
 
-        ' A selection at or below the threshold only clears the sheets; the wait form is not
-        ' closed on this path.
+        ' A selection at or below the threshold only clears the sheets; the wait form is
+        ' closed before returning.
         If SingletonHolder1412.aahv(cmb_year) <= ManifestKeyHolder.GetInt(283264) Then
             ClearWorksheets()
+            FormCloser.vgk(AppSettings.WaitForm)
             Exit Sub
         End If
 
