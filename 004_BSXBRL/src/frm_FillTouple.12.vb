@@ -97,6 +97,7 @@ Partial Public Class frm_FillTouple
                 SetEnableDisable(Btn_FillDir, False)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical)
         End Try
 
     End Sub
