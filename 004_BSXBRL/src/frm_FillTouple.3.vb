@@ -337,6 +337,7 @@ Partial Public Class frm_FillTouple
             ' A failure outside the per-row handlers ends the sheet build early at whatever
             ' step it reached.
             AppHelpers.ErrorLogger.LogException(ex)
+            AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ExceptionFormatter.FormatMessage(ex))
             AppHelpers.ErrorHandler.Recover()
         End Try
         ' Sits after the Try, so it also runs when the load fails inside it.
