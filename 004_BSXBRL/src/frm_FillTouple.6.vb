@@ -116,6 +116,7 @@ Partial Public Class frm_FillTouple
             doubleCoeff = EnumLookup.GetInt(280236)
         End If
 
+        _remoteServer = New RemoteClass.RemoteServer
         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetKey(), EnumLookup.GetInt(280240))
 
         Try
@@ -290,20 +291,16 @@ Partial Public Class frm_FillTouple
     End Sub
 
     Private Function RunLookupQuery() As Object
-        Try
-            _dbCommand = New OleDbCommand
-            Dim queryText As String
-            If _isDirty And _cachedText IsNot Nothing Then
-                queryText = ManifestDataHolder.GetString2(411642) & _cachedText & ManifestDataHolder.GetString2(411731) & IdLabel.Text & ManifestDataHolder.GetString2(410717) & _scaleFactor
-            Else
-                queryText = ManifestDataHolder.GetString2(411768) & IdLabel.Text & ManifestDataHolder.GetString2(410717) & _scaleFactor
-            End If
-            If (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, queryText, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(280552) Or AppSettings.ConnectionStatus = "") Then
-            Else
-                Dim reVal As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
-            End If
-        Catch ex As Exception
-            Dim reVal As DialogResult = MessageBox.Show(ex.Message)
-        End Try
+        _dbCommand = New OleDbCommand
+        Dim queryText As String
+        If _isDirty And _cachedText IsNot Nothing Then
+            queryText = ManifestDataHolder.GetString2(411642) & _cachedText & ManifestDataHolder.GetString2(411731) & IdLabel.Text & ManifestDataHolder.GetString2(410717) & _scaleFactor
+        Else
+            queryText = ManifestDataHolder.GetString2(411768) & IdLabel.Text & ManifestDataHolder.GetString2(410717) & _scaleFactor
+        End If
+        If (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, queryText, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(280552) Or AppSettings.ConnectionStatus = "") Then
+        Else
+            Dim reVal As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
+        End If
     End Function
 End Class
