@@ -72,9 +72,10 @@ Partial Public Class frm_FillTouple
                 Exit Function
             ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(280660))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(129509), AppHelpers.EnumLookup.GetInt(280664) <> 0) = 0 Then
                 If AppHelpers.StringMatcher.Contains(cellValue, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
-                    ' Every occurrence of the marker text is removed from the local copy, and the
-                    ' checks below then run on the stripped text.
+                    ' Every occurrence of the marker text is removed, the cleaned text is written
+                    ' back to the cell, and the checks below then run on the stripped text.
                     cellValue = AppHelpers.StringReplacer.Replace(cellValue, AppHelpers.ManifestDataHolder.GetString2(4555), "")
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), cellValue)
                 End If
                 If AppHelpers.StringMatcher.Contains(cellValue, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.StringReplacer.Replace(cellValue, AppHelpers.ManifestDataHolder.GetString2(4555), ""))
