@@ -9,7 +9,7 @@ Partial Public Class frm_FillTouple
             Dim numberPattern As Regex = New Regex("^[-]?\d+[,]?\d*$")
             Dim parts() As String
             If e.Contains("˃˃") Then
-                parts = e.Split("˃˃")
+                parts = e.Split(New String() {"˃˃"}, StringSplitOptions.None)
             Else
                 Return WebControlCS.UtilHelper.IsNumeric(e)
             End If
@@ -120,9 +120,11 @@ Partial Public Class frm_FillTouple
                     Dim answer As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                 End If
             Catch ex As Exception
+                Dim result As MsgBoxResult = MsgBox(ex.Message, CType(0 + 0 + 16, MsgBoxStyle))
             End Try
 
         Catch ex As Exception
+            Dim result As MsgBoxResult = MsgBox(ex.Message, CType(0 + 0 + 16, MsgBoxStyle))
         End Try
     End Sub
 
@@ -180,7 +182,7 @@ Partial Public Class frm_FillTouple
     End Function
 
     Private Function WriteTupleRow(column As Integer, categoryId As String, displayName As String, itemCode As String) As Integer
-        If TextNormalizer.Normalize(_cellKey) = TextNormalizer.NormalizeKey("純資産変動計算書") AndAlso (TextNormalizer.Normalize(CStr(displayName)) = TextNormalizer.NormalizeKey("減価償却累計額") And CDbl(CStr(SessionState.Clean(itemCode))) = HANEI_CODE_GENKA) Then
+        If TextNormalizer.Normalize(_cellKey) = TextNormalizer.NormalizeKey("純資産変動計算書") AndAlso (TextNormalizer.Normalize(CStr(displayName)) = TextNormalizer.NormalizeKey("減価償却累計額") AndAlso CDbl(CStr(SessionState.Clean(itemCode))) = HANEI_CODE_GENKA) Then
             Exit Function
         End If
         Try
