@@ -49,8 +49,8 @@ Partial Public Class frm_FixedAssetsExcel
                             Else
                                 SQLADD = ManifestDataHolder.GetString2(50254) & FilePath &
                                     ManifestDataHolder.GetString2(418489) & OutInt.ToString &
-                                    ManifestDataHolder.GetString2(57649) & Str_F &
-                                    ManifestDataHolder.GetString2(57649) & Str_C &
+                                    ManifestDataHolder.GetString2(57649) & SessionState.ToText(Str_F) &
+                                    ManifestDataHolder.GetString2(57649) & SessionState.ToText(Str_C) &
                                     ManifestDataHolder.GetString2(57656) & Val(dr(EnumLookup.GetInt(290628)).ToString) &
                                     ManifestDataHolder.GetString2(4555) & Val(dr(EnumLookup.GetInt(290640)).ToString) &
                                     ManifestDataHolder.GetString2(4555) & Val(dr(EnumLookup.GetInt(290652)).ToString) &
@@ -98,6 +98,7 @@ Partial Public Class frm_FixedAssetsExcel
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
