@@ -140,8 +140,8 @@ Partial Public Class frm_FixedAssetsExcel
     End Sub
 
     Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ExcelObj.MouseMove
-        ' e.Button gives the button name, such as "Left", or "None" when no button is held.
-        Label131.Text = "鼠标位置:" & e.Button.ToString()
+        ' e.X and e.Y give the pointer coordinates within the control.
+        Label131.Text = "鼠标位置:" & e.X & "," & e.Y
     End Sub
 
     Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
@@ -151,7 +151,7 @@ Partial Public Class frm_FixedAssetsExcel
         SetGroup(GroupBox1, "B6:B14")
         SetGroup(GroupBox2, "P6:P14")
         ' When no setting matches, FilePath stays Nothing.
-        If AppHelpers.AppSettings.DefaultDateFormat = "9207" Then
+        If AppHelpers.AppSettings.ProviderName = "9207" Then
             FilePath = "利益分配表"
         ElseIf AppHelpers.AppSettings.ProviderName = "9206" Then
             FilePath = "示例企业"
