@@ -101,6 +101,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' the handler without a file being written.
             App.SingletonHolder0522.WriteData(SummaryData, App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(419235)))
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -122,9 +123,11 @@ Partial Public Class frm_FixedAssetsExcel
             Next
             RefreshLabelValues(App.ManifestKeyHolder.GetInt(292664))
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
-        ' These lines run outside the Try, so the group is hidden and the grid refreshed even when
-        ' the copy fails part way.
+        ' These lines run only after the copy completes, so the group stays visible when the copy
+        ' fails part way.
         App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292668) <> 0)
         App.ExcelCleanup.Apply(grp_AI)
         App.ControlRefresher2.Refresh(ExcelObj)
@@ -175,6 +178,7 @@ Partial Public Class frm_FixedAssetsExcel
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
