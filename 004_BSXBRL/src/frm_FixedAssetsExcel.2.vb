@@ -23,6 +23,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' finished content.
             ExcelObj.Refresh()
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' Runs in Finally, so the default cursor returns whether setup succeeds or stops
             ' partway.
