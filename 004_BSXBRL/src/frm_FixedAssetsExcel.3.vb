@@ -12,14 +12,14 @@ Partial Public Class frm_FixedAssetsExcel
     ''' <summary>
     ''' Reads six row numbers from FixedAssetData and looks up amounts for them in ReportData and
     ''' TemplateData. It then sends four updates in a fixed order. Any exception skips all remaining
-    ''' updates with no message.
+    ''' updates and shows the exception message.
     ''' </summary>
     Private Sub Button3Click()
         Try
 
             ' Val gives 0 for text that does not start with a number, so such a cell becomes row 0
             ' instead of failing. A Select with no matching row throws on indexing, and the Catch
-            ' then ends the method silently.
+            ' then shows the message and ends the method.
             Dim dscount As Integer = CInt(Val(FixedAssetData.Tables(GetInt(285504)).Select(GetString2(42329))(GetInt(285508)).Item(GetString2(26016))))
             Dim dadd As Integer = CInt(Val(FixedAssetData.Tables(GetInt(285512)).Select(GetString2(42505))(GetInt(285516)).Item(GetString2(26016))))
             Dim dareval As Integer = CInt(Val(FixedAssetData.Tables(GetInt(285520)).Select(GetString2(42628))(GetInt(285524)).Item(GetString2(26016))))
@@ -77,10 +77,10 @@ Partial Public Class frm_FixedAssetsExcel
             End If
 
 
-            ' The sum is formed first and then turned into text with the current culture's number
+            ' The sum is formed first and then turned into text with the invariant culture's number
             ' format. For example, dadel 1500 and drtran 250 put 1750 into the statement for row
             ' dsbal.
-            Dim dsql As String = GetString2(43233) & dsbal & GetString2(43338) & (dadel + drtran) & GetString2(43345)
+            Dim dsql As String = GetString2(43233) & dsbal & GetString2(43338) & (dadel + drtran).ToString(System.Globalization.CultureInfo.InvariantCulture) & GetString2(43345)
 
 
             ' Success needs both the expected return value and an empty LastMessage. Otherwise the
@@ -118,7 +118,7 @@ Partial Public Class frm_FixedAssetsExcel
                 Dim expr As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -221,7 +221,7 @@ Partial Public Class frm_FixedAssetsExcel
             AxSpreadsheet1.ActiveSheet.Range("F1").Formula = "  Revaluation  "
             AxSpreadsheet1.ActiveSheet.Range("G1").Formula = "  Depr Exp for Year  "
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
