@@ -188,6 +188,8 @@ Partial Public Class frm_FixedAssetsExcel
             FormCloser.Invoke(AppSettings.WaitForm)
             MsgBox(ManifestDataHolder.GetString2(45201), CType(EnumLookup.GetInt(286640), MsgBoxStyle))
         Catch ex As Exception
+            FormCloser.Invoke(AppSettings.WaitForm)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -293,6 +295,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' This runs only after every entry has been inserted without an exception.
             Button3Click()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
