@@ -307,7 +307,7 @@ Partial Public Class frm_FixedAssetsExcel
                         Continue For
                     End Try
 
-                    ' Opening sums read only ReportData, whatever sReportingDate is.
+                    ' Opening sums read only TemplateData, whatever sReportingDate is.
                     Dim dOpeningSum As Double
                     dOpeningSum = ManifestKeyHolder.GetConstant(287392)
                     Dim drST() As DataRow
@@ -320,9 +320,9 @@ Partial Public Class frm_FixedAssetsExcel
                                 Dim iPeriod As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(sumEnumerator))
                                 ' The first period with a row and a nonzero product is added; the
                                 ' rest are ignored.
-                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287408)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287412) Then
-                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287416)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287420)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287424) Then
-                                        dOpeningSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287432)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287436)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
+                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287408)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287412) Then
+                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287416)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287420)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287424) Then
+                                        dOpeningSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287432)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287436)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
                                         Exit While
                                     End If
                                 End If
@@ -341,7 +341,7 @@ Partial Public Class frm_FixedAssetsExcel
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287444))
                             Dim sSql As String = ""
                             ' Opening totals always go through the TemplateData path and reload
-                            ' TemplateData, while the sums above read ReportData.
+                            ' TemplateData, which the sums above read.
                             sSql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45611), IndexFormatter.ToText(iPeriod), ManifestDataHolder.GetString2(43345))
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287448), ManifestKeyHolder.GetInt(287452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287456) <> 0) = ManifestKeyHolder.GetInt(287460))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
