@@ -375,6 +375,9 @@ Partial Public Class frm_FixedAssetsExcel
             values.Add(secondValue)
             lookupList = values
         Catch ex As Exception
+            lookupList = New ArrayList
+            lookupList.Add(firstValue)
+            lookupList.Add(secondValue)
         End Try
 
         Return lookupList
@@ -394,6 +397,7 @@ Partial Public Class frm_FixedAssetsExcel
                 strQuery = ManifestDataHolder.GetString2(414994)
             End If
             Dim rowsAffected As Object = server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strQuery, AppSettings.LastMessage, Nothing)
+            result = rowsAffected
         Catch ex As Exception
         End Try
         Return result
