@@ -11,7 +11,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' Runs three checks in order: required headings, then the main sheet's cells, then the
     ''' optional extra sheet. A missing heading returns at once, before any cell is recoloured.
     ''' Every invalid cell adds to i, and the total is judged once at the end. If any step throws,
-    ''' the Catch swallows it and the function returns False, the default for Boolean.
+    ''' the Catch shows its message and the function returns False, the default for Boolean.
     ''' </summary>
     Private Function ApplyCellFormatting() As Boolean
         Dim i As Integer = ManifestKeyHolder.GetInt(288320)
@@ -188,6 +188,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' Reached only when every heading is present and no invalid cells were counted.
             Return ManifestKeyHolder.GetInt(289608) <> 0
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Function
 End Class
