@@ -148,6 +148,10 @@ Partial Public Class frm_FixedAssetsExcel
         Catch exception As Exception
             Dim dResult As MsgBoxResult
             dResult = MsgBox(AppHelpers.ExceptionFormatter.FormatMessage(exception), CType(AppHelpers.EnumLookup.GetInt(290008), MsgBoxStyle))
+            If Command IsNot Nothing Then
+                AppHelpers.CommandDisposer.Close(Command)
+                Command = Nothing
+            End If
 
         End Try
         Return iResult
@@ -217,6 +221,8 @@ Partial Public Class frm_FixedAssetsExcel
             End If
 
         Catch ex As Exception
+            Dim dResult As MsgBoxResult
+            dResult = MsgBox(AppHelpers.ExceptionFormatter.FormatMessage(ex), CType(AppHelpers.EnumLookup.GetInt(290008), MsgBoxStyle))
         End Try
     End Sub
 
@@ -260,6 +266,8 @@ Partial Public Class frm_FixedAssetsExcel
             End If
 
         Catch ex As Exception
+            Dim dResult As MsgBoxResult
+            dResult = MsgBox(AppHelpers.ExceptionFormatter.FormatMessage(ex), CType(AppHelpers.EnumLookup.GetInt(290008), MsgBoxStyle))
         End Try
     End Sub
 
