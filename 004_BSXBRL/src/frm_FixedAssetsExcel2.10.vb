@@ -73,6 +73,7 @@ Partial Public Class frm_FixedAssetsExcel2
             End If
             RS.GetDataSet(AppSettings.ReportSubtitle, RSQuery, AppSettings.LastMessage, ImportData, ManifestDataHolder.GetString2(45816))
         Catch ex As Exception
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
 
     End Sub
