@@ -302,6 +302,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(AxSpreadsheet1), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(colIndex)), App.ManifestDataHolder.GetString2(12221)), Missing.Value)))), "", App.ManifestKeyHolder.GetInt(303472) <> 0) <> 0 Then
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(AxSpreadsheet1), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(colIndex)), App.ManifestDataHolder.GetString2(12221)), Missing.Value)))), App.ManifestDataHolder.GetString2(6934), App.ManifestKeyHolder.GetInt(303476) <> 0) = 0 Then
                         App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(AxSpreadsheet1), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(colIndex)), App.ManifestDataHolder.GetString2(12221)), Missing.Value), Missing.Value, "")
+                        colIndex += App.ManifestKeyHolder.GetInt(303488)
                         Continue For
                     End If
                     ' The two ExportMode groups differ only in the format string (58269 or
