@@ -170,6 +170,7 @@ Partial Public Class frm_FixedAssetsExcel2
             Next
             UpdateLabelTexts(ManifestKeyHolder.GetInt(303904))
         Catch exp As Exception
+            MessageBox.Show(exp.Message)
         End Try
         ' These lines sit outside the Try, so the group box is hidden and ExcelObj refreshed even
         ' when the copy throws partway.
