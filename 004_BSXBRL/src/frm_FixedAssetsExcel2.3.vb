@@ -112,7 +112,7 @@ Partial Public Class frm_FixedAssetsExcel2
             queryParts3(ManifestKeyHolder.GetInt(295428)) = ManifestDataHolder.GetString2(43348)
             queryParts3(ManifestKeyHolder.GetInt(295432)) = IndexFormatter.ToText(secondId)
             queryParts3(ManifestKeyHolder.GetInt(295436)) = ManifestDataHolder.GetString2(43338)
-            queryParts3(ManifestKeyHolder.GetInt(295440)) = DoubleFormatter.Format(amount1 + amount2)
+            queryParts3(ManifestKeyHolder.GetInt(295440)) = DoubleFormatter.Format(amount5 + amount6)
             queryParts3(ManifestKeyHolder.GetInt(295444)) = ManifestDataHolder.GetString2(43345)
             query = ArrayJoiner.JoinValues(queryParts3)
             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295448), ManifestKeyHolder.GetInt(295452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295456) <> 0) = ManifestKeyHolder.GetInt(295460))) Then
@@ -133,27 +133,27 @@ Partial Public Class frm_FixedAssetsExcel2
 
             ' Queries 5 and 6 send these second-pass values, while queries 1 to 4 above used
             ' the first-pass ones. Moving the recomputation or those queries changes which
-            ' figures reach the server. Here the row-count test still runs against LookupData,
-            ' but the value is read from ExtraData.
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295504)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295508) Then
+            ' figures reach the server. Here both the row-count test and the value read use
+            ' ExtraData.
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295504)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295508) Then
                 amount1 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295512)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295516)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount1 = ManifestKeyHolder.GetConstant(295520)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295528)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295532) Then
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295528)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295532) Then
                 amount2 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295536)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295540)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount2 = ManifestKeyHolder.GetConstant(295544)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295552)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295556) Then
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295552)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295556) Then
                 amount5 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295560)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey)))(ManifestKeyHolder.GetInt(295564)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount5 = ManifestKeyHolder.GetConstant(295568)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295576)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295580) Then
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295576)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295580) Then
                 amount6 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295584)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey)))(ManifestKeyHolder.GetInt(295588)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount6 = ManifestKeyHolder.GetConstant(295592)
