@@ -133,8 +133,8 @@ Partial Public Class frm_FixedAssetsExcel2
 
         Call ExecuteUpdate(_remoteServer)
 
-        ' An exception anywhere in this block ends the handler silently. Any steps after the
-        ' failing line do not run, and that includes closing the wait form.
+        ' An exception anywhere in this block ends the handler. Any steps after the failing line
+        ' do not run; the Catch closes the wait form and shows the error.
         Try
             Dim strQuery As String
             Dim isUpdated As Boolean = GetInt(296368) <> 0
@@ -248,6 +248,10 @@ Partial Public Class frm_FixedAssetsExcel2
             AppSettings.WaitForm.Close()
             Dim VarYesNo As MsgBoxResult = MsgBox(GetString2(45201), CType(GetInt(296488), MsgBoxStyle))
         Catch ex As Exception
+            If AppSettings.WaitForm IsNot Nothing AndAlso Not AppSettings.WaitForm.IsDisposed Then
+                AppSettings.WaitForm.Close()
+            End If
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
 
     End Sub
