@@ -63,7 +63,7 @@ Partial Public Class frm_FixedAssetsExcel2
             SaveAssetRows()
 
         Catch ex As Exception
-
+            Dim Result As DialogResult = MessageDisplayer.ShowMessage(ex.Message)
         End Try
 
     End Sub
@@ -96,8 +96,8 @@ Partial Public Class frm_FixedAssetsExcel2
                             strsqlco = ManifestDataHolder.GetString2(45985) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016))))
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(296764))
                             ' The row id goes through CDbl and CStr, so an id of 12 is written
-                            ' as "12". CStr formats Value using the current culture.
-                            strsqlco = ManifestDataHolder.GetString2(46066) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & CStr(Value) & ManifestDataHolder.GetString2(46171)
+                            ' as "12". Value is formatted using the invariant culture.
+                            strsqlco = ManifestDataHolder.GetString2(46066) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & Value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, strsqlco, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
                             End If
@@ -151,7 +151,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 Next
             End If
         Catch ex As Exception
-
+            Dim Result As DialogResult = MessageDisplayer.ShowMessage(ex.Message)
         End Try
 
     End Sub
