@@ -15,8 +15,8 @@ Partial Public Class frm_FixedAssetsExcel2
         Dim parentRow As DataRow
         If (m = CInt(AppSettings.Original)) Then
             Dim isSection As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(pvt_id), ManifestDataHolder.GetString2(46461))
-            ' Any exception in this branch ends the whole pass without notice. Writes already
-            ' sent stay in place.
+            ' Any exception in this branch ends the whole pass and is shown to the user. Writes
+            ' already sent stay in place.
             Try
                 Dim rows() As DataRow = SecondaryData.Tables(0).Select(ManifestDataHolder.GetString2(45226) & pvt_id & ManifestDataHolder.GetString2(45892) & CStr(NameIndex))
                 For Each irw As DataRow In rows
@@ -116,6 +116,7 @@ Partial Public Class frm_FixedAssetsExcel2
                     Next
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (m = CInt(AppSettings.Current)) Then
             Try
@@ -171,6 +172,7 @@ Partial Public Class frm_FixedAssetsExcel2
                     Next
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -187,18 +189,26 @@ Partial Public Class frm_FixedAssetsExcel2
             If (drillDown = ManifestDataHolder.GetString2(46543)) Then
                 Dim row() As DataRow = _assetDataSet.Tables(0).Select(ManifestDataHolder.GetString2(45226) & pvt_id & ManifestDataHolder.GetString2(46588) & NameColumn.ToString() & ManifestDataHolder.GetString2(46627))
                 For Each irw As DataRow In row
-                    If StringMatcher.Contains(TextNormalizer.Normalize(CStr(irw(ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
-                        ' Ids are stored as Double. Callers turn them back into Integer with
-                        ' CInt.
-                        myData.Add(CDbl(irw(ManifestDataHolder.GetString2(26016))))
-                    End If
+                    Try
+                        If StringMatcher.Contains(TextNormalizer.Normalize(CStr(irw(ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
+                            ' Ids are stored as Double. Callers turn them back into Integer with
+                            ' CInt.
+                            myData.Add(CDbl(irw(ManifestDataHolder.GetString2(26016))))
+                        End If
+                    Catch
+                        ' A row whose id or text cannot be read is passed over.
+                    End Try
                 Next
             Else
                 Dim row() As DataRow = _assetDataSet.Tables(0).Select(ManifestDataHolder.GetString2(45226) & pvt_id & ManifestDataHolder.GetString2(46588) & NameColumn.ToString() & ManifestDataHolder.GetString2(46627))
                 For Each irw As DataRow In row
-                    If Not StringMatcher.Contains(TextNormalizer.Normalize(CStr(irw(ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
-                        myData.Add(CDbl(irw(ManifestDataHolder.GetString2(26016))))
-                    End If
+                    Try
+                        If Not StringMatcher.Contains(TextNormalizer.Normalize(CStr(irw(ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
+                            myData.Add(CDbl(irw(ManifestDataHolder.GetString2(26016))))
+                        End If
+                    Catch
+                        ' A row whose id or text cannot be read is passed over.
+                    End Try
                 Next
             End If
         Catch ex As Exception
@@ -240,7 +250,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' <summary>
     ''' Writes value to each asset row that matches mode under the id found by LookupAssetField,
     ''' reloads ExtraData, then rolls the change up through ProcessRecords in Current mode. Any
-    ''' exception ends the method without notice.
+    ''' exception ends the method and is shown to the user.
     ''' </summary>
     Private Sub ProcessAdjustments(ByVal value As Double, ByVal pvt_id As String, ByVal RowRelations As String, ByRef cmd As OleDbCommand, ByVal drillDown As String)
         Dim mode As String = ""
@@ -301,6 +311,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
