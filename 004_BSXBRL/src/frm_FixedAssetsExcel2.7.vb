@@ -352,5 +352,7 @@ Partial Public Class frm_FixedAssetsExcel2
             Call ShowDBError(ex)
         End Try
 
+        Return errormsg
+
     End Function
 End Class
