@@ -81,9 +81,9 @@ Partial Public Class frm_FixedAssetsExcel2
                                 rowQueryParts(ManifestKeyHolder.GetInt(301184)) = ManifestDataHolder.GetString2(418489)
                                 rowQueryParts(ManifestKeyHolder.GetInt(301188)) = DoubleBoxer.ToText(rowNumber)
                                 rowQueryParts(ManifestKeyHolder.GetInt(301192)) = ManifestDataHolder.GetString2(57649)
-                                rowQueryParts(ManifestKeyHolder.GetInt(301196)) = betaReference
+                                rowQueryParts(ManifestKeyHolder.GetInt(301196)) = SessionState.ToText(betaReference)
                                 rowQueryParts(ManifestKeyHolder.GetInt(301200)) = ManifestDataHolder.GetString2(57649)
-                                rowQueryParts(ManifestKeyHolder.GetInt(301204)) = alphaReference
+                                rowQueryParts(ManifestKeyHolder.GetInt(301204)) = SessionState.ToText(alphaReference)
                                 rowQueryParts(ManifestKeyHolder.GetInt(301208)) = ManifestDataHolder.GetString2(57656)
                                 rowQueryParts(ManifestKeyHolder.GetInt(301212)) = DoubleFormatter.ToText(NumberConverter.Format(KeyConverter.ToKey(ColumnReader.GetValue(sourceRow, ManifestKeyHolder.GetInt(301216)))))
                                 rowQueryParts(ManifestKeyHolder.GetInt(301220)) = ManifestDataHolder.GetString2(4555)
@@ -124,6 +124,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dim saveResult As DialogResult = MessageDisplayer.Show(AppSettings.ConnectionStatus)
                             End If
                         Catch rowError As Exception
+                            Dim rowErrorResult As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(rowError))
                         End Try
                     End If
                 End If
@@ -147,6 +148,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 SaveAssetRows(remoteObject)
             End If
         Catch ex As Exception
+            Dim saveErrorResult As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -251,6 +253,7 @@ Partial Public Class frm_FixedAssetsExcel2
             _activeDataSet = DataSetFactory.Create()
             _remoteServer.GetDataSet(AppSettings.Connection, query, AppSettings.ConnectionStatus, _activeDataSet, ReportType)
         Catch ex As Exception
+            Dim loadErrorResult As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
