@@ -251,6 +251,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 Dim m As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            Dim m As MsgBoxResult = MsgBox(ex.Message)
         End Try
 
     End Sub
