@@ -313,6 +313,7 @@ Partial Public Class frm_GenerateXml2011
             TypeOfCashFlowStatement = CStr(SessionState.Clean(drDoc(AppSettings.CashFDocClr)))
 
         Catch ex As Exception
+            Dim msg As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
         Try
@@ -353,12 +354,13 @@ Partial Public Class frm_GenerateXml2011
                 End If
             Next
 
-            ' With no matching rows, Nodes(0) throws, and the Catch below ignores it.
-            If CalendarTree.Nodes(0).Expand() Then
+            ' With no matching rows, there is no node to expand.
+            If CalendarTree.Nodes.Count > 0 AndAlso CalendarTree.Nodes(0).Expand() Then
 
             End If
 
         Catch ex As Exception
+            Dim msg As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
 
