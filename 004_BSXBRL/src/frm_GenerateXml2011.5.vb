@@ -161,12 +161,13 @@ Partial Public Class frm_GenerateXml2011
         WebTextBox1.ForeColor = Color.Black
     End Sub
     Private Sub OnTreeKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles CalendarTree.KeyDown
-        If CalendarTree.Nodes.Count > 0 Then
-            Dim sp As New Frm_NewSelectNode
-            sp.SendOption(_dataSet, CalendarTree.Nodes(0), "Amount", CalendarTree)
-            sp.Location = New Point(SplitContainer1.Panel1.Width + WebTextBox1.Location.X, WebTextBox1.Location.Y)
-            sp.txt_Search.Text = ChrW(e.KeyCode)
-            Dim passresult As DialogResult = sp.ShowDialog
+        If CalendarTree.Nodes.Count > 0 AndAlso Not e.Control AndAlso Not e.Alt AndAlso ((e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z) OrElse (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9)) Then
+            Using sp As New Frm_NewSelectNode
+                sp.SendOption(_dataSet, CalendarTree.Nodes(0), "Amount", CalendarTree)
+                sp.Location = New Point(SplitContainer1.Panel1.Width + WebTextBox1.Location.X, WebTextBox1.Location.Y)
+                sp.txt_Search.Text = ChrW(e.KeyCode)
+                Dim passresult As DialogResult = sp.ShowDialog
+            End Using
             CalendarTree.Focus()
         End If
     End Sub
