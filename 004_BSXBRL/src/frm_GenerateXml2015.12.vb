@@ -27,12 +27,12 @@ Partial Public Class frm_GenerateXml2015
             Dim filterValue As String = ""
             Dim formRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12650)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), filterValue, ManifestDataHolder.GetString2(12688)))
 
-            ' This loop has no Try of its own. An exception from any form row jumps to the
-            ' outer Catch and skips everything after it: the remaining form rows, the total
-            ' comparisons, the data rows and the node rows. The error rows added before the
+            ' Each form row is checked inside its own Try. A row that throws is logged, and
+            ' the loop carries on with the next row. The error rows added before the
             ' failure stay in ReportPublicTable.
             For formIndex As Integer = ManifestKeyHolder.GetInt(580960) To formRows.Length - 1 Step ManifestKeyHolder.GetInt(581356)
                 Dim formRow As DataRow = formRows(formIndex)
+                Try
                 ' The field is cleaned and turned into a string before it is compared with the
                 ' empty string, so a missing value and an empty value both send the row to the
                 ' ElseIf.
@@ -47,8 +47,8 @@ Partial Public Class frm_GenerateXml2015
                             ' leading characters dropped. The next line then cuts it at the
                             ' first position of the 12799 marker. If the key is shorter than
                             ' the offset, or the marker is missing, Substring or Cut may
-                            ' throw. That exception ends the whole method through the outer
-                            ' Catch.
+                            ' throw. That exception skips the rest of this form row through
+                            ' the per-row Catch.
                             Dim elementCode As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(580976))
                             elementCode = StringReplacer2.Cut(elementCode, ManifestKeyHolder.GetInt(580980), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
@@ -216,6 +216,10 @@ Partial Public Class frm_GenerateXml2015
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                    ErrorLogger.LogException(ex)
+                    ErrorHandler.Recover()
+                End Try
             Next
 
             ' Each total comparison has its own inner Try. A failure in one key pair, for
@@ -799,12 +803,11 @@ Partial Public Class frm_GenerateXml2015
             ' Node rows come from table 20559 filtered by 20584. There is no explicit sort,
             ' unlike the data rows.
             Dim nodeRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(20584))
-            ' Like the form-row loop, this loop has no Try of its own. One failing node row
-            ' ends the loop, and the outer Catch swallows the exception, so the remaining
-            ' nodes are never checked. The error list then looks shorter, with nothing in it
-            ' to show that checking stopped early.
+            ' Like the form-row loop, each node row is checked inside its own Try. A node
+            ' row that throws is logged, and the loop carries on with the remaining nodes.
             For nodeIndex As Integer = ManifestKeyHolder.GetInt(582332) To nodeRows.Length - 1 Step ManifestKeyHolder.GetInt(582448)
                 Dim nodeRow As DataRow = nodeRows(nodeIndex)
+                Try
                 Dim isMatch As Boolean = NullChecker.IsEqual(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(632826), ManifestKeyHolder.GetInt(582336) <> 0)
                 ' This loop has only the FooterText skip rule. When the footer equals 12435,
                 ' no node row is skipped, unlike the data-row loop, which skips on either
@@ -880,6 +883,10 @@ Partial Public Class frm_GenerateXml2015
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                    ErrorLogger.LogException(ex)
+                    ErrorHandler.Recover()
+                End Try
             Next
         Catch ex As Exception
             ' This Catch ends the method after logging and recovering. Error rows already
