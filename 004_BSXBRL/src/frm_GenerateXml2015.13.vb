@@ -363,7 +363,7 @@ Partial Public Class frm_GenerateXml2015
 
         ' The path holds positions, not keys, so after the tree changes it can lead to a different
         ' node. The tag comparison returns Nothing in that case.
-        If node.Tag(ManifestKeyHolder.GetInt(582668)) = nodeKey Then
+        If node IsNot Nothing AndAlso node.Tag(ManifestKeyHolder.GetInt(582668)) = nodeKey Then
             Return node
 
         Else
