@@ -305,6 +305,8 @@ Partial Public Class frm_GenerateXml2015
             Call ApplyLoadedDates()
             Dim v As Boolean = ComboValueReader2.ReadValue(tgv_Taxonomy)
         Catch df As Exception
+            Dim dtrsltLoad As System.Windows.Forms.DialogResult = MessageDisplayer.ShowMessage(ExceptionFormatter.FormatMessage(df))
+            Return
         End Try
         Call SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(583140), ManifestKeyHolder.GetInt(583144))
 
