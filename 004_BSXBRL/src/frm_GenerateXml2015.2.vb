@@ -58,6 +58,7 @@ Partial Public Class frm_GenerateXml2015
                 GetData()
                 BuildTreeNodes(Nothing)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End If
         ' Runs whether or not the rebuild ran or threw, so the progress display is always closed.
@@ -70,8 +71,8 @@ Partial Public Class frm_GenerateXml2015
     ''' that has a node. It records which taxonomy rows carry data. The node argument is not read.
     ''' </summary>
     Private Sub BuildTreeNodes(Optional ByVal node As AdvancedDataGridView.TreeGridNode = Nothing)
-        ' Any exception that reaches this outer Try ends the whole build quietly. Nodes already
-        ' filled stay filled, and the remaining passes are skipped.
+        ' Any exception that reaches this outer Try ends the whole build and is passed on to the
+        ' caller. Nodes already filled stay filled, and the remaining passes are skipped.
         Try
             Dim processedCodes As ArrayList = App.ListFactory.CreateStyle()
             Dim taxonomyRows As DataRow() = App.RowSelector2.Select(dt_taxonomy, App.ManifestDataHolder.GetString2(613416))
@@ -222,6 +223,7 @@ Partial Public Class frm_GenerateXml2015
                 End If
             Next
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -264,9 +266,10 @@ Partial Public Class frm_GenerateXml2015
             App.TableAdder.Add(App.DataSetAccessor.Current(ModelDataSet), table)
             App.SessionState.Prepare(ModelDataSet, "")
         Catch ex As Exception
+            Throw
         End Try
-        ' Runs outside the Try, so it runs even when loading failed and ModelDataSet is empty or
-        ' partly filled.
+        ' Runs outside the Try, and only after loading succeeded, since a failure is passed on to
+        ' the caller.
         LoadRowColumnSettings()
     End Sub
 
