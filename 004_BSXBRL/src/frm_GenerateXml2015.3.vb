@@ -143,17 +143,17 @@ Partial Public Class frm_GenerateXml2015
                 Return False
 
 
-            ElseIf dte_OEnd.Checked And DateToNumber(dte_PStart.Value) > DateToNumber(dte_OEnd.Value) = True Then
+            ElseIf dte_OEnd.Checked And DateToNumber(dte_PStart.Value) <= DateToNumber(dte_OEnd.Value) Then
 
                 Dim DialogResult = MessageBox.Show("Previous Year Start Date can not be less than Others Year End Date.", BSValidateReportCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 dte_OEnd.Focus()
                 Return False
 
 
-            ElseIf (DateToNumber(dte_CStart.Value) > DateToNumber(dte_PEnd.Value) = True And dte_PMeetng.Checked = True) Then
+            ElseIf (DateToNumber(dte_CStart.Value) <= DateToNumber(dte_PEnd.Value) And dte_PMeetng.Checked = True) Then
 
-                ' This fails when the current start falls after the previous end, but only if a
-                ' previous meeting date is checked. Focus goes to the meeting picker.
+                ' This fails when the current start does not fall after the previous end, but only
+                ' if a previous meeting date is checked. Focus goes to the meeting picker.
                 Dim DialogResult = MessageBox.Show("Current year start date can not be less than Previous Year Meeting Date .", BSValidateReportCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 dte_PMeetng.Focus()
                 Return False
@@ -197,7 +197,7 @@ Partial Public Class frm_GenerateXml2015
 
                 Dim addedNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
 
-                Dim rootNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Item(0)
+                Dim rootNode As AdvancedDataGridView.TreeGridNode = addedNode
 
                 Dim treeNode As New TreeNode
 
