@@ -29,7 +29,7 @@ Partial Public Class frm_GenerateXml2015
                     ' A row whose statement is "4022" is added whatever the other tests give.
                     If Not (CDec(drChild("ispure")) = 1 Or (NatureOfReport = "Financial Statements of Companies (other than Banking Companies)" And CDec(drChild("rik")) = 0) Or _columnList.Count = 0) And (WebCombo1.SelectedIndex = 1 Or drChild("srno") = "12013") Or drChild("statement") = "4022" Then
                         Dim nn As AdvancedDataGridView.TreeGridNode
-                        nn = trg.Nodes.Add("")
+                        nn = trg.Nodes.Add(CStr(drChild("refNo")))
                         Dim trgChild As AdvancedDataGridView.TreeGridNode = trg.Nodes(trg.Nodes.Count - 1)
 
                         Dim html As String = CStr(drChild("Tag"))
@@ -79,6 +79,9 @@ Partial Public Class frm_GenerateXml2015
                 End Try
             Next
         Catch ex As Exception
+            ' LoadTaxonomyTree and the per-child Catch above both drop exceptions, so a failed
+            ' child selection is shown here rather than leaving this subtree silently missing.
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
