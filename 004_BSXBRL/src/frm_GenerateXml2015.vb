@@ -624,7 +624,7 @@ Partial Public Class frm_GenerateXml2015
         '
         Me.dte_CStart.Checked = False
         Me.dte_CStart.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.dte_CStart.Location = New System.Drawing.Point(161, 196)
+        Me.dte_CStart.Location = New System.Drawing.Point(161, 134)
         Me.dte_CStart.Name = "dte_CStart"
         Me.dte_CStart.ShowCheckBox = True
         Me.dte_CStart.Size = New System.Drawing.Size(100, 20)
