@@ -402,11 +402,10 @@ Partial Public Class frm_GenerateXml2017
                         End If
                     End If
                 Next
-                ' The cell is written here, before the key check below, so the value lands in
-                ' whatever node the path reached even when the function then returns Nothing. When
-                ' either argument equals the value from ManifestDataHolder.GetString2(372322),
-                ' nothing is written.
-                If cnt_prev <> ManifestDataHolder.GetString2(372322) And cnt_current <> ManifestDataHolder.GetString2(372322) Then
+                ' The cell is written only when the node the path reached carries kytoFind as its
+                ' key tag. When either argument equals the value from
+                ' ManifestDataHolder.GetString2(372322), nothing is written.
+                If cnt_prev <> ManifestDataHolder.GetString2(372322) And cnt_current <> ManifestDataHolder.GetString2(372322) AndAlso ndParent.Tag(ManifestKeyHolder.GetInt(555052)) = kytoFind Then
                     ' cnt_prev selects the target cell. The normalized date format writes one cell
                     ' and the normalized number format writes another. Any other value writes
                     ' nothing.
@@ -420,7 +419,7 @@ Partial Public Class frm_GenerateXml2017
             End Try
             ' A node is returned only when its key tag equals kytoFind, so a path that leads to a
             ' different node yields Nothing.
-            If ndParent.Tag(ManifestKeyHolder.GetInt(555052)) = kytoFind Then
+            If ndParent IsNot Nothing AndAlso ndParent.Tag(ManifestKeyHolder.GetInt(555052)) = kytoFind Then
                 nd = ndParent
             Else
                 nd = Nothing
