@@ -367,7 +367,7 @@ Partial Public Class frm_GenerateXml2017
                 AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555620)))
                 ' The grid is scrolled so the selected row shows a fixed number of rows below the
                 ' top instead of at the very top.
-                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555624))) - AppHelpers.EnumLookup.GetInt(555628))
+                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555624))) - AppHelpers.EnumLookup.GetInt(555628)))
             End If
         End If
     End Sub
