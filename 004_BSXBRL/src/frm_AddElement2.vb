@@ -223,16 +223,16 @@ Public Class frm_AddElement2
                 trndnd.Tag = New ArrayList()
                 trndnd.Tag.Add(dt.Compute("Max([" + dt.Columns(0).ColumnName + "])", ""))
                 trndnd.Tag.Add(trvw.FullPath(trndnd, ""))
-                If Trim(SessionState.Clean(Me.cmb_DataType.SelectedText)).Trim() = "monetary" Then
+                If Trim(SessionState.Clean(Me.cmb_DataType.Text)).Trim() = "monetary" Then
                     trndnd.Tag.Add("2")
-                ElseIf Trim(SessionState.Clean(Me.cmb_DataType.SelectedText)).Trim() = "decimal" Then
+                ElseIf Trim(SessionState.Clean(Me.cmb_DataType.Text)).Trim() = "decimal" Then
                     trndnd.Tag.Add("1")
                 Else
-                    trndnd.Tag.Add(Me.cmb_DataType.SelectedText)
+                    trndnd.Tag.Add(Me.cmb_DataType.Text)
                 End If
 
                 ' Cells 1 through 6 are coloured, so the grid row must have at least seven cells.
-                If Me.cmb_DataType.SelectedText.Trim().Contains("Dollar") Then
+                If Me.cmb_DataType.Text.Trim().Contains("Dollar") Then
                     trndnd.DefaultCellStyle.ForeColor = System.Drawing.Color.Black
                     trndnd.Cells.Item(1).Style.ForeColor = System.Drawing.Color.Black
                     trndnd.Cells.Item(2).Style.ForeColor = System.Drawing.Color.Black
