@@ -52,7 +52,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(52592)) = AppHelpers.ManifestDataHolder.GetString2(46066)
                             parts(AppHelpers.EnumLookup.GetInt(52596)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52600)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(52604)) = AppHelpers.DoubleFormatter.Format(amount)
+                            parts(AppHelpers.EnumLookup.GetInt(52604)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52608)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
@@ -94,7 +94,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(52656)) = AppHelpers.ManifestDataHolder.GetString2(46273)
                             parts(AppHelpers.EnumLookup.GetInt(52660)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52664)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(52668)) = AppHelpers.DoubleFormatter.Format(amount)
+                            parts(AppHelpers.EnumLookup.GetInt(52668)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52672)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
@@ -134,7 +134,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(52732)) = AppHelpers.ManifestDataHolder.GetString2(46066)
                             parts(AppHelpers.EnumLookup.GetInt(52736)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52740)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(52744)) = AppHelpers.DoubleFormatter.Format(amount)
+                            parts(AppHelpers.EnumLookup.GetInt(52744)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52748)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
@@ -310,7 +310,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(52944)) = AppHelpers.ManifestDataHolder.GetString2(46273)
                             parts(AppHelpers.EnumLookup.GetInt(52948)) = AppHelpers.IndexFormatter.ToText(childId)
                             parts(AppHelpers.EnumLookup.GetInt(52952)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(52956)) = AppHelpers.DoubleFormatter.Format(total)
+                            parts(AppHelpers.EnumLookup.GetInt(52956)) = total.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52960)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
@@ -352,7 +352,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(53008)) = AppHelpers.ManifestDataHolder.GetString2(46066)
                             parts(AppHelpers.EnumLookup.GetInt(53012)) = AppHelpers.IndexFormatter.ToText(childId)
                             parts(AppHelpers.EnumLookup.GetInt(53016)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(53020)) = AppHelpers.DoubleFormatter.Format(total)
+                            parts(AppHelpers.EnumLookup.GetInt(53020)) = total.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(53024)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
@@ -457,7 +457,7 @@ Partial Public Class FrmfixedassetsL2015
                             parts(AppHelpers.EnumLookup.GetInt(53168)) = AppHelpers.ManifestDataHolder.GetString2(46273)
                             parts(AppHelpers.EnumLookup.GetInt(53172)) = AppHelpers.IndexFormatter.ToText(childId)
                             parts(AppHelpers.EnumLookup.GetInt(53176)) = AppHelpers.ManifestDataHolder.GetString2(43338)
-                            parts(AppHelpers.EnumLookup.GetInt(53180)) = AppHelpers.DoubleFormatter.Format(total)
+                            parts(AppHelpers.EnumLookup.GetInt(53180)) = total.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(53184)) = AppHelpers.ManifestDataHolder.GetString2(46171)
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
