@@ -232,7 +232,12 @@ Partial Public Class Frm_MultiVoucher
         ' stays open; any other mode closes it.
         If _isEditMode Then
             If MessageBox.Show("", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+                _deleteReason = ""
                 _voucherBll.deleteRecord(CStr(_recordId), _deleteReason)
+                If _deleteReason <> "" Then
+                    MessageBox.Show(_deleteReason)
+                    Return
+                End If
                 If _deleteMode = 0 Then
                     InitialFormSetting(openfile)
                     Return

@@ -123,7 +123,12 @@ Partial Public Class Frm_MultiVoucher
         If e.Control And e.KeyCode = Keys.Delete Then 'EditMode - Cancel
             If _isEditMode = True Then
                 If (MessageBox.Show(QUESTION_SHOULD_DELETE, MSGBOX_HEADING, MessageBoxButtons.YesNo, MessageBoxIcon.Question)) = Windows.Forms.DialogResult.Yes Then
+                    _deleteReason = ""
                     _voucherBll.deleteRecord(CStr(_recordId), _deleteReason)
+                    If _deleteReason <> "" Then
+                        MessageBox.Show(_deleteReason)
+                        Exit Sub
+                    End If
                     If _deleteMode = 0 Then
                         InitialFormSetting(openfile)
                     Else
