@@ -137,44 +137,44 @@ Partial Public Class ReoGridForm
                 For r2 = st_indx To en_indx
                     tben = FindColumnAddress(mylist(8), r2)
                     tcls = FindColumnAddress(mylist(10), r2)
-                Next
-                Try
-                    ' Each cell is compared with every later cell in the same row, up to the
-                    ' column named by mysel.
-                    For r1 = 0 To 25
-                        Dim myCol As String = Chr(Asc("A") + r1)
-                        If CStr(myCol) = CStr(mysel) Then
-                            Exit For
-                        End If
-                        For r3 As Integer = r1 + 1 To 25
-                            Dim nextCol As String = Chr(Asc("A") + r3)
-                            If CStr(nextCol) = CStr(mysel) Then
+                    Try
+                        ' Each cell is compared with every later cell in the same row, up to the
+                        ' column named by mysel.
+                        For r1 = 0 To 25
+                            Dim myCol As String = Chr(Asc("A") + r1)
+                            If CStr(myCol) = CStr(mysel) Then
                                 Exit For
                             End If
-                            ' Only the earlier cell is tested for being empty. An empty
-                            ' earlier cell can still match an empty later cell.
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) > 0 Then
-                                If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Data)) Then
-                                    ' The earlier cell of the pair is marked. Unlike
-                                    ' CheckDuplicateColumns, no cell is ever reset to White
-                                    ' here.
-                                    ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.Red
-                                    vRet = True
-                                    Return vRet
+                            For r3 As Integer = r1 + 1 To 25
+                                Dim nextCol As String = Chr(Asc("A") + r3)
+                                If CStr(nextCol) = CStr(mysel) Then
+                                    Exit For
                                 End If
-                            End If
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) > 0 Then
-                                If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Data)) Then
-                                    ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.Red
-                                    vRet = True
-                                    Return vRet
+                                ' Only the earlier cell is tested for being empty. An empty
+                                ' earlier cell can still match an empty later cell.
+                                If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) > 0 Then
+                                    If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Data)) Then
+                                        ' The earlier cell of the pair is marked. Unlike
+                                        ' CheckDuplicateColumns, no cell is ever reset to White
+                                        ' here.
+                                        ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Style.BackColor = Color.Red
+                                        vRet = True
+                                        Return vRet
+                                    End If
                                 End If
-                            End If
+                                If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) > 0 Then
+                                    If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Data)) Then
+                                        ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Style.BackColor = Color.Red
+                                        vRet = True
+                                        Return vRet
+                                    End If
+                                End If
+                            Next
                         Next
-                    Next
-                Catch ex As Exception
-                    MessageBox.Show("Error in " & ex.Message)
-                End Try
+                    Catch ex As Exception
+                        MessageBox.Show("Error in " & ex.Message)
+                    End Try
+                Next
             Else
                 ben = FindCellAddressByText(mylist(8))
                 cls = FindCellAddressByText(mylist(10))
@@ -232,42 +232,42 @@ Partial Public Class ReoGridForm
                 For r2 = st_indx To en_indx
                     tben = FindColumnAddress(mylist(8), r2)
                     tcls = FindColumnAddress(mylist(10), r2)
-                Next
-                Try
-                    For r1 = 0 To 25
-                        Dim myCol As String = Chr(Asc("A") + r1)
-                        If CStr(myCol) = CStr(mysel) Then
-                            Exit For
-                        End If
-                        For r3 As Integer = r1 + 1 To 25
-                            Dim nextCol As String = Chr(Asc("A") + r3)
-                            If CStr(nextCol) = CStr(mysel) Then
+                    Try
+                        For r1 = 0 To 25
+                            Dim myCol As String = Chr(Asc("A") + r1)
+                            If CStr(myCol) = CStr(mysel) Then
                                 Exit For
                             End If
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) > 0 Then
-                                If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Data)) Then
-                                    ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Style.BackColor = Color.Red
-                                    vRet = True
-                                    Return vRet
+                            For r3 As Integer = r1 + 1 To 25
+                                Dim nextCol As String = Chr(Asc("A") + r3)
+                                If CStr(nextCol) = CStr(mysel) Then
+                                    Exit For
                                 End If
-                                ' This overwrites any red left on the cell by other checks,
-                                ' including one set by ValidateAndFillColumns for non-numeric
-                                ' text.
-                                ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Style.BackColor = Color.White
-                            End If
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) > 0 Then
-                                If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Data)) Then
-                                    ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Style.BackColor = Color.Red
-                                    vRet = True
-                                    Return vRet
+                                If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) > 0 Then
+                                    If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tben).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Data)) Then
+                                        ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Style.BackColor = Color.Red
+                                        vRet = True
+                                        Return vRet
+                                    End If
+                                    ' This overwrites any red left on the cell by other checks,
+                                    ' including one set by ValidateAndFillColumns for non-numeric
+                                    ' text.
+                                    ReoGridControl1.CurrentWorksheet.Cells(nextCol & tben).Style.BackColor = Color.White
                                 End If
-                                ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Style.BackColor = Color.White
-                            End If
+                                If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) > 0 Then
+                                    If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(myCol & tcls).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Data)) Then
+                                        ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Style.BackColor = Color.Red
+                                        vRet = True
+                                        Return vRet
+                                    End If
+                                    ReoGridControl1.CurrentWorksheet.Cells(nextCol & tcls).Style.BackColor = Color.White
+                                End If
+                            Next
                         Next
-                    Next
-                Catch ex As Exception
-                    MessageBox.Show("Error in " & ex.Message)
-                End Try
+                    Catch ex As Exception
+                        MessageBox.Show("Error in " & ex.Message)
+                    End Try
+                Next
             Else
                 ben = FindCellAddressByText(mylist(8))
                 cls = FindCellAddressByText(mylist(10))
