@@ -191,7 +191,7 @@ Partial Public Class ReoGridForm
                                     Return vRet
                                 End If
                             End If
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Data)) > 0 Then
+                            If cls <> "" AndAlso Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Data)) > 0 Then
                                 If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r1).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Data)) Then
                                     ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Style.BackColor = Color.Red
                                     vRet = True
@@ -276,7 +276,7 @@ Partial Public Class ReoGridForm
                         For r2 As Integer = r1 + 1 To 45
                             ' Here only the earlier row is tested for being empty. A blank
                             ' later row then compares unequal and is reset to White.
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r1).Data)) > 0 Then
+                            If ben <> "" AndAlso Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r1).Data)) > 0 Then
                                 If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r1).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Data)) Then
                                     ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Style.BackColor = Color.Red
                                     vRet = True
@@ -287,7 +287,7 @@ Partial Public Class ReoGridForm
                                 ' not survive this scan.
                                 ReoGridControl1.CurrentWorksheet.Cells(ben & r2).Style.BackColor = Color.White
                             End If
-                            If Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r1).Data)) > 0 Then
+                            If cls <> "" AndAlso Len(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r1).Data)) > 0 Then
                                 If Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r1).Data)) = Trim(CStr(ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Data)) Then
                                     ReoGridControl1.CurrentWorksheet.Cells(cls & r2).Style.BackColor = Color.Red
                                     vRet = True
