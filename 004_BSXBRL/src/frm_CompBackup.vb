@@ -764,6 +764,7 @@ Public Class frm_CompBackup
                     Catch ex As Exception
                         AppSettings.WaitForm.Close()
                         Dim Res As DialogResult = MessageBox.Show(Trim(ex.Message))
+                        Exit Sub
                     End Try
                     Dim zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(AppPaths2.GetDataPath() & ManifestDataHolder.GetString2(285320))
                     ' Extraction goes through ExtractZipInto, so entries that resolve outside the
