@@ -94,7 +94,7 @@ Public Class frm_CreateAccount
     End Sub
     Private Function CheckAccount(Str As String) As Boolean
         ' Matches only against dt, so only the loaded year's rows count as duplicates.
-        If dt.Select("Account_Name like '" & App.SessionState.ToStr(Str) & "'").Length > 0 Then
+        If dt.Select("Account_Name like '" & App.SessionState.ToLikeStr(Str) & "'").Length > 0 Then
             Return True
         Else
             Return False
