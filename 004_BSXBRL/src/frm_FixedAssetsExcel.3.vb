@@ -93,7 +93,7 @@ Partial Public Class frm_FixedAssetsExcel
 
             ' Uses the same statement pieces as the first update, but with row dscount and the sum
             ' dabal + dareb.
-            dsql = GetString2(43233) & dscount & GetString2(43338) & (dabal + dareb) & GetString2(43345)
+            dsql = GetString2(43233) & dscount & GetString2(43338) & (dabal + dareb).ToString(System.Globalization.CultureInfo.InvariantCulture) & GetString2(43345)
 
 
             If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, dsql, AppSettings.LastMessage, Nothing) = GetInt(285808) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
@@ -102,7 +102,7 @@ Partial Public Class frm_FixedAssetsExcel
 
             ' The same sum dabal + dareb is written again, to row dsbal, with a different leading
             ' statement piece.
-            dsql = GetString2(43348) & dsbal & GetString2(43338) & (dabal + dareb) & GetString2(43345)
+            dsql = GetString2(43348) & dsbal & GetString2(43338) & (dabal + dareb).ToString(System.Globalization.CultureInfo.InvariantCulture) & GetString2(43345)
 
 
             If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, dsql, AppSettings.LastMessage, Nothing) = GetInt(285848) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
@@ -111,7 +111,7 @@ Partial Public Class frm_FixedAssetsExcel
 
             ' The template-derived sum for row dscount, using the same leading piece as the
             ' previous update.
-            dsql = GetString2(43348) & dscount & GetString2(43338) & (draddinv + dashort) & GetString2(43345)
+            dsql = GetString2(43348) & dscount & GetString2(43338) & (draddinv + dashort).ToString(System.Globalization.CultureInfo.InvariantCulture) & GetString2(43345)
 
 
             If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, dsql, AppSettings.LastMessage, Nothing) = GetInt(285888) And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
