@@ -170,7 +170,7 @@ Partial Public Class frm_FixedAssetsExcel
 
     ''' <summary>
     ''' Writes captions and styling for ExcelObj. An exception skips the remaining captions and all
-    ''' styling without a message.
+    ''' styling and shows the exception message.
     ''' </summary>
     Private Sub WriteSheetHeaders()
         Try
@@ -201,7 +201,7 @@ Partial Public Class frm_FixedAssetsExcel
             ExcelObj.ActiveSheet.Range(GetString2(43747), GetString2(414564)).Borders.Color = RGB(GetInt(286128), GetInt(286132), GetInt(286136))
             ExcelObj.ActiveSheet.Range(GetString2(43747), GetString2(414564)).Cells.VerticalAlignment = CType(GetInt(286140), OWC11.XlVAlign)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
