@@ -55,7 +55,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(286880)) = ManifestDataHolder.GetString2(46066)
                             sParts(ManifestKeyHolder.GetInt(286884)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(286888)) = ManifestDataHolder.GetString2(43338)
-                            sParts(ManifestKeyHolder.GetInt(286892)) = DoubleFormatter.ToText(dAmount)
+                            sParts(ManifestKeyHolder.GetInt(286892)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286896)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286900), ManifestKeyHolder.GetInt(286904) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286908) <> 0) = ManifestKeyHolder.GetInt(286912))) Then
@@ -79,7 +79,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(286952)) = ManifestDataHolder.GetString2(46273)
                             sParts(ManifestKeyHolder.GetInt(286956)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(286960)) = ManifestDataHolder.GetString2(43338)
-                            sParts(ManifestKeyHolder.GetInt(286964)) = DoubleFormatter.ToText(dAmount)
+                            sParts(ManifestKeyHolder.GetInt(286964)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286968)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286972), ManifestKeyHolder.GetInt(286976) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286980) <> 0) = ManifestKeyHolder.GetInt(286984))) Then
@@ -105,7 +105,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(287044)) = ManifestDataHolder.GetString2(46066)
                             sParts(ManifestKeyHolder.GetInt(287048)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(287052)) = ManifestDataHolder.GetString2(43338)
-                            sParts(ManifestKeyHolder.GetInt(287056)) = DoubleFormatter.ToText(dAmount)
+                            sParts(ManifestKeyHolder.GetInt(287056)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(287060)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287064), ManifestKeyHolder.GetInt(287068) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287072) <> 0) = ManifestKeyHolder.GetInt(287076))) Then
@@ -240,7 +240,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 sParts(ManifestKeyHolder.GetInt(287252)) = ManifestDataHolder.GetString2(46273)
                                 sParts(ManifestKeyHolder.GetInt(287256)) = IndexFormatter.ToText(iPeriod)
                                 sParts(ManifestKeyHolder.GetInt(287260)) = ManifestDataHolder.GetString2(43338)
-                                sParts(ManifestKeyHolder.GetInt(287264)) = DoubleFormatter.ToText(dClosingSum)
+                                sParts(ManifestKeyHolder.GetInt(287264)) = dClosingSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                                 sParts(ManifestKeyHolder.GetInt(287268)) = ManifestDataHolder.GetString2(46171)
                                 sSql = ArrayJoiner.JoinValues(sParts)
                                 If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287272), ManifestKeyHolder.GetInt(287276) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287280) <> 0) = ManifestKeyHolder.GetInt(287284))) Then
@@ -263,7 +263,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 sParts(ManifestKeyHolder.GetInt(287316)) = ManifestDataHolder.GetString2(46066)
                                 sParts(ManifestKeyHolder.GetInt(287320)) = IndexFormatter.ToText(iPeriod)
                                 sParts(ManifestKeyHolder.GetInt(287324)) = ManifestDataHolder.GetString2(43338)
-                                sParts(ManifestKeyHolder.GetInt(287328)) = DoubleFormatter.ToText(dClosingSum)
+                                sParts(ManifestKeyHolder.GetInt(287328)) = dClosingSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                                 sParts(ManifestKeyHolder.GetInt(287332)) = ManifestDataHolder.GetString2(46171)
                                 sSql = ArrayJoiner.JoinValues(sParts)
                                 If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287336), ManifestKeyHolder.GetInt(287340) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287344) <> 0) = ManifestKeyHolder.GetInt(287348))) Then
@@ -351,7 +351,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(287472)) = ManifestDataHolder.GetString2(46273)
                             sParts(ManifestKeyHolder.GetInt(287476)) = IndexFormatter.ToText(iPeriod)
                             sParts(ManifestKeyHolder.GetInt(287480)) = ManifestDataHolder.GetString2(43338)
-                            sParts(ManifestKeyHolder.GetInt(287484)) = DoubleFormatter.ToText(dOpeningSum)
+                            sParts(ManifestKeyHolder.GetInt(287484)) = dOpeningSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(287488)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287492), ManifestKeyHolder.GetInt(287496) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287500) <> 0) = ManifestKeyHolder.GetInt(287504))) Then
