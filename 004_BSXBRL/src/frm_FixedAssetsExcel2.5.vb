@@ -113,7 +113,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
                             End If
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(296828))
-                            strsqlco = ManifestDataHolder.GetString2(46273) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & CStr(Value) & ManifestDataHolder.GetString2(46171)
+                            strsqlco = ManifestDataHolder.GetString2(46273) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & Value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, strsqlco, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
                             End If
@@ -130,7 +130,7 @@ Partial Public Class frm_FixedAssetsExcel2
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, strsqlco, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
                             End If
-                            strsqlco = ManifestDataHolder.GetString2(46066) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & CStr(Value) & ManifestDataHolder.GetString2(46171)
+                            strsqlco = ManifestDataHolder.GetString2(46066) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & Value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(296932))
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, strsqlco, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
