@@ -79,7 +79,7 @@ Partial Public Class frm_FixedAssetsExcel2
                             ' The connection is set up again before every remote call in this
                             ' method. Keep that pairing when adding or moving calls.
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(297116))
-                            sql = ManifestDataHolder.GetString2(46273) & CStr(childId) & ManifestDataHolder.GetString2(43338) & CStr(amountSum) & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46273) & CStr(childId) & ManifestDataHolder.GetString2(43338) & amountSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297144) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
@@ -100,7 +100,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(297180))
-                            sql = ManifestDataHolder.GetString2(46066) & CStr(childId) & ManifestDataHolder.GetString2(43338) & CStr(amountSum) & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46066) & CStr(childId) & ManifestDataHolder.GetString2(43338) & amountSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297208) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
@@ -159,7 +159,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(297340))
-                            sql = ManifestDataHolder.GetString2(46273) & CStr(childId) & ManifestDataHolder.GetString2(43338) & CStr(amountSum) & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46273) & CStr(childId) & ManifestDataHolder.GetString2(43338) & amountSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297368) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
@@ -273,7 +273,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(297580))
-                            sql = ManifestDataHolder.GetString2(46273) & CStr(CDbl(irw(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & CStr(value) & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46273) & CStr(CDbl(irw(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297608) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
@@ -290,7 +290,7 @@ Partial Public Class frm_FixedAssetsExcel2
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297644) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
                             End If
-                            sql = ManifestDataHolder.GetString2(46273) & CStr(CDbl(irw(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & CStr(value) & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46273) & CStr(CDbl(irw(ManifestDataHolder.GetString2(26016)))) & ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & ManifestDataHolder.GetString2(46171)
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(297684))
                             If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) = EnumLookup.GetInt(297688) And CStr(AppSettings.ConnectionStatus) = "") Then
                                 Dialog.check_error(AppSettings.ConnectionStatus)
