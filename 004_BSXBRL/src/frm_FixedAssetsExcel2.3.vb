@@ -11,8 +11,8 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub SaveAssetRows()
         ' Every read and write below sits in one Try. An exception at any step skips all
-        ' remaining steps without a message, and statements already sent to the server stay
-        ' applied.
+        ' remaining steps and is shown to the user, and statements already sent to the server
+        ' stay applied.
         Try
             ' All six ids and keys come from the same column name, each from a row selected
             ' out of a different table and filter. The text is parsed, rounded and then passed
@@ -184,6 +184,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' statement.
             _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing)
         Catch ex As Exception
+            SessionState.ShowError(ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
