@@ -411,12 +411,12 @@ Partial Public Class frm_GenerateXml2012_14
     End Sub
 
     ''' <summary>
-    ''' Any key pressed on a non-empty tree opens the node search dialog, seeded with the character
-    ''' for that key code. When the dialog leaves IsAutoSave set, the stored template name is
-    ''' selected and scrolled into view.
+    ''' A letter or digit key pressed without Ctrl or Alt on a non-empty tree opens the node search
+    ''' dialog, seeded with that character; other keys keep their tree use. When the dialog leaves
+    ''' IsAutoSave set, the stored template name is selected and scrolled into view.
     ''' </summary>
     Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
-        If tgv_Taxonomy.Nodes.Count > App.ManifestKeyHolder.GetInt(593404) Then
+        If tgv_Taxonomy.Nodes.Count > App.ManifestKeyHolder.GetInt(593404) AndAlso Not e.Control AndAlso Not e.Alt AndAlso ((e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z) OrElse (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9)) Then
 
             Dim pf As New Frm_NewSelectNodeNew
             pf.SendOption(ModelDataSet, App.CharToString.abmp(App.CharConverter.yyr(CInt(App.KeyCodeReader.aalj(e)))), dt_taxonomy)
