@@ -398,7 +398,7 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub HandleTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
-        If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(569876) Then
+        If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(569876) AndAlso Not e.Control AndAlso Not e.Alt AndAlso ((e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z) OrElse (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9)) Then
             Dim frm As New Frm_NewSelectNodeNew
             ' The key code is converted straight to a character. Pressing A seeds the search with
             ' "A" whether or not Shift is held.
