@@ -346,9 +346,10 @@ Partial Public Class frm_GenerateXml2015
                     End If
                 End If
             Next
-            ' The node is written only when neither argument equals the sentinel compared here.
+            ' The node is written only when neither argument equals the sentinel compared here,
+            ' and only when the node reached carries nodeKey, so a stale path writes nothing.
             ' Calls that only look up a node leave its cells unchanged.
-            If (contextType <> ManifestDataHolder.GetString2(372322)) And (cellValue <> ManifestDataHolder.GetString2(372322)) Then
+            If (contextType <> ManifestDataHolder.GetString2(372322)) And (cellValue <> ManifestDataHolder.GetString2(372322)) AndAlso node.Tag(ManifestKeyHolder.GetInt(582668)) = nodeKey Then
 
                 ' The context marker chooses the cell: one column for current-period values and
                 ' another for previous-period values. Any other marker writes nothing.

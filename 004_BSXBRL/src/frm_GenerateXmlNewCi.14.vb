@@ -401,9 +401,10 @@ Partial Public Class frm_GenerateXmlNewCi
                         End If
                     End If
                 Next
-                ' The write happens only when neither optional argument equals the sentinel.
-                ' Markers other than Original and Current write nothing.
-                If contextType <> ManifestDataHolder.GetString2(372322) And cellValue <> ManifestDataHolder.GetString2(372322) Then
+                ' The write happens only when neither optional argument equals the sentinel and
+                ' the row reached carries key, so a stale path writes nothing. Markers other than
+                ' Original and Current write nothing.
+                If contextType <> ManifestDataHolder.GetString2(372322) And cellValue <> ManifestDataHolder.GetString2(372322) AndAlso NodeAccessor.GetCells(currentNode)(EnumLookup.GetInt(569288)) = key Then
                     If contextType = CStr(AppSettings.Original) Then
                         currentNode.Cells(EnumLookup.GetInt(569268)).Value = SessionState.Clean(cellValue)
                     ElseIf contextType = CStr(AppSettings.Current) Then
@@ -412,8 +413,8 @@ Partial Public Class frm_GenerateXmlNewCi
                 End If
             Catch ex As Exception
             End Try
-            ' This key check runs after any write above. A path that now leads to a different row
-            ' still receives the value, even though Nothing is returned.
+            ' A path that now leads to a different row returns Nothing; the write above made the
+            ' same check, so that row is left unchanged.
             Dim nodeCells As Object = NodeAccessor.GetCells(currentNode)
             If nodeCells(EnumLookup.GetInt(569288)) = key Then
                 foundNode = currentNode
