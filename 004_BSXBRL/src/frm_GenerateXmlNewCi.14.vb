@@ -415,8 +415,7 @@ Partial Public Class frm_GenerateXmlNewCi
             End Try
             ' A path that now leads to a different row returns Nothing; the write above made the
             ' same check, so that row is left unchanged.
-            Dim nodeCells As Object = NodeAccessor.GetCells(currentNode)
-            If nodeCells(EnumLookup.GetInt(569288)) = key Then
+            If currentNode IsNot Nothing AndAlso NodeAccessor.GetCells(currentNode)(EnumLookup.GetInt(569288)) = key Then
                 foundNode = currentNode
             Else
                 foundNode = Nothing
