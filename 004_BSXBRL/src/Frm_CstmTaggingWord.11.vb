@@ -197,7 +197,7 @@ Partial Public Class Frm_CstmTaggingWord
             End If
             If ShowMsg = True Then
                 tgv_Taxonomy.CurrentCell = _Node.Cells(0)
-                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = _Node.Cells(0).RowIndex - 1
+                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = Math.Max(0, _Node.Cells(0).RowIndex - 1)
             End If
         End If
         Dim ret1 As Boolean = tgv_Taxonomy.Focus

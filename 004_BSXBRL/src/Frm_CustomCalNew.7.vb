@@ -149,7 +149,7 @@ Partial Public Class Frm_CustomCalNew
                 TreeNodeValueSetter.SetCurrentCell(tgv_taxonomy, nd_CurSelne.Cells(EnumLookup.GetInt(439312)))
                 ' Scrolls so the matched node sits a fixed number of rows below the top of the
                 ' view instead of at the edge.
-                SingletonHolder057.SetFirstDisplayedRow(tgv_taxonomy, SharedInstance05.GetIndex(nd_CurSelne.Cells(EnumLookup.GetInt(439316))) - EnumLookup.GetInt(439320))
+                SingletonHolder057.SetFirstDisplayedRow(tgv_taxonomy, Math.Max(0, SharedInstance05.GetIndex(nd_CurSelne.Cells(EnumLookup.GetInt(439316))) - EnumLookup.GetInt(439320)))
             End If
         End If
     End Sub

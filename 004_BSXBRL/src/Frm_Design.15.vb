@@ -343,7 +343,7 @@ Partial Public Class Frm_Design
             End If
             If selectRow Then
                 TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456892)))
-                SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, SharedInstance05.GetRowIndex(CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456896))) - ManifestKeyHolder.GetInt(456900))
+                SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, SharedInstance05.GetRowIndex(CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456896))) - ManifestKeyHolder.GetInt(456900)))
             End If
         End If
     End Sub

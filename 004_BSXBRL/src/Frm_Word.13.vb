@@ -368,7 +368,7 @@ Partial Public Class Frm_Word
             If isSelected = True Then
                 AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378576)))
                 ' Scrolls so the selected row sits a fixed number of rows below the top.
-                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378580))) - AppHelpers.EnumLookup.GetInt(378584))
+                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378580))) - AppHelpers.EnumLookup.GetInt(378584)))
             End If
         End If
 

@@ -203,7 +203,7 @@ Partial Public Class frm_GenerateXml2015
             End If
             If IsDirectChild Then
                 tgv_Taxonomy.CurrentCell = node.Cells.Item(4)
-                SingletonHolder057.SetScrollRow(tgv_Taxonomy, SharedInstance05.GetRowIndex(node.Cells.Item(ManifestKeyHolder.GetInt(583056))) - ManifestKeyHolder.GetInt(583060))
+                SingletonHolder057.SetScrollRow(tgv_Taxonomy, Math.Max(0, SharedInstance05.GetRowIndex(node.Cells.Item(ManifestKeyHolder.GetInt(583056))) - ManifestKeyHolder.GetInt(583060)))
             End If
         End If
     End Sub

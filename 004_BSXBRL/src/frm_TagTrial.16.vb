@@ -270,7 +270,7 @@ Partial Public Class frm_TagTrial
             If SelectNode Then
                 tgv_Taxonomy.CurrentCell = tn.Cells(0)
                 ' Scrolls so that three rows above the selected node stay visible.
-                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = tn.Cells(0).RowIndex - 3
+                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = Math.Max(0, tn.Cells(0).RowIndex - 3)
             End If
         End If
     End Sub

@@ -198,7 +198,7 @@ Partial Public Class frm_cstmTagging
             End If
             If selectCell Then
                 tgv_Taxonomy.CurrentCell = node.Cells(ManifestKeyHolder.GetInt(269924))
-                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = node.Cells(ManifestKeyHolder.GetInt(269928)).RowIndex - ManifestKeyHolder.GetInt(269932)
+                tgv_Taxonomy.FirstDisplayedScrollingRowIndex = Math.Max(0, node.Cells(ManifestKeyHolder.GetInt(269928)).RowIndex - ManifestKeyHolder.GetInt(269932))
             End If
         End If
     End Sub
