@@ -334,7 +334,7 @@ Partial Public Class frm_GenerateXml2017
             Try
                 OutputBuilder = New System.Text.StringBuilder
                 Dim mainnode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
-                Dim oNewNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(C_TREE_ONE_ZERO)
+                Dim oNewNode As AdvancedDataGridView.TreeGridNode = mainnode
                 Dim node As TreeNode = New TreeNode()
 
                 oNewNode.Tag = New ArrayList

@@ -361,7 +361,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 PathBuilder = New System.Text.StringBuilder()
 
                 Dim tgn_Level_one As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
-                Dim tn_1 As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Item(0)
+                Dim tn_1 As AdvancedDataGridView.TreeGridNode = tgn_Level_one
                 Dim tn As New System.Windows.Forms.TreeNode()
 
                 tn_1.Tag = New ArrayList()
