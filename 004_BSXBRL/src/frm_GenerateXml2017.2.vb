@@ -27,7 +27,7 @@ Partial Public Class frm_GenerateXml2017
 
     Public Sub SyncData()
         If SaveFlag Then
-            ' Any exception from these steps is discarded, so the status still resets and SaveFlag
+            ' Any exception from these steps is shown, and the status still resets and SaveFlag
             ' is still cleared below; a failed rebuild is not retried on the next call.
             Try
                 DisplayStatus(Status10, _taxonomyfilename & " 1 of " & DTHelper.CountRowsInTable(dt_taxonomy))
@@ -36,6 +36,7 @@ Partial Public Class frm_GenerateXml2017
                 GetData()
                 ProcessNode(Nothing)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End If
         DisplayStatus(Status10, _taxonomyfilename)

@@ -47,6 +47,7 @@ Partial Class frm_GenerateXmlNewCi
                 GetData()
                 LoadTaxonomyNode(Nothing)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End If
         ' Sits outside the If and the Try, so progress ends on every call, including when nothing
