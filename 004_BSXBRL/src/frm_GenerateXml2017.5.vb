@@ -8,8 +8,8 @@ Partial Public Class frm_GenerateXml2017
     ''' </summary>
     Private Sub AddTaxonomyNodes(ByVal p_dr As DataRow, ByVal p_Node As AdvancedDataGridView.TreeGridNode, ByVal dt_Taxonomy As DataTable, Optional ByVal p_abstract As String = "", Optional ByVal strScreenId As Integer = 0)
 
-        ' Any failure in the selection or in the loop ends this whole level silently, with no
-        ' error shown.
+        ' A failure in the selection ends this whole level and is shown; the loop below
+        ' catches a failing row on its own.
         Try
 
             Dim list_tableParent As DataRow()
@@ -466,6 +466,7 @@ Partial Public Class frm_GenerateXml2017
 
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -6,7 +6,7 @@ Partial Public Class frm_GenerateXmlNewCi
     ''' <summary>
     ''' Adds one grid node per child row of parentRow, fills its cells, and appends a summary
     ''' row to dt_taxonomy. It then recurses depth-first into that row's children before moving
-    ''' to the next sibling. Exceptions are caught and discarded at every level.
+    ''' to the next sibling. A failing row is caught and discarded; a failed selection is shown.
     ''' </summary>
     Private Sub AddTaxonomyNodes(parentRow As DataRow, parentNode As AdvancedDataGridView.TreeGridNode, sourceTable As DataTable, Optional filterValue As String = "", Optional parentSequence As Integer = 0)
         Dim rows As DataRow()
@@ -17,8 +17,8 @@ Partial Public Class frm_GenerateXmlNewCi
         ' hasValue is a Decimal used as a 0/1 flag and stored in the summary row. It becomes 1
         ' as soon as any amount lookup finds a row.
         Dim hasValue As Decimal = 0D
-        ' If selecting the rows throws, this whole level is silently skipped and the parent
-        ' gets no children from this call.
+        ' If selecting the rows throws, the error is shown and this whole level is skipped, so
+        ' the parent gets no children from this call.
         Try
             If App.StringComparer.CompareString(filterValue, "", ManifestKeyHolder.GetInt(559720) <> 0) = 0 Then
                 ' With no filterValue, children are selected only by the parent's value in
@@ -555,6 +555,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 End Try
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
