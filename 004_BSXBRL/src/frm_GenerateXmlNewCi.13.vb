@@ -41,6 +41,7 @@ Partial Public Class frm_GenerateXmlNewCi
             ' With a positive step, an empty selection runs no iterations.
             For rowIndex = App.ManifestKeyHolder.GetInt(567492) To sourceRows.Length - 1 Step App.ManifestKeyHolder.GetInt(567888)
                 sourceRow = sourceRows(rowIndex)
+                Try
                 ' The third argument of every CompareString call is a Boolean made from a
                 ' keyed int, and any non-zero value passes True. A non-empty field takes the
                 ' first path, and an empty one falls to the label-key dispatch below.
@@ -215,6 +216,10 @@ Partial Public Class frm_GenerateXmlNewCi
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                    App.ErrorLogger.LogException(ex)
+                    App.ErrorHandler.Recover()
+                End Try
             Next
 
             ' The paired-total checks run inside their own Try. A failure in any of them skips
@@ -787,10 +792,11 @@ Partial Public Class frm_GenerateXmlNewCi
             memberType = ""
             ' Members are selected with a fixed filter and the fixed string at 618861.
             Dim memberRows As DataRow() = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(626675), App.ManifestDataHolder.GetString2(618861))
-            ' The member pass has no Try of its own. An exception on one member ends the
-            ' remaining members and the method.
+            ' Each member is checked inside its own Try. A member that throws is logged, and
+            ' the pass carries on with the next member.
             For memberIndex As Integer = App.ManifestKeyHolder.GetInt(568860) To memberRows.Length - 1 Step App.ManifestKeyHolder.GetInt(569044)
                 Dim memberRow As DataRow = memberRows(memberIndex)
+                Try
                 Dim isMatch As Boolean = App.NullChecker.Check(App.RowFieldReader.GetColumnValue(memberRow, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(627111), App.ManifestKeyHolder.GetInt(568864) <> 0)
                 ' A member whose normalised field contains the marker string gets an empty
                 ' type. Every other member gets the fixed type key at 20197, so memberType can
@@ -913,6 +919,10 @@ Partial Public Class frm_GenerateXmlNewCi
                         End If
                     End If
                 End If
+                Catch ex As Exception
+                    App.ErrorLogger.LogException(ex)
+                    App.ErrorHandler.Recover()
+                End Try
             Next
         Catch ex As Exception
         End Try
