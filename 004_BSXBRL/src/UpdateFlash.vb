@@ -109,18 +109,10 @@ Public Class UpdateFlash
                 Dim sDateString As String = IO.File.ReadAllText(FileName)
                 If sDateString.Trim.ToLower = LCase("HIDE") Then
                     AppSettings.AllowSorting = False
-                    If Me.InvokeRequired Then
-                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
-                    Else
-                        Me.Visible = False
-                    End If
+                    Me.Visible = False
                 Else
                     AppSettings.AllowSorting = True
-                    If Me.InvokeRequired Then
-                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
-                    Else
-                        Me.Visible = True
-                    End If
+                    Me.Visible = True
                 End If
                 Dim img As String = Trim(sDateString.Replace("images/", Get_AppSettings_Path & "\images\"))
 
@@ -132,13 +124,9 @@ Public Class UpdateFlash
                     CreateSpeed(_Img)
                     lblSpeed.Text = GetScrollSpeed().ToString
                     TrackBar1.Value = Math.Abs(GetScrollSpeed() - 10)
-                ElseIf Me.InvokeRequired Then
-                    Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
                 Else
                     Me.Visible = False
                 End If
-            ElseIf Me.InvokeRequired Then
-                Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf UpdateFlash_Load))
             Else
                 Me.Visible = False
             End If
