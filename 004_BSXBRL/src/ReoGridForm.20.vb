@@ -28,19 +28,6 @@ Partial Public Class ReoGridForm
         Return SharedInstanceType045.ToText(text)
     End Function
 
-    Private Shared Function LabelFromCharCode(code As Integer) As String
-        Dim index As Integer = code - AscW("A"c)
-        If index < 0 Then
-            Return ChrW(code).ToString()
-        End If
-        Dim label As String = String.Empty
-        Do
-            label = ChrW(AscW("A"c) + index Mod 26) & label
-            index = index \ 26 - 1
-        Loop While index >= 0
-        Return label
-    End Function
-
     Private Function ValidateColumns() As Boolean
         Dim result As Boolean
         Dim columnName As String
@@ -77,7 +64,7 @@ Partial Public Class ReoGridForm
                     ' The column label is found by adding col to a fixed character code, and
                     ' continues past the last letter as two or more letters.
                     letter = CharConverter.ToChar(ManifestKeyHolder.GetInt(413100) + col)
-                    columnName = LabelFromCharCode(AscW(letter))
+                    columnName = If(AscW(letter) < AscW("A"c), CharToString.Convert(letter), ToColumnName(AscW(letter) - AscW("A"c) + 1))
                     If node IsNot Nothing Then
                         dataType = StringConverter2.AsString(TextNormalizer.Normalize(node.DataType))
                         ' A data type with an entry in FilterMap is checked against that list.
