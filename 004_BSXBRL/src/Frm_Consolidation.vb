@@ -279,10 +279,11 @@ Public Class Frm_Consolidation
     End Sub
 
     ''' <summary>
-    ''' Replace removes every occurrence of the literal, and input without it comes back unchanged.
+    ''' Replace removes every occurrence of the literal, and CommaCodeRemove then drops the
+    ''' thousands separators, so the callers' Val reads the whole amount.
     ''' </summary>
     Private Function GetLableIniti(ByVal NumThird As String) As String
-        Dim reslabl As String = Replace(NumThird, "IXBRModL", "")
+        Dim reslabl As String = CommaCodeRemove(Replace(NumThird, "IXBRModL", ""))
         Return reslabl
     End Function
 
@@ -408,7 +409,7 @@ Public Class Frm_Consolidation
                                 Next
                                 ' The running total reads back the displayed cell text, so it
                                 ' depends on what ChangeNumber_ wrote there.
-                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -417,7 +418,7 @@ Public Class Frm_Consolidation
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -544,7 +545,7 @@ Public Class Frm_Consolidation
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -553,7 +554,7 @@ Public Class Frm_Consolidation
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -685,7 +686,7 @@ Public Class Frm_Consolidation
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                                 StartCol = StartCol + 1
                                 nde.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -694,7 +695,7 @@ Public Class Frm_Consolidation
                                     nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                     nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -843,7 +844,7 @@ Public Class Frm_Consolidation
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                        SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                                         StartCol = StartCol + 1
                                         nde.Cells(StartCol).Value = ""
                                         For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(nde.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -852,7 +853,7 @@ Public Class Frm_Consolidation
                                             nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                             nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                         Next
-                                        SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                                        SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                                     Next
                                     If HasValue Then
                                         StartCol = StartCol + 1
@@ -969,7 +970,7 @@ Public Class Frm_Consolidation
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value))))
+                                SumPrevious += Val(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)))
                                 StartCol = StartCol + 1
                                 com.Cells(StartCol).Value = ""
                                 For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(com.Tag(0)) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -978,7 +979,7 @@ Public Class Frm_Consolidation
                                     com.Cells(StartCol).Value = ChangeNumber_(CStr(com.Cells(StartCol).Value))
                                     com.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 Next
-                                SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value))))
+                                SumCurrent += Val(GetLableIniti(SessionState.Clean(com.Cells(StartCol).Value)))
                             Next
                             If HasValue Then
                                 StartCol = StartCol + 1
@@ -1053,7 +1054,7 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumPrevious += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                            SumPrevious += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                             StartCol = StartCol + 1
                             nde.Cells(StartCol).Value = ""
                             For Each rowCur As DataRow In DTs.Select("Label_Code = '" & SessionState.ToStr(title) & "' AND Unit = '" & SessionState.ToStr(DTBCLICK) & "' AND ValueType = " & AppSettings.DefaultNumberFormat)
@@ -1062,7 +1063,7 @@ Public Class Frm_Consolidation
                                 nde.Cells(StartCol).Value = ChangeNumber_(CStr(nde.Cells(StartCol).Value))
                                 nde.Cells(StartCol).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             Next
-                            SumCurrent += Val(CommaCodeRemove(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value))))
+                            SumCurrent += Val(GetLableIniti(SessionState.Clean(nde.Cells(StartCol).Value)))
                         Next
                         If HasValue Then
                             StartCol = StartCol + 1
