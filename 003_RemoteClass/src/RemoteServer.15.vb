@@ -437,7 +437,7 @@ Partial Public Class RemoteServer
                         Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                         File.Delete(Application.StartupPath & "\Database\Old" & Cmp)
                     Catch ex As Exception
-                        If Not File.Exists(dbPath) AndAlso File.Exists(Application.StartupPath & "\Database\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database\Old" & Cmp, dbPath)
+                        RestoreFromOld(dbPath, Application.StartupPath & "\Database\Old" & Cmp)
                         err = "Problem in repairing Database" & vbCrLf & ex.Message
                         Return False
                     End Try
@@ -454,7 +454,7 @@ Partial Public Class RemoteServer
                     Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                     File.Delete(Application.StartupPath & "\Database\Old" & Cmp)
                 Catch ex As Exception
-                    If Not File.Exists(dbPath) AndAlso File.Exists(Application.StartupPath & "\Database\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database\Old" & Cmp, dbPath)
+                    RestoreFromOld(dbPath, Application.StartupPath & "\Database\Old" & Cmp)
                     err = "Problem in repairing Database" & vbCrLf & ex.Message
                     Return False
                 End Try
@@ -483,7 +483,7 @@ Partial Public Class RemoteServer
                     Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                     File.Delete(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
                 Catch ex As Exception
-                    If Not File.Exists(yearDbPath) AndAlso File.Exists(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp, yearDbPath)
+                    RestoreFromOld(yearDbPath, Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
                     err = "Problem in repairing Database" & vbCrLf & ex.Message
                     Return False
                 End Try
@@ -500,7 +500,7 @@ Partial Public Class RemoteServer
                 Directory.Delete(Application.StartupPath & "\TempDatabase", True)
                 File.Delete(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
             Catch ex As Exception
-                If Not File.Exists(yearDbPath) AndAlso File.Exists(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp) Then File.Copy(Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp, yearDbPath)
+                RestoreFromOld(yearDbPath, Application.StartupPath & "\Database(" & yYear.ToString() & ")\Old" & Cmp)
                 err = "Problem in repairing Database" & vbCrLf & ex.Message
                 Return False
             End Try
@@ -514,6 +514,11 @@ Partial Public Class RemoteServer
     End Function
 
     Private Shared ReadOnly RepairLock As New Object()
+
+    ''' <summary>Puts the Old copy back when a failed repair left no database at dbPath.</summary>
+    Private Shared Sub RestoreFromOld(ByVal dbPath As String, ByVal oldPath As String)
+        If Not File.Exists(dbPath) AndAlso File.Exists(oldPath) Then File.Copy(oldPath, dbPath)
+    End Sub
 
     ''' <summary>
     ''' True only if candidate, once resolved to a full path, lies under baseDir. For example, base
