@@ -56,7 +56,6 @@ Partial Public Class RemoteServer
             com.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database" & "(" & (Val(yyyy) + 1).ToString() & ")" & "\" & strDBName & "].PresentationNew from PresentationNew"
             conPrev.Open()
             com.ExecuteNonQuery()
-            conPrev.Close()
         Catch ex As Exception
             msg = ex.Message
         Finally
@@ -92,7 +91,6 @@ Partial Public Class RemoteServer
             com.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database" & "(" & (Val(yyyy) + 1).ToString() & ")" & "\" & strDBName & "].CustomCal from CustomCal"
             conPrev.Open()
             com.ExecuteNonQuery()
-            conPrev.Close()
         Catch ex As Exception
             msg = ex.Message
         Finally
@@ -127,7 +125,6 @@ Partial Public Class RemoteServer
             com.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database" & "(" & (Val(yyyy) + 1).ToString() & ")" & "\" & strDBName & "].DesignTable from DesignTable"
             conPrev.Open()
             com.ExecuteNonQuery()
-            conPrev.Close()
         Catch ex As Exception
             msg = ex.Message
         Finally
@@ -162,7 +159,6 @@ Partial Public Class RemoteServer
             com.CommandText = "select * into [;PWD=YOUR_DB_PASSWORD;DATABASE=" & Application.StartupPath & "\Database" & "(" & (Val(yyyy) + 1).ToString() & ")" & "\" & strDBName & "].LabelMaster from LabelMaster"
             conPrev.Open()
             com.ExecuteNonQuery()
-            conPrev.Close()
         Catch ex As Exception
             msg = ex.Message
         Finally

@@ -402,7 +402,6 @@ Partial Public Class Frm_CstmTaggingWord
             Using fstr As New System.IO.FileStream(CStr(svRepName & "\" & dr("WordName") & ".doc"), System.IO.FileMode.Create)
                 Dim BinaryData As Byte() = CType(dr("WordData"), Byte())
                 fstr.Write(BinaryData, 0, BinaryData.Length)
-                fstr.Close()
             End Using
             Dim str As String = GetFileNameFromPath(Trim(CStr(svRepName & "\" & dr("WordName") & ".doc")))
             FormRegistry.CustomTaggingForm = New frm_cstmTagging

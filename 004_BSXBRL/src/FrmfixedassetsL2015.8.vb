@@ -135,13 +135,13 @@ Partial Public Class FrmfixedassetsL2015
                 Dim ar As DialogResult = App.MessageDisplayer.Show(App.AppSettings.LastMessage)
             End If
             Dim sd As Integer = App.ListIndexer.IndexOf(RowList, App.NumberConverter.Format(App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(gal, App.ManifestKeyHolder.GetInt(56084)))))
-            App.CommandDisposer.Release(Command) : Command = Nothing
             Return sd
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
-            If Command IsNot Nothing Then App.CommandDisposer.Release(Command) : Command = Nothing
             Dim bh As MsgBoxResult = App.MessageBoxHelper.Show(App.ExceptionFormatter.FormatMessage(ex), CType(App.ManifestKeyHolder.GetInt(56088), MsgBoxStyle), Nothing)
             App.ErrorHandler.Recover()
+        Finally
+            If Command IsNot Nothing Then App.CommandDisposer.Release(Command) : Command = Nothing
         End Try
     End Function
 

@@ -142,17 +142,14 @@ Partial Public Class frm_FixedAssetsExcel
             Dim reccount As Integer
             reccount = AppHelpers.ListIndexer.IndexOf(Items, AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(lList, AppHelpers.EnumLookup.GetInt(290004)))))
 
-            AppHelpers.CommandDisposer.Close(Command)
-            Command = Nothing
-
         Catch exception As Exception
             Dim dResult As MsgBoxResult
             dResult = MsgBox(AppHelpers.ExceptionFormatter.FormatMessage(exception), CType(AppHelpers.EnumLookup.GetInt(290008), MsgBoxStyle))
+        Finally
             If Command IsNot Nothing Then
                 AppHelpers.CommandDisposer.Close(Command)
                 Command = Nothing
             End If
-
         End Try
         Return iResult
     End Function

@@ -136,8 +136,6 @@ Partial Public Class Frm_TangibleAsstets
 
             Dim Output As Integer = ListIndexer.IndexOf(RowIndexes, NumberConverter.Format(KeyConverter.ToKey(SingletonHolder319.GetItem(Col, ManifestKeyHolder.GetInt(43332)))))
 
-            CommandDisposer.Release(_command)
-            _command = Nothing
             Return Output
         Catch ex As Exception
             Dim Msg As MsgBoxResult = MessageBoxHelper.Show(ExceptionFormatter.FormatMessage(ex), ManifestKeyHolder.GetInt(43336), Nothing)
