@@ -53,7 +53,7 @@ Partial Public Class Frm_CstmTaggingWord
                     dtRvwNd.Cells(Frm_CstmTaggLoad.iRefElNme).Value = CStr(dtRow(Frm_CstmTaggLoad.sRfElNme))
 
                     ' Get the parent nesting path and add the node value.
-                    Dim sNestdPth As String = tgv_Taxonomy.FullPath(dtRvwNd, "").Replace("'", "''")
+                    Dim sNestdPth As String = SessionState.ToText(tgv_Taxonomy.FullPath(dtRvwNd, ""))
 
                     '  if the node is in form taggings then get the default values.
                     If _taggingTable.Select("NestedPath = '" + sNestdPth + "' and SubstitueElementId is null ").Length > 0 Then

@@ -14,7 +14,7 @@ Partial Public Class Frm_Excel
             If searchtext = "" Then
                 dr_list = dt.Select(CStr("Parent=" & row.Item("ID")), "Order1")
             Else
-                dr_list = dt.Select(CStr("Label like '%" & Replace(searchtext, "'", "''") & "%' and Parent=" & row.Item("ID")), "Order1")
+                dr_list = dt.Select(CStr("Label like '%" & SessionState.ToText(searchtext) & "%' and Parent=" & row.Item("ID")), "Order1")
             End If
             For Each row_c As DataRow In dr_list
                 Try

@@ -32,9 +32,9 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Function LookupValue(ByVal elementCode As String, ByVal dataValue As String, Optional ByVal columnNo As String = "", Optional ByVal typeKind As String = "") As Object
         Try
-            elementCode = Replace(elementCode, "'", "''")
-            dataValue = Replace(dataValue, "'", "''")
-            columnNo = Replace(columnNo, "'", "''")
+            elementCode = SessionState.ToText(elementCode)
+            dataValue = SessionState.ToText(dataValue)
+            columnNo = SessionState.ToText(columnNo)
             If columnNo <> "" Then
 
                 If AppSettings.ExportData.Tables("Excel_Map").Select("Column_NO='" & columnNo & "' AND Data_Value='" & dataValue & "'").Length > 0 Then
@@ -266,11 +266,11 @@ Partial Public Class Frm_Excel
 
                     ' Column 2 is recomputed as the highest remaining Column_Name among Original
                     ' rows for this path. It is blank when none remain.
-                    node.Cells(2).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Original))
+                    node.Cells(2).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & SessionState.ToText(yFullPath) & "' AND Type_Kind=" & AppSettings.Original))
 
                     ' The column 4 flag is cleared only when it was 1 and no Original mapping is
                     ' left for the path.
-                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Original).Length = 0 Then
+                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & SessionState.ToText(yFullPath) & "' AND Type_Kind=" & AppSettings.Original).Length = 0 Then
                         node.Cells(4).Value = ""
                     End If
 
@@ -341,9 +341,9 @@ Partial Public Class Frm_Excel
 
                     ' The offset reference is tracked under the Current type kind. When its flag
                     ' is cleared, column 3 is emptied as well.
-                    node.Cells(3).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Current))
+                    node.Cells(3).Value = Format(AppSettings.ExportData.Tables("COMT_CellType").Compute("Max(Column_Name)", "Parent_Path='" & SessionState.ToText(yFullPath) & "' AND Type_Kind=" & AppSettings.Current))
 
-                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & yFullPath.Replace("'", "''") & "' AND Type_Kind=" & AppSettings.Current).Length = 0 Then
+                    If Val(node.Cells(4).Value) = 1 And AppSettings.ExportData.Tables("COMT_CellType").Select("Parent_Path='" & SessionState.ToText(yFullPath) & "' AND Type_Kind=" & AppSettings.Current).Length = 0 Then
                         node.Cells(4).Value = ""
                         node.Cells(3).Value = ""
                     End If

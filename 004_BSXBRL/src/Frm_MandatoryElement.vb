@@ -201,7 +201,7 @@ Public Class Frm_MandatoryElement
             ' This is a prefix match, so a name like "Assets" also picks up rows whose RoleInfo
             ' starts with "Assets Held". Any exception is swallowed, leaving whatever rows were
             ' already added.
-            Dim dwAppendix() As DataRow = DtLinkBase.Tables("Constants").Select("RoleInfo LIKE '" & Replace(UINdoeName, "'", "''") & "%'", "FieldName")
+            Dim dwAppendix() As DataRow = DtLinkBase.Tables("Constants").Select("RoleInfo LIKE '" & SessionState.ToText(UINdoeName) & "%'", "FieldName")
             If dwAppendix.Length > 0 Then
                 For i As Integer = 0 To dwAppendix.Length - 1
                     Dim rowIndex As Integer = Grd_Lineitems.Rows.Add()

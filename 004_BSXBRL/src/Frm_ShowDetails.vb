@@ -87,7 +87,7 @@ Public Class Frm_ShowDetails
                 dgv_Detail.Rows(rowIndex).Cells(7).Value = dr("Label")
                 dgv_Detail.Rows(rowIndex).Cells(8).Value = dr("tag_name")
                 dgv_Detail.Rows(rowIndex).Cells(9).Value = dr("FootNote")
-                Dim prevRows As DataRow() = privDt.Select("Label='" & CStr(dr("Label")).Replace("'", "''") & "' AND tag_name = '" & CStr(dr("tag_name")).Replace("'", "''") & "'")
+                Dim prevRows As DataRow() = privDt.Select("Label='" & SessionState.ToText(dr("Label")) & "' AND tag_name = '" & SessionState.ToText(dr("tag_name")) & "'")
                 If prevRows.Length > 0 Then dgv_Detail.Rows(rowIndex).Cells(10).Value = prevRows(0)("FootNote")
                 rowIndex = rowIndex + 1
             Next

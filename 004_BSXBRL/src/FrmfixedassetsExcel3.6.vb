@@ -213,7 +213,7 @@ Partial Public Class FrmfixedassetsExcel3
             ' filter on Attributestr_Level, and the value differs by kind: "Text" for cost and
             ' currency, "Value" for property and unit, "Member" for type, category, age,
             ' sub-category and duration, and "Method" for amortisation.
-            TypeID = Replace(TypeID, "'", "''")
+            TypeID = SessionState.ToText(TypeID)
             Try
                 Select Case best_table
                     Case "GL_Continuity_Property"
