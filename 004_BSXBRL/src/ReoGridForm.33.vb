@@ -234,7 +234,7 @@ Partial Public Class ReoGridForm
 
             ObjhttpWebRequest = CType(WebRequest.Create("https://ws-in.verifyi.com/api/v1/simple/search"), HttpWebRequest)
             ObjhttpWebRequest.Method = "POST"
-            Dim pinrestreq As String = "{""company_name"":""" & EscapeJsonText(s_url) & """,""countries"":[""india""]}"
+            Dim pinrestreq As String = "{""company_name"":" & Newtonsoft.Json.JsonConvert.ToString(If(s_url, "")) & ",""countries"":[""india""]}"
             Dim bytedata() As Byte = Encoding.UTF8.GetBytes(pinrestreq)
             ObjhttpWebRequest.UserAgent = ManifestDataHolder.GetString2(531696)
             ObjhttpWebRequest.ContentType = ManifestDataHolder.GetString2(3415)
@@ -437,13 +437,6 @@ Partial Public Class ReoGridForm
     Private Sub ShowContextMenu()
         ContextMenuStrip2.Show(MousePosition)
     End Sub
-
-    Private Shared Function EscapeJsonText(ByVal value As String) As String
-        If value Is Nothing Then
-            Return ""
-        End If
-        Return value.Replace("\", "\\").Replace("""", "\""")
-    End Function
 
     ''' <summary>
     ''' A blank value is ignored, and the cell and its audit list stay unchanged.
