@@ -178,7 +178,6 @@ Partial Public Class Frm_CompanyMas
                         End If
                     End If
 
-                    dataConnString = Application.StartupPath & "\Data.mdb" & _accessDatabasePath
                     Dim localUserConnString As String = localConnString
                     Dim localUserCommand As OleDbCommand = New OleDbCommand()
                     localUserCommand.CommandText = "Update USER_DET SET Login=@Login,Passwrd=@USERPWD,Name=@name"

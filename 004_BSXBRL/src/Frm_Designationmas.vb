@@ -53,20 +53,18 @@ Public Class Frm_Designationmas
                     ' literal.
                     oRemoteServer.GetDataSet(AppSettings.Connection, "SELECT * FROM Designation WHERE UCASE(DesignationName)= '" & Replace(txt_Desiname.Text, "'", "''") & "'", AppSettings.ConnectionStatus, ds, "SchedulerFrequency")
                     If ds.Tables(0).Rows.Count = 0 Then
-                        If CGST_SchedulerFrequencyDesignation > 0 Then
-                            cmd.CommandText = "Designation_ADD"
-                            cmd.CommandTimeout = 0
-                            cmd.CommandType = CommandType.StoredProcedure
-                            ' OLE DB binds parameters by position, not by name, so the ID must be
-                            ' added before the name to match the order Designation_ADD expects.
-                            Dim param As OleDbParameter = cmd.Parameters.AddWithValue("@DesignationID", CGST_SchedulerFrequencyDesignation)
-                            Dim param1 As OleDbParameter = cmd.Parameters.AddWithValue("@DesignationName", Trim(txt_Desiname.Text))
-                            oRemoteServer.InitialiseConn(AppSettings.Connection, sqlstr, Application.StartupPath, 0)
-                            If CInt(oRemoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.SerializeParameters(cmd))) > 0 Then
-                                IsAdd = False
-                                Dim answer As MsgBoxResult
-                                answer = MsgBox("Designation added successfully...", MsgBoxStyle.Information)
-                            End If
+                        cmd.CommandText = "Designation_ADD"
+                        cmd.CommandTimeout = 0
+                        cmd.CommandType = CommandType.StoredProcedure
+                        ' OLE DB binds parameters by position, not by name, so the ID must be
+                        ' added before the name to match the order Designation_ADD expects.
+                        Dim param As OleDbParameter = cmd.Parameters.AddWithValue("@DesignationID", CGST_SchedulerFrequencyDesignation)
+                        Dim param1 As OleDbParameter = cmd.Parameters.AddWithValue("@DesignationName", Trim(txt_Desiname.Text))
+                        oRemoteServer.InitialiseConn(AppSettings.Connection, sqlstr, Application.StartupPath, 0)
+                        If CInt(oRemoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.SerializeParameters(cmd))) > 0 Then
+                            IsAdd = False
+                            Dim answer As MsgBoxResult
+                            answer = MsgBox("Designation added successfully...", MsgBoxStyle.Information)
                         End If
                     Else
                         Dim answer As MsgBoxResult

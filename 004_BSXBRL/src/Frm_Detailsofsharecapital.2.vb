@@ -63,13 +63,10 @@ Partial Public Class Frm_Detailsofsharecapital
     ''' </summary>
     Private Function LookupShareDetail(ByVal ReturnValueUpto As String) As String
         Try
-            Dim scale As Integer = 0
             Dim contextyearvalue As String = ""
             If CheckCaroursel(MainInterface.cmb_year.SelectedItem, _currentYearCode, takeprevyear) = False Then
-                scale = CInt(VAL(GetThousandSeprator(_currentYearCode)))
                 contextyearvalue = CStr(_currentYearCode)
             Else
-                scale = CInt(VAL(GetThousandSeprator(Original)))
                 contextyearvalue = CStr(Original)
             End If
 

@@ -231,8 +231,6 @@ Partial Public Class Frm_Splash
             Catch ex As Exception
                 ShowError("ERR-22")
             End Try
-        Else
-            TryLaunchProcess = False
         End If
         ShowError("END-22" + CStr(TryLaunchProcess) + vbCrLf)
     End Function

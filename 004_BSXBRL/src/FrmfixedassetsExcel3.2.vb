@@ -88,18 +88,6 @@ Partial Class FrmfixedassetsExcel3
 
             ' This second pass reuses the same variables for the CY rows. The PY inserts above
             ' must run before it, or they would post these values instead.
-            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & Init_pos_prev_year).Length > 0 Then
-                init_bal = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & Init_pos_prev_year)(0)("COL_VAL")))
-            Else
-                init_bal = 0
-            End If
-
-            If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & gross_pos_Current_year).Length > 0 Then
-                gross_init_bal = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & gross_pos_Current_year)(0)("COL_VAL")))
-            Else
-                gross_init_bal = 0
-            End If
-
             If _additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & add_row_pos).Length > 0 Then
                 depreciation_amt_cy = ParseCellValue(App.SessionState.Clean(_additionDataSet.Tables(ConstFinal).Select("LABEL_ID=" & add_row_pos)(0)("COL_VAL")))
             Else
