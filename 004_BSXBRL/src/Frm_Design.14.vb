@@ -5,7 +5,6 @@ Partial Public Class Frm_Design
 
     Dim _isDragging As Boolean
     Dim _insertChildren As Boolean
-    Dim _insertFailed As Boolean
 
 
 #Region "Role Enable and Disable"
@@ -111,18 +110,16 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub OnSaveClick(sender As Object, e As EventArgs)
-        ' InsertNode catches its own exceptions, so the cell below is set only when no
-        ' exception was reported.
-        Call InsertNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
-        If Not _insertFailed Then
+        ' InsertNode catches its own exceptions and then returns False, so the cell below is
+        ' set only when no exception was reported.
+        If InsertNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0))) Then
             tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455812)).Value = AppHelpers.ManifestDataHolder.GetString2(554536)
         End If
     End Sub
 
     Private Sub OnSaveAsClick(sender As Object, e As EventArgs)
-        Call AddNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0)))
-        ' Set only when AddNode reported no exception.
-        If Not _insertFailed Then
+        ' Set only when AddNode returns True, that is, reported no exception.
+        If AddNode(tgv_Taxonomy.CurrentNode, CStr(tgv_Taxonomy.CurrentNode.Cells(2).Value), CStr(tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(456140)).Value), CStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(0))) Then
             tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(455832)).Value = ""
         End If
     End Sub
@@ -212,8 +209,7 @@ Partial Public Class Frm_Design
     ''' A role in the cached table is hidden by setting Hidden to '1' in TagValues. A role not in
     ''' the cache has its RoleDetails row deleted, matched on all four columns.
     ''' </summary>
-    Private Sub InsertNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String)
-        _insertFailed = False
+    Private Function InsertNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String) As Boolean
         Try
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, Application.StartupPath, AppHelpers.EnumLookup.GetInt(455836))
@@ -244,10 +240,11 @@ Partial Public Class Frm_Design
                 End If
             End If
         Catch ex As Exception
-            _insertFailed = True
             Dim x As System.Windows.Forms.DialogResult = MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(555997))
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
 #End Region
 
@@ -255,8 +252,7 @@ Partial Public Class Frm_Design
     ''' <summary>
     ''' This mirrors InsertNode except that a cached role is restored with Hidden set to '0'.
     ''' </summary>
-    Private Sub AddNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String)
-        _insertFailed = False
+    Private Function AddNode(ByVal node As AdvancedDataGridView.TreeGridNode, ByVal RoleLabel As String, ByVal RoleDefinition As String, ByVal ELR As String) As Boolean
         Try
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, Application.StartupPath, AppHelpers.EnumLookup.GetInt(455936))
@@ -285,10 +281,11 @@ Partial Public Class Frm_Design
                 End If
             End If
         Catch ex As Exception
-            _insertFailed = True
             Dim x As System.Windows.Forms.DialogResult = MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(555997))
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
 #End Region
 
