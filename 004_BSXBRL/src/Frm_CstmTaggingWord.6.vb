@@ -324,8 +324,8 @@ Partial Public Class Frm_CstmTaggingWord
                         cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242144) - 1) {}
                         cellArgs(AppHelpers.EnumLookup.GetInt(242148)) = AppHelpers.EnumLookup.GetInt(242152)
-                        AppHelpers.HashAdder.AddEntry(_indexByPath, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
                         indexKey = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))
+                        AppHelpers.HashAdder.AddEntry(_indexByPath, indexKey, tgv_Taxonomy.FullIndexPath(newNode))
                     End If
                     ' The first node seen for an element key is stored in _fieldMap. On every
                     ' later node with the same key, a line is appended to _pathBuilder

@@ -142,11 +142,11 @@ Partial Public Class Frm_MultiVoucher
 
                                 If Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit" Then
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218228)
+                                    dr("Amount") = Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text))
                                 Else
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218210)
+                                    dr("Amount") = Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text))
                                 End If
-
-                                dr("Amount") = If(Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit", Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text)), Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text)))
 
                                 dr("Id") = CStr(grp_Voucher.Controls("Acc" & Format(counter, "00")).Text)
                                 dt.Rows.Add(dr)
@@ -346,11 +346,11 @@ Partial Public Class Frm_MultiVoucher
 
                                 If Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit" Then
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218228)
+                                    dr("Amount") = Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text))
                                 Else
                                     dr("Date") = AppHelpers.ManifestDataHolder.GetString2(218210)
+                                    dr("Amount") = Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text))
                                 End If
-
-                                dr("Amount") = If(Trim(CStr(grp_Voucher.Controls("debitORcredit" & Format(counter, "00")).Text)) = "Debit", Val(CStr(grp_Voucher.Controls("Debit" & Format(counter, "00")).Text)), Val(CStr(grp_Voucher.Controls("Credit" & Format(counter, "00")).Text)))
 
                                 dr("Id") = CStr(grp_Voucher.Controls("Acc" & Format(counter, "00")).Text)
                                 dt.Rows.Add(dr)

@@ -370,15 +370,13 @@ Partial Public Class frm_FixedAssetsExcel
                 secondValue = CStr(secondResult)
             End If
 
-            Dim values As New ArrayList
-            values.Add(firstValue)
-            values.Add(secondValue)
-            lookupList = values
         Catch ex As Exception
-            lookupList = New ArrayList
-            lookupList.Add(firstValue)
-            lookupList.Add(secondValue)
         End Try
+        ' The list always holds two entries, also when a query failed.
+        Dim values As New ArrayList
+        values.Add(firstValue)
+        values.Add(secondValue)
+        lookupList = values
 
         Return lookupList
 
