@@ -17,6 +17,7 @@ Partial Public Class frm_GenerateXml2017
         Try
             Dim addedKeys As Hashtable = AppHelpers.HashtableFactory.Create()
             Dim categories As ArrayList = AppHelpers.ListFactory.CreateStyle()
+            Dim describedRows As Hashtable = AppHelpers.HashtableFactory.Create()
             Dim taxonomyRows As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.ManifestDataHolder.GetString2(613416))
 
             ' Nodes are found by the code held in each taxonomy row. A row with no node in the
@@ -26,6 +27,7 @@ Partial Public Class frm_GenerateXml2017
 
                 If node IsNot Nothing Then
                     Dim categoryIndex As Integer = AppHelpers.ListIndexer.IndexOf(categories, AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(taxonomyRow, AppHelpers.ManifestDataHolder.GetString2(21113)))))))
+                    categories.Add(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(taxonomyRow, AppHelpers.ManifestDataHolder.GetString2(21113)))))))
                     AppHelpers.SessionState.ToStr(AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.StringJoiner.Concat(AppHelpers.ManifestDataHolder.GetString2(343146), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544304)))), AppHelpers.ManifestDataHolder.GetString2(26516))), AppHelpers.EnumLookup.GetInt(544308), AppHelpers.EnumLookup.GetInt(544312))
                     Dim hasValue As Decimal = 0D
 
@@ -188,6 +190,9 @@ Partial Public Class frm_GenerateXml2017
                             ' This assignment replaces any flag already held in that taxonomy row;
                             ' it is not combined with it.
                             AppHelpers.RowValueWriter.SetRowValue(taxonomyMatches(AppHelpers.EnumLookup.GetInt(544680)), AppHelpers.ManifestDataHolder.GetString2(21383), codeHasValue)
+                            If codeHasValue = 1D Then
+                                describedRows(taxonomyMatches(AppHelpers.EnumLookup.GetInt(544680))) = True
+                            End If
                         End If
                     End If
                 End If
@@ -196,7 +201,7 @@ Partial Public Class frm_GenerateXml2017
             '//Items found only in the value table
             Dim valueCodes As DataTable = AppHelpers.SingletonHolder178.ToTable(AppHelpers.SingletonHolder3032.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))), AppHelpers.EnumLookup.GetInt(544684) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
             ' This third pass covers distinct codes from the value table. It fills only the
-            ' amounts, and valueHasValue counts value rows only, not descriptions.
+            ' amounts, and valueHasValue counts value rows and descriptions found by the mapping pass.
             For Each valueCodeRow As DataRow In AppHelpers.RowCollectionProvider.GetRows(valueCodes)
                 If Not AppHelpers.ListContainsChecker.IsExcluded(categories, AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666))))))) Then
                     Dim valueNode As TreeGridNode = FindTaxonomyNode(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666))), "", "")
@@ -260,8 +265,11 @@ Partial Public Class frm_GenerateXml2017
 
                         Dim valueTaxonomyMatches As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544864)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         If valueTaxonomyMatches.Length > AppHelpers.EnumLookup.GetInt(544868) Then
-                            ' This write runs last. When a code reaches both later passes, the
-                            ' flag left in the taxonomy row is the one from this pass.
+                            ' This write runs last. When a code reaches both later passes, a
+                            ' description found by the mapping pass still counts toward the flag.
+                            If describedRows.ContainsKey(valueTaxonomyMatches(AppHelpers.EnumLookup.GetInt(544872))) Then
+                                valueHasValue = 1D
+                            End If
                             AppHelpers.RowValueWriter.SetRowValue(valueTaxonomyMatches(AppHelpers.EnumLookup.GetInt(544872)), AppHelpers.ManifestDataHolder.GetString2(21383), valueHasValue)
                         End If
                     End If
