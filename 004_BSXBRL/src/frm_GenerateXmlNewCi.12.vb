@@ -22,15 +22,15 @@ Partial Public Class frm_GenerateXmlNewCi
             If cellValue.Contains("-") Then
                 If CDbl(cellValue) >= -10 Then
                     If CDbl(Mid(cellValue, InStr(cellValue, "-"))) >= 5 Then
-                        Return CDbl(Mid(cellValue, 2, InStr(cellValue, "-"))) + 5
+                        Return CDbl(cellValue) + 5
                     Else
-                        Return CDbl(Mid(cellValue, 2, InStr(cellValue, "-")))
+                        Return CDbl(cellValue)
                     End If
                 Else
                     If CDbl(Mid(cellValue, InStr(cellValue, "-"))) >= 5 Then
-                        Return CDbl(Mid(cellValue, 2, InStr(cellValue, "-"))) - 5
+                        Return CDbl(cellValue) - 5
                     Else
-                        Return CDbl(Mid(cellValue, 2, InStr(cellValue, "-")))
+                        Return CDbl(cellValue)
                     End If
                 End If
             Else
@@ -43,15 +43,15 @@ Partial Public Class frm_GenerateXmlNewCi
                 ' limit scaled by 100.
                 If CDbl(cellValue) >= -1000 Then
                     If CDbl(Mid(cellValue, InStr(cellValue, "-"))) >= 50 Then
-                        Return (CDbl(Mid(cellValue, 2, InStr(cellValue, "-"))) + 50) / 100
+                        Return (CDbl(cellValue) + 50) / 100
                     Else
-                        Return (CDbl(Mid(cellValue, 2, InStr(cellValue, "-")))) / 100
+                        Return (CDbl(cellValue)) / 100
                     End If
                 Else
                     If CDbl(Mid(cellValue, InStr(cellValue, "-"))) >= 50 Then
-                        Return (CDbl(Mid(cellValue, 2, InStr(cellValue, "-"))) - 50) / 100
+                        Return (CDbl(cellValue) - 50) / 100
                     Else
-                        Return (CDbl(Mid(cellValue, 2, InStr(cellValue, "-")))) / 100
+                        Return (CDbl(cellValue)) / 100
                     End If
                 End If
             Else
