@@ -10,9 +10,9 @@ Partial Public Class frm_GenerateXmlNewCi
     ''' </summary>
     Private Sub ProcessXmlRecords()
 
-        ' An exception that escapes the inner Try blocks ends the whole method without a
-        ' message. Rows already added to ReportPublicTable stay there, and every later pass is
-        ' skipped.
+        ' An exception that escapes the inner Try blocks ends the whole method, and its
+        ' message is shown. Rows already added to ReportPublicTable stay there, and every later
+        ' pass is skipped.
         Try
             ' A new table replaces the previous one on each call, so the exception list always
             ' starts empty and entries from an earlier run are not carried over.
@@ -784,6 +784,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         End If
                     End If
                 Catch ex As Exception
+                    System.Windows.Forms.MessageBox.Show(ex.Message)
                 End Try
             Next
 
@@ -925,6 +926,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 End Try
             Next
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
