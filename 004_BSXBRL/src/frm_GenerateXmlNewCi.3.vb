@@ -30,6 +30,9 @@ Partial Public Class frm_GenerateXmlNewCi
                 End If
                 Dim iNo As Integer
                 iNo = ListIndexer.IndexOf(alItemp, StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21113))))))
+                If iNo < 0 Then
+                    alItemp.Add(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21113))))))
+                End If
 
                 SessionState.ToStr(StringConverter.ToText(StringJoiner.Concat(StringJoiner.Concat(ManifestDataHolder.GetString2(343146), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558348)))), ManifestDataHolder.GetString2(26516))), ManifestKeyHolder.GetInt(558352), ManifestKeyHolder.GetInt(558356))
 
@@ -198,8 +201,8 @@ Partial Public Class frm_GenerateXmlNewCi
                 Dim drs_child() As DataRow
                 drs_child = RowSelector2.Select(dt_taxonomy, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558716))), ManifestDataHolder.GetString2(12688)))
                 If drs_child.Length > ManifestKeyHolder.GetInt(558720) Then
-                    ' Only the first matching taxonomy row is flagged, and this overwrites any
-                    ' flag set for it in the first pass.
+                    ' Only the first matching taxonomy row is flagged. A key already handled in
+                    ' the first pass is skipped above, so it does not reach this write.
                     RowValueWriter.SetRowValue(drs_child(ManifestKeyHolder.GetInt(558724)), ManifestDataHolder.GetString2(21383), viechule)
                 End If
             Next
