@@ -43,13 +43,16 @@ Partial Public Class frm_GenerateXmlNewCi
    End Function
 
    Private Function IsNodeChecked(ByVal strNodeIdInt As Integer) As Boolean
-      ' Unlike ShouldExpandNode, this has no fallback: an id with no matching row makes the (0)
-      ' index throw.
-      If Convert.ToString(AppSettings.ExportData.Tables("Se_WebIndTaxonomy_TaxDetail").Select("MstIndTaxonomyId=" & strNodeIdInt.ToString())(0)("MstTaxanomyMapRelationCopyflag")).Trim().Contains("_Window") Then
-         Return False
-      Else
+      ' Like ShouldExpandNode, an id with no matching row falls back to True.
+      Try
+         If Convert.ToString(AppSettings.ExportData.Tables("Se_WebIndTaxonomy_TaxDetail").Select("MstIndTaxonomyId=" & strNodeIdInt.ToString())(0)("MstTaxanomyMapRelationCopyflag")).Trim().Contains("_Window") Then
+            Return False
+         Else
+            Return True
+         End If
+      Catch ex As Exception
          Return True
-      End If
+      End Try
    End Function
 
    Private Sub ApplyExpandStateFromCombo(ByVal sender As Object, ByVal e As EventArgs) Handles WebCombo1.SelectedIndexChanged
