@@ -156,7 +156,7 @@ Public Class frm_GroupMaster
         lst_Grp_Filli("")
 
         trv_Grps.SelectedNode = lcs_selnode
-        trv_Grps.SelectedNode.ExpandAll()
+        If Not trv_Grps.SelectedNode Is Nothing Then trv_Grps.SelectedNode.ExpandAll()
         AddMode()
     End Function
     Private Function DeleteData() As Boolean
@@ -199,11 +199,12 @@ Public Class frm_GroupMaster
     End Sub
     Private Sub txt_View_DoubleClick()
         Try
-            ' A fresh DataSet is made first. If the fetch throws, it stays empty and the next
-            ' Tables("HeadMaster") lookup returns Nothing.
-            ObjRecoredSet = New DataSet
+            ' A fresh DataSet is filled first. If the fetch fails (a non-empty status) or throws,
+            ' the previously loaded data is kept.
+            Dim ds_New As New DataSet
             ob_OrgServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.MyLoginID(), 0)
-            ob_OrgServer.GetDataSet(AppSettings.Connection, "SelDs", AppSettings.ConnectionStatus, ObjRecoredSet, "HeadMaster")
+            ob_OrgServer.GetDataSet(AppSettings.Connection, "SelDs", AppSettings.ConnectionStatus, ds_New, "HeadMaster")
+            If AppSettings.ConnectionStatus = "" Then ObjRecoredSet = ds_New
         Catch ex As Exception
             ErrorLogger.LogException(ex)
         End Try
@@ -342,9 +343,11 @@ Public Class frm_GroupMaster
 
         End If
         If e.KeyCode = Keys.Down Then
-            ' Takes the list's current selection, which must exist.
-            txt_Under.Text = lst_Grps.SelectedItems(0).Text
-            txt_Under.Tag = lst_Grps.SelectedItems(0).Tag
+            ' Takes the list's current selection, when there is one.
+            If lst_Grps.SelectedItems.Count > 0 Then
+                txt_Under.Text = lst_Grps.SelectedItems(0).Text
+                txt_Under.Tag = lst_Grps.SelectedItems(0).Tag
+            End If
             Exit Sub
         End If
         ' The candidate text is the current text plus the key's name from Keys.ToString. The key
@@ -392,7 +395,7 @@ Public Class frm_GroupMaster
             End If
         End If
         If bln_isAddThere = False Then
-            Dim Sel() As DataRow = ObjRecoredSet.Tables("HeadMaster").Select("Q_Name='" & EscapeFilter(txt_DName.Text) & "'")
+            Dim Sel() As DataRow = ObjRecoredSet.Tables("HeadMaster").Select("P_Name='" & EscapeFilter(txt_DName.Text) & "'")
             If Sel.Length > 0 Then
                 Dim dr As DialogResult = MessageBox.Show("Name of the Master Already Exist", "Master", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txt_DName.Focus()
@@ -522,6 +525,7 @@ Public Class frm_GroupMaster
             Exit Sub
         End If
         ' Starts a new list so only the clicked node's subtree is excluded.
+        trv_Grps.SelectedNode = e.Node
         ckdhe = New ArrayList
         CollectNodeKeys(trv_Grps.SelectedNode)
         trv_Grps_DoubleClick()
