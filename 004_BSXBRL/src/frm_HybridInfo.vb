@@ -55,8 +55,7 @@ Public Class frm_HybridInfo
 
     ''' <summary>
     ''' The caller offers deletion only when this returns True. Any exception, such as no selection
-    ''' or no matching row, falls through to the final return, the same as when no existing row
-    ''' matches.
+    ''' or no matching row, is logged and returns False, so deletion is not offered.
     ''' </summary>
     Private Function chkfloorparams() As Boolean
         Try
@@ -82,6 +81,8 @@ Public Class frm_HybridInfo
                 End If
             Next
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
+            Return False
         End Try
 
         Return EnumLookup.GetInt(233300) <> 0
@@ -205,6 +206,8 @@ Public Class frm_HybridInfo
                     GetData()
                     DisplaySelected()
                     txt_Name.Text = ""
+                    ' The snapshot is rebuilt so the usage check finds the new row when it is deleted.
+                    frm_NDCategoryEffludent_Load()
                 Else
                     Dim dMsgBox As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
                 End If
@@ -248,9 +251,14 @@ Public Class frm_HybridInfo
             End If
 
             frm_NDCategoryEffludent_Load()
+            ' A failed fetch does not throw; it leaves its message in the status.
+            If Trim(AppSettings.ConnectionStatus) <> "" Then
+                Dim dMsgBox As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
+            End If
 
             DisplaySelected()
         Catch ex As Exception
+            Dim dr As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
