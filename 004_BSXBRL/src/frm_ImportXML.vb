@@ -58,6 +58,7 @@ Public Class frm_ImportXML
             Next
             Return
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             Return
         Finally
             If gcnOLEDB IsNot Nothing Then
@@ -108,6 +109,7 @@ Public Class frm_ImportXML
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -197,6 +199,7 @@ Public Class frm_ImportXML
                 Dim dialog As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -227,7 +230,12 @@ Public Class frm_ImportXML
             objApp.GetDataSet(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(423103), AppSettings.LastMessage, dsContext, ManifestDataHolder.GetString2(20559))
             objApp.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & ManifestDataHolder.GetString2(45517), AppPaths2.GetIPAddress(), 102)
             objApp.GetDataSet(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(423164), AppSettings.LastMessage, dsContext, ManifestDataHolder.GetString2(82950))
+            ' A failed fetch does not throw; it leaves its message in LastMessage.
+            If Trim(AppSettings.LastMessage) <> "" Then
+                Dim dialog As DialogResult = MessageBox.Show(AppSettings.LastMessage)
+            End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
