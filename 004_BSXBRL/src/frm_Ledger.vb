@@ -67,9 +67,11 @@ Public Class Frm_Ledger
                 itemx = New ListViewItem(Convert.ToString(drow("cslink")))
                 itemx.Tag = CDbl(Convert.ToString(drow("clbalance")))
                 Dim CSLink As ListViewItem.ListViewSubItem = itemx.SubItems.Add(Convert.ToString(drow("gllink")))
-                Dim TestIn As Integer = NList.Add(itemx.Tag)
-                If DS.Tables(mstrTBSCHLDR).Select("cslink=" & CStr(itemx.Tag)).Length = 0 Then
-                    Dim jh As ListViewItem = Me.lst_ledger.Items.Add(itemx)
+                If Not NList.Contains(itemx.Tag) Then
+                    Dim TestIn As Integer = NList.Add(itemx.Tag)
+                    If DS.Tables(mstrTBSCHLDR).Select("cslink=" & CStr(itemx.Tag)).Length = 0 Then
+                        Dim jh As ListViewItem = Me.lst_ledger.Items.Add(itemx)
+                    End If
                 End If
             Next
             For Each drow As DataRow In DS.Tables(mstrTBSCHLDR).Select("BSIDlink='" & CNattr & "' and clbalance=0 and bsclass='" & Convert.ToString(fillby) & "'", "cslink")
