@@ -139,10 +139,13 @@ Public Class frm_LedgerMaster
                     If CStr(.Item(ManifestDataHolder.GetString2(267024))) <> "" Then
                         Dim drs_it() As DataRow
                         drs_it = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(267043)).Select(ManifestDataHolder.GetString2(46450) & CStr(.Item(ManifestDataHolder.GetString2(267024))))
-                        ' When the linked tag id has no row in the item table, txt_IT keeps
-                        ' whatever the previous account left in it.
+                        ' When the linked tag id has no row in the item table, txt_IT shows no
+                        ' name but keeps the stored tag id.
                         If drs_it.Length > ManifestKeyHolder.GetInt(162584) Then
                             txt_IT.Text = CStr(drs_it(ManifestKeyHolder.GetInt(162588)).Item(ManifestDataHolder.GetString2(135666)))
+                            txt_IT.Tag = CStr(.Item(ManifestDataHolder.GetString2(267024)))
+                        Else
+                            txt_IT.Text = ""
                             txt_IT.Tag = CStr(.Item(ManifestDataHolder.GetString2(267024)))
                         End If
                     Else
@@ -237,11 +240,11 @@ Public Class frm_LedgerMaster
             isValid = ManifestKeyHolder.GetInt(162656) <> 0
         End If
         If ActId = "" Then
-            If DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(28257) & txt_DName.Text & ManifestDataHolder.GetString2(12688)).Length <> 0 Then
+            If DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(28257) & SessionState.ToText(StringConverter2.AsString(txt_DName.Text)) & ManifestDataHolder.GetString2(12688)).Length <> 0 Then
                 Dim res As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(267717), ManifestDataHolder.GetString2(267655), CType(ManifestKeyHolder.GetInt(162664), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(162668), MessageBoxIcon))
                 isValid = ManifestKeyHolder.GetInt(162672) <> 0
             End If
-        ElseIf DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(267788) & txt_DName.Text & ManifestDataHolder.GetString2(267817) & ActId).Length <> 0 Then
+        ElseIf DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(267788) & SessionState.ToText(StringConverter2.AsString(txt_DName.Text)) & ManifestDataHolder.GetString2(267817) & ActId).Length <> 0 Then
             Dim res As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(267717), ManifestDataHolder.GetString2(267655), CType(ManifestKeyHolder.GetInt(162676), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(162680), MessageBoxIcon))
             isValid = ManifestKeyHolder.GetInt(162684) <> 0
         End If
@@ -362,6 +365,7 @@ Public Class frm_LedgerMaster
             oRemoteServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, AppPaths2.GetPath(), ManifestKeyHolder.GetInt(162764))
             DSGetLedgerData = oRemoteServer.GetLedgerDataset(AppSettings.ReportSubtitle, AppSettings.LastMessage)
         Catch ex As Exception
+            Dim res As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -458,7 +462,7 @@ Public Class frm_LedgerMaster
             Next
         End If
         ' Pre-selecting a row gives the key handlers a SelectedItems entry to read. With an empty
-        ' list nothing is selected, and those handlers index an empty collection.
+        ' list nothing is selected, and the confirm key in txt_Under then takes nothing.
         If lst_Grps.Items.Count > ManifestKeyHolder.GetInt(162828) Then
             lst_Grps.Items(ManifestKeyHolder.GetInt(162832)).Selected = ManifestKeyHolder.GetInt(162836) <> 0
         End If
@@ -661,10 +665,12 @@ Public Class frm_LedgerMaster
                 e.Handled = ManifestKeyHolder.GetInt(163164) <> 0
             End If
         ElseIf e.KeyCode = ManifestKeyHolder.GetInt(163168) Then
-            ' Reads the current selection without checking the count. It relies on LoadLI having
-            ' selected a row and throws if the list is empty.
-            txt_Under.Text = lst_Grps.SelectedItems(ManifestKeyHolder.GetInt(163172)).Text
-            txt_Under.Tag = lst_Grps.SelectedItems(ManifestKeyHolder.GetInt(163176)).Tag
+            ' Reads the current selection, which LoadLI pre-selects. Nothing is taken when the
+            ' list is empty.
+            If lst_Grps.SelectedItems.Count > 0 Then
+                txt_Under.Text = lst_Grps.SelectedItems(ManifestKeyHolder.GetInt(163172)).Text
+                txt_Under.Tag = lst_Grps.SelectedItems(ManifestKeyHolder.GetInt(163176)).Tag
+            End If
             Try
                 cmb.SelectedIndex = CInt(Val(SessionState.Clean(lst_Grps.SelectedItems(ManifestKeyHolder.GetInt(163180)).SubItems(ManifestKeyHolder.GetInt(163184)).Text)) - ManifestKeyHolder.GetConstant(163188))
             Catch ex As Exception
@@ -869,7 +875,8 @@ Public Class frm_LedgerMaster
     Private Sub trv_Grps_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles trv_Grps.NodeMouseClick
         If opentp_foracc Or OpenForAdd Then
             Dim res As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(269240))
-        ElseIf trv_Grps.SelectedNode.Tag <> trv_Grps.Nodes(ManifestKeyHolder.GetInt(163488)).Tag Then
+        ElseIf e.Node.Tag <> trv_Grps.Nodes(ManifestKeyHolder.GetInt(163488)).Tag Then
+            trv_Grps.SelectedNode = e.Node
             Acc_Value_id = CInt(trv_Grps.SelectedNode.Tag)
             ArrChild = New ArrayList
             FillChildList(trv_Grps.SelectedNode)
@@ -921,8 +928,10 @@ Public Class frm_LedgerMaster
                 e.Handled = ManifestKeyHolder.GetInt(163560) <> 0
             End If
         ElseIf e.KeyCode = ManifestKeyHolder.GetInt(163564) And txt_IT.Tag Is Nothing Then
-            txt_IT.Text = Lst_IT.SelectedItems(ManifestKeyHolder.GetInt(163568)).Text
-            txt_IT.Tag = Lst_IT.SelectedItems(ManifestKeyHolder.GetInt(163572)).Tag
+            If Lst_IT.SelectedItems.Count > 0 Then
+                txt_IT.Text = Lst_IT.SelectedItems(ManifestKeyHolder.GetInt(163568)).Text
+                txt_IT.Tag = Lst_IT.SelectedItems(ManifestKeyHolder.GetInt(163572)).Tag
+            End If
         ElseIf txt_IT.Tag IsNot Nothing Then
             Lst_IT.Visible = ManifestKeyHolder.GetInt(163576) <> 0
         ElseIf (e.KeyCode = ManifestKeyHolder.GetInt(163580)) = (ManifestKeyHolder.GetInt(163584) <> 0) And (e.KeyCode = ManifestKeyHolder.GetInt(163588)) = (ManifestKeyHolder.GetInt(163592) <> 0) And txt_IT.TextLength = ManifestKeyHolder.GetInt(163596) And (e.KeyCode = ManifestKeyHolder.GetInt(163600)) = (ManifestKeyHolder.GetInt(163604) <> 0) And (e.KeyCode = ManifestKeyHolder.GetInt(163608)) = (ManifestKeyHolder.GetInt(163612) <> 0) And (e.KeyCode = ManifestKeyHolder.GetInt(163616)) = (ManifestKeyHolder.GetInt(163620) <> 0) And (e.KeyCode = ManifestKeyHolder.GetInt(163624)) = (ManifestKeyHolder.GetInt(163628) <> 0) And (e.KeyCode = ManifestKeyHolder.GetInt(163632)) = (ManifestKeyHolder.GetInt(163636) <> 0) Then
