@@ -31,10 +31,11 @@ Public Class frm_ListOfDocs
         For Each row As DataRow In dsTemp.Tables(0).Rows
             Try
                 SessionState.ToStr("Before Writing File on the Client")
-                Dim objFile As FileStream = New FileStream(CStr(WorkingPath & "\Files\" & row("Taxonomy") & ".qfcd"), FileMode.Create)
-                Dim fileData As Byte() = CType(row("Document"), Byte())
-                objFile.Write(fileData, 0, fileData.Length)
-                objFile.Close()
+                Using objFile As FileStream = New FileStream(CStr(WorkingPath & "\Files\" & row("Taxonomy") & ".qfcd"), FileMode.Create)
+                    Dim fileData As Byte() = CType(row("Document"), Byte())
+                    objFile.Write(fileData, 0, fileData.Length)
+                    objFile.Close()
+                End Using
                 Dim ded = Path.GetFileName(CStr(WorkingPath & "\Files\" & row("Taxonomy") & ".qfcd"))
                 ' One document form is shared. It is only recreated when missing or disposed;
                 ' otherwise the new document is passed to the existing form.
