@@ -76,9 +76,9 @@ Public Class frm_MDI
                 ' the loop.
                 Dim sT2 As String = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(RootToolStripMenuItem.DropDownItems(k).Text, InStr(RootToolStripMenuItem.DropDownItems(k).Text, "-") - 1), 4)
                 If strTable = "ExTables" Then
-                    R = DirectCast(FormRegistry.MainForm.ds_AllTables, DataSet).Tables(strTable).Select("Sort=" & sT2 & " order by Sort ")
+                    R = DirectCast(FormRegistry.MainForm.ds_AllTables, DataSet).Tables(strTable).Select("Sort=" & sT2, "Sort")
                 ElseIf strTable = "TableMenu" Then
-                    R = DirectCast(FormRegistry.MainForm.ds_AllTables, DataSet).Tables(strTable).Select("Exsort='" & sT2 & "' order by Exsort ")
+                    R = DirectCast(FormRegistry.MainForm.ds_AllTables, DataSet).Tables(strTable).Select("Exsort='" & sT2 & "'", "Exsort")
                 End If
                 If R.Length > 0 Then
                     ModuleToolStripMenuItem.DropDownItems.Add(New ToolStripSeparator)
@@ -87,9 +87,15 @@ Public Class frm_MDI
                     If ModuleToolStripMenuItem.Text.Trim <> "Data" And ModuleToolStripMenuItem.Text.Trim <> "Tables" Then
                         ModuleToolStripMenuItem.DropDownItems.Add(New ToolStripSeparator)
                     End If
-                    ' A ToolStripItem has one owner, so adding the original item moves it out of
-                    ' the source menu.
-                    ModuleToolStripMenuItem.DropDownItems.Add(RootToolStripMenuItem.DropDownItems(k))
+                    ' A ToolStripItem has one owner, so a copy that clicks the original item is
+                    ' added and the source menu keeps its item.
+                    Dim src As ToolStripMenuItem = DirectCast(RootToolStripMenuItem.DropDownItems(k), ToolStripMenuItem)
+                    Dim linked As New ToolStripMenuItem(src.Text)
+                    linked.Name = src.Name
+                    linked.Tag = src.Tag
+                    AddHandler linked.Click, Sub(s As Object, ev As EventArgs) src.PerformClick()
+                    ModuleToolStripMenuItem.DropDownItems.Add(linked)
+                    fillMenu(src, linked, strTable)
                 End If
             Next
         Catch ex As Exception
