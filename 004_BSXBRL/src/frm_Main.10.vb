@@ -109,12 +109,15 @@ Partial Public Class frm_Main
                         SessionState.ToStr(ManifestDataHolder.GetString2(321630), ManifestKeyHolder.GetInt(185948), ManifestKeyHolder.GetInt(185952))
 
                         Dim file As IO.FileStream = FileOpener.Open(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087))), CType(ManifestKeyHolder.GetInt(185956), IO.FileMode))
-                        ' The column is cast straight to Byte(). If that yields Nothing,
-                        ' content.Length throws NullReferenceException, and that exception leaves
-                        ' this handler because no Catch wraps it.
-                        Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
-                        FileWriter.Write(file, content, ManifestKeyHolder.GetInt(185960), content.Length)
-                        FileCloser.Close(file)
+                        Try
+                            ' The column is cast straight to Byte(). If that yields Nothing,
+                            ' content.Length throws NullReferenceException, and that exception leaves
+                            ' this handler because no Catch wraps it.
+                            Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
+                            FileWriter.Write(file, content, ManifestKeyHolder.GetInt(185960), content.Length)
+                        Finally
+                            FileCloser.Close(file)
+                        End Try
                         ' Keep this path expression identical to the one passed to
                         ' FileOpener.Open, or the editor is sent a different file from the one
                         ' written.
@@ -380,6 +383,7 @@ Partial Public Class frm_Main
                 End If
                 ' Unlike the tag command, this body has a Catch. Errors from the download or form
                 ' setup are logged, shown and recovered here, and the Finally timer still starts.
+                Dim workBegun As Boolean = False
                 Try
 
 
@@ -423,6 +427,7 @@ Partial Public Class frm_Main
 
                     End If
                     SessionState.BeginWork(ManifestKeyHolder.GetInt(186192), ManifestKeyHolder.GetInt(186196))
+                    workBegun = True
                     SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(186200), ManifestKeyHolder.GetInt(186204))
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(186208))
 
@@ -437,9 +442,12 @@ Partial Public Class frm_Main
                             SessionState.ToStr(ManifestDataHolder.GetString2(321630), ManifestKeyHolder.GetInt(186236), ManifestKeyHolder.GetInt(186240))
 
                             Dim file As IO.FileStream = FileOpener.Open(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087))), CType(ManifestKeyHolder.GetInt(186244), IO.FileMode))
-                            Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
-                            FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186248), content.Length)
-                            FileCloser.Close(file)
+                            Try
+                                Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
+                                FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186248), content.Length)
+                            Finally
+                                FileCloser.Close(file)
+                            End Try
                             ' This path expression must stay identical to the one used to open the
                             ' file above. The editor gets the encoded and decoded form of this
                             ' copy, so if the two copies differ, the editor opens a file other
@@ -493,18 +501,16 @@ Partial Public Class frm_Main
                             Else
 
                                 FormRegistry.WordForm = New Frm_Word
+                                ' These bind, show and sendoption steps run only in this branch,
+                                ' on the Frm_Word just created.
+                                FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
+
+                                FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186280))
+                                SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186284), ManifestKeyHolder.GetInt(186288))
+
+                                FormShower.Show(FormRegistry.WordForm)
+                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             End If
-                            ' These bind, show and sendoption steps run after all three branches
-                            ' above. Only the last branch assigns a new Frm_Word, so after a
-                            ' NotesTagging branch they act on whatever FormRegistry.WordForm
-                            ' already holds.
-                            FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
-
-                            FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186280))
-                            SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186284), ManifestKeyHolder.GetInt(186288))
-
-                            FormShower.Show(FormRegistry.WordForm)
-                            FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             SessionState.EndWork()
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275026), ManifestKeyHolder.GetInt(186292) <> 0) = ManifestKeyHolder.GetInt(186296) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275017), ManifestKeyHolder.GetInt(186300) <> 0) = ManifestKeyHolder.GetInt(186304) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(38302), ManifestKeyHolder.GetInt(186308) <> 0) = ManifestKeyHolder.GetInt(186312) Then
 
@@ -562,16 +568,16 @@ Partial Public Class frm_Main
                             Else
 
                                 FormRegistry.WordForm = New Frm_Word
+                                ' As above, this runs only in the Else branch, which replaced
+                                ' FormRegistry.WordForm.
+                                FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
+
+                                FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186360))
+                                SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186364), ManifestKeyHolder.GetInt(186368))
+
+                                FormShower.Show(FormRegistry.WordForm)
+                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             End If
-                            ' As above, this runs after every branch, but only the Else branch
-                            ' replaced FormRegistry.WordForm.
-                            FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
-
-                            FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186360))
-                            SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186364), ManifestKeyHolder.GetInt(186368))
-
-                            FormShower.Show(FormRegistry.WordForm)
-                            FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             SessionState.EndWork()
 
                         End If
@@ -579,6 +585,7 @@ Partial Public Class frm_Main
 
                     Else
                         SessionState.EndWork()
+                        workBegun = False
 
                         If FormRegistry.WorddocForm Is Nothing Then
                             FormRegistry.WorddocForm = New Frm_worddoc
@@ -600,6 +607,7 @@ Partial Public Class frm_Main
                 Catch ex As Exception
 
                     ErrorLogger.LogException(ex)
+                    If workBegun Then SessionState.EndWork()
                     Dim dr As DialogResult = MessageDisplayer.Show(ExceptionFormatter.FormatMessage(ex))
                     ErrorHandler.Recover()
 
