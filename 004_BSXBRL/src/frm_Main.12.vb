@@ -79,6 +79,8 @@ Partial Public Class frm_Main
                     SingletonHolder275.Copy(pathname, AppPaths2.GetPath() & ManifestDataHolder.GetString2(324510) & TextConverter.Normalize(_companyCode) & ManifestDataHolder.GetString2(3010), ManifestKeyHolder.GetInt(187096) <> 0)
                     FileDeleter.Delete(pathname)
                 Catch ex As Exception
+                    SessionState.ShowError(TextConverter.Normalize(ExceptionFormatter.FormatMessage(ex)))
+                    Exit Sub
                 End Try
 
                 Try
@@ -169,7 +171,7 @@ Partial Public Class frm_Main
 
         Dim hostName As String = ""
         Dim port_number As Integer = ManifestKeyHolder.GetInt(187168)
-        Dim webclient As System.Net.WebClient
+        Dim webclient As System.Net.WebClient = Nothing
 
         Try
             If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703)) Then
@@ -205,6 +207,8 @@ Partial Public Class frm_Main
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
             SessionState.ShowError(ManifestDataHolder.GetString2(324906) & ExceptionFormatter.FormatMessage(ex))
+        Finally
+            If webclient IsNot Nothing Then CommandDisposer.Dispose(webclient)
         End Try
     End Sub
 
@@ -219,8 +223,8 @@ Partial Public Class frm_Main
             Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975))
         End If
 
+        Dim webclient As System.Net.WebClient = Nothing
         Try
-            Dim webclient As System.Net.WebClient
             Dim lc_pathname As String = ManifestDataHolder.GetString2(324994)
             Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547)
             webclient = SingletonHolder018.CreateWebClient()
@@ -242,6 +246,8 @@ Partial Public Class frm_Main
             SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187236) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
+        Finally
+            If webclient IsNot Nothing Then CommandDisposer.Dispose(webclient)
         End Try
     End Sub
 
@@ -249,7 +255,7 @@ Partial Public Class frm_Main
 
         Dim hostName As String = ""
         Dim port_number As Integer = ManifestKeyHolder.GetInt(187240)
-        Dim webclient As System.Net.WebClient
+        Dim webclient As System.Net.WebClient = Nothing
 
         Try
             If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103)) Then
@@ -283,6 +289,8 @@ Partial Public Class frm_Main
             SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187272) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
+        Finally
+            If webclient IsNot Nothing Then CommandDisposer.Dispose(webclient)
         End Try
     End Sub
 
