@@ -32,7 +32,7 @@ Partial Public Class frm_Main
     End Sub
 
     Public Sub ViewerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewerToolStripMenuItem.Click
-        ' Every exception is dropped, so a failed start shows nothing to the user.
+        ' Any exception is shown to the user in a message box.
         Try
             ' A missing Viewer.exe leads to one call to SessionState.Clean and a second check.
             ' The viewer starts only if the file exists after that call.
@@ -45,6 +45,7 @@ Partial Public Class frm_Main
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -62,8 +63,12 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub LaunchBackgroundProcess(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_RunUpdate.RunWorkerCompleted
-        ' This runs on the UI thread after the worker ends, whether or not CopyUpdate.exe
-        ' started, since e.Error is not read. The timer ticks every 1000 ms (1 s).
+        ' This runs on the UI thread after the worker ends. If CopyUpdate.exe did not
+        ' start, the error is shown. The timer is started either way, so the update check
+        ' it drives goes on. The timer ticks every 1000 ms (1 s).
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        End If
         tmr_update.Interval = 1000
         tmr_update.Enabled = True
     End Sub
@@ -82,7 +87,7 @@ Partial Public Class frm_Main
             ' A node that was already added stays in the tree.
             Try
                 Dim nodeTree As AdvancedDataGridView.TreeGridNode = trv_Calculation.Nodes.Add("")
-                Dim node As AdvancedDataGridView.TreeGridNode = trv_Calculation.Nodes(0)
+                Dim node As AdvancedDataGridView.TreeGridNode = trv_Calculation.Nodes(trv_Calculation.Nodes.Count - 1)
 
                 Dim myTreeNode As TreeNode = New TreeNode()
                 myTreeNode.Text = CStr(drCurrent(Constants.CodeTitle))
