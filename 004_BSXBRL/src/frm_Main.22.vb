@@ -63,9 +63,12 @@ Partial Public Class frm_Main
                     ' CType throws InvalidCastException if the column holds anything other than a
                     ' Byte array. If the column holds Nothing, the Length read on the next line
                     ' throws NullReferenceException. Either exception ends in the Catch.
-                    ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
-                    App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(194996), ByteArry.Length)
-                    App.FileCloser.Close(Fls)
+                    Try
+                        ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
+                        App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(194996), ByteArry.Length)
+                    Finally
+                        App.FileCloser.Close(Fls)
+                    End Try
 
                     ' The editor is given MapPath of the Base64 text of the written file's path,
                     ' not the file path itself.
@@ -116,9 +119,12 @@ Partial Public Class frm_Main
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(275026), App.ManifestKeyHolder.GetInt(195076) <> 0) = App.ManifestKeyHolder.GetInt(195080) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(275017), App.ManifestKeyHolder.GetInt(195084) <> 0) = App.ManifestKeyHolder.GetInt(195088) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(38302), App.ManifestKeyHolder.GetInt(195092) <> 0) = App.ManifestKeyHolder.GetInt(195096) Then
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.ManifestKeyHolder.GetInt(195100), App.ManifestKeyHolder.GetInt(195104))
                     Dim DocFls As FileStream = App.FileOpener.Open(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087))), CType(App.ManifestKeyHolder.GetInt(195108), FileMode))
-                    Dim DocArry() As Byte = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
-                    App.FileWriter.Write(DocFls, DocArry, App.ManifestKeyHolder.GetInt(195112), DocArry.Length)
-                    App.FileCloser.Close(DocFls)
+                    Try
+                        Dim DocArry() As Byte = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
+                        App.FileWriter.Write(DocFls, DocArry, App.ManifestKeyHolder.GetInt(195112), DocArry.Length)
+                    Finally
+                        App.FileCloser.Close(DocFls)
+                    End Try
                     Dim DocPth As String = App.SessionState.MapPath(App.Base64Encoder.Encode(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087)))))
 
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
@@ -249,9 +255,12 @@ Partial Public Class frm_Main
                 If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(217046), App.ManifestKeyHolder.GetInt(195284) <> 0) = App.ManifestKeyHolder.GetInt(195288) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(275037), App.ManifestKeyHolder.GetInt(195292) <> 0) = App.ManifestKeyHolder.GetInt(195296) Then
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.ManifestKeyHolder.GetInt(195300), App.ManifestKeyHolder.GetInt(195304))
                     Dim Fls As FileStream = App.FileOpener.Open(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087))), CType(App.ManifestKeyHolder.GetInt(195308), FileMode))
-                    ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
-                    App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(195312), ByteArry.Length)
-                    App.FileCloser.Close(Fls)
+                    Try
+                        ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
+                        App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(195312), ByteArry.Length)
+                    Finally
+                        App.FileCloser.Close(Fls)
+                    End Try
 
                     Srcpth = App.SessionState.MapPath(App.Base64Encoder.Encode(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087)))))
 
@@ -364,9 +373,12 @@ Partial Public Class frm_Main
                 If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(217046), App.ManifestKeyHolder.GetInt(195568) <> 0) = App.ManifestKeyHolder.GetInt(195572) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321913)))), App.ManifestDataHolder.GetString2(275037), App.ManifestKeyHolder.GetInt(195576) <> 0) = App.ManifestKeyHolder.GetInt(195580) Then
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.ManifestKeyHolder.GetInt(195584), App.ManifestKeyHolder.GetInt(195588))
                     Dim Fls As FileStream = App.FileOpener.Open(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087))), CType(App.ManifestKeyHolder.GetInt(195592), FileMode))
-                    ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
-                    App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(195596), ByteArry.Length)
-                    App.FileCloser.Close(Fls)
+                    Try
+                        ByteArry = CType(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321684)), Byte())
+                        App.FileWriter.Write(Fls, ByteArry, App.ManifestKeyHolder.GetInt(195596), ByteArry.Length)
+                    Finally
+                        App.FileCloser.Close(Fls)
+                    End Try
 
                     Srcpth = App.SessionState.MapPath(App.Base64Encoder.Encode(App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(App.AppPaths2.GetAppPath(), App.ManifestDataHolder.GetString2(3019)), App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(321669))), App.ManifestDataHolder.GetString2(156087)))))
 
