@@ -172,11 +172,14 @@ Partial Public Class frm_Main
                 ' The blob goes to a file named from the row, and filename2 below is built from
                 ' the same path, so the form opens exactly the file just written.
                 fsBLOBFile = New FileStream(AppPaths2.GetAppPath() & GetString2(3019) & drw(GetString2(321669)) & GetString2(156087), CType(GetInt(196764), FileMode))
-                ' A DBNull or non-byte value here throws InvalidCastException, which the handler
-                ' reports.
-                arrImage = CType(drw(GetString2(321684)), Byte())
-                fsBLOBFile.Write(arrImage, GetInt(196768), arrImage.Length)
-                fsBLOBFile.Close()
+                Try
+                    ' A DBNull or non-byte value here throws InvalidCastException, which the handler
+                    ' reports.
+                    arrImage = CType(drw(GetString2(321684)), Byte())
+                    fsBLOBFile.Write(arrImage, GetInt(196768), arrImage.Length)
+                Finally
+                    fsBLOBFile.Close()
+                End Try
                 Dim filename2 As String = SessionState.RemoveXMLListand(Base64Encoder.Encode(AppPaths2.GetAppPath() & GetString2(3019) & drw(GetString2(321669)) & GetString2(156087)))
                 FormRegistry.ExcelForm = New Frm_Excel()
                 FormRegistry.ExcelForm.MdiParent = FormRegistry.MainForm
@@ -186,8 +189,8 @@ Partial Public Class frm_Main
                 ' Val reads leading digits only, so "12abc" gives 12 and non-numeric text gives 0;
                 ' CInt then rounds to the nearest integer.
                 FormRegistry.ExcelForm.sendoption(filename2, CInt(Val(drw(GetString2(26016)))))
-                SessionState.Close_Time()
             End If
+            SessionState.Close_Time()
         Catch ex As Exception
             SessionState.ShowError(GetString2(349431) & ExceptionFormatter.FormatMessage(ex))
             SessionState.Close_Time()
