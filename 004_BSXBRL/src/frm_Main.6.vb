@@ -401,7 +401,7 @@ CheckViaRegnet:
             Next
 
             For Each row As DataRow In arrLink
-                ds_AllTables.Tables(EnumLookup.GetInt(184704)).Rows.Add(row)
+                ds_AllTables.Tables(EnumLookup.GetInt(184704)).ImportRow(row)
             Next
 
             ' Filters and sorts the view. Distinct is true, so rows with the same Role and
