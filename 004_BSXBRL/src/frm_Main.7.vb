@@ -257,6 +257,8 @@ Partial Public Class frm_Main
                     AppHelpers.ItemNameSetter.SetName(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992)), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))))
                     ' The Tag set here is what Table_Click reads to decide how a click is handled.
                     AppHelpers.SingletonHolder4214.SetTag(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.EnumLookup.GetInt(185048))
+                Else
+                    Continue For
                 End If
             Else
                 Dim menuitem As ToolStripItem = AppHelpers.MenuItemAdder.AddItem(AppHelpers.DropDownItemsAccessor.GetItems(e), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)), op)), Nothing, New EventHandler(AddressOf ExTable_Click))
