@@ -34,6 +34,7 @@ Public Class frm_MainWord
             End If
 
         Catch ex As Exception
+            App_Error_Handle(ex)
         End Try
 
 
