@@ -6,7 +6,7 @@ Public Class frm_NarrationMaster
     Dim IsLoading As Boolean = False
 
     ''' <summary>
-    ''' Replaces dsMaster on every call. Any failure is swallowed, so dsMaster keeps its previous
+    ''' Replaces dsMaster on every call. Any failure is reported to the user, and dsMaster keeps its previous
     ''' table, or stays Nothing on the first load.
     ''' </summary>
     Private Sub LoadMasterData()
@@ -19,6 +19,7 @@ Public Class frm_NarrationMaster
             dsMaster = New DataSet()
             dsMaster.Tables.Add(dtNArray)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -51,7 +52,9 @@ Public Class frm_NarrationMaster
         Call LoadMasterData()
 
         'データセットの格納
-        Call SessionState.SerializeObject(dsMaster.Tables(0))
+        If dsMaster IsNot Nothing Then
+            Call SessionState.SerializeObject(dsMaster.Tables(0))
+        End If
     End Sub
 
     ''' <summary>
@@ -90,6 +93,7 @@ Public Class frm_NarrationMaster
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -98,6 +102,10 @@ Public Class frm_NarrationMaster
             Dim strNum As String = SetGenCode()
 
             '採番のデータテーブルを取得する
+            If dsMaster Is Nothing Then
+                txt_Narration.Text = ""
+                Exit Sub
+            End If
             Dim dtNumber As DataTable = dsMaster.Tables(TABLE_MMACRO_NAME)
             ' The filter quotes the code, e.g. a code X gives GENO='X' with the constants as
             ' shown. An empty code matches no row and clears the text box.
