@@ -56,12 +56,25 @@ Partial Public Class frm_NewTagging1
                     StopWaitFormThread()
                     Dim wrdFileName As Object = FileName
                     Dim wrsOnLoad As WPP.Documents = wrdApp.Documents
-                    wrdDoc = wrsOnLoad.Open(wrdFileName)
-                    FileName = wrdFileName
-                    With wrdDoc
-                        .ActiveWindow.Selection.WholeStory()
-                        .ActiveWindow.Selection.Copy()
-                    End With
+                    Try
+                        wrdDoc = wrsOnLoad.Open(wrdFileName)
+                        FileName = wrdFileName
+                        With wrdDoc
+                            .ActiveWindow.Selection.WholeStory()
+                            .ActiveWindow.Selection.Copy()
+                        End With
+                    Catch exOpen As Exception
+                        Try
+                            If wrdDoc IsNot Nothing Then wrdDoc.Close(WPP.WdSaveOptions.wdDoNotSaveChanges)
+                        Catch ex1 As Exception
+                        End Try
+                        Try
+                            wrdApp.Quit()
+                            Dim io1 = System.Runtime.InteropServices.Marshal.ReleaseComObject(wrdApp)
+                        Catch ex2 As Exception
+                        End Try
+                        Throw
+                    End Try
 
                     Dim ObjData As IDataObject
                     ObjData = Clipboard.GetDataObject()
@@ -158,6 +171,9 @@ Partial Public Class frm_NewTagging1
     Private Sub SaveOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' With an empty tree no note is written, but the form is still disposed.
         If AccountTree.Nodes.Count <> 0 Then
+            Dim NotePath As String = GetAppDataDir(AppSettings.CompanyId, AccCycle, True)
+            Dim BakPath As String = NotePath & ".bak"
+            Dim Backed As Boolean = False
             Try
                 If (Not Directory.Exists(GetAppDataDir() & AppSettings.CompanyId) = True) Then
                     Dim dirCre As DirectoryInfo = Directory.CreateDirectory(GetAppDataDir() & AppSettings.CompanyId)
@@ -165,13 +181,23 @@ Partial Public Class frm_NewTagging1
                 ' The note file is replaced whole with the current editor body. Nothing is merged
                 ' with the earlier content.
                 If File.Exists(GetAppDataDir(AppSettings.CompanyId, AccCycle, True)) Then
+                    File.Copy(NotePath, BakPath, True)
+                    Backed = True
                     DeleteFile(GetAppDataDir(AppSettings.CompanyId, AccCycle, True))
                 End If
                 Dim XbrlClass As New ReadEncFile
                 Dim StrVal As Object
 
                 StrVal = XbrlClass.EncWrite((GetAppDataDir(AppSettings.CompanyId, AccCycle, True)), htmlControl.GetBody(txt_Html))
+                If Backed Then File.Delete(BakPath)
             Catch ex As Exception
+                Try
+                    If Backed Then
+                        File.Copy(BakPath, NotePath, True)
+                        File.Delete(BakPath)
+                    End If
+                Catch ex1 As Exception
+                End Try
                 Dim dr As DialogResult = MessageBox.Show("Please Save Note ")
             End Try
         End If
@@ -191,13 +217,12 @@ Partial Public Class frm_NewTagging1
 
             End If
 
-            ' And evaluates both operands, so the current node's cells are read for every key, not
-            ' only Enter. With no current node, the exception is swallowed and none of the later
-            ' branches run.
-            If e.KeyCode = Keys.Enter And CStr(SessionState.Clean(AccountTree.CurrentNode.Cells.Item(0).Value)) <> "" Then
+            ' AndAlso reads the current node's cells only for Enter. With no current node, Enter
+            ' raises an exception that is swallowed.
+            If e.KeyCode = Keys.Enter AndAlso CStr(SessionState.Clean(AccountTree.CurrentNode.Cells.Item(0).Value)) <> "" Then
                 Call ResetTagCell(sender, Nothing)
 
-            ElseIf e.KeyCode = Keys.Enter And CStr(SessionState.Clean(AccountTree.CurrentNode.Cells.Item(1).Value)) <> "" Then
+            ElseIf e.KeyCode = Keys.Enter AndAlso CStr(SessionState.Clean(AccountTree.CurrentNode.Cells.Item(1).Value)) <> "" Then
                 Call OnTreeDataChanged(sender, Nothing)
             ElseIf e.KeyCode = Keys.Enter Then
                 OpenPropertiesForm(sender, Nothing)
@@ -335,7 +360,7 @@ Partial Public Class frm_NewTagging1
         For Each DR As DataRow In FormulaDtar
 
             Dim NewNd As TreeGridNode = AccountTree.Nodes.Add("")
-            Dim ItemNd As TreeGridNode = AccountTree.Nodes(0)
+            Dim ItemNd As TreeGridNode = NewNd
             Dim NewWebTre As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode()
             SetText(NewWebTre, StripPrefix(GColVal(DR, StrCaptName)))
             SetName(NewWebTre, GetNodeName(NewWebTre))
@@ -382,7 +407,8 @@ Partial Public Class frm_NewTagging1
             End If
         Next
 
-        Dim ExB As Boolean = AccountTree.Nodes(0).Expand()
+        Dim ExB As Boolean
+        If AccountTree.Nodes.Count <> 0 Then ExB = AccountTree.Nodes(0).Expand()
 
         CloseWaitForm(AppSettings.WaitForm)
 
