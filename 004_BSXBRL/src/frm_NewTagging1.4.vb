@@ -11,9 +11,9 @@ Partial Public Class frm_NewTagging1
 
     Public Sub PopulateTree(ByVal dr As DataRow, ByVal pNode As TreeGridNode, ByVal datatabTree As DataTable, Optional ByVal Typ As String = "SubItem")
         Dim drs() As DataRow
-        ' Picks the rows of datatabTree whose ElementId equals that of the parent row, in Sorder
+        ' Picks the rows of datatabTree whose ParentSrNo equals the SrNo of the parent row, in Sorder
         ' order, so siblings appear in the grid in that order.
-        drs = datatabTree.Select(" ELementId ='" & Trim(dr("ELementId")) & "'", "Sorder")
+        drs = datatabTree.Select(" ParentSrNo ='" & Trim(dr("SrNo")) & "'", "Sorder")
         Dim i As Integer
         For i = 0 To drs.Length - 1
             Try
