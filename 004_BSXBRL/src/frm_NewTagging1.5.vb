@@ -31,16 +31,16 @@ Partial Public Class frm_NewTagging1
                     ' without a change skips every database call.
                     If Not (Val(AccountTree.CurrentNode.Tag(1)) = Val(Value_frmCtrl) And Val(AccountTree.CurrentNode.Tag(2)) = Val(Value_frmCtrlPrv)) Then
                         Dim SSql As New OleDbCommand()
-                        SSql.CommandText = "Select  ROW_NO+1 from  DtlStyleEDBTrld where  StyleId=" & CStr(AccountTree.CurrentNode.Tag(0))
+                        SSql.CommandText = "DELETE from DtlStyleEDBTrld where StyleId=" & CStr(AccountTree.CurrentNode.Tag(0))
                         SSql.CommandType = CommandType.Text
                         ' The connection is reinitialised before every remote call, each with a
                         ' timeout argument of 600.
                         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", GetAppSetting(), 600)
                         Dim DialResult As DialogResult
-                        ' A call counts as successful only when it affects exactly one row and
-                        ' leaves ConnectionStatus blank. In any other case the status text is
+                        ' The delete counts as successful when it leaves ConnectionStatus blank,
+                        ' however many rows it removes. In any other case the status text is
                         ' shown and processing continues.
-                        If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, SSql.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                        If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, SSql.CommandText, AppSettings.ConnectionStatus, Nothing) >= 0 And Trim(AppSettings.ConnectionStatus) = "") Then
                             DialResult = MessageBox.Show(AppSettings.ConnectionStatus)
                         End If
 
@@ -88,7 +88,6 @@ Partial Public Class frm_NewTagging1
                     Catch ex As Exception
                     End Try
 
-                    Application.Exit()
                     Exit Sub
                 Else
                     Try
@@ -167,10 +166,11 @@ Partial Public Class frm_NewTagging1
         Dim strSQL As String = ""
 
         Try
-            ' Only the opening parenthesis is replaced. An accounting-style "(1,200)" becomes
-            ' "-1,200)".
+            ' The opening parenthesis becomes a minus sign and the closing one is dropped. An
+            ' accounting-style "(1,200)" becomes "-1,200".
             If g.Contains("(") Then
                 g = Replace(g, "(", "-")
+                g = Replace(g, ")", "")
             End If
             If Trim(i) <> "" And i.Contains("(") Then
                 i = Replace(i, "(", "-")
@@ -210,6 +210,7 @@ Partial Public Class frm_NewTagging1
             Refreshdata(Nothing)
 
         Catch ex As Exception
+            Dim DialResult As DialogResult = MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -254,12 +255,14 @@ Partial Public Class frm_NewTagging1
 
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", GetAppSetting(), 600)
 
-            If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, strSQL, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+            If Not CBool(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, strSQL, AppSettings.ConnectionStatus, Nothing) >= 0 And Trim(AppSettings.ConnectionStatus) = "") Then
                 Dim DialResult As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
             End If
             Refreshdata(Nothing)
 
         Catch ex As Exception
+            Dim DialResultEx As DialogResult = MessageBox.Show(ex.Message)
+            Throw
         End Try
 
     End Sub
@@ -304,8 +307,8 @@ Partial Public Class frm_NewTagging1
                 Dim str As String = CStr(Val(AccountTree.CurrentNode.Tag(0)))
                 DeleteTag(CLng(str))
 
-                ' The node is cleared in memory only after DeleteTag has returned, whatever its
-                ' result.
+                ' The node is cleared in memory only after DeleteTag has returned without an
+                ' exception.
                 AccountTree.CurrentNode.Tag(1) = ""
                 AccountTree.CurrentNode.Tag(2) = ""
                 AccountTree.CurrentNode.Cells("ColHIddenHTML").Value = ""
