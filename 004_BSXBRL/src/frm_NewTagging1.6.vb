@@ -41,7 +41,7 @@ Partial Public Class frm_NewTagging1
                 Me.AccountTree.CurrentNode.Cells.Item(Column1.Index).Value = Value_frmCtrl
                 htmlEditor(HtmlEditorControl1, Value_frmCtrl)
                 OnTreeCellClick(Nothing, Nothing)
-            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains("Subject") Then
+            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains(LCase("Subject")) Then
                 App.FormRegistry.ShowControlForm.SetCtrl("Subject", "frmCtrl", Nothing)
                 App.FormRegistry.ShowControlForm.StartPosition = FormStartPosition.CenterScreen
                 Frm_Opacity.FormType = "frmCtrl"
@@ -105,7 +105,7 @@ Partial Public Class frm_NewTagging1
                 Me.AccountTree.CurrentNode.Cells.Item(Column1.Index).Value = Value_frmCtrl
                 htmlEditor(HtmlEditorControl1, Value_frmCtrl)
                 OnTreeCellClick(Nothing, Nothing)
-            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains("Amount") Then
+            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains(LCase("Amount")) Then
                 App.FormRegistry.ShowControlForm.SetCtrl("Amount", "frmCtrl", Nothing)
                 App.FormRegistry.ShowControlForm.StartPosition = FormStartPosition.CenterScreen
                 Frm_Opacity.FormType = "frmCtrl"
@@ -137,10 +137,10 @@ Partial Public Class frm_NewTagging1
                 Me.AccountTree.CurrentNode.Cells.Item(Column1.Index).Value = Value_frmCtrl
                 htmlEditor(HtmlEditorControl1, Value_frmCtrl)
                 OnTreeCellClick(Nothing, Nothing)
-            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains("TextBlock") Then
+            ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower.Contains(LCase("TextBlock")) Then
                 ' Column2 becomes an element named after Column3 with empty contextref and unitref
                 ' and a placeholder body; no pop-up is shown for this type.
-                Me.AccountTree.CurrentNode.Cells.Item(Column2.Index).Value = "<" & CStr(Me.AccountTree.CurrentNode.Cells(Column3.Index).Value) & " contextref=""" & """ unitref=""" & """>[PLEASE INSERT TEXTBLOCK FROM IMAGE/PDF]</" & CStr(Me.AccountTree.CurrentNode.Cells(Column3.Index).Value)
+                Me.AccountTree.CurrentNode.Cells.Item(Column2.Index).Value = "<" & CStr(Me.AccountTree.CurrentNode.Cells(Column3.Index).Value) & " contextref=""" & """ unitref=""" & """>[PLEASE INSERT TEXTBLOCK FROM IMAGE/PDF]</" & CStr(Me.AccountTree.CurrentNode.Cells(Column3.Index).Value) & ">"
                 htmlEditor(HtmlEditorControl1, CStr(Me.AccountTree.CurrentNode.Cells.Item(Column2.Index).Value))
             Else
                 ' Types with no matching branch get no pop-up; both forms are hidden before the
@@ -149,9 +149,12 @@ Partial Public Class frm_NewTagging1
                 App.FormRegistry.ShowControlForm.Hide()
             End If
         Catch ex As Exception
+            Dim Msg As DialogResult = MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally
             ' Both registry forms are dropped on every path, including after an exception, so the
             ' next click always builds fresh instances at the top of the method.
+            If App.FormRegistry.OpacityForm IsNot Nothing Then App.FormRegistry.OpacityForm.Dispose()
+            If App.FormRegistry.ShowControlForm IsNot Nothing Then App.FormRegistry.ShowControlForm.Dispose()
             App.FormRegistry.OpacityForm = Nothing
             App.FormRegistry.ShowControlForm = Nothing
         End Try
@@ -171,7 +174,7 @@ Partial Public Class frm_NewTagging1
     Private Function ValidateEntry(ByVal s As String) As Boolean
         If CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = "decimal" Then
             Return True
-        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = "TextBlock" Then
+        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = LCase("TextBlock") Then
             If IsValidTagList(s) Then
             Else
                 Dim Msg As DialogResult = MessageBox.Show("[Invalid Value]", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -183,7 +186,7 @@ Partial Public Class frm_NewTagging1
                 Dim Msg As DialogResult = MessageBox.Show(" Value should be decimal.", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
-        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = "isInteger" Then
+        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = LCase("isInteger") Then
             If Not IsMatchingPattern(s) Then
                 Dim Msg As DialogResult = MessageBox.Show(" Value should be Integer.", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
@@ -194,7 +197,7 @@ Partial Public Class frm_NewTagging1
                 Dim Msg As DialogResult = MessageBox.Show("", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
-        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = "DATE" Then
+        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = LCase("DATE") Then
             If IsValidTagList(s) Then
             Else
                 Dim Msg As DialogResult = MessageBox.Show("[Invalid Value]", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -212,7 +215,7 @@ Partial Public Class frm_NewTagging1
                 Dim Msg As DialogResult = MessageBox.Show(" Value should be Integer.", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
-        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = "URI" Then
+        ElseIf CStr(Me.AccountTree.CurrentNode.Cells.Item(Column3.Index).Value).ToLower = LCase("URI") Then
             Try
                 ' Optional "scheme:" with "//", optional "user@", then dotted host labels ending
                 ' in letters or four 1-3 digit groups, optional port and trailing non-space text.
