@@ -34,7 +34,7 @@ Partial Public Class frm_NewTagging1
 
     ''' <summary>
     ''' Nothing happens unless the user answers Yes. Any exception during the delete or the import
-    ''' is caught and ends the handler quietly.
+    ''' is caught and its message is shown to the user.
     ''' </summary>
     Private Sub OnActClick(sender As Object, e As System.EventArgs) Handles btn_Act.Click
 
@@ -52,7 +52,7 @@ Partial Public Class frm_NewTagging1
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, MsgInfo.MsgInfo0, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
