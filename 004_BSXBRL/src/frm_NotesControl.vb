@@ -3,6 +3,7 @@ Public Class frm_NotesControl
     Dim DataForm As String
     Dim WebForm As New WebBrowser
     Dim rtfData As Object
+    Dim rtfFormat As String = DataFormats.Rtf
     Sub New()
 
         ' This call is required by the designer.
@@ -21,9 +22,11 @@ Public Class frm_NotesControl
             Try
                 ' The user's clipboard is saved before it is overwritten so it can be put back
                 ' after the paste; plain text is kept when no RTF is found.
+                rtfFormat = DataFormats.Rtf
                 rtfData = Clipboard.GetData(DataFormats.Rtf)
                 If Not cls.SQLProcess.nvlBln(rtfData) Then
                     rtfData = Clipboard.GetText(TextDataFormat.Text)
+                    rtfFormat = DataFormats.Text
                 End If
             Catch ex As Exception
                 err_bsxbrl.ErrorListVB.Add("Error copying form data :" & WebControlCS.cls_Error.func_Err_process(ex))
@@ -73,7 +76,7 @@ Public Class frm_NotesControl
             Try
 
                 ' The saved clipboard content is put back even when the paste above failed.
-                Clipboard.SetData(DataFormats.Rtf, rtfData)
+                Clipboard.SetData(rtfFormat, rtfData)
 
             Catch ex As Exception
                 err_bsxbrl.ErrorListVB.Add("Error Restoring Clipboardata :" & WebControlCS.cls_Error.func_Err_process(ex))
@@ -159,9 +162,13 @@ Re:
             End If
 
         Catch ex As Exception
-            ' halt counts failed attempts and is passed to GetUniqueKey on each retry from Re.
+            ' halt counts failed attempts and is passed to GetUniqueKey on the retry from Re.
             halt += 1
-            GoTo Re
+            If halt = 1 Then
+                GoTo Re
+            End If
+            err_bsxbrl.ErrorListVB.Add("Error opening blank document :" & WebControlCS.cls_Error.func_Err_process(ex))
+            err_bsxbrl.err_handle()
 
         End Try
 
@@ -173,7 +180,7 @@ Re:
 
     Private Sub frm_NotesControl_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' The clipboard content saved in SendOption is put back when the form closes.
-        Clipboard.SetData(DataFormats.Rtf, rtfData)
+        Clipboard.SetData(rtfFormat, rtfData)
 
 
         Me.Dispose(True)
