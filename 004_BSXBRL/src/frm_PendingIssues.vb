@@ -349,8 +349,8 @@ Public Class frm_PendingIssues
                     If Not LCase(CStr(mRow.Cells(1).Value)).Contains("select") Then
                         '------------------- Set Column  Value ---------------------------
                         DCom.Parameters("status").Value = Clean(mRow.Cells(2).Value)
-                        DCom.Parameters("No_Of_Table").Value = IIf(mRow.Cells(0).Value = True, 1, 0)
-                        DCom.Parameters("Desc").Value = mvarOption_Name
+                        DCom.Parameters("No_Of_Table").Value = ToStr(Trim(mvarOption_Name))
+                        DCom.Parameters("Desc").Value = Clean(mRow.Cells(1).Value)
                         iInserted = CInt(RemObjServer.ExecuteNonQueryNew(Connection, strCommand, ConnectionStatus, Get_Byte_Code_OF_STRING(DCom)))
                         ' A row fails on a connection error or on zero rows affected. The loop
                         ' still goes on and reports each failure.
@@ -371,6 +371,7 @@ Public Class frm_PendingIssues
                 Me.Close()
             End If
         Catch ex As Exception
+            Dim aa As DialogResult = MessageBox.Show("Error in Saving Basic configuration!->" + ex.Message)
         End Try
 
     End Sub
@@ -427,7 +428,7 @@ Public Class frm_PendingIssues
         Dim DrSelect() As Data.DataRow
         ' Sorted by cn_Upload_Code. Grid row i is filled from DrSelect(i), so this order is the
         ' display order.
-        DrSelect = DsTemp.Tables(TBL_PENDING_ISSUE).Select(cn_table_ID & " = '" & OPTION_SHEET & ToStr(mvarOption_Name) & "'", cn_Upload_Code)
+        DrSelect = DsTemp.Tables(TBL_PENDING_ISSUE).Select(cn_table_ID & " = '" & OPTION_SHEET & ToStr(mvarOption_Name).Replace("'", "''") & "'", cn_Upload_Code)
 
         If DrSelect.Length >= 1 Then
             ' Rows.Add(count) appends that many rows. For example, 3 records plus the row from
