@@ -146,7 +146,7 @@ Partial Class frm_PendingIssuesAll
         Me.btn_Close.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btn_Close.Image = Global.App.ImageResources.close_2
         Me.btn_Close.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.btn_Close.Location = New System.Drawing.Point(775, 6)
+        Me.btn_Close.Location = New System.Drawing.Point(570, 6)
         Me.btn_Close.Name = "btn_Close"
         Me.btn_Close.Size = New System.Drawing.Size(92, 29)
         Me.btn_Close.TabIndex = 54
