@@ -67,6 +67,7 @@ Public Class frm_PendingIssuesAll
 
         lststr = SQL.UPDATEPENDINGISSUE
         Dim resultState As Integer = 1
+        Dim allSaved As Boolean = True
         For Each lstitm As ListViewItem In lst_Issues.Items
             ' Every listed issue is written back, not just the ticked ones: a ticked row sends 0
             ' and an unticked row sends 1.
@@ -75,9 +76,12 @@ Public Class frm_PendingIssuesAll
             resultState = RS.ExecuteNonQueryNew(Connection, lststr, ConnectionStatus, oledbtoarray(comm))
             If Not (CStr(ConnectionStatus) = "" And resultState <> 0) Then
                 Dim result As DialogResult = MessageBox.Show("Error while updating the record. " & ConnectionStatus)
+                allSaved = False
             End If
         Next
-        Dim result1 As DialogResult = MessageBox.Show("Update Successful.")
+        If allSaved Then
+            Dim result1 As DialogResult = MessageBox.Show("Update Successful.")
+        End If
     End Sub
 
     Private Sub btn_Save_Click(sender As Object, e As EventArgs) Handles btn_Save.Click
