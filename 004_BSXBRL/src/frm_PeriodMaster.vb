@@ -47,7 +47,7 @@ Public Class frm_PeriodMaster
     Private Sub add_mode()
 
         If lst_Prds.SelectedItems.Count > 0 Then
-            txt_PeriodAlias.Text = lst_Prds.SelectedItems(0).Text
+            txt_PeriodAlias.Text = lst_Prds.SelectedItems(0).SubItems(5).Text
 
             dte_CurrFrm.Text = SetDate(lst_Prds.SelectedItems(0).SubItems(1).Tag)
             dte_CurrTo.Text = SetDate(lst_Prds.SelectedItems(0).SubItems(2).Tag)
@@ -66,7 +66,7 @@ Public Class frm_PeriodMaster
     ''' </summary>
     Function addd() As Boolean
 
-        Dim Drc As DataRow() = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS like '" & SessionState.ToStr(Trim(txt_PeriodAlias.Text)) & "'")
+        Dim Drc As DataRow() = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & Replace(SessionState.ToStr(Trim(txt_PeriodAlias.Text)), "'", "''") & "'")
 
         If Drc.Length > 0 And btn_Save.Text = "บันทึก" Then
             MessageBox.Show("มี ALIAS นี้ในระบบแล้ว ไม่สามารถบันทึกได้", "Project Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -77,7 +77,7 @@ Public Class frm_PeriodMaster
         End If
         ' In edit mode the row's own INDEX is excluded, so keeping the same alias on that row
         ' passes.
-        Drc = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS like '" & SessionState.ToStr(Trim(txt_PeriodAlias.Text)) & "' and [INDEX] <> " & nindex.ToString())
+        Drc = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & Replace(SessionState.ToStr(Trim(txt_PeriodAlias.Text)), "'", "''") & "' and [INDEX] <> " & nindex.ToString())
         If Drc.Length > 0 And btn_Save.Text = "แก้ไข" Then
             MessageBox.Show("มี ALIAS นี้ในระบบแล้ว ไม่สามารถบันทึกได้", "Project Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
             txt_PeriodAlias.Focus()
