@@ -42,8 +42,15 @@ Public Class frm_PlanAlias
                 Dim IT As ListViewItem = Lst_Plans.Items.Add(lis)
             Next
         Catch ex As Exception
+            Dim dr As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
+    Private Function CodeInUse(ByVal code As String) As Boolean
+        For Each Rw As DataRow In dsplan.Tables(ManifestDataHolder.GetString2(12130)).Rows
+            If Convert.ToString(Rw(ManifestDataHolder.GetString2(135666))) = code Then Return True
+        Next
+        Return False
+    End Function
     Private Sub Save_Data(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Save.Click
         If StringConverter2.AsString(txt_Name.Text) = "" Then
             Dim dres As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(430495))
@@ -87,9 +94,12 @@ Public Class frm_PlanAlias
             End If
             Dim Stag0 As String = ManifestDataHolder.GetString2(431035)
             Des = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(218258), StringConverter2.AsString(txt_Name.Text))
-            ' The next code is built from the count of listed rows plus an offset, so the list
-            ' must be refreshed before saving; for example, 7 listed rows give 7 plus that offset.
+            ' The next code starts from the count of listed rows plus an offset and is raised past
+            ' any code already in the cached table; for example, 7 listed rows start from 7 plus that offset.
             Dim Cnt As Integer = Lst_Plans.Items.Count + EnumLookup.GetInt(310580)
+            Do While CodeInUse(ManifestDataHolder.GetString2(12799) & IndexBoxer.aaez(Cnt) & ManifestDataHolder.GetString2(431257))
+                Cnt = Cnt + 1
+            Loop
             Cod = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(135666), ManifestDataHolder.GetString2(12799) & IndexBoxer.aaez(Cnt) & ManifestDataHolder.GetString2(431257))
             Typ = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(351251), ManifestDataHolder.GetString2(385892))
             Dim Rdd0 As OleDbParameter = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
@@ -127,13 +137,14 @@ Public Class frm_PlanAlias
         Try
             cmb_Type.SelectedIndex = EnumLookup.GetInt(310592)
             ' A dataset is built here only when Sendoption was not called. Load never reloads the
-            ' table, so if it is missing, ShowData finds nothing and the list stays empty.
+            ' table, so if it is missing, ShowData shows the error and the list stays empty.
             If dsplan Is Nothing Then
                 Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.wzx(), EnumLookup.GetInt(310596))
                 dsplan = Objschema.GetGenerateDataSet(AppSettings.Connection, AppSettings.ConnectionStatus)
             End If
             ShowData()
         Catch ex As Exception
+            Dim dr As DialogResult = MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub Lst_Plans_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Lst_Plans.KeyDown
