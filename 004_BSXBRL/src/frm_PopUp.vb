@@ -26,7 +26,7 @@ Public Class frm_PopUp
     Public Sub Sendoption(ByVal BannerPath As String, ByVal bannerurl As String)
         PopUpurl = bannerurl
 
-        If Len(System.IO.Path.GetExtension(BannerPath)) > 10 Then
+        If Len(System.IO.Path.GetExtension(BannerPath)) > 0 AndAlso System.IO.File.Exists(BannerPath) Then
             Me.BackgroundImage = Image.FromFile(BannerPath)
         End If
 
