@@ -366,7 +366,7 @@ Public Class frm_Presentation
             logicalObj.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.GetPath(), 0)
             ' mystr must name both the database table and the DataSet table, since it feeds the
             ' SQL and the local row lookup.
-            Dim sqlstr As String = "Update " & mystr & " set weight = " & e.Tag(2) & " where id = " & e.Tag(0)
+            Dim sqlstr As String = "Update [" & mystr & "] set weight = " & e.Tag(2) & " where id = " & e.Tag(0)
             If Not (CInt(logicalObj.ExecuteNonQueryNew(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, Nothing)) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
                 Dim PrerrMsg As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Information)
             End If
@@ -382,7 +382,7 @@ Public Class frm_Presentation
             logicalObj.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.GetPath(), 0)
             ' Display is 1 for line items in members, 2 for members under the line items and 3 for
             ' default, as set by the menu handlers below.
-            Dim sqlstr As String = "Update " & mystr & " set Display = " & str1 & " where id = " & e.Tag(0)
+            Dim sqlstr As String = "Update [" & mystr & "] set Display = " & str1 & " where id = " & e.Tag(0)
             If Not (CInt(logicalObj.ExecuteNonQueryNew(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, Nothing)) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
                 Dim PrerrMsg As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Information)
             End If
@@ -582,7 +582,7 @@ Public Class frm_Presentation
     Private Sub DeleteNew(e As TreeNode, str As String)
         Try
             logicalObj.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.GetPath(), 0)
-            Dim er As Integer = CInt(logicalObj.ExecuteNonQueryNew(AppSettings.Connection, "Delete from " & str & " where id = " & CStr(e.Tag(0)), AppSettings.ConnectionStatus, Nothing))
+            Dim er As Integer = CInt(logicalObj.ExecuteNonQueryNew(AppSettings.Connection, "Delete from [" & str & "] where id = " & CStr(e.Tag(0)), AppSettings.ConnectionStatus, Nothing))
             If Not (er > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
                 Dim PrerrMsg As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Information)
             End If
@@ -709,7 +709,7 @@ Public Class frm_Presentation
 
     Private Sub UpdatePath(e As TreeNode, str As String)
         For Each child As TreeNode In e.Nodes
-            Dim sqlstr As String = "Update " & str & " Set Path = '" & Replace(SessionState.ToStr(FindNodeString1(child)), "'", "''") & "' where id = " & child.Tag(0)
+            Dim sqlstr As String = "Update [" & str & "] Set Path = '" & Replace(SessionState.ToStr(FindNodeString1(child)), "'", "''") & "' where id = " & child.Tag(0)
             If Not (CInt(logicalObj.ExecuteNonQueryNew(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, Nothing)) > 0 Or CStr(AppSettings.ConnectionStatus) = "") Then
                 Dim PrerrMsg As MsgBoxResult = MsgBox(AppSettings.ConnectionStatus, MsgBoxStyle.Information)
             End If
