@@ -176,6 +176,7 @@ Partial Public Class frm_Reconcillation
 
 
         Catch ex As Exception
+            Dim ErrorResult As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(ex.Message)
         End Try
 
     End Sub
@@ -269,6 +270,7 @@ Partial Public Class frm_Reconcillation
 
 
         Catch ex As Exception
+            Dim ErrorResult As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(ex.Message)
         End Try
 
     End Sub
