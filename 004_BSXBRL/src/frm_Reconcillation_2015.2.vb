@@ -113,11 +113,15 @@ Partial Public Class frm_Reconcillation_2015
         ' parameterless overload updates it. If none exists, SaveReconciliation adds a new row.
         ' CInt throws when the selected ItemData is not numeric.
         If ReferenceData.Tables("Schedule04").Select("Type='" & CInt(cmb_Type.ItemData(cmb_Type.SelectedIndex)) & "'").Length > 0 Then
-            HandleSaveClick()
+            Try
+                HandleSaveClick()
+            Catch
+                Exit Sub
+            End Try
         Else
             SaveReconciliation()
         End If
-        ' The flag is set after either the update or the insert path. The summary is then
+        ' The flag is set after the insert path or a successful update. The summary is then
         ' reloaded, so the grid reflects the table after the write.
         AppSettings.SaveFlag = True
         LoadSummaryData()
@@ -192,14 +196,11 @@ Partial Public Class frm_Reconcillation_2015
             Dim BoughtBackValue As OleDbParameter = cmd.Parameters.AddWithValue("@BoughtBackValue", NumberDBType(CStr(txt_DecValBoughtBack.getDecimalValue)))
             Dim OtherSharesValueDecr As OleDbParameter = cmd.Parameters.AddWithValue("@OtherSharesValueDecr", NumberDBType(CStr(txt_DecValOtherShares.getDecimalValue)))
             Dim TotalValueDecr As OleDbParameter = cmd.Parameters.AddWithValue("@TotalValueDecr", NumberDBType(CStr(txt_DecValTotal.getDecimalValue)))
-            Dim ValOpening As OleDbParameter = cmd.Parameters.AddWithValue("@OpeningBalance", 1)
-            Dim NumEndBalance As OleDbParameter = cmd.Parameters.AddWithValue("@NumEndBalance", 1)
+            Dim ValOpening As OleDbParameter = cmd.Parameters.AddWithValue("@OpeningBalance", NumberDBType(CStr(txt_NumOpening.getDecimalValue)))
+            Dim NumEndBalance As OleDbParameter = cmd.Parameters.AddWithValue("@NumEndBalance", NumberDBType(CStr(txt_NumEnding.getDecimalValue)))
 
-            Dim ValonBalance As OleDbParameter = cmd.Parameters.AddWithValue("@ValonBalance", NumberDBType(CStr(txt_NumOpening.getDecimalValue)))
-            Dim EndValBalance As OleDbParameter = cmd.Parameters.AddWithValue("@EndValBalance", NumberDBType(CStr(txt_NumEnding.getDecimalValue)))
-
-            Dim Cypy As OleDbParameter = cmd.Parameters.AddWithValue("@CYPY", NumberDBType(CStr(txt_ValOpening.getDecimalValue)))
-            Dim type As OleDbParameter = cmd.Parameters.AddWithValue("@type", NumberDBType(CStr(txt_ValEnding.getDecimalValue)))
+            Dim ValonBalance As OleDbParameter = cmd.Parameters.AddWithValue("@ValonBalance", NumberDBType(CStr(txt_ValOpening.getDecimalValue)))
+            Dim EndValBalance As OleDbParameter = cmd.Parameters.AddWithValue("@EndValBalance", NumberDBType(CStr(txt_ValEnding.getDecimalValue)))
 
             ' "Previous Year" maps to AppSettings.Original. Every other selection maps to
             ' AppSettings.Current. The result is kept in SelectedYear at form level and also sent
@@ -210,10 +211,12 @@ Partial Public Class frm_Reconcillation_2015
                 SelectedYear = CInt(AppSettings.Current)
             End If
 
+            Dim Cypy As OleDbParameter = cmd.Parameters.AddWithValue("@CYPY", SelectedYear)
+            Dim type As OleDbParameter = cmd.Parameters.AddWithValue("@type", CInt(cmb_Type.ItemData(cmb_Type.SelectedIndex)))
+
             Dim status As OleDbParameter = cmd.Parameters.AddWithValue("@g_status", SelectedYear)
             ' The type read from the combo fills the WHERE clause, so it picks which existing row
-            ' is changed. The SET list also writes a Type column, so the row can take a new type
-            ' in the same statement.
+            ' is changed. The SET list writes the same type back to the Type column.
             Dim [ctype] As OleDbParameter = cmd.Parameters.AddWithValue("@Ctype", CInt(cmb_Type.ItemData(cmb_Type.SelectedIndex)))
 
             ' Only a result of exactly one affected row together with an empty ConnectionStatus
@@ -226,6 +229,8 @@ Partial Public Class frm_Reconcillation_2015
             End If
 
         Catch ex As Exception
+            Dim msg As DialogResult = WarningBoxOKOnly(ex.Message)
+            Throw
         End Try
     End Sub
 
