@@ -40,15 +40,15 @@ Partial Public Class frm_Reconcillation_2015
 
                 End If
 
-                ' On the loading path the three groups are also left hidden.
-                GroupBox1.Visible = False
-                GroupBox2.Visible = False
-                GroupBox3.Visible = False
+                ' On the loading path the three groups are shown.
+                GroupBox1.Visible = True
+                GroupBox2.Visible = True
+                GroupBox3.Visible = True
 
                 AddRequiredValidators()
                 ' Val keeps only the leading numeric part of Field2, so the label can differ from
                 ' srNo on the next line, which keeps the full string. If no configuration row
-                ' matches, indexing (0) throws and the empty Catch skips the rest of the load.
+                ' matches, indexing (0) throws and the Catch reports it and skips the rest of the load.
                 Label26.Text = Val(ReconciliationData.Tables("Configuration").Select("Field0='" & "50_13UserNotes_" & UCase(Trim(cmb_Type.ItemData)) & "_" & "'")(0).Item("Field2"))
                 Dim srNo As String = CStr(ReconciliationData.Tables("Configuration").Select("Field0='" & "50_13UserNotes_" & UCase(Trim(cmb_Type.ItemData)) & "_" & "'")(0).Item("Field2"))
                 Dim columnData As New DataSet
@@ -156,6 +156,8 @@ Partial Public Class frm_Reconcillation_2015
                     End If
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Exit Sub
             End Try
 
         End If
