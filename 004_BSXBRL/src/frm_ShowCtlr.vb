@@ -196,7 +196,7 @@ Public Class frm_ShowCtlr
                                     frm_NewTagging1.Value_frmCtrl = DatePicker.Value.ToShortDateString()
                                 Case GetString2(413357)
                                     frm_FillTouple.Value_frmCtrl = DatePicker.Value.ToShortDateString()
-                                Case GetString2(581911)
+                                Case GetString2(581911), GetString2(131601)
                                     Frm_FillTypedTable.Value_frmCtrl = DatePicker.Value.ToShortDateString()
                                 Case GetString2(388341)
                                     ' Frm_Word gets year, month and day in that year-first order.
