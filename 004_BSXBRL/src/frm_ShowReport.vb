@@ -2,14 +2,22 @@ Imports System.IO
 
 Public Class frm_ShowReport
     Dim rePList As String
+    Dim printPending As Boolean
 
     Private Sub frm_ShowReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     End Sub
     Sub ShowReport(ByVal str As String)
         ' Kept for the btn_Print handler to save.
         rePList = str
+        printPending = True
         WebBrowser1.DocumentText = str
-        WebBrowser1.Print()
+    End Sub
+
+    Private Sub WebBrowser1_DocumentCompleted(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
+        If printPending Then
+            printPending = False
+            WebBrowser1.Print()
+        End If
     End Sub
 
     ''' <summary>
