@@ -66,18 +66,18 @@ Partial Public Class frm_TagNotes
                     End If
                 Next
 
-                ' Matching rows are collected before any are added, so the source table is not
-                ' enumerated while rows are being added.
+                ' Matching rows are collected before any are removed, so the table is not
+                ' enumerated while rows are being removed.
                 Dim matchedRows As ArrayList = New ArrayList
                 For Each noteRow As DataRow In CType(e.Tag(EnumLookup.GetInt(334356)), DataTable).Rows
                     If Trim(UCase(f)) = UCase(Trim([String].Concat(noteRow(ManifestDataHolder.GetString2(296138))))) Then
                         Dim position As Integer = matchedRows.Add(noteRow)
                     End If
                 Next
-                ' A failing add ends the copy at that row; rows already added stay.
+                ' A failing remove ends the loop at that row; rows already removed stay removed.
                 Try
                     For i As Integer = 0 To matchedRows.Count - 1
-                        CType(e.Tag(EnumLookup.GetInt(334380)), DataTable).Rows.Add(CType(matchedRows(i), DataRow))
+                        CType(e.Tag(EnumLookup.GetInt(334380)), DataTable).Rows.Remove(CType(matchedRows(i), DataRow))
                     Next
                 Catch ex As Exception
                 End Try
@@ -95,7 +95,7 @@ Partial Public Class frm_TagNotes
                 Next
                 Try
                     For i As Integer = 0 To matchedRows.Count - 1
-                        CType(e.Tag(EnumLookup.GetInt(334456)), DataTable).Rows.Add(CType(matchedRows(i), DataRow))
+                        CType(e.Tag(EnumLookup.GetInt(334456)), DataTable).Rows.Remove(CType(matchedRows(i), DataRow))
                     Next
                 Catch ex As Exception
                 End Try
@@ -151,8 +151,8 @@ Partial Public Class frm_TagNotes
                             ' Linked value plus adjustment, for example 1200 + (-200) = 1000.
                             ' Val reads only up to the first non-numeric character, so "1,200"
                             ' counts as 1 and blank text counts as 0.
-                            targetNode.Cells(EnumLookup.GetInt(334716)).Value = Val(Trim([String].Concat(linkedNode.Cells(EnumLookup.GetInt(334720)).Value))) + Val(Trim([String].Concat(adjustNode.Cells(EnumLookup.GetInt(334724)).Value)))
-                            targetNode.Cells(EnumLookup.GetInt(334728)).Value = Val(Trim([String].Concat(linkedNode.Cells(EnumLookup.GetInt(334732)).Value))) + Val(Trim([String].Concat(adjustNode.Cells(EnumLookup.GetInt(334736)).Value)))
+                            targetNode.Cells(EnumLookup.GetInt(334716)).Value = Val(Trim([String].Concat(If(linkedNode Is Nothing, Nothing, linkedNode.Cells(EnumLookup.GetInt(334720)).Value)))) + Val(Trim([String].Concat(If(adjustNode Is Nothing, Nothing, adjustNode.Cells(EnumLookup.GetInt(334724)).Value))))
+                            targetNode.Cells(EnumLookup.GetInt(334728)).Value = Val(Trim([String].Concat(If(linkedNode Is Nothing, Nothing, linkedNode.Cells(EnumLookup.GetInt(334732)).Value)))) + Val(Trim([String].Concat(If(adjustNode Is Nothing, Nothing, adjustNode.Cells(EnumLookup.GetInt(334736)).Value))))
 
                             ' Both tables are emptied, so each holds exactly one row with the
                             ' recomputed values.
