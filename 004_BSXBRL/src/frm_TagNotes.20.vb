@@ -272,12 +272,13 @@ Partial Public Class frm_TagNotes
             ' with the expanding node.
             For Each nd1 As AdvancedDataGridView.TreeGridNode In e.Node.Nodes
                 If nd1.HasChildren = False Then
+                    Try
 
-                    ' VB's Or evaluates both lookups, so a tag missing from either table makes
-                    ' Select(...)(0) throw even when the first test would have matched. The
-                    ' outer catch then stops styling for every remaining child.
+                    ' OrElse skips the second lookup when the first test matches. A tag
+                    ' missing from a table that is read makes Select(...)(0) throw; the catch
+                    ' below then skips only this child, and the remaining children are styled.
                     If (UCase(Convert.ToString(TagData.Tables(ManifestKeyHolder.GetInt(337364)).Select(ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_017 & nd1.Tag(1))(0)(ResourceLib.frm_TagNotes_TagType))) = ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_018) _
-                            Or (UCase(Convert.ToString(TagData.Tables(ManifestKeyHolder.GetInt(337392)).Select(ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_017 & nd1.Tag(1))(0)(ResourceLib.frm_TagNotes_TagType))) = ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_029) Then
+                            OrElse (UCase(Convert.ToString(TagData.Tables(ManifestKeyHolder.GetInt(337392)).Select(ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_017 & nd1.Tag(1))(0)(ResourceLib.frm_TagNotes_TagType))) = ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_029) Then
 
                         Dim Drvirtualtag As DataRow() = TagData.Tables(ManifestKeyHolder.GetInt(337420)).Select(ResourceLib.frm_TagNotes_TagNotes_012 & nd1.Cells(ManifestKeyHolder.GetInt(337424)).Value & ResourceLib.frm_TagNotes_Fixed_Assent_Tagged_Notes_030)
 
@@ -306,6 +307,8 @@ Partial Public Class frm_TagNotes
                             End If
                         Next
                     End If
+                    Catch ex As Exception
+                    End Try
                 End If
             Next
 
@@ -387,6 +390,7 @@ Partial Public Class frm_TagNotes
             ' gives "A" whatever the shift state, and Keys.NumPad1 (97) gives "a".
             frm_NewSelectNodeObj.txt_Search.Text = ChrW(e.KeyCode).ToString()
             Dim RetrunMySelect As DialogResult = frm_NewSelectNodeObj.ShowDialog()
+            frm_NewSelectNodeObj.Dispose()
             ' The dialog is modal, so focus returns to the tree only after it closes.
             Dim ClearTreeselect As Boolean = CalendarTree.Focus()
         End If
