@@ -32,7 +32,10 @@ Partial Public Class frm_TagNotes
                 If CType(CalendarTree.CurrentNode.Tag(0), DataTable).Rows.Count > 0 And CalendarTree.CurrentNode.HasChildren = True And CanSelectNode(CalendarTree.CurrentNode) = True Then
                     LoadNotes()
                 End If
+            Catch ex As NullReferenceException
+            Catch ex As InvalidCastException
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf e.Control And (e.KeyCode = Keys.V Or e.KeyCode = Keys.Down) Then
             ' Ctrl+V and Ctrl+Down both sync, but only for selectable nodes whose table has rows.
@@ -40,14 +43,20 @@ Partial Public Class frm_TagNotes
                 If CType(CalendarTree.CurrentNode.Tag(0), DataTable).Rows.Count > 0 And CanSelectNode(CalendarTree.CurrentNode) = True Then
                     SyncNodeData(sender)
                 End If
+            Catch ex As NullReferenceException
+            Catch ex As InvalidCastException
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf e.KeyCode = Keys.N Then
             Try
                 If CType(CalendarTree.CurrentNode.Tag(0), DataTable).Rows.Count > 0 And CalendarTree.CurrentNode.HasChildren = True And CanSelectNode(CalendarTree.CurrentNode) = True Then
                     ProcessNodeNotes(CalendarTree.CurrentNode, "")
                 End If
+            Catch ex As NullReferenceException
+            Catch ex As InvalidCastException
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf e.KeyCode = Keys.F4 Then
             ShowPropertyDialog(sender, EventArgs.Empty)
@@ -72,7 +81,7 @@ Partial Public Class frm_TagNotes
         ElseIf e.Control And e.KeyCode = Keys.Right Then
             CalendarTree.CurrentNode.Expand()
             ExpandChildNodes(CalendarTree.CurrentNode)
-        ElseIf (e.KeyCode = Keys.Subtract Or e.Shift And e.KeyCode = Keys.OemMinus) And (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
+        ElseIf (e.KeyCode = Keys.Subtract Or e.Shift And e.KeyCode = Keys.OemMinus) AndAlso CalendarTree.CurrentCell IsNot Nothing AndAlso (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
             ' Operator keys act only in amount columns 4 and 5. Val reads a leading number only,
             ' e.g. "1,200" gives 1 and text gives 0.
             LoadCurrentNodeValues(sender, New DataGridViewCellCancelEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
@@ -80,17 +89,17 @@ Partial Public Class frm_TagNotes
             FormRegistry.CalculatorForm = New frmCalculator1()
             CalendarTree.CurrentCell.Value = FormRegistry.CalculatorForm.dispalyCal("-"c, Val(CStr(SessionState.Clean(CalendarTree.CurrentCell.Value))), True)
             HandleCellContentClick(sender, New DataGridViewCellEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
-        ElseIf (e.KeyCode = Keys.Add Or e.Shift And e.KeyCode = Keys.Oemplus) And (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
+        ElseIf (e.KeyCode = Keys.Add Or e.Shift And e.KeyCode = Keys.Oemplus) AndAlso CalendarTree.CurrentCell IsNot Nothing AndAlso (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
             LoadCurrentNodeValues(sender, New DataGridViewCellCancelEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
             FormRegistry.CalculatorForm = New frmCalculator1()
             CalendarTree.CurrentCell.Value = FormRegistry.CalculatorForm.dispalyCal("+"c, Val(CStr(SessionState.Clean(CalendarTree.CurrentCell.Value))), True)
             HandleCellContentClick(sender, New DataGridViewCellEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
-        ElseIf (e.KeyCode = Keys.Multiply Or e.KeyCode = Keys.F8) And (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
+        ElseIf (e.KeyCode = Keys.Multiply Or e.KeyCode = Keys.F8) AndAlso CalendarTree.CurrentCell IsNot Nothing AndAlso (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
             LoadCurrentNodeValues(sender, New DataGridViewCellCancelEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
             FormRegistry.CalculatorForm = New frmCalculator1()
             CalendarTree.CurrentCell.Value = FormRegistry.CalculatorForm.dispalyCal("*"c, Val(CStr(SessionState.Clean(CalendarTree.CurrentCell.Value))), True)
             HandleCellContentClick(sender, New DataGridViewCellEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
-        ElseIf (e.KeyCode = Keys.Divide Or e.Shift And e.KeyCode = Keys.OemQuestion) And (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
+        ElseIf (e.KeyCode = Keys.Divide Or e.Shift And e.KeyCode = Keys.OemQuestion) AndAlso CalendarTree.CurrentCell IsNot Nothing AndAlso (CalendarTree.CurrentCell.ColumnIndex = 4 Or CalendarTree.CurrentCell.ColumnIndex = 5) Then
             LoadCurrentNodeValues(sender, New DataGridViewCellCancelEventArgs(CalendarTree.CurrentCell.ColumnIndex, CalendarTree.CurrentCell.RowIndex))
             FormRegistry.CalculatorForm = New frmCalculator1()
             CalendarTree.CurrentCell.Value = FormRegistry.CalculatorForm.dispalyCal("/"c, Val(CStr(SessionState.Clean(CalendarTree.CurrentCell.Value))), True)
