@@ -74,8 +74,8 @@ Partial Public Class frm_TagNotes
                         ' The child total is the axis member plus the "Sundry Members" node.
                         ' For example, 1200 + 300 gives 1500. A blank cell counts as 0 through
                         ' Val.
-                        ChildNotAxisMemberNode.Cells(10).Value = Val(CStr(SessionState.Clean(ChildIsAxisMemberNode.Cells(10).Value))) + Val(CStr(SessionState.Clean(ChildIsAxisMemberNodeByName.Cells(10).Value)))
-                        ChildNotAxisMemberNode.Cells(11).Value = Val(CStr(SessionState.Clean(ChildIsAxisMemberNode.Cells(11).Value))) + Val(CStr(SessionState.Clean(ChildIsAxisMemberNodeByName.Cells(11).Value)))
+                        ChildNotAxisMemberNode.Cells(10).Value = If(ChildIsAxisMemberNode Is Nothing, 0.0, Val(CStr(SessionState.Clean(ChildIsAxisMemberNode.Cells(10).Value)))) + If(ChildIsAxisMemberNodeByName Is Nothing, 0.0, Val(CStr(SessionState.Clean(ChildIsAxisMemberNodeByName.Cells(10).Value))))
+                        ChildNotAxisMemberNode.Cells(11).Value = If(ChildIsAxisMemberNode Is Nothing, 0.0, Val(CStr(SessionState.Clean(ChildIsAxisMemberNode.Cells(11).Value)))) + If(ChildIsAxisMemberNodeByName Is Nothing, 0.0, Val(CStr(SessionState.Clean(ChildIsAxisMemberNodeByName.Cells(11).Value))))
                         ' Both tables are cleared before the adds below, so each ends up with
                         ' only the recalculated row.
                         CType(ChildNotAxisMemberNode.Tag(ManifestKeyHolder.GetInt(338384)), DataTable).Rows.Clear()
