@@ -87,7 +87,7 @@ Partial Public Class frm_TagNotes
 
     ''' <summary>
     ''' Checks note amounts against the spreadsheet, first for current-year rows, then previous-year
-    ''' rows. Each table has its own Try, so an error ends only that table's loop.
+    ''' rows. Each row has its own Try, so an error skips only that row.
     ''' </summary>
     Private Sub ProcessTableRows(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim rows() As DataRow
@@ -95,6 +95,7 @@ Partial Public Class frm_TagNotes
         Try
             rows = TagData.Tables(ManifestDataHolder.GetString2(45037)).Select(ManifestDataHolder.GetString2(455721))
             For Each row In rows
+                Try
                 ' Rows with no cell location are skipped; only located rows are compared and
                 ' written.
                 If StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))) <> "" Then
@@ -109,6 +110,8 @@ Partial Public Class frm_TagNotes
                         WriteNoteCellsFormatted(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))))
                     End If
                 End If
+                Catch rowEx As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -116,6 +119,7 @@ Partial Public Class frm_TagNotes
         Try
             Dim prevRows() As DataRow = TagData.Tables(ManifestDataHolder.GetString2(45131)).Select(ManifestDataHolder.GetString2(455721))
             For Each prevRow As DataRow In prevRows
+                Try
                 If StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))) <> "" Then
                     If CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119))))))).ToString(ManifestDataHolder.GetString2(58274))) Or
                         CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(-DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))))).ToString(ManifestDataHolder.GetString2(58274))) Then
@@ -124,6 +128,8 @@ Partial Public Class frm_TagNotes
                         WriteNoteCellsFormatted(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))
                     End If
                 End If
+                Catch rowEx As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -147,7 +153,7 @@ Partial Public Class frm_TagNotes
 
             ' DtDel gets one row per call (the node's id and an empty string), while TagTable gets
             ' one row per record. Both tables need columns matching these arrays in count and
-            ' order, or Rows.Add throws and the handler exits without notice.
+            ' order, or Rows.Add throws and the handler exits with an error message.
             Dim deletedRow As DataRow = DtDel.Rows.Add(New Object() {DoubleConverter.ParseInt(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339780))), ""})
             For Each rw As DataRow In CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339796)), DataTable).Rows
                 rw(ManifestDataHolder.GetString2(131184)) = footnte
@@ -170,6 +176,7 @@ Partial Public Class frm_TagNotes
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -206,6 +213,7 @@ Partial Public Class frm_TagNotes
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
