@@ -180,7 +180,7 @@ Partial Public Class frm_TagNotes
                 Dim iscopied As Boolean = False
                 Dim FMoleExlPath As String = Path.Combine(mdl.mdlPublic.TempDBFilePath, "IndMaster.xls")
                 Try
-                    File.Copy(cf.GetMainTemplateFilePath, FMoleExlPath)
+                    File.Copy(cf.GetMainTemplateFilePath, FMoleExlPath, True)
                     iscopied = True
                 Catch ex As Exception
                     iscopied = False
@@ -205,6 +205,7 @@ Partial Public Class frm_TagNotes
             End If
         Catch ex As Exception
             _fileSelected = False
+            If App.AppSettings.WaitForm IsNot Nothing Then App.AppSettings.WaitForm.Close()
 
         End Try
 
@@ -216,11 +217,11 @@ Partial Public Class frm_TagNotes
                 Try
                     If File.Exists(Path.Combine(mdl.mdlPublic.TempDBFilePath, "Cstm_Note_Index.txt")) = True Then
 
-                        Dim xs As StreamReader = File.OpenText(Path.Combine(mdl.mdlPublic.TempDBFilePath, "Cstm_Note_Index.txt"))
+                        Using xs As StreamReader = File.OpenText(Path.Combine(mdl.mdlPublic.TempDBFilePath, "Cstm_Note_Index.txt"))
                         ' The saved index is read from the first line only. A missing,
                         ' unreadable or non-numeric value falls back to 0.
                         xcc = CInt(xs.ReadLine())
-                        xs.Close()
+                        End Using
                     End If
 
                 Catch ex As Exception
