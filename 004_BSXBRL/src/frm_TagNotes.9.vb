@@ -35,7 +35,7 @@ Partial Public Class frm_TagNotes
                 Dim server As RemoteClass.RemoteServer = _remoteServer
                 Dim connection As String = AppHelpers.AppSettings.Connection
                 Dim sqlStart As String = AppHelpers.ManifestDataHolder.GetString2(447647)
-                Dim cellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))
+                Dim cellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                 Dim sqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(447724)
                 Dim keyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                 Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326460) - 1) {}
@@ -67,7 +67,7 @@ Partial Public Class frm_TagNotes
                         insertArgs(AppHelpers.EnumLookup.GetInt(326536)) = AppHelpers.EnumLookup.GetInt(326540)
                         insertParts(AppHelpers.EnumLookup.GetInt(326528)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(insertCells, insertArgs, Nothing))
                         insertParts(AppHelpers.EnumLookup.GetInt(326544)) = AppHelpers.ManifestDataHolder.GetString2(447955)
-                        insertParts(AppHelpers.EnumLookup.GetInt(326548)) = AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326552)))))
+                        insertParts(AppHelpers.EnumLookup.GetInt(326548)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326552)))))))
                         insertParts(AppHelpers.EnumLookup.GetInt(326556)) = AppHelpers.ManifestDataHolder.GetString2(95323)
                         insertParts(AppHelpers.EnumLookup.GetInt(326560)) = AppHelpers.AppSettings.Original
                         insertParts(AppHelpers.EnumLookup.GetInt(326564)) = AppHelpers.ManifestDataHolder.GetString2(43345)
@@ -120,7 +120,7 @@ Partial Public Class frm_TagNotes
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326648)) = AppHelpers.EnumLookup.GetInt(326652)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326640)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326656)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326660)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326664)))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326660)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326664))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326668)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
@@ -141,7 +141,7 @@ Partial Public Class frm_TagNotes
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(326716)) = AppHelpers.EnumLookup.GetInt(326720)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326708)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326724)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732)))))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326736)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                                 If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326740) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326744) <> 0) = AppHelpers.EnumLookup.GetInt(326748)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
@@ -156,7 +156,7 @@ Partial Public Class frm_TagNotes
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326776)) = AppHelpers.EnumLookup.GetInt(326780)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326768)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326784)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326788)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326792)))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326788)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326792))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326796)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
@@ -214,6 +214,9 @@ Partial Public Class frm_TagNotes
                                                 Exit For
                                             End If
                                         Next
+                                        If amountNode Is Nothing Then
+                                            Exit For
+                                        End If
                                         totalNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327012) <> 0)
                                         Dim amountCell1 As DataGridViewCell = AppHelpers.CellCollectionAccessor.GetCell(targetNode.Cells, AppHelpers.EnumLookup.GetInt(327016))
                                         Dim amountValue1 As Object = AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(amountNode.Cells, AppHelpers.EnumLookup.GetInt(327020))))
@@ -362,7 +365,7 @@ Partial Public Class frm_TagNotes
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327440)) = AppHelpers.EnumLookup.GetInt(327444)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327432)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327448)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327452)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327456)))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327452)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327456))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327460)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
@@ -383,7 +386,7 @@ Partial Public Class frm_TagNotes
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(327508)) = AppHelpers.EnumLookup.GetInt(327512)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327500)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327516)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524)))))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327528)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                                 If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327532) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327536) <> 0) = AppHelpers.EnumLookup.GetInt(327540)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
@@ -398,7 +401,7 @@ Partial Public Class frm_TagNotes
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327568)) = AppHelpers.EnumLookup.GetInt(327572)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327560)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327576)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327580)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327584)))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327580)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327584))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327588)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
@@ -456,6 +459,9 @@ Partial Public Class frm_TagNotes
                                                 Exit For
                                             End If
                                         Next
+                                        If labelAmountNode Is Nothing Then
+                                            Exit For
+                                        End If
                                         labelTotalNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327804) <> 0)
                                         Dim amountCell1 As DataGridViewCell = AppHelpers.CellCollectionAccessor.GetCell(labelTargetNode.Cells, AppHelpers.EnumLookup.GetInt(327808))
                                         Dim amountValue1 As Object = AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(labelAmountNode.Cells, AppHelpers.EnumLookup.GetInt(327812))))
@@ -561,7 +567,7 @@ Partial Public Class frm_TagNotes
                             Dim firstServer As RemoteClass.RemoteServer = _remoteServer
                             Dim firstConnection As String = AppHelpers.AppSettings.Connection
                             Dim firstSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448215)
-                            Dim firstCellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))
+                            Dim firstCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                             Dim firstSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim firstKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328164) - 1) {}
@@ -572,7 +578,7 @@ Partial Public Class frm_TagNotes
                             Dim secondServer As RemoteClass.RemoteServer = _remoteServer
                             Dim secondConnection As String = AppHelpers.AppSettings.Connection
                             Dim secondSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448386)
-                            Dim secondCellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))
+                            Dim secondCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                             Dim secondSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim secondKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328188) - 1) {}
@@ -585,6 +591,7 @@ Partial Public Class frm_TagNotes
                 End If
             End If
         Catch ex As Exception
+            Dim errorResult As DialogResult = AppHelpers.MessageDisplayer.Display(ex.Message)
         End Try
         Dim statementNode, currentNode, addNode As TreeGridNode
         Dim amount As Double
