@@ -112,6 +112,10 @@ Partial Public Class frm_GenerateXml2017
             MessageBox.Show(ManifestDataHolder.GetString2(614932), "XBRL", MessageBoxButtons.OK, MessageBoxIcon.Error)
             dte_CEnd.Focus()
             Return False
+        ElseIf YearOfOperationCheck.Checked = True And (AppSettings.ColumnCount = Industry_Type.Insurance And (dte_OStart.Checked = True Or dte_OEnd.Checked = True)) Then
+            MessageBox.Show("Previous year checkbox and other year are not equal.", "XBRL", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            dte_OStart.Focus()
+            Return False
         ElseIf YearOfOperationCheck.Checked = False Then
             If Not dte_PStart.Checked Then
                 MessageBox.Show(ManifestDataHolder.GetString2(613838))
@@ -140,10 +144,6 @@ Partial Public Class frm_GenerateXml2017
             ElseIf (DateToNumber(dte_CStart.Value) > DateToNumber(dte_PEnd.Value)) = False And dte_PMeetng.Checked = True Then
                 MessageBox.Show("Date of approval of the board's report must be between the period of the board's report.", "XBRL", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 dte_PMeetng.Focus()
-                Return False
-            ElseIf YearOfOperationCheck.Checked = True And (AppSettings.ColumnCount = Industry_Type.Insurance And (dte_OStart.Checked = True Or dte_OEnd.Checked = True)) Then
-                MessageBox.Show("Previous year checkbox and other year are not equal.", "XBRL", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                dte_OStart.Focus()
                 Return False
             End If
         End If
