@@ -14,9 +14,9 @@ Partial Public Class frm_GenerateXml2017
 
             Dim list_tableParent As DataRow()
             If p_abstract = "" Then
-                ' This is a prefix match, so every row whose IndexPath starts with this text is a
-                ' candidate, taken in SrNumber order.
-                list_tableParent = General_Class.selectDataRows(dt_Taxonomy, "  tb_Taxonomy.IndexPath like '" & p_dr("IndexPath") & "%'", "SrNumber")
+                ' This is a prefix match, so every row whose IndexPath starts with this text, other
+                ' than p_dr itself, is a candidate, taken in SrNumber order.
+                list_tableParent = General_Class.selectDataRows(dt_Taxonomy, "  tb_Taxonomy.IndexPath like '" & p_dr("IndexPath") & "%' and tb_Taxonomy.IndexPath <> '" & SessionState.ToText(p_dr("IndexPath")) & "'", "SrNumber")
             Else
                 list_tableParent = General_Class.selectDataRows(dt_Taxonomy, " tb_Taxonomy.IndexPath like '" & p_abstract & "%'", "SrNumber")
             End If
@@ -227,14 +227,15 @@ Partial Public Class frm_GenerateXml2017
 
                                                 nn.Cells(colIsIncompleteCheckBox.Index).Value = "True"
                                                 ' If no requirement row exists for the higher-level
-                                                ' concept, reading BasicRule below throws and the
-                                                ' row stops here.
+                                                ' concept, only the "Remark :" prefix is shown
+                                                ' below.
                                                 Dim EnableLabelRemark = General_Class.selectDataRows(dtVerifiedData, " High_ConceptName='" & row("High_ElementID") & "' and TaxonomyTag='ValuesAndDisclosuresRequirements'", "").FirstOrDefault()
 
                                                 Dim str_lblRemarkText As String = "<font color='red'>Remark :</font>"
 
                                                 ' Every listed rule gets the same text. Any other
                                                 ' rule leaves only the "Remark :" prefix.
+                                                If Not EnableLabelRemark Is Nothing Then
                                                 Select Case EnableLabelRemark("BasicRule")
                                                     Case enuBasicRule.DoesNotExist
                                                         str_lblRemarkText &= "This is mandatory requirement"
@@ -253,6 +254,7 @@ Partial Public Class frm_GenerateXml2017
                                                     Case enuBasicRule.ShouldExist
                                                         str_lblRemarkText &= "This is mandatory requirement"
                                                 End Select
+                                                End If
                                                 Dim is_MandatoryElement As Integer = 0
 
 
@@ -384,7 +386,7 @@ Partial Public Class frm_GenerateXml2017
                                 Else
                                     Dim drMand = General_Class.selectDataRows(dtVerifiedData, " High_ConceptName='" & Element_ID & "' and TaxonomyTag='MandatoryNonMandatoryTags' " & IIf(IsScoped, " and ParentID='" & dtActualResultContextID & "'", " and Actualresult like '*" & NatureOfReport1.ToString & "*'"), "").FirstOrDefault()
 
-                                    If Not drMand Is Nothing Then
+                                    If Not drMand Is Nothing AndAlso drMand.IsNull("ActualResult") = False Then
                                         If drMand("ActualResult") Like "Mandatory*" Then
                                             is_MandatoryElement = 1
 
