@@ -153,12 +153,10 @@ Partial Public Class frm_GenerateXmlNewCi
                 Dim res = MessageBox.Show("Current year start cannot be less than Previous year end", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 dte_PMeetng.Focus()
                 Return False
-            ElseIf (Chk_YrOfOp.Checked = True And AppSettings.ColumnCount = 0 And (dte_OStart.Checked = False Or dte_OEnd.Checked = False)) Then
-                Dim res = MessageBox.Show("Details not filled for other year of operation", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                dte_OStart.Focus()
-                Return False
             End If
-        Else
+        ElseIf (AppSettings.ColumnCount = 0 And (dte_OStart.Checked = False Or dte_OEnd.Checked = False)) Then
+            Dim res = MessageBox.Show("Details not filled for other year of operation", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            dte_OStart.Focus()
             Return False
         End If
 
