@@ -216,9 +216,12 @@ Partial Public Class frm_Main
                             SessionState.ToStr(ManifestDataHolder.GetString2(321630), ManifestKeyHolder.GetInt(186064), ManifestKeyHolder.GetInt(186068))
 
                             Dim file As IO.FileStream = FileOpener.Open(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087))), CType(ManifestKeyHolder.GetInt(186072), IO.FileMode))
-                            Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
-                            FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186076), content.Length)
-                            FileCloser.Close(file)
+                            Try
+                                Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
+                                FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186076), content.Length)
+                            Finally
+                                FileCloser.Close(file)
+                            End Try
                             ' Keep this path expression identical to the one used to write the
                             ' file just above.
                             Dim filePath2 As String = SessionState.Decode(Base64Encoder.Encode(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087)))))
@@ -517,9 +520,12 @@ Partial Public Class frm_Main
                             SessionState.ToStr(ManifestDataHolder.GetString2(321630), ManifestKeyHolder.GetInt(186316), ManifestKeyHolder.GetInt(186320))
 
                             Dim file As IO.FileStream = FileOpener.Open(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087))), CType(ManifestKeyHolder.GetInt(186324), IO.FileMode))
-                            Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
-                            FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186328), content.Length)
-                            FileCloser.Close(file)
+                            Try
+                                Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
+                                FileWriter.Write(file, content, ManifestKeyHolder.GetInt(186328), content.Length)
+                            Finally
+                                FileCloser.Close(file)
+                            End Try
                             ' Keep this path expression identical to the one used to write the
                             ' file just above.
                             Dim filePath As String = SessionState.Decode(Base64Encoder.Encode(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087)))))
