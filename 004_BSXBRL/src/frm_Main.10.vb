@@ -42,6 +42,7 @@ Partial Public Class frm_Main
             ' exception, so a timer starts for every accepted click. There is no Catch, so an
             ' exception from the download or form setup leaves this handler once the timer has
             ' started.
+            Dim workBegun As Boolean = False
             Try
                 ' A zero from CompareString selects the direct path. It only opens frm_TagNotes
                 ' and exits, skipping the product checks and the template download.
@@ -97,6 +98,7 @@ Partial Public Class frm_Main
                     ' BeginWork is paired with an EndWork in both the one-row branch and the
                     ' fallback branch. Any new branch added here must also end the work.
                     SessionState.BeginWork(ManifestKeyHolder.GetInt(185920), ManifestKeyHolder.GetInt(185924))
+                    workBegun = True
                     SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(185928), ManifestKeyHolder.GetInt(185932))
                     _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(185936))
 
@@ -131,6 +133,7 @@ Partial Public Class frm_Main
                         SessionState.EndWork()
                     Else
                         SessionState.EndWork()
+                        workBegun = False
                         ' When no template row is read, the Worddoc form is used instead. It is
                         ' created only when absent or closed, and is otherwise reused.
                         If FormRegistry.WorddocForm Is Nothing Then
@@ -206,6 +209,7 @@ Partial Public Class frm_Main
 
                         Dim mastersTable As DataTable = ConnectionFactory.CreateTable()
                         SessionState.BeginWork(ManifestKeyHolder.GetInt(186036), ManifestKeyHolder.GetInt(186040))
+                        workBegun = True
                         SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(186044), ManifestKeyHolder.GetInt(186048))
                         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(186052))
 
@@ -234,6 +238,7 @@ Partial Public Class frm_Main
                             SessionState.EndWork()
                         Else
                             SessionState.EndWork()
+                            workBegun = False
                             If FormRegistry.WorddocForm Is Nothing Then
                                 FormRegistry.WorddocForm = New Frm_worddoc
                                 FormRegistry.WorddocForm.sendoption(ManifestKeyHolder.GetInt(186088), ManifestKeyHolder.GetInt(186092))
@@ -257,6 +262,7 @@ Partial Public Class frm_Main
 
 
             Finally
+                If workBegun Then SessionState.EndWork()
 
                 ' tagState is always Nothing when passed here, because this is its only
                 ' assignment. The new state is given this form as owner and the timer that calls
