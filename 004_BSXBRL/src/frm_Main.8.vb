@@ -200,6 +200,7 @@ Partial Public Class frm_Main
 
             Return New StreamReader(cryptostreamDecr).ReadToEnd
         Catch ex As Exception
+        Finally
             If fsread IsNot Nothing Then fsread.Close()
         End Try
 
