@@ -173,6 +173,7 @@ Partial Public Class frm_Main
             ' The exception is logged and shown as a formatted message, then ErrorHandler.Recover
             ' runs. It is not rethrown, so the click returns normally.
             App.ErrorLogger.LogException(ex)
+            App.SessionState.Finish()
             Dim Exp As Exception = ex
             Dim DLGRES As DialogResult = App.MessageDisplayer.Display(App.ExceptionFormatter.FormatMessage(Exp))
             App.ErrorHandler.Recover()
@@ -336,6 +337,7 @@ Partial Public Class frm_Main
             End If
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
+            App.SessionState.Finish()
             Dim Exp As Exception = ex
             Dim DLGRES As DialogResult = App.MessageDisplayer.Display(App.ExceptionFormatter.FormatMessage(Exp))
             App.ErrorHandler.Recover()
@@ -452,6 +454,7 @@ Partial Public Class frm_Main
             End If
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
+            App.SessionState.Finish()
             Dim Exp As Exception = ex
             Dim DLGRES As DialogResult = App.MessageDisplayer.Display(App.ExceptionFormatter.FormatMessage(Exp))
             App.ErrorHandler.Recover()
