@@ -433,9 +433,12 @@ Public Class Frm_ErrReport
                             Dim dr As DataRow = dt.Rows(GetInt(505092))
                             SessionState.ToStr(GetString2(321630), GetInt(505096), GetInt(505100))
                             Dim fs As FileStream = New FileStream(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087)), CType(GetInt(505104), FileMode))
-                            Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
-                            fs.Write(data, GetInt(505108), data.Length)
-                            fs.Close()
+                            Try
+                                Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
+                                fs.Write(data, GetInt(505108), data.Length)
+                            Finally
+                                fs.Close()
+                            End Try
                             Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
                             FormRegistry.ExcelForm = New Frm_Excel
                             FormRegistry.ExcelForm.MdiParent = FormRegistry.MainForm
@@ -497,9 +500,12 @@ Public Class Frm_ErrReport
                                 Dim dr As DataRow = dt.Rows(GetInt(505208))
                                 SessionState.ToStr(GetString2(321630), GetInt(505212), GetInt(505216))
                                 Dim fs As FileStream = New FileStream(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087)), CType(GetInt(505220), FileMode))
-                                Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
-                                fs.Write(data, GetInt(505224), data.Length)
-                                fs.Close()
+                                Try
+                                    Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
+                                    fs.Write(data, GetInt(505224), data.Length)
+                                Finally
+                                    fs.Close()
+                                End Try
                                 Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
                                 FormRegistry.ExcelForm = New Frm_Excel
                                 FormRegistry.ExcelForm.MdiParent = FormRegistry.MainForm
@@ -538,9 +544,12 @@ Public Class Frm_ErrReport
                                 If TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(217046) Or TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(275037) Then
                                     SessionState.ToStr(GetString2(321630), GetInt(505316), GetInt(505320))
                                     Dim fs As FileStream = New FileStream(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087)), CType(GetInt(505324), FileMode))
-                                    Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
-                                    fs.Write(data, GetInt(505328), data.Length)
-                                    fs.Close()
+                                    Try
+                                        Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
+                                        fs.Write(data, GetInt(505328), data.Length)
+                                    Finally
+                                        fs.Close()
+                                    End Try
                                     Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
                                     If XBRL.ProductType = GetInt(505332) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
@@ -558,9 +567,12 @@ Public Class Frm_ErrReport
                                 ElseIf TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(275026) Or TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(275017) Or TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(38302) Then
                                     SessionState.ToStr(GetString2(321630), GetInt(505380), GetInt(505384))
                                     Dim fs As FileStream = New FileStream(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087)), CType(GetInt(505388), FileMode))
-                                    Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
-                                    fs.Write(data, GetInt(505392), data.Length)
-                                    fs.Close()
+                                    Try
+                                        Dim data As Byte() = CType(dr(GetString2(321684)), Byte())
+                                        fs.Write(data, GetInt(505392), data.Length)
+                                    Finally
+                                        fs.Close()
+                                    End Try
                                     Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
                                     If XBRL.ProductType = GetInt(505396) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
