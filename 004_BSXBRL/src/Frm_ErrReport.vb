@@ -603,6 +603,7 @@ Public Class Frm_ErrReport
                                 End If
                             End If
                         Catch ex As Exception
+                            SessionState.HideProgress()
                             MessageBox.Show(ex.Message)
                         End Try
                     ElseIf FormRegistry.WordForm.Visible Then
