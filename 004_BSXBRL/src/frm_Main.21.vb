@@ -355,9 +355,12 @@ RetryLoad:
             ' The same file name is used as on the tax tag path, so both paths write over the
             ' same file.
             Dim stream As FileStream = FileOpener.Open(CStr(AppPaths2.GetPath() & ManifestDataHolder.GetString2(3019) & RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669)) & ManifestDataHolder.GetString2(156087)), CType(ManifestKeyHolder.GetInt(194908), FileMode))
-            Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
-            FileWriter.Write(stream, content, ManifestKeyHolder.GetInt(194912), content.Length)
-            FileCloser.Close(stream)
+            Try
+                Dim content As Byte() = CType(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321684)), Byte())
+                FileWriter.Write(stream, content, ManifestKeyHolder.GetInt(194912), content.Length)
+            Finally
+                FileCloser.Close(stream)
+            End Try
             Dim decoded As String = SessionState.DecodeText(Base64Encoder.Encode(CStr(AppPaths2.GetPath() & ManifestDataHolder.GetString2(3019) & RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669)) & ManifestDataHolder.GetString2(156087))))
             FormRegistry.CustomTaggingForm = New frm_cstmTagging()
             ' The parent here is FormRegistry.MainForm, not Me as on the tax tag path.
