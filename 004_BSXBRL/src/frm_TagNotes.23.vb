@@ -83,8 +83,9 @@ Partial Public Class frm_TagNotes
         App.FormRegistry.PropertyForm = New Frm_Property()
         App.FormFlagSetter.SetFlag(App.FormRegistry.PropertyForm, True)
         App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
-        ' FormType is not set here, so the shared value from the last caller stays in effect.
         App.FormRegistry.OpacityForm = New Frm_Opacity
+        ' FormType is shared by the class, so it is set here, as in ShowPropertyDialog, before the form is shown.
+        Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(378477)
         App.FormRegistry.OpacityForm.Show()
     End Sub
 
@@ -275,11 +276,18 @@ Partial Public Class frm_TagNotes
                 If rw1.HasChildren = False Then
                     If TagData.Tables(App.ManifestDataHolder.GetString2(45037)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0))).Length > 0 Then
                         ' The amount goes through Double and then String before rounding. A null
-                        ' con_Amt cannot pass CDbl.
-                        rw1.Cells(2).Value = RoundAmountByLevel(CStr(CDbl(TagData.Tables(App.ManifestDataHolder.GetString2(45037)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0)))(0)("con_Amt"))))
+                        ' con_Amt cannot pass CDbl, so that cell keeps its old value and the loop
+                        ' goes on with the next leaf.
+                        Try
+                            rw1.Cells(2).Value = RoundAmountByLevel(CStr(CDbl(TagData.Tables(App.ManifestDataHolder.GetString2(45037)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0)))(0)("con_Amt"))))
+                        Catch ex1 As Exception
+                        End Try
                     End If
                     If TagData.Tables(App.ManifestDataHolder.GetString2(45131)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0))).Length > 0 Then
-                        rw1.Cells(4).Value = RoundAmountByLevel(CStr(CDbl(TagData.Tables(App.ManifestDataHolder.GetString2(45131)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0)))(0)("con_Amt"))))
+                        Try
+                            rw1.Cells(4).Value = RoundAmountByLevel(CStr(CDbl(TagData.Tables(App.ManifestDataHolder.GetString2(45131)).Select(App.ManifestDataHolder.GetString2(43199) & CDbl(rw1.Tag(0)))(0)("con_Amt"))))
+                        Catch ex2 As Exception
+                        End Try
                     End If
                 Else
                     FillLeafNodeCells(rw1)
