@@ -247,8 +247,8 @@ Partial Public Class frm_TagNotes
                                 Dim totalNode As TreeGridNode
                                 Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(329400)), App.ManifestDataHolder.GetString2(447445))
                                 ' The first source row that resolves to a node decides matchNode.
-                                ' The lines below read matchNode.Cells unconditionally, so at
-                                ' least one source row must resolve.
+                                ' When none resolves, or the total node is missing, the target is
+                                ' left unchanged.
                                 For Each drSrc As DataRow In drSource
                                     matchNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                                     If matchNode IsNot Nothing Then
@@ -258,6 +258,9 @@ Partial Public Class frm_TagNotes
                                 ' The total node is looked up by a fixed name relative to the
                                 ' resolved node.
                                 totalNode = GetNodeByName(App.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), App.EnumLookup.GetInt(329412) <> 0)
+                                If matchNode Is Nothing OrElse totalNode Is Nothing Then
+                                    Exit For
+                                End If
                                 ' The target's value is matchNode's cell plus totalNode's cell,
                                 ' each passed through SessionState.Clean and
                                 ' NumberConverter.Format first. The result of "+" depends on the
@@ -369,8 +372,8 @@ Partial Public Class frm_TagNotes
                             If targetNode IsNot Nothing Then
                                 Dim totalNode As TreeGridNode
                                 Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(330356)), App.ManifestDataHolder.GetString2(447445))
-                                ' The first source row that resolves wins. pairNode is read
-                                ' unconditionally below, so one row must resolve.
+                                ' The first source row that resolves wins. When none resolves, or
+                                ' the total node is missing, the target is left unchanged.
                                 For Each drSrc As DataRow In drSource
                                     pairNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                                     If pairNode IsNot Nothing Then
@@ -378,6 +381,9 @@ Partial Public Class frm_TagNotes
                                     End If
                                 Next
                                 totalNode = GetNodeByName(App.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), App.EnumLookup.GetInt(330368) <> 0)
+                                If pairNode Is Nothing OrElse totalNode Is Nothing Then
+                                    Exit For
+                                End If
                                 ' Same combination as in the unlinked path, using pairNode in
                                 ' place of matchNode.
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(330372)), App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(pairNode.Cells, App.EnumLookup.GetInt(330376))))))) + App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(totalNode.Cells, App.EnumLookup.GetInt(330380))))))))
