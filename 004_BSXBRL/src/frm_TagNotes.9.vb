@@ -218,6 +218,9 @@ Partial Public Class frm_TagNotes
                                             Exit For
                                         End If
                                         totalNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327012) <> 0)
+                                        If totalNode Is Nothing Then
+                                            Exit For
+                                        End If
                                         Dim amountCell1 As DataGridViewCell = AppHelpers.CellCollectionAccessor.GetCell(targetNode.Cells, AppHelpers.EnumLookup.GetInt(327016))
                                         Dim amountValue1 As Object = AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(amountNode.Cells, AppHelpers.EnumLookup.GetInt(327020))))
                                         AppHelpers.CellWriter.SetValue(amountCell1, AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(amountValue1))) + AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(totalNode.Cells, AppHelpers.EnumLookup.GetInt(327024))))))))
@@ -463,6 +466,9 @@ Partial Public Class frm_TagNotes
                                             Exit For
                                         End If
                                         labelTotalNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(447570), ResolveTargetNode(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327804) <> 0)
+                                        If labelTotalNode Is Nothing Then
+                                            Exit For
+                                        End If
                                         Dim amountCell1 As DataGridViewCell = AppHelpers.CellCollectionAccessor.GetCell(labelTargetNode.Cells, AppHelpers.EnumLookup.GetInt(327808))
                                         Dim amountValue1 As Object = AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(labelAmountNode.Cells, AppHelpers.EnumLookup.GetInt(327812))))
                                         AppHelpers.CellWriter.SetValue(amountCell1, AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(amountValue1))) + AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(labelTotalNode.Cells, AppHelpers.EnumLookup.GetInt(327816))))))))
