@@ -182,6 +182,7 @@ Partial Public Class frm_TagNotes
                 ' The key code becomes the first search character, e.g. Keys.A (65) gives "A".
                 nnnd.txt_Search.Text = Convert.ToChar(e.KeyCode)
                 Dim result As DialogResult = nnnd.ShowDialog()
+                nnnd.Dispose()
                 If Not CalendarTree.Focused Then
                     Dim isright = CalendarTree.Focus()
                 End If
@@ -200,6 +201,7 @@ Partial Public Class frm_TagNotes
                 nnnd.SetAxSpreadSheet(AxSpreadsheet1, CalendarTree)
                 nnnd.txt_Search.Text = Convert.ToChar(e.KeyCode)
                 Dim result As DialogResult = nnnd.ShowDialog()
+                nnnd.Dispose()
                 If Not CalendarTree.Focused Then
                     Dim isright = CalendarTree.Focus()
                 End If
