@@ -142,6 +142,7 @@ Imports App
                     it.txt_Search.Text = KeyToSearchText(e.KeyCode)
 
                     Dim res As DialogResult = it.ShowDialog()
+                    it.Dispose()
                     ' Focus returns to the tree however the dialog closed.
                     AccountTree.Focus()
                 End If
