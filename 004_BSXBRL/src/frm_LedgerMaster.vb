@@ -421,7 +421,7 @@ Public Class frm_LedgerMaster
             Next
         Else
             Dim newArrChild As New ArrayList
-            Dim rowsByName() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(28257) & SessionState.ToStr(ActId) & ManifestDataHolder.GetString2(12688), ManifestDataHolder.GetString2(266488))
+            Dim rowsByName() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(28257) & SessionState.ToText(ActId) & ManifestDataHolder.GetString2(12688), ManifestDataHolder.GetString2(266488))
             For Each dr As DataRow In rowsByName
                 oItem = New ListViewItem(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(21130))))
                 oItem.Tag = Val(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(26016))))
@@ -434,7 +434,7 @@ Public Class frm_LedgerMaster
                     Dim added As ListViewItem = lst_Grps.Items.Add(oItem)
                 End If
             Next
-            Dim rowsByStart() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268315) & SessionState.ToStr(ActId) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488))
+            Dim rowsByStart() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268315) & SessionState.ToLikeStr(ActId) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488))
             For Each dr As DataRow In rowsByStart
                 oItem = New ListViewItem(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(21130))))
                 oItem.Tag = Val(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(26016))))
@@ -447,7 +447,7 @@ Public Class frm_LedgerMaster
                     End If
                 End If
             Next
-            Dim rowsByPart() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268352) & SessionState.ToStr(ActId) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488))
+            Dim rowsByPart() As DataRow = DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268352) & SessionState.ToLikeStr(ActId) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488))
             For Each dr As DataRow In rowsByPart
                 oItem = New ListViewItem(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(21130))))
                 oItem.Tag = Val(SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(26016))))
@@ -679,7 +679,7 @@ Public Class frm_LedgerMaster
             ' The candidate text is the box text plus the key's enum name. For example, "Ca" with
             ' Keys.S gives "CaS", but Keys.D1 gives "D1", not "1". When no account would match the
             ' candidate, the key is marked handled.
-            If DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268352) & SessionState.ToStr(txt_Under.Text & e.KeyCode.ToString()) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488)).Length = 0 Then
+            If DSGetLedgerData.Tables(ManifestDataHolder.GetString2(266418)).Select(ManifestDataHolder.GetString2(268352) & SessionState.ToLikeStr(txt_Under.Text & e.KeyCode.ToString()) & ManifestDataHolder.GetString2(14665), ManifestDataHolder.GetString2(266488)).Length = 0 Then
                 e.Handled = ManifestKeyHolder.GetInt(163224) <> 0
             Else
                 LoadLI(txt_Under.Text & e.KeyCode.ToString())
