@@ -53,7 +53,7 @@ Public Class frm_PendingIssues
             ' Str_Select_Value is always item 0. The descriptions follow, sorted by
             ' cn_Accounting_Statement_Desc.
             I = Clm_Particulars.Items.Add(Str_Select_Value)
-            Dim DRow() As Data.DataRow = DsTemp.Tables(tn_Pending_Issue).Select(cn_table_ID + " = '" + mvarOption_Name + "'", cn_Accounting_Statement_Desc)
+            Dim DRow() As Data.DataRow = DsTemp.Tables(tn_Pending_Issue).Select(cn_table_ID + " = '" + ToStr(mvarOption_Name).Replace("'", "''") + "'", cn_Accounting_Statement_Desc)
             Dim DR As Data.DataRow
             For Each DR In DRow
                 Dim IRow As Integer = Clm_Particulars.Items.Add(CStr(DR.Item(cn_Description)))
