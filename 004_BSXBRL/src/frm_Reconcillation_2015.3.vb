@@ -105,9 +105,10 @@ Partial Public Class frm_Reconcillation_2015
             End If
         Catch ex As Exception
             ' Any exception, including one from the remote calls, is logged and handed to Recover.
-            ' It does not leave this method, and no result message is shown for it.
+            ' It does not leave this method; its message is shown to the user.
             App.ErrorLogger.LogException(ex)
             App.ErrorHandler.Recover()
+            Dim p_intError As DialogResult = App.MessageDisplayer.Show(ex.Message)
         End Try
     End Sub
 #End Region
@@ -275,11 +276,11 @@ Partial Public Class frm_Reconcillation_2015
                     ' Select.
                     Dim p_rows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ReconciliationData), App.ManifestDataHolder.GetString2(12940)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230533), App.IndexFormatter.ToText(SelectedYear)), ""))
                     For Each dtsRow As DataRow In p_rows
-                        ' Finds the cmb_Type position of text built from two of the row's columns
-                        ' and fixed strings. The next line finds the ItemData position of another
-                        ' column's value. Both are recomputed for each row.
-                        Dim intTypeArray As Int32 = App.CodeIndexer.FindString(App.ComboItemsProvider.GetItems(cmb_Type), App.StringJoiner.Join(App.StringJoiner.Join(App.FilterBuilder3.BuildFilter(p_strSQL, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(230546))), App.ManifestDataHolder.GetString2(6934)), App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230592)))
-                        Dim intOrderArray As Int32 = App.ListIndexer.IndexOf(cmb_Type.ItemData, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(96981))))
+                        ' Adds to cmb_Type the text built from two of the row's columns and fixed
+                        ' strings. The next line adds another column's value to ItemData, so each
+                        ' item keeps its code at the same index.
+                        Dim intTypeArray As Int32 = cmb_Type.Items.Add(App.StringJoiner.Join(App.StringJoiner.Join(App.FilterBuilder3.BuildFilter(p_strSQL, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(230546))), App.ManifestDataHolder.GetString2(6934)), App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230592)))
+                        Dim intOrderArray As Int32 = cmb_Type.ItemData.Add(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dtsRow, App.ManifestDataHolder.GetString2(96981))))
 
                         p_lngRowUp = p_lngRowUp + App.ManifestKeyHolder.GetInt(141452)
                     Next
