@@ -104,9 +104,9 @@ Partial Public Class frm_Reconcillation
             App.SingletonHolder0912.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155076) <> 0)
             App.SingletonHolder0912.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155080) <> 0)
         Else
-            ' Everything up to the offering fields shares one Try. A failure anywhere logs and
-            ' calls Recover; boxes already written keep their new values and the rest keep their
-            ' old ones.
+            ' Everything up to the offering fields shares one Try. A failure anywhere logs, calls
+            ' Recover, shows the message and ends the refresh; boxes already written keep their
+            ' new values and the rest keep their old ones.
             Try
                 ' The two type checks mirror each other. Redeemed gets the default colour where
                 ' Rights gets the other colour, and their enabled flags swap the same way. A type
@@ -261,6 +261,8 @@ Partial Public Class frm_Reconcillation
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)
                 App.ErrorHandler.Recover()
+                Dim ErrorResult As DialogResult = App.MessageDisplayer.ShowMessage(ex.Message)
+                Exit Sub
             End Try
         End If
         ' These run on every refresh, including when only the groups were toggled. They overwrite
