@@ -405,7 +405,7 @@ Public Class frm_GroupMaster
         Else
             ' When editing, the row being edited is excluded by FID, so keeping its own name is
             ' not a duplicate.
-            Dim Sel() As DataRow = ObjRecoredSet.Tables("HeadMaster").Select("Q_Name='" & EscapeFilter(txt_DName.Text) & "' AND FID<>" & int_HitID)
+            Dim Sel() As DataRow = ObjRecoredSet.Tables("HeadMaster").Select("P_Name='" & EscapeFilter(txt_DName.Text) & "' AND FID<>" & int_HitID)
             If Sel.Length > 0 Then
                 Dim dr As DialogResult = MessageBox.Show("Name of the Master Already Exist", "Master", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txt_DName.Focus()
