@@ -180,6 +180,7 @@ Public Class frm_ImportXML
                 Dim msg As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -219,6 +220,7 @@ Public Class frm_ImportXML
                 Dim dialog As DialogResult = MessageBox.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
