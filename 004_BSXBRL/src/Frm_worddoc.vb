@@ -501,12 +501,13 @@ Public Class Frm_worddoc
 
                             ' The file is always named <Document_ID>.doc, whatever type was
                             ' stored.
-                            Dim stream As FileStream = New FileStream(RootPath & "\Document\" & row("Document_ID") & ".doc", FileMode.Create)
+                            Using stream As FileStream = New FileStream(RootPath & "\Document\" & row("Document_ID") & ".doc", FileMode.Create)
 
-                            Dim theColumn As Byte() = row!Document
+                                Dim theColumn As Byte() = row!Document
 
-                            stream.Write(theColumn, 0, theColumn.Length)
-                            stream.Close()
+                                stream.Write(theColumn, 0, theColumn.Length)
+                                stream.Close()
+                            End Using
 
                             Dim s As String = GetFileName(FileToStr(RootPath & "\Document\" & row("Document_ID") & ".doc"))
 
