@@ -214,10 +214,9 @@ Public Class frm_LedgerMaster
                     LoadTreeview()
                     LoadLI("")
                     LoadLedger("")
-                    ' If no node matched Acc_tp_Value_id, SelectedNode is Nothing and ExpandAll
-                    ' throws out of the Click handler.
+                    ' If no node matched Acc_tp_Value_id, nothing is selected or expanded.
                     trv_Grps.SelectedNode = ActParent
-                    trv_Grps.SelectedNode.ExpandAll()
+                    If Not trv_Grps.SelectedNode Is Nothing Then trv_Grps.SelectedNode.ExpandAll()
                     SetDefaultSetting()
                 End If
             End If
@@ -321,7 +320,7 @@ Public Class frm_LedgerMaster
                     LoadLI("")
                     LoadLedger("")
                     trv_Grps.SelectedNode = ActParent
-                    trv_Grps.SelectedNode.ExpandAll()
+                    If Not trv_Grps.SelectedNode Is Nothing Then trv_Grps.SelectedNode.ExpandAll()
                     SetDefaultSetting()
                 End If
             End If
@@ -796,10 +795,9 @@ Public Class frm_LedgerMaster
                     Dim isFocused As Boolean = txt_DName.Focus()
                 End If
                 ' Acc_tp_Value_id holds the parent id at this point, so ActParent is the parent's
-                ' node. If that node was not found, ExpandAll throws and Acc_Value_id below is
-                ' never reset.
+                ' node. If that node was not found, nothing is selected or expanded.
                 trv_Grps.SelectedNode = ActParent
-                trv_Grps.SelectedNode.ExpandAll()
+                If Not trv_Grps.SelectedNode Is Nothing Then trv_Grps.SelectedNode.ExpandAll()
                 Acc_Value_id = ManifestKeyHolder.GetInt(163396)
             ElseIf ActParent IsNot Nothing Then
                 trv_Grps.SelectedNode = ActParent
