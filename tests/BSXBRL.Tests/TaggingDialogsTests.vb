@@ -129,6 +129,41 @@ Public Class TaggingDialogsTests
     End Sub
 
     <Fact>
+    Public Sub WeightChosenOnAPresentationNodeIsStoredInTheTreeTable()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "c3pres" & Guid.NewGuid().ToString("N") & ".mdb")
+        Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path
+        IO.File.WriteAllBytes(path, New Byte() {}) ' an empty file is an empty database to the Jet stand-in
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            Call New OleDbCommand("CREATE TABLE [TreeView of Financial Statements] (id INTEGER, weight INTEGER)", con).ExecuteNonQuery()
+            Call New OleDbCommand("INSERT INTO [TreeView of Financial Statements] VALUES (3, 1)", con).ExecuteNonQuery()
+        End Using
+        Dim settings As Type = GetType(frm_Presentation).Assembly.GetType("App.AppSettings")
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=")
+        settings.GetField("SourcePath").SetValue(Nothing, path)
+        Dim ds As New DataSet
+        For Each name As String In {"TreeView of Financial Statements", "Calculation"}
+            Dim t As DataTable = ds.Tables.Add(name)
+            For Each c In {"label", "is_parent", "prefix", "Element", "weight", "Type", "Level", "Role", "PresDocType", "RoleId", "id", "parent_id"}
+                t.Columns.Add(c)
+            Next
+            t.Rows.Add("Balance sheet", "True", "", "BS", "", "", "0", "", "", "", "1", "0")
+            t.Rows.Add("Assets", "False", "", "Assets", "1", "", "1", "", "", "", "3", "1")
+        Next
+        Using f As New frm_Presentation(), closer As New DialogCloser()
+            f.SendOption(ds)
+            Dim tree = CType(f.Controls.Find("trv_Presentation", True)(0), TreeView)
+            tree.SelectedNode = tree.Nodes(0).Nodes(0)
+            CType(GetType(frm_Presentation).GetProperty("SubtractToolStripMenuItem1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
+        End Using
+        Call New RemoteClass.RemoteServer().CloseConnections()
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            Assert.Equal(-1, CInt(New OleDbCommand("SELECT weight FROM [TreeView of Financial Statements] WHERE id = 3", con).ExecuteScalar()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AccountSearchListsTheRowsWhoseIdHoldsTheTypedText()
         Dim ds As New DataSet
         For i As Integer = 0 To 4
