@@ -131,6 +131,7 @@ Partial Public Class frm_Main
                         FormShower.Show(FormRegistry.ExcelForm)
                         FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                         SessionState.EndWork()
+                        workBegun = False
                     Else
                         SessionState.EndWork()
                         workBegun = False
@@ -236,6 +237,7 @@ Partial Public Class frm_Main
                             FormShower.Show(FormRegistry.ExcelForm)
                             FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             SessionState.EndWork()
+                            workBegun = False
                         Else
                             SessionState.EndWork()
                             workBegun = False
