@@ -180,15 +180,15 @@ Partial Public Class frm_NewTagging1
                 End If
                 ' The note file is replaced whole with the current editor body. Nothing is merged
                 ' with the earlier content.
-                If File.Exists(GetAppDataDir(AppSettings.CompanyId, AccCycle, True)) Then
+                If File.Exists(NotePath) Then
                     File.Copy(NotePath, BakPath, True)
                     Backed = True
-                    DeleteFile(GetAppDataDir(AppSettings.CompanyId, AccCycle, True))
+                    DeleteFile(NotePath)
                 End If
                 Dim XbrlClass As New ReadEncFile
                 Dim StrVal As Object
 
-                StrVal = XbrlClass.EncWrite((GetAppDataDir(AppSettings.CompanyId, AccCycle, True)), htmlControl.GetBody(txt_Html))
+                StrVal = XbrlClass.EncWrite(NotePath, htmlControl.GetBody(txt_Html))
                 If Backed Then File.Delete(BakPath)
             Catch ex As Exception
                 Try
