@@ -53,7 +53,7 @@ Public Class frm_PendingIssues
             ' Str_Select_Value is always item 0. The descriptions follow, sorted by
             ' cn_Accounting_Statement_Desc.
             I = Clm_Particulars.Items.Add(Str_Select_Value)
-            Dim DRow() As Data.DataRow = DsTemp.Tables(tn_Pending_Issue).Select(cn_table_ID + " = '" + ToStr(mvarOption_Name).Replace("'", "''") + "'", cn_Accounting_Statement_Desc)
+            Dim DRow() As Data.DataRow = DsTemp.Tables(tn_Pending_Issue).Select(cn_table_ID + " = '" + ToText(mvarOption_Name) + "'", cn_Accounting_Statement_Desc)
             Dim DR As Data.DataRow
             For Each DR In DRow
                 Dim IRow As Integer = Clm_Particulars.Items.Add(CStr(DR.Item(cn_Description)))
@@ -428,7 +428,7 @@ Public Class frm_PendingIssues
         Dim DrSelect() As Data.DataRow
         ' Sorted by cn_Upload_Code. Grid row i is filled from DrSelect(i), so this order is the
         ' display order.
-        DrSelect = DsTemp.Tables(TBL_PENDING_ISSUE).Select(cn_table_ID & " = '" & OPTION_SHEET & ToStr(mvarOption_Name).Replace("'", "''") & "'", cn_Upload_Code)
+        DrSelect = DsTemp.Tables(TBL_PENDING_ISSUE).Select(cn_table_ID & " = '" & OPTION_SHEET & ToText(mvarOption_Name) & "'", cn_Upload_Code)
 
         If DrSelect.Length >= 1 Then
             ' Rows.Add(count) appends that many rows. For example, 3 records plus the row from

@@ -66,7 +66,7 @@ Public Class frm_PeriodMaster
     ''' </summary>
     Function addd() As Boolean
 
-        Dim Drc As DataRow() = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & Replace(SessionState.ToStr(Trim(txt_PeriodAlias.Text)), "'", "''") & "'")
+        Dim Drc As DataRow() = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & SessionState.ToText(Trim(txt_PeriodAlias.Text)) & "'")
 
         If Drc.Length > 0 And btn_Save.Text = "บันทึก" Then
             MessageBox.Show("มี ALIAS นี้ในระบบแล้ว ไม่สามารถบันทึกได้", "Project Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -77,7 +77,7 @@ Public Class frm_PeriodMaster
         End If
         ' In edit mode the row's own INDEX is excluded, so keeping the same alias on that row
         ' passes.
-        Drc = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & Replace(SessionState.ToStr(Trim(txt_PeriodAlias.Text)), "'", "''") & "' and [INDEX] <> " & nindex.ToString())
+        Drc = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & SessionState.ToText(Trim(txt_PeriodAlias.Text)) & "' and [INDEX] <> " & nindex.ToString())
         If Drc.Length > 0 And btn_Save.Text = "แก้ไข" Then
             MessageBox.Show("มี ALIAS นี้ในระบบแล้ว ไม่สามารถบันทึกได้", "Project Setup", MessageBoxButtons.OK, MessageBoxIcon.Information)
             txt_PeriodAlias.Focus()
