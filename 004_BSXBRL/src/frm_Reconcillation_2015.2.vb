@@ -121,7 +121,7 @@ Partial Public Class frm_Reconcillation_2015
         Else
             SaveReconciliation()
         End If
-        ' The flag is set after the insert path or a successful update. The summary is then
+        ' The flag is set after the insert path or an update that did not throw. The summary is then
         ' reloaded, so the grid reflects the table after the write.
         AppSettings.SaveFlag = True
         LoadSummaryData()
