@@ -268,7 +268,7 @@ Partial Public Class frm_TagTrial
                     ' are recalculated themselves. Other parents are only recalculated.
                     For Each parentRow As DataRow In parentRows
                         Dim parentNode As AdvancedDataGridView.TreeGridNode = FindTaxonomyNodeByKey(StringConverter.ToText(parentRow(ManifestDataHolder.GetString2(157765))))
-                        If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(NodeAccessor.GetCells(parentNode)(EnumLookup.GetInt(352184)))), ManifestDataHolder.GetString2(158472)) Then
+                        If parentNode IsNot Nothing AndAlso StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(NodeAccessor.GetCells(parentNode)(EnumLookup.GetInt(352184)))), ManifestDataHolder.GetString2(158472)) Then
                             RollUpColumn(parentNode, intYear, intCol)
                             PopulateNodeAmounts(StringConverter.ToText(parentRow(ManifestDataHolder.GetString2(157765))))
                         Else
