@@ -117,6 +117,7 @@ Partial Public Class frm_TagTrial
         ' the last segment back to the first. "2;0;5" resolves to
         ' tgv_Taxonomy.Nodes(5).Nodes(0).Nodes(2). Empty segments are skipped, and each segment
         ' passes through CDbl before CInt, so "5.0" also works.
+        Try
         For ik As Integer = nname.Length - 1 To 0 Step -1
             If Not CStr(Clean(nname(ik))) = "" Then
                 If Not pnode Is Nothing Then
@@ -126,8 +127,14 @@ Partial Public Class frm_TagTrial
                 End If
             End If
         Next
+        Catch ex As Exception
+            Return Nothing
+        End Try
         ' A path can lead to a row that has since moved, so the node is accepted only when its
         ' first cell equals level. Otherwise the caller gets Nothing.
+        If pnode Is Nothing Then
+            Return Nothing
+        End If
         If CDbl(pnode.GetValue(0)) = level Then
             Return pnode
         Else
@@ -152,9 +159,13 @@ Partial Public Class frm_TagTrial
                 End If
             Next
         Catch ex As Exception
+            Return Nothing
         End Try
         ' Column 2 holds the key, so comparing it with cell_code rejects a path that now leads to
         ' a different row.
+        If pnode Is Nothing Then
+            Return Nothing
+        End If
         If pnode.GetValue(2) = cell_code Then
             Return pnode
         Else
@@ -191,25 +202,29 @@ Partial Public Class frm_TagTrial
         End If
     End Function
 
+    Private Shared ReadOnly _headerFont As New Font("Segoe UI", 10, FontStyle.Bold)
+    Private Shared ReadOnly _subtotalFont As New Font("Segoe UI", 10, FontStyle.Regular)
+    Private Shared ReadOnly _totalFont As New Font("Segoe UI", 10, FontStyle.Underline)
+
     ''' <summary>
-    ''' Style failures are swallowed so a bad row never stops the caller. Each call assigns a new 10
+    ''' Style failures are swallowed so a bad row never stops the caller. Each call assigns a shared 10
     ''' pt Segoe UI font.
     ''' </summary>
     Private Sub ApplyHeaderStyle(ByVal pnode As AdvancedDataGridView.TreeGridNode)
         Try
-            pnode.DefaultCellStyle.Font = New Font("Segoe UI", 10, FontStyle.Bold)
+            pnode.DefaultCellStyle.Font = _headerFont
         Catch ex As Exception
         End Try
     End Sub
     Private Sub ApplySubtotalStyle(ByVal pnode As AdvancedDataGridView.TreeGridNode)
         Try
-            pnode.DefaultCellStyle.Font = New Font("Segoe UI", 10, FontStyle.Regular)
+            pnode.DefaultCellStyle.Font = _subtotalFont
         Catch ex As Exception
         End Try
     End Sub
     Private Sub ApplyTotalStyle(ByVal pnode As AdvancedDataGridView.TreeGridNode)
         Try
-            pnode.DefaultCellStyle.Font = New Font("Segoe UI", 10, FontStyle.Underline)
+            pnode.DefaultCellStyle.Font = _totalFont
         Catch ex As Exception
         End Try
     End Sub
