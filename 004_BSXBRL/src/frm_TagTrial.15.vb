@@ -101,6 +101,7 @@ Partial Public Class frm_TagTrial
                 RefreshNodeMapping(tgv_Taxonomy.CurrentNode)
             End If
         Catch ex As Exception
+            Dim msgResult As DialogResult = MsgBoxCS.Show(ex.Message)
         End Try
     End Sub
 
@@ -287,7 +288,7 @@ Partial Public Class frm_TagTrial
             Dim FinalTable As DataTable = tw.ToTable(EnumLookup.GetInt(354940) <> 0, ManifestDataHolder.GetString2(157765), ManifestDataHolder.GetString2(219702))
             Dim ARR As ArrayList = New ArrayList
             For Each dr As DataRow In FinalTable.Rows
-
+              Try
                 If _nodeIndexPaths(dr(ManifestDataHolder.GetString2(157765))) IsNot Nothing Then
 
                     Dim Elementtagbl As String = CStr(FindTallyNode(FindOrdinalByCode(StringConverter.ToText(dr(ManifestDataHolder.GetString2(157765)))))?.Cells(0).Value)
@@ -308,6 +309,8 @@ Partial Public Class frm_TagTrial
                         End If
                     Next
                 End If
+              Catch ex As Exception
+              End Try
             Next
             For i As Integer = EnumLookup.GetInt(354992) To ARR.Count - EnumLookup.GetInt(354988)
                 ExpandNodePath(ARR.Item(i))
@@ -336,12 +339,15 @@ Partial Public Class frm_TagTrial
 
         If FileIO.FileSystem.FileExists(AppPaths2.GetAppPath() & ManifestDataHolder.GetString2(460796)) Then
             Dim objFileReader As System.IO.StreamReader = SingletonHolder271.OpenReader(AppPaths2.GetAppPath() & ManifestDataHolder.GetString2(460796))
+            Try
             Dim inputLine As String = objFileReader.ReadLine()
             If NumberConverter.Format(inputLine) <> EnumLookup.GetConstant(355004) Then
                 SplitContainer1.SplitterDistance = CInt(NumberConverter.Format(inputLine))
             End If
+            Finally
             objFileReader.Close()
             objFileReader.Dispose()
+            End Try
         End If
 
         Try
