@@ -151,13 +151,13 @@ Partial Public Class frm_TagTrial
                     Collection_Tool.SetColor(tgv_Taxonomy.CurrentNode.Cells(Concept.StatusAdvisor), False)
                 End If
             End If
-        ElseIf e.KeyCode = Keys.I Then
+        ElseIf e.KeyCode = Keys.I And tgv_Taxonomy.CurrentNode IsNot Nothing Then
             ' Makes the ConceptId cell current and sends F2 to open it for editing.
             tgv_Taxonomy.CurrentCell = tgv_Taxonomy.CurrentNode.Cells(Concept.ConceptId)
             SendKeys.Send("{F2}")
         ElseIf e.KeyCode = Keys.N Then
             HandleNodeAction()
-        ElseIf e.KeyCode = Keys.Delete And tgv_Taxonomy.CurrentNode Is Nothing Then
+        ElseIf e.KeyCode = Keys.Delete And tgv_Taxonomy.CurrentNode Is Nothing And Not (e.Control And e.Shift) Then
             RebuildTagTree(Nothing, Nothing)
         ElseIf e.Control = True And e.Shift = True And e.KeyCode = Keys.Delete And tgv_Taxonomy.CurrentNode Is Nothing Then
             OpenCustomCalendarFromMenu(Nothing, Nothing)
