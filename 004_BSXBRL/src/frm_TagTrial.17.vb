@@ -179,6 +179,7 @@ Partial Public Class frm_TagTrial
                     Dim frmSelector As New Frm_ConCompSelector2()
                     frmSelector.SendOption()
                     Dim dlgResult As DialogResult = frmSelector.ShowDialog()
+                    frmSelector.Dispose()
                     If dt_AutTagFromBranch IsNot Nothing Then
                         ImportVouchers(dt_AutTagFromBranch)
                         Exit Sub
@@ -206,6 +207,7 @@ Partial Public Class frm_TagTrial
                     Dim frmSelector As New Frm_ConCompSelector2()
                     frmSelector.SendOption()
                     Dim dlgResult As DialogResult = frmSelector.ShowDialog()
+                    frmSelector.Dispose()
                     If dt_AutTagFromBranch IsNot Nothing Then
                         ImportVouchers(dt_AutTagFromBranch)
                         Exit Sub
@@ -369,6 +371,7 @@ Partial Public Class frm_TagTrial
         Catch ex As Exception
             ' Progress is closed on failure as well as on success.
             CloseProgress()
+            MessageBox.Show(ex.Message, cnAutotags, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
