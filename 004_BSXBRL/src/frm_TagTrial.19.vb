@@ -98,12 +98,16 @@ Partial Public Class frm_TagTrial
         ElseIf cmb_Year.SelectedItem = "CurrentYear" Then
             fr.SendOption(Current, MainDataSet.Tables("statements"))
             sYear = Current
+        Else
+            fr.Dispose()
+            Exit Sub
         End If
         ' The copy is taken before the import dialog runs, so it keeps the mappings as they were
         ' before the re-import.
         Dim dtMapDelRef As DataTable = MainDataSet.Tables("tblTagForm").Copy()
         Dim res As DialogResult
         res = fr.ShowDialog()
+        fr.Dispose()
 
         StartProgress(0, 100)
         SetProgress("Refreshing trial balance...", 10, 100)
