@@ -17,10 +17,10 @@ Partial Public Class frm_TagTrial
         Dim Static_Peri As Integer
         Try
             Static_Year = EnumLookup.GetInt(359456)
-            If cmb_Year.SelectedText = "(CY) Current Year" Then
+            If cmb_Year.Text = "(CY) Current Year" Then
                 Static_Peri = CInt(AppSettings.Original)
                 Static_Year = EnumLookup.GetInt(359464)
-            ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+            ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
                 Static_Peri = CInt(AppSettings.Current)
                 Static_Year = EnumLookup.GetInt(359472)
             Else
@@ -81,6 +81,8 @@ Partial Public Class frm_TagTrial
             End If
             Call ReloadDataSet()
         Catch ex As Exception
+            Dim msg2 As System.Windows.Forms.DialogResult
+            msg2 = MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -135,6 +137,8 @@ Partial Public Class frm_TagTrial
                 Dim msgrolbck As MsgBoxResult = MsgBox("Unable to delete footnote", CType(EnumLookup.GetInt(359616), MsgBoxStyle))
             End If
         Catch ex As Exception
+            Dim msg2 As System.Windows.Forms.DialogResult
+            msg2 = MessageBox.Show(ex.Message)
         End Try
     End Sub
 
