@@ -55,7 +55,7 @@ Partial Class frm_auditor
         '
         Me.Button1.Image = CType(resources.GetObject("Button1.Image"), System.Drawing.Image)
         Me.Button1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(178, Byte))
-        Me.Button1.Location = New System.Drawing.Point(536, 47)
+        Me.Button1.Location = New System.Drawing.Point(691, 47)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(117, 24)
         Me.Button1.TabIndex = 3
