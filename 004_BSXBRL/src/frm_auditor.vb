@@ -153,7 +153,9 @@ Public Class frm_auditor
             Dim rst As MsgBoxResult = MsgBox("กรุณาตรวจสอบเลขที่ใบอนุญาต", vbExclamation, Nothing)
             Exit Sub
         Else
-            global_membershipno = CDbl(ClassFormCalculation.getData(TextBox1.Text))
+            If IsNumeric(ClassFormCalculation.getData(TextBox1.Text)) Then
+                global_membershipno = CDbl(ClassFormCalculation.getData(TextBox1.Text))
+            End If
         End If
 
         If ClassFormCalculation.check_string_membno(ClassFormCalculation.getData(TextBox1.Text)) = 1 Then
