@@ -76,6 +76,7 @@ Partial Public Class frm_cstmTagging
             LoadReferenceTables()
             ClearState()
         Catch ex As Exception
+            App.MessageBoxHelper.Show(ex.Message, MsgBoxStyle.Critical, Nothing)
         End Try
         App.AppSettings.ShowHeaders = App.ManifestKeyHolder.GetInt(262004) <> 0
     End Sub
