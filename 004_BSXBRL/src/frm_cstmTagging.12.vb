@@ -218,7 +218,7 @@ NodeSelected:
             cmb_Name.Items.Clear()
             cmb_Name.ItemData.Clear()
             cmb_Name.ItemData1.Clear()
-            Dim DrList() As DataRow = mdl_ds.Tables(REPORTING_ELEMENTS).Select("REPORTING_ELEMENTS,DisplayIdentifier Like '%SaveSheet%'")
+            Dim DrList() As DataRow = mdl_ds.Tables(REPORTING_ELEMENTS).Select("DisplayIdentifier Like '%SaveSheet%'")
 
             For Each dr As DataRow In DrList
                 cmb_Name.Items.Add(CStr(dr(COL_NAME)))
@@ -266,7 +266,7 @@ NodeSelected:
                 Try
                     _messageBuilder = New StringBuilder
                     Dim n As TreeGridNode = tgv_Taxonomy.Nodes.Add("")
-                    Dim ptnode As TreeGridNode = tgv_Taxonomy.Nodes(0)
+                    Dim ptnode As TreeGridNode = n
                     Dim fr As TreeNode = New TreeNode()
                     ptnode.Tag = New ArrayList
                     ptnode.Tag.Add(Fldrow(COL_ELEMENT_ID))
