@@ -62,10 +62,12 @@ Partial Public Class frm_cstmTagging
                     End If
                     ' _footNoteText is overwritten only when this column is non-empty. A row
                     ' with an empty note keeps the text left by the previous row, and that can
-                    ' be a row at another depth because recursion shares the field. That
-                    ' carried-over text is what gets stored in CodePathIndex.
+                    ' be a row at another depth because recursion shares the field.
+                    ' CodePathIndex stores rowFootNote, which holds only this row's own note.
+                    Dim rowFootNote As String = ""
                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(157765)))), "", ManifestKeyHolder.GetInt(266872) <> 0) <> 0 Then
                         _footNoteText = StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(157765)))
+                        rowFootNote = _footNoteText
                     End If
                     Dim addedNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes.Add("")
                     ' The node that receives all cell writes is fetched by counting back from
@@ -337,9 +339,9 @@ Partial Public Class frm_cstmTagging
                             If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267620) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267624)) = ManifestKeyHolder.GetInt(267628)
-                                ' CodePathIndex stores the current _footNoteText, which may
-                                ' come from an earlier row (see the carry-over note above).
-                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), _footNoteText)
+                                ' CodePathIndex stores rowFootNote, this row's own note
+                                ' (see the note above).
+                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
                             End If
                         ElseIf removeWhenEmpty Then
                             Dim removed As Boolean = parentNode.Nodes.Remove(node)
@@ -356,7 +358,7 @@ Partial Public Class frm_cstmTagging
                             If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267668) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267672)) = ManifestKeyHolder.GetInt(267676)
-                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), _footNoteText)
+                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
                             End If
                         End If
                         SetCellFont(node)
