@@ -85,7 +85,7 @@ Partial Public Class frm_cstmTagging
 
     Private Sub RunInBackground(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkw_FillTree.DoWork
         If InvokeRequired Then
-            Dim result As IAsyncResult = BeginInvoke(New DoProcess(AddressOf BuildTaxonomyNodes))
+            Dim result As Object = Invoke(New DoProcess(AddressOf BuildTaxonomyNodes))
         Else
             Dim value As Object = Invoke(New DoProcess(AddressOf BuildTaxonomyNodes))
         End If
