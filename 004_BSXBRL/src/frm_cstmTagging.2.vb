@@ -71,6 +71,7 @@ Partial Public Class frm_cstmTagging
                 Dim img As String = String.Empty
                 If Not loaded Then
                     path = FilePath.Split(".")
+                    If path.Length < 4 Then ReDim Preserve path(3)
                     If Trim(path(0)) = "Template" Then
                         pth = Trim(path(1) & "\")
                         img = Trim(path(2) & ".")
