@@ -23,7 +23,7 @@ Partial Public Class frm_cstmTagging
                     lst.DefaultCellStyle.BackColor = frm2_Taxonomy
                 End If
                 Dim md_NewConcept As Boolean = True
-                Dim cml() As DataRow = ModelDataSet.Tables("taxonomy").Select("Concept='" & CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & "' and Taxonomy='" & CStr(lst.Tag(0)) & "' and ActiveFlg='" & AppSettings.Original)
+                Dim cml() As DataRow = ModelDataSet.Tables("taxonomy").Select("Concept='" & CStr(cmb_Name.ItemData(cmb_Name.SelectedIndex)) & "' and Taxonomy='" & CStr(lst.Tag(0)) & "' and ActiveFlg='" & AppSettings.Original & "'")
                 If Not md_NewConcept Then
                     ApplyCellStyles(lst)
                 End If
