@@ -152,6 +152,7 @@ Partial Public Class frm_cstmTagging
                 ReloadTaxonomyData()
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
@@ -214,6 +215,7 @@ Partial Public Class frm_cstmTagging
                 Dim dsMsg As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            SessionState.ShowError(ex.Message)
         End Try
     End Sub
 
