@@ -46,8 +46,8 @@ Partial Public Class frm_cstmTagging
 
     ''' <summary>
     ''' Stores the current node's tagging as two rows in dt_SaveData, one for the Original flag and
-    ''' one for the Current flag, then refreshes the tree and saves. Any exception is swallowed, so
-    ''' a failure part-way leaves the rows added up to that point.
+    ''' one for the Current flag, then refreshes the tree and saves. Any exception is reported; a
+    ''' failure part-way leaves the rows added up to that point.
     ''' </summary>
     Private Sub SaveCurrentNode()
         Try
@@ -134,6 +134,7 @@ Partial Public Class frm_cstmTagging
                 Dim dr_Result As DialogResult = MsgBox_CnfSaveFalse(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
