@@ -54,7 +54,7 @@ Partial Public Class frm_cstmTagging
                         End If
                         ' A member counts as bound when it already has saved rows or text in
                         ' column 9 or 10.
-                        If dt_SaveData.Select(ManifestDataHolder.GetString2(13509) & CStr(concepts_hc_element_snewsC.Tag(0)) & "'").Length > 0 Or CStr(concepts_hc_element_snewsC.Cells(9).Value) <> "" Or CStr(concepts_hc_element_snewsC.Cells(10).Value) <> "" Then
+                        If concepts_hc_element_snewsC IsNot Nothing AndAlso (dt_SaveData.Select(ManifestDataHolder.GetString2(13509) & CStr(concepts_hc_element_snewsC.Tag(0)) & "'").Length > 0 Or CStr(concepts_hc_element_snewsC.Cells(9).Value) <> "" Or CStr(concepts_hc_element_snewsC.Cells(10).Value) <> "") Then
                             flg_ismemberbound = True
                         End If
                     Next
