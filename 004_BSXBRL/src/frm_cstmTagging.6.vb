@@ -161,7 +161,7 @@ Partial Public Class frm_cstmTagging
             Next
         Catch ex As Exception
         End Try
-        If node.Cells(0).Value = columnId Then
+        If node IsNot Nothing AndAlso node.Cells(0).Value = columnId Then
 
             Return node
         Else
