@@ -15,6 +15,7 @@ Public Class frm_wait
         RoundedRectangle(mypath, 1, 1, Me.Width, Me.Height)
         ' The outline is cut from the size at load time, so a later resize keeps the old shape.
         Me.Region = New Region(mypath)
+        mypath.Dispose()
 
     End Sub
 
