@@ -323,6 +323,9 @@ Partial Public Class login
         If _openType = 0 Then
             End
         End If
+    End Sub
+
+    Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Reached only for a nonzero open type.
         Dispose(True)
     End Sub
