@@ -145,9 +145,9 @@ Partial Public Class frm_TagTrial
                                 dvalrf = 0
                             End Try
                             ' When no tally node matches the reference, the taxonomy node is left
-                            ' unchanged. A null dgvnc makes the lines below throw, and the outer
-                            ' Catch then ends the whole refresh.
-                            If Not dvnode Is Nothing Then
+                            ' unchanged. When no taxonomy node matches the tag, the row is skipped
+                            ' and the loop goes on with the next one.
+                            If Not dvnode Is Nothing AndAlso dgvnc IsNot Nothing Then
                                 Call AccumulateNodeTotals(dvnode, iFinYr, dgvnc, dvalrf)
                                 dgvnc.Cells(iColumn).Value = dvalrf
                                 If IsRowIncluded(CInt(dgvnc.Tag(3))) Then

@@ -185,6 +185,9 @@ Partial Public Class frm_TagTrial
                         End Try
                         MainDataSet.Tables(Html.明細).AcceptChanges()
                         target = FindTaxonomyNodeByKey(key)
+                        ' A key with no node in the taxonomy tree is skipped, and the loop goes
+                        ' on with the next row.
+                        If target Is Nothing Then Continue For
                         ' The recompute runs after the Remove, so the removed row no longer
                         ' counts.
                         target.Cells(markingPositon).Value = CDbl(AppHelpers.SessionState.Clean(MainDataSet.Tables(Html.明細).Compute(Html.集計式, Html.項目名 & AppHelpers.SessionState.ToStr(key) & Html.集計条件 & period)))
