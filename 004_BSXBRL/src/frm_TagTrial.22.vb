@@ -50,10 +50,10 @@ Partial Public Class frm_TagTrial
         Dim str_edit As String
         Try
             Static_Year = EnumLookup.GetInt(359480)
-            If cmb_Year.SelectedText = "(CY) Current Year" Then
+            If cmb_Year.Text = "(CY) Current Year" Then
                 Static_Peri = CInt(AppSettings.Original)
                 Static_Year = EnumLookup.GetInt(359488)
-            ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+            ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
                 Static_Peri = CInt(AppSettings.Current)
                 Static_Year = EnumLookup.GetInt(359496)
             Else
@@ -146,9 +146,9 @@ Partial Public Class frm_TagTrial
         Try
             Dim Static_Peri As Integer
             Static_Peri = EnumLookup.GetInt(359620)
-            If cmb_Year.SelectedText = "(CY) Current Year" Then
+            If cmb_Year.Text = "(CY) Current Year" Then
                 Static_Peri = CInt(AppSettings.Original)
-            ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+            ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
                 Static_Peri = CInt(AppSettings.Current)
             Else
                 Exit Sub
@@ -245,9 +245,9 @@ Partial Public Class frm_TagTrial
         Dim refreshList As ArrayList
         Try
             Static_Peri = EnumLookup.GetInt(359732)
-            If cmb_Year.SelectedText = "(CY) Current Year" Then
+            If cmb_Year.Text = "(CY) Current Year" Then
                 Static_Peri = CInt(AppSettings.Original)
-            ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+            ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
                 Static_Peri = CInt(AppSettings.Current)
             Else
                 Dim msg As System.Windows.Forms.DialogResult
@@ -303,11 +303,11 @@ Partial Public Class frm_TagTrial
 
     Private Function HasTallyEntries(ByVal code As String) As Boolean
         Dim Static_Peri As Integer = EnumLookup.GetInt(359812)
-        If cmb_Year.SelectedText = "(CY) Current Year" Then
+        If cmb_Year.Text = "(CY) Current Year" Then
             Static_Peri = CInt(AppSettings.Original)
             Dim otherPeri As Integer = CInt(AppSettings.Current)
             Dim colIndex As Integer = tgv_Taxonomy.Columns(ManifestDataHolder.GetString2(458331)).Index
-        ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+        ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
             Static_Peri = CInt(AppSettings.Current)
             Dim otherPeri As Integer = CInt(AppSettings.Original)
             Dim colIndex As Integer = tgv_Taxonomy.Columns(ManifestDataHolder.GetString2(458342)).Index
@@ -379,9 +379,9 @@ Partial Public Class frm_TagTrial
 
     Private Sub SplitTallyEntry(sender As Object, e As EventArgs)
         Dim Static_Peri As Integer = EnumLookup.GetInt(359948)
-        If cmb_Year.SelectedText = "(CY) Current Year" Then
+        If cmb_Year.Text = "(CY) Current Year" Then
             Static_Peri = CInt(AppSettings.Original)
-        ElseIf cmb_Year.SelectedText = "(PY) Preseding Year" Then
+        ElseIf cmb_Year.Text = "(PY) Preseding Year" Then
             Static_Peri = CInt(AppSettings.Current)
         Else
             Exit Sub
