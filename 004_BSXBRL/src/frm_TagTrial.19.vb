@@ -393,9 +393,11 @@ Partial Public Class frm_TagTrial
     End Sub
 #End Region
 
+    Private Shared ReadOnly _boldCellFont As New Font("Verdana", 10.0F, FontStyle.Bold)
+
     Private Sub SetNodeCellBoldFont(ByVal e As AdvancedDataGridView.TreeGridNode, ByVal f As Integer)
         e.Cells(f).Style.ForeColor = Color.Blue
-        e.Cells(f).Style.Font = New Font("Verdana", 10.0F, FontStyle.Bold)
+        e.Cells(f).Style.Font = _boldCellFont
     End Sub
 
     Private Sub RefreshNodeIcons(ByVal e As AdvancedDataGridView.TreeGridNode)
