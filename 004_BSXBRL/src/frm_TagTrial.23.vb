@@ -56,11 +56,12 @@ Partial Public Class frm_TagTrial
                     Dim result As DialogResult = FormRegistry.SplitEntryForm.ShowDialog()
                 Next
                 ' The trees are refreshed once, after every dialog has closed. Any exception above
-                ' skips this refresh silently.
+                ' skips this refresh and is shown to the user.
                 RefreshTrialTree()
                 FillTrialTree()
                 RebuildTaxonomyTree(EnumLookup.GetInt(360048) <> 0)
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
