@@ -120,13 +120,13 @@ Partial Public Class frm_cstmTagging
                         RemoveFootNoteToolStripMenuItem.Visible = False
                     End If
                     Dim CheckParent As Integer = GetNoteKind(tgv_Taxonomy.CurrentNode)
-                    If CheckParent = 0 Then
+                    If CheckParent = 0 Or CheckParent = 5 Then
                         GoToNoteToolStripMenuItem.Visible = False
                         GoToParentToolStripMenuItem.Visible = False
                     ElseIf CheckParent = 1 Then
                         GoToNoteToolStripMenuItem.Visible = True
                         GoToParentToolStripMenuItem.Visible = False
-                    ElseIf CheckParent = 2 Or CheckParent = 3 Then
+                    ElseIf CheckParent = 2 Or CheckParent = 3 Or CheckParent = 4 Then
                         GoToNoteToolStripMenuItem.Visible = True
                         GoToParentToolStripMenuItem.Visible = True
                     End If
@@ -200,6 +200,7 @@ Partial Public Class frm_cstmTagging
             FormRegistry.CustomCalcForm = New Frm_CustomCalNew
             FormRegistry.CustomCalcForm.SendOption(ModelDataSet, tgv_Taxonomy.CurrentNode)
             Dim mssg As DialogResult = FormRegistry.CustomCalcForm.ShowDialog()
+            FormRegistry.CustomCalcForm.Dispose()
         ElseIf e.Control And e.KeyCode = Keys.F10 Then
             OnResetClicked(Nothing, Nothing)
         ElseIf e.KeyCode = Keys.F8 Then
