@@ -27,9 +27,9 @@ Partial Public Class frm_cstmTagging
                 If Not md_NewConcept Then
                     ApplyCellStyles(lst)
                 End If
-                If dt_taxonomy.Select("ConceptID='" & CStr(lst.Tag(0))).Length > 0 Then
+                If dt_taxonomy.Select("ConceptID='" & CStr(lst.Tag(0)) & "'").Length > 0 Then
                     ' When several rows share the ConceptID, only the first is used.
-                    Dim cml_r As DataRow = dt_taxonomy.Select("ConceptID='" & CStr(lst.Tag(0)))(0)
+                    Dim cml_r As DataRow = dt_taxonomy.Select("ConceptID='" & CStr(lst.Tag(0)) & "'")(0)
                     ' The lookup filter differs depending on whether cell 2 holds a dash.
                     If Trim(CStr(lst.Cells(2).Value)).Contains("-") Then
                         Dim cmlDt_2() As DataRow = ModelDataSet.Tables("").Select("ConceptID='" & Trim(lst.Cells(2).Value) & "' and ConceptID_actual = '" & Trim(cml_r.Item("linenumber")) & "' and Concept='" & Trim(cml_r.Item("")) & "'")
