@@ -192,4 +192,21 @@ Public Class TaggingDialogsTests
             Assert.Empty(list.Items)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TrialTaggingKeysWithNoCurrentNodeRunTheirOwnAction()
+        Dim registry As Type = GetType(frm_TagTrial).Assembly.GetType("App.FormRegistry")
+        Dim customCalc As Reflection.FieldInfo = registry.GetField("CustomCalcForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
+        customCalc.SetValue(Nothing, Nothing)
+        Using closer As New DialogCloser()
+            Using f As New frm_TagTrial()
+                Dim keyDown = GetType(frm_TagTrial).GetMethod("FindNodeByPath", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                ' I needs a current node and does nothing without one.
+                keyDown.Invoke(f, {Nothing, New KeyEventArgs(Keys.I)})
+                ' Ctrl+Shift+Delete opens the custom calculation window, not the plain Delete rebuild.
+                keyDown.Invoke(f, {Nothing, New KeyEventArgs(Keys.Delete Or Keys.Control Or Keys.Shift)})
+                Assert.NotNull(customCalc.GetValue(Nothing))
+            End Using
+        End Using
+    End Sub
 End Class
