@@ -80,7 +80,7 @@ Partial Public Class Frm_MultiVoucher
                             ' also leads the displayed text, so code reading txt.Tag must index it
                             ' by the same Booktp. Both entries are Doubles from Val.
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -94,7 +94,7 @@ Partial Public Class Frm_MultiVoucher
                             ' This branch stores No first and LSC_ID second, the reverse of the
                             ' Ty.No branch.
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -107,7 +107,7 @@ Partial Public Class Frm_MultiVoucher
                             Dim RT As New ArrayList
                             ' This branch stores No and name_no, so no LSC_ID is kept in the tag.
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
@@ -146,7 +146,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -156,7 +156,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -168,7 +168,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
@@ -222,7 +222,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -231,7 +231,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -241,7 +241,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -277,7 +277,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -286,7 +286,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -296,7 +296,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
                             Call ComboMode(txt, True)
@@ -362,7 +362,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -372,7 +372,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -384,7 +384,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
@@ -421,7 +421,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -431,7 +431,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -443,7 +443,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
@@ -493,7 +493,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -503,7 +503,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -515,7 +515,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)
@@ -553,7 +553,7 @@ Partial Public Class Frm_MultiVoucher
                         If Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.No Then
                             Dim LSC As New ArrayList
                             LSC.AddRange({Val(DR1.Item(Cv.O_Voucher.LSC_ID)), Val(DR1.Item(Cv.O_Voucher.No))})
-                            txt.Text = LSC(0) & AA.As2 & cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = LSC(0) & AA.As2 & NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = LSC
                             Call EnableDisableControls(txt, True)
@@ -563,7 +563,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pr Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Sr Then
                             Dim GT As New ArrayList
                             GT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.LSC_ID))})
-                            txt.Text = cvn(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = NumberText(Val(DR1.Item(Cv.O_Voucher.No))) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
                             txt.Tag = GT
 
                             Call EnableDisableControls(txt, True)
@@ -575,7 +575,7 @@ Partial Public Class Frm_MultiVoucher
                         ElseIf Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.spl Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Pyt Or Val(DR1.Item(Cv.O_Voucher.Booktp)) = Ty.Crc Then
                             Dim RT As New ArrayList
                             RT.AddRange({Val(DR1.Item(Cv.O_Voucher.No)), Val(DR1.Item(Cv.O_Voucher.name_no))})
-                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & cvn(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
+                            txt.Text = Val(DR1.Item(Cv.O_Voucher.No)) & AA.As2 & NumberText(setgstrateoftax(Val(DR1.Item(Cv.O_Voucher.HSN_ID)))) & AA.As2 & Src.nll
 
                             txt.Tag = RT
                             Call EnableDisableControls(txt, True)

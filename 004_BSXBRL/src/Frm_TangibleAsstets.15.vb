@@ -91,7 +91,7 @@ Partial Public Class Frm_TangibleAsstets
 
     Private NotInheritable Class PL
         ''' <summary>Shows the sheet's title and subtitle as the form's caption (page: the sheet's number).</summary>
-        Public Shared Sub ttl(ByVal page As Integer, ByVal title As String, ByVal subtitle As String)
+        Public Shared Sub ShowTitle(ByVal page As Integer, ByVal title As String, ByVal subtitle As String)
             If Form.ActiveForm IsNot Nothing AndAlso (title & subtitle) <> "" Then Form.ActiveForm.Text = Trim(title & " " & subtitle)
         End Sub
     End Class

@@ -9,7 +9,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub ApplyWorkbookFormatting()
         ' The same call is repeated at the end, but only on success, because an exception returns
         ' before reaching it.
-        PL.ttl(595, Langno.lbl11040, Langno.lbl11046)
+        PL.ShowTitle(595, Langno.lbl11040, Langno.lbl11046)
         Try
             ' Base formatting is applied first, so the labels and styles set below are written on
             ' top of it.
@@ -51,7 +51,7 @@ Partial Public Class Frm_TangibleAsstets
             Msg.err()
             Return
         End Try
-        PL.ttl(595, Langno.lbl11040, Langno.lbl11046)
+        PL.ShowTitle(595, Langno.lbl11040, Langno.lbl11046)
     End Sub
     ''' <summary>
     ''' Both the cell text and each label go through Trim and asciiString before comparing, so

@@ -280,8 +280,8 @@ Partial Public Class Frm_Word
                             Dim o As String = ""
                             ' The key is "<row>_<bookmark>". Row 12 with bookmark "A_1" gives
                             ' "12_A_1".
-                            If acds(AppSettings.ExportData).Tables("rpm_bookmarks").Select("bkey='" & _currentRowIndex & "_" & cleanstg(dotVW(_richDocument.Bookmarks(i).Name)) & "'").Length > 0 Then
-                                o = CStr(acds(AppSettings.ExportData).Tables("rpm_bookmarks").Select("bkey='" & _currentRowIndex & "_" & cleanstg(dotVW(_richDocument.Bookmarks(i).Name)) & "'")(0)("npath"))
+                            If AsDataSet(AppSettings.ExportData).Tables("rpm_bookmarks").Select("bkey='" & _currentRowIndex & "_" & cleanstg(dotVW(_richDocument.Bookmarks(i).Name)) & "'").Length > 0 Then
+                                o = CStr(AsDataSet(AppSettings.ExportData).Tables("rpm_bookmarks").Select("bkey='" & _currentRowIndex & "_" & cleanstg(dotVW(_richDocument.Bookmarks(i).Name)) & "'")(0)("npath"))
                                 If cleanstg(o) <> "" Then
                                     Dim s As AdvancedDataGridView.TreeGridNode = GetNodeFromPath(o)
                                     If s IsNot Nothing Then
@@ -364,7 +364,7 @@ Partial Public Class Frm_Word
     Private Function GetNodeByNumber(DcNo As Double) As AdvancedDataGridView.TreeGridNode
 
 
-        Dim n = dotstg(_elementLookup, rndo((row_dtbl(ref_dtbl(acds(AppSettings.ExportData), "select avalue from @rpm_docuv where docno=" & DcNo))(0)), "avalue"))
+        Dim n = dotstg(_elementLookup, rndo((row_dtbl(ref_dtbl(AsDataSet(AppSettings.ExportData), "select avalue from @rpm_docuv where docno=" & DcNo))(0)), "avalue"))
         If n Is Nothing Then
             Return Nothing
         End If
@@ -399,7 +399,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Function IsDuplicateNode(ByVal e As String) As Boolean
         Try
-            If acds(AppSettings.ExportData).Tables("rpm_taxonomy").Select("element='" & ToStr(TextConverter.Normalize(e)) & "'").Length > 0 Then
+            If AsDataSet(AppSettings.ExportData).Tables("rpm_taxonomy").Select("element='" & ToStr(TextConverter.Normalize(e)) & "'").Length > 0 Then
                 Return True
             End If
             If CleanText(CStr(dotVW(tgv_Taxonomy.CurrentNode)(1))).Contains(CleanText("dimension")) Then

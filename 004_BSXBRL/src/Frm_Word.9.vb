@@ -47,7 +47,7 @@ Partial Public Class Frm_Word
                         ' outer handler and ends the whole call.
                         For Each v As Integer In _nodeList
                             Dim w As AdvancedDataGridView.TreeGridNode = parentNode
-                            PopulateNodes(w, v, table, CStr(CStr(w.Cells(mgb("accName")).Value).Replace("<m>", "").Replace("</m>", "")), 0, level, "", CStr(parentRow("accName")))
+                            PopulateNodes(w, v, table, CStr(CStr(w.Cells(TaxonomyCellName("accName")).Value).Replace("<m>", "").Replace("</m>", "")), 0, level, "", CStr(parentRow("accName")))
                         Next
                         ' Once a node has children, clearing the back color returns it to the grid
                         ' default.
@@ -78,56 +78,56 @@ Partial Public Class Frm_Word
                             ' last.
                             Dim m3c = parentNode.Nodes(parentNode.Nodes.Count - 1)
                             m3c.Tag = Collections.ArrayList.Adapter(New ArrayList)
-                            Dim n2 = CStr(m3c.Cells(mgb("accName")).Value).Replace("<m>", "").Replace("</m>", "")
+                            Dim n2 = CStr(m3c.Cells(TaxonomyCellName("accName")).Value).Replace("<m>", "").Replace("</m>", "")
                             Dim m2 As String = Trim(kr("cdr_TypeOf"))
-                            If Trim(m3c.Cells(mgb("AccountType")).Value).StartsWith("Concept_Element") Then
+                            If Trim(m3c.Cells(TaxonomyCellName("AccountType")).Value).StartsWith("Concept_Element") Then
                                 ' _currentFileName is left holding the account sno of the last
                                 ' matching row.
                                 _currentFileName = Trim(kr("cdr_AccountSno"))
                                 n2 = Trim(n2).Substring(n2.IndexOf("</d>") + 4).Replace("<d>", "")
                             End If
 
-                            m3c.Cells(mgb("accName")).Value = n2
+                            m3c.Cells(TaxonomyCellName("accName")).Value = n2
 
                             m3c.Tag = Collections.ArrayList.Adapter(New ArrayList)
 
                             Dim kii = kr
                             ' Each column must exist in both the row and the grid. A missing one
                             ' throws after the node has already been added.
-                            m3c.Cells(mgb("sno")).Value = kii("sno")
-                            m3c.Cells(mgb("ParentSno")).Value = kii("ParentSno")
-                            m3c.Cells(mgb("ParentChild")).Value = kii("ParentChild")
-                            m3c.Cells(mgb("rid")).Value = kii("rid")
-                            m3c.Cells(mgb("GuidId")).Value = kii("GuidId")
+                            m3c.Cells(TaxonomyCellName("sno")).Value = kii("sno")
+                            m3c.Cells(TaxonomyCellName("ParentSno")).Value = kii("ParentSno")
+                            m3c.Cells(TaxonomyCellName("ParentChild")).Value = kii("ParentChild")
+                            m3c.Cells(TaxonomyCellName("rid")).Value = kii("rid")
+                            m3c.Cells(TaxonomyCellName("GuidId")).Value = kii("GuidId")
 
-                            m3c.Cells(mgb("accName")).Value = kii("accname")
-                            m3c.Cells(mgb("abstract")).Value = kii("abstract")
-                            m3c.Cells(mgb("period")).Value = kii("period")
-                            m3c.Cells(mgb("ChildsCount")).Value = kii("ChildsCount")
-                            m3c.Cells(mgb("balance")).Value = kii("balance")
-                            m3c.Cells(mgb("LevelNum")).Value = kii("LevelNum")
-                            m3c.Cells(mgb("cdr_TypeOf")).Value = kii("cdr_TypeOf")
+                            m3c.Cells(TaxonomyCellName("accName")).Value = kii("accname")
+                            m3c.Cells(TaxonomyCellName("abstract")).Value = kii("abstract")
+                            m3c.Cells(TaxonomyCellName("period")).Value = kii("period")
+                            m3c.Cells(TaxonomyCellName("ChildsCount")).Value = kii("ChildsCount")
+                            m3c.Cells(TaxonomyCellName("balance")).Value = kii("balance")
+                            m3c.Cells(TaxonomyCellName("LevelNum")).Value = kii("LevelNum")
+                            m3c.Cells(TaxonomyCellName("cdr_TypeOf")).Value = kii("cdr_TypeOf")
 
-                            m3c.Cells(mgb("cdr_add")).Value = kii("cdr_add")
-                            m3c.Cells(mgb("cdr_RoleSno")).Value = kii("cdr_RoleSno")
-                            m3c.Cells(mgb("cdr_RoleUriSno")).Value = kii("cdr_RoleUriSno")
-                            m3c.Cells(mgb("cdr_AccountSno")).Value = kii("cdr_AccountSno")
-                            m3c.Cells(mgb("cdr_idref")).Value = kii("cdr_idref")
-                            m3c.Cells(mgb("cdr_ref")).Value = kii("cdr_ref")
-                            m3c.Cells(mgb("cdr_name")).Value = kii("cdr_name")
-                            m3c.Cells(mgb("cdr_value")).Value = kii("cdr_value")
-                            m3c.Cells(mgb("cdr_contextref")).Value = kii("cdr_contextref")
-                            m3c.Cells(mgb("cdr_unitref")).Value = kii("cdr_unitref")
-                            m3c.Cells(mgb("cdr_decimals")).Value = kii("cdr_decimals")
-                            m3c.Cells(mgb("cdr_Fact")).Value = kii("cdr_fact")
-                            m3c.Cells(mgb("cdr_FactType")).Value = kii("cdr_facttype")
-                            m3c.Cells(mgb("cdr_sno")).Value = kii("cdr_sno")
+                            m3c.Cells(TaxonomyCellName("cdr_add")).Value = kii("cdr_add")
+                            m3c.Cells(TaxonomyCellName("cdr_RoleSno")).Value = kii("cdr_RoleSno")
+                            m3c.Cells(TaxonomyCellName("cdr_RoleUriSno")).Value = kii("cdr_RoleUriSno")
+                            m3c.Cells(TaxonomyCellName("cdr_AccountSno")).Value = kii("cdr_AccountSno")
+                            m3c.Cells(TaxonomyCellName("cdr_idref")).Value = kii("cdr_idref")
+                            m3c.Cells(TaxonomyCellName("cdr_ref")).Value = kii("cdr_ref")
+                            m3c.Cells(TaxonomyCellName("cdr_name")).Value = kii("cdr_name")
+                            m3c.Cells(TaxonomyCellName("cdr_value")).Value = kii("cdr_value")
+                            m3c.Cells(TaxonomyCellName("cdr_contextref")).Value = kii("cdr_contextref")
+                            m3c.Cells(TaxonomyCellName("cdr_unitref")).Value = kii("cdr_unitref")
+                            m3c.Cells(TaxonomyCellName("cdr_decimals")).Value = kii("cdr_decimals")
+                            m3c.Cells(TaxonomyCellName("cdr_Fact")).Value = kii("cdr_fact")
+                            m3c.Cells(TaxonomyCellName("cdr_FactType")).Value = kii("cdr_facttype")
+                            m3c.Cells(TaxonomyCellName("cdr_sno")).Value = kii("cdr_sno")
                             Dim pathAdded As Boolean = False
                             Dim lookupAdded As Boolean = False
                             ' Only the first node with a given name records its path. Later nodes
                             ' with the same name keep the earlier path.
-                            If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))) Is Nothing) Then
-                                NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
+                            If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value))) Is Nothing) Then
+                                NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
                                 pathAdded = True
                             End If
 
@@ -142,22 +142,22 @@ Partial Public Class Frm_Word
                                 Dim ik2 As New Text.StringBuilder
                                 ' This needs the parent row's cdr_Fact to hold a string. Otherwise
                                 ' the conversion or Replace throws.
-                                ik2 = _logBuilder.Append(Trim(kr("cdr_AccountSno")) & m5.m1 & Trim(kr("sno")) & m5.m1 & CStr(CType(CType(CType(m3c.Parent, DataGridViewRow).Cells(mgb("cdr_Fact")), DataGridViewCell).Value, String).Replace("<m>", "").Replace("</m>", "")) & vbNewLine)
+                                ik2 = _logBuilder.Append(Trim(kr("cdr_AccountSno")) & m5.m1 & Trim(kr("sno")) & m5.m1 & CStr(CType(CType(CType(m3c.Parent, DataGridViewRow).Cells(TaxonomyCellName("cdr_Fact")), DataGridViewCell).Value, String).Replace("<m>", "").Replace("</m>", "")) & vbNewLine)
                             End If
 
                             ' Container-type items skip the thesaurus lookups.
                             If Not m3b Then
                                 Try
-                                    CType(m3c, DataGridViewRow).Cells(mgb("Relationship")).Value = ""
+                                    CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Relationship")).Value = ""
                                     ' Hyphens are removed from the name and it is matched anywhere
                                     ' in LCode. The first match by nid supplies the BaseRef
                                     ' searched in BaseRefsTb. No match there makes (0) throw,
                                     ' which is swallowed, so the cell stays "". A quote in the
                                     ' name invalidates the filter in the same swallowed way.
-                                    Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(mgb("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
+                                    Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
                                     If k1.Length > 0 Then
                                         Dim k2 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("BaseRefsTb"), DataTable).Select("baseref like '%" & k1(0)("BaseRef") & "%'  ", "nid", DataViewRowState.CurrentRows)(0)
-                                        CType(m3c, DataGridViewRow).Cells(mgb("Relationship")).Value = Trim(k2("ElementGlobalName"))
+                                        CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Relationship")).Value = Trim(k2("ElementGlobalName"))
                                         ToGroupOf_BaseRef_Fun(CType(m3c, DataGridViewRow), False)
                                     End If
                                 Catch ex2 As Exception
@@ -165,11 +165,11 @@ Partial Public Class Frm_Word
                                 Try
                                     ' Kept in its own Try so that a failure here does not undo the
                                     ' Relationship value set above.
-                                    CType(m3c, DataGridViewRow).Cells(mgb("Deprecated")).Value = ""
-                                    Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(mgb("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
+                                    CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Deprecated")).Value = ""
+                                    Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
                                     If k1.Length > 0 Then
                                         Dim k2 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("BaseRefsTb"), DataTable).Select("baseref like '%" & k1(0)("BaseRef") & "%'  ", "nid", DataViewRowState.CurrentRows)(0)
-                                        CType(m3c, DataGridViewRow).Cells(mgb("Deprecated")).Value = Trim(k2("DeprecatedDate"))
+                                        CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Deprecated")).Value = Trim(k2("DeprecatedDate"))
                                         ToGroupOf_BaseRef_Fun(CType(m3c, DataGridViewRow), False)
                                     End If
                                 Catch ex2 As Exception
@@ -193,7 +193,7 @@ Partial Public Class Frm_Word
                                                         parentRow("accName"),
                                                         CInt(Trim(parentRow("ChildsCount"))) _
                                                     )
-                            ToGroupOf_BaseRef_Fun(m3c, m3c.Cells(mgb("accName")).Value)
+                            ToGroupOf_BaseRef_Fun(m3c, m3c.Cells(TaxonomyCellName("accName")).Value)
                             AddTaxonomyNodes(m3c, CInt(Trim(kr("sno"))), table, CInt(Trim(kk("cdr_sno"))), RowSequence, "", CStr(parentRow("accName")))
                             ' A node with children gets the default back color. A container-type
                             ' node left without children is dropped, so such items appear only
@@ -201,7 +201,7 @@ Partial Public Class Frm_Word
                             If m3c.HasChildren = True Then
                                 CType(m3c, DataGridViewRow).DefaultCellStyle.BackColor = Nothing
                             ElseIf m3b = True Then
-                                If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))
+                                If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value))
                                 If lookupAdded Then _elementLookup.Remove(Trim(kr("cdr_AccountSno")))
                                 ResultTable.Rows.Remove(nR)
                                 parentNode.Nodes.Remove(m3c)
@@ -249,42 +249,42 @@ Partial Public Class Frm_Word
                     Else
                         n2 = Trim(kr("cdr_name"))
                     End If
-                    CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value = n2
+                    CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value = n2
                     m3c.Tag = Collections.ArrayList.Adapter(New ArrayList)
 
                     Dim kii = kr
-                    m3c.Cells(mgb("sno")).Value = kii("sno")
-                    m3c.Cells(mgb("ParentSno")).Value = kii("ParentSno")
-                    m3c.Cells(mgb("ParentChild")).Value = kii("ParentChild")
-                    m3c.Cells(mgb("rid")).Value = kii("rid")
-                    m3c.Cells(mgb("GuidId")).Value = kii("GuidId")
-                    m3c.Cells(mgb("accName")).Value = kii("accName")
-                    m3c.Cells(mgb("id")).Value = kii("id")
-                    m3c.Cells(mgb("abstract")).Value = kii("abstract")
-                    m3c.Cells(mgb("period")).Value = kii("period")
-                    m3c.Cells(mgb("ChildsCount")).Value = kii("ChildsCount")
-                    m3c.Cells(mgb("balance")).Value = kii("balance")
-                    m3c.Cells(mgb("LevelNum")).Value = kii("LevelNum")
-                    m3c.Cells(mgb("cdr_TypeOf")).Value = kii("cdr_TypeOf")
-                    m3c.Cells(mgb("cdr_add")).Value = kii("cdr_add")
-                    m3c.Cells(mgb("cdr_RoleSno")).Value = kii("cdr_RoleSno")
-                    m3c.Cells(mgb("cdr_RoleUriSno")).Value = kii("cdr_RoleUriSno")
-                    m3c.Cells(mgb("cdr_AccountSno")).Value = kii("cdr_AccountSno")
-                    m3c.Cells(mgb("cdr_idref")).Value = kii("cdr_idref")
-                    m3c.Cells(mgb("cdr_ref")).Value = kii("cdr_ref")
-                    m3c.Cells(mgb("cdr_name")).Value = kii("cdr_name")
-                    m3c.Cells(mgb("cdr_value")).Value = kii("cdr_value")
-                    m3c.Cells(mgb("cdr_contextref")).Value = kii("cdr_contextref")
-                    m3c.Cells(mgb("cdr_unitref")).Value = kii("cdr_unitref")
-                    m3c.Cells(mgb("cdr_decimals")).Value = kii("cdr_decimals")
-                    m3c.Cells(mgb("cdr_Fact")).Value = kii("cdr_fact")
-                    m3c.Cells(mgb("cdr_FactType")).Value = kii("cdr_facttype")
-                    m3c.Cells(mgb("cdr_sno")).Value = kii("cdr_sno")
+                    m3c.Cells(TaxonomyCellName("sno")).Value = kii("sno")
+                    m3c.Cells(TaxonomyCellName("ParentSno")).Value = kii("ParentSno")
+                    m3c.Cells(TaxonomyCellName("ParentChild")).Value = kii("ParentChild")
+                    m3c.Cells(TaxonomyCellName("rid")).Value = kii("rid")
+                    m3c.Cells(TaxonomyCellName("GuidId")).Value = kii("GuidId")
+                    m3c.Cells(TaxonomyCellName("accName")).Value = kii("accName")
+                    m3c.Cells(TaxonomyCellName("id")).Value = kii("id")
+                    m3c.Cells(TaxonomyCellName("abstract")).Value = kii("abstract")
+                    m3c.Cells(TaxonomyCellName("period")).Value = kii("period")
+                    m3c.Cells(TaxonomyCellName("ChildsCount")).Value = kii("ChildsCount")
+                    m3c.Cells(TaxonomyCellName("balance")).Value = kii("balance")
+                    m3c.Cells(TaxonomyCellName("LevelNum")).Value = kii("LevelNum")
+                    m3c.Cells(TaxonomyCellName("cdr_TypeOf")).Value = kii("cdr_TypeOf")
+                    m3c.Cells(TaxonomyCellName("cdr_add")).Value = kii("cdr_add")
+                    m3c.Cells(TaxonomyCellName("cdr_RoleSno")).Value = kii("cdr_RoleSno")
+                    m3c.Cells(TaxonomyCellName("cdr_RoleUriSno")).Value = kii("cdr_RoleUriSno")
+                    m3c.Cells(TaxonomyCellName("cdr_AccountSno")).Value = kii("cdr_AccountSno")
+                    m3c.Cells(TaxonomyCellName("cdr_idref")).Value = kii("cdr_idref")
+                    m3c.Cells(TaxonomyCellName("cdr_ref")).Value = kii("cdr_ref")
+                    m3c.Cells(TaxonomyCellName("cdr_name")).Value = kii("cdr_name")
+                    m3c.Cells(TaxonomyCellName("cdr_value")).Value = kii("cdr_value")
+                    m3c.Cells(TaxonomyCellName("cdr_contextref")).Value = kii("cdr_contextref")
+                    m3c.Cells(TaxonomyCellName("cdr_unitref")).Value = kii("cdr_unitref")
+                    m3c.Cells(TaxonomyCellName("cdr_decimals")).Value = kii("cdr_decimals")
+                    m3c.Cells(TaxonomyCellName("cdr_Fact")).Value = kii("cdr_fact")
+                    m3c.Cells(TaxonomyCellName("cdr_FactType")).Value = kii("cdr_facttype")
+                    m3c.Cells(TaxonomyCellName("cdr_sno")).Value = kii("cdr_sno")
 
                     Dim pathAdded As Boolean = False
                     Dim lookupAdded As Boolean = False
-                    If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))) Is Nothing) Then
-                        NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
+                    If ((NodePaths(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value))) Is Nothing) Then
+                        NodePaths.Add(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value), tgv_Taxonomy.FullIndexPath(m3c))
                         pathAdded = True
                     End If
                     If _elementLookup(Trim(kr("cdr_AccountSno"))) Is Nothing Then
@@ -292,25 +292,25 @@ Partial Public Class Frm_Word
                         lookupAdded = True
                     Else
                         Dim ik2 As New Text.StringBuilder
-                        ik2 = _logBuilder.Append(Trim(kr("cdr_AccountSno")) & m5.m1 & Trim(kr("sno")) & m5.m1 & CStr(CType(CType(CType(m3c.Parent, DataGridViewRow).Cells(mgb("cdr_Fact")), DataGridViewCell).Value, String).Replace("<m>", "").Replace("</m>", "")) & vbNewLine)
+                        ik2 = _logBuilder.Append(Trim(kr("cdr_AccountSno")) & m5.m1 & Trim(kr("sno")) & m5.m1 & CStr(CType(CType(CType(m3c.Parent, DataGridViewRow).Cells(TaxonomyCellName("cdr_Fact")), DataGridViewCell).Value, String).Replace("<m>", "").Replace("</m>", "")) & vbNewLine)
                     End If
                     If Not m3b Then
                         Try
-                            CType(m3c, DataGridViewRow).Cells(mgb("Relationship")).Value = ""
-                            Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(mgb("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
+                            CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Relationship")).Value = ""
+                            Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
                             If k1.Length > 0 Then
                                 Dim k2 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("BaseRefsTb"), DataTable).Select("baseref like '%" & k1(0)("BaseRef") & "%'  ", "nid", DataViewRowState.CurrentRows)(0)
-                                CType(m3c, DataGridViewRow).Cells(mgb("Relationship")).Value = Trim(k2("ElementGlobalName"))
+                                CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Relationship")).Value = Trim(k2("ElementGlobalName"))
                                 ToGroupOf_BaseRef_Fun(CType(m3c, DataGridViewRow), False)
                             End If
                         Catch ex2 As Exception
                         End Try
                         Try
-                            CType(m3c, DataGridViewRow).Cells(mgb("Deprecated")).Value = ""
-                            Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(mgb("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
+                            CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Deprecated")).Value = ""
+                            Dim k1 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("DefinitionTerm_GuidsTb"), DataTable).Select("LCode like '%" & Trim(CType(CType(CType(m3c, DataGridViewRow).Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value, String)).Replace("-", "") & "%'   ", "nid", DataViewRowState.CurrentRows)
                             If k1.Length > 0 Then
                                 Dim k2 = CType(CType(My.Settings.thesaurusDB, DataSet).Tables("BaseRefsTb"), DataTable).Select("baseref like '%" & k1(0)("BaseRef") & "%'  ", "nid", DataViewRowState.CurrentRows)(0)
-                                CType(m3c, DataGridViewRow).Cells(mgb("Deprecated")).Value = Trim(k2("DeprecatedDate"))
+                                CType(m3c, DataGridViewRow).Cells(TaxonomyCellName("Deprecated")).Value = Trim(k2("DeprecatedDate"))
                                 ToGroupOf_BaseRef_Fun(CType(m3c, DataGridViewRow), False)
                             End If
                         Catch ex2 As Exception
@@ -325,14 +325,14 @@ Partial Public Class Frm_Word
                                                     CInt(CType(kr, DataRow)("ParentSno")), _
                                                          level, _
                                                        CType(kr, DataRow)("cdr_sno"), _
-                                                     parentNode.Cells(mgb("accName")).Value,
+                                                     parentNode.Cells(TaxonomyCellName("accName")).Value,
                                                  tgv_Taxonomy.FullPath(parentNode, ""), _
                                                      "", _
                                                          "", _
                                                        parentRow("accName"),
                                               CInt(Trim(parentRow("ChildsCount"))) _
                                                 )
-                    ToGroupOf_BaseRef_Fun(m3c, m3c.Cells(mgb("accName")).Value)
+                    ToGroupOf_BaseRef_Fun(m3c, m3c.Cells(TaxonomyCellName("accName")).Value)
                     ' RowSequence is passed as the level. The level column therefore holds the
                     ' parent's sequence number, not the tree depth. Example: a child added as row
                     ' 7 passes 7 to its own children.
@@ -340,7 +340,7 @@ Partial Public Class Frm_Word
                     If m3c.HasChildren = True Then
                         CType(m3c, DataGridViewRow).DefaultCellStyle.BackColor = Nothing
                     ElseIf m3b = True Then
-                        If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(mgb("accName")).Value))
+                        If pathAdded Then NodePaths.Remove(CStr(CType(m3c.Cells, DataGridViewCellCollection)(TaxonomyCellName("accName")).Value))
                         If lookupAdded Then _elementLookup.Remove(Trim(kr("cdr_AccountSno")))
                         ResultTable.Rows.Remove(nR)
                         parentNode.Nodes.Remove(m3c)

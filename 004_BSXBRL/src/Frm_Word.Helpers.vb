@@ -7,7 +7,7 @@ Partial Public Class Frm_Word
         Return o
     End Function
 
-    Private Function acds(ByVal o As Object) As DataSet
+    Private Function AsDataSet(ByVal o As Object) As DataSet
         Return CType(o, DataSet)
     End Function
 

@@ -23,7 +23,7 @@ Partial Public Class Frm_Word
     End Class
 
     ''' <summary>The taxonomy cell of the given name: each column goes by its own name.</summary>
-    Private Function mgb(ByVal name As String) As String
+    Private Function TaxonomyCellName(ByVal name As String) As String
         Return name
     End Function
 
@@ -31,7 +31,7 @@ Partial Public Class Frm_Word
     Private ReadOnly BaseRefGroups As New Hashtable
 
     Private Sub ToGroupOf_BaseRef_Fun(ByVal row As DataGridViewRow, ByVal name As Object)
-        Dim baseRef As String = CStr(row.Cells(mgb("Relationship")).Value)
+        Dim baseRef As String = CStr(row.Cells(TaxonomyCellName("Relationship")).Value)
         If Trim(baseRef) = "" Then Return
         If BaseRefGroups(baseRef) Is Nothing Then BaseRefGroups(baseRef) = New ArrayList
         If Not CType(BaseRefGroups(baseRef), ArrayList).Contains(row) Then CType(BaseRefGroups(baseRef), ArrayList).Add(row)

@@ -12,9 +12,9 @@ Partial Public Class ReoGridForm
             ' Ending the edit first lets the value still being typed count in the checks and
             ' the save. A failure here is ignored, and the cell keeps whatever value it
             ' already held.
-            If GridValidator.yln(GridAccessor.ywv(ReoGridControl1)) Then
+            If GridValidator.IsEditing(GridAccessor.ywv(ReoGridControl1)) Then
                 Try
-                    Dim editEnded As Boolean = CellEditor.zhv(GridAccessor.ywv(ReoGridControl1),
+                    Dim editEnded As Boolean = CellEditor.EndEdit(GridAccessor.ywv(ReoGridControl1),
                                                               CType(ManifestKeyHolder.GetInt(411316), EndEditReason))
                 Catch ex As Exception
                 End Try

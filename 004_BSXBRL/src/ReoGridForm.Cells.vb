@@ -227,18 +227,10 @@ Partial Public Class ReoGridForm
         Public Shared Function IsEditing(ByVal sheet As Worksheet) As Boolean
             Return sheet.IsEditing
         End Function
-
-        Public Shared Function yln(ByVal sheet As Worksheet) As Boolean
-            Return sheet.IsEditing
-        End Function
     End Class
 
     Private NotInheritable Class CellEditor
         Public Shared Function EndEdit(ByVal sheet As Worksheet, ByVal reason As EndEditReason) As Boolean
-            Return sheet.EndEdit(reason)
-        End Function
-
-        Public Shared Function zhv(ByVal sheet As Worksheet, ByVal reason As EndEditReason) As Boolean
             Return sheet.EndEdit(reason)
         End Function
     End Class

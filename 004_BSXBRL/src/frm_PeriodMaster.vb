@@ -37,7 +37,7 @@ Public Class frm_PeriodMaster
     End Sub
 
     ''' <summary>
-    ''' Must run before the first save, because addd reads gdata, which is only filled by save_data.
+    ''' Must run before the first save, because ValidateEntries reads gdata, which is only filled by save_data.
     ''' </summary>
     Public Sub SendOption()
 
@@ -64,7 +64,7 @@ Public Class frm_PeriodMaster
     ''' Validates the form before a write and returns False on the first rule that fails, after
     ''' focusing the offending field. Equal from and to dates pass every check.
     ''' </summary>
-    Function addd() As Boolean
+    Function ValidateEntries() As Boolean
 
         Dim Drc As DataRow() = gdata.Tables(eStructTable.PeriodMaster).Select("ALIAS = '" & SessionState.ToText(Trim(txt_PeriodAlias.Text)) & "'")
 
@@ -130,7 +130,7 @@ Public Class frm_PeriodMaster
     End Sub
     Private Sub save_mode()
 
-        If addd() = True Then
+        If ValidateEntries() = True Then
 
             Dim strSql As String = "INSERT INTO " & eStructTable.PeriodMaster & "(ALIAS,[DATE_FROM],[DATE_TO],[PDATE_FROM],[PDATE_TO])" &
                 " VALUES('" & Replace(txt_PeriodAlias.Text, "'", "''") & "'," & DateToNumber(dte_CurrFrm.Text).ToString() & "," & DateToNumber(dte_CurrTo.Text).ToString() & "," & DateToNumber(dte_PreFrm.Text).ToString() & "," & DateToNumber(dte_PreTo.Text).ToString() & ")"
@@ -147,7 +147,7 @@ Public Class frm_PeriodMaster
     End Sub
 
     Private Sub replace_mode()
-        If addd() = True Then
+        If ValidateEntries() = True Then
 
             Dim strSql As String = "UPDATE " & eStructTable.PeriodMaster & " SET ALIAS='" & Replace(txt_PeriodAlias.Text, "'", "''") & "'," & "[DATE_FROM]= " & DateToNumber(dte_CurrFrm.Text).ToString() & "," & "[DATE_TO] = " & DateToNumber(dte_CurrTo.Text).ToString() & "," & "[PDATE_FROM] = " & DateToNumber(dte_PreFrm.Text).ToString() & "," & "[PDATE_TO] = " & DateToNumber(dte_PreTo.Text).ToString() & " WHERE [INDEX] = " & nindex.ToString()
 

@@ -35,7 +35,7 @@ Namespace WebControl
         End Sub
 
         ''' <summary>A number as text (0 for an empty value).</summary>
-        Public Function cvn(ByVal value As Object) As String
+        Public Function NumberText(ByVal value As Object) As String
             Return CStr(Val(If(value, 0)))
         End Function
     End Module
