@@ -112,7 +112,7 @@ Partial Public Class Frm_Excel
                             ' The value cell is first reset to empty, so a previous value never
                             ' survives. Only the first matching stored row is shown.
                             Dim drr_missing_Data_XBRL As DataRow() = frm_main.dt_Sql_Temp.Select("xbrl_elements_id ='" + drrr("xbrl_elements_id") + "' ")
-                            Dim ValueToCell As String = CStr("")
+                            Dim ValueToCell As String = ""
                             Rel2.Cells(ColumnHeadersName.ColumnIndex_Value).Value = ValueToCell
 
                             If drr_missing_Data_XBRL.Length > 0 Then

@@ -395,7 +395,7 @@ Partial Public Class Frm_WordRev
         Dim node As AdvancedDataGridView.TreeGridNode = Nothing
         For i As Integer = arrColumns.GetUpperBound(0) - 1 To 1 Step -1
 
-            If CStr(CStr(arrColumns.GetValue(i))) <> "" Then
+            If CStr(arrColumns.GetValue(i)) <> "" Then
                 If Not node Is Nothing Then
 
                     node.Expand()

@@ -129,40 +129,40 @@ Partial Public Class frm_GenerateXml2011
     Private Function TranslateElementName(ByVal e As String) As String
         Dim s As String
         s = CStr(e)
-        If s = CStr("net-property-plant-and-equipment-before-technical-obsolence-and-manifactung-defects") Then
-            Return CStr("net-property-plant-and-equipment-before-technical-obsolence-and-manufacturing-defects")
-        ElseIf s = CStr("tangible-assets") Then
-            Return CStr("tangible-fixed-asset")
-        ElseIf s = CStr("change-in-unrealised-foreign-exchange-differences") Then
-            Return CStr("unrealised-foreign-exchange-gains-losses")
-        ElseIf s = CStr("total-assets-attributable-to-equity-holders-of-parent") Then
-            Return CStr("total-equity-attributable-to-equity-holders-of-parent")
-        ElseIf s = CStr("income-tax-paid") Then
-            Return CStr("income-taxes-paid")
-        ElseIf s = CStr("assets-classified-as-held-for-sale-or-as-held-for-distribution-to-owners") Then
-            Return CStr("assets-classified-as-held-for-sale")
-        ElseIf s = CStr("increase-decrease-in-income-taxes-receivable") Then
-            Return CStr("income-taxes-receivable")
-        ElseIf s = CStr("disposals-of-financial-instruments") Then
-            Return CStr("disposals-of-or-maturities-of-financial-instruments")
-        ElseIf s = CStr("profit-loss-attributable-to-equity-holders-of-parent-entity") Then
-            Return CStr("profit-loss-attributable-to-equity-holders-of-parent")
-        ElseIf s = CStr("other-ocl-arising-on-revaluation-of-property-plant-and-equipment") Then
-            Return CStr("other-net-ocl-arising-on-revaluation-which-can-not-be-reclassified")
-        ElseIf s = CStr("significant-impairment") Then
-            Return CStr("significant-impairment-for-period")
-        ElseIf s = CStr("repayments-of-finance-lease-liabilities") Then
-            Return CStr("payment-of-finance-lease-liabilities")
-        ElseIf s = CStr("item-that-may-be-subsequently-reclassified-other-net-oci") Then
-            Return CStr("item-that-may-be-subsequently-reclassified-subsequently-to-profit-or-loss-other-net-oci")
-        ElseIf s = CStr("item-that-will-not-be-subsequently-reclassified-total-net-oci") Then
-            Return CStr("item-that-will-not-be-subsequently-reclassified-subsequently-to-profit-or-loss-total-net-oci")
-        ElseIf s = CStr("change-in-fair-value-recognised-in-other-net-ocl-of-entity") Then
-            Return CStr("change-in-fair-value-recognised-in-other-net-ocl")
+        If s = "net-property-plant-and-equipment-before-technical-obsolence-and-manifactung-defects" Then
+            Return "net-property-plant-and-equipment-before-technical-obsolence-and-manufacturing-defects"
+        ElseIf s = "tangible-assets" Then
+            Return "tangible-fixed-asset"
+        ElseIf s = "change-in-unrealised-foreign-exchange-differences" Then
+            Return "unrealised-foreign-exchange-gains-losses"
+        ElseIf s = "total-assets-attributable-to-equity-holders-of-parent" Then
+            Return "total-equity-attributable-to-equity-holders-of-parent"
+        ElseIf s = "income-tax-paid" Then
+            Return "income-taxes-paid"
+        ElseIf s = "assets-classified-as-held-for-sale-or-as-held-for-distribution-to-owners" Then
+            Return "assets-classified-as-held-for-sale"
+        ElseIf s = "increase-decrease-in-income-taxes-receivable" Then
+            Return "income-taxes-receivable"
+        ElseIf s = "disposals-of-financial-instruments" Then
+            Return "disposals-of-or-maturities-of-financial-instruments"
+        ElseIf s = "profit-loss-attributable-to-equity-holders-of-parent-entity" Then
+            Return "profit-loss-attributable-to-equity-holders-of-parent"
+        ElseIf s = "other-ocl-arising-on-revaluation-of-property-plant-and-equipment" Then
+            Return "other-net-ocl-arising-on-revaluation-which-can-not-be-reclassified"
+        ElseIf s = "significant-impairment" Then
+            Return "significant-impairment-for-period"
+        ElseIf s = "repayments-of-finance-lease-liabilities" Then
+            Return "payment-of-finance-lease-liabilities"
+        ElseIf s = "item-that-may-be-subsequently-reclassified-other-net-oci" Then
+            Return "item-that-may-be-subsequently-reclassified-subsequently-to-profit-or-loss-other-net-oci"
+        ElseIf s = "item-that-will-not-be-subsequently-reclassified-total-net-oci" Then
+            Return "item-that-will-not-be-subsequently-reclassified-subsequently-to-profit-or-loss-total-net-oci"
+        ElseIf s = "change-in-fair-value-recognised-in-other-net-ocl-of-entity" Then
+            Return "change-in-fair-value-recognised-in-other-net-ocl"
         Else
             ' An empty result means no renaming, and callers then fall back to the abstract
             ' parent.
-            Return CStr("")
+            Return ""
         End If
     End Function
 
@@ -178,7 +178,7 @@ Partial Public Class frm_GenerateXml2011
         If _dataSet.Tables(tblElements).Select("abstract='true' and name='" & Replace(gf, "'", "''") & "'").Length > 0 Then
             Return gf
         Else
-            Return CStr("")
+            Return ""
         End If
     End Function
 

@@ -113,24 +113,24 @@ Public Class frm_PendingIssuesOld
             If (ColInd = 0) Then
                 If (Not dataGridView1.Item(ColInd, RowInd).Value Is Nothing) Then
                     If (CStr(dataGridView1.Item(0, RowInd).Value) = "False") Then
-                        dataGridView1.Item(2, RowInd).Value = CStr("CHECK UNTICKED")
+                        dataGridView1.Item(2, RowInd).Value = "CHECK UNTICKED"
                     ElseIf (Not dataGridView1.Item((ColInd + 1), RowInd).Value Is Nothing) Then
                         If CBool(Len(CStr(dataGridView1.Item(ColInd + 1, RowInd).Value)) <> 0) Then
-                            dataGridView1.Item(2, RowInd).Value = CStr("Has IDEA")
+                            dataGridView1.Item(2, RowInd).Value = "Has IDEA"
                         Else
-                            dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                            dataGridView1.Item(2, RowInd).Value = "No IDEA"
                         End If
                     Else
-                        dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "No IDEA"
                     End If
                 ElseIf (Not dataGridView1.Item((ColInd + 1), RowInd).Value Is Nothing) Then
                     If CBool(Len(CStr(dataGridView1.Item(ColInd + 1, RowInd).Value)) <> 0) Then
-                        dataGridView1.Item(2, RowInd).Value = CStr("Has IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "Has IDEA"
                     Else
-                        dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "No IDEA"
                     End If
                 Else
-                    dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                    dataGridView1.Item(2, RowInd).Value = "No IDEA"
                 End If
                 ' While the flag is set, the status text still updates but focus does not jump.
                 If (Not FLAG_SplChk) Then
@@ -140,24 +140,24 @@ Public Class frm_PendingIssuesOld
             ElseIf (ColInd = 1) Then
                 If (Not dataGridView1.Item(0, RowInd).Value Is Nothing) Then
                     If (CStr(dataGridView1.Item(0, RowInd).Value) = "False") Then
-                        dataGridView1.Item(2, RowInd).Value = CStr("CHECK UNTICKED")
+                        dataGridView1.Item(2, RowInd).Value = "CHECK UNTICKED"
                     ElseIf (Not dataGridView1.Item(ColInd, RowInd).Value Is Nothing) Then
                         If CBool(Len(CStr(dataGridView1.Item(ColInd, RowInd).Value)) <> 0) Then
-                            dataGridView1.Item(2, RowInd).Value = CStr("Has IDEA")
+                            dataGridView1.Item(2, RowInd).Value = "Has IDEA"
                         Else
-                            dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                            dataGridView1.Item(2, RowInd).Value = "No IDEA"
                         End If
                     Else
-                        dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "No IDEA"
                     End If
                 ElseIf (Not dataGridView1.Item(ColInd, RowInd).Value Is Nothing) Then
                     If CBool(Len(CStr(dataGridView1.Item(ColInd, RowInd).Value)) <> 0) Then
-                        dataGridView1.Item(2, RowInd).Value = CStr("Has IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "Has IDEA"
                     Else
-                        dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                        dataGridView1.Item(2, RowInd).Value = "No IDEA"
                     End If
                 Else
-                    dataGridView1.Item(2, RowInd).Value = CStr("No IDEA")
+                    dataGridView1.Item(2, RowInd).Value = "No IDEA"
                 End If
                 If (Not FLAG_SplChk) Then
                     ' After a code is entered, focus moves to the tick box of the next row. On the

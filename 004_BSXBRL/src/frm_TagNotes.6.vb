@@ -136,11 +136,11 @@ Partial Public Class frm_TagNotes
         Dim Parent As String
         ' The node is redirected to the node named by its calculation text minus the marker, e.g.
         ' "REVENUE(C+)" looks up "REVENUE". This happens only when the node has children.
-        If CStr(cal).Contains(CStr("(C+)")) And Nd1.HasChildren Then
-            Parent = Replace(CStr(cal), CStr("(C+)"), CStr(""))
+        If CStr(cal).Contains("(C+)") And Nd1.HasChildren Then
+            Parent = Replace(CStr(cal), "(C+)", "")
             Nd1 = GetNodeByName(CStr(Parent), ResolveTargetNode(Nd1), AppHelpers.EnumLookup.GetInt(325116) <> 0)
-        ElseIf CStr(cal).Contains(CStr("(C-)")) And Nd1.HasChildren Then
-            Parent = Replace(CStr(cal), CStr("(C-)"), CStr(""))
+        ElseIf CStr(cal).Contains("(C-)") And Nd1.HasChildren Then
+            Parent = Replace(CStr(cal), "(C-)", "")
             Nd1 = GetNodeByName(CStr(Parent), ResolveTargetNode(Nd1), AppHelpers.EnumLookup.GetInt(325120) <> 0)
         End If
 
@@ -160,11 +160,11 @@ Partial Public Class frm_TagNotes
 
         Dim cal As String = UCase(Trim(CStr(Nd1.Cells(AppHelpers.EnumLookup.GetInt(325132)).Value)))
         Dim Parent As String
-        If CStr(cal).Contains(CStr("(C+)")) And Nd1.HasChildren Then
-            Parent = Replace(CStr(cal), CStr("(C+)"), CStr(""))
+        If CStr(cal).Contains("(C+)") And Nd1.HasChildren Then
+            Parent = Replace(CStr(cal), "(C+)", "")
             Nd1 = GetNodeByName(CStr(Parent), ResolveTargetNode(Nd1), AppHelpers.EnumLookup.GetInt(325136) <> 0)
-        ElseIf CStr(cal).Contains(CStr("(C-)")) And Nd1.HasChildren Then
-            Parent = Replace(CStr(cal), CStr("(C-)"), CStr(""))
+        ElseIf CStr(cal).Contains("(C-)") And Nd1.HasChildren Then
+            Parent = Replace(CStr(cal), "(C-)", "")
             Nd1 = GetNodeByName(CStr(Parent), ResolveTargetNode(Nd1), AppHelpers.EnumLookup.GetInt(325140) <> 0)
         End If
 
@@ -189,13 +189,13 @@ Partial Public Class frm_TagNotes
         End If
         ' This check is case-sensitive, while GetAmnt and GetActualAmnt uppercase first, so "(c+)"
         ' is redirected there but not matched here. "(C-)" parents never match and return Nothing.
-        If CStr(Parent.Cells(AppHelpers.EnumLookup.GetInt(325180)).Value).Contains(CStr("(C+)")) Then
-            Dim s As String = UCase(Trim(Replace(CStr(Parent.Cells(AppHelpers.EnumLookup.GetInt(325184)).Value), CStr("(C+)"), CStr(""))))
+        If CStr(Parent.Cells(AppHelpers.EnumLookup.GetInt(325180)).Value).Contains("(C+)") Then
+            Dim s As String = UCase(Trim(Replace(CStr(Parent.Cells(AppHelpers.EnumLookup.GetInt(325184)).Value), "(C+)", "")))
             For i As Integer = Parent.Nodes.Count - AppHelpers.EnumLookup.GetInt(325188) To AppHelpers.EnumLookup.GetInt(325224) Step AppHelpers.EnumLookup.GetInt(325220)
                 ' Names compare trimmed and case-insensitive, so "Total Assets(C+)" matches a
                 ' child named "total assets". The "_abstract" and "_heading" tests are
                 ' case-sensitive.
-                If Trim(UCase(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325192)).Value))) = s And Trim(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325204)).Value)).Contains(CStr("_abstract")) = False And Trim(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325212)).Value)).Contains(CStr("_heading")) = False Then
+                If Trim(UCase(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325192)).Value))) = s And Trim(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325204)).Value)).Contains("_abstract") = False And Trim(CStr(Parent.Nodes(i).Cells(AppHelpers.EnumLookup.GetInt(325212)).Value)).Contains("_heading") = False Then
                     Return Parent.Nodes(i)
                 End If
             Next
@@ -208,22 +208,22 @@ Partial Public Class frm_TagNotes
     ''' </summary>
     Private Function RoundAmountByLevel(ByVal ibk As String) As Double
         If LvlOfRounding = AppHelpers.EnumLookup.GetInt(325228) Or LvlOfRounding = AppHelpers.EnumLookup.GetInt(325232) Then
-            If CStr(ibk).Contains(CStr(".")) Then
+            If CStr(ibk).Contains(".") Then
                 If (CDbl(ibk) >= AppHelpers.EnumLookup.GetConstant(325236)) Then
                     ' The fraction is read as the text from the point on, so "12.75" gives ".75",
                     ' which is 0.75.
-                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(CStr("."))))) >= AppHelpers.EnumLookup.GetConstant(325244)) Then
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325252), CStr(ibk).IndexOf(CStr("."))))) + AppHelpers.EnumLookup.GetConstant(325256)
+                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(".")))) >= AppHelpers.EnumLookup.GetConstant(325244)) Then
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325252), CStr(ibk).IndexOf(".")))) + AppHelpers.EnumLookup.GetConstant(325256)
                     Else
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325264), CStr(ibk).IndexOf(CStr(".")))))
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325264), CStr(ibk).IndexOf("."))))
                     End If
                 Else
                     ' The fraction text carries no sign, so "-3.6" yields 0.6, the same as "3.6".
                     ' The sign is applied only through the branch taken.
-                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(CStr("."))))) >= AppHelpers.EnumLookup.GetConstant(325268)) Then
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325276), CStr(ibk).IndexOf(CStr("."))))) - AppHelpers.EnumLookup.GetConstant(325280)
+                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(".")))) >= AppHelpers.EnumLookup.GetConstant(325268)) Then
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325276), CStr(ibk).IndexOf(".")))) - AppHelpers.EnumLookup.GetConstant(325280)
                     Else
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325288), CStr(ibk).IndexOf(CStr(".")))))
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325288), CStr(ibk).IndexOf("."))))
                     End If
                 End If
             Else
@@ -235,18 +235,18 @@ Partial Public Class frm_TagNotes
             ' CStr formats with the current culture. If doubles are written with a comma or in
             ' exponent form, no "." is found and the unrounded path below is taken.
             ibk = CStr(CDbl(ibk) * AppHelpers.EnumLookup.GetConstant(325292))
-            If CStr(ibk).Contains(CStr(".")) Then
+            If CStr(ibk).Contains(".") Then
                 If (CDbl(ibk) >= AppHelpers.EnumLookup.GetConstant(325300)) Then
-                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(CStr("."))))) >= AppHelpers.EnumLookup.GetConstant(325308)) Then
-                        Return (CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325316), CStr(ibk).IndexOf(CStr("."))))) + AppHelpers.EnumLookup.GetConstant(325320)) / AppHelpers.EnumLookup.GetConstant(325328)
+                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(".")))) >= AppHelpers.EnumLookup.GetConstant(325308)) Then
+                        Return (CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325316), CStr(ibk).IndexOf(".")))) + AppHelpers.EnumLookup.GetConstant(325320)) / AppHelpers.EnumLookup.GetConstant(325328)
                     Else
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325336), CStr(ibk).IndexOf(CStr("."))))) / AppHelpers.EnumLookup.GetConstant(325340)
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325336), CStr(ibk).IndexOf(".")))) / AppHelpers.EnumLookup.GetConstant(325340)
                     End If
                 Else
-                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(CStr("."))))) >= AppHelpers.EnumLookup.GetConstant(325348)) Then
-                        Return (CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325356), CStr(ibk).IndexOf(CStr("."))))) - AppHelpers.EnumLookup.GetConstant(325360)) / AppHelpers.EnumLookup.GetConstant(325368)
+                    If (CDbl(CStr(CStr(ibk).Substring(CStr(ibk).IndexOf(".")))) >= AppHelpers.EnumLookup.GetConstant(325348)) Then
+                        Return (CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325356), CStr(ibk).IndexOf(".")))) - AppHelpers.EnumLookup.GetConstant(325360)) / AppHelpers.EnumLookup.GetConstant(325368)
                     Else
-                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325376), CStr(ibk).IndexOf(CStr("."))))) / AppHelpers.EnumLookup.GetConstant(325380)
+                        Return CDbl(CStr(CStr(ibk).Substring(AppHelpers.EnumLookup.GetInt(325376), CStr(ibk).IndexOf(".")))) / AppHelpers.EnumLookup.GetConstant(325380)
                     End If
                 End If
             Else

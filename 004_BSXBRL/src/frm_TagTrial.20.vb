@@ -309,9 +309,9 @@ Partial Public Class frm_TagTrial
         If Tr IsNot Nothing Then
             Dim dr As DataRow = MainDataSet.Tables("tbl_itemmaster").Select(CStr(ManifestDataHolder.GetString2(28053) & Tr.Tag(ManifestKeyHolder.GetInt(358708))))(0)
             If SessionState.Clean(dr("CodeSheet")).Contains("BS") Then
-                Return CStr("ft_Balance_Sheet")
+                Return "ft_Balance_Sheet"
             ElseIf SessionState.Clean(dr("CodeSheet")).Contains("PL") Then
-                Return CStr("ft_Profit_and_Loss_Account")
+                Return "ft_Profit_and_Loss_Account"
             Else
                 Return Nothing
             End If
