@@ -24,7 +24,7 @@ Partial Public Class Frm_spreadbalancesheet
             If ValidateWorksheet() = False Then
                 Dim l_DialogResult As DialogResult = App.MessageService.Confirm(App.ManifestDataHolder.GetString2(442953), App.ManifestDataHolder.GetString2(99458))
                 ' ExcelObj is released before returning, on this path only.
-                App.SharedInstanceType062.Release(Me.ExcelObj)
+                App.SpreadsheetRefresher.Release(Me.ExcelObj)
 
                 Return
             End If
@@ -42,11 +42,11 @@ Partial Public Class Frm_spreadbalancesheet
             ' hold DictionaryEntry values, since they are cast to it below. r1's value goes
             ' through ColumnLetter to give the column, and r2's value gives the row of the
             ' cell read.
-            myEnumerator = App.SingletonHolder1173.GetEnumerator(RowHeaders)
+            myEnumerator = App.EnumeratorProvider.GetEnumerator(RowHeaders)
             While App.EnumeratorMoveNext.MoveNext(myEnumerator)
                 Dim r1 As Object = App.ValueUnwrapper.GetObject(App.EnumeratorCurrent.Current(myEnumerator))
                 Dim IsEqAva As IDictionaryEnumerator
-                IsEqAva = App.SingletonHolder1173.GetEnumerator(ColumnHeaders)
+                IsEqAva = App.EnumeratorProvider.GetEnumerator(ColumnHeaders)
                 While App.EnumeratorMoveNext.MoveNext(IsEqAva)
                     Dim r2 As Object = App.ValueUnwrapper.GetObject(App.EnumeratorCurrent.Current(IsEqAva))
                     Dim IsSubDt As Integer = App.StringComparer.CompareString(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(r1, Nothing, App.ManifestDataHolder.GetString2(38209), New Object(App.ManifestKeyHolder.GetInt(318728) - 1) {}, Nothing, Nothing, Nothing)), App.ManifestDataHolder.GetString2(443022), App.ManifestKeyHolder.GetInt(318732) <> 0)
@@ -87,7 +87,7 @@ Partial Public Class Frm_spreadbalancesheet
                         ElseIf TypeFilterEnabled Or MemberTypeEnabled Then
                             ' Appends the separator and the ItemData of the selected
                             ' cmb_TypMembers entry.
-                            ColVal = App.StringConverter.ToText(App.StringJoiner.Concat(App.FilterBuilder.BuildFilter(ColVal, App.ManifestDataHolder.GetString2(12799)), App.SingletonHolder319.GetItemData(cmb_TypMembers.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_TypMembers))))
+                            ColVal = App.StringConverter.ToText(App.StringJoiner.Concat(App.FilterBuilder.BuildFilter(ColVal, App.ManifestDataHolder.GetString2(12799)), App.IndexedItemReader.GetItemData(cmb_TypMembers.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_TypMembers))))
                         End If
                         ' Formula is the item key. It indexes SavedValues and is the Formula
                         ' parameter of every command, so changing how it is built stops
@@ -99,18 +99,18 @@ Partial Public Class Frm_spreadbalancesheet
                         ' constant gives the fixed string. Otherwise the underlying value is
                         ' formatted with the stored format. Each test re-reads the cell from
                         ' the sheet.
-                        If TypeOf App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
-                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(318808) <> 0) = 0 Then
+                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
+                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(318808) <> 0) = 0 Then
                                 Val = ""
-                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(318812) Then
+                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(318812) Then
                                 Val = App.ManifestDataHolder.GetString2(45514)
                             Else
-                                xeq = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                                xeq = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
                                 Val = App.NumberFormatter.FormatValue(xeq, App.ManifestDataHolder.GetString2(130849))
                             End If
                         Else
                             ' A non-numeric cell is saved as its cleaned value text.
-                            Val = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))))
+                            Val = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))))
                         End If
 
                         Dim strFinalSheetAddress As String = App.FilterBuilder2.Build(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r2, DictionaryEntry))))), App.ManifestDataHolder.GetString2(443027), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r1, DictionaryEntry)))), App.ManifestDataHolder.GetString2(4552))
@@ -186,7 +186,7 @@ Partial Public Class Frm_spreadbalancesheet
                                     ' whatever their outcome. A later save with the same Val
                                     ' for this Formula then takes the unchanged path at the
                                     ' comparison above.
-                                    App.SingletonHolder2742.SetItem(SavedValues, Formula, Val) '''Save Val
+                                    App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     ' Fresh commands for the same reason as above: each must
                                     ' carry only this cell's parameters.
                                     updatecmd = App.CommandFactory.Create()
@@ -227,7 +227,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 Else
                                     ' A null Val is still cached, and only the year command
                                     ' runs; no value command follows.
-                                    App.SingletonHolder2742.SetItem(SavedValues, Formula, Val)
+                                    App.KeyedValueSetter.SetItem(SavedValues, Formula, Val)
 
                                     updatecmd1 = App.CommandFactory.Create()
                                     Dim updatecmd8 As OleDbCommand = App.CommandFactory.Create()
@@ -259,7 +259,7 @@ Partial Public Class Frm_spreadbalancesheet
                         Next
                         ' EndColumn is converted to Short as the start of the search, so it
                         ' must lie within the Short range.
-                        For xcl = App.SingletonHolder052.ToShort(EndColumn) To CShort(-If(CUInt(If(xcl = App.ManifestKeyHolder.GetInt(318992), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318996) And &HFFFFFFFFL), 1, 0)) Step CShort(App.ManifestKeyHolder.GetInt(319004))
+                        For xcl = App.ShortConverter.ToShort(EndColumn) To CShort(-If(CUInt(If(xcl = App.ManifestKeyHolder.GetInt(318992), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318996) And &HFFFFFFFFL), 1, 0)) Step CShort(App.ManifestKeyHolder.GetInt(319004))
                             If App.StringComparer.CompareString(RowVal, "", App.ManifestKeyHolder.GetInt(319000) <> 0) <> 0 Then : Exit For : End If
                             RowVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.ShortFormatter.ToText(xcl))))
                         Next
@@ -268,24 +268,24 @@ Partial Public Class Frm_spreadbalancesheet
                             Dim xar(App.ManifestKeyHolder.GetInt(319008) - 1) As String : xar(App.ManifestKeyHolder.GetInt(319012)) = RowVal : xar(App.ManifestKeyHolder.GetInt(319016)) = App.ManifestDataHolder.GetString2(12799) : xar(App.ManifestKeyHolder.GetInt(319020)) = App.ComboSelection.GetText(cmb_memb) : xar(App.ManifestKeyHolder.GetInt(319024)) = App.ManifestDataHolder.GetString2(12799) : xar(App.ManifestKeyHolder.GetInt(319028)) = App.ComboSelection.GetText(cmb_EqPref)
                             RowVal = App.ArrayJoiner.JoinValues(xar)
                         ElseIf TypeFilterEnabled Or MemberTypeEnabled Then
-                            RowVal = App.StringConverter.ToText(App.StringJoiner.Concat(App.FilterBuilder.BuildFilter(RowVal, App.ManifestDataHolder.GetString2(12799)), App.SingletonHolder319.GetItemData(cmb_TypMembers.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_TypMembers))))
+                            RowVal = App.StringConverter.ToText(App.StringJoiner.Concat(App.FilterBuilder.BuildFilter(RowVal, App.ManifestDataHolder.GetString2(12799)), App.IndexedItemReader.GetItemData(cmb_TypMembers.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_TypMembers))))
                         End If
                         ' Here RowVal leads the key, the reverse of the other mode, so the
                         ' same pair of labels yields different keys in the two modes.
                         Dim Formula As String = App.FilterBuilder.BuildFilter(App.TextConverter.Normalize(App.SessionState.Clean(RowVal)), App.TextConverter.Normalize(App.SessionState.Clean(ColVal)))
-                        If TypeOf App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
-                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(319032) <> 0) = 0 Then
+                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
+                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(319032) <> 0) = 0 Then
                                 Val = ""
-                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(319036) Then
+                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(319036) Then
                                 Val = App.ManifestDataHolder.GetString2(45514)
                             Else
-                                xeq = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                                xeq = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
                                 Val = App.NumberFormatter.FormatValue(xeq, App.ManifestDataHolder.GetString2(130849))
                             End If
                         Else
                             ' Unlike the other mode, the value text here is not passed through
                             ' Clean.
-                            Val = App.StringConverter.ToText(App.SingletonHolder103.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))
+                            Val = App.StringConverter.ToText(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.GetParentKey(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))
                         End If
                         Dim strFinalSheetAddress As String = App.FilterBuilder2.Build(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r1, DictionaryEntry))))), App.ManifestDataHolder.GetString2(443027), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r2, DictionaryEntry)))), App.ManifestDataHolder.GetString2(4552))
                         If App.NullChecker.IsEqual(App.HashLookup.GetValue(SavedValues, Formula), Val, App.ManifestKeyHolder.GetInt(319044) <> 0) Then
@@ -328,7 +328,7 @@ Partial Public Class Frm_spreadbalancesheet
                             If drf.Length <= App.ManifestKeyHolder.GetInt(319124) Then
                                 If Val IsNot Nothing Then
 
-                                    App.SingletonHolder2742.SetItem(SavedValues, Formula, Val) '''Save Val
+                                    App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     updatecmd = App.CommandFactory.Create()
                                     updatecmd1 = App.CommandFactory.Create()
                                     Dim updatecmd8 As OleDbCommand = App.CommandFactory.Create()
@@ -357,7 +357,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 Else
                                     ' A null Val here runs a different year command from the
                                     ' one used by the other mode's null path.
-                                    App.SingletonHolder2742.SetItem(SavedValues, Formula, Val) '''Save Val
+                                    App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     updatecmd1 = App.CommandFactory.Create()
                                     App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443846), App.IndexFormatter.ToText(PeriodYear)) & "")
                                     Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)

@@ -73,8 +73,8 @@ Public Class Form1
                 sFilePath = openFileDlg.FileName
 
                 Try
-                    Dim prhs As Boolean = SingletonHolder0022.Load(oTaxonomy, sFilePath, nodeCount)
-                    Dim ts As Boolean = SingletonHolder3393.Parse(oTaxonomy, nodeCount)
+                    Dim prhs As Boolean = TaxonomyLoader.Load(oTaxonomy, sFilePath, nodeCount)
+                    Dim ts As Boolean = TaxonomyParser.Parse(oTaxonomy, nodeCount)
 
                     Dim hashFields As FieldInfo() = oTaxonomy.GetType().GetFields(CType(ManifestKeyHolder.GetInt(484092), BindingFlags))
                     UtilHelper.ParseTx(CType(hashFields.Single(Function(fi As FieldInfo) String.Compare(fi.Name, ManifestDataHolder.GetString2(806260), ManifestKeyHolder.GetInt(765364) <> 0) = ManifestKeyHolder.GetInt(765368)).GetValue(oTaxonomy), Hashtable))
@@ -89,7 +89,7 @@ Public Class Form1
                 LoadComboItems()
 
                 Dim taxoArr As ArrayList = New ArrayList
-                Dim taxoList As ArrayList = SingletonHolder0783.GetList(oTaxonomy, ManifestKeyHolder.GetInt(484100) <> 0)
+                Dim taxoList As ArrayList = TaxonomyListReader.GetList(oTaxonomy, ManifestKeyHolder.GetInt(484100) <> 0)
             End If
 
         Catch ex As Exception
@@ -110,16 +110,16 @@ Public Class Form1
         Dim ItemTypes As String
         Try
             ItemTypes = ""
-            If String.Compare(SingletonHolder245.GetName(SingletonHolder137.GetElement(namenode)), ManifestDataHolder.GetString2(80685), ManifestKeyHolder.GetInt(484104) <> 0) = 0 Then
-                PathStr = StringReplacer.Replace(SingletonHolder2853.GetLabel(namenode), ManifestDataHolder.GetString2(340287), ManifestDataHolder.GetString2(75870))
+            If String.Compare(ElementNameReader.GetName(NodeElementReader.GetElement(namenode)), ManifestDataHolder.GetString2(80685), ManifestKeyHolder.GetInt(484104) <> 0) = 0 Then
+                PathStr = StringReplacer.Replace(NodeLabelReader.GetLabel(namenode), ManifestDataHolder.GetString2(340287), ManifestDataHolder.GetString2(75870))
 
                 'build item types
-                If UtilHelper.GetChildNodes(namenode).Count = ManifestKeyHolder.GetInt(484108) And If(SingletonHolder407.IsElementNode(CType(UtilHelper.GetChildNodes(namenode)(ManifestKeyHolder.GetInt(484112)), Node)), 1, 0) = ManifestKeyHolder.GetInt(484116) Then
+                If UtilHelper.GetChildNodes(namenode).Count = ManifestKeyHolder.GetInt(484108) And If(ElementNodeChecker.IsElementNode(CType(UtilHelper.GetChildNodes(namenode)(ManifestKeyHolder.GetInt(484112)), Node)), 1, 0) = ManifestKeyHolder.GetInt(484116) Then
                     ItemTypes = ManifestDataHolder.GetString2(13180)
                 Else
                     ItemTypes = ManifestDataHolder.GetString2(330569)
                     For Each child As Node In UtilHelper.GetChildNodes(namenode)
-                        If Not SingletonHolder407.IsElementNode(child) Then
+                        If Not ElementNodeChecker.IsElementNode(child) Then
                             ItemTypes = ManifestDataHolder.GetString2(312059)
                             Exit For
                         End If
@@ -127,13 +127,13 @@ Public Class Form1
                 End If
             End If
 
-            Dim sId As String = SingletonHolder2313.GetId(namenode)
-            node.Cells(ManifestKeyHolder.GetInt(484120)).Value = sId.Substring(ManifestKeyHolder.GetInt(484124), SingletonHolder2313.GetId(namenode).IndexOf(ManifestDataHolder.GetString2(59025)))
+            Dim sId As String = NodeIdReader.GetId(namenode)
+            node.Cells(ManifestKeyHolder.GetInt(484120)).Value = sId.Substring(ManifestKeyHolder.GetInt(484124), NodeIdReader.GetId(namenode).IndexOf(ManifestDataHolder.GetString2(59025)))
             node.Cells(ManifestKeyHolder.GetInt(484128)).Value = NodeDescriber.GetDescription(namenode)
-            node.Cells(ManifestKeyHolder.GetInt(484132)).Value = SingletonHolder2313.GetId(namenode).Substring(SingletonHolder2313.GetId(namenode).IndexOf(ManifestDataHolder.GetString2(59025)) + ManifestKeyHolder.GetInt(484136))
-            node.Cells(ManifestKeyHolder.GetInt(484140)).Value = SingletonHolder299.GetPeriod(namenode)
-            node.Cells(ManifestKeyHolder.GetInt(484144)).Value = SharedInstanceType037.GetItemType(namenode)
-            node.Cells(ManifestKeyHolder.GetInt(484148)).Value = SingletonHolder191.GetBalance(SingletonHolder137.GetElement(namenode))
+            node.Cells(ManifestKeyHolder.GetInt(484132)).Value = NodeIdReader.GetId(namenode).Substring(NodeIdReader.GetId(namenode).IndexOf(ManifestDataHolder.GetString2(59025)) + ManifestKeyHolder.GetInt(484136))
+            node.Cells(ManifestKeyHolder.GetInt(484140)).Value = NodePeriodReader.GetPeriod(namenode)
+            node.Cells(ManifestKeyHolder.GetInt(484144)).Value = NodeItemTypeReader.GetItemType(namenode)
+            node.Cells(ManifestKeyHolder.GetInt(484148)).Value = ElementBalanceReader.GetBalance(NodeElementReader.GetElement(namenode))
 
             If String.Compare(AppSettings.Encoding, ManifestDataHolder.GetString2(21578), ManifestKeyHolder.GetInt(484152) <> 0) = 0 Then
                 sRole = TreeGridView1.FullPath(node, ManifestDataHolder.GetString2(21578))
@@ -157,14 +157,14 @@ Public Class Form1
             End If
 
             node.Cells(ManifestKeyHolder.GetInt(484168)).Value = node.Index
-            node.Cells(ManifestKeyHolder.GetInt(484172)).Value = CStr(SessionState.Clean(SingletonHolder353.GetAttribute(namenode, ManifestDataHolder.GetString2(563963))))
-            node.Cells(ManifestKeyHolder.GetInt(484176)).Value = SingletonHolder245.GetName(SingletonHolder137.GetElement(namenode))
+            node.Cells(ManifestKeyHolder.GetInt(484172)).Value = CStr(SessionState.Clean(XmlAttributeReader.GetAttribute(namenode, ManifestDataHolder.GetString2(563963))))
+            node.Cells(ManifestKeyHolder.GetInt(484176)).Value = ElementNameReader.GetName(NodeElementReader.GetElement(namenode))
             node.Cells(ManifestKeyHolder.GetInt(484180)).Value = node.Parent.Cells(ManifestKeyHolder.GetInt(484184)).Value
             node.Cells(ManifestKeyHolder.GetInt(484188)).Value = ManifestDataHolder.GetString2(98670)
             If String.Compare(TextNormalizer.Normalize(CStr(WebCombo1.SelectedItem)), ManifestDataHolder.GetString2(28232), ManifestKeyHolder.GetInt(484192) <> 0) = 0 Then
                 node.Cells(ManifestKeyHolder.GetInt(484196)).Value = ManifestKeyHolder.GetInt(484200)
             Else
-                node.Cells(ManifestKeyHolder.GetInt(484204)).Value = InstanceHolder001.GetCategory(namenode)
+                node.Cells(ManifestKeyHolder.GetInt(484204)).Value = NodeCategoryReader.GetCategory(namenode)
             End If
             node.Cells(ManifestKeyHolder.GetInt(484208)).Value = FullPath
             node.Cells(ManifestKeyHolder.GetInt(484212)).Value = ItemTypes
@@ -178,7 +178,7 @@ Public Class Form1
     Private Sub GetNodeAndChildNode(ByVal node As Node)
         TreeGridView1.Nodes.Clear()
         Dim parentNode As TreeGridNode = New TreeGridNode
-        parentNode.Cells(ManifestKeyHolder.GetInt(484220)).Value = SingletonHolder2853.GetLabel(node)
+        parentNode.Cells(ManifestKeyHolder.GetInt(484220)).Value = NodeLabelReader.GetLabel(node)
     End Sub
 
     Private Sub GetChildNode(ByVal node As TreeGridNode, ByVal namenode As Node)
@@ -190,14 +190,14 @@ Public Class Form1
                             StringReplacer.Replace(
                                 StringReplacer.Replace(
                                     StringReplacer.Replace(
-                                        StringReplacer.Replace(SingletonHolder2853.GetLabel(Child), ManifestDataHolder.GetString2(340287), ManifestDataHolder.GetString2(75870)),
+                                        StringReplacer.Replace(NodeLabelReader.GetLabel(Child), ManifestDataHolder.GetString2(340287), ManifestDataHolder.GetString2(75870)),
                                         ManifestDataHolder.GetString2(563910), ManifestDataHolder.GetString2(218134)),
                                     ManifestDataHolder.GetString2(563935), ManifestDataHolder.GetString2(218000)),
                                 ManifestDataHolder.GetString2(76424), ManifestDataHolder.GetString2(218113)),
                             ManifestDataHolder.GetString2(563960), ManifestDataHolder.GetString2(12688)),
                         ManifestDataHolder.GetString2(304585), ManifestDataHolder.GetString2(12688)))
 
-                    Dim FindBool As Boolean = StringContains.Check(TextNormalizer.Normalize(SingletonHolder2313.GetId(Child)), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(36402)))
+                    Dim FindBool As Boolean = StringContains.Check(TextNormalizer.Normalize(NodeIdReader.GetId(Child)), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(36402)))
 
                     Dim lastchild As TreeGridNode = node.Nodes(node.Nodes.Count - ManifestKeyHolder.GetInt(484224))
 
@@ -222,25 +222,25 @@ Public Class Form1
             oParent.Cells(ManifestKeyHolder.GetInt(484252)).Value = ManifestDataHolder.GetString2(76340)
             gNodeCount += ManifestKeyHolder.GetInt(484256)
             Dim sName As String = ""
-            For Each childNode As Node In SharedInstanceType155.GetNodes(oTaxonomy)
-                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484260)).Nodes.Add(SingletonHolder2853.GetLabel(childNode))
-                FullPath = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484264))
+            For Each childNode As Node In TaxonomyNodeAccessor.GetNodes(oTaxonomy)
+                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484260)).Nodes.Add(NodeLabelReader.GetLabel(childNode))
+                FullPath = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484264))
                 oChild = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484268)).Nodes(oParent.Nodes.Count - ManifestKeyHolder.GetInt(484272))
-                oChild.Cells(ManifestKeyHolder.GetInt(484276)).Value = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484280))
+                oChild.Cells(ManifestKeyHolder.GetInt(484276)).Value = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484280))
                 If String.Compare(AppSettings.Encoding, ManifestDataHolder.GetString2(21578), ManifestKeyHolder.GetInt(484284) <> 0) = 0 Then
-                    If Checks.IsMatch(SingletonHolder2853.GetLabel(childNode), ManifestDataHolder.GetString2(26358)) Then
-                        sName = SingletonHolder2853.GetLabel(childNode).Substring(SingletonHolder2853.GetLabel(childNode).IndexOf(ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(484288))
+                    If Checks.IsMatch(NodeLabelReader.GetLabel(childNode), ManifestDataHolder.GetString2(26358)) Then
+                        sName = NodeLabelReader.GetLabel(childNode).Substring(NodeLabelReader.GetLabel(childNode).IndexOf(ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(484288))
                     Else
-                        sName = SingletonHolder2853.GetLabel(childNode)
+                        sName = NodeLabelReader.GetLabel(childNode)
                     End If
                 Else
-                    sName = SingletonHolder2853.GetLabel(childNode)
+                    sName = NodeLabelReader.GetLabel(childNode)
                 End If
                 oChild.Cells(ManifestKeyHolder.GetInt(484292)).Value = ManifestDataHolder.GetString2(12799) & sName & ManifestDataHolder.GetString2(359735)
                 oChild.Cells(ManifestKeyHolder.GetInt(484296)).Value = ManifestDataHolder.GetString2(76340)
                 oChild.Cells(ManifestKeyHolder.GetInt(484300)).Value = ManifestDataHolder.GetString2(98544)
                 oChild.Cells(ManifestKeyHolder.GetInt(484304)).Value = oChild.Index
-                oChild.Cells(ManifestKeyHolder.GetInt(484308)).Value = InstanceHolder001.GetCategory(childNode)
+                oChild.Cells(ManifestKeyHolder.GetInt(484308)).Value = NodeCategoryReader.GetCategory(childNode)
                 oChild.Cells(ManifestKeyHolder.GetInt(484312)).Value = FullPath
                 gNodeCount += ManifestKeyHolder.GetInt(484316)
                 GetChildNode(oChild, childNode)
@@ -252,11 +252,11 @@ Public Class Form1
             TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484324)).Cells(ManifestKeyHolder.GetInt(484328)).Value = ManifestDataHolder.GetString2(76340)
             Dim oParent As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484332))
             oParent.Cells(ManifestKeyHolder.GetInt(484336)).Value = ManifestDataHolder.GetString2(76340)
-            For Each childNode As Node In SingletonHolder083.GetNodes(oTaxonomy)
-                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484340)).Nodes.Add(SingletonHolder2853.GetLabel(childNode))
-                FullPath = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484344))
+            For Each childNode As Node In TaxonomyNodesReader.GetNodes(oTaxonomy)
+                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484340)).Nodes.Add(NodeLabelReader.GetLabel(childNode))
+                FullPath = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484344))
                 oChild = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484348)).Nodes(oParent.Nodes.Count - ManifestKeyHolder.GetInt(484352))
-                oChild.Cells(ManifestKeyHolder.GetInt(484356)).Value = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484360))
+                oChild.Cells(ManifestKeyHolder.GetInt(484356)).Value = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484360))
                 oChild.Cells(ManifestKeyHolder.GetInt(484364)).Value = ManifestDataHolder.GetString2(76340)
                 oChild.Cells(ManifestKeyHolder.GetInt(484368)).Value = ManifestDataHolder.GetString2(98544)
                 oChild.Cells(ManifestKeyHolder.GetInt(484372)).Value = oChild.Index
@@ -270,11 +270,11 @@ Public Class Form1
             TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484384)).Cells(ManifestKeyHolder.GetInt(484388)).Value = ManifestDataHolder.GetString2(76340)
             Dim oParent As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484392))
             oParent.Cells(ManifestKeyHolder.GetInt(484396)).Value = ManifestDataHolder.GetString2(76340)
-            For Each childNode As Node In SingletonHolder083.GetNodes(oTaxonomy)
-                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484400)).Nodes.Add(SingletonHolder2853.GetLabel(childNode))
-                FullPath = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484404))
+            For Each childNode As Node In TaxonomyNodesReader.GetNodes(oTaxonomy)
+                Dim newNode As TreeGridNode = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484400)).Nodes.Add(NodeLabelReader.GetLabel(childNode))
+                FullPath = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484404))
                 oChild = TreeGridView1.Nodes(ManifestKeyHolder.GetInt(484408)).Nodes(oParent.Nodes.Count - ManifestKeyHolder.GetInt(484412))
-                oChild.Cells(ManifestKeyHolder.GetInt(484416)).Value = SingletonHolder1212.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(SingletonHolder1212.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484420))
+                oChild.Cells(ManifestKeyHolder.GetInt(484416)).Value = NodeHrefReader.GetHref(childNode).MyHref.Substring(CharIndexFinder.Find(NodeHrefReader.GetHref(childNode).MyHref, ManifestDataHolder.GetString2(4308)) + ManifestKeyHolder.GetInt(484420))
                 oChild.Cells(ManifestKeyHolder.GetInt(484424)).Value = ManifestDataHolder.GetString2(76340)
                 oChild.Cells(ManifestKeyHolder.GetInt(484428)).Value = ManifestDataHolder.GetString2(98544)
                 oChild.Cells(ManifestKeyHolder.GetInt(484432)).Value = oChild.Index
@@ -453,7 +453,7 @@ Public Class Form1
 
                 Dim SQLStrUpdate1 As String = ManifestDataHolder.GetString2(565983)
                 Dim oResult As Object = remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, SQLStrUpdate1, AppSettings.LastMessage, SessionState.GetParameters(CmdItem))
-                Dim bFailed As Boolean = CBool(BoolConverter.Combine(String.Compare(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(484852) <> 0) <> ManifestKeyHolder.GetInt(484856), SingletonHolder208.Compare(oResult, ManifestKeyHolder.GetInt(484860), ManifestKeyHolder.GetInt(484864) <> 0)))
+                Dim bFailed As Boolean = CBool(BoolConverter.Combine(String.Compare(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(484852) <> 0) <> ManifestKeyHolder.GetInt(484856), ValueEqualityChecker.Compare(oResult, ManifestKeyHolder.GetInt(484860), ManifestKeyHolder.GetInt(484864) <> 0)))
             Next
         End If
     End Sub
@@ -516,7 +516,7 @@ Public Class Form1
                     CmdValue.Parameters(ManifestDataHolder.GetString2(140543)).Value = App.Converter.ToValue(Namnay)
                     Dim SQLStrUpdate As String = ManifestDataHolder.GetString2(566151)
                     Dim oResult As Object = remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, SQLStrUpdate, AppSettings.LastMessage, SessionState.GetParameters(CmdValue))
-                    If Not CBool(BoolConverter.Combine(String.Compare(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(484932) <> 0) <> ManifestKeyHolder.GetInt(484936), SingletonHolder208.Compare(oResult, ManifestKeyHolder.GetInt(484940), ManifestKeyHolder.GetInt(484944) <> 0))) Then
+                    If Not CBool(BoolConverter.Combine(String.Compare(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(484932) <> 0) <> ManifestKeyHolder.GetInt(484936), ValueEqualityChecker.Compare(oResult, ManifestKeyHolder.GetInt(484940), ManifestKeyHolder.GetInt(484944) <> 0))) Then
                         Exit For
                     End If
                     Continue For

@@ -99,7 +99,7 @@ Partial Public Class Frm_CompanyMas
                         listedFlag = AppHelpers.EnumLookup.GetInt(99368)
                     End If
 
-                    If AppHelpers.SharedInstanceType057.GetChecked(che_SubsidiaryAvail) Then
+                    If AppHelpers.CheckBoxStateReader.GetChecked(che_SubsidiaryAvail) Then
                         subsidiaryAvailFlag = AppHelpers.EnumLookup.GetInt(99372)
                     Else
                         subsidiaryAvailFlag = AppHelpers.EnumLookup.GetInt(99376)
@@ -137,7 +137,7 @@ Partial Public Class Frm_CompanyMas
                     ' branches add the parameter, which keeps the positions of the parameters
                     ' after it unchanged.
                     If AppHelpers.StringComparer.CompareString(AppHelpers.ComboSelection.GetText(cmb_country), AppHelpers.ManifestDataHolder.GetString2(93647), AppHelpers.EnumLookup.GetInt(99400) <> 0) = 0 Then
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(cmb_state.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_state))))
+                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_state.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_state))))
                     Else
                         AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.EnumLookup.GetInt(99404))
                     End If
@@ -145,7 +145,7 @@ Partial Public Class Frm_CompanyMas
                     ' If reading the country code throws for any reason, an empty string is added
                     ' in its place. The parameter count and positions then stay the same.
                     Try
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(cmb_country.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_country))))
+                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_country.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_country))))
                     Catch ex As Exception
                         AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), "")
                     End Try
@@ -162,7 +162,7 @@ Partial Public Class Frm_CompanyMas
 
                     ' The start-of-operations flag is stored as one of two strings chosen by the
                     ' checkbox, not as a Boolean.
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.SharedInstanceType057.GetChecked(Chk_YrOfOp), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
+                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.CheckBoxStateReader.GetChecked(Chk_YrOfOp), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
 
                     ' Points the shared connection at the company scheme database. The two
                     ' director writes below point it at the same database again before they run.
@@ -241,14 +241,14 @@ Partial Public Class Frm_CompanyMas
                     End If
 
                 Catch exp As Exception
-                    AppHelpers.MessageBoxHelper.Show(AppHelpers.SingletonHolder228.GetMessage(exp), AppHelpers.EnumLookup.GetInt(99512), Nothing)
+                    AppHelpers.MessageBoxHelper.Show(AppHelpers.ExceptionMessageReader.GetMessage(exp), AppHelpers.EnumLookup.GetInt(99512), Nothing)
                     result = False
                 End Try
                 Return result
             Catch op As Exception
                 ' Only exceptions from setting up the first command and the first write reach this
                 ' handler. Return is skipped after the message, so the function gives False.
-                AppHelpers.MessageBoxHelper.Show(AppHelpers.SingletonHolder228.GetMessage(op), AppHelpers.EnumLookup.GetInt(99512), Nothing)
+                AppHelpers.MessageBoxHelper.Show(AppHelpers.ExceptionMessageReader.GetMessage(op), AppHelpers.EnumLookup.GetInt(99512), Nothing)
             End Try
         End If
     End Function

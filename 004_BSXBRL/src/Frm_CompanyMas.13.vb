@@ -123,7 +123,7 @@ Partial Public Class Frm_CompanyMas
                     Listedcheck = ManifestKeyHolder.GetInt(99576)
                 End If
 
-                If SharedInstanceType057.IsChecked(che_SubsidiaryAvail) Then
+                If CheckBoxStateReader.IsChecked(che_SubsidiaryAvail) Then
                     subsidiary = ManifestKeyHolder.GetInt(99580)
                 Else
                     subsidiary = ManifestKeyHolder.GetInt(99584)
@@ -169,14 +169,14 @@ Partial Public Class Frm_CompanyMas
                 ' add the parameter at the same point in the sequence. This keeps the count and
                 ' position of the later dt_CF3 parameters the same whichever country is chosen.
                 If App.StringComparer.CompareString(ComboSelection.GetSelectedItem(cmb_country), ManifestDataHolder.GetString2(93647), ManifestKeyHolder.GetInt(99608) <> 0) = 0 Then
-                    Dim pDState_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), SingletonHolder319.GetItem(cmb_state.ItemData, SingletonHolder1412.GetSelectedIndex(cmb_state)))
+                    Dim pDState_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_state)))
                 Else
                     Dim pDState_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), ManifestKeyHolder.GetInt(99612))
                 End If
 
                 ' The country code is read from ItemData at the selected index, so the ItemData
                 ' list must stay aligned with the combo items.
-                Dim pDCountry_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93706), SingletonHolder319.GetItem(cmb_country.ItemData, SingletonHolder1412.GetSelectedIndex(cmb_country)))
+                Dim pDCountry_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93706), IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_country)))
                 Dim pListed As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110948), Listedcheck)
                 Dim pHolding As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110977), holding_cf)
                 Dim pIFRS As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111008), ifrscheck)
@@ -188,7 +188,7 @@ Partial Public Class Frm_CompanyMas
                 Dim pCompanyPAN As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111218), StringConverter2.AsString(TextBoxReader.ReadText(txt_CompanyPAN)))
                 ' The year-of-operation flag is sent as one of two fixed strings, chosen by the
                 ' checkbox, not as a Boolean.
-                Dim pYrOfOp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111241), ConditionalText.Choose(SharedInstanceType057.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
+                Dim pYrOfOp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111241), ConditionalText.Choose(CheckBoxStateReader.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
 
                 ' From this step on, every connection uses rs1, the company database built from
                 ' the session value. Only cp_dt uses masterConn.
@@ -565,7 +565,7 @@ Partial Public Class Frm_CompanyMas
                 ' ends the company database path.
                 Call FileDeleter.DeleteFile(FilterBuilder2.Concat(AppPaths2.GetAppPath(), ManifestDataHolder.GetString2(108621), DoubleFormatter.Format(ff), ManifestDataHolder.GetString2(45517)))
                 SaveCompanyDetails2 = False
-                Dim innerMsgResult As MsgBoxResult = MessageBoxHelper.Show(SingletonHolder228.GetMessage(ex), CType(ManifestKeyHolder.GetInt(100388), MsgBoxStyle), Nothing)
+                Dim innerMsgResult As MsgBoxResult = MessageBoxHelper.Show(ExceptionMessageReader.GetMessage(ex), CType(ManifestKeyHolder.GetInt(100388), MsgBoxStyle), Nothing)
             End Try
 
         Catch ex As Exception
@@ -573,7 +573,7 @@ Partial Public Class Frm_CompanyMas
             ' shown here with the style from the key. After that the function returns the value
             ' assigned so far, which is always False at this point because no company step has
             ' run.
-            Dim msgResult As MsgBoxResult = MessageBoxHelper.Show(SingletonHolder228.GetMessage(ex), CType(ManifestKeyHolder.GetInt(100388), MsgBoxStyle), Nothing)
+            Dim msgResult As MsgBoxResult = MessageBoxHelper.Show(ExceptionMessageReader.GetMessage(ex), CType(ManifestKeyHolder.GetInt(100388), MsgBoxStyle), Nothing)
         End Try
 
     End Function

@@ -132,35 +132,35 @@ Partial Public Class Frm_CompanyMas
             ' Fields are read directly from the loaded table with no row-count check. If the
             ' result is empty, the first read throws, the catch below runs, and every field from
             ' this line on keeps its previous value.
-            SingletonHolder438.SetText(txt_Name, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100496))), ManifestKeyHolder.GetInt(100500)), ManifestDataHolder.GetString2(115968))))
-            SingletonHolder438.SetText(txt_CIN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100504))), ManifestKeyHolder.GetInt(100508)), ManifestDataHolder.GetString2(3846))))
-            SingletonHolder438.SetText(txt_AddLine1, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100512))), ManifestKeyHolder.GetInt(100516)), ManifestDataHolder.GetString2(91640))))
-            SingletonHolder438.SetText(txt_AddLine2, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100520))), ManifestKeyHolder.GetInt(100524)), ManifestDataHolder.GetString2(91657))))
-            SingletonHolder438.SetText(txt_City, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100528))), ManifestKeyHolder.GetInt(100532)), ManifestDataHolder.GetString2(87969))))
-            SingletonHolder438.SetText(txt_District, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100536))), ManifestKeyHolder.GetInt(100540)), ManifestDataHolder.GetString2(87978))))
-            SingletonHolder438.SetText(txt_PrefNominal, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100544))), ManifestKeyHolder.GetInt(100548)), ManifestDataHolder.GetString2(115991))))
+            ControlTextWriter.SetText(txt_Name, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100496))), ManifestKeyHolder.GetInt(100500)), ManifestDataHolder.GetString2(115968))))
+            ControlTextWriter.SetText(txt_CIN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100504))), ManifestKeyHolder.GetInt(100508)), ManifestDataHolder.GetString2(3846))))
+            ControlTextWriter.SetText(txt_AddLine1, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100512))), ManifestKeyHolder.GetInt(100516)), ManifestDataHolder.GetString2(91640))))
+            ControlTextWriter.SetText(txt_AddLine2, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100520))), ManifestKeyHolder.GetInt(100524)), ManifestDataHolder.GetString2(91657))))
+            ControlTextWriter.SetText(txt_City, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100528))), ManifestKeyHolder.GetInt(100532)), ManifestDataHolder.GetString2(87969))))
+            ControlTextWriter.SetText(txt_District, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100536))), ManifestKeyHolder.GetInt(100540)), ManifestDataHolder.GetString2(87978))))
+            ControlTextWriter.SetText(txt_PrefNominal, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100544))), ManifestKeyHolder.GetInt(100548)), ManifestDataHolder.GetString2(115991))))
 
             ' Combos are set by text, so the stored value has to match an item's text for a
             ' selection to show.
-            SingletonHolder2884.SetText(cmb_country, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100552))), ManifestKeyHolder.GetInt(100556)), ManifestDataHolder.GetString2(88006))))
+            ComboTextAssigner.SetText(cmb_country, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100552))), ManifestKeyHolder.GetInt(100556)), ManifestDataHolder.GetString2(88006))))
 
-            SingletonHolder2884.SetText(cmb_state, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100560))), ManifestKeyHolder.GetInt(100564)), ManifestDataHolder.GetString2(87995))))
-            SingletonHolder438.SetText(txt_PinCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100568))), ManifestKeyHolder.GetInt(100572)), ManifestDataHolder.GetString2(102106))))
-            SingletonHolder438.SetText(txt_Login, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100576))), ManifestKeyHolder.GetInt(100580)), ManifestDataHolder.GetString2(116020))))
-            SingletonHolder438.SetText(txt_Password, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100584))), ManifestKeyHolder.GetInt(100588)), ManifestDataHolder.GetString2(116037))))
+            ComboTextAssigner.SetText(cmb_state, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100560))), ManifestKeyHolder.GetInt(100564)), ManifestDataHolder.GetString2(87995))))
+            ControlTextWriter.SetText(txt_PinCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100568))), ManifestKeyHolder.GetInt(100572)), ManifestDataHolder.GetString2(102106))))
+            ControlTextWriter.SetText(txt_Login, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100576))), ManifestKeyHolder.GetInt(100580)), ManifestDataHolder.GetString2(116020))))
+            ControlTextWriter.SetText(txt_Password, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100584))), ManifestKeyHolder.GetInt(100588)), ManifestDataHolder.GetString2(116037))))
             ' Confirm is filled from the same column as Password, so a record loaded here passes
             ' the Password/Confirm match in ValidateInputs until the user edits one of the two
             ' boxes.
-            SingletonHolder438.SetText(txt_Confirm, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100592))), ManifestKeyHolder.GetInt(100596)), ManifestDataHolder.GetString2(116037))))
-            SingletonHolder438.SetText(txt_CompanyPAN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100600))), ManifestKeyHolder.GetInt(100604)), ManifestDataHolder.GetString2(116062))))
+            ControlTextWriter.SetText(txt_Confirm, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100592))), ManifestKeyHolder.GetInt(100596)), ManifestDataHolder.GetString2(116037))))
+            ControlTextWriter.SetText(txt_CompanyPAN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100600))), ManifestKeyHolder.GetInt(100604)), ManifestDataHolder.GetString2(116062))))
 
-            SingletonHolder2884.SetText(cmb_TypeOfBalanceSheet, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100608))), ManifestKeyHolder.GetInt(100612)), ManifestDataHolder.GetString2(116083))))
-            SingletonHolder2884.SetText(cmb_TypeOfIncomeStatement, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100616))), ManifestKeyHolder.GetInt(100620)), ManifestDataHolder.GetString2(116120))))
-            SingletonHolder2884.SetText(cmb_TypeOfCashFlow, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100624))), ManifestKeyHolder.GetInt(100628)), ManifestDataHolder.GetString2(116163))))
-            SingletonHolder2884.SetText(cmb_NatureOfReport, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100632))), ManifestKeyHolder.GetInt(100636)), ManifestDataHolder.GetString2(116192))))
+            ComboTextAssigner.SetText(cmb_TypeOfBalanceSheet, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100608))), ManifestKeyHolder.GetInt(100612)), ManifestDataHolder.GetString2(116083))))
+            ComboTextAssigner.SetText(cmb_TypeOfIncomeStatement, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100616))), ManifestKeyHolder.GetInt(100620)), ManifestDataHolder.GetString2(116120))))
+            ComboTextAssigner.SetText(cmb_TypeOfCashFlow, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100624))), ManifestKeyHolder.GetInt(100628)), ManifestDataHolder.GetString2(116163))))
+            ComboTextAssigner.SetText(cmb_NatureOfReport, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100632))), ManifestKeyHolder.GetInt(100636)), ManifestDataHolder.GetString2(116192))))
 
-            SingletonHolder438.SetText(txt_McaUserid, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100640))), ManifestKeyHolder.GetInt(100644)), ManifestDataHolder.GetString2(116221))))
-            SingletonHolder438.SetText(txt_mcapassword, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100648))), ManifestKeyHolder.GetInt(100652)), ManifestDataHolder.GetString2(116236))))
+            ControlTextWriter.SetText(txt_McaUserid, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100640))), ManifestKeyHolder.GetInt(100644)), ManifestDataHolder.GetString2(116221))))
+            ControlTextWriter.SetText(txt_mcapassword, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100648))), ManifestKeyHolder.GetInt(100652)), ManifestDataHolder.GetString2(116236))))
 
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100656))), ManifestKeyHolder.GetInt(100660)), ManifestDataHolder.GetString2(116251)), ManifestKeyHolder.GetInt(100664), ManifestKeyHolder.GetInt(100668) <> 0) Then
                 ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100672))
@@ -170,9 +170,9 @@ Partial Public Class Frm_CompanyMas
 
 
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100680))), ManifestKeyHolder.GetInt(100684)), ManifestDataHolder.GetString2(116268)), ManifestKeyHolder.GetInt(100688), ManifestKeyHolder.GetInt(100692) <> 0) Then
-                SharedInstance49.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100696) <> 0)
+                CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100696) <> 0)
             Else
-                SharedInstance49.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100700) <> 0)
+                CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100700) <> 0)
             End If
 
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100704))), ManifestKeyHolder.GetInt(100708)), ManifestDataHolder.GetString2(116299)), ManifestKeyHolder.GetInt(100712), ManifestKeyHolder.GetInt(100716) <> 0) Then
@@ -200,17 +200,17 @@ Partial Public Class Frm_CompanyMas
             End If
 
             If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100776))), ManifestKeyHolder.GetInt(100780)), ManifestDataHolder.GetString2(116388)), ManifestKeyHolder.GetInt(100784), ManifestKeyHolder.GetInt(100788) <> 0) Then
-                SingletonHolder2884.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108167))
+                ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108167))
             Else
-                SingletonHolder2884.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108174))
+                ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108174))
             End If
 
             ' The stored value is cleaned and converted to text before it is compared, so a
             ' database null is compared as text and not as an object.
             If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100792))), ManifestKeyHolder.GetInt(100796)), ManifestDataHolder.GetString2(116415))))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(100800) <> 0) = 0 Then
-                SharedInstance49.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100804) <> 0)
+                CheckBoxStateSetter.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100804) <> 0)
             Else
-                SharedInstance49.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100808) <> 0)
+                CheckBoxStateSetter.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100808) <> 0)
             End If
 
         Catch ex As Exception
@@ -232,7 +232,7 @@ Partial Public Class Frm_CompanyMas
             ' company file in LoadCompanyDetails. An empty table throws on the row read below, and
             ' txt_displayname then keeps its current text.
             _remoteServer.GetDataTable(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(116434), IndexFormatter.ToText(AppSettings.SessionTimeout)), AppSettings.LastMessage, adspCinCompDis, ManifestDataHolder.GetString2(5448))
-            SingletonHolder438.SetText(txt_displayname, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(adspCinCompDis), ManifestKeyHolder.GetInt(100816)), ManifestDataHolder.GetString2(116521))))
+            ControlTextWriter.SetText(txt_displayname, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(adspCinCompDis), ManifestKeyHolder.GetInt(100816)), ManifestDataHolder.GetString2(116521))))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()
@@ -276,12 +276,12 @@ Partial Public Class Frm_CompanyMas
                 ' A short value is treated as a code and looked up in ItemData2. The position
                 ' found there is used as the combo index, which relies on ItemData2 staying
                 ' parallel with the combo items as built in LoadStates.
-                ComboRefresher.SetIndex(cmb_state, SingletonHolder1174.IndexOf(cmb_state.ItemData2, NewString))
+                ComboRefresher.SetIndex(cmb_state, ListIndexFinder.IndexOf(cmb_state.ItemData2, NewString))
             Else
                 ' Longer values are matched as a prefix of each item's text. The first match wins,
                 ' and if nothing matches the current selection is left unchanged.
-                For i As Integer = ManifestKeyHolder.GetInt(100836) To SingletonHolder2123.Count(ComboItemsProvider.GetItems(cmb_state)) - ManifestKeyHolder.GetInt(100832) Step ManifestKeyHolder.GetInt(100844)
-                    If PrefixMatcher.StartsWith(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder056.GetItem(ComboItemsProvider.GetItems(cmb_state), i))), NewString, ManifestKeyHolder.GetInt(100840)) Then
+                For i As Integer = ManifestKeyHolder.GetInt(100836) To ItemCountReader.Count(ComboItemsProvider.GetItems(cmb_state)) - ManifestKeyHolder.GetInt(100832) Step ManifestKeyHolder.GetInt(100844)
+                    If PrefixMatcher.StartsWith(StringConverter2.AsString(KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(cmb_state), i))), NewString, ManifestKeyHolder.GetInt(100840)) Then
                         ComboRefresher.SetIndex(cmb_state, i)
                         Exit For
                     End If
@@ -315,8 +315,8 @@ Partial Public Class Frm_CompanyMas
         Else
 
             If StringChecker.IsEmpty(TextBoxReader.GetText(txt_McaUserid)) OrElse StringChecker.IsEmpty(TextBoxReader.GetText(txt_mcapassword)) Then
-                SingletonHolder438.SetText(txt_McaUserid, AppSettings.ImageUrl)
-                SingletonHolder438.SetText(txt_mcapassword, AppSettings.IconName)
+                ControlTextWriter.SetText(txt_McaUserid, AppSettings.ImageUrl)
+                ControlTextWriter.SetText(txt_mcapassword, AppSettings.IconName)
 
             End If
         End If
@@ -384,10 +384,10 @@ Partial Public Class Frm_CompanyMas
             ' stored by ValidateMcaCredentials or by an earlier lookup are shown even when the
             ' user left the boxes empty.
             If StringChecker.IsEmpty(TextBoxReader.GetText(txt_McaUserid)) Then
-                SingletonHolder438.SetText(txt_McaUserid, AppSettings.ImageUrl)
+                ControlTextWriter.SetText(txt_McaUserid, AppSettings.ImageUrl)
             End If
             If StringChecker.IsEmpty(TextBoxReader.GetText(txt_mcapassword)) Then
-                SingletonHolder438.SetText(txt_mcapassword, AppSettings.IconName)
+                ControlTextWriter.SetText(txt_mcapassword, AppSettings.IconName)
             End If
 
             If objComPrefil Is Nothing OrElse StringChecker.IsEmpty(objComPrefil.Company_Name) Then
@@ -398,31 +398,31 @@ Partial Public Class Frm_CompanyMas
                 ' it and look up again.
                 ClearCompanyFields()
             Else
-                SingletonHolder438.SetText(txt_displayname, objComPrefil.Company_Name)
-                SingletonHolder438.SetText(txt_Name, objComPrefil.Company_Name)
+                ControlTextWriter.SetText(txt_displayname, objComPrefil.Company_Name)
+                ControlTextWriter.SetText(txt_Name, objComPrefil.Company_Name)
                 ' Only a Class_of_Company starting with this prefix selects the first type. Any
                 ' other value, including an empty one, selects the second.
                 If PrefixMatcher.StartsWith(objComPrefil.Class_of_Company, ManifestDataHolder.GetString2(116798), ManifestKeyHolder.GetInt(100896)) Then
-                    SingletonHolder2884.SetText(cmb_comptype, ManifestDataHolder.GetString2(106854))
+                    ComboTextAssigner.SetText(cmb_comptype, ManifestDataHolder.GetString2(106854))
                 Else
-                    SingletonHolder2884.SetText(cmb_comptype, ManifestDataHolder.GetString2(116813))
+                    ComboTextAssigner.SetText(cmb_comptype, ManifestDataHolder.GetString2(116813))
                 End If
 
-                SingletonHolder438.SetText(txt_AddLine1, objComPrefil.AddLine1)
-                SingletonHolder438.SetText(txt_AddLine2, objComPrefil.AddLine2)
-                SingletonHolder438.SetText(txt_City, objComPrefil.CIty)
-                SingletonHolder438.SetText(txt_District, objComPrefil.District)
-                SingletonHolder438.SetText(txt_PinCode, objComPrefil.PinCode)
+                ControlTextWriter.SetText(txt_AddLine1, objComPrefil.AddLine1)
+                ControlTextWriter.SetText(txt_AddLine2, objComPrefil.AddLine2)
+                ControlTextWriter.SetText(txt_City, objComPrefil.CIty)
+                ControlTextWriter.SetText(txt_District, objComPrefil.District)
+                ControlTextWriter.SetText(txt_PinCode, objComPrefil.PinCode)
 
-                SingletonHolder2884.SetText(cmb_country, objComPrefil.Country)
+                ComboTextAssigner.SetText(cmb_country, objComPrefil.Country)
                 ' The registry's state name goes through SelectStateByName instead of being set as
                 ' text, so that both codes and longer names can pick an item.
                 SelectStateByName(objComPrefil.State)
-                SingletonHolder438.SetText(txt_CompanyPAN, objComPrefil.Pan)
+                ControlTextWriter.SetText(txt_CompanyPAN, objComPrefil.Pan)
 
                 ' Both capital amounts are written as formatted text.
-                SingletonHolder438.SetText(txt_authorized, DoubleFormatter.Format(objComPrefil.Authorised_Capital))
-                SingletonHolder438.SetText(txt_paidup, DoubleFormatter.Format(objComPrefil.Paid_up_Capital))
+                ControlTextWriter.SetText(txt_authorized, DoubleFormatter.Format(objComPrefil.Authorised_Capital))
+                ControlTextWriter.SetText(txt_paidup, DoubleFormatter.Format(objComPrefil.Paid_up_Capital))
 
             End If
 
@@ -463,19 +463,19 @@ Partial Public Class Frm_CompanyMas
         ValidateInputs = ManifestKeyHolder.GetInt(100912) <> 0
         Try
 
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_displayname))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_displayname))) = 0 Then
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(116913), ManifestKeyHolder.GetInt(100916), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100920))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100920))
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_displayname)
                 Exit Function
             End If
 
 
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_Name))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_Name))) = 0 Then
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(116964), ManifestKeyHolder.GetInt(100924), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100928))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100928))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_Name)
                 Exit Function
@@ -483,18 +483,18 @@ Partial Public Class Frm_CompanyMas
 
             ' In this check, the tab and focus are set before the message appears, while the other
             ' checks show the message first.
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_Login))) = 0 Then
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100932))
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_Login))) = 0 Then
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100932))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_Login)
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117015), ManifestKeyHolder.GetInt(100936), ManifestDataHolder.GetString2(39993))
                 Exit Function
             End If
 
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_Password))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_Password))) = 0 Then
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117062), ManifestKeyHolder.GetInt(100940), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100944))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100944))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_Password)
 
@@ -506,17 +506,17 @@ Partial Public Class Frm_CompanyMas
             If App.StringComparer.CompareString(TextBoxReader.GetText(txt_Password), TextBoxReader.GetText(txt_Confirm), ManifestKeyHolder.GetInt(100948) <> 0) <> 0 Then
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117105), ManifestKeyHolder.GetInt(100952), Nothing)
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100956))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100956))
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_Confirm)
 
 
                 Exit Function
             End If
 
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_CompanyPAN))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_CompanyPAN))) = 0 Then
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117146), ManifestKeyHolder.GetInt(100960), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100964))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100964))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_CompanyPAN)
                 Exit Function
@@ -534,10 +534,10 @@ Partial Public Class Frm_CompanyMas
                 End If
             End If
 
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(TextBoxReader.GetText(txt_CIN))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_CIN))) = 0 Then
                 Dim a As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117259), ManifestKeyHolder.GetInt(100972), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100976))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100976))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(txt_CIN)
                 Exit Function
@@ -549,7 +549,7 @@ Partial Public Class Frm_CompanyMas
 
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(92164), ManifestKeyHolder.GetInt(100984), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100988))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100988))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(cmb_state)
                 Exit Function
@@ -558,11 +558,11 @@ Partial Public Class Frm_CompanyMas
 
             ' This catches a blank state text, which the placeholder comparison above does not
             ' match.
-            If TextLengthReader.GetLength(SingletonHolder392.Trim(ComboSelection.GetText(cmb_state))) = 0 Then
+            If TextLengthReader.GetLength(TextTrimmer.Trim(ComboSelection.GetText(cmb_state))) = 0 Then
 
                 Dim a As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117292), ManifestKeyHolder.GetInt(100992), ManifestDataHolder.GetString2(39993))
 
-                InstanceHolder094.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100996))
+                TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100996))
 
                 Dim focused As Boolean = ComboValueReader2.Focus(cmb_state)
 
@@ -587,7 +587,7 @@ Partial Public Class Frm_CompanyMas
         Try
             AuthoCapital = App.Converter.ToDouble(TextBoxReader.GetText(txt_PrefNo))
             nominalValue = App.Converter.ToDouble(TextBoxReader.GetText(txt_PrefNominal))
-            SingletonHolder438.SetText(txt_PrefTotal, DoubleBoxer.ToText(AuthoCapital * nominalValue))
+            ControlTextWriter.SetText(txt_PrefTotal, DoubleBoxer.ToText(AuthoCapital * nominalValue))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()

@@ -41,7 +41,7 @@ Partial Public Class Frm_CompanyMas
 
         _accessDatabasePath = ManifestDataHolder.GetString2(108566)
         ' The combo value is set before the refresh calls below.
-        InstanceHolder190.SetComboValue(ComboItemsProvider.GetItems(cmb_comptype), EnumLookup.GetInt(95352), ManifestDataHolder.GetString2(108591))
+        ComboItemReplacer.SetComboValue(ComboItemsProvider.GetItems(cmb_comptype), EnumLookup.GetInt(95352), ManifestDataHolder.GetString2(108591))
         ComboRefresher.RefreshCombo(cmb_comptype, EnumLookup.GetInt(95356))
         ComboRefresher.RefreshCombo(cmb_TypeOfBalanceSheet, EnumLookup.GetInt(95360))
         ComboRefresher.RefreshCombo(cmb_TypeOfIncomeStatement, EnumLookup.GetInt(95364))
@@ -75,7 +75,7 @@ Partial Public Class Frm_CompanyMas
         End If
         ' The worker starts last, after the lists, section visibility and prefilled fields are in
         ' place.
-        SingletonHolder012.RunWorker(BackgroundWorker1)
+        WorkerRunner.RunWorker(BackgroundWorker1)
     End Sub
 
     ''' <summary>

@@ -27,7 +27,7 @@ Partial Public Class Frm_CompanyMas
             Dim holdingFlag, subsidiaryFlag, listedFlag As Integer
             Dim companyCmd As OleDbCommand = CommandFactory.Create()
             databasePath = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(57823), AppPaths2.GetPath(), ManifestDataHolder.GetString2(108691))
-            CommandTypeSetter.Apply(SharedInstance51.CreateCommand(ManifestDataHolder.GetString2(108730), connection), CType(EnumLookup.GetInt(95432), CommandType))
+            CommandTypeSetter.Apply(ConnectionCommandFactory.CreateCommand(ManifestDataHolder.GetString2(108730), connection), CType(EnumLookup.GetInt(95432), CommandType))
             DataAccessHelper.InitialiseConn(AppSettings.Connection, databasePath, AppPaths2.GetPath(), EnumLookup.GetInt(95436))
             Dim newId As Double = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(DataAccessHelper.executeScalarNew(AppSettings.Connection, ManifestDataHolder.GetString2(108730), AppSettings.ConnectionStatus, Nothing))))
             newId += EnumLookup.GetConstant(95440)
@@ -96,7 +96,7 @@ Partial Public Class Frm_CompanyMas
                 Else
                     listedFlag = EnumLookup.GetInt(95548)
                 End If
-                If SharedInstanceType057.IsChecked(che_SubsidiaryAvail) Then
+                If CheckBoxStateReader.IsChecked(che_SubsidiaryAvail) Then
                     subsidiaryAvailFlag = EnumLookup.GetInt(95552)
                 Else
                     subsidiaryAvailFlag = EnumLookup.GetInt(95556)
@@ -188,11 +188,11 @@ Partial Public Class Frm_CompanyMas
                 Dim nominalParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110884), NumberConverter.Format(StringConverter2.AsString(TextBoxReader.Read(txt_PrefNominal))))
                 Dim subsidiaryAvailParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110915), DoubleConverter.ParseInt(subsidiaryAvailFlag))
                 If AppHelpers.StringComparer.CompareString(ComboSelection.GetSelection(cmb_country), ManifestDataHolder.GetString2(93647), EnumLookup.GetInt(95708) <> 0) = 0 Then
-                    Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(cmb_state.ItemData, SingletonHolder1412.GetIndex(cmb_state)))))
+                    Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetIndex(cmb_state)))))
                 Else
                     Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), EnumLookup.GetInt(95712))
                 End If
-                Dim currencyParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93706), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(cmb_country.ItemData, SingletonHolder1412.GetIndex(cmb_country)))))
+                Dim currencyParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93706), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetIndex(cmb_country)))))
                 Dim listedParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110948), DoubleConverter.ParseInt(listedFlag))
                 Dim holdingParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110977), holdingFlag)
                 Dim reservedParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111008), reservedFlag)
@@ -202,7 +202,7 @@ Partial Public Class Frm_CompanyMas
                 Dim balanceSheetParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111148), StringConverter2.AsString(ComboSelection.GetSelection(cmb_TypeOfBalanceSheet)))
                 Dim cashFlowParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111187), StringConverter2.AsString(ComboSelection.GetSelection(cmb_TypeOfCashFlow)))
                 Dim panParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111218), StringConverter2.AsString(TextBoxReader.Read(txt_CompanyPAN)))
-                Dim yearParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111241), ValueUnwrapper.GetObject(ConditionalText.Choose(SharedInstanceType057.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514))))
+                Dim yearParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111241), ValueUnwrapper.GetObject(ConditionalText.Choose(CheckBoxStateReader.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514))))
                 Dim addInfoParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111258), ManifestDataHolder.GetString2(77933))
                 Dim extraParam1 As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111275), ManifestDataHolder.GetString2(12221))
                 Dim extraParam2 As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111304), ManifestDataHolder.GetString2(12221))
@@ -434,7 +434,7 @@ Partial Public Class Frm_CompanyMas
                 Throw
             End Try
         Catch ex As Exception
-            Dim msgResult As MsgBoxResult = MessageBoxHelper.Show(SingletonHolder228.GetMessage(ex), CType(EnumLookup.GetInt(96240), MsgBoxStyle), Nothing)
+            Dim msgResult As MsgBoxResult = MessageBoxHelper.Show(ExceptionMessageReader.GetMessage(ex), CType(EnumLookup.GetInt(96240), MsgBoxStyle), Nothing)
         End Try
         Return returnValue
     End Function

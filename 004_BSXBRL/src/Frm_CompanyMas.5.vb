@@ -83,12 +83,12 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm11PrefferedReturn As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(110884), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(txt_PrefNominal.Text)))
                     Dim Prm12subsidiaryavailable As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(110915), subsidiaryavailable)
                     If AppHelpers.ComboSelection.GetValue(cmb_country) = AppHelpers.ManifestDataHolder.GetString2(93647) Then
-                        Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.SingletonHolder319.GetItem(cmb_state.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_state)))
+                        Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.IndexedItemReader.GetItem(cmb_state.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_state)))
                     Else
                         Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.EnumLookup.GetInt(96672))
                     End If
                     Try
-                        Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.SingletonHolder319.GetItem(cmb_country.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_country)))
+                        Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.IndexedItemReader.GetItem(cmb_country.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_country)))
                     Catch ex As Exception
                         Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), "")
                     End Try
@@ -245,12 +245,12 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm11PrefferedReturn As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(110884), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(txt_PrefNominal.Text)))
                     Dim Prm12subsidiaryavailable As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(110915), subsidiaryavailable)
                     If AppHelpers.ComboSelection.GetValue(cmb_country) = AppHelpers.ManifestDataHolder.GetString2(93647) Then
-                        Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.SingletonHolder319.GetItem(cmb_state.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_state)))
+                        Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.IndexedItemReader.GetItem(cmb_state.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_state)))
                     Else
                         Dim Prm12State As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.EnumLookup.GetInt(96880))
                     End If
                     Try
-                        Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.SingletonHolder319.GetItem(cmb_country.ItemData, AppHelpers.SingletonHolder1412.GetIndex(cmb_country)))
+                        Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.IndexedItemReader.GetItem(cmb_country.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_country)))
                     Catch ex As Exception
                         Dim Prm13Country As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(93706), "")
                     End Try

@@ -7,7 +7,7 @@ Partial Public Class Frm_CstmTaggingWord
     Private Sub OnTaxonomyKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles tgv_Taxonomy.KeyDown
         Dim cells As Object
         Dim indexArgs As Object()
-        If SingletonHolder2642.HasControl(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246396) Then
+        If ControlKeyChecker.HasControl(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246396) Then
             Try
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246400) - 1) {}
@@ -30,7 +30,7 @@ Partial Public Class Frm_CstmTaggingWord
                 RemoveNodeBookmarks(tgv_Taxonomy.CurrentNode)
             End If
             Dim currentNode As AdvancedDataGridView.TreeGridNode
-            If RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246420) Then
+            If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246420) Then
                 currentNode = tgv_Taxonomy.CurrentNode
                 SaveTagForNode(currentNode, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat))
             Else
@@ -46,7 +46,7 @@ Partial Public Class Frm_CstmTaggingWord
             End If
         ElseIf CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246440) Then
             Try
-                Dim isDefaultImage As Boolean = SingletonHolder2373.AreEqual(SingletonHolder4372.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder276.GetDefault())
+                Dim isDefaultImage As Boolean = ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetDefault())
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246444) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246448)) = ManifestKeyHolder.GetInt(246452)
@@ -86,7 +86,7 @@ Partial Public Class Frm_CstmTaggingWord
                             If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(388517))) Then
                                 FormRegistry.NotesControlNewForm = New frm_NotesControlNew()
                                 FormStartPositionSetter.SetStartPosition(FormRegistry.NotesControlNewForm, CType(ManifestKeyHolder.GetInt(246552), FormStartPosition))
-                                InstanceHolder214.SetOption(FormRegistry.NotesControlNewForm, ManifestKeyHolder.GetInt(246556) <> 0)
+                                TopMostSetter.SetOption(FormRegistry.NotesControlNewForm, ManifestKeyHolder.GetInt(246556) <> 0)
                                 Dim pathNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.CurrentNode
                                 Dim notesPath As String = ""
                                 Do
@@ -102,17 +102,17 @@ Partial Public Class Frm_CstmTaggingWord
                                 notesPath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(pathNode.Cells, ManifestKeyHolder.GetInt(246584)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(notesPath), "", ManifestKeyHolder.GetInt(246588) <> 0) <> ManifestKeyHolder.GetInt(246592), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), notesPath), "")))
                                 FormTextSetter.SetText(FormRegistry.NotesControlNewForm, notesPath)
                                 Dim notesNewForm As frm_NotesControlNew = FormRegistry.NotesControlNewForm
-                                Dim editorHtml As String = SessionState.Clean(SingletonHolder3033.GetHtml(HtmlEditor1))
+                                Dim editorHtml As String = SessionState.Clean(EditorHtmlReader.GetHtml(HtmlEditor1))
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246596) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246600)) = ManifestKeyHolder.GetInt(246604)
                                 notesNewForm.SendOption(editorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim newFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlNewForm)
                                 If AppSettings.IsConnected Then
-                                    If RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246608) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246608) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246612)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246616) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246616) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246620)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -124,7 +124,7 @@ Partial Public Class Frm_CstmTaggingWord
                             ElseIf FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(155156))) Then
                                 FormRegistry.NotesControlDevForm = New frm_NotesControlDev()
                                 FormStartPositionSetter.SetStartPosition(FormRegistry.NotesControlDevForm, CType(ManifestKeyHolder.GetInt(246628), FormStartPosition))
-                                InstanceHolder214.SetOption(FormRegistry.NotesControlDevForm, ManifestKeyHolder.GetInt(246632) <> 0)
+                                TopMostSetter.SetOption(FormRegistry.NotesControlDevForm, ManifestKeyHolder.GetInt(246632) <> 0)
                                 Dim devNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.CurrentNode
                                 Dim devPath As String = ""
                                 Do
@@ -140,7 +140,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 devPath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(devNode.Cells, ManifestKeyHolder.GetInt(246660)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(devPath), "", ManifestKeyHolder.GetInt(246664) <> 0) <> ManifestKeyHolder.GetInt(246668), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), devPath), "")))
                                 FormTextSetter.SetText(FormRegistry.NotesControlDevForm, devPath)
                                 Dim notesDevForm As frm_NotesControlDev = FormRegistry.NotesControlDevForm
-                                Dim devEditorHtml As String = SessionState.Clean(SingletonHolder3033.GetHtml(HtmlEditor1))
+                                Dim devEditorHtml As String = SessionState.Clean(EditorHtmlReader.GetHtml(HtmlEditor1))
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246672) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246676)) = ManifestKeyHolder.GetInt(246680)
@@ -152,7 +152,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     ApplicationExiter.Process()
                                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ClipboardReader.GetText())), "", ManifestKeyHolder.GetInt(246688) <> 0) <> 0 Then
                                         HtmlEditorClearer.SetHtml(HtmlEditor1, "")
-                                        SingletonHolder3772.Paste(HtmlEditor1)
+                                        EditorActionRunner.Paste(HtmlEditor1)
                                         ErrorNotifier.Notify(ManifestDataHolder.GetString2(386391))
                                         cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(246692) - 1) {}
@@ -173,10 +173,10 @@ Partial Public Class Frm_CstmTaggingWord
                                     Else
                                         Return
                                     End If
-                                    If RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246732) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246732) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246736)), noteHtml)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246740) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246740) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246744)), noteHtml)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -187,7 +187,7 @@ Partial Public Class Frm_CstmTaggingWord
                             Else
                                 FormRegistry.NotesControlForm = New frm_NotesControl()
                                 FormStartPositionSetter.SetStartPosition(FormRegistry.NotesControlForm, CType(ManifestKeyHolder.GetInt(246752), FormStartPosition))
-                                InstanceHolder214.SetOption(FormRegistry.NotesControlForm, ManifestKeyHolder.GetInt(246756) <> 0)
+                                TopMostSetter.SetOption(FormRegistry.NotesControlForm, ManifestKeyHolder.GetInt(246756) <> 0)
                                 Dim noteNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.CurrentNode
                                 Dim notePath As String = ""
                                 Do
@@ -203,17 +203,17 @@ Partial Public Class Frm_CstmTaggingWord
                                 notePath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(noteNode.Cells, ManifestKeyHolder.GetInt(246784)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(notePath), "", ManifestKeyHolder.GetInt(246788) <> 0) <> ManifestKeyHolder.GetInt(246792), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), notePath), "")))
                                 FormTextSetter.SetText(FormRegistry.NotesControlForm, notePath)
                                 Dim notesForm As frm_NotesControl = FormRegistry.NotesControlForm
-                                Dim noteEditorHtml As String = SessionState.Clean(SingletonHolder3033.GetHtml(HtmlEditor1))
+                                Dim noteEditorHtml As String = SessionState.Clean(EditorHtmlReader.GetHtml(HtmlEditor1))
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246796) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246800)) = ManifestKeyHolder.GetInt(246804)
                                 notesForm.SendOption(noteEditorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim noteFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlForm)
                                 If AppSettings.IsConnected Then
-                                    If RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246808) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246808) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246812)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246816) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246816) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246820)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -238,7 +238,7 @@ Partial Public Class Frm_CstmTaggingWord
                 SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388555), ExceptionFormatter.FormatMessage(ex)))
                 ErrorHandler.Recover()
             End Try
-        ElseIf SingletonHolder2642.HasControl(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246840) Then
+        ElseIf ControlKeyChecker.HasControl(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246840) Then
             If tgv_Taxonomy.CurrentNode IsNot Nothing Then
                 ExpandAllNodes(tgv_Taxonomy.CurrentNode)
             End If
@@ -265,7 +265,7 @@ Partial Public Class Frm_CstmTaggingWord
             indexArgs(ManifestKeyHolder.GetInt(246860)) = ManifestKeyHolder.GetInt(246864)
             strSQLStmt(ManifestKeyHolder.GetInt(246852)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
             strSQLStmt(ManifestKeyHolder.GetInt(246868)) = ManifestDataHolder.GetString2(387351)
-            strSQLStmt(ManifestKeyHolder.GetInt(246872)) = App.KeyConverter.ToKey(SingletonHolder319.Resolve(cmb_Name.ItemData1, SingletonHolder1412.GetText(cmb_Name)))
+            strSQLStmt(ManifestKeyHolder.GetInt(246872)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetText(cmb_Name)))
             strSQLStmt(ManifestKeyHolder.GetInt(246876)) = ManifestDataHolder.GetString2(21329)
             strSQLStmt(ManifestKeyHolder.GetInt(246880)) = DoubleFormatter.Format(tagType)
             CommandTextSetter.SetText(textCmd, ArrayJoiner.JoinValues(strSQLStmt))
@@ -291,11 +291,11 @@ Partial Public Class Frm_CstmTaggingWord
         If tgv_Taxonomy.CurrentNode Is Nothing Then
             Return
         End If
-        If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetImage()) Then
-            Dim dgv As DataGridView.HitTestInfo = SingletonHolder0994.HitTest(tgv_Taxonomy, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
-            If SingletonHolder2603.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(246912) Then
-                Dim rowView As DataRowView = CType(SingletonHolder1392.GetItem(GridRowGetter.GetRow(tgv_Taxonomy.Rows, SingletonHolder2603.GetRowIndex(dgv))), DataRowView)
-                Dim dobjDragdropEffect As DragDropEffects = SingletonHolder0412.DoDragDrop(tgv_Taxonomy, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(58819), StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellAccessor.GetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246916)))))), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(59025)), ManifestDataHolder.GetString2(58819)), CType(ManifestKeyHolder.GetInt(246920), DragDropEffects))
+        If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetImage()) Then
+            Dim dgv As DataGridView.HitTestInfo = GridHitTester.HitTest(tgv_Taxonomy, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
+            If CurrentRowIndexReader.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(246912) Then
+                Dim rowView As DataRowView = CType(BoundItemReader.GetItem(GridRowGetter.GetRow(tgv_Taxonomy.Rows, CurrentRowIndexReader.GetRowIndex(dgv))), DataRowView)
+                Dim dobjDragdropEffect As DragDropEffects = DragDropStarter.DoDragDrop(tgv_Taxonomy, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(58819), StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellAccessor.GetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246916)))))), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(59025)), ManifestDataHolder.GetString2(58819)), CType(ManifestKeyHolder.GetInt(246920), DragDropEffects))
             End If
         End If
     End Sub
@@ -309,7 +309,7 @@ Partial Public Class Frm_CstmTaggingWord
         indexArgs(ManifestKeyHolder.GetInt(246940)) = ManifestKeyHolder.GetInt(246944)
         strSQLStmt(ManifestKeyHolder.GetInt(246932)) = SessionState.Format(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
         strSQLStmt(ManifestKeyHolder.GetInt(246948)) = ManifestDataHolder.GetString2(387351)
-        strSQLStmt(ManifestKeyHolder.GetInt(246952)) = App.KeyConverter.ToKey(SingletonHolder319.Resolve(cmb_Name.ItemData1, SingletonHolder1412.GetText(cmb_Name)))
+        strSQLStmt(ManifestKeyHolder.GetInt(246952)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetText(cmb_Name)))
         strSQLStmt(ManifestKeyHolder.GetInt(246956)) = ManifestDataHolder.GetString2(12688)
         If RowSelector2.Select(objDatatable, ArrayJoiner.JoinValues(strSQLStmt)).Length > ManifestKeyHolder.GetInt(246960) Then
             HasExistingNote = ManifestKeyHolder.GetInt(246964) <> 0
@@ -322,9 +322,9 @@ Partial Public Class Frm_CstmTaggingWord
         For Each child As AdvancedDataGridView.TreeGridNode In e.Node.Nodes
             Try
                 If HasExistingNote(child) And child.HasChildren Then
-                    SingletonHolder170.SetImage(SharedInstanceType242.GetNodeChildren(child), ColorPalette.GetImage())
+                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetNodeChildren(child), ColorPalette.GetImage())
                 Else
-                    SingletonHolder170.SetImage(SharedInstanceType242.GetNodeChildren(child), ColorProvider.GetImage())
+                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetNodeChildren(child), ColorProvider.GetImage())
                 End If
             Catch ex As Exception
                 ErrorLogger.LogException(ex)
@@ -339,7 +339,7 @@ Partial Public Class Frm_CstmTaggingWord
             VisibilitySetter.SetVisible(ControlParentAccessor.GetParent(HtmlEditor1), ManifestKeyHolder.GetInt(246976) <> 0)
             VisibilitySetter.SetVisible(ContainerAccessor.GetContainer(HtmlEditor1), ManifestKeyHolder.GetInt(246980) <> 0)
             HtmlEditorClearer.SetHtml(HtmlEditor1, "")
-            If RowIndexer.GetIndex(SingletonHolder286.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246984) Then
+            If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246984) Then
                 HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246988))))))
             Else
                 HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246992))))))
@@ -355,40 +355,40 @@ Partial Public Class Frm_CstmTaggingWord
             Return
         End If
         If RangeEquality.Compare(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(246996))), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.Nodes(ManifestKeyHolder.GetInt(247000)).Cells, ManifestKeyHolder.GetInt(247004))), ManifestKeyHolder.GetInt(247008) <> 0) Then
-            If SingletonHolder2373.AreEqual(SingletonHolder4332.GetValue(SharedInstanceType242.GetNodeChildren(tgv_Financial.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
-                SingletonHolder0222.Run()
+            If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Financial.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+                AlertBeeper.Run()
                 Return
             End If
-            Dim dgv As DataGridView.HitTestInfo = SingletonHolder0994.HitTest(tgv_Financial, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
-            If SingletonHolder2603.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(247012) Then
-                Dim rowView As DataRowView = CType(SingletonHolder1392.GetItem(GridRowGetter.GetRow(tgv_Financial.Rows, SingletonHolder2603.GetRowIndex(dgv))), DataRowView)
-                Dim dobjDragdropEffect As DragDropEffects = SingletonHolder0412.DoDragDrop(tgv_Financial, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(58819), StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(247016)))))), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(59025)), ManifestDataHolder.GetString2(58819)), CType(ManifestKeyHolder.GetInt(247020), DragDropEffects))
+            Dim dgv As DataGridView.HitTestInfo = GridHitTester.HitTest(tgv_Financial, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
+            If CurrentRowIndexReader.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(247012) Then
+                Dim rowView As DataRowView = CType(BoundItemReader.GetItem(GridRowGetter.GetRow(tgv_Financial.Rows, CurrentRowIndexReader.GetRowIndex(dgv))), DataRowView)
+                Dim dobjDragdropEffect As DragDropEffects = DragDropStarter.DoDragDrop(tgv_Financial, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(58819), StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(247016)))))), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(59025)), ManifestDataHolder.GetString2(58819)), CType(ManifestKeyHolder.GetInt(247020), DragDropEffects))
             End If
         End If
     End Sub
 
     Private Sub ToggleSplitter(ByVal sender As Object, ByVal e As EventArgs) Handles Button4.Click
         Dim buttonLocation As Point
-        If Not SingletonHolder101.GetValue(SplitContainer4) Then
+        If Not PanelCollapsedReader.GetValue(SplitContainer4) Then
             PanelCollapser.SetCollapsed(SplitContainer4, ManifestKeyHolder.GetInt(247024) <> 0)
             Dim collapsedX As Integer = ManifestKeyHolder.GetInt(247028)
-            buttonLocation = SingletonHolder2864.GetLocation(Button4)
+            buttonLocation = ControlLocationReader.GetLocation(Button4)
             LocationSetter.SetLocation(Button4, New Point(collapsedX, YCoordinateReader.GetY(buttonLocation)))
             ButtonTextSetter.SetText(Button4, ManifestDataHolder.GetString2(385309))
         Else
             PanelCollapser.SetCollapsed(SplitContainer4, ManifestKeyHolder.GetInt(247032) <> 0)
-            buttonLocation = SingletonHolder2864.GetLocation(SplitContainer4)
-            Dim expandedX As Integer = XCoordinateReader.GetX(buttonLocation) + SingletonHolder0812.GetWidth(SplitContainer4)
-            buttonLocation = SingletonHolder2864.GetLocation(Button4)
+            buttonLocation = ControlLocationReader.GetLocation(SplitContainer4)
+            Dim expandedX As Integer = XCoordinateReader.GetX(buttonLocation) + SplitterLayoutReader.GetWidth(SplitContainer4)
+            buttonLocation = ControlLocationReader.GetLocation(Button4)
             LocationSetter.SetLocation(Button4, New Point(expandedX, YCoordinateReader.GetY(buttonLocation)))
             ButtonTextSetter.SetText(Button4, ManifestDataHolder.GetString2(385361))
         End If
     End Sub
 
     Private Sub PositionExpandLeftButton(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles SplitContainer4.SplitterMoved
-        Dim buttonLocation As Point = SingletonHolder2864.GetLocation(SplitContainer4)
-        Dim buttonX As Integer = XCoordinateReader.GetX(buttonLocation) + SingletonHolder0812.GetWidth(SplitContainer4)
-        buttonLocation = SingletonHolder2864.GetLocation(Button4)
+        Dim buttonLocation As Point = ControlLocationReader.GetLocation(SplitContainer4)
+        Dim buttonX As Integer = XCoordinateReader.GetX(buttonLocation) + SplitterLayoutReader.GetWidth(SplitContainer4)
+        buttonLocation = ControlLocationReader.GetLocation(Button4)
         LocationSetter.SetLocation(Button4, New Point(buttonX, YCoordinateReader.GetY(buttonLocation)))
     End Sub
 End Class

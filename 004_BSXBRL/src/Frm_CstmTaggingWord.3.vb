@@ -76,7 +76,7 @@ Partial Public Class Frm_CstmTaggingWord
                 Try
                     ' A load failure is reported and the method returns, so the layout and the
                     ' button text stay as they are.
-                    Dim loaded As Boolean = SharedInstance42.LoadDocument(WordEditor, _currentPath)
+                    Dim loaded As Boolean = EditorDocumentLoader.LoadDocument(WordEditor, _currentPath)
                     _document = WordEditor.Document
                     ResetState()
                 Catch ex As Exception
@@ -132,14 +132,14 @@ Partial Public Class Frm_CstmTaggingWord
                                         Dim ctnt As String = ""
                                         ' Copies the bookmarked range to the clipboard, which is
                                         ' checked below.
-                                        InstanceHolder127.CopyRange(_document, _document.Bookmarks(i))
+                                        BookmarkRangeCopier.CopyRange(_document, _document.Bookmarks(i))
 
                                         If CStr(SessionState.Clean(ClipboardReader.GetText())) <> "" Then
 
                                             ' The editor is emptied first so that reading it back
                                             ' does not pick up content from an earlier bookmark.
                                             HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                                            SingletonHolder3772.Activate(HtmlEditor1)
+                                            EditorActionRunner.Activate(HtmlEditor1)
                                             ErrorNotifier.Send(ManifestDataHolder.GetString2(386391))
 
                                             If StringMatcher.Contains(TextNormalizer.Normalize(CStr(caStudentNode.Tag(ManifestKeyHolder.GetInt(239172)))),
@@ -308,7 +308,7 @@ Partial Public Class Frm_CstmTaggingWord
             Dim cellIndex As Integer = ManifestKeyHolder.GetInt(239400)
             ' The current column decides which cell will receive the content. That cell is checked
             ' for a value below.
-            If RowIndexer.GetIndex(SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239404) Then
+            If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239404) Then
                 cellIndex = ManifestKeyHolder.GetInt(239408)
             Else
                 cellIndex = ManifestKeyHolder.GetInt(239412)
@@ -332,13 +332,13 @@ Partial Public Class Frm_CstmTaggingWord
     ''' </summary>
     Private Sub ApplyTaxonomyEdit()
         ' One selection in cmb_Name blocks the edit with a message.
-        If SingletonHolder1412.GetSelectedIndex(cmb_Name) = ManifestKeyHolder.GetInt(239436) Then
+        If ComboSelectedIndexReader.GetSelectedIndex(cmb_Name) = ManifestKeyHolder.GetInt(239436) Then
             Dim dr As DialogResult = MessageBoxPresenter.Show(ManifestDataHolder.GetString2(387106), ManifestDataHolder.GetString2(75272),
                                                               ManifestKeyHolder.GetInt(239440), ManifestKeyHolder.GetInt(239444))
             Exit Sub
         End If
 
-        Dim nodeMatches As Boolean = SingletonHolder2373.Compare(SingletonHolder4372.Convert(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder276.GetValue())
+        Dim nodeMatches As Boolean = ObjectEqualityChecker.Compare(StyleBackColorReader.Convert(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue())
         Dim hasRows As Boolean = HasMatchingRows(CInt(Val(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239456)))))
 
         ' And binds tighter than Or, so this reads as nodeMatches Or (hasRows And kind test). The
@@ -354,22 +354,22 @@ Partial Public Class Frm_CstmTaggingWord
                     RemoveNodeBookmarks(tgv_Taxonomy.CurrentNode)
                     ' The bookmark name is the prefix that OnApplyClick looks for, followed by the
                     ' node's tag value.
-                    Dim tagBookmark As Bookmark = _document.Bookmarks.Create(SingletonHolder2493.GetRange(_document),
+                    Dim tagBookmark As Bookmark = _document.Bookmarks.Create(DocumentSelectionReader.GetRange(_document),
                                                                              ManifestDataHolder.GetString2(75992) & CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239484))))
                     Dim content As String = ""
-                    SharedInstanceType055.Copy(WordEditor)
+                    EditorCommandInvoker.Copy(WordEditor)
                     MessageDisplay.Wait(ManifestKeyHolder.GetInt(239488))
                     ApplicationExiter.Run()
 
                     If CStr(SessionState.Clean(ClipboardReader.GetText())) <> "" Then
                         HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                        SingletonHolder3772.Activate(HtmlEditor1)
+                        EditorActionRunner.Activate(HtmlEditor1)
                         ErrorNotifier.Send(ManifestDataHolder.GetString2(386391))
 
                         If StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239504)))),
                                                   TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129509))) Then
                             content = CStr(NumberConverter.Format(CStr(SessionState.Clean(HtmlSourceReader.ReadSource(HtmlEditor1)))))
-                            SingletonHolder209.SetSource(HtmlEditor1, content)
+                            EditorHtmlSetter.SetSource(HtmlEditor1, content)
                         Else
                             content = CStr(SessionState.Clean(HtmlTextReader.ReadText(HtmlEditor1)))
                         End If
@@ -381,7 +381,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                     ' The current column decides whether the content is recorded as the current or
                     ' the original value. The two branches differ only in that choice.
-                    If RowIndexer.GetIndex(SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239508) Then
+                    If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239508) Then
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239512)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239524)) = _documentId & ManifestDataHolder.GetString2(59025) & tagBookmark.Name
                         WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Current),
@@ -401,16 +401,16 @@ Partial Public Class Frm_CstmTaggingWord
                 ' The spreadsheet tag key is the document id, a separator, the current cell's
                 ' index plus a fixed offset, another separator and the current column's text.
                 Dim tagKey As String = _documentId & ManifestDataHolder.GetString2(59025) &
-                    (SingletonHolder4112.GetIndex(SingletonHolder3972.GetCell(SpreadsheetView)) + ManifestKeyHolder.GetInt(239584)) &
-                    ManifestDataHolder.GetString2(285665) & SingletonHolder155.GetText(SingletonHolder371.GetColumn(SpreadsheetView))
+                    (SheetIndexReader.GetIndex(SpreadsheetPartReader.GetCell(SpreadsheetView)) + ManifestKeyHolder.GetInt(239584)) &
+                    ManifestDataHolder.GetString2(285665) & RangeReferenceFormatter.GetText(SpreadsheetCursorReader.GetColumn(SpreadsheetView))
                 Dim content As String = ""
-                InstanceHolder019.Copy(SingletonHolder263.GetSelection(SpreadsheetView))
+                SelectionCopier.Copy(ViewSelectionReader.GetSelection(SpreadsheetView))
                 MessageDisplay.Wait(ManifestKeyHolder.GetInt(239596))
                 ApplicationExiter.Run()
 
                 If CStr(SessionState.Clean(ClipboardReader.GetText())) <> "" Then
                     HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                    SingletonHolder3772.Activate(HtmlEditor1)
+                    EditorActionRunner.Activate(HtmlEditor1)
                     ErrorNotifier.Send(ManifestDataHolder.GetString2(386391))
 
                     If StringMatcher.Contains(TextNormalizer.Normalize(CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239612)))),
@@ -420,7 +420,7 @@ Partial Public Class Frm_CstmTaggingWord
                         content = CStr(SessionState.Clean(HtmlSourceReader.ReadSource(HtmlEditor1)))
                     End If
 
-                    If RowIndexer.GetIndex(SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239616) Then
+                    If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239616) Then
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239620)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239632)) = tagKey
                         WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Current), tagKey)

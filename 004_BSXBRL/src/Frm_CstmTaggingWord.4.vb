@@ -25,7 +25,7 @@ Partial Public Class Frm_CstmTaggingWord
             CellArgs(App.ManifestKeyHolder.GetInt(239696)) = App.ManifestKeyHolder.GetInt(239700)
             Query(App.ManifestKeyHolder.GetInt(239688)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
             Query(App.ManifestKeyHolder.GetInt(239704)) = App.ManifestDataHolder.GetString2(387351)
-            Query(App.ManifestKeyHolder.GetInt(239708)) = App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(cmb_Name.ItemData1, App.SingletonHolder1412.GetListIndex(cmb_Name)))
+            Query(App.ManifestKeyHolder.GetInt(239708)) = App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name)))
             Query(App.ManifestKeyHolder.GetInt(239712)) = App.ManifestDataHolder.GetString2(37681)
             Query(App.ManifestKeyHolder.GetInt(239716)) = App.DoubleFormatter.Format(tagValue)
             App.CommandTextSetter.SetText(DBCmd, App.ArrayJoiner.JoinValues(Query))
@@ -40,7 +40,7 @@ Partial Public Class Frm_CstmTaggingWord
             CellArgs(App.ManifestKeyHolder.GetInt(239756)) = App.ManifestKeyHolder.GetInt(239760)
             Query(App.ManifestKeyHolder.GetInt(239748)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
             Query(App.ManifestKeyHolder.GetInt(239764)) = App.ManifestDataHolder.GetString2(387351)
-            Query(App.ManifestKeyHolder.GetInt(239768)) = App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(cmb_Name.ItemData1, App.SingletonHolder1412.GetListIndex(cmb_Name)))
+            Query(App.ManifestKeyHolder.GetInt(239768)) = App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name)))
             Query(App.ManifestKeyHolder.GetInt(239772)) = App.ManifestDataHolder.GetString2(37681)
             Query(App.ManifestKeyHolder.GetInt(239776)) = App.DoubleFormatter.Format(tagValue)
             App.CommandTextSetter.SetText(DBCmd, App.ArrayJoiner.JoinValues(Query))
@@ -54,7 +54,7 @@ Partial Public Class Frm_CstmTaggingWord
             CellArgs = New Object(App.ManifestKeyHolder.GetInt(239800) - 1) {}
             CellArgs(App.ManifestKeyHolder.GetInt(239804)) = App.ManifestKeyHolder.GetInt(239808)
             App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37901), App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(28440), App.KeyConverter.ToKey(App.SingletonHolder319.GetItem(cmb_Name.ItemData1, App.SingletonHolder1412.GetListIndex(cmb_Name))))
+            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(28440), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name))))
             App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37926), contextRef)
             App.ParameterSetter.SetValue(App.ParameterFactory.AddTyped(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(239812), OleDbType)), tagValue)
             App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(387761), _searchText)
@@ -128,7 +128,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                 detachObj = App.TreeNodeFactory.Create()
                 App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
-                App.SingletonHolder277.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
+                App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
                 App.NodeStyler.ApplyStyle(nd_n, App.ListFactory.CreateStyle())
 
@@ -150,7 +150,7 @@ Partial Public Class Frm_CstmTaggingWord
                     App.RowValueWriter.SetRowValue(drRow, App.ManifestDataHolder.GetString2(218176), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(Args(App.ManifestKeyHolder.GetInt(239904)))))
                 End If
 
-                App.SingletonHolder0772.SetName(detachObj, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))))
+                App.NodeNameSetter.SetName(detachObj, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))))
 
                 Try
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nd_n.Cells, App.ManifestKeyHolder.GetInt(239908)), App.NodeKeyProvider.GetText(detachObj))
@@ -222,7 +222,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                 detachObj = App.TreeNodeFactory.Create()
                 App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
-                App.SingletonHolder277.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
+                App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
                 App.NodeStyler.ApplyStyle(nd_n, App.ListFactory.CreateStyle())
 
@@ -244,7 +244,7 @@ Partial Public Class Frm_CstmTaggingWord
                     App.RowValueWriter.SetRowValue(drRow, App.ManifestDataHolder.GetString2(218176), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(Args(App.ManifestKeyHolder.GetInt(240008)))))
                 End If
 
-                App.SingletonHolder0772.SetName(detachObj, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))))
+                App.NodeNameSetter.SetName(detachObj, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))))
 
                 Try
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nd_n.Cells, App.ManifestKeyHolder.GetInt(240012)), App.NodeKeyProvider.GetText(detachObj))
@@ -440,7 +440,7 @@ Partial Public Class Frm_CstmTaggingWord
                     Loop
 
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nd_node), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nd_node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         App.ListIndexer.Add(_nodeList, nd_node)
                     End If

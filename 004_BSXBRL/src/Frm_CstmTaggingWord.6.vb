@@ -58,7 +58,7 @@ Partial Public Class Frm_CstmTaggingWord
                     Dim childRows As DataRow() = AppHelpers.RowSelector.SelectRows(elementTable, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.RowFieldReader.GetColumnValue(linkRow, AppHelpers.ManifestDataHolder.GetString2(26016)))), AppHelpers.ManifestDataHolder.GetString2(128608))
                     For z As Integer = AppHelpers.EnumLookup.GetInt(241572) To childRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(241576)
                         Dim childRow As DataRow = childRows(z)
-                        AppHelpers.ListIndexer.zrl(_tagList, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                        AppHelpers.ListIndexer.Add(_tagList, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                     Next
                     ' Each collected entry is consumed as an Integer id.
                     For Each childId As Integer In _tagList
@@ -73,7 +73,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' therefore run several times for one parent, including when an earlier
                     ' link row supplied the children.
                     If parentNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(parentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If
@@ -183,7 +183,7 @@ Partial Public Class Frm_CstmTaggingWord
                         copyBack(AppHelpers.EnumLookup.GetInt(241768)) = AppHelpers.EnumLookup.GetInt(241772) <> 0
                         AppHelpers.MemberInvoker.CallMember(cellsObj, Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(241776) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(241780)) Then
-                            fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(241784))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(241784))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         ' The next two calls copy element-row columns into the node and write
@@ -270,7 +270,7 @@ Partial Public Class Frm_CstmTaggingWord
                         copyBack(AppHelpers.EnumLookup.GetInt(242004)) = AppHelpers.EnumLookup.GetInt(242008) <> 0
                         AppHelpers.MemberInvoker.CallMember(cellsObj, Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(242012) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(242016)) Then
-                            fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(242020))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(242020))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
@@ -338,7 +338,7 @@ Partial Public Class Frm_CstmTaggingWord
                         ' The appended text holds the element key, a separator, the name
                         ' column, another separator, a cell of the parent node and a
                         ' terminator, in that order.
-                        AppHelpers.SingletonHolder2572.Append(_pathBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(242156)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                        AppHelpers.TextAppender.Append(_pathBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(242156)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                     End If
 
                     ' For rows whose flag is set, these lookups are skipped, and the cells
@@ -353,19 +353,19 @@ Partial Public Class Frm_CstmTaggingWord
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242164) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242168)) = AppHelpers.EnumLookup.GetInt(242172)
-                            If AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.xrp(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(242176) Then
+                            If AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(242176) Then
                                 costTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 costColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242180) - 1) {}
                                 cellArgs(AppHelpers.EnumLookup.GetInt(242184)) = AppHelpers.EnumLookup.GetInt(242188)
-                                Dim costRow As DataRow = AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.xrp(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(242192))
+                                Dim costRow As DataRow = AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(242192))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242196)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(costRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 Dim setArgs(AppHelpers.EnumLookup.GetInt(242200) - 1) As Object
                                 setArgs(AppHelpers.EnumLookup.GetInt(242204)) = AppHelpers.EnumLookup.GetInt(242208)
                                 setArgs(AppHelpers.EnumLookup.GetInt(242212)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(costRow, AppHelpers.ManifestDataHolder.GetString2(218258)))))
-                                AppHelpers.ActionRunner.vmh(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242216) <> 0, AppHelpers.EnumLookup.GetInt(242220) <> 0)
+                                AppHelpers.ActionRunner.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242216) <> 0, AppHelpers.EnumLookup.GetInt(242220) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -378,19 +378,19 @@ Partial Public Class Frm_CstmTaggingWord
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242228) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242232)) = AppHelpers.EnumLookup.GetInt(242236)
-                            If AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.xrp(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(242240) Then
+                            If AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(242240) Then
                                 liqTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 liqColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242244) - 1) {}
                                 cellArgs(AppHelpers.EnumLookup.GetInt(242248)) = AppHelpers.EnumLookup.GetInt(242252)
-                                Dim liqRow As DataRow = AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.xrp(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(242256))
+                                Dim liqRow As DataRow = AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(242256))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242260)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(liqRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 Dim setArgs(AppHelpers.EnumLookup.GetInt(242264) - 1) As Object
                                 setArgs(AppHelpers.EnumLookup.GetInt(242268)) = AppHelpers.EnumLookup.GetInt(242272)
                                 setArgs(AppHelpers.EnumLookup.GetInt(242276)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(liqRow, AppHelpers.ManifestDataHolder.GetString2(218258)))))
-                                AppHelpers.ActionRunner.vmh(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242280) <> 0, AppHelpers.EnumLookup.GetInt(242284) <> 0)
+                                AppHelpers.ActionRunner.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242280) <> 0, AppHelpers.EnumLookup.GetInt(242284) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -427,7 +427,7 @@ Partial Public Class Frm_CstmTaggingWord
                     Dim tagRow As DataRow = tagRows(tagRows.Count - 1)
                     ' The cell text combines serialPrefix, a fixed string and the element name
                     ' column.
-                    AppHelpers.CellSetter.zip(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242360)), AppHelpers.StringJoiner2.Join(AppHelpers.FilterBuilder.BuildFilter(serialPrefix, AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))))
+                    AppHelpers.CellSetter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242360)), AppHelpers.StringJoiner2.Join(AppHelpers.FilterBuilder.BuildFilter(serialPrefix, AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))))
                     ' The table is saved for each node before recursing. The rows of
                     ' completed nodes are persisted even if a deeper level later fails.
                     AppHelpers.TableRefresher.SaveTable(_taggingTable)
@@ -438,7 +438,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The children check must follow the recursive call, because only that
                     ' call adds this node's children.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(newNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     ElseIf removeIfEmpty Then
                         parentNode.Nodes.Remove(newNode)
                         If indexKey IsNot Nothing Then _indexByPath.Remove(indexKey)
@@ -487,7 +487,7 @@ Partial Public Class Frm_CstmTaggingWord
                 Dim childRows As DataRow() = AppHelpers.RowSelector.SelectRows(elementTable, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.RowFieldReader.GetColumnValue(linkRow, AppHelpers.ManifestDataHolder.GetString2(26016)))), AppHelpers.ManifestDataHolder.GetString2(128608))
                 For yy As Integer = AppHelpers.EnumLookup.GetInt(242468) To childRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(242472)
                     Dim childRow As DataRow = childRows(yy)
-                    AppHelpers.ListIndexer.zrl(_tagList, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                    AppHelpers.ListIndexer.Add(_tagList, AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                 Next
                 ' The same parentSerial is passed to every PopulateNodes call, since no
                 ' tagging row is added at this level.
@@ -498,7 +498,7 @@ Partial Public Class Frm_CstmTaggingWord
                     PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(242488), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(242492)))), extraInfo)
                 Next
                 If parentNode.HasChildren Then
-                    AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(parentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         End If

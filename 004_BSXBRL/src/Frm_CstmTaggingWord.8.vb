@@ -161,7 +161,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 ' The copied-back value is converted to String before it is
                                 ' stored, because COLNAME1 is a String and the late-bound
                                 ' argument is an Object.
-                                COLNAME1 = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(245140))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                COLNAME1 = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(245140))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             lateTarget = NodeAccessor.GetCells(TargetCell)
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245144) - 1) {}
@@ -240,7 +240,7 @@ Partial Public Class Frm_CstmTaggingWord
                             lateCopyBack(ManifestKeyHolder.GetInt(245360)) = ManifestKeyHolder.GetInt(245364) <> 0
                             MemberInvoker.CallMember(lateTarget, Nothing, ManifestDataHolder.GetString2(218048), lateArgs, Nothing, Nothing, lateCopyBack, ManifestKeyHolder.GetInt(245368) <> 0)
                             If lateCopyBack(ManifestKeyHolder.GetInt(245372)) Then
-                                COLNAME1 = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(245376))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                COLNAME1 = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(245376))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             lateTarget = NodeAccessor.GetCells(TargetCell)
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245380) - 1) {}
@@ -294,7 +294,7 @@ Partial Public Class Frm_CstmTaggingWord
                         Else
                             ' TargetCell.Parent is never empty here, because TargetCell was
                             ' just added under node.
-                            SingletonHolder2572.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), elename1), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(TargetCell.Parent.Cells, ManifestKeyHolder.GetInt(245512)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), elename1), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(TargetCell.Parent.Cells, ManifestKeyHolder.GetInt(245512)))), ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                         ErrorLogger.LogException(ex)
@@ -302,7 +302,7 @@ Partial Public Class Frm_CstmTaggingWord
                     End Try
                     ' Saved values are applied only when a configuration is chosen in
                     ' cmb_Name, and its selected index is part of every lookup below.
-                    If SingletonHolder1412.GetSelectedIndex(cmb_Name) <> ManifestKeyHolder.GetInt(245516) Then
+                    If ComboSelectedIndexReader.GetSelectedIndex(cmb_Name) <> ManifestKeyHolder.GetInt(245516) Then
                         ' Both conditions are compared as integers, so a change to
                         ' multiSetFlg's constants changes which rows get saved values.
                         If If(multiSetFlg, 1, 0) = ManifestKeyHolder.GetInt(245520) And If(StringContains.Check(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(27604)))), ManifestDataHolder.GetString2(297260)), 1, 0) = ManifestKeyHolder.GetInt(245524) Then
@@ -321,7 +321,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 lateArgs(ManifestKeyHolder.GetInt(245548)) = ManifestKeyHolder.GetInt(245552)
                                 filterParts(ManifestKeyHolder.GetInt(245540)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                 filterParts(ManifestKeyHolder.GetInt(245556)) = ManifestDataHolder.GetString2(387351)
-                                filterParts(ManifestKeyHolder.GetInt(245560)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                filterParts(ManifestKeyHolder.GetInt(245560)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(245564)) = ManifestDataHolder.GetString2(218233)
                                 filterParts(ManifestKeyHolder.GetInt(245568)) = AppSettings.DefaultDateFormat
                                 ' The saved row is looked up twice: once to count matches and
@@ -334,7 +334,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     lateArgs(ManifestKeyHolder.GetInt(245592)) = ManifestKeyHolder.GetInt(245596)
                                     filterParts(ManifestKeyHolder.GetInt(245584)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                     filterParts(ManifestKeyHolder.GetInt(245600)) = ManifestDataHolder.GetString2(387351)
-                                    filterParts(ManifestKeyHolder.GetInt(245604)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                    filterParts(ManifestKeyHolder.GetInt(245604)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245608)) = ManifestDataHolder.GetString2(218233)
                                     filterParts(ManifestKeyHolder.GetInt(245612)) = AppSettings.DefaultDateFormat
                                     Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245616))
@@ -366,7 +366,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 lateArgs(ManifestKeyHolder.GetInt(245668)) = ManifestKeyHolder.GetInt(245672)
                                 filterParts(ManifestKeyHolder.GetInt(245660)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                 filterParts(ManifestKeyHolder.GetInt(245676)) = ManifestDataHolder.GetString2(387351)
-                                filterParts(ManifestKeyHolder.GetInt(245680)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                filterParts(ManifestKeyHolder.GetInt(245680)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(245684)) = ManifestDataHolder.GetString2(218233)
                                 ' Only this part of the filter differs from the date block
                                 ' above.
@@ -378,7 +378,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     lateArgs(ManifestKeyHolder.GetInt(245712)) = ManifestKeyHolder.GetInt(245716)
                                     filterParts(ManifestKeyHolder.GetInt(245704)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                     filterParts(ManifestKeyHolder.GetInt(245720)) = ManifestDataHolder.GetString2(387351)
-                                    filterParts(ManifestKeyHolder.GetInt(245724)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                    filterParts(ManifestKeyHolder.GetInt(245724)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245728)) = ManifestDataHolder.GetString2(218233)
                                     filterParts(ManifestKeyHolder.GetInt(245732)) = AppSettings.DefaultNumberFormat
                                     Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245736))
@@ -442,7 +442,7 @@ Partial Public Class Frm_CstmTaggingWord
                     If TargetCell.HasChildren Then
                         ' A node made by the factory is added to the children of any node that
                         ' has children, after the recursion has filled them.
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(TargetCell), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(TargetCell), NodeStyleColorProvider.CreateDefault())
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245848) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245852)) = ManifestKeyHolder.GetInt(245856)
                         If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then

@@ -18,8 +18,8 @@ Partial Public Class Frm_CstmTaggingWord
         Try
             ' Set before connecting, so if InitialiseConn or a fetch below throws, _dataSet holds
             ' this value rather than data from an earlier load.
-            _dataSet = AppHelpers.DataSetFactory.aahz()
-            _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.wzx(), AppHelpers.EnumLookup.GetInt(245948))
+            _dataSet = AppHelpers.DataSetFactory.CreateDataSet()
+            _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.StartupPath(), AppHelpers.EnumLookup.GetInt(245948))
             ' XBRL.Type picks one of two server calls. One returns a DataSet directly; the other
             ' returns a compressed payload that has to go through DecompressDataSet. Their results
             ' are not interchangeable.
@@ -31,17 +31,17 @@ Partial Public Class Frm_CstmTaggingWord
 
             ' The tagging table always arrives compressed, whatever XBRL.Type is.
             Dim dtTagging As DataTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(AppHelpers.AppSettings.Connection, "Tagging", AppHelpers.AppSettings.ConnectionStatus), AppHelpers.EnumLookup.GetInt(245960))
-            AppHelpers.ColumnTagger.yhj(dtTagging, "CompId")
+            AppHelpers.ColumnTagger.SetTableName(dtTagging, "CompId")
             ' This check looks at the table already in _dataSet, not at dtTagging. When that table
-            ' has no CompId column, both the column removal and ybv are skipped, and dtTagging is
+            ' has no CompId column, both the column removal and the cleaning are skipped, and dtTagging is
             ' still added below.
-            If AppHelpers.TableHasColumn.xwd(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId") Then
-                AppHelpers.ColumnRemover.wdj(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId")
-                AppHelpers.TableCleaner.ybv(_dataSet)
+            If AppHelpers.TableHasColumn.HasTable(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId") Then
+                AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId")
+                AppHelpers.TableCleaner.Clean(_dataSet)
             End If
-            AppHelpers.TableAdder.abvj(AppHelpers.DataSetAccessor.Current(_dataSet), dtTagging)
+            AppHelpers.TableAdder.AddTable(AppHelpers.DataSetAccessor.Current(_dataSet), dtTagging)
         Catch ex As Exception
-            Dim d2 As DialogResult = AppHelpers.MessageDisplayer.yel(AppHelpers.ExceptionFormatter.FormatMessage(ex))
+            Dim d2 As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
 
     End Sub
@@ -66,12 +66,12 @@ Partial Public Class Frm_CstmTaggingWord
             LoadTaxonomyNodes()
             ' Any failure in this handler is shown to the user, and the form still opens, possibly
             ' with only part of its data loaded.
-            If AppHelpers.SingletonHolder2123.uwg(AppHelpers.ComboItemsProvider.aawb(cmb_Name)) > AppHelpers.EnumLookup.GetInt(245968) Then
-                AppHelpers.ComboRefresher.wqv(cmb_Name, AppHelpers.EnumLookup.GetInt(245972))
+            If AppHelpers.ItemCountReader.GetCount(AppHelpers.ComboItemsProvider.GetItems(cmb_Name)) > AppHelpers.EnumLookup.GetInt(245968) Then
+                AppHelpers.ComboRefresher.SetSelectedIndex(cmb_Name, AppHelpers.EnumLookup.GetInt(245972))
             End If
-            Dim HideComboValue As Boolean = AppHelpers.ComboValueReader2.vks(tgv_Taxonomy)
+            Dim HideComboValue As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
         Catch ex As Exception
-            Dim d2 As DialogResult = AppHelpers.MessageDisplayer.yel(AppHelpers.ExceptionFormatter.FormatMessage(ex))
+            Dim d2 As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
     End Sub
 
@@ -89,29 +89,29 @@ Partial Public Class Frm_CstmTaggingWord
                 Dim arrBookRange As ArrayList = AppHelpers.ListFactory.CreateStyle()
                 Dim x As Integer
 
-                For x = AppHelpers.EnumLookup.GetInt(245980) To AppHelpers.ParagraphCounter.ymr(AppHelpers.DocumentAccessor.uvk(_document)) - AppHelpers.EnumLookup.GetInt(245976) Step AppHelpers.EnumLookup.GetInt(246004)
+                For x = AppHelpers.EnumLookup.GetInt(245980) To AppHelpers.ParagraphCounter.Count(AppHelpers.DocumentAccessor.GetBookmarks(_document)) - AppHelpers.EnumLookup.GetInt(245976) Step AppHelpers.EnumLookup.GetInt(246004)
                     ' Only bookmarks whose name gives a non-zero comparison against this string go
                     ' on to have a key built; the rest are skipped.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.vgp(AppHelpers.SingletonHolder047.wir(AppHelpers.DocumentAccessor.uvk(_document), x)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(245984) <> 0) <> 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(245984) <> 0) <> 0 Then
                         Dim Searchstring As String
                         ' The key joins _documentId, the same separator string that
                         ' ExtractAfterSeparator looks for, and the cleaned bookmark name. A node's
                         ' cell therefore has to carry the same document id and separator to match.
-                        Searchstring = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_documentId), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeTextReader.vgp(AppHelpers.SingletonHolder047.wir(AppHelpers.DocumentAccessor.uvk(_document), x))))))
+                        Searchstring = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_documentId), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x))))))
                         Dim objParent As Object = AppHelpers.NodeAccessor.GetCells(Bnode)
                         ' Here a comparison result of 0 counts as a match.
                         If AppHelpers.StringComparer.CompareString(Searchstring, AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(objParent(AppHelpers.EnumLookup.GetInt(245996))))), AppHelpers.EnumLookup.GetInt(246000) <> 0) = 0 Then
-                            AppHelpers.ListIndexer.zrl(arrBookRange, AppHelpers.SingletonHolder047.wir(AppHelpers.DocumentAccessor.uvk(_document), x))
+                            AppHelpers.ListIndexer.Add(arrBookRange, AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x))
                         End If
                     End If
                 Next
                 ' A failure partway through this loop leaves the bookmarks removed so far deleted
                 ' while the rest stay in place, and the user sees a message.
                 For Each objr As Object In arrBookRange
-                    AppHelpers.afz.wdb(AppHelpers.DocumentAccessor.uvk(_document), CType(objr, DevExpress.XtraRichEdit.API.Native.Bookmark))
+                    AppHelpers.BookmarkDeleter.RemoveBookmark(AppHelpers.DocumentAccessor.GetBookmarks(_document), CType(objr, DevExpress.XtraRichEdit.API.Native.Bookmark))
                 Next
             Catch ex As Exception
-                Dim d2 As DialogResult = AppHelpers.MessageDisplayer.yel(AppHelpers.ManifestDataHolder.GetString2(388195))
+                Dim d2 As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(388195))
             End Try
         End If
     End Sub
@@ -123,7 +123,7 @@ Partial Public Class Frm_CstmTaggingWord
     Private Function ExtractAfterSeparator(ByVal elementval As String) As String
         Dim CompName As String
         If AppHelpers.StringMatcher.Contains(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)) Then
-            CompName = AppHelpers.StringReplacer2.acdx(elementval, AppHelpers.EnumLookup.GetInt(246008), AppHelpers.IndexFinder.IndexOf(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)))
+            CompName = AppHelpers.StringReplacer2.Substring(elementval, AppHelpers.EnumLookup.GetInt(246008), AppHelpers.IndexFinder.IndexOf(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)))
         Else
             CompName = ""
         End If
@@ -138,17 +138,17 @@ Partial Public Class Frm_CstmTaggingWord
     Private Function LookupValueById(ByVal YearId As Integer) As String
         Dim AccName As String = ""
         Try
-            Dim Cmd As OleDbCommand = AppHelpers.CommandFactory.aald()
-            AppHelpers.CommandTextSetter.acnj(Cmd, AppHelpers.FilterBuilder.BuildFilter("select Account_Value from Tagging_Mst where Year_Id=", AppHelpers.IndexFormatter.ToText(YearId)))
-            _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.wzx(), AppHelpers.EnumLookup.GetInt(246012))
+            Dim Cmd As OleDbCommand = AppHelpers.CommandFactory.CreateCommand()
+            AppHelpers.CommandTextSetter.SetCommandText(Cmd, AppHelpers.FilterBuilder.BuildFilter("select Account_Value from Tagging_Mst where Year_Id=", AppHelpers.IndexFormatter.ToText(YearId)))
+            _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.StartupPath(), AppHelpers.EnumLookup.GetInt(246012))
 
-            Dim oExec As Object = _remoteServer.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.acnp(Cmd), AppHelpers.AppSettings.ConnectionStatus, Nothing)
-            ' A Nothing result does not become "". The value from SingletonHolder070.wkv is
+            Dim oExec As Object = _remoteServer.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetCommandText(Cmd), AppHelpers.AppSettings.ConnectionStatus, Nothing)
+            ' A Nothing result does not become "". The value from BoolTextConverter.ToText is
             ' returned instead.
             If Not oExec Is Nothing Then
                 AccName = AppHelpers.KeyConverter.ToKey(oExec)
             Else
-                AccName = AppHelpers.SingletonHolder070.wkv(AppHelpers.EnumLookup.GetInt(246016) <> 0)
+                AccName = AppHelpers.BoolTextConverter.ToText(AppHelpers.EnumLookup.GetInt(246016) <> 0)
             End If
         Catch ex As Exception
         End Try
@@ -160,17 +160,17 @@ Partial Public Class Frm_CstmTaggingWord
     ''' </summary>
     Private Sub OnTaxonomyCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Try
-            AppHelpers.VisibilitySetter.viy(btn_SaveData, AppHelpers.EnumLookup.GetInt(246020) <> 0)
-            AppHelpers.VisibilitySetter.viy(AppHelpers.ControlParentAccessor.aafj(HtmlEditor1), AppHelpers.EnumLookup.GetInt(246024) <> 0)
-            AppHelpers.VisibilitySetter.viy(AppHelpers.ContainerAccessor.yev(HtmlEditor1), AppHelpers.EnumLookup.GetInt(246028) <> 0)
+            AppHelpers.VisibilitySetter.SetVisible(btn_SaveData, AppHelpers.EnumLookup.GetInt(246020) <> 0)
+            AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ControlParentAccessor.GetParent(HtmlEditor1), AppHelpers.EnumLookup.GetInt(246024) <> 0)
+            AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ContainerAccessor.GetContainer(HtmlEditor1), AppHelpers.EnumLookup.GetInt(246028) <> 0)
             ' Cleared before the read. If the read below throws, the exception is swallowed and
             ' the editor stays empty instead of showing the previous node's text.
-            AppHelpers.HtmlEditorClearer.acob(HtmlEditor1, "")
+            AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
             ' This row-index check decides which of two cells of the node supplies the text.
-            If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246032) Then
-                AppHelpers.HtmlEditorClearer.acob(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.aazh(e)).Cells, AppHelpers.EnumLookup.GetInt(246036)))))
+            If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246032) Then
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246036)))))
             Else
-                AppHelpers.HtmlEditorClearer.acob(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.aazh(e)).Cells, AppHelpers.EnumLookup.GetInt(246040)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246040)))))
             End If
         Catch ex As Exception
         End Try
@@ -185,15 +185,15 @@ Partial Public Class Frm_CstmTaggingWord
             ' e may be Nothing when this is called directly. In that case the last recorded
             ' position is kept.
             If Not e Is Nothing Then
-                _clickedRow = AppHelpers.CellMouseRowReader.zkp(e)
-                _clickedColumn = AppHelpers.CellMouseColumnReader.yzj(e)
+                _clickedRow = AppHelpers.CellMouseRowReader.GetRowIndex(e)
+                _clickedColumn = AppHelpers.CellMouseColumnReader.GetColumnIndex(e)
             End If
 
-            AppHelpers.SingletonHolder425.xvv(Me.HtmlEditor1, AppHelpers.EnumLookup.GetInt(246044) <> 0)
+            AppHelpers.EditorVisibilitySetter.SetVisible(Me.HtmlEditor1, AppHelpers.EnumLookup.GetInt(246044) <> 0)
 
             ' Value_frmCtrl is preloaded from the node before any dialog opens. A dialog that
             ' leaves it untouched therefore writes the node's own value back.
-            If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246048) Then
+            If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246048) Then
                 Value_frmCtrl = AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246052))))
             Else
                 Value_frmCtrl = AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246056))))
@@ -210,19 +210,19 @@ Partial Public Class Frm_CstmTaggingWord
                 ' as the dialog. Both are reached through FormRegistry, and "Word" names this
                 ' caller here and in Frm_Opacity.FormType.
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl("DecNumber", "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246064), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246064), FormStartPosition))
                 ' FormType is Shared and set on the class, not on the instance just created. It
                 ' stays "Word" for any later Frm_Opacity until other code changes it.
                 Frm_Opacity.FormType = "Word"
                 ' The write-back below does not look at dlgResult. The cell receives whatever
                 ' Value_frmCtrl holds when the dialog returns.
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246068) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246068) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246072)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246076)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 ' Passing Nothing for both sender and e reruns the selection handler directly
                 ' after the cell has changed.
                 OnTreeSelectionChanged(Nothing, Nothing)
@@ -233,238 +233,238 @@ Partial Public Class Frm_CstmTaggingWord
                 ' This is the only branch that hands the dialog a table, the "AccordianTextBox"
                 ' table from the current ArchiveData set. Every other branch passes Nothing.
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl("TextBlock", "Word", AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ArchiveData), "AccordianTextBox"))
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246084), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246084), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246088) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246088) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246092)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246096)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246100)))))), "Date") Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl("Date", "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246104), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246104), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246108) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246108) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246112)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246116)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246120))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(132548)))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132548), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246124), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246124), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246128) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246128) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246132)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246136)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246140))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("String"))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.TextNormalizer.NormalizeKey("String"), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246144), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246144), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246148) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246148) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246152)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246156)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246160))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItem"))) AndAlso Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246200))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItemS"))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.TextNormalizer.NormalizeKey("TextItem"), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246164), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246164), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246168) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246168) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246172)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246176)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246180))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("MultiItem"))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl("MultiItem", "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246184), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246184), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246188) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246188) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246192)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246196)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246200))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey("TextItemS"))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl("TextItemS", "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246204), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246204), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246208) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246208) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246212)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246216)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246220))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(132653)))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132653), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246224), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246224), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246228) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246228) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246232)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246236)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246240))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(132682)))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132682), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246244), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246244), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
                 ' Unlike the other branches, this one has no row-index check and always writes to
                 ' one fixed cell.
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246248)), Value_frmCtrl)
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246252))))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(132701)))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132701), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246256), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246256), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246260) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246260) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246264)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246268)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246272)))))), AppHelpers.ManifestDataHolder.GetString2(132732)) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132732), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246276), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246276), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246280) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246280) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246284)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246288)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246292)))))), AppHelpers.ManifestDataHolder.GetString2(132763)) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132763), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246296), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246296), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246300) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246300) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246304)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246308)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246312)))))), AppHelpers.ManifestDataHolder.GetString2(132972)) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(132972), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246316), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246316), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246320) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246320) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246324)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246328)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246332)))))), AppHelpers.ManifestDataHolder.GetString2(133861)) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(133861), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246336), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246336), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246340) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246340) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246344)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246348)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246352)))))), AppHelpers.ManifestDataHolder.GetString2(133904)) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(133904), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246356), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246356), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246360) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246360) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246364)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246368)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246372)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134209))) Then
                 AppHelpers.FormRegistry.ShowControlForm = New frm_ShowCtlr
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134209)), "Word", Nothing)
-                AppHelpers.FormPositioner.acdn(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246376), FormStartPosition))
+                AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246376), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
-                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.xwq(AppHelpers.FormRegistry.OpacityForm)
-                If AppHelpers.RowIndexer.vcp(AppHelpers.SingletonHolder286.xhh(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246380) Then
+                Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)
+                If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246380) Then
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246384)), Value_frmCtrl)
                 Else
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246388)), Value_frmCtrl)
                 End If
-                AppHelpers.SingletonHolder209.wzp(HtmlEditor1, Value_frmCtrl)
+                AppHelpers.EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 OnTreeSelectionChanged(Nothing, Nothing)
 
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(246392)))))), AppHelpers.ManifestDataHolder.GetString2(129509)) Then

@@ -135,7 +135,7 @@ Partial Public Class Frm_CustomCalNew
                     ' deeper levels are selected by key alone.
                     AddTaxonomyRow(rowNext, node, dtChildData, "", _nodeSequence)
                     If node.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         ' The Hashtable indexer returns Nothing for a missing key. Checking first
                         ' stops Add from throwing on a duplicate text.
                         If _parentNodePaths(CStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(436736)))) Is Nothing Then
@@ -211,7 +211,7 @@ Partial Public Class Frm_CustomCalNew
                     End If
                 End If
 
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                 Try
                     node.Cells(ManifestKeyHolder.GetInt(436996)).Value = drMenu(ManifestDataHolder.GetString2(21130))
                 Catch ex As Exception

@@ -64,7 +64,7 @@ Partial Public Class Frm_CustomCalNew
     Private Sub OnTaxonomyKeyDown(sender As Object, e As KeyEventArgs) Handles tgv_taxonomy.KeyDown
         ' A modifier key plus this key expands the whole subtree under the current node, not just
         ' one level.
-        If SingletonHolder2642.IsModifierPressed(e) And CInt(e.KeyCode) = EnumLookup.GetInt(439188) Then
+        If ControlKeyChecker.IsModifierPressed(e) And CInt(e.KeyCode) = EnumLookup.GetInt(439188) Then
             If tgv_taxonomy.CurrentNode IsNot Nothing Then
                 Me.ExpandNodeRecursively(tgv_taxonomy.CurrentNode)
             End If
@@ -149,7 +149,7 @@ Partial Public Class Frm_CustomCalNew
                 TreeNodeValueSetter.SetCurrentCell(tgv_taxonomy, nd_CurSelne.Cells(EnumLookup.GetInt(439312)))
                 ' Scrolls so the matched node sits a fixed number of rows below the top of the
                 ' view instead of at the edge.
-                SingletonHolder057.SetFirstDisplayedRow(tgv_taxonomy, Math.Max(0, SharedInstance05.GetIndex(nd_CurSelne.Cells(EnumLookup.GetInt(439316))) - EnumLookup.GetInt(439320)))
+                GridScrollPositioner.SetFirstDisplayedRow(tgv_taxonomy, Math.Max(0, CellIndexReader.GetIndex(nd_CurSelne.Cells(EnumLookup.GetInt(439316))) - EnumLookup.GetInt(439320)))
             End If
         End If
     End Sub
@@ -171,7 +171,7 @@ Partial Public Class Frm_CustomCalNew
                     ' connection status is shown.
                     If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, ManifestDataHolder.GetString2(543188) & SessionState.ToStr(_voucherId) & ManifestDataHolder.GetString2(12688), AppSettings.ConnectionStatus, Nothing)) > EnumLookup.GetInt(439336) Or AppHelpers.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", CBool(EnumLookup.GetInt(439340))) = EnumLookup.GetInt(439344) Then
                         For Each rw As DataGridViewRow In CalendarGrid.Rows
-                            If CBool(BoolConverter.Combine(SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439348)).Value, CBool(EnumLookup.GetInt(439352)), CBool(EnumLookup.GetInt(439356))), SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439360)).Value, CBool(EnumLookup.GetInt(439364)), CBool(EnumLookup.GetInt(439368))))) Then
+                            If CBool(BoolConverter.Combine(ValueEqualityChecker.CompareValues(rw.Cells(EnumLookup.GetInt(439348)).Value, CBool(EnumLookup.GetInt(439352)), CBool(EnumLookup.GetInt(439356))), ValueEqualityChecker.CompareValues(rw.Cells(EnumLookup.GetInt(439360)).Value, CBool(EnumLookup.GetInt(439364)), CBool(EnumLookup.GetInt(439368))))) Then
                                 ' A new command for each row keeps parameters from piling up
                                 ' across rows. OleDb binds parameters by position, not name, so
                                 ' the AddWithValue calls must stay in the same order as the
@@ -214,7 +214,7 @@ Partial Public Class Frm_CustomCalNew
                 End Try
             End If
             For Each rw As DataGridViewRow In CalendarGrid.Rows
-                If CBool(BoolConverter.Combine(SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439448)).Value, CBool(EnumLookup.GetInt(439452)), CBool(EnumLookup.GetInt(439456))), SingletonHolder208.CompareValues(rw.Cells(EnumLookup.GetInt(439460)).Value, CBool(EnumLookup.GetInt(439464)), CBool(EnumLookup.GetInt(439468))))) Then
+                If CBool(BoolConverter.Combine(ValueEqualityChecker.CompareValues(rw.Cells(EnumLookup.GetInt(439448)).Value, CBool(EnumLookup.GetInt(439452)), CBool(EnumLookup.GetInt(439456))), ValueEqualityChecker.CompareValues(rw.Cells(EnumLookup.GetInt(439460)).Value, CBool(EnumLookup.GetInt(439464)), CBool(EnumLookup.GetInt(439468))))) Then
                     _oleDbCommand = New OleDbCommand()
                     _oleDbCommand.CommandText = ManifestDataHolder.GetString2(479752)
                     Dim pm As OleDbParameter = _oleDbCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(267071), rw.Cells(EnumLookup.GetInt(439472)).Value)
@@ -318,7 +318,7 @@ Frm_Load:
         _lookupKeys = New Hashtable()
         ' The clone has the source table's columns, so the copy loops below can assign by
         ' ColumnName without missing a column.
-        _lookupTable = SingletonHolder164.CloneTable(_voucherDataSet.Tables(ManifestDataHolder.GetString2(20559)))
+        _lookupTable = DataTableCopier.CloneTable(_voucherDataSet.Tables(ManifestDataHolder.GetString2(20559)))
         Dim dt_Source As DataTable = _voucherDataSet.Tables(ManifestDataHolder.GetString2(20559))
         ' The filter expression is built as text from the four boxes. TextBox1 goes through ToStr
         ' and the other three through FormatValue before being joined in.

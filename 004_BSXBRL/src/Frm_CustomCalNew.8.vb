@@ -104,7 +104,7 @@ Partial Public Class Frm_CustomCalNew
                     End Try
 
                     If isTag Then
-                        objTreeNode.Nodes.Add(SingletonHolder2922.CreateDefault())
+                        objTreeNode.Nodes.Add(NodeStyleColorProvider.CreateDefault())
                         ' The Hashtable indexer gives Nothing for a missing key. This check keeps
                         ' the first node for a key and stops Add from throwing on duplicates.
                         If _parentNodePaths(objTreeNode.Tag(ManifestKeyHolder.GetInt(439984)).ToString) Is Nothing Then

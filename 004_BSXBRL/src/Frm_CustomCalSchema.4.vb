@@ -101,7 +101,7 @@ Partial Public Class Frm_CustomCalSchema
                     ' The child check comes after the recursive call, so HasChildren reflects rows
                     ' that passed the filters at the next level.
                     If chnode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(chnode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(chnode), NodeStyleColorProvider.CreateDefault())
                         ' The Hashtable indexer returns Nothing for a missing key, so this check
                         ' keeps Add from throwing on a repeated key, and the first position
                         ' recorded for a key is kept.
@@ -170,7 +170,7 @@ Partial Public Class Frm_CustomCalSchema
                     CallByName(NodeAccessor.GetCells(cnode), ManifestDataHolder.GetString2(32923), CallType.Method, CurRow(ManifestDataHolder.GetString2(218176)))
                 End If
 
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(cnode), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(cnode), NodeStyleColorProvider.CreateDefault())
                 Try
 
                     cnode.Cells.Item(ManifestKeyHolder.GetInt(424756)).Value = CurRow(ManifestDataHolder.GetString2(21130))

@@ -68,7 +68,7 @@ Partial Public Class Frm_CustomCalSchema
 
                         ' Only a parent that actually received nodes gets the extra child entry.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Exit Try leaves the outer Try. The generic child loop below never runs for
@@ -169,7 +169,7 @@ Partial Public Class Frm_CustomCalSchema
                             ' Both text tests always run because And does not short-circuit. The
                             ' entry is added only when both results equal their expected flags.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426260)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426264)) Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(conceptNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(426268) - 1) {}
@@ -190,7 +190,7 @@ Partial Public Class Frm_CustomCalSchema
                             If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))), tgv_taxonomy.FullIndexPath(conceptNode))
                             Else
-                                SingletonHolder2572.Append(_duplicateBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(conceptNode.Parent.Cells, ManifestKeyHolder.GetInt(426292)))), ManifestDataHolder.GetString2(58765)))
+                                TextAppender.Append(_duplicateBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(conceptNode.Parent.Cells, ManifestKeyHolder.GetInt(426292)))), ManifestDataHolder.GetString2(58765)))
                             End If
 
                             ' The counter is incremented before use, so numbering is continuous
@@ -222,7 +222,7 @@ Partial Public Class Frm_CustomCalSchema
                             BuildTaxonomyLevel(conceptNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))), taxonomyTable, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(roleRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
 
                             If conceptNode.HasChildren Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(conceptNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -335,7 +335,7 @@ Partial Public Class Frm_CustomCalSchema
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426636)), nodeLabel)
                         If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426640)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426644)) Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(426648) - 1) {}
@@ -351,7 +351,7 @@ Partial Public Class Frm_CustomCalSchema
                         If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_taxonomy.FullIndexPath(childNode))
                         Else
-                            SingletonHolder2572.Append(_duplicateBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), nodeLabel), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(426672)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(_duplicateBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), nodeLabel), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(426672)))), ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch cellEx As Exception
                     End Try
@@ -386,7 +386,7 @@ Partial Public Class Frm_CustomCalSchema
                     _hideInactive = savedHideInactive
 
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch rowEx As Exception
                 End Try

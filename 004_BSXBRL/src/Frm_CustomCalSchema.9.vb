@@ -123,7 +123,7 @@ Partial Public Class Frm_CustomCalSchema
                             If copyBack(AppHelpers.EnumLookup.GetInt(427564)) Then
                                 ' A copied-back value is converted to String before it replaces
                                 ' acc_item_code_.
-                                acc_item_code_ = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(427568))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                acc_item_code_ = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(427568))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             Dim labelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(427572) - 1) {}
@@ -136,7 +136,7 @@ Partial Public Class Frm_CustomCalSchema
                             copyBack(AppHelpers.EnumLookup.GetInt(427596)) = AppHelpers.EnumLookup.GetInt(427600) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(item), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(427604) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(427608)) Then
-                                acc_item_code_ = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(427612))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                acc_item_code_ = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(427612))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             args = New Object(AppHelpers.EnumLookup.GetInt(427616) - 1) {}
@@ -177,7 +177,7 @@ Partial Public Class Frm_CustomCalSchema
                     ' not recorded.
                     If item.HasChildren = True Then
                         ' A child is added under the node before the node's key is read.
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(item), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(item), AppHelpers.NodeStyleColorProvider.CreateDefault())
 
                         Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(427712) - 1) {}
                         keyArgs(AppHelpers.EnumLookup.GetInt(427716)) = AppHelpers.EnumLookup.GetInt(427720)
@@ -247,13 +247,13 @@ Partial Public Class Frm_CustomCalSchema
         ' after it are still loaded, as LoadChildNodes does for each child.
         Try
             tgv_taxonomy.Nodes.Clear()
-            For Each oItem As XmlNode In AppHelpers.SingletonHolder0722.GetChildNodes(xml)
+            For Each oItem As XmlNode In AppHelpers.ChildNodesReader.GetChildNodes(xml)
                 Try
                     Dim intt1 As TreeGridNode = tgv_taxonomy.Nodes.Add(New Object(AppHelpers.EnumLookup.GetInt(427812) - 1) {}) 'Barameter is array of element in treegridview
 
                     Dim intt2 As TreeGridNode
                     intt2 = tgv_taxonomy.Nodes(tgv_taxonomy.Nodes.Count - AppHelpers.EnumLookup.GetInt(427816))
-                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427820)), AppHelpers.SingletonHolder0682.GetNodeText(oItem))
+                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427820)), AppHelpers.NodeInnerTextReader.GetNodeText(oItem))
 
                     ' Top-level nodes are styled from FullPathSpecial. Deeper nodes use FullPath
                     ' instead.
@@ -276,19 +276,19 @@ Partial Public Class Frm_CustomCalSchema
     ''' </summary>
     Private Sub LoadChildNodes(current_item As TreeGridNode, current_xml As XmlNode)
 
-        For Each oItem As XmlNode In AppHelpers.SingletonHolder0722.GetChildNodes(current_xml)
+        For Each oItem As XmlNode In AppHelpers.ChildNodesReader.GetChildNodes(current_xml)
             Try
                 Dim intt1 As TreeGridNode = current_item.Nodes.Add(New Object(AppHelpers.EnumLookup.GetInt(427824) - 1) {}) 'Barameter is array of element in treegridview
 
 
                 Dim intt2 As TreeGridNode = current_item.Nodes(current_item.Nodes.Count - AppHelpers.EnumLookup.GetInt(427828))
-                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427832)), AppHelpers.SingletonHolder0682.GetNodeText(oItem))
+                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427832)), AppHelpers.NodeInnerTextReader.GetNodeText(oItem))
                 AppHelpers.NodeStyler.ApplyStyle(intt2, tgv_taxonomy.FullPath(intt2, ""))
 
                 ' When a matching row exists in the table, an extra child is added under the node
                 ' before its XML children are loaded.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.NodeAccessor.GetCells(intt2))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427836) Then
-                    AppHelpers.SingletonHolder170.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(intt2), AppHelpers.EmptyArgsProvider.GetEmptyArgs())
+                    AppHelpers.StyleAppearanceSetter.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(intt2), AppHelpers.EmptyArgsProvider.GetEmptyArgs())
                 End If
 
                 ' The child's subtree is complete before the next sibling is added.
@@ -300,7 +300,7 @@ Partial Public Class Frm_CustomCalSchema
 
         ' After its children are handled, a node whose XML node has no child nodes removes itself
         ' from its parent. The result of Remove is not checked.
-        If Not AppHelpers.SingletonHolder0562.HasChildNodes(current_xml) Then
+        If Not AppHelpers.ChildNodeChecker.HasChildNodes(current_xml) Then
             ' A top-level node has no Parent, so it is removed from the grid's own Nodes.
             Dim isDelete As Boolean = If(current_item.Parent Is Nothing, tgv_taxonomy.Nodes, current_item.Parent.Nodes).Remove(current_item)
         End If
@@ -317,7 +317,7 @@ Partial Public Class Frm_CustomCalSchema
             Dim ReturnValue As DialogResult = AppHelpers.DialogRunner2.Run(openFileDialog1)
             ' Whether the file is loaded depends on the file name, not on ReturnValue.
             If AppHelpers.StringComparer.CompareString(AppHelpers.FileNameReader.GetFileName(openFileDialog1), "", AppHelpers.EnumLookup.GetInt(427840) <> 0) <> 0 Then
-                Dim xmlDoc As XmlDocument = AppHelpers.SingletonHolder274.CreateXmlDocument()
+                Dim xmlDoc As XmlDocument = AppHelpers.XmlDocumentFactory.CreateXmlDocument()
                 ' Errors from reading or parsing the file are not caught here, because LoadTaxonomy's
                 ' Try covers only the tree building.
                 AppHelpers.XmlLoader.Load(xmlDoc, AppHelpers.FileNameReader.GetFileName(openFileDialog1))

@@ -9,11 +9,11 @@ Partial Public Class Frm_Design
         Dim cellEnumerator As IEnumerator = Nothing
         Try
             Try
-                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SingletonHolder010.GetSelectedCells(tgv_Taxonomy))
+                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SelectedCellsReader.GetSelectedCells(tgv_Taxonomy))
                 While AppHelpers.EnumeratorMoveNext.MoveNext(cellEnumerator)
                     Dim cell As DataGridViewTextBoxCell = CType(AppHelpers.EnumeratorCurrent.GetCurrent(cellEnumerator), DataGridViewTextBoxCell)
                     _command2 = AppHelpers.CommandFactory.CreateCommand()
-                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.SharedInstance05.GetRowIndex(cell)))
+                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.CellIndexReader.GetRowIndex(cell)))
                     Dim idArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(452648) - 1) {}
                     idArgs(AppHelpers.EnumLookup.GetInt(452652)) = AppHelpers.EnumLookup.GetInt(452656)
                     Dim taxonomyId As String = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing))
@@ -137,11 +137,11 @@ Partial Public Class Frm_Design
         Dim cellEnumerator As IEnumerator = Nothing
         Try
             Try
-                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SingletonHolder010.GetSelectedCells(tgv_Taxonomy))
+                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SelectedCellsReader.GetSelectedCells(tgv_Taxonomy))
                 While AppHelpers.EnumeratorMoveNext.MoveNext(cellEnumerator)
                     Dim cell As DataGridViewTextBoxCell = CType(AppHelpers.EnumeratorCurrent.GetCurrent(cellEnumerator), DataGridViewTextBoxCell)
                     _command2 = AppHelpers.CommandFactory.CreateCommand()
-                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.SharedInstance05.GetRowIndex(cell)))
+                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.CellIndexReader.GetRowIndex(cell)))
                     Dim idArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(452936) - 1) {}
                     idArgs(AppHelpers.EnumLookup.GetInt(452940)) = AppHelpers.EnumLookup.GetInt(452944)
                     Dim taxonomyId As String = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing))
@@ -265,11 +265,11 @@ Partial Public Class Frm_Design
         Dim cellEnumerator As IEnumerator = Nothing
         Try
             Try
-                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SingletonHolder010.GetSelectedCells(tgv_Taxonomy))
+                cellEnumerator = AppHelpers.EnumeratorFactory2.Create(AppHelpers.SelectedCellsReader.GetSelectedCells(tgv_Taxonomy))
                 While AppHelpers.EnumeratorMoveNext.MoveNext(cellEnumerator)
                     Dim cell As DataGridViewTextBoxCell = CType(AppHelpers.EnumeratorCurrent.GetCurrent(cellEnumerator), DataGridViewTextBoxCell)
                     _command2 = AppHelpers.CommandFactory.CreateCommand()
-                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.SharedInstance05.GetRowIndex(cell)))
+                    Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.GetNodeForRow(AppHelpers.CellIndexReader.GetRowIndex(cell)))
                     Dim idArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(453224) - 1) {}
                     idArgs(AppHelpers.EnumLookup.GetInt(453228)) = AppHelpers.EnumLookup.GetInt(453232)
                     Dim taxonomyId As String = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing))

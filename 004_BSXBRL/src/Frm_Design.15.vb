@@ -178,7 +178,7 @@ Partial Public Class Frm_Design
         End If
         SessionState.SetReportOptions(AppSettings.YearFilter, AppSettings.MonthFilter, AppSettings.DayFilter, AppSettings.HourFilter, ComboSelection.GetText(cmb_Font))
         GridState2.GridTitle = ComboSelection.GetText(WebCombo1)
-        GridState2.BuildReport(_dataSet, tgv_Taxonomy, SingletonHolder1412.GetSelectedIndex(cmb_LvlOfRounding), SingletonHolder1412.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(456660) <> 0, ManifestKeyHolder.GetInt(456664) <> 0, node)
+        GridState2.BuildReport(_dataSet, tgv_Taxonomy, ComboSelectedIndexReader.GetSelectedIndex(cmb_LvlOfRounding), ComboSelectedIndexReader.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(456660) <> 0, ManifestKeyHolder.GetInt(456664) <> 0, node)
     End Sub
 
     Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -187,7 +187,7 @@ Partial Public Class Frm_Design
 
     Private Sub OnDetailsChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim selectedIndex As Integer
-        selectedIndex = SingletonHolder1412.GetSelectedIndex(cmb_Details)
+        selectedIndex = ComboSelectedIndexReader.GetSelectedIndex(cmb_Details)
         Select Case selectedIndex
             Case 0
                 AppSettings.YearFilter = ManifestKeyHolder.GetInt(456668)
@@ -201,7 +201,7 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub OnReportTypeChanged(ByVal sender As Object, ByVal e As EventArgs)
-        AppSettings.MonthFilter = SingletonHolder1412.GetSelectedIndex(cmb_ReprtType) + ManifestKeyHolder.GetInt(456684)
+        AppSettings.MonthFilter = ComboSelectedIndexReader.GetSelectedIndex(cmb_ReprtType) + ManifestKeyHolder.GetInt(456684)
     End Sub
 
     Private Sub OnNoOpChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -209,7 +209,7 @@ Partial Public Class Frm_Design
 
     Private Sub OnRoundingChanged(ByVal sender As Object, ByVal e As EventArgs)
         If _isInitialized Then
-            AppSettings.HourFilter = SingletonHolder1412.GetSelectedIndex(cmb_Roundingoff)
+            AppSettings.HourFilter = ComboSelectedIndexReader.GetSelectedIndex(cmb_Roundingoff)
             LoadTaxonomyTree()
         End If
 
@@ -309,8 +309,8 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub ClearValueText(ByVal sender As Object, ByVal e As EventArgs)
-        SingletonHolder438.SetText(WebTextBox1, "")
-        SharedInstanceType014.SetForeColor(WebTextBox1, ForeColorProvider.GetDefault())
+        ControlTextWriter.SetText(WebTextBox1, "")
+        ForeColorSetter.SetForeColor(WebTextBox1, ForeColorProvider.GetDefault())
     End Sub
 
     Private Sub SelectNodeByPath(ByVal nodePath As String, ByVal expectedText As String, Optional ByVal selectRow As Boolean = False, Optional ByVal addToList As Boolean = True)
@@ -320,10 +320,10 @@ Partial Public Class Frm_Design
         parts = StringSplitter2.Split(nodePath, separators)
         Dim currentNode As TreeGridNode
         currentNode = Nothing
-        For index As Integer = SingletonHolder398.GetLength(parts) - ManifestKeyHolder.GetInt(456864) To ManifestKeyHolder.GetInt(456876) Step ManifestKeyHolder.GetInt(456872)
+        For index As Integer = ArrayLengthReader.GetLength(parts) - ManifestKeyHolder.GetInt(456864) To ManifestKeyHolder.GetInt(456876) Step ManifestKeyHolder.GetInt(456872)
             If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ArrayAccess.GetItem(parts, index))), "", ManifestKeyHolder.GetInt(456868) <> 0) <> 0 Then
                 If currentNode IsNot Nothing Then
-                    If Not SingletonHolder3993.HasChildren(currentNode) Then
+                    If Not NodeChildrenChecker.HasChildren(currentNode) Then
                         Dim result As DialogResult = MessageDisplayer.Display(ManifestDataHolder.GetString2(454713))
                     Else
                         Dim expanded As Boolean = currentNode.Expand()
@@ -343,7 +343,7 @@ Partial Public Class Frm_Design
             End If
             If selectRow Then
                 TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456892)))
-                SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, SharedInstance05.GetRowIndex(CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456896))) - ManifestKeyHolder.GetInt(456900)))
+                GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, CellIndexReader.GetRowIndex(CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456896))) - ManifestKeyHolder.GetInt(456900)))
             End If
         End If
     End Sub
@@ -355,7 +355,7 @@ Partial Public Class Frm_Design
             Dim result As DialogResult
             Dim keyChar As Char = App.CharConverter.ToChar(CInt(KeyCodeReader.GetKeyValue(e)))
             selectForm.SendOption(_dataSet, CharToString.Convert(keyChar), TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ComboSelection.GetText(WebCombo1), _elementNodes)
-            SingletonHolder4283.SetLocation(selectForm, New System.Drawing.Point(PointX.GetPoint(PanelLocator.GetScreenLocation(Panel1Accessor.GetPanel1(SplitContainer1)))))
+            ControlLocationSetter.SetLocation(selectForm, New System.Drawing.Point(PointX.GetPoint(PanelLocator.GetScreenLocation(Panel1Accessor.GetPanel1(SplitContainer1)))))
             result = DialogRunner.ShowDialog(selectForm)
             selectForm.Dispose()
             Dim focused As Boolean
@@ -375,16 +375,16 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub ResetValueText(ByVal sender As Object, ByVal e As EventArgs)
-        SingletonHolder438.SetText(WebTextBox1, ManifestDataHolder.GetString2(217678))
-        SharedInstanceType014.SetForeColor(WebTextBox1, SingletonHolder276.GetColor())
+        ControlTextWriter.SetText(WebTextBox1, ManifestDataHolder.GetString2(217678))
+        ForeColorSetter.SetForeColor(WebTextBox1, BlankColorProvider.GetColor())
     End Sub
 
     Private Sub ResizeTaxonomyColumns(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         Try
-            ColumnWidthSetter.SetWidth(SingletonHolder1113.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456920)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456924)) * ManifestKeyHolder.GetConstant(456928))))
-            ColumnWidthSetter.SetWidth(SingletonHolder1113.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456936)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456940)) * ManifestKeyHolder.GetConstant(456944))))
-            ColumnWidthSetter.SetWidth(SingletonHolder1113.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456952)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456956)) * ManifestKeyHolder.GetConstant(456960))))
-            ColumnWidthSetter.SetWidth(SingletonHolder1113.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456968)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456972)) * ManifestKeyHolder.GetConstant(456976))))
+            ColumnWidthSetter.SetWidth(GridColumnReader.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456920)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456924)) * ManifestKeyHolder.GetConstant(456928))))
+            ColumnWidthSetter.SetWidth(GridColumnReader.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456936)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456940)) * ManifestKeyHolder.GetConstant(456944))))
+            ColumnWidthSetter.SetWidth(GridColumnReader.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456952)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456956)) * ManifestKeyHolder.GetConstant(456960))))
+            ColumnWidthSetter.SetWidth(GridColumnReader.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestKeyHolder.GetInt(456968)), CInt(IntegerConverter.ToNumber((ControlWidth.GetWidth(tgv_Taxonomy) - ManifestKeyHolder.GetInt(456972)) * ManifestKeyHolder.GetConstant(456976))))
         Catch ex As Exception
         End Try
     End Sub
@@ -402,9 +402,9 @@ Partial Public Class Frm_Design
         SessionState.SetReportOptions(AppSettings.YearFilter, AppSettings.MonthFilter, AppSettings.DayFilter, AppSettings.HourFilter, ComboSelection.GetText(cmb_Font))
         GridState2.GridTitle = ComboSelection.GetText(WebCombo1)
         If App.StringComparer.CompareString(AppSettings.CategoryName, ManifestDataHolder.GetString2(557654), ManifestKeyHolder.GetInt(456992) <> 0) = 0 Then
-            GridState2.BuildReport(_dataSet, tgv_Taxonomy, SingletonHolder1412.GetSelectedIndex(cmb_LvlOfRounding), SingletonHolder1412.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(456996) <> 0, ManifestKeyHolder.GetInt(457000) <> 0, Nothing)
+            GridState2.BuildReport(_dataSet, tgv_Taxonomy, ComboSelectedIndexReader.GetSelectedIndex(cmb_LvlOfRounding), ComboSelectedIndexReader.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(456996) <> 0, ManifestKeyHolder.GetInt(457000) <> 0, Nothing)
         ElseIf App.StringComparer.CompareString(AppSettings.CategoryName, ManifestDataHolder.GetString2(557679), ManifestKeyHolder.GetInt(457004) <> 0) = 0 Then
-            GridState2.BuildReport(_dataSet, tgv_Taxonomy, SingletonHolder1412.GetSelectedIndex(cmb_LvlOfRounding), SingletonHolder1412.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(457008) <> 0, ManifestKeyHolder.GetInt(457012) <> 0, Nothing)
+            GridState2.BuildReport(_dataSet, tgv_Taxonomy, ComboSelectedIndexReader.GetSelectedIndex(cmb_LvlOfRounding), ComboSelectedIndexReader.GetSelectedIndex(cmb_Roundingoff), ManifestKeyHolder.GetInt(457008) <> 0, ManifestKeyHolder.GetInt(457012) <> 0, Nothing)
         End If
     End Sub
 
@@ -445,13 +445,13 @@ Partial Public Class Frm_Design
     Private Sub LoadFontFamilies()
         Try
             If AppSettings.PriorityLevel = ManifestKeyHolder.GetInt(457032) Then
-                SharedInstance49.SetChecked(chk_Var, ManifestKeyHolder.GetInt(457036) <> 0)
+                CheckBoxStateSetter.SetChecked(chk_Var, ManifestKeyHolder.GetInt(457036) <> 0)
             End If
             ComboBinder.ClearItems(ComboItemsProvider.GetItems(cmb_Font))
-            For Each family As FontFamily In SingletonHolder3013.GetFontFamilies()
-                CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_Font), TextConverter.Normalize(SingletonHolder423.GetName(family)))
+            For Each family As FontFamily In FontFamilyProvider.GetFontFamilies()
+                CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_Font), TextConverter.Normalize(FontFamilyNameReader.GetName(family)))
             Next
-            SingletonHolder330.SetText(cmb_Font, AppSettings.ModuleName)
+            ComboTextSetter.SetText(cmb_Font, AppSettings.ModuleName)
             If App.StringComparer.CompareString(ComboSelection.GetText(cmb_Font), "", ManifestKeyHolder.GetInt(457048) <> 0) = 0 Then
                 ComboRefresher.SetSelectedIndex(cmb_Font, ManifestKeyHolder.GetInt(457052))
             End If
@@ -466,13 +466,13 @@ Partial Public Class Frm_Design
             End If
             Dim combo As ComboBox
             combo = CType(sender, ComboBox)
-            Using brush As SolidBrush = SolidBrushFactory.Create(SingletonHolder1483.GetForeColor(e))
+            Using brush As SolidBrush = SolidBrushFactory.Create(DrawItemColorReader.GetForeColor(e))
                 Dim itemFont As Font
                 itemFont = FontSourceReader.GetFont(e)
-                itemFont = MessageFactory.CreateFont(KeyConverter.ToKey(SingletonHolder056.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), SingletonHolder2562.GetSize(itemFont))
-                SharedInstanceType171.DrawBackground(e)
-                SingletonHolder099.DrawString(GraphicsGetter.GetGraphics(e), KeyConverter.ToKey(SingletonHolder056.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), itemFont, brush, BoundsConverter.ToRectangleF(RectangleGetter.GetBounds(e)))
-                SingletonHolder1372.DrawFocusRectangle(e)
+                itemFont = MessageFactory.CreateFont(KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), FontSizeReader.GetSize(itemFont))
+                ItemBackgroundPainter.DrawBackground(e)
+                ItemTextDrawer.DrawString(GraphicsGetter.GetGraphics(e), KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), itemFont, brush, BoundsConverter.ToRectangleF(RectangleGetter.GetBounds(e)))
+                FocusRectangleDrawer.DrawFocusRectangle(e)
                 itemFont.Dispose()
             End Using
         Catch ex As Exception
@@ -480,7 +480,7 @@ Partial Public Class Frm_Design
     End Sub
 
     Private Sub ChkVarCheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        If SharedInstanceType057.IsChecked(chk_Var) Then
+        If CheckBoxStateReader.IsChecked(chk_Var) Then
             AppSettings.PriorityLevel = ManifestKeyHolder.GetInt(457060)
         Else
             AppSettings.PriorityLevel = ManifestKeyHolder.GetInt(457064)
@@ -491,7 +491,7 @@ Partial Public Class Frm_Design
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
             TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457068)))
             Dim editing As Boolean
-            editing = SingletonHolder3502.BeginEdit(tgv_Taxonomy, ManifestKeyHolder.GetInt(457072) <> 0)
+            editing = GridEditStarter.BeginEdit(tgv_Taxonomy, ManifestKeyHolder.GetInt(457072) <> 0)
         End If
     End Sub
 

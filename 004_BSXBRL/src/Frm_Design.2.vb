@@ -150,7 +150,7 @@ Partial Public Class Frm_Design
                             copyBack(App.ManifestKeyHolder.GetInt(442780)) = App.ManifestKeyHolder.GetInt(442784) <> 0
                             App.MemberInvoker.CallMember(callTarget, Nothing, callName, args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(442788) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(442792)) Then
-                                conceptId = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(442796))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                conceptId = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(442796))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callTarget = App.NodeAccessor.GetCells(node)
@@ -256,7 +256,7 @@ Partial Public Class Frm_Design
                             copyBack(App.ManifestKeyHolder.GetInt(443032)) = App.ManifestKeyHolder.GetInt(443036) <> 0
                             App.MemberInvoker.CallMember(callTarget, Nothing, callName, args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(443040) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(443044)) Then
-                                conceptId = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(443048))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                conceptId = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(443048))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callTarget = App.NodeAccessor.GetCells(node)
@@ -379,9 +379,9 @@ Partial Public Class Frm_Design
                             End Try
                             ' Applied to the node's child collection. The Else branch passes a
                             ' different value, so the two kinds of row render differently.
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
                         Else
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.ForeColorProvider.GetForeColor())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.ForeColorProvider.GetForeColor())
                         End If
 
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(443320) - 1) {}
@@ -472,7 +472,7 @@ Partial Public Class Frm_Design
                     ' Checked after the recursion, because HasChildren is only known once the
                     ' children have been added.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

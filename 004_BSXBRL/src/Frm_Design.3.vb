@@ -135,11 +135,11 @@ Partial Public Class Frm_Design
                 ' The display file is written only when the builder's length, as text, differs
                 ' from the compared value. Without this check every root row would write a file,
                 ' empty or not.
-                If App.StringComparer.CompareString(App.SessionState.Clean(App.SharedInstance52.GetLength(_pathBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(443720) <> 0) <> 0 Then
-                    Dim writer As System.IO.StreamWriter = App.SingletonHolder004.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetDisplayPath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(443724) <> 0)
+                If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetLength(_pathBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(443720) <> 0) <> 0 Then
+                    Dim writer As System.IO.StreamWriter = App.StreamWriterFactory.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetDisplayPath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(443724) <> 0)
                     App.ReportWriter.WriteLine(writer, App.ReportSerializer.ToText(_pathBuilder))
-                    App.SingletonHolder220.CloseFile(writer)
-                    App.SharedInstanceType066.DisposeData(writer)
+                    App.WriterFlusher.CloseFile(writer)
+                    App.WriterCloser.DisposeData(writer)
                 End If
             Catch ex As Exception
             End Try

@@ -36,7 +36,7 @@ Partial Public Class Frm_Design
                 ' values stop at this level.
                 PopulateNodes(r, idN, dtR, idMaster, LivelloXBRL, EnumLookup.GetInt(443744), "", "")
                 If r.HasChildren Then
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(r), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(r), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
 
@@ -46,7 +46,7 @@ Partial Public Class Frm_Design
             ' under e. The Select runs twice, once for the test and once here.
             PopulateNodes(e, IntConverter.GetParentKey(dtR.Select(ManifestDataHolder.GetString2(26021) & IndexFormatter.ToText(idN))(EnumLookup.GetInt(443752))(ManifestDataHolder.GetString2(26016))), dtR, idMaster, LivelloXBRL, count, indexR, GoToiId)
             If e.HasChildren Then
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(e), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(e), NodeStyleColorProvider.CreateDefault())
             End If
             Exit Sub
         Else
@@ -270,7 +270,7 @@ Partial Public Class Frm_Design
                     If NewNode.HasChildren Then
                         ' Only nodes that actually got children are passed on, so leaf nodes are
                         ' skipped.
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(NewNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(NewNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     System.Diagnostics.Trace.TraceError("PopulateNodes: a row under key " & idN.ToString() & " was not fully loaded. " & ex.ToString())

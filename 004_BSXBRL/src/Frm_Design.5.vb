@@ -136,7 +136,7 @@ Partial Public Class Frm_Design
                         copyBack(App.ManifestKeyHolder.GetInt(444788)) = App.ManifestKeyHolder.GetInt(444792) <> 0
                         App.MemberInvoker.CallMember(target, Nothing, memberName, args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(444796) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(444800)) Then
-                            link = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(444804))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            link = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(444804))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         target = App.NodeAccessor.GetCells(nextNode)
@@ -237,7 +237,7 @@ Partial Public Class Frm_Design
                         copyBack(App.ManifestKeyHolder.GetInt(445040)) = App.ManifestKeyHolder.GetInt(445044) <> 0
                         App.MemberInvoker.CallMember(target, Nothing, memberName, args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(445048) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(445052)) Then
-                            link = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(445056))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            link = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(445056))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         target = App.NodeAccessor.GetCells(nextNode)
@@ -310,7 +310,7 @@ Partial Public Class Frm_Design
                     If App.HashLookup.GetValue(_elementNodes, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                         App.HashAdder.AddEntry(_elementNodes, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(nextNode))
                     Else
-                        App.SingletonHolder2572.Append(_pathBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21130))), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Parent.Cells, App.ManifestKeyHolder.GetInt(445212)))), App.ManifestDataHolder.GetString2(58765)))
+                        App.TextAppender.Append(_pathBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21130))), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Parent.Cells, App.ManifestKeyHolder.GetInt(445212)))), App.ManifestDataHolder.GetString2(58765)))
                     End If
 
                     Dim rolesTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
@@ -406,7 +406,7 @@ Partial Public Class Frm_Design
                     ' This runs after the recursive load, so HasChildren reflects the nodes
                     ' just added under nextNode.
                     If nextNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nextNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nextNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception
@@ -452,7 +452,7 @@ Partial Public Class Frm_Design
                     ' This runs once for each outer row, after all of that row's ids have been
                     ' passed to PopulateNodes.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If

@@ -68,7 +68,7 @@ Partial Public Class Frm_Design
                         ' Runs once per dimension row, after all of its members. It only runs when
                         ' parentnode actually gained children.
                         If parentnode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentnode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentnode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the generic child loop, so the rows in dr are never turned
@@ -168,7 +168,7 @@ Partial Public Class Frm_Design
                                     ' The late-bound call may hand back a changed path. nodePath
                                     ' is converted back to String, so the later uses see that
                                     ' value.
-                                    nodePath = DirectCast(SharedInstanceType175.ChangeType(callArgs(EnumLookup.GetInt(446492)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    nodePath = DirectCast(ValueTypeChanger.ChangeType(callArgs(EnumLookup.GetInt(446492)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 nodeCells = NodeAccessor.GetCells(itemNode)
@@ -260,7 +260,7 @@ Partial Public Class Frm_Design
                                 copyBack(EnumLookup.GetInt(446728)) = EnumLookup.GetInt(446732) <> 0
                                 MemberInvoker.CallMember(nodeCells, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, EnumLookup.GetInt(446736) <> 0)
                                 If copyBack(EnumLookup.GetInt(446740)) Then
-                                    nodePath = DirectCast(SharedInstanceType175.ChangeType(callArgs(EnumLookup.GetInt(446744)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    nodePath = DirectCast(ValueTypeChanger.ChangeType(callArgs(EnumLookup.GetInt(446744)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 nodeCells = NodeAccessor.GetCells(itemNode)
@@ -331,7 +331,7 @@ Partial Public Class Frm_Design
                             If HashLookup.GetValue(_elementNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 HashAdder.AddEntry(_elementNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(itemNode))
                             Else
-                                SingletonHolder2572.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Parent.Cells, EnumLookup.GetInt(446900)))), ManifestDataHolder.GetString2(58765)))
+                                TextAppender.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Parent.Cells, EnumLookup.GetInt(446900)))), ManifestDataHolder.GetString2(58765)))
                             End If
 
                             ' Original-period amounts. Each matching row adds its amount to the
@@ -409,7 +409,7 @@ Partial Public Class Frm_Design
                             ' this one.
                             PopulateNodes(itemNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(itemNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(itemNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -512,7 +512,7 @@ Partial Public Class Frm_Design
                             If copyBack(EnumLookup.GetInt(447284)) Then
                                 ' Keeps strTaxomy in step with any value the late-bound call hands
                                 ' back.
-                                strTaxomy = DirectCast(SharedInstanceType175.ChangeType(callArgs(EnumLookup.GetInt(447288)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                strTaxomy = DirectCast(ValueTypeChanger.ChangeType(callArgs(EnumLookup.GetInt(447288)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             nodeCells = NodeAccessor.GetCells(childNode)
@@ -601,7 +601,7 @@ Partial Public Class Frm_Design
                             copyBack(EnumLookup.GetInt(447524)) = EnumLookup.GetInt(447528) <> 0
                             MemberInvoker.CallMember(nodeCells, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, EnumLookup.GetInt(447532) <> 0)
                             If copyBack(EnumLookup.GetInt(447536)) Then
-                                strTaxomy = DirectCast(SharedInstanceType175.ChangeType(callArgs(EnumLookup.GetInt(447540)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                strTaxomy = DirectCast(ValueTypeChanger.ChangeType(callArgs(EnumLookup.GetInt(447540)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             nodeCells = NodeAccessor.GetCells(childNode)
@@ -663,7 +663,7 @@ Partial Public Class Frm_Design
                         Else
                             ' A duplicate element key is logged with taxonomyCode2, the trimmed
                             ' code shown in the node, rather than the raw column value.
-                            SingletonHolder2572.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), taxonomyCode2), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, EnumLookup.GetInt(447688)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(_pathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), taxonomyCode2), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, EnumLookup.GetInt(447688)))), ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -803,7 +803,7 @@ Partial Public Class Frm_Design
                     ' Only nodes that actually gained children during the recursion get the extra
                     ' entry added.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

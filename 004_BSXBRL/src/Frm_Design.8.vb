@@ -35,15 +35,15 @@ Partial Public Class Frm_Design
                 ' arms set the same three things in the same order: colour, heading text and font.
                 ' A new style should set all three, or it keeps whatever the row had before.
                 If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells3, indexArgs3, Nothing))) = ManifestKeyHolder.GetConstant(448072) Then
-                    SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(e), ColorPalette.GetPrimary())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), ColorPalette.GetPrimary())
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448080)), ManifestDataHolder.GetString2(544323))
-                    SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448084))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448088), ManifestKeyHolder.GetInt(448092)))
+                    StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448084))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448088), ManifestKeyHolder.GetInt(448092)))
                 Else
                     ' This arm shares the font family with the arm above. Only the colour, the
                     ' text, and the size and style keys differ.
-                    SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(e), InstanceHolder179.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), BlackColorProvider.GetColor())
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448096)), ManifestDataHolder.GetString2(544278))
-                    SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448100))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448104), ManifestKeyHolder.GetInt(448108)))
+                    StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448100))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448104), ManifestKeyHolder.GetInt(448108)))
                 End If
                 ' This check is separate from the style choice above, so its heading text and font
                 ' are written over the ones just set. It only does so when both cells match.
@@ -59,16 +59,16 @@ Partial Public Class Frm_Design
                 ' is False.
                 If matchesFirst And DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells5, indexArgs5, Nothing))) = ManifestKeyHolder.GetConstant(448144) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448152)), ManifestDataHolder.GetString2(548055))
-                    SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448156))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448160), ManifestKeyHolder.GetInt(448164)))
+                    StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448156))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448160), ManifestKeyHolder.GetInt(448164)))
                 End If
             Else
                 ' Rows that are neither code get a blank heading. They keep the same font family
                 ' as the coded rows.
-                SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(e), ColorProvider.GetColor())
+                StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), ColorProvider.GetColor())
                 ' An empty string is written rather than Nothing, so the cell always holds a
                 ' String after this branch.
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448168)), "")
-                SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448172))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448176), ManifestKeyHolder.GetInt(448180)))
+                StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448172))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448176), ManifestKeyHolder.GetInt(448180)))
             End If
             ' Every row gets a fresh style on these four cells, whatever its type. A reused row
             ' does not carry over a style set the last time it was shown.

@@ -130,44 +130,44 @@ Partial Class Frm_Detailsofsharecapital
         Me.Label20 = LabelFactory.CreateLabel()
         Me.GroupBox2 = GroupBoxFactory.CreateGroupBox()
         Me.lst_sharedetails = ListViewFactory.CreateListView()
-        Me.ColumnHeader1 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader19 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader2 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader3 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader4 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader5 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader6 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader7 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader8 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader9 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader10 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader11 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader12 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader13 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader14 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader15 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader16 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader17 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader18 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader20 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader21 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader22 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader23 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader24 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader25 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader26 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader27 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader28 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader29 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader30 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader31 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader32 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader33 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader34 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader35 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader36 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader37 = SingletonHolder400.CreateColumnHeader()
-        Me.ColumnHeader38 = SingletonHolder400.CreateColumnHeader()
+        Me.ColumnHeader1 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader19 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader2 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader3 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader4 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader5 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader6 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader7 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader8 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader9 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader10 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader11 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader12 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader13 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader14 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader15 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader16 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader17 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader18 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader20 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader21 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader22 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader23 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader24 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader25 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader26 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader27 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader28 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader29 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader30 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader31 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader32 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader33 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader34 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader35 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader36 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader37 = ColumnHeaderFactory.CreateColumnHeader()
+        Me.ColumnHeader38 = ColumnHeaderFactory.CreateColumnHeader()
         Me.Label1 = LabelFactory.CreateLabel()
         Me.GroupBox1 = GroupBoxFactory.CreateGroupBox()
         Me.Label38 = LabelFactory.CreateLabel()
@@ -334,144 +334,144 @@ Partial Class Frm_Detailsofsharecapital
         columnArray(ManifestKeyHolder.GetInt(143776)) = Me.ColumnHeader37
         columnArray(ManifestKeyHolder.GetInt(143780)) = Me.ColumnHeader38
         ColumnArrayAdder.AddRange(columns, columnArray)
-        SingletonHolder292.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143784) <> 0)
+        FullRowSelectSetter.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143784) <> 0)
         LocationSetter.SetLocation(Me.lst_sharedetails, New System.Drawing.Point(ManifestKeyHolder.GetInt(143788), ManifestKeyHolder.GetInt(143792)))
         TextSetter.SetName(Me.lst_sharedetails, ManifestDataHolder.GetString2(235907))
         SizeSetter.SetSize(Me.lst_sharedetails, New System.Drawing.Size(ManifestKeyHolder.GetInt(143796), ManifestKeyHolder.GetInt(143800)))
         TabIndexSetter.SetTabIndex(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143804))
-        SingletonHolder346.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143808) <> 0)
+        StateImageBehaviorSetter.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143808) <> 0)
         ListViewViewSetter.SetView(Me.lst_sharedetails, CType(ManifestKeyHolder.GetInt(143812), System.Windows.Forms.View))
         '
         'ColumnHeader1
         '
-        SingletonHolder238.SetText(Me.ColumnHeader1, ManifestDataHolder.GetString2(235940))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader1, ManifestDataHolder.GetString2(235940))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader1, ManifestKeyHolder.GetInt(143816))
         '
         'ColumnHeader19
         '
-        SingletonHolder238.SetText(Me.ColumnHeader19, ManifestDataHolder.GetString2(96981))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader19, ManifestDataHolder.GetString2(96981))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader19, ManifestKeyHolder.GetInt(143820))
         '
         'ColumnHeader2
         '
-        SingletonHolder238.SetText(Me.ColumnHeader2, ManifestDataHolder.GetString2(235949))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader2, ManifestDataHolder.GetString2(235949))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader2, ManifestKeyHolder.GetInt(143824))
         '
         'ColumnHeader3
         '
-        SingletonHolder238.SetText(Me.ColumnHeader3, ManifestDataHolder.GetString2(235978))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader3, CType(ManifestKeyHolder.GetInt(143828), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader3, ManifestDataHolder.GetString2(235978))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader3, CType(ManifestKeyHolder.GetInt(143828), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader3, ManifestKeyHolder.GetInt(143832))
         '
         'ColumnHeader4
         '
-        SingletonHolder238.SetText(Me.ColumnHeader4, ManifestDataHolder.GetString2(236047))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader4, CType(ManifestKeyHolder.GetInt(143836), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader4, ManifestDataHolder.GetString2(236047))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader4, CType(ManifestKeyHolder.GetInt(143836), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader4, ManifestKeyHolder.GetInt(143840))
         '
         'ColumnHeader5
         '
-        SingletonHolder238.SetText(Me.ColumnHeader5, ManifestDataHolder.GetString2(236118))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader5, CType(ManifestKeyHolder.GetInt(143844), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader5, ManifestDataHolder.GetString2(236118))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader5, CType(ManifestKeyHolder.GetInt(143844), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader5, ManifestKeyHolder.GetInt(143848))
         '
         'ColumnHeader6
         '
-        SingletonHolder238.SetText(Me.ColumnHeader6, ManifestDataHolder.GetString2(236169))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader6, CType(ManifestKeyHolder.GetInt(143852), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader6, ManifestDataHolder.GetString2(236169))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader6, CType(ManifestKeyHolder.GetInt(143852), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader6, ManifestKeyHolder.GetInt(143856))
         '
         'ColumnHeader7
         '
-        SingletonHolder238.SetText(Me.ColumnHeader7, ManifestDataHolder.GetString2(236232))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader7, CType(ManifestKeyHolder.GetInt(143860), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader7, ManifestDataHolder.GetString2(236232))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader7, CType(ManifestKeyHolder.GetInt(143860), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader7, ManifestKeyHolder.GetInt(143864))
         '
         'ColumnHeader8
         '
-        SingletonHolder238.SetText(Me.ColumnHeader8, ManifestDataHolder.GetString2(236293))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader8, CType(ManifestKeyHolder.GetInt(143868), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader8, ManifestDataHolder.GetString2(236293))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader8, CType(ManifestKeyHolder.GetInt(143868), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader8, ManifestKeyHolder.GetInt(143872))
         '
         'ColumnHeader9
         '
-        SingletonHolder238.SetText(Me.ColumnHeader9, ManifestDataHolder.GetString2(236336))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader9, CType(ManifestKeyHolder.GetInt(143876), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader9, ManifestDataHolder.GetString2(236336))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader9, CType(ManifestKeyHolder.GetInt(143876), System.Windows.Forms.HorizontalAlignment))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader9, ManifestKeyHolder.GetInt(143880))
         '
         'ColumnHeader10
         '
-        SingletonHolder238.SetText(Me.ColumnHeader10, ManifestDataHolder.GetString2(236405))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader10, CType(ManifestKeyHolder.GetInt(143884), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader10, ManifestDataHolder.GetString2(236405))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader10, CType(ManifestKeyHolder.GetInt(143884), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader11
         '
-        SingletonHolder238.SetText(Me.ColumnHeader11, ManifestDataHolder.GetString2(236474))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader11, CType(ManifestKeyHolder.GetInt(143888), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader11, ManifestDataHolder.GetString2(236474))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader11, CType(ManifestKeyHolder.GetInt(143888), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader12
         '
-        SingletonHolder238.SetText(Me.ColumnHeader12, ManifestDataHolder.GetString2(236525))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader12, CType(ManifestKeyHolder.GetInt(143892), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader12, ManifestDataHolder.GetString2(236525))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader12, CType(ManifestKeyHolder.GetInt(143892), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader13
         '
-        SingletonHolder238.SetText(Me.ColumnHeader13, ManifestDataHolder.GetString2(236586))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader13, CType(ManifestKeyHolder.GetInt(143896), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader13, ManifestDataHolder.GetString2(236586))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader13, CType(ManifestKeyHolder.GetInt(143896), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader14
         '
-        SingletonHolder238.SetText(Me.ColumnHeader14, ManifestDataHolder.GetString2(236647))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader14, CType(ManifestKeyHolder.GetInt(143900), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader14, ManifestDataHolder.GetString2(236647))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader14, CType(ManifestKeyHolder.GetInt(143900), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader15
         '
-        SingletonHolder238.SetText(Me.ColumnHeader15, ManifestDataHolder.GetString2(236690))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader15, CType(ManifestKeyHolder.GetInt(143904), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader15, ManifestDataHolder.GetString2(236690))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader15, CType(ManifestKeyHolder.GetInt(143904), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader16
         '
-        SingletonHolder238.SetText(Me.ColumnHeader16, ManifestDataHolder.GetString2(236741))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader16, CType(ManifestKeyHolder.GetInt(143908), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader16, ManifestDataHolder.GetString2(236741))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader16, CType(ManifestKeyHolder.GetInt(143908), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader17
         '
-        SingletonHolder238.SetText(Me.ColumnHeader17, ManifestDataHolder.GetString2(236786))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader17, CType(ManifestKeyHolder.GetInt(143912), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader17, ManifestDataHolder.GetString2(236786))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader17, CType(ManifestKeyHolder.GetInt(143912), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader18
         '
-        SingletonHolder238.SetText(Me.ColumnHeader18, ManifestDataHolder.GetString2(236821))
-        SingletonHolder110.SetTextAlign(Me.ColumnHeader18, CType(ManifestKeyHolder.GetInt(143916), System.Windows.Forms.HorizontalAlignment))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader18, ManifestDataHolder.GetString2(236821))
+        HeaderTextAlignSetter.SetTextAlign(Me.ColumnHeader18, CType(ManifestKeyHolder.GetInt(143916), System.Windows.Forms.HorizontalAlignment))
         '
         'ColumnHeader20 - ColumnHeader38
         '
-        SingletonHolder238.SetText(Me.ColumnHeader20, ManifestDataHolder.GetString2(236874))
-        SingletonHolder238.SetText(Me.ColumnHeader21, ManifestDataHolder.GetString2(236883))
-        SingletonHolder238.SetText(Me.ColumnHeader22, ManifestDataHolder.GetString2(236910))
-        SingletonHolder238.SetText(Me.ColumnHeader23, ManifestDataHolder.GetString2(236953))
-        SingletonHolder238.SetText(Me.ColumnHeader24, ManifestDataHolder.GetString2(236992))
-        SingletonHolder238.SetText(Me.ColumnHeader25, ManifestDataHolder.GetString2(237053))
-        SingletonHolder238.SetText(Me.ColumnHeader26, ManifestDataHolder.GetString2(237122))
-        SingletonHolder238.SetText(Me.ColumnHeader27, ManifestDataHolder.GetString2(237173))
-        SingletonHolder238.SetText(Me.ColumnHeader28, ManifestDataHolder.GetString2(237210))
-        SingletonHolder238.SetText(Me.ColumnHeader29, ManifestDataHolder.GetString2(237245))
-        SingletonHolder238.SetText(Me.ColumnHeader30, ManifestDataHolder.GetString2(237306))
-        SingletonHolder238.SetText(Me.ColumnHeader31, ManifestDataHolder.GetString2(237383))
-        SingletonHolder238.SetText(Me.ColumnHeader32, ManifestDataHolder.GetString2(237436))
-        SingletonHolder238.SetText(Me.ColumnHeader33, ManifestDataHolder.GetString2(237513))
-        SingletonHolder238.SetText(Me.ColumnHeader34, ManifestDataHolder.GetString2(237566))
-        SingletonHolder238.SetText(Me.ColumnHeader35, ManifestDataHolder.GetString2(237625))
-        SingletonHolder238.SetText(Me.ColumnHeader36, ManifestDataHolder.GetString2(237708))
-        SingletonHolder238.SetText(Me.ColumnHeader37, ManifestDataHolder.GetString2(230546))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader20, ManifestDataHolder.GetString2(236874))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader21, ManifestDataHolder.GetString2(236883))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader22, ManifestDataHolder.GetString2(236910))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader23, ManifestDataHolder.GetString2(236953))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader24, ManifestDataHolder.GetString2(236992))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader25, ManifestDataHolder.GetString2(237053))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader26, ManifestDataHolder.GetString2(237122))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader27, ManifestDataHolder.GetString2(237173))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader28, ManifestDataHolder.GetString2(237210))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader29, ManifestDataHolder.GetString2(237245))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader30, ManifestDataHolder.GetString2(237306))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader31, ManifestDataHolder.GetString2(237383))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader32, ManifestDataHolder.GetString2(237436))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader33, ManifestDataHolder.GetString2(237513))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader34, ManifestDataHolder.GetString2(237566))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader35, ManifestDataHolder.GetString2(237625))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader36, ManifestDataHolder.GetString2(237708))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader37, ManifestDataHolder.GetString2(230546))
         ColumnHeaderWidthSetter.SetWidth(Me.ColumnHeader37, ManifestKeyHolder.GetInt(143920))
-        SingletonHolder238.SetText(Me.ColumnHeader38, ManifestDataHolder.GetString2(237767))
+        HeaderCaptionSetter.SetText(Me.ColumnHeader38, ManifestDataHolder.GetString2(237767))
         '
         'Label1
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label1, ManifestKeyHolder.GetInt(143924) <> 0)
         FontSetter.SetFont(Me.Label1, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(143928), CType(ManifestKeyHolder.GetInt(143932), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(143936), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(143940))))
-        BackColorSetter2.SetColor(Me.Label1, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label1, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label1, New System.Drawing.Point(ManifestKeyHolder.GetInt(143944), ManifestKeyHolder.GetInt(143948)))
         TextSetter.SetName(Me.Label1, ManifestDataHolder.GetString2(8805))
         SizeSetter.SetSize(Me.Label1, New System.Drawing.Size(ManifestKeyHolder.GetInt(143952), ManifestKeyHolder.GetInt(143956)))
@@ -560,14 +560,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_paidupshares
         '
         Me.txt_paidupshares.AutoFormat = CType(ManifestKeyHolder.GetInt(144044), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_paidupshares, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_paidupshares, ColorProvider.GetColor())
         Me.txt_paidupshares.Backcolor1 = ColorProvider.GetColor()
         Me.txt_paidupshares.ConnectToListView = ManifestKeyHolder.GetInt(144048) <> 0
         Me.txt_paidupshares.CustomInputTypeString = Nothing
         Me.txt_paidupshares.EnterColor = ColorProvider.GetColor()
         Me.txt_paidupshares.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_paidupshares.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_paidupshares, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_paidupshares, ForeColorProvider.GetColor())
         Me.txt_paidupshares.HelpString = ""
         Me.txt_paidupshares.InputType = CType(ManifestKeyHolder.GetInt(144052), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_paidupshares.IsValidated = ManifestKeyHolder.GetInt(144056) <> 0
@@ -592,13 +592,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_paidupshares, New System.Drawing.Size(ManifestKeyHolder.GetInt(144112), ManifestKeyHolder.GetInt(144116)))
         TabIndexSetter.SetTabIndex(Me.txt_paidupshares, ManifestKeyHolder.GetInt(144120))
         PickerTextSetter.SetTag(Me.txt_paidupshares, ManifestDataHolder.GetString2(237858))
-        SingletonHolder384.SetTextAlign(Me.txt_paidupshares, CType(ManifestKeyHolder.GetInt(144124), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_paidupshares, CType(ManifestKeyHolder.GetInt(144124), System.Windows.Forms.HorizontalAlignment))
         '
         'Label31
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label31, ManifestKeyHolder.GetInt(144128) <> 0)
         FontSetter.SetFont(Me.Label31, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144132), CType(ManifestKeyHolder.GetInt(144136), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144140), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144144))))
-        BackColorSetter2.SetColor(Me.Label31, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label31, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label31, New System.Drawing.Point(ManifestKeyHolder.GetInt(144148), ManifestKeyHolder.GetInt(144152)))
         TextSetter.SetName(Me.Label31, ManifestDataHolder.GetString2(40232))
         SizeSetter.SetSize(Me.Label31, New System.Drawing.Size(ManifestKeyHolder.GetInt(144156), ManifestKeyHolder.GetInt(144160)))
@@ -609,7 +609,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.lbl_memid, ManifestKeyHolder.GetInt(144168) <> 0)
         FontSetter.SetFont(Me.lbl_memid, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144172), CType(ManifestKeyHolder.GetInt(144176), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144180), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144184))))
-        BackColorSetter2.SetColor(Me.lbl_memid, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.lbl_memid, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_memid, New System.Drawing.Point(ManifestKeyHolder.GetInt(144188), ManifestKeyHolder.GetInt(144192)))
         TextSetter.SetName(Me.lbl_memid, ManifestDataHolder.GetString2(237897))
         SizeSetter.SetSize(Me.lbl_memid, New System.Drawing.Size(ManifestKeyHolder.GetInt(144196), ManifestKeyHolder.GetInt(144200)))
@@ -629,7 +629,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label32, ManifestKeyHolder.GetInt(144232) <> 0)
         FontSetter.SetFont(Me.Label32, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144236), CType(ManifestKeyHolder.GetInt(144240), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144244), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144248))))
-        BackColorSetter2.SetColor(Me.Label32, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label32, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label32, New System.Drawing.Point(ManifestKeyHolder.GetInt(144252), ManifestKeyHolder.GetInt(144256)))
         TextSetter.SetName(Me.Label32, ManifestDataHolder.GetString2(40280))
         SizeSetter.SetSize(Me.Label32, New System.Drawing.Size(ManifestKeyHolder.GetInt(144260), ManifestKeyHolder.GetInt(144264)))
@@ -655,14 +655,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_sharereserved
         '
         Me.txt_sharereserved.AutoFormat = CType(ManifestKeyHolder.GetInt(144312), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_sharereserved, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_sharereserved, ColorProvider.GetColor())
         Me.txt_sharereserved.Backcolor1 = ColorProvider.GetColor()
         Me.txt_sharereserved.ConnectToListView = ManifestKeyHolder.GetInt(144316) <> 0
         Me.txt_sharereserved.CustomInputTypeString = Nothing
         Me.txt_sharereserved.EnterColor = ColorProvider.GetColor()
         Me.txt_sharereserved.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_sharereserved.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_sharereserved, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_sharereserved, ForeColorProvider.GetColor())
         Me.txt_sharereserved.HelpString = ""
         Me.txt_sharereserved.InputType = CType(ManifestKeyHolder.GetInt(144320), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_sharereserved.IsValidated = ManifestKeyHolder.GetInt(144324) <> 0
@@ -686,19 +686,19 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_sharereserved.ShowMessage = ManifestKeyHolder.GetInt(144376) <> 0
         SizeSetter.SetSize(Me.txt_sharereserved, New System.Drawing.Size(ManifestKeyHolder.GetInt(144380), ManifestKeyHolder.GetInt(144384)))
         TabIndexSetter.SetTabIndex(Me.txt_sharereserved, ManifestKeyHolder.GetInt(144388))
-        SingletonHolder384.SetTextAlign(Me.txt_sharereserved, CType(ManifestKeyHolder.GetInt(144392), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_sharereserved, CType(ManifestKeyHolder.GetInt(144392), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_amtofshare
         '
         Me.txt_amtofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144396), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_amtofshare, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_amtofshare, ColorProvider.GetColor())
         Me.txt_amtofshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_amtofshare.ConnectToListView = ManifestKeyHolder.GetInt(144400) <> 0
         Me.txt_amtofshare.CustomInputTypeString = Nothing
         Me.txt_amtofshare.EnterColor = ColorProvider.GetColor()
         Me.txt_amtofshare.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_amtofshare.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_amtofshare, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_amtofshare, ForeColorProvider.GetColor())
         Me.txt_amtofshare.HelpString = ""
         Me.txt_amtofshare.InputType = CType(ManifestKeyHolder.GetInt(144404), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_amtofshare.IsValidated = ManifestKeyHolder.GetInt(144408) <> 0
@@ -722,13 +722,13 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_amtofshare.ShowMessage = ManifestKeyHolder.GetInt(144460) <> 0
         SizeSetter.SetSize(Me.txt_amtofshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(144464), ManifestKeyHolder.GetInt(144468)))
         TabIndexSetter.SetTabIndex(Me.txt_amtofshare, ManifestKeyHolder.GetInt(144472))
-        SingletonHolder384.SetTextAlign(Me.txt_amtofshare, CType(ManifestKeyHolder.GetInt(144476), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_amtofshare, CType(ManifestKeyHolder.GetInt(144476), System.Windows.Forms.HorizontalAlignment))
         '
         'Label22
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label22, ManifestKeyHolder.GetInt(144480) <> 0)
         FontSetter.SetFont(Me.Label22, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144484), CType(ManifestKeyHolder.GetInt(144488), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144492), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144496))))
-        BackColorSetter2.SetColor(Me.Label22, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label22, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label22, New System.Drawing.Point(ManifestKeyHolder.GetInt(144500), ManifestKeyHolder.GetInt(144504)))
         TextSetter.SetName(Me.Label22, ManifestDataHolder.GetString2(41272))
         SizeSetter.SetSize(Me.Label22, New System.Drawing.Size(ManifestKeyHolder.GetInt(144508), ManifestKeyHolder.GetInt(144512)))
@@ -739,7 +739,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label21, ManifestKeyHolder.GetInt(144520) <> 0)
         FontSetter.SetFont(Me.Label21, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144524), CType(ManifestKeyHolder.GetInt(144528), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144532), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144536))))
-        BackColorSetter2.SetColor(Me.Label21, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label21, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label21, New System.Drawing.Point(ManifestKeyHolder.GetInt(144540), ManifestKeyHolder.GetInt(144544)))
         TextSetter.SetName(Me.Label21, ManifestDataHolder.GetString2(41257))
         SizeSetter.SetSize(Me.Label21, New System.Drawing.Size(ManifestKeyHolder.GetInt(144548), ManifestKeyHolder.GetInt(144552)))
@@ -749,14 +749,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_despofshare
         '
         Me.txt_despofshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144560), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_despofshare, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_despofshare, ColorProvider.GetColor())
         Me.txt_despofshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_despofshare.ConnectToListView = ManifestKeyHolder.GetInt(144564) <> 0
         Me.txt_despofshare.CustomInputTypeString = Nothing
         Me.txt_despofshare.EnterColor = ColorProvider.GetColor()
         Me.txt_despofshare.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_despofshare.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_despofshare, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_despofshare, ForeColorProvider.GetColor())
         Me.txt_despofshare.HelpString = ""
         Me.txt_despofshare.InputType = CType(ManifestKeyHolder.GetInt(144568), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_despofshare.IsValidated = ManifestKeyHolder.GetInt(144572) <> 0
@@ -769,7 +769,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_despofshare.MandatoryField = ManifestKeyHolder.GetInt(144584) <> 0
         Me.txt_despofshare.Max = ManifestKeyHolder.GetConstant(144588)
         Me.txt_despofshare.Min = ManifestKeyHolder.GetConstant(144596)
-        SingletonHolder0732.SetMultiline(Me.txt_despofshare, ManifestKeyHolder.GetInt(144604) <> 0)
+        MultilineSetter.SetMultiline(Me.txt_despofshare, ManifestKeyHolder.GetInt(144604) <> 0)
         TextSetter.SetName(Me.txt_despofshare, ManifestDataHolder.GetString2(238274))
         Me.txt_despofshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144608) <> 0
         Me.txt_despofshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144612) <> 0
@@ -786,7 +786,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label17, ManifestKeyHolder.GetInt(144644) <> 0)
         FontSetter.SetFont(Me.Label17, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144648), CType(ManifestKeyHolder.GetInt(144652), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144656), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144660))))
-        BackColorSetter2.SetColor(Me.Label17, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label17, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label17, New System.Drawing.Point(ManifestKeyHolder.GetInt(144664), ManifestKeyHolder.GetInt(144668)))
         TextSetter.SetName(Me.Label17, ManifestDataHolder.GetString2(41047))
         SizeSetter.SetSize(Me.Label17, New System.Drawing.Size(ManifestKeyHolder.GetInt(144672), ManifestKeyHolder.GetInt(144676)))
@@ -796,7 +796,7 @@ Partial Class Frm_Detailsofsharecapital
         'lbl_paidupshares
         '
         FontSetter.SetFont(Me.lbl_paidupshares, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144684), CType(ManifestKeyHolder.GetInt(144688), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144692), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144696))))
-        BackColorSetter2.SetColor(Me.lbl_paidupshares, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.lbl_paidupshares, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_paidupshares, New System.Drawing.Point(ManifestKeyHolder.GetInt(144700), ManifestKeyHolder.GetInt(144704)))
         TextSetter.SetName(Me.lbl_paidupshares, ManifestDataHolder.GetString2(238322))
         SizeSetter.SetSize(Me.lbl_paidupshares, New System.Drawing.Size(ManifestKeyHolder.GetInt(144708), ManifestKeyHolder.GetInt(144712)))
@@ -807,14 +807,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_CallsUnpaidbyofficer
         '
         Me.txt_CallsUnpaidbyofficer.AutoFormat = CType(ManifestKeyHolder.GetInt(144724), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_CallsUnpaidbyofficer, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_CallsUnpaidbyofficer, ColorProvider.GetColor())
         Me.txt_CallsUnpaidbyofficer.Backcolor1 = ColorProvider.GetColor()
         Me.txt_CallsUnpaidbyofficer.ConnectToListView = ManifestKeyHolder.GetInt(144728) <> 0
         Me.txt_CallsUnpaidbyofficer.CustomInputTypeString = Nothing
         Me.txt_CallsUnpaidbyofficer.EnterColor = ColorProvider.GetColor()
         Me.txt_CallsUnpaidbyofficer.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_CallsUnpaidbyofficer.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_CallsUnpaidbyofficer, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_CallsUnpaidbyofficer, ForeColorProvider.GetColor())
         Me.txt_CallsUnpaidbyofficer.HelpString = ""
         Me.txt_CallsUnpaidbyofficer.InputType = CType(ManifestKeyHolder.GetInt(144732), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_CallsUnpaidbyofficer.IsValidated = ManifestKeyHolder.GetInt(144736) <> 0
@@ -839,13 +839,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_CallsUnpaidbyofficer, New System.Drawing.Size(ManifestKeyHolder.GetInt(144792), ManifestKeyHolder.GetInt(144796)))
         TabIndexSetter.SetTabIndex(Me.txt_CallsUnpaidbyofficer, ManifestKeyHolder.GetInt(144800))
         PickerTextSetter.SetTag(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238404))
-        SingletonHolder384.SetTextAlign(Me.txt_CallsUnpaidbyofficer, CType(ManifestKeyHolder.GetInt(144804), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_CallsUnpaidbyofficer, CType(ManifestKeyHolder.GetInt(144804), System.Windows.Forms.HorizontalAlignment))
         '
         'Label30
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label30, ManifestKeyHolder.GetInt(144808) <> 0)
         FontSetter.SetFont(Me.Label30, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144812), CType(ManifestKeyHolder.GetInt(144816), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144820), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144824))))
-        BackColorSetter2.SetColor(Me.Label30, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label30, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label30, New System.Drawing.Point(ManifestKeyHolder.GetInt(144828), ManifestKeyHolder.GetInt(144832)))
         TextSetter.SetName(Me.Label30, ManifestDataHolder.GetString2(40316))
         SizeSetter.SetSize(Me.Label30, New System.Drawing.Size(ManifestKeyHolder.GetInt(144836), ManifestKeyHolder.GetInt(144840)))
@@ -856,7 +856,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label29, ManifestKeyHolder.GetInt(144848) <> 0)
         FontSetter.SetFont(Me.Label29, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144852), CType(ManifestKeyHolder.GetInt(144856), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144860), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144864))))
-        BackColorSetter2.SetColor(Me.Label29, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label29, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label29, New System.Drawing.Point(ManifestKeyHolder.GetInt(144868), ManifestKeyHolder.GetInt(144872)))
         TextSetter.SetName(Me.Label29, ManifestDataHolder.GetString2(40912))
         SizeSetter.SetSize(Me.Label29, New System.Drawing.Size(ManifestKeyHolder.GetInt(144876), ManifestKeyHolder.GetInt(144880)))
@@ -889,14 +889,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_aggnumofbonusshare
         '
         Me.txt_aggnumofbonusshare.AutoFormat = CType(ManifestKeyHolder.GetInt(144928), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_aggnumofbonusshare, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_aggnumofbonusshare, ColorProvider.GetColor())
         Me.txt_aggnumofbonusshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggnumofbonusshare.ConnectToListView = ManifestKeyHolder.GetInt(144932) <> 0
         Me.txt_aggnumofbonusshare.CustomInputTypeString = Nothing
         Me.txt_aggnumofbonusshare.EnterColor = ColorProvider.GetColor()
         Me.txt_aggnumofbonusshare.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_aggnumofbonusshare.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_aggnumofbonusshare, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_aggnumofbonusshare, ForeColorProvider.GetColor())
         Me.txt_aggnumofbonusshare.HelpString = ""
         Me.txt_aggnumofbonusshare.InputType = CType(ManifestKeyHolder.GetInt(144936), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggnumofbonusshare.IsValidated = ManifestKeyHolder.GetInt(144940) <> 0
@@ -920,13 +920,13 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumofbonusshare.ShowMessage = ManifestKeyHolder.GetInt(144992) <> 0
         SizeSetter.SetSize(Me.txt_aggnumofbonusshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(144996), ManifestKeyHolder.GetInt(145000)))
         TabIndexSetter.SetTabIndex(Me.txt_aggnumofbonusshare, ManifestKeyHolder.GetInt(145004))
-        SingletonHolder384.SetTextAlign(Me.txt_aggnumofbonusshare, CType(ManifestKeyHolder.GetInt(145008), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_aggnumofbonusshare, CType(ManifestKeyHolder.GetInt(145008), System.Windows.Forms.HorizontalAlignment))
         '
         'Label28
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label28, ManifestKeyHolder.GetInt(145012) <> 0)
         FontSetter.SetFont(Me.Label28, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145016), CType(ManifestKeyHolder.GetInt(145020), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145024), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145028))))
-        BackColorSetter2.SetColor(Me.Label28, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label28, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label28, New System.Drawing.Point(ManifestKeyHolder.GetInt(145032), ManifestKeyHolder.GetInt(145036)))
         TextSetter.SetName(Me.Label28, ManifestDataHolder.GetString2(40656))
         SizeSetter.SetSize(Me.Label28, New System.Drawing.Size(ManifestKeyHolder.GetInt(145040), ManifestKeyHolder.GetInt(145044)))
@@ -936,14 +936,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_detailsofpref
         '
         Me.txt_detailsofpref.AutoFormat = CType(ManifestKeyHolder.GetInt(145052), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_detailsofpref, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_detailsofpref, ColorProvider.GetColor())
         Me.txt_detailsofpref.Backcolor1 = ColorProvider.GetColor()
         Me.txt_detailsofpref.ConnectToListView = ManifestKeyHolder.GetInt(145056) <> 0
         Me.txt_detailsofpref.CustomInputTypeString = Nothing
         Me.txt_detailsofpref.EnterColor = ColorProvider.GetColor()
         Me.txt_detailsofpref.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_detailsofpref.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_detailsofpref, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_detailsofpref, ForeColorProvider.GetColor())
         Me.txt_detailsofpref.HelpString = ""
         Me.txt_detailsofpref.InputType = CType(ManifestKeyHolder.GetInt(145060), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_detailsofpref.IsValidated = ManifestKeyHolder.GetInt(145064) <> 0
@@ -956,7 +956,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_detailsofpref.MandatoryField = ManifestKeyHolder.GetInt(145076) <> 0
         Me.txt_detailsofpref.Max = ManifestKeyHolder.GetConstant(145080)
         Me.txt_detailsofpref.Min = ManifestKeyHolder.GetConstant(145088)
-        SingletonHolder0732.SetMultiline(Me.txt_detailsofpref, ManifestKeyHolder.GetInt(145096) <> 0)
+        MultilineSetter.SetMultiline(Me.txt_detailsofpref, ManifestKeyHolder.GetInt(145096) <> 0)
         TextSetter.SetName(Me.txt_detailsofpref, ManifestDataHolder.GetString2(238608))
         Me.txt_detailsofpref.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145100) <> 0
         Me.txt_detailsofpref.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145104) <> 0
@@ -973,7 +973,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label27, ManifestKeyHolder.GetInt(145136) <> 0)
         FontSetter.SetFont(Me.Label27, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145140), CType(ManifestKeyHolder.GetInt(145144), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145148), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145152))))
-        BackColorSetter2.SetColor(Me.Label27, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label27, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label27, New System.Drawing.Point(ManifestKeyHolder.GetInt(145156), ManifestKeyHolder.GetInt(145160)))
         TextSetter.SetName(Me.Label27, ManifestDataHolder.GetString2(40722))
         SizeSetter.SetSize(Me.Label27, New System.Drawing.Size(ManifestKeyHolder.GetInt(145164), ManifestKeyHolder.GetInt(145168)))
@@ -983,14 +983,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_aggrnumofsharebouhtup
         '
         Me.txt_aggrnumofsharebouhtup.AutoFormat = CType(ManifestKeyHolder.GetInt(145176), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_aggrnumofsharebouhtup, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_aggrnumofsharebouhtup, ColorProvider.GetColor())
         Me.txt_aggrnumofsharebouhtup.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggrnumofsharebouhtup.ConnectToListView = ManifestKeyHolder.GetInt(145180) <> 0
         Me.txt_aggrnumofsharebouhtup.CustomInputTypeString = Nothing
         Me.txt_aggrnumofsharebouhtup.EnterColor = ColorProvider.GetColor()
         Me.txt_aggrnumofsharebouhtup.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_aggrnumofsharebouhtup.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_aggrnumofsharebouhtup, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_aggrnumofsharebouhtup, ForeColorProvider.GetColor())
         Me.txt_aggrnumofsharebouhtup.HelpString = ""
         Me.txt_aggrnumofsharebouhtup.InputType = CType(ManifestKeyHolder.GetInt(145184), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggrnumofsharebouhtup.IsValidated = ManifestKeyHolder.GetInt(145188) <> 0
@@ -1014,19 +1014,19 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggrnumofsharebouhtup.ShowMessage = ManifestKeyHolder.GetInt(145240) <> 0
         SizeSetter.SetSize(Me.txt_aggrnumofsharebouhtup, New System.Drawing.Size(ManifestKeyHolder.GetInt(145244), ManifestKeyHolder.GetInt(145248)))
         TabIndexSetter.SetTabIndex(Me.txt_aggrnumofsharebouhtup, ManifestKeyHolder.GetInt(145252))
-        SingletonHolder384.SetTextAlign(Me.txt_aggrnumofsharebouhtup, CType(ManifestKeyHolder.GetInt(145256), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_aggrnumofsharebouhtup, CType(ManifestKeyHolder.GetInt(145256), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_termsofsecurity
         '
         Me.txt_termsofsecurity.AutoFormat = CType(ManifestKeyHolder.GetInt(145260), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_termsofsecurity, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_termsofsecurity, ColorProvider.GetColor())
         Me.txt_termsofsecurity.Backcolor1 = ColorProvider.GetColor()
         Me.txt_termsofsecurity.ConnectToListView = ManifestKeyHolder.GetInt(145264) <> 0
         Me.txt_termsofsecurity.CustomInputTypeString = Nothing
         Me.txt_termsofsecurity.EnterColor = ColorProvider.GetColor()
         Me.txt_termsofsecurity.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_termsofsecurity.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_termsofsecurity, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_termsofsecurity, ForeColorProvider.GetColor())
         Me.txt_termsofsecurity.HelpString = ""
         Me.txt_termsofsecurity.InputType = CType(ManifestKeyHolder.GetInt(145268), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_termsofsecurity.IsValidated = ManifestKeyHolder.GetInt(145272) <> 0
@@ -1039,7 +1039,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_termsofsecurity.MandatoryField = ManifestKeyHolder.GetInt(145284) <> 0
         Me.txt_termsofsecurity.Max = ManifestKeyHolder.GetConstant(145288)
         Me.txt_termsofsecurity.Min = ManifestKeyHolder.GetConstant(145296)
-        SingletonHolder0732.SetMultiline(Me.txt_termsofsecurity, ManifestKeyHolder.GetInt(145304) <> 0)
+        MultilineSetter.SetMultiline(Me.txt_termsofsecurity, ManifestKeyHolder.GetInt(145304) <> 0)
         TextSetter.SetName(Me.txt_termsofsecurity, ManifestDataHolder.GetString2(238884))
         Me.txt_termsofsecurity.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145308) <> 0
         Me.txt_termsofsecurity.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145312) <> 0
@@ -1055,14 +1055,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_rightprefandrestriction
         '
         Me.txt_rightprefandrestriction.AutoFormat = CType(ManifestKeyHolder.GetInt(145344), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_rightprefandrestriction, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_rightprefandrestriction, ColorProvider.GetColor())
         Me.txt_rightprefandrestriction.Backcolor1 = ColorProvider.GetColor()
         Me.txt_rightprefandrestriction.ConnectToListView = ManifestKeyHolder.GetInt(145348) <> 0
         Me.txt_rightprefandrestriction.CustomInputTypeString = Nothing
         Me.txt_rightprefandrestriction.EnterColor = ColorProvider.GetColor()
         Me.txt_rightprefandrestriction.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_rightprefandrestriction.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_rightprefandrestriction, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_rightprefandrestriction, ForeColorProvider.GetColor())
         Me.txt_rightprefandrestriction.HelpString = ""
         Me.txt_rightprefandrestriction.InputType = CType(ManifestKeyHolder.GetInt(145352), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_rightprefandrestriction.IsValidated = ManifestKeyHolder.GetInt(145356) <> 0
@@ -1075,7 +1075,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_rightprefandrestriction.MandatoryField = ManifestKeyHolder.GetInt(145368) <> 0
         Me.txt_rightprefandrestriction.Max = ManifestKeyHolder.GetConstant(145372)
         Me.txt_rightprefandrestriction.Min = ManifestKeyHolder.GetConstant(145380)
-        SingletonHolder0732.SetMultiline(Me.txt_rightprefandrestriction, ManifestKeyHolder.GetInt(145388) <> 0)
+        MultilineSetter.SetMultiline(Me.txt_rightprefandrestriction, ManifestKeyHolder.GetInt(145388) <> 0)
         TextSetter.SetName(Me.txt_rightprefandrestriction, ManifestDataHolder.GetString2(238923))
         Me.txt_rightprefandrestriction.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145392) <> 0
         Me.txt_rightprefandrestriction.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145396) <> 0
@@ -1092,7 +1092,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label18, ManifestKeyHolder.GetInt(145428) <> 0)
         FontSetter.SetFont(Me.Label18, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145432), CType(ManifestKeyHolder.GetInt(145436), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145440), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145444))))
-        BackColorSetter2.SetColor(Me.Label18, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label18, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label18, New System.Drawing.Point(ManifestKeyHolder.GetInt(145448), ManifestKeyHolder.GetInt(145452)))
         TextSetter.SetName(Me.Label18, ManifestDataHolder.GetString2(41083))
         SizeSetter.SetSize(Me.Label18, New System.Drawing.Size(ManifestKeyHolder.GetInt(145456), ManifestKeyHolder.GetInt(145460)))
@@ -1102,14 +1102,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_aggnumoffullypaid
         '
         Me.txt_aggnumoffullypaid.AutoFormat = CType(ManifestKeyHolder.GetInt(145468), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_aggnumoffullypaid, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_aggnumoffullypaid, ColorProvider.GetColor())
         Me.txt_aggnumoffullypaid.Backcolor1 = ColorProvider.GetColor()
         Me.txt_aggnumoffullypaid.ConnectToListView = ManifestKeyHolder.GetInt(145472) <> 0
         Me.txt_aggnumoffullypaid.CustomInputTypeString = Nothing
         Me.txt_aggnumoffullypaid.EnterColor = ColorProvider.GetColor()
         Me.txt_aggnumoffullypaid.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_aggnumoffullypaid.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_aggnumoffullypaid, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_aggnumoffullypaid, ForeColorProvider.GetColor())
         Me.txt_aggnumoffullypaid.HelpString = ""
         Me.txt_aggnumoffullypaid.InputType = CType(ManifestKeyHolder.GetInt(145476), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_aggnumoffullypaid.IsValidated = ManifestKeyHolder.GetInt(145480) <> 0
@@ -1133,13 +1133,13 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumoffullypaid.ShowMessage = ManifestKeyHolder.GetInt(145532) <> 0
         SizeSetter.SetSize(Me.txt_aggnumoffullypaid, New System.Drawing.Size(ManifestKeyHolder.GetInt(145536), ManifestKeyHolder.GetInt(145540)))
         TabIndexSetter.SetTabIndex(Me.txt_aggnumoffullypaid, ManifestKeyHolder.GetInt(145544))
-        SingletonHolder384.SetTextAlign(Me.txt_aggnumoffullypaid, CType(ManifestKeyHolder.GetInt(145548), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_aggnumoffullypaid, CType(ManifestKeyHolder.GetInt(145548), System.Windows.Forms.HorizontalAlignment))
         '
         'Label19
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label19, ManifestKeyHolder.GetInt(145552) <> 0)
         FontSetter.SetFont(Me.Label19, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145556), CType(ManifestKeyHolder.GetInt(145560), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145564), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145568))))
-        BackColorSetter2.SetColor(Me.Label19, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label19, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label19, New System.Drawing.Point(ManifestKeyHolder.GetInt(145572), ManifestKeyHolder.GetInt(145576)))
         TextSetter.SetName(Me.Label19, ManifestDataHolder.GetString2(41135))
         SizeSetter.SetSize(Me.Label19, New System.Drawing.Size(ManifestKeyHolder.GetInt(145580), ManifestKeyHolder.GetInt(145584)))
@@ -1149,14 +1149,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_orgpaidup
         '
         Me.txt_orgpaidup.AutoFormat = CType(ManifestKeyHolder.GetInt(145592), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_orgpaidup, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_orgpaidup, ColorProvider.GetColor())
         Me.txt_orgpaidup.Backcolor1 = ColorProvider.GetColor()
         Me.txt_orgpaidup.ConnectToListView = ManifestKeyHolder.GetInt(145596) <> 0
         Me.txt_orgpaidup.CustomInputTypeString = Nothing
         Me.txt_orgpaidup.EnterColor = ColorProvider.GetColor()
         Me.txt_orgpaidup.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_orgpaidup.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_orgpaidup, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_orgpaidup, ForeColorProvider.GetColor())
         Me.txt_orgpaidup.HelpString = ""
         Me.txt_orgpaidup.InputType = CType(ManifestKeyHolder.GetInt(145600), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_orgpaidup.IsValidated = ManifestKeyHolder.GetInt(145604) <> 0
@@ -1180,13 +1180,13 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_orgpaidup.ShowMessage = ManifestKeyHolder.GetInt(145656) <> 0
         SizeSetter.SetSize(Me.txt_orgpaidup, New System.Drawing.Size(ManifestKeyHolder.GetInt(145660), ManifestKeyHolder.GetInt(145664)))
         TabIndexSetter.SetTabIndex(Me.txt_orgpaidup, ManifestKeyHolder.GetInt(145668))
-        SingletonHolder384.SetTextAlign(Me.txt_orgpaidup, CType(ManifestKeyHolder.GetInt(145672), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_orgpaidup, CType(ManifestKeyHolder.GetInt(145672), System.Windows.Forms.HorizontalAlignment))
         '
         'Label23
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label23, ManifestKeyHolder.GetInt(145676) <> 0)
         FontSetter.SetFont(Me.Label23, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145680), CType(ManifestKeyHolder.GetInt(145684), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145688), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145692))))
-        BackColorSetter2.SetColor(Me.Label23, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label23, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label23, New System.Drawing.Point(ManifestKeyHolder.GetInt(145696), ManifestKeyHolder.GetInt(145700)))
         TextSetter.SetName(Me.Label23, ManifestDataHolder.GetString2(41304))
         SizeSetter.SetSize(Me.Label23, New System.Drawing.Size(ManifestKeyHolder.GetInt(145704), ManifestKeyHolder.GetInt(145708)))
@@ -1197,7 +1197,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label24, ManifestKeyHolder.GetInt(145716) <> 0)
         FontSetter.SetFont(Me.Label24, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145720), CType(ManifestKeyHolder.GetInt(145724), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145728), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145732))))
-        BackColorSetter2.SetColor(Me.Label24, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label24, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label24, New System.Drawing.Point(ManifestKeyHolder.GetInt(145736), ManifestKeyHolder.GetInt(145740)))
         TextSetter.SetName(Me.Label24, ManifestDataHolder.GetString2(40556))
         SizeSetter.SetSize(Me.Label24, New System.Drawing.Size(ManifestKeyHolder.GetInt(145744), ManifestKeyHolder.GetInt(145748)))
@@ -1208,7 +1208,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label25, ManifestKeyHolder.GetInt(145756) <> 0)
         FontSetter.SetFont(Me.Label25, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145760), CType(ManifestKeyHolder.GetInt(145764), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145768), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145772))))
-        BackColorSetter2.SetColor(Me.Label25, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label25, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label25, New System.Drawing.Point(ManifestKeyHolder.GetInt(145776), ManifestKeyHolder.GetInt(145780)))
         TextSetter.SetName(Me.Label25, ManifestDataHolder.GetString2(40390))
         SizeSetter.SetSize(Me.Label25, New System.Drawing.Size(ManifestKeyHolder.GetInt(145784), ManifestKeyHolder.GetInt(145788)))
@@ -1219,7 +1219,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label26, ManifestKeyHolder.GetInt(145796) <> 0)
         FontSetter.SetFont(Me.Label26, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145800), CType(ManifestKeyHolder.GetInt(145804), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145808), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145812))))
-        BackColorSetter2.SetColor(Me.Label26, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label26, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label26, New System.Drawing.Point(ManifestKeyHolder.GetInt(145816), ManifestKeyHolder.GetInt(145820)))
         TextSetter.SetName(Me.Label26, ManifestDataHolder.GetString2(40422))
         SizeSetter.SetSize(Me.Label26, New System.Drawing.Size(ManifestKeyHolder.GetInt(145824), ManifestKeyHolder.GetInt(145828)))
@@ -1228,14 +1228,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_subnotpaiduptotal
         '
         Me.txt_subnotpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(145836), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subnotpaiduptotal, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subnotpaiduptotal, ColorProvider.GetColor())
         Me.txt_subnotpaiduptotal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaiduptotal.ConnectToListView = ManifestKeyHolder.GetInt(145840) <> 0
         Me.txt_subnotpaiduptotal.CustomInputTypeString = Nothing
         Me.txt_subnotpaiduptotal.EnterColor = ColorProvider.GetColor()
         Me.txt_subnotpaiduptotal.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subnotpaiduptotal.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subnotpaiduptotal, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subnotpaiduptotal, ForeColorProvider.GetColor())
         Me.txt_subnotpaiduptotal.HelpString = ""
         Me.txt_subnotpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(145844), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaiduptotal.IsValidated = ManifestKeyHolder.GetInt(145848) <> 0
@@ -1260,19 +1260,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_subnotpaiduptotal, New System.Drawing.Size(ManifestKeyHolder.GetInt(145904), ManifestKeyHolder.GetInt(145908)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaiduptotal, ManifestKeyHolder.GetInt(145912))
         PickerTextSetter.SetTag(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239576))
-        SingletonHolder384.SetTextAlign(Me.txt_subnotpaiduptotal, CType(ManifestKeyHolder.GetInt(145916), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaiduptotal, CType(ManifestKeyHolder.GetInt(145916), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subnotpaidupnominal
         '
         Me.txt_subnotpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(145920), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subnotpaidupnominal, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subnotpaidupnominal, ColorProvider.GetColor())
         Me.txt_subnotpaidupnominal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaidupnominal.ConnectToListView = ManifestKeyHolder.GetInt(145924) <> 0
         Me.txt_subnotpaidupnominal.CustomInputTypeString = Nothing
         Me.txt_subnotpaidupnominal.EnterColor = ColorProvider.GetColor()
         Me.txt_subnotpaidupnominal.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subnotpaidupnominal.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subnotpaidupnominal, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subnotpaidupnominal, ForeColorProvider.GetColor())
         Me.txt_subnotpaidupnominal.HelpString = ""
         Me.txt_subnotpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(145928), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaidupnominal.IsValidated = ManifestKeyHolder.GetInt(145932) <> 0
@@ -1297,19 +1297,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_subnotpaidupnominal, New System.Drawing.Size(ManifestKeyHolder.GetInt(145988), ManifestKeyHolder.GetInt(145992)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaidupnominal, ManifestKeyHolder.GetInt(145996))
         PickerTextSetter.SetTag(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239700))
-        SingletonHolder384.SetTextAlign(Me.txt_subnotpaidupnominal, CType(ManifestKeyHolder.GetInt(146000), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaidupnominal, CType(ManifestKeyHolder.GetInt(146000), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subnotpaidupShareNum
         '
         Me.txt_subnotpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146004), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subnotpaidupShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subnotpaidupShareNum, ColorProvider.GetColor())
         Me.txt_subnotpaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subnotpaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146008) <> 0
         Me.txt_subnotpaidupShareNum.CustomInputTypeString = Nothing
         Me.txt_subnotpaidupShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_subnotpaidupShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subnotpaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subnotpaidupShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subnotpaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_subnotpaidupShareNum.HelpString = ""
         Me.txt_subnotpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146012), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subnotpaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(146016) <> 0
@@ -1334,13 +1334,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_subnotpaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146072), ManifestKeyHolder.GetInt(146076)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaidupShareNum, ManifestKeyHolder.GetInt(146080))
         PickerTextSetter.SetTag(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239790))
-        SingletonHolder384.SetTextAlign(Me.txt_subnotpaidupShareNum, CType(ManifestKeyHolder.GetInt(146084), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaidupShareNum, CType(ManifestKeyHolder.GetInt(146084), System.Windows.Forms.HorizontalAlignment))
         '
         'Label16
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label16, ManifestKeyHolder.GetInt(146088) <> 0)
         FontSetter.SetFont(Me.Label16, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146092), CType(ManifestKeyHolder.GetInt(146096), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146100), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146104))))
-        BackColorSetter2.SetColor(Me.Label16, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label16, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label16, New System.Drawing.Point(ManifestKeyHolder.GetInt(146108), ManifestKeyHolder.GetInt(146112)))
         TextSetter.SetName(Me.Label16, ManifestDataHolder.GetString2(40993))
         SizeSetter.SetSize(Me.Label16, New System.Drawing.Size(ManifestKeyHolder.GetInt(146116), ManifestKeyHolder.GetInt(146120)))
@@ -1350,14 +1350,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_subpaiduptotal
         '
         Me.txt_subpaiduptotal.AutoFormat = CType(ManifestKeyHolder.GetInt(146128), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subpaiduptotal, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subpaiduptotal, ColorProvider.GetColor())
         Me.txt_subpaiduptotal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaiduptotal.ConnectToListView = ManifestKeyHolder.GetInt(146132) <> 0
         Me.txt_subpaiduptotal.CustomInputTypeString = Nothing
         Me.txt_subpaiduptotal.EnterColor = ColorProvider.GetColor()
         Me.txt_subpaiduptotal.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subpaiduptotal.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subpaiduptotal, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subpaiduptotal, ForeColorProvider.GetColor())
         Me.txt_subpaiduptotal.HelpString = ""
         Me.txt_subpaiduptotal.InputType = CType(ManifestKeyHolder.GetInt(146136), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaiduptotal.IsValidated = ManifestKeyHolder.GetInt(146140) <> 0
@@ -1382,19 +1382,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_subpaiduptotal, New System.Drawing.Size(ManifestKeyHolder.GetInt(146196), ManifestKeyHolder.GetInt(146200)))
         TabIndexSetter.SetTabIndex(Me.txt_subpaiduptotal, ManifestKeyHolder.GetInt(146204))
         PickerTextSetter.SetTag(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239997))
-        SingletonHolder384.SetTextAlign(Me.txt_subpaiduptotal, CType(ManifestKeyHolder.GetInt(146208), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subpaiduptotal, CType(ManifestKeyHolder.GetInt(146208), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subpaidupnominal
         '
         Me.txt_subpaidupnominal.AutoFormat = CType(ManifestKeyHolder.GetInt(146212), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subpaidupnominal, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subpaidupnominal, ColorProvider.GetColor())
         Me.txt_subpaidupnominal.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaidupnominal.ConnectToListView = ManifestKeyHolder.GetInt(146216) <> 0
         Me.txt_subpaidupnominal.CustomInputTypeString = Nothing
         Me.txt_subpaidupnominal.EnterColor = ColorProvider.GetColor()
         Me.txt_subpaidupnominal.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subpaidupnominal.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subpaidupnominal, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subpaidupnominal, ForeColorProvider.GetColor())
         Me.txt_subpaidupnominal.HelpString = ""
         Me.txt_subpaidupnominal.InputType = CType(ManifestKeyHolder.GetInt(146220), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaidupnominal.IsValidated = ManifestKeyHolder.GetInt(146224) <> 0
@@ -1418,19 +1418,19 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupnominal.ShowMessage = ManifestKeyHolder.GetInt(146276) <> 0
         SizeSetter.SetSize(Me.txt_subpaidupnominal, New System.Drawing.Size(ManifestKeyHolder.GetInt(146280), ManifestKeyHolder.GetInt(146284)))
         TabIndexSetter.SetTabIndex(Me.txt_subpaidupnominal, ManifestKeyHolder.GetInt(146288))
-        SingletonHolder384.SetTextAlign(Me.txt_subpaidupnominal, CType(ManifestKeyHolder.GetInt(146292), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subpaidupnominal, CType(ManifestKeyHolder.GetInt(146292), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subpaidupShareNum
         '
         Me.txt_subpaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146296), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_subpaidupShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_subpaidupShareNum, ColorProvider.GetColor())
         Me.txt_subpaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_subpaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146300) <> 0
         Me.txt_subpaidupShareNum.CustomInputTypeString = Nothing
         Me.txt_subpaidupShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_subpaidupShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_subpaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_subpaidupShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_subpaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_subpaidupShareNum.HelpString = ""
         Me.txt_subpaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(146304), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_subpaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(146308) <> 0
@@ -1455,13 +1455,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_subpaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146364), ManifestKeyHolder.GetInt(146368)))
         TabIndexSetter.SetTabIndex(Me.txt_subpaidupShareNum, ManifestKeyHolder.GetInt(146372))
         PickerTextSetter.SetTag(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240152))
-        SingletonHolder384.SetTextAlign(Me.txt_subpaidupShareNum, CType(ManifestKeyHolder.GetInt(146376), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_subpaidupShareNum, CType(ManifestKeyHolder.GetInt(146376), System.Windows.Forms.HorizontalAlignment))
         '
         'Label15
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label15, ManifestKeyHolder.GetInt(146380) <> 0)
         FontSetter.SetFont(Me.Label15, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146384), CType(ManifestKeyHolder.GetInt(146388), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146392), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146396))))
-        BackColorSetter2.SetColor(Me.Label15, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label15, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label15, New System.Drawing.Point(ManifestKeyHolder.GetInt(146400), ManifestKeyHolder.GetInt(146404)))
         TextSetter.SetName(Me.Label15, ManifestDataHolder.GetString2(40978))
         SizeSetter.SetSize(Me.Label15, New System.Drawing.Size(ManifestKeyHolder.GetInt(146408), ManifestKeyHolder.GetInt(146412)))
@@ -1506,14 +1506,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_SubscribedTotalvalue
         '
         Me.txt_SubscribedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146528), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_SubscribedTotalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_SubscribedTotalvalue, ColorProvider.GetColor())
         Me.txt_SubscribedTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(146532) <> 0
         Me.txt_SubscribedTotalvalue.CustomInputTypeString = Nothing
         Me.txt_SubscribedTotalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_SubscribedTotalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_SubscribedTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_SubscribedTotalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_SubscribedTotalvalue, ForeColorProvider.GetColor())
         Me.txt_SubscribedTotalvalue.HelpString = ""
         Me.txt_SubscribedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(146536), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedTotalvalue.IsValidated = ManifestKeyHolder.GetInt(146540) <> 0
@@ -1538,20 +1538,20 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_SubscribedTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(146596), ManifestKeyHolder.GetInt(146600)))
         TabIndexSetter.SetTabIndex(Me.txt_SubscribedTotalvalue, ManifestKeyHolder.GetInt(146604))
         PickerTextSetter.SetTag(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240357))
-        SingletonHolder384.SetTextAlign(Me.txt_SubscribedTotalvalue, CType(ManifestKeyHolder.GetInt(146608), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_SubscribedTotalvalue, CType(ManifestKeyHolder.GetInt(146608), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_SubscribedNominalvalue
         '
         Me.txt_SubscribedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(146612), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_SubscribedNominalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_SubscribedNominalvalue, ColorProvider.GetColor())
         Me.txt_SubscribedNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(146616) <> 0
         Me.txt_SubscribedNominalvalue.CustomInputTypeString = Nothing
-        SingletonHolder0912.SetFlag(Me.txt_SubscribedNominalvalue, ManifestKeyHolder.GetInt(146620) <> 0)
+        EnabledStateSetter.SetFlag(Me.txt_SubscribedNominalvalue, ManifestKeyHolder.GetInt(146620) <> 0)
         Me.txt_SubscribedNominalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_SubscribedNominalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_SubscribedNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_SubscribedNominalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_SubscribedNominalvalue, ForeColorProvider.GetColor())
         Me.txt_SubscribedNominalvalue.HelpString = ""
         Me.txt_SubscribedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(146624), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedNominalvalue.IsValidated = ManifestKeyHolder.GetInt(146628) <> 0
@@ -1575,20 +1575,20 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedNominalvalue.ShowMessage = ManifestKeyHolder.GetInt(146680) <> 0
         SizeSetter.SetSize(Me.txt_SubscribedNominalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(146684), ManifestKeyHolder.GetInt(146688)))
         TabIndexSetter.SetTabIndex(Me.txt_SubscribedNominalvalue, ManifestKeyHolder.GetInt(146692))
-        SingletonHolder384.SetTextAlign(Me.txt_SubscribedNominalvalue, CType(ManifestKeyHolder.GetInt(146696), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_SubscribedNominalvalue, CType(ManifestKeyHolder.GetInt(146696), System.Windows.Forms.HorizontalAlignment))
         VisibilitySetter.SetVisible(Me.txt_SubscribedNominalvalue, ManifestKeyHolder.GetInt(146700) <> 0)
         '
         'txt_SubscribedShareNum
         '
         Me.txt_SubscribedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(146704), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_SubscribedShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_SubscribedShareNum, ColorProvider.GetColor())
         Me.txt_SubscribedShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_SubscribedShareNum.ConnectToListView = ManifestKeyHolder.GetInt(146708) <> 0
         Me.txt_SubscribedShareNum.CustomInputTypeString = Nothing
         Me.txt_SubscribedShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_SubscribedShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_SubscribedShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_SubscribedShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_SubscribedShareNum, ForeColorProvider.GetColor())
         Me.txt_SubscribedShareNum.HelpString = ""
         Me.txt_SubscribedShareNum.InputType = CType(ManifestKeyHolder.GetInt(146712), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_SubscribedShareNum.IsValidated = ManifestKeyHolder.GetInt(146716) <> 0
@@ -1605,7 +1605,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146748) <> 0
         Me.txt_SubscribedShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146752) <> 0
         Me.txt_SubscribedShareNum.Precision = CType(ManifestKeyHolder.GetInt(146756), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
-        SingletonHolder4022.SetFlag(Me.txt_SubscribedShareNum, ManifestKeyHolder.GetInt(146760) <> 0)
+        TextBoxReadOnlySetter.SetFlag(Me.txt_SubscribedShareNum, ManifestKeyHolder.GetInt(146760) <> 0)
         Me.txt_SubscribedShareNum.RegularExpression = Nothing
         Me.txt_SubscribedShareNum.RegularExpressionErrorMessage = Nothing
         Me.txt_SubscribedShareNum.SearchColumnIndex = ManifestKeyHolder.GetInt(146764)
@@ -1614,13 +1614,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_SubscribedShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146776), ManifestKeyHolder.GetInt(146780)))
         TabIndexSetter.SetTabIndex(Me.txt_SubscribedShareNum, ManifestKeyHolder.GetInt(146784))
         PickerTextSetter.SetTag(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240502))
-        SingletonHolder384.SetTextAlign(Me.txt_SubscribedShareNum, CType(ManifestKeyHolder.GetInt(146788), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_SubscribedShareNum, CType(ManifestKeyHolder.GetInt(146788), System.Windows.Forms.HorizontalAlignment))
         '
         'Label13
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label13, ManifestKeyHolder.GetInt(146792) <> 0)
         FontSetter.SetFont(Me.Label13, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146796), CType(ManifestKeyHolder.GetInt(146800), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146804), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146808))))
-        BackColorSetter2.SetColor(Me.Label13, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label13, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label13, New System.Drawing.Point(ManifestKeyHolder.GetInt(146812), ManifestKeyHolder.GetInt(146816)))
         TextSetter.SetName(Me.Label13, ManifestDataHolder.GetString2(39784))
         SizeSetter.SetSize(Me.Label13, New System.Drawing.Size(ManifestKeyHolder.GetInt(146820), ManifestKeyHolder.GetInt(146824)))
@@ -1641,14 +1641,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_Forefeitedreissuedshare
         '
         Me.txt_Forefeitedreissuedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146860), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_Forefeitedreissuedshare, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_Forefeitedreissuedshare, ColorProvider.GetColor())
         Me.txt_Forefeitedreissuedshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_Forefeitedreissuedshare.ConnectToListView = ManifestKeyHolder.GetInt(146864) <> 0
         Me.txt_Forefeitedreissuedshare.CustomInputTypeString = Nothing
         Me.txt_Forefeitedreissuedshare.EnterColor = ColorProvider.GetColor()
         Me.txt_Forefeitedreissuedshare.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_Forefeitedreissuedshare.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_Forefeitedreissuedshare, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_Forefeitedreissuedshare, ForeColorProvider.GetColor())
         Me.txt_Forefeitedreissuedshare.HelpString = ""
         Me.txt_Forefeitedreissuedshare.InputType = CType(ManifestKeyHolder.GetInt(146868), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Forefeitedreissuedshare.IsValidated = ManifestKeyHolder.GetInt(146872) <> 0
@@ -1673,19 +1673,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_Forefeitedreissuedshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(146928), ManifestKeyHolder.GetInt(146932)))
         TabIndexSetter.SetTabIndex(Me.txt_Forefeitedreissuedshare, ManifestKeyHolder.GetInt(146936))
         PickerTextSetter.SetTag(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240655))
-        SingletonHolder384.SetTextAlign(Me.txt_Forefeitedreissuedshare, CType(ManifestKeyHolder.GetInt(146940), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_Forefeitedreissuedshare, CType(ManifestKeyHolder.GetInt(146940), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_Forefeitedshare
         '
         Me.txt_Forefeitedshare.AutoFormat = CType(ManifestKeyHolder.GetInt(146944), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_Forefeitedshare, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_Forefeitedshare, ColorProvider.GetColor())
         Me.txt_Forefeitedshare.Backcolor1 = ColorProvider.GetColor()
         Me.txt_Forefeitedshare.ConnectToListView = ManifestKeyHolder.GetInt(146948) <> 0
         Me.txt_Forefeitedshare.CustomInputTypeString = Nothing
         Me.txt_Forefeitedshare.EnterColor = ColorProvider.GetColor()
         Me.txt_Forefeitedshare.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_Forefeitedshare.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_Forefeitedshare, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_Forefeitedshare, ForeColorProvider.GetColor())
         Me.txt_Forefeitedshare.HelpString = ""
         Me.txt_Forefeitedshare.InputType = CType(ManifestKeyHolder.GetInt(146952), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Forefeitedshare.IsValidated = ManifestKeyHolder.GetInt(146956) <> 0
@@ -1710,19 +1710,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_Forefeitedshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(147012), ManifestKeyHolder.GetInt(147016)))
         TabIndexSetter.SetTabIndex(Me.txt_Forefeitedshare, ManifestKeyHolder.GetInt(147020))
         PickerTextSetter.SetTag(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240741))
-        SingletonHolder384.SetTextAlign(Me.txt_Forefeitedshare, CType(ManifestKeyHolder.GetInt(147024), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_Forefeitedshare, CType(ManifestKeyHolder.GetInt(147024), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_unpaidbyother
         '
         Me.txt_unpaidbyother.AutoFormat = CType(ManifestKeyHolder.GetInt(147028), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_unpaidbyother, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_unpaidbyother, ColorProvider.GetColor())
         Me.txt_unpaidbyother.Backcolor1 = ColorProvider.GetColor()
         Me.txt_unpaidbyother.ConnectToListView = ManifestKeyHolder.GetInt(147032) <> 0
         Me.txt_unpaidbyother.CustomInputTypeString = Nothing
         Me.txt_unpaidbyother.EnterColor = ColorProvider.GetColor()
         Me.txt_unpaidbyother.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_unpaidbyother.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_unpaidbyother, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_unpaidbyother, ForeColorProvider.GetColor())
         Me.txt_unpaidbyother.HelpString = ""
         Me.txt_unpaidbyother.InputType = CType(ManifestKeyHolder.GetInt(147036), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_unpaidbyother.IsValidated = ManifestKeyHolder.GetInt(147040) <> 0
@@ -1747,19 +1747,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_unpaidbyother, New System.Drawing.Size(ManifestKeyHolder.GetInt(147096), ManifestKeyHolder.GetInt(147100)))
         TabIndexSetter.SetTabIndex(Me.txt_unpaidbyother, ManifestKeyHolder.GetInt(147104))
         PickerTextSetter.SetTag(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240807))
-        SingletonHolder384.SetTextAlign(Me.txt_unpaidbyother, CType(ManifestKeyHolder.GetInt(147108), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_unpaidbyother, CType(ManifestKeyHolder.GetInt(147108), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_unpaidbydirector
         '
         Me.txt_unpaidbydirector.AutoFormat = CType(ManifestKeyHolder.GetInt(147112), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_unpaidbydirector, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_unpaidbydirector, ColorProvider.GetColor())
         Me.txt_unpaidbydirector.Backcolor1 = ColorProvider.GetColor()
         Me.txt_unpaidbydirector.ConnectToListView = ManifestKeyHolder.GetInt(147116) <> 0
         Me.txt_unpaidbydirector.CustomInputTypeString = Nothing
         Me.txt_unpaidbydirector.EnterColor = ColorProvider.GetColor()
         Me.txt_unpaidbydirector.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_unpaidbydirector.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_unpaidbydirector, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_unpaidbydirector, ForeColorProvider.GetColor())
         Me.txt_unpaidbydirector.HelpString = ""
         Me.txt_unpaidbydirector.InputType = CType(ManifestKeyHolder.GetInt(147120), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_unpaidbydirector.IsValidated = ManifestKeyHolder.GetInt(147124) <> 0
@@ -1784,13 +1784,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_unpaidbydirector, New System.Drawing.Size(ManifestKeyHolder.GetInt(147180), ManifestKeyHolder.GetInt(147184)))
         TabIndexSetter.SetTabIndex(Me.txt_unpaidbydirector, ManifestKeyHolder.GetInt(147188))
         PickerTextSetter.SetTag(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240887))
-        SingletonHolder384.SetTextAlign(Me.txt_unpaidbydirector, CType(ManifestKeyHolder.GetInt(147192), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_unpaidbydirector, CType(ManifestKeyHolder.GetInt(147192), System.Windows.Forms.HorizontalAlignment))
         '
         'Label12
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label12, ManifestKeyHolder.GetInt(147196) <> 0)
         FontSetter.SetFont(Me.Label12, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147200), CType(ManifestKeyHolder.GetInt(147204), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147208), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147212))))
-        BackColorSetter2.SetColor(Me.Label12, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label12, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label12, New System.Drawing.Point(ManifestKeyHolder.GetInt(147216), ManifestKeyHolder.GetInt(147220)))
         TextSetter.SetName(Me.Label12, ManifestDataHolder.GetString2(41372))
         SizeSetter.SetSize(Me.Label12, New System.Drawing.Size(ManifestKeyHolder.GetInt(147224), ManifestKeyHolder.GetInt(147228)))
@@ -1801,7 +1801,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label11, ManifestKeyHolder.GetInt(147236) <> 0)
         FontSetter.SetFont(Me.Label11, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147240), CType(ManifestKeyHolder.GetInt(147244), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147248), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147252))))
-        BackColorSetter2.SetColor(Me.Label11, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label11, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label11, New System.Drawing.Point(ManifestKeyHolder.GetInt(147256), ManifestKeyHolder.GetInt(147260)))
         TextSetter.SetName(Me.Label11, ManifestDataHolder.GetString2(41436))
         SizeSetter.SetSize(Me.Label11, New System.Drawing.Size(ManifestKeyHolder.GetInt(147264), ManifestKeyHolder.GetInt(147268)))
@@ -1812,7 +1812,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label10, ManifestKeyHolder.GetInt(147276) <> 0)
         FontSetter.SetFont(Me.Label10, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147280), CType(ManifestKeyHolder.GetInt(147284), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147288), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147292))))
-        BackColorSetter2.SetColor(Me.Label10, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label10, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label10, New System.Drawing.Point(ManifestKeyHolder.GetInt(147296), ManifestKeyHolder.GetInt(147300)))
         TextSetter.SetName(Me.Label10, ManifestDataHolder.GetString2(40737))
         SizeSetter.SetSize(Me.Label10, New System.Drawing.Size(ManifestKeyHolder.GetInt(147304), ManifestKeyHolder.GetInt(147308)))
@@ -1823,7 +1823,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label9, ManifestKeyHolder.GetInt(147316) <> 0)
         FontSetter.SetFont(Me.Label9, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147320), CType(ManifestKeyHolder.GetInt(147324), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147328), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147332))))
-        BackColorSetter2.SetColor(Me.Label9, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label9, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label9, New System.Drawing.Point(ManifestKeyHolder.GetInt(147336), ManifestKeyHolder.GetInt(147340)))
         TextSetter.SetName(Me.Label9, ManifestDataHolder.GetString2(41514))
         SizeSetter.SetSize(Me.Label9, New System.Drawing.Size(ManifestKeyHolder.GetInt(147344), ManifestKeyHolder.GetInt(147348)))
@@ -1866,14 +1866,14 @@ Partial Class Frm_Detailsofsharecapital
         'txt_PaidupTotalvalue
         '
         Me.txt_PaidupTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147432), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_PaidupTotalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_PaidupTotalvalue, ColorProvider.GetColor())
         Me.txt_PaidupTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_PaidupTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147436) <> 0
         Me.txt_PaidupTotalvalue.CustomInputTypeString = Nothing
         Me.txt_PaidupTotalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_PaidupTotalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_PaidupTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_PaidupTotalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_PaidupTotalvalue, ForeColorProvider.GetColor())
         Me.txt_PaidupTotalvalue.HelpString = ""
         Me.txt_PaidupTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147440), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_PaidupTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147444) <> 0
@@ -1898,19 +1898,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_PaidupTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147500), ManifestKeyHolder.GetInt(147504)))
         TabIndexSetter.SetTabIndex(Me.txt_PaidupTotalvalue, ManifestKeyHolder.GetInt(147508))
         PickerTextSetter.SetTag(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241138))
-        SingletonHolder384.SetTextAlign(Me.txt_PaidupTotalvalue, CType(ManifestKeyHolder.GetInt(147512), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_PaidupTotalvalue, CType(ManifestKeyHolder.GetInt(147512), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_PaidupShareNum
         '
         Me.txt_PaidupShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147516), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_PaidupShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_PaidupShareNum, ColorProvider.GetColor())
         Me.txt_PaidupShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_PaidupShareNum.ConnectToListView = ManifestKeyHolder.GetInt(147520) <> 0
         Me.txt_PaidupShareNum.CustomInputTypeString = Nothing
         Me.txt_PaidupShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_PaidupShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_PaidupShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_PaidupShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_PaidupShareNum, ForeColorProvider.GetColor())
         Me.txt_PaidupShareNum.HelpString = ""
         Me.txt_PaidupShareNum.InputType = CType(ManifestKeyHolder.GetInt(147524), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_PaidupShareNum.IsValidated = ManifestKeyHolder.GetInt(147528) <> 0
@@ -1935,19 +1935,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_PaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(147584), ManifestKeyHolder.GetInt(147588)))
         TabIndexSetter.SetTabIndex(Me.txt_PaidupShareNum, ManifestKeyHolder.GetInt(147592))
         PickerTextSetter.SetTag(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241214))
-        SingletonHolder384.SetTextAlign(Me.txt_PaidupShareNum, CType(ManifestKeyHolder.GetInt(147596), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_PaidupShareNum, CType(ManifestKeyHolder.GetInt(147596), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_IssuedTotalvalue
         '
         Me.txt_IssuedTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147600), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_IssuedTotalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_IssuedTotalvalue, ColorProvider.GetColor())
         Me.txt_IssuedTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147604) <> 0
         Me.txt_IssuedTotalvalue.CustomInputTypeString = Nothing
         Me.txt_IssuedTotalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_IssuedTotalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_IssuedTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_IssuedTotalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_IssuedTotalvalue, ForeColorProvider.GetColor())
         Me.txt_IssuedTotalvalue.HelpString = ""
         Me.txt_IssuedTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147608), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147612) <> 0
@@ -1972,19 +1972,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_IssuedTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147668), ManifestKeyHolder.GetInt(147672)))
         TabIndexSetter.SetTabIndex(Me.txt_IssuedTotalvalue, ManifestKeyHolder.GetInt(147676))
         PickerTextSetter.SetTag(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241296))
-        SingletonHolder384.SetTextAlign(Me.txt_IssuedTotalvalue, CType(ManifestKeyHolder.GetInt(147680), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_IssuedTotalvalue, CType(ManifestKeyHolder.GetInt(147680), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_IssuedNominalvalue
         '
         Me.txt_IssuedNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147684), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_IssuedNominalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_IssuedNominalvalue, ColorProvider.GetColor())
         Me.txt_IssuedNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147688) <> 0
         Me.txt_IssuedNominalvalue.CustomInputTypeString = Nothing
         Me.txt_IssuedNominalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_IssuedNominalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_IssuedNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_IssuedNominalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_IssuedNominalvalue, ForeColorProvider.GetColor())
         Me.txt_IssuedNominalvalue.HelpString = ""
         Me.txt_IssuedNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147692), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedNominalvalue.IsValidated = ManifestKeyHolder.GetInt(147696) <> 0
@@ -2008,19 +2008,19 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedNominalvalue.ShowMessage = ManifestKeyHolder.GetInt(147748) <> 0
         SizeSetter.SetSize(Me.txt_IssuedNominalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147752), ManifestKeyHolder.GetInt(147756)))
         TabIndexSetter.SetTabIndex(Me.txt_IssuedNominalvalue, ManifestKeyHolder.GetInt(147760))
-        SingletonHolder384.SetTextAlign(Me.txt_IssuedNominalvalue, CType(ManifestKeyHolder.GetInt(147764), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_IssuedNominalvalue, CType(ManifestKeyHolder.GetInt(147764), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_IssuedShareNum
         '
         Me.txt_IssuedShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(147768), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_IssuedShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_IssuedShareNum, ColorProvider.GetColor())
         Me.txt_IssuedShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_IssuedShareNum.ConnectToListView = ManifestKeyHolder.GetInt(147772) <> 0
         Me.txt_IssuedShareNum.CustomInputTypeString = Nothing
         Me.txt_IssuedShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_IssuedShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_IssuedShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_IssuedShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_IssuedShareNum, ForeColorProvider.GetColor())
         Me.txt_IssuedShareNum.HelpString = ""
         Me.txt_IssuedShareNum.InputType = CType(ManifestKeyHolder.GetInt(147776), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_IssuedShareNum.IsValidated = ManifestKeyHolder.GetInt(147780) <> 0
@@ -2045,19 +2045,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_IssuedShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(147836), ManifestKeyHolder.GetInt(147840)))
         TabIndexSetter.SetTabIndex(Me.txt_IssuedShareNum, ManifestKeyHolder.GetInt(147844))
         PickerTextSetter.SetTag(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241417))
-        SingletonHolder384.SetTextAlign(Me.txt_IssuedShareNum, CType(ManifestKeyHolder.GetInt(147848), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_IssuedShareNum, CType(ManifestKeyHolder.GetInt(147848), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthTotalvalue
         '
         Me.txt_AuthTotalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147852), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_AuthTotalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_AuthTotalvalue, ColorProvider.GetColor())
         Me.txt_AuthTotalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthTotalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147856) <> 0
         Me.txt_AuthTotalvalue.CustomInputTypeString = Nothing
         Me.txt_AuthTotalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_AuthTotalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_AuthTotalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_AuthTotalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_AuthTotalvalue, ForeColorProvider.GetColor())
         Me.txt_AuthTotalvalue.HelpString = ""
         Me.txt_AuthTotalvalue.InputType = CType(ManifestKeyHolder.GetInt(147860), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthTotalvalue.IsValidated = ManifestKeyHolder.GetInt(147864) <> 0
@@ -2082,19 +2082,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_AuthTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147920), ManifestKeyHolder.GetInt(147924)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthTotalvalue, ManifestKeyHolder.GetInt(147928))
         PickerTextSetter.SetTag(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241495))
-        SingletonHolder384.SetTextAlign(Me.txt_AuthTotalvalue, CType(ManifestKeyHolder.GetInt(147932), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_AuthTotalvalue, CType(ManifestKeyHolder.GetInt(147932), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthNominalvalue
         '
         Me.txt_AuthNominalvalue.AutoFormat = CType(ManifestKeyHolder.GetInt(147936), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_AuthNominalvalue, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_AuthNominalvalue, ColorProvider.GetColor())
         Me.txt_AuthNominalvalue.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthNominalvalue.ConnectToListView = ManifestKeyHolder.GetInt(147940) <> 0
         Me.txt_AuthNominalvalue.CustomInputTypeString = Nothing
         Me.txt_AuthNominalvalue.EnterColor = ColorProvider.GetColor()
         Me.txt_AuthNominalvalue.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_AuthNominalvalue.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_AuthNominalvalue, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_AuthNominalvalue, ForeColorProvider.GetColor())
         Me.txt_AuthNominalvalue.HelpString = ""
         Me.txt_AuthNominalvalue.InputType = CType(ManifestKeyHolder.GetInt(147944), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthNominalvalue.IsValidated = ManifestKeyHolder.GetInt(147948) <> 0
@@ -2119,19 +2119,19 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_AuthNominalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(148004), ManifestKeyHolder.GetInt(148008)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthNominalvalue, ManifestKeyHolder.GetInt(148012))
         PickerTextSetter.SetTag(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241583))
-        SingletonHolder384.SetTextAlign(Me.txt_AuthNominalvalue, CType(ManifestKeyHolder.GetInt(148016), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_AuthNominalvalue, CType(ManifestKeyHolder.GetInt(148016), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthShareNum
         '
         Me.txt_AuthShareNum.AutoFormat = CType(ManifestKeyHolder.GetInt(148020), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        SingletonHolder0972.SetBackColor(Me.txt_AuthShareNum, ColorProvider.GetColor())
+        ControlBackColorSetter.SetBackColor(Me.txt_AuthShareNum, ColorProvider.GetColor())
         Me.txt_AuthShareNum.Backcolor1 = ColorProvider.GetColor()
         Me.txt_AuthShareNum.ConnectToListView = ManifestKeyHolder.GetInt(148024) <> 0
         Me.txt_AuthShareNum.CustomInputTypeString = Nothing
         Me.txt_AuthShareNum.EnterColor = ColorProvider.GetColor()
         Me.txt_AuthShareNum.EnterFocusColor = FocusColorProvider.GetColor()
         Me.txt_AuthShareNum.EnterForeColor = ForeColorProvider.GetColor()
-        SharedInstanceType014.SetForeColor(Me.txt_AuthShareNum, ForeColorProvider.GetColor())
+        ForeColorSetter.SetForeColor(Me.txt_AuthShareNum, ForeColorProvider.GetColor())
         Me.txt_AuthShareNum.HelpString = ""
         Me.txt_AuthShareNum.InputType = CType(ManifestKeyHolder.GetInt(148028), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_AuthShareNum.IsValidated = ManifestKeyHolder.GetInt(148032) <> 0
@@ -2156,13 +2156,13 @@ Partial Class Frm_Detailsofsharecapital
         SizeSetter.SetSize(Me.txt_AuthShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(148088), ManifestKeyHolder.GetInt(148092)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthShareNum, ManifestKeyHolder.GetInt(148096))
         PickerTextSetter.SetTag(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241649))
-        SingletonHolder384.SetTextAlign(Me.txt_AuthShareNum, CType(ManifestKeyHolder.GetInt(148100), System.Windows.Forms.HorizontalAlignment))
+        TextBoxAlignSetter.SetTextAlign(Me.txt_AuthShareNum, CType(ManifestKeyHolder.GetInt(148100), System.Windows.Forms.HorizontalAlignment))
         '
         'Label8
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label8, ManifestKeyHolder.GetInt(148104) <> 0)
         FontSetter.SetFont(Me.Label8, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148108), CType(ManifestKeyHolder.GetInt(148112), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148116), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148120))))
-        BackColorSetter2.SetColor(Me.Label8, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label8, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label8, New System.Drawing.Point(ManifestKeyHolder.GetInt(148124), ManifestKeyHolder.GetInt(148128)))
         TextSetter.SetName(Me.Label8, ManifestDataHolder.GetString2(41527))
         SizeSetter.SetSize(Me.Label8, New System.Drawing.Size(ManifestKeyHolder.GetInt(148132), ManifestKeyHolder.GetInt(148136)))
@@ -2173,7 +2173,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label7, ManifestKeyHolder.GetInt(148144) <> 0)
         FontSetter.SetFont(Me.Label7, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148148), CType(ManifestKeyHolder.GetInt(148152), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148156), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148160))))
-        BackColorSetter2.SetColor(Me.Label7, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label7, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label7, New System.Drawing.Point(ManifestKeyHolder.GetInt(148164), ManifestKeyHolder.GetInt(148168)))
         TextSetter.SetName(Me.Label7, ManifestDataHolder.GetString2(41540))
         SizeSetter.SetSize(Me.Label7, New System.Drawing.Size(ManifestKeyHolder.GetInt(148172), ManifestKeyHolder.GetInt(148176)))
@@ -2184,7 +2184,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label6, ManifestKeyHolder.GetInt(148184) <> 0)
         FontSetter.SetFont(Me.Label6, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148188), CType(ManifestKeyHolder.GetInt(148192), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148196), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148200))))
-        BackColorSetter2.SetColor(Me.Label6, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label6, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label6, New System.Drawing.Point(ManifestKeyHolder.GetInt(148204), ManifestKeyHolder.GetInt(148208)))
         TextSetter.SetName(Me.Label6, ManifestDataHolder.GetString2(41616))
         SizeSetter.SetSize(Me.Label6, New System.Drawing.Size(ManifestKeyHolder.GetInt(148212), ManifestKeyHolder.GetInt(148216)))
@@ -2195,7 +2195,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label5, ManifestKeyHolder.GetInt(148224) <> 0)
         FontSetter.SetFont(Me.Label5, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148228), CType(ManifestKeyHolder.GetInt(148232), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148236), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148240))))
-        BackColorSetter2.SetColor(Me.Label5, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label5, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label5, New System.Drawing.Point(ManifestKeyHolder.GetInt(148244), ManifestKeyHolder.GetInt(148248)))
         TextSetter.SetName(Me.Label5, ManifestDataHolder.GetString2(8977))
         SizeSetter.SetSize(Me.Label5, New System.Drawing.Size(ManifestKeyHolder.GetInt(148252), ManifestKeyHolder.GetInt(148256)))
@@ -2206,7 +2206,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label4, ManifestKeyHolder.GetInt(148264) <> 0)
         FontSetter.SetFont(Me.Label4, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148268), CType(ManifestKeyHolder.GetInt(148272), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148276), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148280))))
-        BackColorSetter2.SetColor(Me.Label4, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label4, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label4, New System.Drawing.Point(ManifestKeyHolder.GetInt(148284), ManifestKeyHolder.GetInt(148288)))
         TextSetter.SetName(Me.Label4, ManifestDataHolder.GetString2(8943))
         SizeSetter.SetSize(Me.Label4, New System.Drawing.Size(ManifestKeyHolder.GetInt(148292), ManifestKeyHolder.GetInt(148296)))
@@ -2217,7 +2217,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.lbl_msg, ManifestKeyHolder.GetInt(148304) <> 0)
         FontSetter.SetFont(Me.lbl_msg, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148308), CType(ManifestKeyHolder.GetInt(148312), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148316), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148320))))
-        BackColorSetter2.SetColor(Me.lbl_msg, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.lbl_msg, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_msg, New System.Drawing.Point(ManifestKeyHolder.GetInt(148324), ManifestKeyHolder.GetInt(148328)))
         TextSetter.SetName(Me.lbl_msg, ManifestDataHolder.GetString2(149438))
         SizeSetter.SetSize(Me.lbl_msg, New System.Drawing.Size(ManifestKeyHolder.GetInt(148332), ManifestKeyHolder.GetInt(148336)))
@@ -2227,7 +2227,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label3, ManifestKeyHolder.GetInt(148344) <> 0)
         FontSetter.SetFont(Me.Label3, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148348), CType(ManifestKeyHolder.GetInt(148352), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148356), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148360))))
-        BackColorSetter2.SetColor(Me.Label3, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label3, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label3, New System.Drawing.Point(ManifestKeyHolder.GetInt(148364), ManifestKeyHolder.GetInt(148368)))
         TextSetter.SetName(Me.Label3, ManifestDataHolder.GetString2(8907))
         SizeSetter.SetSize(Me.Label3, New System.Drawing.Size(ManifestKeyHolder.GetInt(148372), ManifestKeyHolder.GetInt(148376)))
@@ -2238,7 +2238,7 @@ Partial Class Frm_Detailsofsharecapital
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label2, ManifestKeyHolder.GetInt(148384) <> 0)
         FontSetter.SetFont(Me.Label2, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148388), CType(ManifestKeyHolder.GetInt(148392), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148396), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148400))))
-        BackColorSetter2.SetColor(Me.Label2, SingletonHolder3402.GetColor())
+        BackColorSetter2.SetColor(Me.Label2, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label2, New System.Drawing.Point(ManifestKeyHolder.GetInt(148404), ManifestKeyHolder.GetInt(148408)))
         TextSetter.SetName(Me.Label2, ManifestDataHolder.GetString2(8873))
         SizeSetter.SetSize(Me.Label2, New System.Drawing.Size(ManifestKeyHolder.GetInt(148412), ManifestKeyHolder.GetInt(148416)))

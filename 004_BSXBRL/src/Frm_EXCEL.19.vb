@@ -21,7 +21,7 @@ Partial Public Class Frm_Excel
             For Each childNode As AdvancedDataGridView.TreeGridNode In node.Nodes
                 AddTaxonomyNodes(childNode, parentKey, table, parentText, depth, parentLevel, sheetName, filterKey)
                 If childNode.HasChildren Then
-                    App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(childNode), App.SingletonHolder2922.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childNode), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey))).Length = App.ManifestKeyHolder.GetInt(218372) Then
@@ -30,7 +30,7 @@ Partial Public Class Frm_Excel
             ' level is folded into its parent.
             AddTaxonomyNodes(node, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey)))(App.ManifestKeyHolder.GetInt(218376)), App.ManifestDataHolder.GetString2(26016))), table, parentText, depth, parentLevel, sheetName, filterKey)
             If node.HasChildren Then
-                App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
             End If
         Else
             ' Every recursive call passes depth on unchanged, so this depth test gives the same
@@ -100,7 +100,7 @@ Partial Public Class Frm_Excel
                                 ' The value handed back is converted to String and kept in
                                 ' parentText for the steps that follow and for the next sibling
                                 ' row.
-                                parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218508))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218508))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(parentText)), App.ManifestDataHolder.GetString2(368621), App.ManifestKeyHolder.GetInt(218512) <> 0) = 0 Then
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(218516) - 1) {}
@@ -117,7 +117,7 @@ Partial Public Class Frm_Excel
                             copyBack(App.ManifestKeyHolder.GetInt(218556)) = App.ManifestKeyHolder.GetInt(218560) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218564) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(218568)) Then
-                                parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218572))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218572))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -135,7 +135,7 @@ Partial Public Class Frm_Excel
                         copyBack(App.ManifestKeyHolder.GetInt(218612)) = App.ManifestKeyHolder.GetInt(218616) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218620) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(218624)) Then
-                            nodeKey = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218628))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodeKey = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218628))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(App.ManifestKeyHolder.GetInt(218632) - 1) {}
@@ -162,7 +162,7 @@ Partial Public Class Frm_Excel
                         copyBack(App.ManifestKeyHolder.GetInt(218708)) = App.ManifestKeyHolder.GetInt(218712) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218716) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(218720)) Then
-                            parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218724))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218724))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(218728) - 1) {}
@@ -187,7 +187,7 @@ Partial Public Class Frm_Excel
                             copyBack(App.ManifestKeyHolder.GetInt(218776)) = App.ManifestKeyHolder.GetInt(218780) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218784) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(218788)) Then
-                                parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218792))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218792))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(parentText)), App.ManifestDataHolder.GetString2(368621), App.ManifestKeyHolder.GetInt(218796) <> 0) = 0 Then
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(218800) - 1) {}
@@ -204,7 +204,7 @@ Partial Public Class Frm_Excel
                             copyBack(App.ManifestKeyHolder.GetInt(218840)) = App.ManifestKeyHolder.GetInt(218844) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218848) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(218852)) Then
-                                parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218856))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218856))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -222,7 +222,7 @@ Partial Public Class Frm_Excel
                         copyBack(App.ManifestKeyHolder.GetInt(218904)) = App.ManifestKeyHolder.GetInt(218908) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(218912) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(218916)) Then
-                            nodeKey = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218920))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodeKey = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(218920))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(App.ManifestKeyHolder.GetInt(218924) - 1) {}
@@ -249,7 +249,7 @@ Partial Public Class Frm_Excel
                         copyBack(App.ManifestKeyHolder.GetInt(219000)) = App.ManifestKeyHolder.GetInt(219004) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(newNode), Nothing, App.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(219008) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(219012)) Then
-                            parentText = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(219016))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            parentText = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(219016))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(219020) - 1) {}
@@ -268,7 +268,7 @@ Partial Public Class Frm_Excel
                     ' comparison, so the three constants set the expected pattern. And evaluates
                     ' all three tests.
                     If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(219044) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(219048) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(219052) Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(newNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219060) - 1) {}
@@ -335,7 +335,7 @@ Partial Public Class Frm_Excel
                     ' depth, sheetName and filterKey go down unchanged.
                     AddTaxonomyNodes(newNode, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), depth, _rowCounter, sheetName, filterKey)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(newNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     App.ErrorLogger.LogException(ex)

@@ -76,14 +76,14 @@ Partial Public Class Frm_Excel
             End If
 
             If RowCounter.CountOf(RowCollectionProvider.GetRows(dt_SaveData)) > ManifestKeyHolder.GetInt(215296) Then
-                Dim arp_Namespace = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(329971), CType(ManifestKeyHolder.GetInt(215300), OleDbType), ManifestKeyHolder.GetInt(215304))
+                Dim arp_Namespace = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(329971), CType(ManifestKeyHolder.GetInt(215300), OleDbType), ManifestKeyHolder.GetInt(215304))
                 Dim arp_Name = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37901), "")
-                Dim arp_Id = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330705), CType(ManifestKeyHolder.GetInt(215308), OleDbType), ManifestKeyHolder.GetInt(215312))
-                Dim arp_Context_Id = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(28440), CType(ManifestKeyHolder.GetInt(215316), OleDbType), ManifestKeyHolder.GetInt(215320))
-                Dim arp_Value = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(131109), CType(ManifestKeyHolder.GetInt(215324), OleDbType), ManifestKeyHolder.GetInt(215328))
-                Dim arp_Period_Id = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37937), CType(ManifestKeyHolder.GetInt(215332), OleDbType), ManifestKeyHolder.GetInt(215336))
+                Dim arp_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330705), CType(ManifestKeyHolder.GetInt(215308), OleDbType), ManifestKeyHolder.GetInt(215312))
+                Dim arp_Context_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(28440), CType(ManifestKeyHolder.GetInt(215316), OleDbType), ManifestKeyHolder.GetInt(215320))
+                Dim arp_Value = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(131109), CType(ManifestKeyHolder.GetInt(215324), OleDbType), ManifestKeyHolder.GetInt(215328))
+                Dim arp_Period_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37937), CType(ManifestKeyHolder.GetInt(215332), OleDbType), ManifestKeyHolder.GetInt(215336))
                 Dim arp_Element_ida = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330678), "")
-                Dim arp_Row = SingletonHolder4192.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(331940), CType(ManifestKeyHolder.GetInt(215340), OleDbType), ManifestKeyHolder.GetInt(215344))
+                Dim arp_Row = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(331940), CType(ManifestKeyHolder.GetInt(215340), OleDbType), ManifestKeyHolder.GetInt(215344))
                 Dim arp_P_Name = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330230), "")
                 Dim Dim_Rel = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330742), "")
                 For Each KVP As DataRow In RowCollectionProvider.GetRows(dt_SaveData)
@@ -185,14 +185,14 @@ Partial Public Class Frm_Excel
 
             If StringMatcher.Contains(FromStr, ManifestDataHolder.GetString2(363779)) And If(Value = ManifestKeyHolder.GetConstant(215408), 1, 0) = ManifestKeyHolder.GetInt(215416) Then
 
-                If Value = NumberConverter.Format(SessionState.Clean(SingletonHolder4312.GetValue(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4272.GetCells(SingletonHolder4092.GetWorksheet(SingletonHolder3972.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm)))) Or
-                        Value = -NumberConverter.Format(SessionState.Clean(SingletonHolder4312.GetValue(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4272.GetCells(SingletonHolder4092.GetWorksheet(SingletonHolder3972.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm)))) Or
-                        Value = NumberConverter.Format(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace(SessionState.Clean(SharedInstanceType009.GetDisplayText(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4272.GetCells(SingletonHolder4092.GetWorksheet(SingletonHolder3972.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(43345), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934))) Or
-                        Value = -NumberConverter.Format(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace(SessionState.Clean(SharedInstanceType009.GetDisplayText(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4272.GetCells(SingletonHolder4092.GetWorksheet(SingletonHolder3972.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(43345), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934))) Then
-                    SingletonHolder4152.SetFillColor(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4172.GetWorksheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), acr)), bcr, frm), SingletonHolder4232.GetHighlightColor())
+                If Value = NumberConverter.Format(SessionState.Clean(CellContentReader.GetValue(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(NamedSheetCellsReader.GetCells(WorksheetLookup.GetWorksheet(SpreadsheetPartReader.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm)))) Or
+                        Value = -NumberConverter.Format(SessionState.Clean(CellContentReader.GetValue(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(NamedSheetCellsReader.GetCells(WorksheetLookup.GetWorksheet(SpreadsheetPartReader.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm)))) Or
+                        Value = NumberConverter.Format(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace(SessionState.Clean(CellDisplayTextReader.GetDisplayText(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(NamedSheetCellsReader.GetCells(WorksheetLookup.GetWorksheet(SpreadsheetPartReader.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(43345), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934))) Or
+                        Value = -NumberConverter.Format(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace(SessionState.Clean(CellDisplayTextReader.GetDisplayText(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(NamedSheetCellsReader.GetCells(WorksheetLookup.GetWorksheet(SpreadsheetPartReader.GetDocument(Spreadsheet), IndexFormatter.ToText(acr)))), bcr, frm))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(43345), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934))) Then
+                    CellFillSetter.SetFillColor(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(IndexedSheetReader.GetWorksheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), acr)), bcr, frm), HighlightColorProvider.GetHighlightColor())
                 End If
             Else
-                SingletonHolder4152.SetFillColor(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4172.GetWorksheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), acr)), bcr, frm), SingletonHolder4232.GetHighlightColor())
+                CellFillSetter.SetFillColor(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(IndexedSheetReader.GetWorksheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), acr)), bcr, frm), HighlightColorProvider.GetHighlightColor())
             End If
 
         Catch ex As Exception
@@ -239,7 +239,7 @@ Partial Public Class Frm_Excel
             Dim frm = GetSpanLength(FromStr)
 
 
-            SingletonHolder4152.SetFillColor(SingletonHolder0922.GetCell(SingletonHolder4032.GetRange(SingletonHolder4172.GetWorksheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), acr)), bcr, frm), ColorFactory3.GetEmptyColor())
+            CellFillSetter.SetFillColor(RowColumnCellReader.GetCell(SheetCellsAccessor.GetRange(IndexedSheetReader.GetWorksheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), acr)), bcr, frm), ColorFactory3.GetEmptyColor())
 
         Catch ex As Exception
             ErrorLogger.LogException(ex)
@@ -254,7 +254,7 @@ Partial Public Class Frm_Excel
         Dim key = StringReplacer.Replace(KeyConverter.ToKey(StringJoiner2.Join(ElementFID, App.MethodInvoker.InvokeGet(Elementt, indexArgs, Nothing))), ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799))
         Dim SavedValues As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(key), ManifestDataHolder.GetString2(12688)))
         For Each KVP In SavedValues
-            SharedInstanceType017.DeleteRow(KVP)
+            RowDeleter.DeleteRow(KVP)
         Next
         TableRefresher.SaveTable(dt_SaveData)
         AddReportRow(key, AppSettings.DefaultDateFormat)

@@ -8,20 +8,20 @@ Partial Public Class Frm_Excel
     ''' slot for its column, and the other two slots are passed empty.
     ''' </summary>
     Private Sub ApplyCellAmount(sender As Object, e As DataGridViewCellEventArgs) Handles SecondaryTree.CellEndEdit
-        If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216132) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeName, AppHelpers.EnumLookup.GetInt(216136) <> 0) <> AppHelpers.EnumLookup.GetInt(216140) Then
+        If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216132) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeName, AppHelpers.EnumLookup.GetInt(216136) <> 0) <> AppHelpers.EnumLookup.GetInt(216140) Then
             ' The cell text is formatted before ParseRoundedValue and turned back into text
             ' afterwards, so ExportNodeRows receives the rounded amount as text rather than the
             ' raw cell text.
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, AppHelpers.DoubleFormatter.ToText(amount), "", "")
             ' The save runs only after ExportNodeRows has handled this edit.
             SaveTaxonomyData()
-        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216144) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeCode, AppHelpers.EnumLookup.GetInt(216148) <> 0) <> AppHelpers.EnumLookup.GetInt(216152) Then
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216144) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeCode, AppHelpers.EnumLookup.GetInt(216148) <> 0) <> AppHelpers.EnumLookup.GetInt(216152) Then
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, "", AppHelpers.DoubleFormatter.ToText(amount), "")
             SaveTaxonomyData()
-        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216156) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeKey, AppHelpers.EnumLookup.GetInt(216160) <> 0) <> AppHelpers.EnumLookup.GetInt(216164) Then
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216156) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeKey, AppHelpers.EnumLookup.GetInt(216160) <> 0) <> AppHelpers.EnumLookup.GetInt(216164) Then
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, "", "", AppHelpers.DoubleFormatter.ToText(amount))
             SaveTaxonomyData()
         End If
@@ -31,83 +31,83 @@ Partial Public Class Frm_Excel
         ' Everything in this branch reads CurrentNode's cells, so it relies on the node test in
         ' this condition. And does not short-circuit, so both operands are evaluated, but neither
         ' of them dereferences the node.
-        If CInt(AppHelpers.SingletonHolder0352.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216168) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216172) Then
+        If CInt(AppHelpers.MouseButtonReader.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216168) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216172) Then
             Dim currentCode As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216184))
             ' All menu preparation and the Show call sit inside this test against a cell of a
             ' top-level node. When it fails, the click opens no menu and changes no item state.
             If AppHelpers.RangeEquality.AreEqual(currentCode, AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.Nodes(AppHelpers.EnumLookup.GetInt(216188)))(AppHelpers.EnumLookup.GetInt(216200)), AppHelpers.EnumLookup.GetInt(216204) <> 0) Then
                 If AppHelpers.AppSettings.ColumnCount <> AppHelpers.EnumLookup.GetInt(216208) Then
-                    AppHelpers.SharedInstance71.SetState(PriorPreviousYearToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216212) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(PriorPreviousYearToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216212) <> 0)
                 Else
-                    AppHelpers.SharedInstance71.SetState(PriorPreviousYearToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216216) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(PriorPreviousYearToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216216) <> 0)
                 End If
                 ' ChangeSign depends on a test of the node's children. The same test gates
                 ' keyboard deletion in ApplyExpansionState.
-                If AppHelpers.SingletonHolder2424.Matches(AppHelpers.SingletonHolder4332.Transform(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.SingletonHolder2922.CreateDefault()) Then
-                    AppHelpers.SharedInstance71.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216220) <> 0)
+                If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+                    AppHelpers.MenuItemStateSetter.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216220) <> 0)
                 Else
-                    AppHelpers.SharedInstance71.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216224) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216224) <> 0)
                 End If
                 ' With HasDependentRows true, HasLinkedRows picks the state of the pair. The
                 ' report-kind block further down overwrites this choice.
                 If HasDependentRows(tgv_Taxonomy.CurrentNode) Then
                     If HasLinkedRows(tgv_Taxonomy.CurrentNode) Then
-                        AppHelpers.SharedInstance71.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216228) <> 0)
-                        AppHelpers.SharedInstance71.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216232) <> 0)
+                        AppHelpers.MenuItemStateSetter.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216228) <> 0)
+                        AppHelpers.MenuItemStateSetter.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216232) <> 0)
                     Else
-                        AppHelpers.SharedInstance71.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216236) <> 0)
-                        AppHelpers.SharedInstance71.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216240) <> 0)
+                        AppHelpers.MenuItemStateSetter.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216236) <> 0)
+                        AppHelpers.MenuItemStateSetter.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216240) <> 0)
                     End If
                 Else
-                    AppHelpers.SharedInstance71.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216244) <> 0)
-                    AppHelpers.SharedInstance71.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216248) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216244) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216248) <> 0)
                 End If
-                AppHelpers.SharedInstance71.SetState(AddFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216252) <> 0)
-                AppHelpers.SharedInstance71.SetState(EditFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216256) <> 0)
+                AppHelpers.MenuItemStateSetter.SetState(AddFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216252) <> 0)
+                AppHelpers.MenuItemStateSetter.SetState(EditFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216256) <> 0)
                 AppHelpers.BackupMenuSetter.Apply(CurrentYearToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(216260) <> 0)
                 AppHelpers.BackupMenuSetter.Apply(PreviousYearToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(216264) <> 0)
                 ' The count decides whether RemoveFootNote is enabled: any row in this table
                 ' matching the node's cell is enough, whatever the row holds.
                 Dim dt As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744))
                 If AppHelpers.RowSelector2.Select(dt, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216276))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(216280) Then
-                    AppHelpers.SharedInstance71.SetState(RemoveFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216284) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(RemoveFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216284) <> 0)
                 Else
-                    AppHelpers.SharedInstance71.SetState(RemoveFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216288) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(RemoveFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216288) <> 0)
                 End If
                 ' ClassifyNode has a fixed precedence. A value that matches none of these branches
                 ' leaves GoToNote and GoToParent as the previous opening of the menu left them,
                 ' because menu item state carries over between openings.
                 Dim nNoteOpt As Integer = ClassifyNode(tgv_Taxonomy.CurrentNode)
                 If nNoteOpt = 0 Then
-                    AppHelpers.SharedInstance71.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216292) <> 0)
-                    AppHelpers.SharedInstance71.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216296) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216292) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216296) <> 0)
                 ElseIf nNoteOpt = AppHelpers.EnumLookup.GetInt(216300) Then
-                    AppHelpers.SharedInstance71.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216304) <> 0)
-                    AppHelpers.SharedInstance71.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216308) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216304) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216308) <> 0)
                 ElseIf nNoteOpt = AppHelpers.EnumLookup.GetInt(216312) Or nNoteOpt = AppHelpers.EnumLookup.GetInt(216316) Then
-                    AppHelpers.SharedInstance71.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216320) <> 0)
-                    AppHelpers.SharedInstance71.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216324) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216320) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216324) <> 0)
                 End If
 
                 Dim dt1 As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
                 ' ViewDetails follows the same rule as RemoveFootNote, applied to a different
                 ' table.
                 If AppHelpers.RowSelector2.Select(dt1, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216336))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(216340) Then
-                    AppHelpers.SharedInstance71.SetState(ViewDetailsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216344) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(ViewDetailsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216344) <> 0)
                 Else
-                    AppHelpers.SharedInstance71.SetState(ViewDetailsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216348) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(ViewDetailsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216348) <> 0)
                 End If
-                AppHelpers.SharedInstance71.SetState(GoToTableToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216352) <> 0)
-                AppHelpers.SharedInstance71.SetState(GoToNotesToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216356) <> 0)
+                AppHelpers.MenuItemStateSetter.SetState(GoToTableToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216352) <> 0)
+                AppHelpers.MenuItemStateSetter.SetState(GoToNotesToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216356) <> 0)
 
                 ' GoToTable and GoToNotes are first given one state just above, and this test may
                 ' then switch one of them. GoToNotes is only checked when the GoToTable test
                 ' fails, so a node whose key matches both checks only has GoToTable changed.
                 If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216368))), AppHelpers.ManifestDataHolder.GetString2(75870)) Or AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216380))), AppHelpers.ManifestDataHolder.GetString2(218134)) Then
-                    AppHelpers.SharedInstance71.SetState(GoToTableToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216384) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(GoToTableToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216384) <> 0)
                 Else
                     If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216396))), AppHelpers.ManifestDataHolder.GetString2(218000)) Then
-                        AppHelpers.SharedInstance71.SetState(GoToNotesToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216400) <> 0)
+                        AppHelpers.MenuItemStateSetter.SetState(GoToNotesToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216400) <> 0)
                     End If
                 End If
                 ' This block runs after the dependent-row and linked-row checks above and always
@@ -115,23 +115,23 @@ Partial Public Class Frm_Excel
                 ' for every report kind, so moving this block up would let the HasDependentRows
                 ' result show through.
                 If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21567), AppHelpers.EnumLookup.GetInt(216404) <> 0) = AppHelpers.EnumLookup.GetInt(216408) Or AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21578), AppHelpers.EnumLookup.GetInt(216412) <> 0) = AppHelpers.EnumLookup.GetInt(216416) Then
-                    AppHelpers.SharedInstance71.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216420) <> 0)
-                    AppHelpers.SharedInstance71.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216424) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216420) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216424) <> 0)
                 Else
-                    AppHelpers.SharedInstance71.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216428) <> 0)
-                    AppHelpers.SharedInstance71.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216432) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(AddNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216428) <> 0)
+                    AppHelpers.MenuItemStateSetter.SetState(RemoveNoteNoToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216432) <> 0)
                 End If
                 ' The menu opens at _contextMenuX and _columnIndex, not at the coordinates in e,
                 ' so those fields must already hold the intended position when this handler runs.
                 AppHelpers.ContextMenuShower.Show(ContextMenuStrip1, tgv_Taxonomy, _contextMenuX, _columnIndex)
             End If
-        ElseIf CInt(AppHelpers.SingletonHolder0352.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216436) AndAlso tgv_Taxonomy.CurrentNode IsNot Nothing Then
-            Dim isEditableCell As Object = (AppHelpers.SingletonHolder3743.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216440) And tgv_Taxonomy.CurrentNode.ImageIndex = AppHelpers.EnumLookup.GetInt(216444))
+        ElseIf CInt(AppHelpers.MouseButtonReader.GetButton(e)) = AppHelpers.EnumLookup.GetInt(216436) AndAlso tgv_Taxonomy.CurrentNode IsNot Nothing Then
+            Dim isEditableCell As Object = (AppHelpers.EventColumnIndexReader.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216440) And tgv_Taxonomy.CurrentNode.ImageIndex = AppHelpers.EnumLookup.GetInt(216444))
             Dim isSameLevel As Object = (_maxLevel = AppHelpers.EnumLookup.GetInt(216448))
             ' When the combined test fails, _maxLevel is reset instead of RefreshTimer being
             ' started, so the next click compares levels against the reset value.
-            If AppHelpers.BoolConverter2.ToBool(AppHelpers.BoolPairOperator.Combine(isEditableCell, AppHelpers.BoolConverter.Merge(isSameLevel, AppHelpers.SingletonHolder208.Compare(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216460)), _maxLevel, AppHelpers.EnumLookup.GetInt(216464) <> 0)))) Then
-                AppHelpers.SingletonHolder3842.SetState(RefreshTimer, AppHelpers.EnumLookup.GetInt(216468) <> 0)
+            If AppHelpers.BoolConverter2.ToBool(AppHelpers.BoolPairOperator.Combine(isEditableCell, AppHelpers.BoolConverter.Merge(isSameLevel, AppHelpers.ValueEqualityChecker.Compare(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216460)), _maxLevel, AppHelpers.EnumLookup.GetInt(216464) <> 0)))) Then
+                AppHelpers.TimerEnabler.SetState(RefreshTimer, AppHelpers.EnumLookup.GetInt(216468) <> 0)
             Else
                 _maxLevel = AppHelpers.EnumLookup.GetInt(216472)
             End If
@@ -188,12 +188,12 @@ Partial Public Class Frm_Excel
                 ' For the fifth column the grid option depends on the clicked node's ImageIndex.
                 ' Any other click resets it to the default value.
                 If tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).ImageIndex = AppHelpers.EnumLookup.GetInt(216696) Then
-                    AppHelpers.SingletonHolder0913.Apply(tgv_Taxonomy, AppHelpers.SingletonHolder442.GetValue())
+                    AppHelpers.ControlCursorSetter.Apply(tgv_Taxonomy, AppHelpers.TreeCursorProvider.GetValue())
                 Else
-                    AppHelpers.SingletonHolder0913.Apply(tgv_Taxonomy, AppHelpers.DefaultProvider.GetDefault())
+                    AppHelpers.ControlCursorSetter.Apply(tgv_Taxonomy, AppHelpers.DefaultProvider.GetDefault())
                 End If
             Else
-                AppHelpers.SingletonHolder0913.Apply(tgv_Taxonomy, AppHelpers.DefaultProvider.GetDefault())
+                AppHelpers.ControlCursorSetter.Apply(tgv_Taxonomy, AppHelpers.DefaultProvider.GetDefault())
             End If
         Catch ex As Exception
         End Try
@@ -223,7 +223,7 @@ Partial Public Class Frm_Excel
         ' key, and the second key triggers the refresh with or without Ctrl. The branches below
         ' are tried in order and the first match wins, so a key claimed here or higher up never
         ' reaches a later Ctrl or Shift branch.
-        If AppHelpers.SingletonHolder2642.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216716) Or CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216720) Then
+        If AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216716) Or CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216720) Then
             AppHelpers.ControlRefresher2.Refresh(Spreadsheet)
             ProcessSelectedColumns()
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216724) Then
@@ -237,38 +237,38 @@ Partial Public Class Frm_Excel
             AppHelpers.LabelTextSetter.SetText(StatusLabel, "")
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216732) Then
             ExpandNodeDetails(tgv_Taxonomy.CurrentNode)
-        ElseIf AppHelpers.SingletonHolder2642.IsControlKey(e) And AppHelpers.SingletonHolder002.IsShiftKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216736) Then
+        ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And AppHelpers.ShiftKeyChecker.IsShiftKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216736) Then
             ' A new dialog is created on every press and stored in FormRegistry, replacing any
             ' earlier instance. SendOption runs before the dialog so it opens with the export data
             ' and the current node.
             AppHelpers.FormRegistry.CustomCalcForm = New Frm_CustomCalNew()
             AppHelpers.FormRegistry.CustomCalcForm.SendOption(AppHelpers.AppSettings.ExportData, tgv_Taxonomy.CurrentNode)
             AppHelpers.DialogRunner.Run(AppHelpers.FormRegistry.CustomCalcForm)
-        ElseIf AppHelpers.SingletonHolder2642.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216740) Then
+        ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216740) Then
             ConfirmAndReset(Nothing, Nothing)
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216744) Then
             UpdateContextMenuState()
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216748) Then
             ' The flag updates need a current node. With none, this key does nothing.
             If Not IsNothing(tgv_Taxonomy.CurrentNode) Then
-                AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216752)), AppHelpers.EnumLookup.GetInt(216756) <> 0)
+                AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216752)), AppHelpers.EnumLookup.GetInt(216756) <> 0)
                 If HasDependentRows(tgv_Taxonomy.CurrentNode) Then
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216760)), AppHelpers.EnumLookup.GetInt(216764) <> 0)
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216760)), AppHelpers.EnumLookup.GetInt(216764) <> 0)
                 Else
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216768)), AppHelpers.EnumLookup.GetInt(216772) <> 0)
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216768)), AppHelpers.EnumLookup.GetInt(216772) <> 0)
                 End If
                 ' The flags chosen here depend on the child test or exclusion, together with a
                 ' cell's text. In the else path with nothing selected, the current cell is moved
                 ' into the node before the grid setting is applied.
-                If (AppHelpers.SingletonHolder2373.Matches(AppHelpers.SingletonHolder4332.Transform(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.SingletonHolder2922.CreateDefault()) Or IsNodeExcluded(tgv_Taxonomy.CurrentNode)) And AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216776))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(364919)), AppHelpers.EnumLookup.GetInt(216780) <> 0) <> AppHelpers.EnumLookup.GetInt(216784) Then
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216788)), AppHelpers.EnumLookup.GetInt(216792) <> 0)
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216796)), AppHelpers.EnumLookup.GetInt(216800) <> 0)
+                If (AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Or IsNodeExcluded(tgv_Taxonomy.CurrentNode)) And AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216776))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(364919)), AppHelpers.EnumLookup.GetInt(216780) <> 0) <> AppHelpers.EnumLookup.GetInt(216784) Then
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216788)), AppHelpers.EnumLookup.GetInt(216792) <> 0)
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216796)), AppHelpers.EnumLookup.GetInt(216800) <> 0)
                 Else
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216804)), AppHelpers.EnumLookup.GetInt(216808) <> 0)
-                    AppHelpers.SingletonHolder2763.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216812)), AppHelpers.EnumLookup.GetInt(216816) <> 0)
-                    If AppHelpers.RowIndexer.GetCount(AppHelpers.SingletonHolder286.GetSelection(tgv_Taxonomy)) = 0 Then
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216804)), AppHelpers.EnumLookup.GetInt(216808) <> 0)
+                    AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216812)), AppHelpers.EnumLookup.GetInt(216816) <> 0)
+                    If AppHelpers.RowIndexer.GetCount(AppHelpers.TreeGridCellReader.GetSelection(tgv_Taxonomy)) = 0 Then
                         AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216820)))
-                        AppHelpers.SingletonHolder3502.Apply(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(216824) <> 0)
+                        AppHelpers.GridEditStarter.Apply(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(216824) <> 0)
                     End If
                 End If
             End If
@@ -277,22 +277,22 @@ Partial Public Class Frm_Excel
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216836) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216840) Then
             AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216844)))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(364970))
-        ElseIf AppHelpers.SingletonHolder2642.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216848) Then
+        ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216848) Then
             If Not IsNothing(tgv_Taxonomy.CurrentNode) Then
                 ExpandAllNodes(tgv_Taxonomy.CurrentNode)
             End If
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216852) Then
             ProcessCurrentNode(AppHelpers.EnumLookup.GetInt(216856) <> 0)
-        ElseIf AppHelpers.SingletonHolder2642.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216860) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216864) Then
+        ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216860) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216864) Then
             ' Deletion uses the same child test that enables ChangeSign in ShowContextMenu, so a
             ' node that fails it is never deleted from the keyboard.
-            If AppHelpers.SingletonHolder2424.Matches(AppHelpers.SingletonHolder4332.Transform(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.SingletonHolder2922.CreateDefault()) Then
+            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                 DeleteCurrentNode()
             End If
-        ElseIf AppHelpers.SingletonHolder002.IsShiftKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216868) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216872) Then
-            AppHelpers.SingletonHolder0222.Run()
-            AppHelpers.SingletonHolder1003.Open(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216884))))
-        ElseIf AppHelpers.SingletonHolder2642.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216888) Then
+        ElseIf AppHelpers.ShiftKeyChecker.IsShiftKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216868) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216872) Then
+            AppHelpers.AlertBeeper.Run()
+            AppHelpers.TextActionHelper.Open(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216884))))
+        ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216888) Then
             ' For a paste, one marker is removed from the clipboard text and the rest is split on
             ' a separator.
             Dim clipText As String = AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.ClipboardReader.GetText()), AppHelpers.ManifestDataHolder.GetString2(4552), "")

@@ -128,26 +128,26 @@ Partial Public Class Frm_Excel
 				' Each SwitchSheet call must move the active index one step toward sheetIndex, or
 				' the loop keeps running.
 				Do
-					If sheetIndex > AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217296))))
+					If sheetIndex > AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217296))))
 					Else
-						If sheetIndex >= AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
+						If sheetIndex >= AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
 							Exit Do
 						End If
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217300))))
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217300))))
 					End If
 				Loop
 			Catch ex As Exception
 			End Try
-			AppHelpers.SingletonHolder4052.SelectCell(AppHelpers.SingletonHolder0922.GetCell(AppHelpers.SingletonHolder4032.GetCells(AppHelpers.SingletonHolder4172.GetItem(AppHelpers.SharedInstanceType127.GetWorksheets(AppHelpers.SingletonHolder4212.GetDocument(Spreadsheet)), sheetIndex)), rowIndex, columnIndex))
+			AppHelpers.SpreadsheetCellHelper.SelectCell(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.IndexedSheetReader.GetItem(AppHelpers.WorkbookSheetsAccessor.GetWorksheets(AppHelpers.SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), sheetIndex)), rowIndex, columnIndex))
 			' Nothing in this method removes the fill, so every cell visited stays highlighted.
-			AppHelpers.SingletonHolder4152.SetFillColor(AppHelpers.SingletonHolder0922.GetCell(AppHelpers.SingletonHolder4032.GetCells(AppHelpers.SingletonHolder4172.GetItem(AppHelpers.SharedInstanceType127.GetWorksheets(AppHelpers.SingletonHolder4212.GetDocument(Spreadsheet)), sheetIndex)), rowIndex, columnIndex), AppHelpers.ColorCodeProvider.GetHighlightColor())
-			AppHelpers.SingletonHolder3952.SetActiveWorksheet(AppHelpers.SharedInstanceType127.GetWorksheets(AppHelpers.SingletonHolder4212.GetDocument(Spreadsheet)), AppHelpers.SingletonHolder4172.GetItem(AppHelpers.SharedInstanceType127.GetWorksheets(AppHelpers.SingletonHolder4212.GetDocument(Spreadsheet)), sheetIndex))
+			AppHelpers.CellFillSetter.SetFillColor(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.IndexedSheetReader.GetItem(AppHelpers.WorkbookSheetsAccessor.GetWorksheets(AppHelpers.SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), sheetIndex)), rowIndex, columnIndex), AppHelpers.ColorCodeProvider.GetHighlightColor())
+			AppHelpers.ActiveSheetSetter.SetActiveWorksheet(AppHelpers.WorkbookSheetsAccessor.GetWorksheets(AppHelpers.SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), AppHelpers.IndexedSheetReader.GetItem(AppHelpers.WorkbookSheetsAccessor.GetWorksheets(AppHelpers.SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), sheetIndex))
 			' Must stay after SetActiveWorksheet. This line takes the cell from the workbook's own
 			' cell collection, not from the sheet picked by sheetIndex, so it selects the right
 			' cell only once that sheet is active.
-			AppHelpers.SingletonHolder3312.SetSelectedCell(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.SingletonHolder0922.GetCell(AppHelpers.SingletonHolder4032.GetCells(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)), rowIndex, columnIndex))
-			AppHelpers.SharedInstanceType245.ScrollToRow(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), rowIndex)
+			AppHelpers.SelectedCellSetter.SetSelectedCell(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)), rowIndex, columnIndex))
+			AppHelpers.SheetRowScroller.ScrollToRow(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), rowIndex)
 		Catch ex As Exception
 		End Try
 	End Sub
@@ -164,13 +164,13 @@ Partial Public Class Frm_Excel
 			Dim columnIndex As Integer = GetSpanLength(cellRef)
 			Try
 				Do
-					If sheetIndex > AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217304))))
+					If sheetIndex > AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217304))))
 					Else
-						If sheetIndex >= AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
+						If sheetIndex >= AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
 							Exit Do
 						End If
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217308))))
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217308))))
 					End If
 				Loop
 			Catch ex As Exception
@@ -180,7 +180,7 @@ Partial Public Class Frm_Excel
 			' The sheet is looked up by a text key built from sheetIndex. A conversion failure
 			' returns the same fallback string as a failed navigation, so callers cannot tell the
 			' two apart.
-			result = ParseRoundedValue(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder4312.GetValue(AppHelpers.SingletonHolder0922.GetCell(AppHelpers.SingletonHolder4032.GetCells(AppHelpers.SingletonHolder4272.GetSheetView(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), "")
+			result = ParseRoundedValue(AppHelpers.SessionState.Clean(AppHelpers.CellContentReader.GetValue(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetSheetView(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), "")
 		Catch ex As Exception
 			result = AppHelpers.ManifestDataHolder.GetString2(367033)
 		End Try
@@ -195,13 +195,13 @@ Partial Public Class Frm_Excel
 			Dim columnIndex As Integer = GetSpanLength(cellRef)
 			Try
 				Do
-					If sheetIndex > AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217312))))
+					If sheetIndex > AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex + AppHelpers.EnumLookup.GetInt(217312))))
 					Else
-						If sheetIndex >= AppHelpers.SingletonHolder4112.GetActiveIndex(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet)) Then
+						If sheetIndex >= AppHelpers.SheetIndexReader.GetActiveIndex(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet)) Then
 							Exit Do
 						End If
-						AppHelpers.SingletonHolder4213.SwitchSheet(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217316))))
+						AppHelpers.SheetSwitcher.SwitchSheet(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)), AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex - AppHelpers.EnumLookup.GetInt(217316))))
 					End If
 				Loop
 			Catch ex As Exception
@@ -211,7 +211,7 @@ Partial Public Class Frm_Excel
 			' This reads the display text, not the stored value, so number formatting is present.
 			' Two strings are removed first, then a third is replaced, and only then is the result
 			' parsed.
-			result = ParseRoundedValue(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType009.GetDisplayText(AppHelpers.SingletonHolder0922.GetCell(AppHelpers.SingletonHolder4032.GetCells(AppHelpers.SingletonHolder4272.GetSheetView(AppHelpers.SingletonHolder4092.GetSheet(AppHelpers.SingletonHolder3972.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(43345), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), "")
+			result = ParseRoundedValue(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.CellDisplayTextReader.GetDisplayText(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetSheetView(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(43345), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), "")
 		Catch ex As Exception
 			result = AppHelpers.ManifestDataHolder.GetString2(367033)
 		End Try
@@ -224,7 +224,7 @@ Partial Public Class Frm_Excel
 		' items are dropped.
 		_pendingItems = AppHelpers.ListFactory.CreateStyle()
 		Try
-			Dim cellRef As String = BuildCellReference(AppHelpers.SingletonHolder441.GetActiveCell(Spreadsheet))
+			Dim cellRef As String = BuildCellReference(AppHelpers.SpreadsheetStateReader.GetActiveCell(Spreadsheet))
 			' altRef is cellRef with the _docId-prefixed part swapped out, so a link saved under
 			' the other form of the reference still matches.
 			Dim altRef As String = AppHelpers.StringReplacer.Replace(cellRef, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.IndexBoxer.FormatIndex(_docId), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(363779))
@@ -296,7 +296,7 @@ Partial Public Class Frm_Excel
 		' The list is cleared after the loop whether or not it held any nodes.
 		If AppHelpers.ListCounter.Count(_pendingNodes) > AppHelpers.EnumLookup.GetInt(217412) Then
 			For i As Integer = AppHelpers.EnumLookup.GetInt(217420) To AppHelpers.ListCounter.Count(_pendingNodes) - AppHelpers.EnumLookup.GetInt(217416) Step AppHelpers.EnumLookup.GetInt(217424)
-				RefreshNodeState(AppHelpers.SingletonHolder319.GetItem(_pendingNodes, i))
+				RefreshNodeState(AppHelpers.IndexedItemReader.GetItem(_pendingNodes, i))
 			Next
 		End If
 		AppHelpers.ItemRecorder.Clear(_pendingNodes)
@@ -307,7 +307,7 @@ Partial Public Class Frm_Excel
 	''' that caller skips its Clear, leaving the nodes pending. Only the style step is guarded.
 	''' </summary>
 	Private Sub RefreshNodeState(node As TreeGridNode)
-		AppHelpers.SingletonHolder170.ApplyColor(AppHelpers.SharedInstanceType242.GetNodeChildren(node), AppHelpers.ColorProvider.GetColor())
+		AppHelpers.StyleAppearanceSetter.ApplyColor(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.ColorProvider.GetColor())
 		Try
 			If AppHelpers.NullChecker.IsEqual(AppHelpers.NodeAccessor.GetCells(node), AppHelpers.EnumLookup.GetInt(217428) <> 0, AppHelpers.EnumLookup.GetInt(217432) <> 0) Then
 				AppHelpers.NodeStyler.ApplyStyle(node, AppHelpers.EnumLookup.GetInt(217436) <> 0)
@@ -319,7 +319,7 @@ Partial Public Class Frm_Excel
 	Private Sub TreeMouseDown(sender As Object, e As MouseEventArgs) Handles tgv_Taxonomy.MouseDown
 		' Panel1's visibility is changed here only while it is visible, before the mouse position
 		' is stored.
-		If AppHelpers.SharedInstanceType180.IsVisible(Panel1) Then
+		If AppHelpers.ControlStateChecker.IsVisible(Panel1) Then
 			AppHelpers.VisibilitySetter.SetVisible(Panel1, AppHelpers.EnumLookup.GetInt(217440) <> 0)
 		End If
 		' All three mouse handlers write this same pair, so it holds whichever grid last reported
@@ -355,7 +355,7 @@ Partial Public Class Frm_Excel
 			If AppHelpers.AppSettings.IsAutoSave And AppHelpers.AppSettings.DecimalPlaces > AppHelpers.EnumLookup.GetInt(217448) And tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(217452) Then
 				Dim rows As DataRow()
 				Dim handle As IntPtr = AppHelpers.WindowHandleProvider.GetHandle(Me)
-				Interop.SetForegroundWindow(AppHelpers.SingletonHolder448.ToHandle(handle))
+				Interop.SetForegroundWindow(AppHelpers.WindowHandleConverter.ToHandle(handle))
 				' IsAutoSave is overwritten before the lookup, so it stays changed even if a later
 				' step throws into the empty Catch.
 				AppHelpers.AppSettings.IsAutoSave = AppHelpers.EnumLookup.GetInt(217456) <> 0
@@ -388,19 +388,19 @@ Partial Public Class Frm_Excel
 			' The flag is set before the load thread is aborted, so code that checks it sees the
 			' new value first.
 			_isExpanding = AppHelpers.EnumLookup.GetInt(217500) <> 0
-			AppHelpers.SingletonHolder2733.AbortThread(_loadThread)
+			AppHelpers.ThreadAborter.AbortThread(_loadThread)
 			_loadThread = Nothing
 		Catch ex As Exception
 		End Try
 		Try
 			' The combo text is written before Dispose, while WebCombo1 still exists.
-			Dim writer As System.IO.StreamWriter = AppHelpers.SharedInstanceType026.CreateWriter(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetAppPath(), AppHelpers.ManifestDataHolder.GetString2(367195)))
-			AppHelpers.InstanceHolder083.WriteLine(writer, AppHelpers.SingletonHolder1412.GetText(WebCombo1))
-			AppHelpers.SharedInstanceType066.CloseWriter(writer)
+			Dim writer As System.IO.StreamWriter = AppHelpers.TextFileCreator.CreateWriter(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetAppPath(), AppHelpers.ManifestDataHolder.GetString2(367195)))
+			AppHelpers.TextLineWriter.WriteLine(writer, AppHelpers.ComboSelectedIndexReader.GetText(WebCombo1))
+			AppHelpers.WriterCloser.CloseWriter(writer)
 		Catch ex As Exception
 		End Try
 		Dispose(AppHelpers.EnumLookup.GetInt(217504) <> 0)
-		AppHelpers.SingletonHolder213.Shutdown()
+		AppHelpers.MemoryReleaser.Shutdown()
 	End Sub
 
 	Private Sub LocateCurrentNode(sender As Object, e As EventArgs)
@@ -411,16 +411,16 @@ Partial Public Class Frm_Excel
 		' Tree focus is turned into 1 or 0 and compared with a number, so this shortcut depends on
 		' which control has focus. The same Ctrl key pressed with the spreadsheet focused is not
 		' routed here.
-		If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217508) And If(AppHelpers.ControlValidity.HasFocus(tgv_Taxonomy), 1, 0) = AppHelpers.EnumLookup.GetInt(217512) Then
+		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217508) And If(AppHelpers.ControlValidity.HasFocus(tgv_Taxonomy), 1, 0) = AppHelpers.EnumLookup.GetInt(217512) Then
 			SelectNodeFromSheet()
 			Return
 		End If
 		' The Ctrl+Shift shortcuts and the plain-key shortcut below sit in the Else of this test,
 		' so they run only when this test fails. When it passes but IsAutoSave is not set after
 		' the dialog, the handler ends without trying them.
-		If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217516) And AppHelpers.ControlValidity.HasFocus(Spreadsheet) Then
+		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217516) And AppHelpers.ControlValidity.HasFocus(Spreadsheet) Then
 			Dim selectDialog As New Frm_NewSelectNodeNew()
-			selectDialog.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder4312.GetValue(AppHelpers.SingletonHolder441.GetActiveCell(Spreadsheet))), dt_taxonomy)
+			selectDialog.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.SessionState.Clean(AppHelpers.CellContentReader.GetValue(AppHelpers.SpreadsheetStateReader.GetActiveCell(Spreadsheet))), dt_taxonomy)
 			AppHelpers.DialogRunner.ShowDialog(selectDialog)
 			' After the modal dialog closes, IsAutoSave is read as the result signal. TemplateName
 			' and OutputFile are cleared afterwards so the next use starts empty, even if the node
@@ -437,41 +437,41 @@ Partial Public Class Frm_Excel
 				Return
 			End If
 		Else
-			If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.SingletonHolder002.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217532) Then
+			If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.ShiftKeyChecker.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217532) Then
 				' These two shortcuts set the visibility of the link and remove schedule menu
 				' items and then return, so no later shortcut is checked.
-				AppHelpers.SharedInstance71.SetItemVisible(LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217536) <> 0)
-				AppHelpers.SharedInstance71.SetItemVisible(RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217540) <> 0)
+				AppHelpers.MenuItemStateSetter.SetItemVisible(LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217536) <> 0)
+				AppHelpers.MenuItemStateSetter.SetItemVisible(RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217540) <> 0)
 				Return
 			End If
-			If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.SingletonHolder002.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217544) Then
-				AppHelpers.SharedInstance71.SetItemVisible(LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217548) <> 0)
-				AppHelpers.SharedInstance71.SetItemVisible(RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217552) <> 0)
+			If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.ShiftKeyChecker.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217544) Then
+				AppHelpers.MenuItemStateSetter.SetItemVisible(LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217548) <> 0)
+				AppHelpers.MenuItemStateSetter.SetItemVisible(RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(217552) <> 0)
 				Return
 			End If
-			If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.SingletonHolder002.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217556) Then
+			If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.ShiftKeyChecker.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217556) Then
 				Try
 					Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
 					Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217560) - 1) {}
 					nodeArgs(AppHelpers.EnumLookup.GetInt(217564)) = AppHelpers.EnumLookup.GetInt(217568)
-					AppHelpers.SingletonHolder1003.CopyText(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))
+					AppHelpers.TextActionHelper.CopyText(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))
 					' The key is marked handled only after the copy succeeds, so a failed copy
 					' lets the key pass on.
-					AppHelpers.InstanceHolder191.SetHandled(e, AppHelpers.EnumLookup.GetInt(217572) <> 0)
+					AppHelpers.KeyEventFlagSetter.SetHandled(e, AppHelpers.EnumLookup.GetInt(217572) <> 0)
 				Catch ex As Exception
 				End Try
 			Else
 				' Only the key code is checked, so this fires with or without modifier keys held.
 				If AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217576) Then
 					AppHelpers.VisibilitySetter.SetVisible(Panel1, AppHelpers.EnumLookup.GetInt(217580) <> 0)
-					AppHelpers.SingletonHolder0912.SetEnabled(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(217584) <> 0)
+					AppHelpers.EnabledStateSetter.SetEnabled(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(217584) <> 0)
 					AppHelpers.ComboValueReader2.FocusControl(tgv_Taxonomy)
 					Return
 				End If
 				' Shift is not checked here, so a Ctrl+Shift press with this key code is also
 				' taken by this branch. If the key codes match, the chk_AutoTag branch below is
 				' never reached.
-				If AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217588) Then
+				If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217588) Then
 					If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21567), AppHelpers.EnumLookup.GetInt(217592) <> 0) = AppHelpers.EnumLookup.GetInt(217596) Or AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21578), AppHelpers.EnumLookup.GetInt(217600) <> 0) = AppHelpers.EnumLookup.GetInt(217604) Then
 						' A single instance is kept in FormRegistry. A new form is created only
 						' when none exists or the existing one is not shown; otherwise the open
@@ -485,10 +485,10 @@ Partial Public Class Frm_Excel
 							AppHelpers.ControlRefresher2.BringToFront(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
 						End If
 					End If
-				ElseIf AppHelpers.SingletonHolder2642.IsControlPressed(e) And AppHelpers.SingletonHolder002.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217620) Then
+				ElseIf AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.ShiftKeyChecker.IsShiftPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217620) Then
 					' Acts as a toggle: if the box is hidden it is shown and the handler returns;
 					' otherwise its visibility is set again on the line below.
-					If Not AppHelpers.SharedInstanceType180.IsVisible(chk_AutoTag) Then
+					If Not AppHelpers.ControlStateChecker.IsVisible(chk_AutoTag) Then
 						AppHelpers.VisibilitySetter.SetVisible(chk_AutoTag, AppHelpers.EnumLookup.GetInt(217624) <> 0)
 						Return
 					End If
@@ -509,9 +509,9 @@ Partial Public Class Frm_Excel
 			' A narrow panel can produce a negative width, and if setting it throws the error is
 			' swallowed.
 			If AppHelpers.AppSettings.ColumnCount = AppHelpers.EnumLookup.GetInt(217632) Then
-				AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217636)), AppHelpers.WidthReader.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217640))) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217644))) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217648))) - AppHelpers.EnumLookup.GetInt(217652))
+				AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217636)), AppHelpers.WidthReader.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217640))) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217644))) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217648))) - AppHelpers.EnumLookup.GetInt(217652))
 			Else
-				AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217656)), AppHelpers.WidthReader.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217660))) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217664))) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217668))) - AppHelpers.SharedInstanceType001.GetColumnWidth(AppHelpers.SingletonHolder1113.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217672))) - AppHelpers.EnumLookup.GetInt(217676))
+				AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217656)), AppHelpers.WidthReader.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217660))) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217664))) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217668))) - AppHelpers.ColumnWidthReader.GetColumnWidth(AppHelpers.GridColumnReader.GetColumn(AppHelpers.ColumnsAccessor.GetColumns(tgv_Taxonomy), AppHelpers.EnumLookup.GetInt(217672))) - AppHelpers.EnumLookup.GetInt(217676))
 			End If
 		Catch ex As Exception
 		End Try
@@ -521,20 +521,20 @@ Partial Public Class Frm_Excel
 		Try
 			' The resize handler is attached first, so it is in place even if a later load step
 			' throws.
-			AppHelpers.SingletonHolder1163.AddResizeHandler(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3), New EventHandler(AddressOf ResizeTaxonomyColumns))
+			AppHelpers.ResizeHandlerBinder.AddResizeHandler(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3), New EventHandler(AddressOf ResizeTaxonomyColumns))
 			SetYearCol()
 			GetData()
 			InitializeTables()
 			' The tree-filling worker starts only after GetData and InitializeTables have
 			' returned.
-			AppHelpers.SingletonHolder012.RunWorkerAsync(bkw_FillTree)
+			AppHelpers.WorkerRunner.RunWorkerAsync(bkw_FillTree)
 			AppHelpers.ControlOptionSetter.SetOption(Spreadsheet, AppHelpers.EnumLookup.GetInt(217680) <> 0)
 			If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21567), AppHelpers.EnumLookup.GetInt(217684) <> 0) = AppHelpers.EnumLookup.GetInt(217688) Or AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21578), AppHelpers.EnumLookup.GetInt(217692) <> 0) = AppHelpers.EnumLookup.GetInt(217696) Then
 				AppHelpers.VisibilitySetter.SetVisible(Label4, AppHelpers.EnumLookup.GetInt(217700) <> 0)
 				AppHelpers.VisibilitySetter.SetVisible(Panel2, AppHelpers.EnumLookup.GetInt(217704) <> 0)
 				If AppHelpers.AppSettings.RefreshInterval = AppHelpers.EnumLookup.GetInt(217708) Then
 					AppHelpers.VisibilitySetter.SetVisible(chk_AutoTag, AppHelpers.EnumLookup.GetInt(217712) <> 0)
-					AppHelpers.SharedInstance49.SetChecked(chk_AutoTag, AppHelpers.EnumLookup.GetInt(217716) <> 0)
+					AppHelpers.CheckBoxStateSetter.SetChecked(chk_AutoTag, AppHelpers.EnumLookup.GetInt(217716) <> 0)
 				End If
 			End If
 		Catch ex As Exception
@@ -542,7 +542,7 @@ Partial Public Class Frm_Excel
 		End Try
 		' BackgroundWorker1 starts outside the Try, so it runs even when the load steps above
 		' failed and an error was shown.
-		AppHelpers.SingletonHolder012.RunWorkerAsync(BackgroundWorker1)
+		AppHelpers.WorkerRunner.RunWorkerAsync(BackgroundWorker1)
 	End Sub
 
 	Private Sub LoadDataSetFromServer()

@@ -9,14 +9,14 @@ Partial Public Class Frm_Excel
         Try
             Mycmd = App.CommandFactory.Create()
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(dt_SaveData)) > App.ManifestKeyHolder.GetInt(217748) Then
-                Dim ywbs_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(217752), OleDbType), App.ManifestKeyHolder.GetInt(217756))
+                Dim ywbs_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(217752), OleDbType), App.ManifestKeyHolder.GetInt(217756))
                 Dim wgcb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901), "")
-                Dim yufb_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(217760), OleDbType), App.ManifestKeyHolder.GetInt(217764))
-                Dim YcJe_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(217768), OleDbType), App.ManifestKeyHolder.GetInt(217772))
-                Dim qdbs_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(217776), OleDbType), App.ManifestKeyHolder.GetInt(217780))
-                Dim rs As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(217784), OleDbType), App.ManifestKeyHolder.GetInt(217788))
+                Dim yufb_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(217760), OleDbType), App.ManifestKeyHolder.GetInt(217764))
+                Dim YcJe_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(217768), OleDbType), App.ManifestKeyHolder.GetInt(217772))
+                Dim qdbs_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(217776), OleDbType), App.ManifestKeyHolder.GetInt(217780))
+                Dim rs As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(217784), OleDbType), App.ManifestKeyHolder.GetInt(217788))
                 Dim qymc As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678), "")
-                Dim ywzw_p As OleDbParameter = App.SingletonHolder4192.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940), CType(App.ManifestKeyHolder.GetInt(217792), OleDbType), App.ManifestKeyHolder.GetInt(217796))
+                Dim ywzw_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940), CType(App.ManifestKeyHolder.GetInt(217792), OleDbType), App.ManifestKeyHolder.GetInt(217796))
                 Dim yemb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
                 Dim dzay_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
                 For Each miditem In App.RowCollectionProvider.GetRows(dt_SaveData)
@@ -61,9 +61,9 @@ Partial Public Class Frm_Excel
                 filter = App.FilterBuilder2.Concat(filterStart, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing))), App.ManifestDataHolder.GetString2(19918), App.TextConverter.Normalize(App.AppSettings.DefaultNumberFormat))
                 Dim newRow As DataRow
                 For Each rowitem As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_sessionDataSet), App.ManifestDataHolder.GetString2(19943)), filter)
-                    If App.BoolConverter2.ToBoolean(App.BoolPairOperator.Combine(Justreflag = App.ManifestKeyHolder.GetInt(217832), App.SingletonHolder208.AreEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217836))), "", App.ManifestKeyHolder.GetInt(217840) <> 0))) Then
+                    If App.BoolConverter2.ToBoolean(App.BoolPairOperator.Combine(Justreflag = App.ManifestKeyHolder.GetInt(217832), App.ValueEqualityChecker.AreEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217836))), "", App.ManifestKeyHolder.GetInt(217840) <> 0))) Then
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217844)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(21383)))))
-                        newRow = App.SingletonHolder4402.NewRow(dt_SaveData)
+                        newRow = App.DataRowFactory.NewRow(dt_SaveData)
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(218258), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(218258)))))
                         Dim targetRow As DataRow = newRow
                         Dim keyColumn As String = App.ManifestDataHolder.GetString2(135666)
@@ -78,11 +78,11 @@ Partial Public Class Frm_Excel
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(351251), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(351251)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(362101), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(362101)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(362122), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(362122)))))
-                        App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), newRow)
+                        App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), newRow)
                         SyncNodeRows(Node)
                     ElseIf Justreflag = App.ManifestKeyHolder.GetInt(217860) Then
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217864)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(21383)))))
-                        newRow = App.SingletonHolder4402.NewRow(dt_SaveData)
+                        newRow = App.DataRowFactory.NewRow(dt_SaveData)
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(218258), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(218258)))))
                         Dim targetRow As DataRow = newRow
                         Dim keyColumn As String = App.ManifestDataHolder.GetString2(135666)
@@ -97,7 +97,7 @@ Partial Public Class Frm_Excel
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(351251), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(351251)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(362101), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(362101)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(362122), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(362122)))))
-                        App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), newRow)
+                        App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), newRow)
                         SyncNodeRows(Node)
                     End If
                 Next
@@ -140,7 +140,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(217920)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(217924)))))
                     End If
-                    App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(Rowaddr), App.SingletonHolder2922.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(217928)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -166,11 +166,11 @@ Partial Public Class Frm_Excel
                         AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(217976))
                     End If
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(367808))
-                    If App.StringComparer.CompareString(App.SessionState.Clean(App.SharedInstance52.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(217980) <> 0) <> 0 Then
-                        Dim logWriter As IO.StreamWriter = App.SingletonHolder004.OpenWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(217984) <> 0)
+                    If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(217980) <> 0) <> 0 Then
+                        Dim logWriter As IO.StreamWriter = App.StreamWriterFactory.OpenWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(217984) <> 0)
                         App.ReportWriter.Write(logWriter, App.ReportSerializer.Serialize(_logBuilder))
-                        App.SingletonHolder220.Flush(logWriter)
-                        App.SharedInstanceType066.Close(logWriter)
+                        App.WriterFlusher.Flush(logWriter)
+                        App.WriterCloser.Close(logWriter)
                     End If
                 Catch ex As Exception
                     App.SessionState.ShowError(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(367924), App.ExceptionFormatter.FormatMessage(ex)))
@@ -230,7 +230,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(218040)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(218044)))))
                     End If
-                    App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(Rowaddr), App.SingletonHolder2922.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(218048)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -254,11 +254,11 @@ Partial Public Class Frm_Excel
                     Else
                         BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(218096))
                     End If
-                    If App.StringComparer.CompareString(App.SessionState.Clean(App.SharedInstance52.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(218100) <> 0) <> 0 Then
-                        Dim logWriter As IO.StreamWriter = App.SingletonHolder004.OpenWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(218104) <> 0)
+                    If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(218100) <> 0) <> 0 Then
+                        Dim logWriter As IO.StreamWriter = App.StreamWriterFactory.OpenWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(218104) <> 0)
                         App.ReportWriter.Write(logWriter, App.ReportSerializer.Serialize(_logBuilder))
-                        App.SingletonHolder220.Flush(logWriter)
-                        App.SharedInstanceType066.Close(logWriter)
+                        App.WriterFlusher.Flush(logWriter)
+                        App.WriterCloser.Close(logWriter)
                     End If
                 Catch ex As Exception
                     App.SessionState.ShowError(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(367924), App.ExceptionFormatter.FormatMessage(ex)))

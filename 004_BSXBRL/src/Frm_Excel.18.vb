@@ -112,7 +112,7 @@ Partial Public Class Frm_Excel
                     End If
                 End If
                 '类目-Datatable
-                App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(categoryNode), App.SingletonHolder2922.CreateDefault())
+                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(categoryNode), App.NodeStyleColorProvider.CreateDefault())
 
                 ' A failure writing the code cell is ignored so the icon and child items are still
                 ' set.
@@ -134,11 +134,11 @@ Partial Public Class Frm_Excel
                 End If
                 ' The log is written only when its cleaned text differs from the stored string;
                 ' the writer is flushed before it is closed.
-                If App.StringComparer.CompareString(App.SessionState.Clean(App.SharedInstance52.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(218328) <> 0) <> 0 Then
-                    Dim sw As System.IO.StreamWriter = App.SingletonHolder004.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(218332) <> 0)
+                If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(218328) <> 0) <> 0 Then
+                    Dim sw As System.IO.StreamWriter = App.StreamWriterFactory.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(218332) <> 0)
                     App.ReportWriter.Write(sw, App.ReportSerializer.Serialize(_logBuilder))
-                    App.SingletonHolder220.Flush(sw)
-                    App.SharedInstanceType066.Close(sw)
+                    App.WriterFlusher.Flush(sw)
+                    App.WriterCloser.Close(sw)
                 End If
 
             Catch ex As Exception

@@ -131,7 +131,7 @@ Partial Public Class Frm_Excel
                             ' lookup, which has already run.
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(219452) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(219456)) Then
-                                nodeKey = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(219460))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeKey = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(219460))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(219464) - 1) {}
@@ -214,7 +214,7 @@ Partial Public Class Frm_Excel
                             copyBack(ManifestKeyHolder.GetInt(219696)) = ManifestKeyHolder.GetInt(219700) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(219704) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(219708)) Then
-                                nodeKey = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(219712))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeKey = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(219712))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(219716) - 1) {}
@@ -267,7 +267,7 @@ Partial Public Class Frm_Excel
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(219840) _
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(219844) Then
 
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim acnt As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219848))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -352,9 +352,9 @@ Partial Public Class Frm_Excel
                         ' This check runs after recursion, so it sees the children just built. A
                         ' marked leaf gets a node flag instead.
                         If node.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         ElseIf isMarked Then
-                            SingletonHolder3282.SetNodeFlag(node, ManifestKeyHolder.GetInt(220016) <> 0)
+                            TreeNodeExpander.SetNodeFlag(node, ManifestKeyHolder.GetInt(220016) <> 0)
                         End If
                     Catch ex As Exception
                         ErrorLogger.LogException(ex)
@@ -424,7 +424,7 @@ Partial Public Class Frm_Excel
                         ' Runs once per group row, so a parent with several group rows can receive
                         ' this default entry more than once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

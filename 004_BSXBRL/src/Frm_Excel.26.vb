@@ -75,7 +75,7 @@ Partial Public Class Frm_Excel
                         ' ramRows this call repeats on that node. It is skipped while parentNode
                         ' has no children.
                         If parentNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(parentNode), App.SingletonHolder2922.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(parentNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the general loop, so childRows selected above is never walked
@@ -185,7 +185,7 @@ Partial Public Class Frm_Excel
                                 copyBack(App.ManifestKeyHolder.GetInt(223680)) = App.ManifestKeyHolder.GetInt(223684) <> 0
                                 App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(node), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(223688) <> 0)
                                 If copyBack(App.ManifestKeyHolder.GetInt(223692)) Then
-                                    nodeKey = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(223696))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                    nodeKey = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(223696))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                                 End If
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(223700) - 1) {}
                                 refRow = itemRow
@@ -258,7 +258,7 @@ Partial Public Class Frm_Excel
                                 copyBack(App.ManifestKeyHolder.GetInt(223932)) = App.ManifestKeyHolder.GetInt(223936) <> 0
                                 App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(node), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(223940) <> 0)
                                 If copyBack(App.ManifestKeyHolder.GetInt(223944)) Then
-                                    nodeKey = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(223948))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                    nodeKey = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(223948))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                                 End If
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(223952) - 1) {}
                                 refRow = itemRow
@@ -374,9 +374,9 @@ Partial Public Class Frm_Excel
                             ' Only a node that got children takes this step. A childless special
                             ' node is marked instead, and a childless ordinary node gets neither.
                             If node.HasChildren Then
-                                App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
                             ElseIf isSpecial Then
-                                App.SingletonHolder3282.MarkNode(node, App.ManifestKeyHolder.GetInt(224240) <> 0)
+                                App.TreeNodeExpander.MarkNode(node, App.ManifestKeyHolder.GetInt(224240) <> 0)
                             End If
                         Next
                     Next
@@ -493,7 +493,7 @@ Partial Public Class Frm_Excel
                             copyBack(App.ManifestKeyHolder.GetInt(224480)) = App.ManifestKeyHolder.GetInt(224484) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(childNode), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(224488) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(224492)) Then
-                                childKey = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(224496))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                childKey = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(224496))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             ' In this styled branch the three row values are passed cleaned and
                             ' without copyBack, so nothing is written back to childRow. The
@@ -548,7 +548,7 @@ Partial Public Class Frm_Excel
                             copyBack(App.ManifestKeyHolder.GetInt(224672)) = App.ManifestKeyHolder.GetInt(224676) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(childNode), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(224680) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(224684)) Then
-                                childKey = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(224688))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                childKey = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(224688))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(224692) - 1) {}
                             refRow = childRow
@@ -703,9 +703,9 @@ Partial Public Class Frm_Excel
                     ' Same rule as in the list path: expand when children exist, otherwise mark
                     ' only special rows.
                     If childNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(childNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childNode), App.NodeStyleColorProvider.CreateDefault())
                     ElseIf isSpecialRow Then
-                        App.SingletonHolder3282.MarkNode(childNode, App.ManifestKeyHolder.GetInt(225068) <> 0)
+                        App.TreeNodeExpander.MarkNode(childNode, App.ManifestKeyHolder.GetInt(225068) <> 0)
                     End If
                 Catch ex As Exception
                 End Try

@@ -61,32 +61,32 @@ Partial Public Class Frm_Excel
 
     Private Sub ApplyExpandMode(sender As Object, e As EventArgs) Handles WebCombo1.SelectedIndexChanged
         Try
-            If SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225148) Then
+            If ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225148) Then
                 ' Only the direct children of one top-level node are walked; deeper nodes keep
                 ' their current state.
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225152)).Nodes
-                    SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225156) <> 0)
+                    TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225156) <> 0)
                 Next
-            ElseIf SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225160) Then
+            ElseIf ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225160) Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225164)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
                     If IsExpandableSummary(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225176))))) Then
-                        SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225180) <> 0)
+                        TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225180) <> 0)
                     Else
                         ' Collapse runs before the state is recorded, and its return value is
                         ' not used.
                         Dim collapsed As Boolean = node.Collapse()
-                        SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225184) <> 0)
+                        TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225184) <> 0)
                     End If
                 Next
-            ElseIf SingletonHolder1412.GetSelectedIndex(WebCombo1) = 0 Then
+            ElseIf ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = 0 Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225188)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
                     If IsExpandableElement(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225200))))) Then
-                        SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225204) <> 0)
+                        TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225204) <> 0)
                     Else
                         Dim collapsed As Boolean = node.Collapse()
-                        SingletonHolder3282.SetNodeState(node, ManifestKeyHolder.GetInt(225208) <> 0)
+                        TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225208) <> 0)
                     End If
                 Next
             End If
@@ -172,7 +172,7 @@ Partial Public Class Frm_Excel
     Private Sub OnWriteSheetClick(sender As Object, e As EventArgs)
         ' The empty period arguments send SaveNodeData down its no-period path, whose scope
         ' depends on auto-tag.
-        SaveNodeData(tgv_Taxonomy.CurrentNode, SingletonHolder441.GetSelectedValue(Spreadsheet), "", "", "")
+        SaveNodeData(tgv_Taxonomy.CurrentNode, SpreadsheetStateReader.GetSelectedValue(Spreadsheet), "", "", "")
         ' The data is saved before SyncNodeRows so the sync reads the rows just written.
         SaveTaxonomyData()
         SyncNodeRows(tgv_Taxonomy.CurrentNode)
@@ -184,10 +184,10 @@ Partial Public Class Frm_Excel
     ''' node. Sync always uses the main tree's current node.
     ''' </summary>
     Private Sub OnApplyClick(sender As Object, e As EventArgs)
-        If SharedInstanceType180.IsVisible(Panel1) Then
-            SaveNodeEntry(SecondaryTree.CurrentNode, SingletonHolder441.GetSelectedValue(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
+        If ControlStateChecker.IsVisible(Panel1) Then
+            SaveNodeEntry(SecondaryTree.CurrentNode, SpreadsheetStateReader.GetSelectedValue(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
         Else
-            SaveNodeRows(tgv_Taxonomy.CurrentNode, SingletonHolder441.GetSelectedValue(Spreadsheet), "", "", "")
+            SaveNodeRows(tgv_Taxonomy.CurrentNode, SpreadsheetStateReader.GetSelectedValue(Spreadsheet), "", "", "")
         End If
         SaveTaxonomyData()
         SyncNodeRows(tgv_Taxonomy.CurrentNode)
@@ -223,7 +223,7 @@ Partial Public Class Frm_Excel
                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225360)), "", "", AppSettings.Original)
                     Dim savedRows As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225384))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)
                     For Each savedRow As DataRow In savedRows
-                        SharedInstanceType017.DeleteRow(savedRow)
+                        RowDeleter.DeleteRow(savedRow)
                     Next
                     ' This save happens inside the loop. Deletions from rows handled before an
                     ' exception have already been passed to SaveTable, even though the catch
@@ -249,7 +249,7 @@ Partial Public Class Frm_Excel
                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225452)), "", "", AppSettings.Current)
                     Dim savedRows As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225476))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)
                     For Each savedRow As DataRow In savedRows
-                        SharedInstanceType017.DeleteRow(savedRow)
+                        RowDeleter.DeleteRow(savedRow)
                     Next
                     TableRefresher.SaveTable(dt_SaveData)
                 Next
@@ -271,7 +271,7 @@ Partial Public Class Frm_Excel
                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225544)), "", "", AppSettings.ElapsedSeconds)
                     Dim savedRows As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225568))) & ManifestDataHolder.GetString2(21329) & AppSettings.ElapsedSeconds)
                     For Each savedRow As DataRow In savedRows
-                        SharedInstanceType017.DeleteRow(savedRow)
+                        RowDeleter.DeleteRow(savedRow)
                     Next
                     TableRefresher.SaveTable(dt_SaveData)
                 Next
@@ -279,7 +279,7 @@ Partial Public Class Frm_Excel
                 SaveNodeRows(node, value, "", "", otherValue)
                 Return
             End If
-            If SharedInstanceType057.IsChecked(chk_AutoTag) Then
+            If CheckBoxStateReader.IsChecked(chk_AutoTag) Then
                 Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
@@ -293,7 +293,7 @@ Partial Public Class Frm_Excel
                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225632)), "", "", AppSettings.Original)
                     Dim savedRows As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225656))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)
                     For Each savedRow As DataRow In savedRows
-                        SharedInstanceType017.DeleteRow(savedRow)
+                        RowDeleter.DeleteRow(savedRow)
                     Next
                     TableRefresher.SaveTable(dt_SaveData)
                 Next
@@ -316,7 +316,7 @@ Partial Public Class Frm_Excel
                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225788)), "", "", AppSettings.ElapsedSeconds)
                     Dim savedRows As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(225812))) & ManifestDataHolder.GetString2(12688))
                     For Each savedRow As DataRow In savedRows
-                        SharedInstanceType017.DeleteRow(savedRow)
+                        RowDeleter.DeleteRow(savedRow)
                     Next
                     TableRefresher.SaveTable(dt_SaveData)
                 Next
@@ -324,7 +324,7 @@ Partial Public Class Frm_Excel
             node.Cells(ManifestKeyHolder.GetInt(225828)).Value = ""
             ' The two extra cells are kept when auto-tag is on, in which case only the
             ' Original period was cleared above.
-            If Not SharedInstanceType057.IsChecked(chk_AutoTag) Then
+            If Not CheckBoxStateReader.IsChecked(chk_AutoTag) Then
                 node.Cells(ManifestKeyHolder.GetInt(225832)).Value = ""
                 node.Cells(ManifestKeyHolder.GetInt(225836)).Value = ""
             End If

@@ -157,7 +157,7 @@ Partial Public Class Frm_Excel
                 ' When b is set, the node also becomes the grid's current cell.
                 If b Then
                     TreeNodeValueSetter.SetCurrent(tgv_Taxonomy, kmjd.Cells(ManifestKeyHolder.GetInt(226216)))
-                    SingletonHolder057.SetIndex(tgv_Taxonomy, SharedInstance05.GetIndex(kmjd.Cells(ManifestKeyHolder.GetInt(226220))) - ManifestKeyHolder.GetInt(226224))
+                    GridScrollPositioner.SetIndex(tgv_Taxonomy, CellIndexReader.GetIndex(kmjd.Cells(ManifestKeyHolder.GetInt(226220))) - ManifestKeyHolder.GetInt(226224))
                 End If
             End If
         Catch ex As Exception
@@ -165,7 +165,7 @@ Partial Public Class Frm_Excel
     End Sub
 
     Private Sub ShowNodeInfo(ByVal sdgwe As AdvancedDataGridView.TreeGridNode)
-        SingletonHolder170.Apply(SharedInstanceType242.GetNodeChildren(sdgwe), EmptyArgsProvider.GetValue())
+        StyleAppearanceSetter.Apply(DefaultCellStyleReader.GetNodeChildren(sdgwe), EmptyArgsProvider.GetValue())
     End Sub
 
     ''' <summary>
@@ -175,14 +175,14 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Sub UpdateToolbarState(ByVal sender As Object, ByVal e As System.EventArgs)
         Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226228) <> 0)
-        SingletonHolder2674.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226232) <> 0)
-        SingletonHolder2133.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226236) <> 0)
+        SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226232) <> 0)
+        SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226236) <> 0)
     End Sub
 
     Private Sub ResetToolbarState(ByVal sender As Object, ByVal e As System.EventArgs)
         Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226240) <> 0)
-        SingletonHolder2674.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226244) <> 0)
-        SingletonHolder2133.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226248) <> 0)
+        SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226244) <> 0)
+        SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226248) <> 0)
     End Sub
 
     ''' <summary>
@@ -203,8 +203,8 @@ Partial Public Class Frm_Excel
             ' not retried.
             _pendingItems = New ArrayList
             Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226272) <> 0)
-            SingletonHolder2674.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226276) <> 0)
-            SingletonHolder2133.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226280) <> 0)
+            SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226276) <> 0)
+            SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226280) <> 0)
         Catch ex As Exception
         End Try
     End Sub
@@ -313,7 +313,7 @@ Partial Public Class Frm_Excel
             ' Both node cells are empty and both balances equal the reference value. The node
             ' keeps its style's own colour, gets the fallback font and is left alone.
             If StringConverter2.AsString(SessionState.Clean(o.Cells(ManifestKeyHolder.GetInt(226396)).Value)) = "" And StringConverter2.AsString(SessionState.Clean(o.Cells(ManifestKeyHolder.GetInt(226408)).Value)) = "" And g = ManifestDataHolder.GetString2(45514) And i = ManifestDataHolder.GetString2(45514) Then
-                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226436)).Style, SingletonHolder4332.GetColor(o.Cells(ManifestKeyHolder.GetInt(226440)).Style))
+                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226436)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226440)).Style))
                 ToggleNodeFontFallback(o)
                 Exit Sub
             End If
@@ -333,7 +333,7 @@ Partial Public Class Frm_Excel
                 End If
                 NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226496)).Style, AlertStyle.GetColor())
             ElseIf SessionState.Clean(KeyConverter.ToKey(o.Cells(ManifestKeyHolder.GetInt(226500)).Value)) = "" Or SessionState.Clean(KeyConverter.ToKey(o.Cells(ManifestKeyHolder.GetInt(226512)).Value)) = "" Or g = ManifestDataHolder.GetString2(45514) Or i = ManifestDataHolder.GetString2(45514) Then
-                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226540)).Style, SingletonHolder4332.GetColor(o.Cells(ManifestKeyHolder.GetInt(226544)).Style))
+                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226540)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226544)).Style))
             End If
         Catch ex As Exception
             MessageBox.Show(ManifestDataHolder.GetString2(373556) & ExceptionFormatter.FormatMessage(ex))

@@ -32,14 +32,14 @@ Partial Public Class Frm_Excel
                     If titleNode IsNot Nothing AndAlso (App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(226624)).Value)), "", ManifestKeyHolder.GetInt(226628) <> 0) = ManifestKeyHolder.GetInt(226632) And App.StringComparer.CompareString(CStr(SessionState.Clean(titleNode.Cells(ManifestKeyHolder.GetInt(226636)).Value)), "", ManifestKeyHolder.GetInt(226640) <> 0) = ManifestKeyHolder.GetInt(226644) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(226648)).Value)), "", ManifestKeyHolder.GetInt(226652) <> 0) = ManifestKeyHolder.GetInt(226656) And App.StringComparer.CompareString(CStr(SessionState.Clean(titleNode.Cells(ManifestKeyHolder.GetInt(226660)).Value)), "", ManifestKeyHolder.GetInt(226664) <> 0) = ManifestKeyHolder.GetInt(226668)) Then
                         ToggleNodeFontFallback(node)
                         If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(226680))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(226684) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(226696))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(226700) Or node.HasChildren Then
-                            node.Cells(ManifestKeyHolder.GetInt(226704)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                            node.Cells(ManifestKeyHolder.GetInt(226704)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                         Else
                             node.Cells(ManifestKeyHolder.GetInt(226708)).Style.BackColor = node.Cells(ManifestKeyHolder.GetInt(226712)).Style.BackColor
                         End If
 
                         ToggleNodeFontFallback(sectionNode)
                         If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(sectionNode)(ManifestKeyHolder.GetInt(226724))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(226728) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(sectionNode)(ManifestKeyHolder.GetInt(226740))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(226744) Or sectionNode.HasChildren Then
-                            sectionNode.Cells(ManifestKeyHolder.GetInt(226748)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                            sectionNode.Cells(ManifestKeyHolder.GetInt(226748)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                         Else
                             sectionNode.Cells(ManifestKeyHolder.GetInt(226752)).Style.BackColor = sectionNode.Cells(ManifestKeyHolder.GetInt(226756)).Style.BackColor
                         End If
@@ -69,13 +69,13 @@ Partial Public Class Frm_Excel
                     If sameTitleNode IsNot Nothing AndAlso (App.StringComparer.CompareString(CStr(SessionState.Clean(sameAsNode.Cells(ManifestKeyHolder.GetInt(226836)).Value)), "", ManifestKeyHolder.GetInt(226840) <> 0) = ManifestKeyHolder.GetInt(226844) And App.StringComparer.CompareString(CStr(SessionState.Clean(sameTitleNode.Cells(ManifestKeyHolder.GetInt(226848)).Value)), "", ManifestKeyHolder.GetInt(226852) <> 0) = ManifestKeyHolder.GetInt(226856) And App.StringComparer.CompareString(CStr(SessionState.Clean(sameAsNode.Cells(ManifestKeyHolder.GetInt(226860)).Value)), "", ManifestKeyHolder.GetInt(226864) <> 0) = ManifestKeyHolder.GetInt(226868) And App.StringComparer.CompareString(CStr(SessionState.Clean(sameTitleNode.Cells(ManifestKeyHolder.GetInt(226872)).Value)), "", ManifestKeyHolder.GetInt(226876) <> 0) = ManifestKeyHolder.GetInt(226880)) Then
                         ToggleNodeFontFallback(node)
                         If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(226892))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(226896) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(226908))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(226912) Or node.HasChildren Then
-                            node.Cells(ManifestKeyHolder.GetInt(226916)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                            node.Cells(ManifestKeyHolder.GetInt(226916)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                         Else
                             node.Cells(ManifestKeyHolder.GetInt(226920)).Style.BackColor = node.Cells(ManifestKeyHolder.GetInt(226924)).Style.BackColor
                         End If
                         ToggleNodeFontFallback(sameAsNode)
                         If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(sameAsNode)(ManifestKeyHolder.GetInt(226936))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(226940) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(sameAsNode)(ManifestKeyHolder.GetInt(226952))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(226956) Or sameAsNode.HasChildren Then
-                            sameAsNode.Cells(ManifestKeyHolder.GetInt(226960)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                            sameAsNode.Cells(ManifestKeyHolder.GetInt(226960)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                         Else
                             sameAsNode.Cells(ManifestKeyHolder.GetInt(226964)).Style.BackColor = sameAsNode.Cells(ManifestKeyHolder.GetInt(226968)).Style.BackColor
                         End If
@@ -103,13 +103,13 @@ Partial Public Class Frm_Excel
                 If linkedSameAsNode IsNot Nothing AndAlso (App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227016)).Value)), "", ManifestKeyHolder.GetInt(227020) <> 0) = ManifestKeyHolder.GetInt(227024) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227028)).Value)), "", ManifestKeyHolder.GetInt(227032) <> 0) = ManifestKeyHolder.GetInt(227036) And App.StringComparer.CompareString(CStr(SessionState.Clean(linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227040)).Value)), "", ManifestKeyHolder.GetInt(227044) <> 0) = ManifestKeyHolder.GetInt(227048) And App.StringComparer.CompareString(CStr(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227052)).Value)), "", ManifestKeyHolder.GetInt(227056) <> 0) = ManifestKeyHolder.GetInt(227060)) Then
                     ToggleNodeFontFallback(linkedSectionNode)
                     If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSectionNode)(ManifestKeyHolder.GetInt(227072))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227076) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSectionNode)(ManifestKeyHolder.GetInt(227088))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227092) Or linkedSectionNode.HasChildren Then
-                        linkedSectionNode.Cells(ManifestKeyHolder.GetInt(227096)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                        linkedSectionNode.Cells(ManifestKeyHolder.GetInt(227096)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                     Else
                         linkedSectionNode.Cells(ManifestKeyHolder.GetInt(227100)).Style.BackColor = linkedSectionNode.Cells(ManifestKeyHolder.GetInt(227104)).Style.BackColor
                     End If
                     ToggleNodeFontFallback(linkedSameAsNode)
                     If If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSameAsNode)(ManifestKeyHolder.GetInt(227116))))).Contains(ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227120) And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(linkedSameAsNode)(ManifestKeyHolder.GetInt(227132))))).Contains(ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227136) Or linkedSameAsNode.HasChildren Then
-                        linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227140)).Style.BackColor = SingletonHolder2922.CreateDefault()
+                        linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227140)).Style.BackColor = NodeStyleColorProvider.CreateDefault()
                     Else
                         linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227144)).Style.BackColor = linkedSameAsNode.Cells(ManifestKeyHolder.GetInt(227148)).Style.BackColor
                     End If
@@ -155,19 +155,19 @@ Partial Public Class Frm_Excel
             And If(TextNormalizer.Normalize(CStr(SessionState.Clean(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(227308))))).Contains(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158565))), 1, 0) = ManifestKeyHolder.GetInt(227312) _
             Or node.HasChildren Then
             ToggleNodeFontFallback(node)
-            node.DefaultCellStyle.BackColor = SingletonHolder276.GetColor()
+            node.DefaultCellStyle.BackColor = BlankColorProvider.GetColor()
             Exit Sub
         End If
         Dim cellColor = node.Cells(ManifestKeyHolder.GetInt(227316)).Style.BackColor
         If App.StringComparer.CompareString(cellColor.Name, ManifestDataHolder.GetString2(373634), ManifestKeyHolder.GetInt(227320) <> 0) <> 0 Then
             cellColor = node.Cells(ManifestKeyHolder.GetInt(227324)).Style.BackColor
             If App.StringComparer.CompareString(cellColor.Name, ManifestDataHolder.GetString2(373641), ManifestKeyHolder.GetInt(227328) <> 0) <> 0 Then
-                If node.DefaultCellStyle.BackColor = SingletonHolder2922.CreateDefault() Then
+                If node.DefaultCellStyle.BackColor = NodeStyleColorProvider.CreateDefault() Then
                     ToggleNodeFontFallback(node)
                 End If
             End If
         End If
-        If node.DefaultCellStyle.BackColor = SingletonHolder2922.CreateDefault() Then
+        If node.DefaultCellStyle.BackColor = NodeStyleColorProvider.CreateDefault() Then
             node.DefaultCellStyle.BackColor = node.Cells(ManifestKeyHolder.GetInt(227332)).Style.BackColor
         End If
 

@@ -145,9 +145,9 @@ Partial Public Class Frm_Excel
                         ' (loopMarked And text check) Or node.HasChildren. A node with
                         ' children always takes the default style, whatever its text.
                         If loopMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(loopFlagCells, loopFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227732) Or node.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227736))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227736))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), SingletonHolder4332.CreateFrom(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
                         End If
                         Dim nextPath As String = ManifestDataHolder.GetString2(377012)
                         ' The pass restarts with the node found at this fixed path, while
@@ -179,7 +179,7 @@ Partial Public Class Frm_Excel
                     flagArgs(ManifestKeyHolder.GetInt(227768)) = ManifestKeyHolder.GetInt(227772)
                     ' Both operands are computed before Combine is called, so both late-bound
                     ' member reads always run.
-                    If BoolConverter2.ToBool(BoolConverter.Combine(pathMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(flagTarget, Nothing, flagMember, flagArgs, Nothing, Nothing, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227776), SingletonHolder208.AreEqual(MemberInvoker2.InvokeSheetMember(pathNode, Nothing, ManifestDataHolder.GetString2(377262), New Object(ManifestKeyHolder.GetInt(227780) - 1) {}, Nothing, Nothing, Nothing), ManifestKeyHolder.GetInt(227784) <> 0, ManifestKeyHolder.GetInt(227788) <> 0))) Then
+                    If BoolConverter2.ToBool(BoolConverter.Combine(pathMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(flagTarget, Nothing, flagMember, flagArgs, Nothing, Nothing, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227776), ValueEqualityChecker.AreEqual(MemberInvoker2.InvokeSheetMember(pathNode, Nothing, ManifestDataHolder.GetString2(377262), New Object(ManifestKeyHolder.GetInt(227780) - 1) {}, Nothing, Nothing, Nothing), ManifestKeyHolder.GetInt(227784) <> 0, ManifestKeyHolder.GetInt(227788) <> 0))) Then
                         Dim headerTarget As Object = pathNode
                         Dim headerMember As String = ManifestDataHolder.GetString2(295701)
                         Dim headerArgs(ManifestKeyHolder.GetInt(227792) - 1) As Object
@@ -187,7 +187,7 @@ Partial Public Class Frm_Excel
                         Dim headerStyle As Object = MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(headerTarget, Nothing, headerMember, headerArgs, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377285), New Object(ManifestKeyHolder.GetInt(227804) - 1) {}, Nothing, Nothing, Nothing)
                         Dim headerSetMember As String = ManifestDataHolder.GetString2(377296)
                         Dim headerSetArgs(ManifestKeyHolder.GetInt(227808) - 1) As Object
-                        headerSetArgs(ManifestKeyHolder.GetInt(227812)) = SingletonHolder2922.CreateDefault()
+                        headerSetArgs(ManifestKeyHolder.GetInt(227812)) = NodeStyleColorProvider.CreateDefault()
                         ComMethodInvoker.InvokeSet(headerStyle, Nothing, headerSetMember, headerSetArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(227816) <> 0, ManifestKeyHolder.GetInt(227820) <> 0)
                     Else
                         Dim plainTarget As Object = pathNode
@@ -228,9 +228,9 @@ Partial Public Class Frm_Excel
             ' Same precedence as above: a node with children takes the default style
             ' regardless of the two text checks.
             If nodeMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(nodeFlagCells, nodeFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227944) Or node.HasChildren Then
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227948))), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227948))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), SingletonHolder4332.CreateFrom(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
             End If
 
             ToggleNodeFontFallback(parentNode)
@@ -243,9 +243,9 @@ Partial Public Class Frm_Excel
             parentFlagArgs(ManifestKeyHolder.GetInt(227980)) = ManifestKeyHolder.GetInt(227984)
             ' Same precedence: a parent with children always gets the default style.
             If parentMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(parentFlagCells, parentFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227988) Or parentNode.HasChildren Then
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227992))), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227992))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), SingletonHolder4332.CreateFrom(SingletonHolder128.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
             End If
             ' Returning here skips ToggleNodeFont and the colour check.
             Exit Sub
@@ -266,11 +266,11 @@ Partial Public Class Frm_Excel
             If App.StringComparer.CompareString(NumberFormatter.Format(originalTotal, ManifestDataHolder.GetString2(58274)), NumberFormatter.Format(originalCellAmount, ManifestDataHolder.GetString2(58274)), ManifestKeyHolder.GetInt(228004) <> 0) = ManifestKeyHolder.GetInt(228008) And App.StringComparer.CompareString(NumberFormatter.Format(currentTotal, ManifestDataHolder.GetString2(58274)), NumberFormatter.Format(currentCellAmount, ManifestDataHolder.GetString2(58274)), ManifestKeyHolder.GetInt(228012) <> 0) = ManifestKeyHolder.GetInt(228016) Then
                 ' The parent is coloured by this node's result alone. The parent's own amounts
                 ' are never compared here.
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228020))), DefaultStyle.Create())
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228024))), DefaultStyle.Create())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228020))), DefaultStyle.Create())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228024))), DefaultStyle.Create())
             Else
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228028))), AlertStyle.Create())
-                NodeExpander.AddNode(SingletonHolder128.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228032))), AlertStyle.Create())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228028))), AlertStyle.Create())
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228032))), AlertStyle.Create())
             End If
         Catch ex As Exception
         End Try

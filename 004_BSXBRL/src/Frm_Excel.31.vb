@@ -85,13 +85,13 @@ Partial Public Class Frm_Excel
                         ' Comparison binds tighter than And, and And binds tighter than Or. So
                         ' this reads (isMatch1 And second check) Or e.HasChildren, and a node
                         ' with children always gets the colour from
-                        ' SingletonHolder2922.CreateDefault, whatever its text.
+                        ' NodeStyleColorProvider.CreateDefault, whatever its text.
                         If isMatch1 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells2, nodeArgs2, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228188) Or e.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228192))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228192))), NodeStyleColorProvider.CreateDefault())
                         Else
                             ' Otherwise the cell takes the fore colour of a cell style read at
                             ' a stored index, which may differ from the index being set.
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228196))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228200)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228196))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228200)))))
                         End If
                         ' secondNode must be non-null here, since its cells are read straight
                         ' after the toggle.
@@ -104,9 +104,9 @@ Partial Public Class Frm_Excel
                         Dim nodeArgs4 As Object() = New Object(ManifestKeyHolder.GetInt(228220) - 1) {}
                         nodeArgs4(ManifestKeyHolder.GetInt(228224)) = ManifestKeyHolder.GetInt(228228)
                         If isMatch3 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells4, nodeArgs4, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228232) Or secondNode.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228236))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228236))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228240))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228244)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228240))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228244)))))
                         End If
                         Return
                     End If
@@ -126,11 +126,11 @@ Partial Public Class Frm_Excel
                 ' AlertStyle.
                 If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228248)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(firstNode.Cells, ManifestKeyHolder.GetInt(228252)))))) And
                     NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228256)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(firstNode.Cells, ManifestKeyHolder.GetInt(228260)))))) Then
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228264))), DefaultStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228268))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228264))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228268))), DefaultStyle.GetColor())
                 Else
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228272))), AlertStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228276))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228272))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(secondNode.Cells, ManifestKeyHolder.GetInt(228276))), AlertStyle.GetColor())
                 End If
                 Return
             End If
@@ -167,9 +167,9 @@ Partial Public Class Frm_Excel
                         Dim nodeArgs2 As Object() = New Object(ManifestKeyHolder.GetInt(228384) - 1) {}
                         nodeArgs2(ManifestKeyHolder.GetInt(228388)) = ManifestKeyHolder.GetInt(228392)
                         If isMatch1 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells2, nodeArgs2, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228396) Or e.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228400))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228400))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228404))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228408)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228404))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228408)))))
                         End If
                         ToggleNodeFontFallback(linkedNode)
                         Dim nodeCells3 As Object = NodeAccessor.GetCells(linkedNode)
@@ -180,9 +180,9 @@ Partial Public Class Frm_Excel
                         Dim nodeArgs4 As Object() = New Object(ManifestKeyHolder.GetInt(228428) - 1) {}
                         nodeArgs4(ManifestKeyHolder.GetInt(228432)) = ManifestKeyHolder.GetInt(228436)
                         If isMatch3 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells4, nodeArgs4, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228440) Or linkedNode.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228444))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228444))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228448))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228452)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228448))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228452)))))
                         End If
                         Return
                     End If
@@ -199,11 +199,11 @@ Partial Public Class Frm_Excel
                 ' colour even though its own amounts are not compared.
                 If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228456)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(groupNode.Cells, ManifestKeyHolder.GetInt(228460)))))) And
                     NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228464)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(groupNode.Cells, ManifestKeyHolder.GetInt(228468)))))) Then
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228472))), DefaultStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228476))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228472))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228476))), DefaultStyle.GetColor())
                 Else
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228480))), AlertStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228484))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228480))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(linkedNode.Cells, ManifestKeyHolder.GetInt(228484))), AlertStyle.GetColor())
                 End If
                 Return
             End If
@@ -235,9 +235,9 @@ Partial Public Class Frm_Excel
                         Dim nodeArgs2 As Object() = New Object(ManifestKeyHolder.GetInt(228576) - 1) {}
                         nodeArgs2(ManifestKeyHolder.GetInt(228580)) = ManifestKeyHolder.GetInt(228584)
                         If isMatch1 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells2, nodeArgs2, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228588) Or ownerNode.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228592))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228592))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228596))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228600)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228596))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228600)))))
                         End If
                         ToggleNodeFontFallback(detailNode)
                         Dim nodeCells3 As Object = NodeAccessor.GetCells(detailNode)
@@ -248,9 +248,9 @@ Partial Public Class Frm_Excel
                         Dim nodeArgs4 As Object() = New Object(ManifestKeyHolder.GetInt(228620) - 1) {}
                         nodeArgs4(ManifestKeyHolder.GetInt(228624)) = ManifestKeyHolder.GetInt(228628)
                         If isMatch3 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells4, nodeArgs4, Nothing))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(228632) Or detailNode.HasChildren Then
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228636))), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228636))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228640))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228644)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228640))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228644)))))
                         End If
                         Return
                     End If
@@ -267,11 +267,11 @@ Partial Public Class Frm_Excel
                 ' ownerNode are coloured; e keeps its current colour.
                 If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228648)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228652)))))) And
                     NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228656)))))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228660)))))) Then
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228664))), DefaultStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228668))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228664))), DefaultStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228668))), DefaultStyle.GetColor())
                 Else
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228672))), AlertStyle.GetColor())
-                    NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228676))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(detailNode.Cells, ManifestKeyHolder.GetInt(228672))), AlertStyle.GetColor())
+                    NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(ownerNode.Cells, ManifestKeyHolder.GetInt(228676))), AlertStyle.GetColor())
                 End If
                 Return
             End If
@@ -326,12 +326,12 @@ Partial Public Class Frm_Excel
         ' whatever the text checks give.
         If tailMatch7 And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(tailCells8, tailArgs8, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158565))), 1, 0) = ManifestKeyHolder.GetInt(228804) Or e.HasChildren Then
             ToggleNodeFontFallback(e)
-            NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228808))), SingletonHolder2922.CreateDefault())
+            NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228808))), NodeStyleColorProvider.CreateDefault())
             Return
         End If
         ' The font toggle runs on both paths; only the source of the colour differs.
         ToggleNodeFontFallback(e)
-        NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228812))), SingletonHolder4332.GetForeColor(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228816)))))
+        NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228812))), StyleColorReader.GetForeColor(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228816)))))
     End Sub
 
     ''' <summary>
@@ -339,13 +339,13 @@ Partial Public Class Frm_Excel
     ''' the same family string, with its own stored size and style.
     ''' </summary>
     Private Sub StyleNodeCells(ByVal e As AdvancedDataGridView.TreeGridNode)
-        NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228820))), ForeColorProvider.GetColor())
+        NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228820))), ForeColorProvider.GetColor())
         ' The stored int is cast to FontStyle, a flags enum, so one value can combine styles.
         ' For example, Bold Or Italic is 1 Or 2, which is 3.
-        SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228824))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228828), CType(ManifestKeyHolder.GetInt(228832), FontStyle)))
-        NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228836))), ForeColorProvider.GetColor())
-        SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228840))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228844), CType(ManifestKeyHolder.GetInt(228848), FontStyle)))
-        NodeExpander.AddNode(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228852))), ForeColorProvider.GetColor())
-        SharedInstance57.SetFont(SingletonHolder128.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228856))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228860), CType(ManifestKeyHolder.GetInt(228864), FontStyle)))
+        StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228824))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228828), CType(ManifestKeyHolder.GetInt(228832), FontStyle)))
+        NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228836))), ForeColorProvider.GetColor())
+        StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228840))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228844), CType(ManifestKeyHolder.GetInt(228848), FontStyle)))
+        NodeExpander.AddNode(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228852))), ForeColorProvider.GetColor())
+        StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(228856))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(228860), CType(ManifestKeyHolder.GetInt(228864), FontStyle)))
     End Sub
 End Class

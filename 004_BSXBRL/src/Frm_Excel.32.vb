@@ -19,9 +19,9 @@ Partial Public Class Frm_Excel
                 ' after it.
                 ToggleNodeFontFallback(node)
                 If IsNodeInTaxonomy(node) And node.HasChildren Then
-                    SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(node), ColorPalette.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), ColorPalette.GetColor())
                 Else
-                    SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(node), ColorProvider.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), ColorProvider.GetColor())
                 End If
 
                 ' A matching fact row in the Original set marks the node as modified.
@@ -67,7 +67,7 @@ Partial Public Class Frm_Excel
                 ' A node whose code contains the marker gets the default color and skips every
                 ' check after this one.
                 If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(codeCells, codeArgs, Nothing))), ManifestDataHolder.GetString2(334142)) Then
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                     Continue For
                 End If
 
@@ -97,7 +97,7 @@ Partial Public Class Frm_Excel
                         flagParts(ManifestKeyHolder.GetInt(229008)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(81691)))))
                         flagParts(ManifestKeyHolder.GetInt(229012)) = ManifestDataHolder.GetString2(12688)
                         If RowSelector2.Select(flagTable, ArrayJoiner.JoinValues(flagParts)).Length > ManifestKeyHolder.GetInt(229016) Then
-                            SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(node), SingletonHolder276.GetColor())
+                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), BlankColorProvider.GetColor())
                             Continue For
                         End If
                     Else
@@ -116,7 +116,7 @@ Partial Public Class Frm_Excel
                         editParts(ManifestKeyHolder.GetInt(229060)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(377702)))))
                         editParts(ManifestKeyHolder.GetInt(229064)) = ManifestDataHolder.GetString2(12688)
                         If RowSelector2.Select(editTable, ArrayJoiner.JoinValues(editParts)).Length > ManifestKeyHolder.GetInt(229068) Then
-                            SingletonHolder170.SetColor(SharedInstanceType242.GetNodeChildren(node), SingletonHolder276.GetColor())
+                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), BlankColorProvider.GetColor())
                             Continue For
                         End If
                     End If
@@ -124,7 +124,7 @@ Partial Public Class Frm_Excel
 
                 ' The label and code lookups run only while the node's child color still equals
                 ' the default. A node already colored by an earlier branch keeps its color.
-                If SingletonHolder2424.AreEqual(SingletonHolder4332.ReadColor(SharedInstanceType242.GetNodeChildren(node)), SingletonHolder2922.CreateDefault()) Then
+                If DefaultColorMatcher.AreEqual(StyleColorReader.ReadColor(DefaultCellStyleReader.GetNodeChildren(node)), NodeStyleColorProvider.CreateDefault()) Then
                     Dim codePrefix As String = ManifestDataHolder.GetString2(12799)
                     Dim labelCells As Object = NodeAccessor.GetCells(node)
                     Dim labelArgs As Object() = New Object(ManifestKeyHolder.GetInt(229072) - 1) {}
@@ -157,10 +157,10 @@ Partial Public Class Frm_Excel
                     If (labelFound Or RowSelector2.Select(codeTable, ArrayJoiner.JoinValues(codeParts)).Length > ManifestKeyHolder.GetInt(229152)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(229156))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(339580))), 1, 0) = ManifestKeyHolder.GetInt(229160)) Then
                         ' A matching node gets the default color. Every other node that reaches
                         ' this point gets the fore color at the end of this block.
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         Continue For
                     End If
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.GetColor())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetColor())
                 End If
             Catch ex As Exception
             End Try
@@ -261,7 +261,7 @@ Partial Public Class Frm_Excel
     Private Function GetParentCellValue(ByVal e As TreeGridNode) As String
         Try
             Dim Elmntidindx As Integer = ManifestKeyHolder.GetInt(229240)
-            Elmntidindx = SelectedCountGetter.GetIndex(SingletonHolder3673.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestDataHolder.GetString2(27604)))
+            Elmntidindx = SelectedCountGetter.GetIndex(NamedColumnGetter.GetColumn(ColumnsAccessor.GetColumns(tgv_Taxonomy), ManifestDataHolder.GetString2(27604)))
             GetParentCellValue = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(e.Parent.Cells, Elmntidindx)))
         Catch ex As Exception
             GetParentCellValue = ""
@@ -292,7 +292,7 @@ Partial Public Class Frm_Excel
             End If
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.editflag(ManifestDataHolder.GetString2(378044), dt_fr)
-            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Original), "")
+            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, BoxedValueCopier.GetValue(AppSettings.Original), "")
             Dim sdl As System.Windows.Forms.DialogResult = DialogRunner.ShowDialog(FormRegistry.AddTrailFootNoteForm)
             ' This form only resets the flag. It is read once the modal dialog returns.
             If FootNoteChanged Then
@@ -329,7 +329,7 @@ Partial Public Class Frm_Excel
             End If
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.editflag(ManifestDataHolder.GetString2(378044), dt_fr)
-            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Current), "")
+            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, BoxedValueCopier.GetValue(AppSettings.Current), "")
             Dim sdl As System.Windows.Forms.DialogResult = DialogRunner.ShowDialog(FormRegistry.AddTrailFootNoteForm)
             If FootNoteChanged Then
                 SetModifiedFont(tgv_Taxonomy.CurrentNode, ManifestKeyHolder.GetInt(229316))
@@ -368,7 +368,7 @@ Partial Public Class Frm_Excel
     Private Sub OnAddFootNoteClick(ByVal e As Object, ByVal f As EventArgs) Handles CurrentYearToolStripMenuItem.Click
         Try
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
-            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Original), "")
+            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, BoxedValueCopier.GetValue(AppSettings.Original), "")
             Dim sdl As System.Windows.Forms.DialogResult = DialogRunner.ShowDialog(FormRegistry.AddTrailFootNoteForm)
             If FootNoteChanged Then
                 SetModifiedFont(tgv_Taxonomy.CurrentNode, ManifestKeyHolder.GetInt(229324))
@@ -386,7 +386,7 @@ Partial Public Class Frm_Excel
     Private Sub OnAddFootNoteAltClick(ByVal e As Object, ByVal f As EventArgs) Handles PreviousYearToolStripMenuItem.Click
         Try
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
-            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.GetValue(AppSettings.Current), "")
+            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, BoxedValueCopier.GetValue(AppSettings.Current), "")
             Dim sdl As System.Windows.Forms.DialogResult = DialogRunner.ShowDialog(FormRegistry.AddTrailFootNoteForm)
             If FootNoteChanged Then
                 SetModifiedFont(tgv_Taxonomy.CurrentNode, ManifestKeyHolder.GetInt(229332))

@@ -77,10 +77,10 @@ Partial Public Class Frm_Excel
     ''' Adds a row to _sourceTable with only the key and the entry type set.
     ''' </summary>
     Private Sub AddReportRow(ByVal st1 As String, ByVal fo1 As String)
-        Dim dr As DataRow = App.SingletonHolder4402.NewRow(_sourceTable)
+        Dim dr As DataRow = App.DataRowFactory.NewRow(_sourceTable)
         App.RowValueWriter.SetRowValue(dr, App.ManifestDataHolder.GetString2(135666), st1)
         App.RowValueWriter.SetRowValue(dr, App.ManifestDataHolder.GetString2(53881), fo1)
-        Call App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_sourceTable), dr)
+        Call App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_sourceTable), dr)
     End Sub
 #End Region
 
@@ -113,7 +113,7 @@ Partial Public Class Frm_Excel
 
                     ' LookupValue gives the number used to find the next element row. When it
                     ' equals the constant below, nothing is computed for this node.
-                    Dim discriminator As Double = App.SingletonHolder4162.ToDouble(LookupValue(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231044)), App.ManifestDataHolder.GetString2(27604))), App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231048)), App.ManifestDataHolder.GetString2(28060))), "", "")) '排列序号
+                    Dim discriminator As Double = App.ValueTextConverter.ToDouble(LookupValue(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231044)), App.ManifestDataHolder.GetString2(27604))), App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231048)), App.ManifestDataHolder.GetString2(28060))), "", "")) '排列序号
 
                     If discriminator <> App.ManifestKeyHolder.GetConstant(231052) Then
 
@@ -133,11 +133,11 @@ Partial Public Class Frm_Excel
                             ' This filters on tgv_Taxonomy.CurrentNode, not on e. In recursive
                             ' calls the source rows therefore still come from the node the grid
                             ' has selected, while node_min moves up the tree.
-                            Dim dt_tmp As DataView = App.SharedInstanceType024.CreateView(dt_SaveData, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(379299), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(231096))))), App.ManifestDataHolder.GetString2(12688)), "", CType(App.ManifestKeyHolder.GetInt(231100), DataViewRowState))
+                            Dim dt_tmp As DataView = App.DataViewFactory.CreateView(dt_SaveData, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(379299), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(231096))))), App.ManifestDataHolder.GetString2(12688)), "", CType(App.ManifestKeyHolder.GetInt(231100), DataViewRowState))
 
                             ' ToTable keeps only the key and one other column, so each row of
                             ' dt_tmp2 yields one set of subtotal rows.
-                            Dim dt_tmp2 As DataTable = App.SingletonHolder178.ToTable(dt_tmp, CBool(App.ManifestKeyHolder.GetInt(231104)), New String() {App.ManifestDataHolder.GetString2(135666), App.ManifestDataHolder.GetString2(362086)})
+                            Dim dt_tmp2 As DataTable = App.ViewTableBuilder.ToTable(dt_tmp, CBool(App.ManifestKeyHolder.GetInt(231104)), New String() {App.ManifestDataHolder.GetString2(135666), App.ManifestDataHolder.GetString2(362086)})
 
                             ' Any exception inside this loop ends the loop and is logged, including
                             ' indexing an empty Select result at the element lookup below. Rows
@@ -163,7 +163,7 @@ Partial Public Class Frm_Excel
                                     ' the totals.
                                     For Each dr_tmp As DataRow In dr_min_sub_item2
                                         '计算小计行
-                                        discriminator = App.SingletonHolder4162.ToDouble(LookupValue(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(27604))), App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(28060))), "", ""))
+                                        discriminator = App.ValueTextConverter.ToDouble(LookupValue(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(27604))), App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(28060))), "", ""))
 
                                         If discriminator <> App.ManifestKeyHolder.GetConstant(231132) Then
                                             dr_core_he = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.DoubleFormatter.ToText(discriminator)))(App.ManifestKeyHolder.GetInt(231140))
@@ -189,7 +189,7 @@ Partial Public Class Frm_Excel
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultCurrencyFormat)
 
                                     '数据更新
-                                    Dim new_ele As DataRow = App.SingletonHolder4402.NewRow(dt_SaveData)
+                                    Dim new_ele As DataRow = App.DataRowFactory.NewRow(dt_SaveData)
                                     ' Three rows are appended per dt_tmp2 row, one per entry type.
                                     ' Key, sheet, period and node_min's cell value are the same in
                                     ' all three; only the total and the type column differ.
@@ -203,10 +203,10 @@ Partial Public Class Frm_Excel
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(351251), Me._activeSheetName)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362101), Me._periodCode)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362122), App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node_min.Cells, App.ManifestKeyHolder.GetInt(231160)))))
-                                    Call App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
+                                    Call App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
 
 
-                                    new_ele = App.SingletonHolder4402.NewRow(dt_SaveData)
+                                    new_ele = App.DataRowFactory.NewRow(dt_SaveData)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(21383), value_der)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(135666), st1_tmp)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(53881), App.AppSettings.DefaultNumberFormat)
@@ -215,10 +215,10 @@ Partial Public Class Frm_Excel
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(351251), Me._activeSheetName)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362101), Me._periodCode)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362122), App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node_min.Cells, App.ManifestKeyHolder.GetInt(231164)))))
-                                    Call App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
+                                    Call App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
 
 
-                                    new_ele = App.SingletonHolder4402.NewRow(dt_SaveData)
+                                    new_ele = App.DataRowFactory.NewRow(dt_SaveData)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(21383), value_cre)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(135666), st1_tmp)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(53881), App.AppSettings.DefaultCurrencyFormat)
@@ -227,7 +227,7 @@ Partial Public Class Frm_Excel
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(351251), Me._activeSheetName)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362101), Me._periodCode)
                                     App.RowValueWriter.SetRowValue(new_ele, App.ManifestDataHolder.GetString2(362122), App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node_min.Cells, App.ManifestKeyHolder.GetInt(231168)))))
-                                    Call App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
+                                    Call App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_SaveData), new_ele)
                                 Next
                             Catch ex As Exception
                                 App.SessionState.ShowError(ex.Message)

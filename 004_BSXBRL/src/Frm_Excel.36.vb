@@ -224,7 +224,7 @@ Partial Public Class Frm_Excel
 
             ' Nodes of this kind only ever expand on activation. Activating an expanded one leaves
             ' it open instead of collapsing it.
-            If SingletonHolder2373.AreEqual(SingletonHolder4372.GetKind(SharedInstanceType242.GetNodeChildren(Me.SecondaryTree.CurrentNode)), SingletonHolder276.GetValue()) Then
+            If ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetKind(DefaultCellStyleReader.GetNodeChildren(Me.SecondaryTree.CurrentNode)), BlankColorProvider.GetValue()) Then
                 If Me.SecondaryTree.CurrentNode.HasChildren = True Then
 
                     If Me.SecondaryTree.CurrentNode.Expanded = False Then
@@ -237,13 +237,13 @@ Partial Public Class Frm_Excel
 
                 Exit Sub
 
-            ElseIf SingletonHolder2424.AreEqual(SingletonHolder4332.GetKind(SharedInstanceType242.GetNodeChildren(Me.SecondaryTree.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
+            ElseIf DefaultColorMatcher.AreEqual(StyleColorReader.GetKind(DefaultCellStyleReader.GetNodeChildren(Me.SecondaryTree.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
 
                 ' A zero status saves straight away. The other statuses either show the context
                 ' menu or ask for confirmation first.
                 Select Case GetSelectionStatus()
                     Case 0
-                        SaveNodeEntry(Me.SecondaryTree.CurrentNode, SingletonHolder441.GetSelection(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
+                        SaveNodeEntry(Me.SecondaryTree.CurrentNode, SpreadsheetStateReader.GetSelection(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
                         SaveTaxonomyData()
 
                         Exit Sub
@@ -252,7 +252,7 @@ Partial Public Class Frm_Excel
                         ' If the user declines, control falls through to the Exit Sub after the
                         ' Select, so nothing is rebuilt or saved.
                         If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), CType(ManifestKeyHolder.GetInt(231668), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(231672), MessageBoxIcon)) = ManifestKeyHolder.GetInt(231676) Then
-                            RebuildTaxonomyRows(SingletonHolder441.GetSelection(Spreadsheet))
+                            RebuildTaxonomyRows(SpreadsheetStateReader.GetSelection(Spreadsheet))
                             ' The menu opens at the last mouse press recorded by
                             ' RecordMouseOrigin.
                             ContextMenuStrip2.Show(Me.SecondaryTree, _contextMenuX, _columnIndex)
@@ -268,8 +268,8 @@ Partial Public Class Frm_Excel
                         ' is saved, and the node rows are synced and conditional tags opened only
                         ' after the taxonomy data is stored.
                         If MessageBox.Show(ManifestDataHolder.GetString2(361577), ManifestDataHolder.GetString2(379441), CType(ManifestKeyHolder.GetInt(231688), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(231692), MessageBoxIcon)) = ManifestKeyHolder.GetInt(231696) Then
-                            RebuildTaxonomyRows(SingletonHolder441.GetSelection(Spreadsheet))
-                            SaveNodeEntry(Me.SecondaryTree.CurrentNode, SingletonHolder441.GetSelection(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
+                            RebuildTaxonomyRows(SpreadsheetStateReader.GetSelection(Spreadsheet))
+                            SaveNodeEntry(Me.SecondaryTree.CurrentNode, SpreadsheetStateReader.GetSelection(Spreadsheet), tgv_Taxonomy.CurrentNode, "", "", "")
                             SaveTaxonomyData()
                             SyncNodeRows(Me.SecondaryTree.CurrentNode)
                             OpenConditionalTags(StringConverter.ToText(NodeAccessor.GetCells(Me.SecondaryTree.CurrentNode)(ManifestKeyHolder.GetInt(231708))))

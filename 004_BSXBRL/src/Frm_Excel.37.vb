@@ -69,7 +69,7 @@ Partial Public Class Frm_Excel
 
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.editflag(ManifestDataHolder.GetString2(378044), str)
-            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, SingletonHolder0302.Convert(AppSettings.ElapsedSeconds), "")
+            FormRegistry.AddTrailFootNoteForm.SendOption(tgv_Taxonomy.CurrentNode, BoxedValueCopier.Convert(AppSettings.ElapsedSeconds), "")
             Dim ret As DialogResult = DialogRunner.Show(FormRegistry.AddTrailFootNoteForm)
             ' FootNoteChanged is a public field that is read once the modal dialog returns. It is
             ' reassigned right after the node's font is marked, so one change is not applied
@@ -96,7 +96,7 @@ Partial Public Class Frm_Excel
                 Try
 
                     Dim LS_KNO As String
-                    LS_KNO = StringConverter2.AsString(SessionState.Clean(KeyConverter.ToKey(SingletonHolder319.GetItem(_pendingItems, LI))))
+                    LS_KNO = StringConverter2.AsString(SessionState.Clean(KeyConverter.ToKey(IndexedItemReader.GetItem(_pendingItems, LI))))
                     FormatCell(LS_KNO, ManifestKeyHolder.GetConstant(231844))
                 Catch ex As Exception
                 End Try
@@ -114,15 +114,15 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Sub ProtectSheet(sender As Object, e As EventArgs)
         RibbonHelper.SetRibbonEnabled(Spreadsheet, ManifestKeyHolder.GetInt(231856) <> 0)
-        If Not SingletonHolder327.IsProtected(SingletonHolder3972.GetActiveWorksheet(Spreadsheet)) Then
-            SharedInstanceType065.SetSheetSecure(SingletonHolder3972.GetActiveWorksheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(231860), WorksheetProtectionPermissions))
+        If Not SheetProtectionChecker.IsProtected(SpreadsheetPartReader.GetActiveWorksheet(Spreadsheet)) Then
+            WorksheetProtector.SetSheetSecure(SpreadsheetPartReader.GetActiveWorksheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(231860), WorksheetProtectionPermissions))
         End If
     End Sub
 
     Private Sub UnprotectSheet(sender As Object, e As EventArgs)
         RibbonHelper.SetRibbonEnabled(Spreadsheet, ManifestKeyHolder.GetInt(231864) <> 0)
-        If Not SingletonHolder327.IsProtected(SingletonHolder3972.GetActiveWorksheet(Spreadsheet)) Then
-            SharedInstanceType065.SetSheetSecure(SingletonHolder3972.GetActiveWorksheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(231868), WorksheetProtectionPermissions))
+        If Not SheetProtectionChecker.IsProtected(SpreadsheetPartReader.GetActiveWorksheet(Spreadsheet)) Then
+            WorksheetProtector.SetSheetSecure(SpreadsheetPartReader.GetActiveWorksheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(231868), WorksheetProtectionPermissions))
         End If
     End Sub
 
@@ -131,25 +131,25 @@ Partial Public Class Frm_Excel
     ''' not also act on it.
     ''' </summary>
     Private Sub OnKeyDownExport(sender As Object, e As KeyEventArgs)
-        If SingletonHolder2642.IsControlPressed(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(231872) Then
-            InstanceHolder191.SetSuppressKeyPress(e, ManifestKeyHolder.GetInt(231876) <> 0)
+        If ControlKeyChecker.IsControlPressed(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(231872) Then
+            KeyEventFlagSetter.SetSuppressKeyPress(e, ManifestKeyHolder.GetInt(231876) <> 0)
         End If
-        If SingletonHolder2642.IsControlPressed(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(231880) Then
+        If ControlKeyChecker.IsControlPressed(e) And CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(231880) Then
             ' Every protected sheet is unprotected before saving. The saved file and the open
             ' workbook both stay unprotected afterwards.
-            For Each sht As Worksheet In SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet))
-                If SingletonHolder327.IsProtected(sht) Then
-                    SingletonHolder003.Unprotect(sht, ManifestDataHolder.GetString2(272207))
+            For Each sht As Worksheet In WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet))
+                If SheetProtectionChecker.IsProtected(sht) Then
+                    SheetUnprotector.Unprotect(sht, ManifestDataHolder.GetString2(272207))
                 End If
             Next
             ' Any existing file is deleted before the stream is opened with the mode from the key
             ' holder.
-            If FileChecker.Exists(SingletonHolder392.Resolve(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))) Then
+            If FileChecker.Exists(TextTrimmer.Resolve(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))) Then
                 FileDeleter.Delete(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))
             End If
 
             Using fs As FileStream = FileOpener.Open(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)), CType(ManifestKeyHolder.GetInt(231884), FileMode))
-                SingletonHolder2593.SaveDocument(Spreadsheet, fs, DevExpress.Spreadsheet.DocumentFormat.Xlsx)
+                SpreadsheetSaver.SaveDocument(Spreadsheet, fs, DevExpress.Spreadsheet.DocumentFormat.Xlsx)
             End Using
             ProcessStarter.Start(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(379460)))
         End If
@@ -179,7 +179,7 @@ Partial Public Class Frm_Excel
                     ' the tree's roots, and each later one selects within the node reached so far,
                     ' which is expanded on the way. Empty segments are skipped, so extra
                     ' separators are harmless.
-                    For li As Integer = SingletonHolder398.GetCount(astr) - ManifestKeyHolder.GetInt(231908) To ManifestKeyHolder.GetInt(231920) Step ManifestKeyHolder.GetInt(231916)
+                    For li As Integer = ArrayLengthReader.GetCount(astr) - ManifestKeyHolder.GetInt(231908) To ManifestKeyHolder.GetInt(231920) Step ManifestKeyHolder.GetInt(231916)
                         If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ArrayAccess.GetItem(astr, li))), "", ManifestKeyHolder.GetInt(231912) <> 0) <> 0 Then
                             If tgv2 IsNot Nothing Then
                                 tgv2.Expand()
@@ -242,7 +242,7 @@ Partial Public Class Frm_Excel
                 Dim astr As Array = StringSplitter2.SplitText(strkey, separators)
                 Dim tgv2 As TreeGridNode = Nothing
 
-                For li As Integer = SingletonHolder398.GetCount(astr) - ManifestKeyHolder.GetInt(231968) To ManifestKeyHolder.GetInt(231980) Step ManifestKeyHolder.GetInt(231976)
+                For li As Integer = ArrayLengthReader.GetCount(astr) - ManifestKeyHolder.GetInt(231968) To ManifestKeyHolder.GetInt(231980) Step ManifestKeyHolder.GetInt(231976)
                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ArrayAccess.GetItem(astr, li))), "", ManifestKeyHolder.GetInt(231972) <> 0) <> 0 Then
                         If tgv2 IsNot Nothing Then
                             tgv2.Expand()
@@ -295,7 +295,7 @@ Partial Public Class Frm_Excel
                 If App.StringComparer.CompareString(GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232092)))), "", ManifestKeyHolder.GetInt(232096) <> 0) <> 0 Then
                     RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232108))))
                 Else
-                    RecalculateTaxonomyTotals(SingletonHolder4162.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232120))))
+                    RecalculateTaxonomyTotals(ValueTextConverter.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232120))))
                 End If
 
                 ' The recursive call has its own Try. An error deep in the subtree is shown there,

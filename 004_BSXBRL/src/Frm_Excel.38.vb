@@ -24,15 +24,15 @@ Partial Public Class Frm_Excel
                 ' keep their visibility from the last time the menu was shown.
                 If App.RangeEquality.AreEqual(currentKey, App.MethodInvoker.InvokeGet(rootCells, rootArgs, Nothing), App.ManifestKeyHolder.GetInt(232280) <> 0) Then
                     If App.AppSettings.ColumnCount <> App.ManifestKeyHolder.GetInt(232284) Then
-                        App.SharedInstance71.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232288) <> 0)
+                        App.MenuItemStateSetter.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232288) <> 0)
                     Else
-                        App.SharedInstance71.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232292) <> 0)
+                        App.MenuItemStateSetter.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232292) <> 0)
                     End If
 
-                    If App.SingletonHolder2424.Matches(App.SingletonHolder4332.ToValue(App.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.SingletonHolder2922.CreateDefault()) Then
-                        App.SharedInstance71.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232296) <> 0)
+                    If App.DefaultColorMatcher.Matches(App.StyleColorReader.ToValue(App.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.NodeStyleColorProvider.CreateDefault()) Then
+                        App.MenuItemStateSetter.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232296) <> 0)
                     Else
-                        App.SharedInstance71.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232300) <> 0)
+                        App.MenuItemStateSetter.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232300) <> 0)
                     End If
 
                     ' Whatever this block sets for the two note-number items, the Encoding check
@@ -40,19 +40,19 @@ Partial Public Class Frm_Excel
                     ' shows.
                     If HasDependentRows(tgv_Taxonomy.CurrentNode) Then
                         If HasLinkedRows(tgv_Taxonomy.CurrentNode) Then
-                            App.SharedInstance71.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232304) <> 0)
-                            App.SharedInstance71.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232308) <> 0)
+                            App.MenuItemStateSetter.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232304) <> 0)
+                            App.MenuItemStateSetter.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232308) <> 0)
                         Else
-                            App.SharedInstance71.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232312) <> 0)
-                            App.SharedInstance71.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232316) <> 0)
+                            App.MenuItemStateSetter.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232312) <> 0)
+                            App.MenuItemStateSetter.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232316) <> 0)
                         End If
                     Else
-                        App.SharedInstance71.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232320) <> 0)
-                        App.SharedInstance71.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232324) <> 0)
+                        App.MenuItemStateSetter.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232320) <> 0)
+                        App.MenuItemStateSetter.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232324) <> 0)
                     End If
 
-                    App.SharedInstance71.SetVisible(AddFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232328) <> 0)
-                    App.SharedInstance71.SetVisible(EditFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232332) <> 0)
+                    App.MenuItemStateSetter.SetVisible(AddFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232328) <> 0)
+                    App.MenuItemStateSetter.SetVisible(EditFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232332) <> 0)
                     App.BackupMenuSetter.SetVisible(CurrentYearToolStripMenuItem1, App.ManifestKeyHolder.GetInt(232336) <> 0)
                     App.BackupMenuSetter.SetVisible(PreviousYearToolStripMenuItem1, App.ManifestKeyHolder.GetInt(232340) <> 0)
 
@@ -64,29 +64,29 @@ Partial Public Class Frm_Excel
                     ' RemoveFootNote depends on how many export rows have this node's value in the
                     ' footnote column, compared with a threshold from the key table.
                     If App.RowSelector2.Select(dt, App.FilterBuilder3.BuildFilter(footnoteColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(232356) Then
-                        App.SharedInstance71.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232360) <> 0)
+                        App.MenuItemStateSetter.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232360) <> 0)
                     Else
-                        App.SharedInstance71.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232364) <> 0)
+                        App.MenuItemStateSetter.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232364) <> 0)
                     End If
 
                     ' If nodeKind matches none of the three branches, GoToNote and GoToParent keep
                     ' their earlier visibility.
                     Dim nodeKind As Integer = ClassifyNode(tgv_Taxonomy.CurrentNode)
                     If nodeKind = 0 Then
-                        App.SharedInstance71.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232368) <> 0)
-                        App.SharedInstance71.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232372) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232368) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232372) <> 0)
                     ElseIf nodeKind = App.ManifestKeyHolder.GetInt(232376) Then
-                        App.SharedInstance71.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232380) <> 0)
-                        App.SharedInstance71.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232384) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232380) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232384) <> 0)
                     ElseIf nodeKind = App.ManifestKeyHolder.GetInt(232388) Or nodeKind = App.ManifestKeyHolder.GetInt(232392) Then
-                        App.SharedInstance71.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232396) <> 0)
-                        App.SharedInstance71.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232400) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232396) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToParentToolStripMenuItem, App.ManifestKeyHolder.GetInt(232400) <> 0)
                     End If
                     ' Defaults for ViewDetails, GoToTable and GoToNotes. The checks below may then
                     ' override GoToTable or GoToNotes.
-                    App.SharedInstance71.SetVisible(ViewDetailsToolStripMenuItem, App.ManifestKeyHolder.GetInt(232404) <> 0)
-                    App.SharedInstance71.SetVisible(GoToTableToolStripMenuItem, App.ManifestKeyHolder.GetInt(232408) <> 0)
-                    App.SharedInstance71.SetVisible(GoToNotesToolStripMenuItem, App.ManifestKeyHolder.GetInt(232412) <> 0)
+                    App.MenuItemStateSetter.SetVisible(ViewDetailsToolStripMenuItem, App.ManifestKeyHolder.GetInt(232404) <> 0)
+                    App.MenuItemStateSetter.SetVisible(GoToTableToolStripMenuItem, App.ManifestKeyHolder.GetInt(232408) <> 0)
+                    App.MenuItemStateSetter.SetVisible(GoToNotesToolStripMenuItem, App.ManifestKeyHolder.GetInt(232412) <> 0)
 
                     Dim tableCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                     Dim tableArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232416) - 1) {}
@@ -98,7 +98,7 @@ Partial Public Class Frm_Excel
                     ' Or does not short-circuit, so the second cell read always runs even when
                     ' isTable is already True.
                     If isTable Or App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherTableCells, otherTableArgs, Nothing)), App.ManifestDataHolder.GetString2(218134)) Then
-                        App.SharedInstance71.SetVisible(GoToTableToolStripMenuItem, App.ManifestKeyHolder.GetInt(232440) <> 0)
+                        App.MenuItemStateSetter.SetVisible(GoToTableToolStripMenuItem, App.ManifestKeyHolder.GetInt(232440) <> 0)
                     Else
                         ' GoToNotes is reconsidered only when neither table text matched.
                         ' Otherwise it keeps the default set above.
@@ -106,18 +106,18 @@ Partial Public Class Frm_Excel
                         Dim notesArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232444) - 1) {}
                         notesArgs(App.ManifestKeyHolder.GetInt(232448)) = App.ManifestKeyHolder.GetInt(232452)
                         If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(notesCells, notesArgs, Nothing)), App.ManifestDataHolder.GetString2(218000)) Then
-                            App.SharedInstance71.SetVisible(GoToNotesToolStripMenuItem, App.ManifestKeyHolder.GetInt(232456) <> 0)
+                            App.MenuItemStateSetter.SetVisible(GoToNotesToolStripMenuItem, App.ManifestKeyHolder.GetInt(232456) <> 0)
                         End If
                     End If
 
                     ' Final decision for AddNoteNo and RemoveNoteNo, taken from the Encoding
                     ' setting. It overrides the dependent-row and linked-row checks.
                     If App.StringComparer.CompareString(App.AppSettings.Encoding, App.ManifestDataHolder.GetString2(21567), App.ManifestKeyHolder.GetInt(232460) <> 0) = App.ManifestKeyHolder.GetInt(232464) Or App.StringComparer.CompareString(App.AppSettings.Encoding, App.ManifestDataHolder.GetString2(21578), App.ManifestKeyHolder.GetInt(232468) <> 0) = App.ManifestKeyHolder.GetInt(232472) Then
-                        App.SharedInstance71.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232476) <> 0)
-                        App.SharedInstance71.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232480) <> 0)
+                        App.MenuItemStateSetter.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232476) <> 0)
+                        App.MenuItemStateSetter.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232480) <> 0)
                     Else
-                        App.SharedInstance71.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232484) <> 0)
-                        App.SharedInstance71.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232488) <> 0)
+                        App.MenuItemStateSetter.SetVisible(AddNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232484) <> 0)
+                        App.MenuItemStateSetter.SetVisible(RemoveNoteNoToolStripMenuItem, App.ManifestKeyHolder.GetInt(232488) <> 0)
                     End If
 
                     ' Opens at the stored position, so _contextMenuX and _columnIndex must already
@@ -150,7 +150,7 @@ Partial Public Class Frm_Excel
     Private Sub OnRefreshTimerTick(ByVal sender As Object, ByVal e As EventArgs) Handles RefreshTimer.Tick
         ' The timer state is changed before the expand, so the change stays in effect even if
         ' ExpandNodeDetails throws. There is no Try in this handler.
-        App.SingletonHolder3842.SetEnabled(RefreshTimer, App.ManifestKeyHolder.GetInt(232508) <> 0)
+        App.TimerEnabler.SetEnabled(RefreshTimer, App.ManifestKeyHolder.GetInt(232508) <> 0)
         ExpandNodeDetails(tgv_Taxonomy.CurrentNode)
         Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232512) - 1) {}
@@ -245,7 +245,7 @@ Partial Public Class Frm_Excel
                 ' Deletes every dt_SaveData row whose prefix column equals the node's value. The
                 ' save after the loop then persists the deletions.
                 For Each dr1 As DataRow In App.RowSelector2.Select(saveTable, App.FilterBuilder3.BuildFilter(saveColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(saveCells, saveArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
-                    App.SharedInstanceType017.DeleteRow(dr1)
+                    App.RowDeleter.DeleteRow(dr1)
                 Next
                 App.TableRefresher.SaveTable(dt_SaveData)
 

@@ -104,7 +104,7 @@ Partial Public Class Frm_Excel
                         ' so recalculating again does not pile up rows for the same node.
                         Dim drDatas As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207260))) & ManifestDataHolder.GetString2(12688))
                         For Each drData As DataRow In drDatas
-                            SharedInstanceType017.RemoveRow(drData)
+                            RowDeleter.RemoveRow(drData)
                         Next
                         TableRefresher.SaveTable(dt_SaveData)
 
@@ -123,7 +123,7 @@ Partial Public Class Frm_Excel
 
                         Dim drDatas As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207520))) & ManifestDataHolder.GetString2(12688))
                         For Each drData As DataRow In drDatas
-                            SharedInstanceType017.RemoveRow(drData)
+                            RowDeleter.RemoveRow(drData)
                         Next
                     End If
 
@@ -143,13 +143,13 @@ Partial Public Class Frm_Excel
                             If Not GetTaxonomyValue(CStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207552)))) = "" Then
                                 RecalculateTaxonomyTotals(CStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207568))))
                             Else
-                                RecalculateTaxonomyTotals(SingletonHolder4162.GetText(matTreeNode.Tag(ManifestKeyHolder.GetInt(207580))))
+                                RecalculateTaxonomyTotals(ValueTextConverter.GetText(matTreeNode.Tag(ManifestKeyHolder.GetInt(207580))))
                             End If
                         Else
                             If Not GetTaxonomyValue(CStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207592)))) = "" Then
                                 RecalculateTaxonomyTotals(CStr(matTreeNode.Tag(ManifestKeyHolder.GetInt(207608))))
                             Else
-                                RecalculateTaxonomyTotals(SingletonHolder4162.GetText(matTreeNode.Tag(ManifestKeyHolder.GetInt(207620))))
+                                RecalculateTaxonomyTotals(ValueTextConverter.GetText(matTreeNode.Tag(ManifestKeyHolder.GetInt(207620))))
                             End If
                         End If
                     Catch ex As Exception
@@ -251,7 +251,7 @@ Partial Public Class Frm_Excel
 
                                 Dim drDatas As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(targetNode.Tag(ManifestKeyHolder.GetInt(208160))) & ManifestDataHolder.GetString2(12688))
                                 For Each drData As DataRow In drDatas
-                                    SharedInstanceType017.RemoveRow(drData)
+                                    RowDeleter.RemoveRow(drData)
                                 Next
                                 ' The removal is saved before the new rows are added, and the
                                 ' additions are saved again after them.
@@ -273,7 +273,7 @@ Partial Public Class Frm_Excel
 
                                 Dim drDatas As DataRow() = dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(targetNode.Tag(ManifestKeyHolder.GetInt(208416))) & ManifestDataHolder.GetString2(12688))
                                 For Each drData As DataRow In drDatas
-                                    SharedInstanceType017.RemoveRow(drData)
+                                    RowDeleter.RemoveRow(drData)
                                 Next
                             End If
 
@@ -286,13 +286,13 @@ Partial Public Class Frm_Excel
                                     If Not GetTaxonomyValue(CStr(targetNode.Tag(ManifestKeyHolder.GetInt(208448)))) = "" Then
                                         RecalculateTaxonomyTotals(CStr(targetNode.Tag(ManifestKeyHolder.GetInt(208464))))
                                     Else
-                                        RecalculateTaxonomyTotals(SingletonHolder4162.GetText(targetNode.Tag(ManifestKeyHolder.GetInt(208476))))
+                                        RecalculateTaxonomyTotals(ValueTextConverter.GetText(targetNode.Tag(ManifestKeyHolder.GetInt(208476))))
                                     End If
                                 Else
                                     If Not GetTaxonomyValue(CStr(targetNode.Tag(ManifestKeyHolder.GetInt(208488)))) = "" Then
                                         RecalculateTaxonomyTotals(CStr(targetNode.Tag(ManifestKeyHolder.GetInt(208504))))
                                     Else
-                                        RecalculateTaxonomyTotals(SingletonHolder4162.GetText(targetNode.Tag(ManifestKeyHolder.GetInt(208516))))
+                                        RecalculateTaxonomyTotals(ValueTextConverter.GetText(targetNode.Tag(ManifestKeyHolder.GetInt(208516))))
                                     End If
                                 End If
                             Catch ex As Exception

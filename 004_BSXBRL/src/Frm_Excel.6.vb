@@ -89,9 +89,9 @@ Partial Public Class Frm_Excel
                                 Or dPrice_PrePeriod_main3 <> 0D _
                                 Or dTotalPrice_main3 <> 0D _
                                 Or bFoundError_main3 Then
-                                node_main.Cells(ManifestKeyHolder.GetInt(209636)).Value = SingletonHolder0692.ToCellValue(dPrice_main3)
-                                node_main.Cells(ManifestKeyHolder.GetInt(209640)).Value = SingletonHolder0692.ToCellValue(dPrice_PrePeriod_main3)
-                                node_main.Cells(ManifestKeyHolder.GetInt(209644)).Value = SingletonHolder0692.ToCellValue(dTotalPrice_main3)
+                                node_main.Cells(ManifestKeyHolder.GetInt(209636)).Value = CellValueFormatter.ToCellValue(dPrice_main3)
+                                node_main.Cells(ManifestKeyHolder.GetInt(209640)).Value = CellValueFormatter.ToCellValue(dPrice_PrePeriod_main3)
+                                node_main.Cells(ManifestKeyHolder.GetInt(209644)).Value = CellValueFormatter.ToCellValue(dTotalPrice_main3)
 
                                 ' One _sourceTable row is queued per amount, each tagged with its
                                 ' format setting. The same three rows are queued when the cells
@@ -104,7 +104,7 @@ Partial Public Class Frm_Excel
                                 ' three new ones are added. This keeps exactly one record per
                                 ' amount.
                                 For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209764))) & ManifestDataHolder.GetString2(12688))
-                                    SharedInstanceType017.RemoveRow(del_dr)
+                                    RowDeleter.RemoveRow(del_dr)
                                 Next
                                 TableRefresher.SaveTable(dt_SaveData)
                                 ' These rows stay unsaved until the SaveTable call after the If
@@ -122,7 +122,7 @@ Partial Public Class Frm_Excel
                                 _sourceTable.Rows.Add("", NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210000)), "", "", AppSettings.DefaultCurrencyFormat)
 
                                 For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210024))) & ManifestDataHolder.GetString2(12688))
-                                    SharedInstanceType017.RemoveRow(del_dr)
+                                    RowDeleter.RemoveRow(del_dr)
                                 Next
 
                             End If
@@ -141,14 +141,14 @@ Partial Public Class Frm_Excel
                                     If GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210056)))) <> "" Then
                                         RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210072))))
                                     Else
-                                        RefreshGroupTotals(SingletonHolder4162.ToDouble(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210084))))
+                                        RefreshGroupTotals(ValueTextConverter.ToDouble(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210084))))
                                     End If
 
                                 Else
                                     If GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210096)))) <> "" Then
                                         RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210112))))
                                     Else
-                                        RefreshGroupTotals(SingletonHolder4162.ToDouble(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210124))))
+                                        RefreshGroupTotals(ValueTextConverter.ToDouble(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(210124))))
                                     End If
 
                                 End If
@@ -176,7 +176,7 @@ Partial Public Class Frm_Excel
                     Dim alDone As New ArrayList
 
                     For Each dr2 As DataRow In TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(26021) & sGroupKey)
-                        Dim dKey As Double = SingletonHolder4162.ToDouble(LookupValue(StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(27604))), StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(28060))), "", ""))
+                        Dim dKey As Double = ValueTextConverter.ToDouble(LookupValue(StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(27604))), StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(28060))), "", ""))
                         If Not alDone.Contains(dKey) Then
                             alDone.Add(dKey)
                             ' Rows whose key equals this constant are marked as done but add
@@ -242,7 +242,7 @@ Partial Public Class Frm_Excel
                                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210428)), "", "", AppSettings.DefaultCurrencyFormat)
 
                                     For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210452))) & ManifestDataHolder.GetString2(12688))
-                                        SharedInstanceType017.RemoveRow(del_dr)
+                                        RowDeleter.RemoveRow(del_dr)
                                     Next
                                     TableRefresher.SaveTable(dt_SaveData)
                                     ' The stored values are read back from the cells through
@@ -261,7 +261,7 @@ Partial Public Class Frm_Excel
                                     _sourceTable.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210700)), "", "", AppSettings.DefaultCurrencyFormat)
 
                                     For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210724))) & ManifestDataHolder.GetString2(12688))
-                                        SharedInstanceType017.RemoveRow(del_dr)
+                                        RowDeleter.RemoveRow(del_dr)
                                     Next
                                 End If
                                 TableRefresher.SaveTable(dt_SaveData)
@@ -274,13 +274,13 @@ Partial Public Class Frm_Excel
                                         If GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210756)))) <> "" Then
                                             RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210772))))
                                         Else
-                                            RefreshGroupTotals(SingletonHolder4162.ToDouble(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210784))))
+                                            RefreshGroupTotals(ValueTextConverter.ToDouble(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210784))))
                                         End If
                                     Else
                                         If GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210796)))) <> "" Then
                                             RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210812))))
                                         Else
-                                            RefreshGroupTotals(SingletonHolder4162.ToDouble(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210824))))
+                                            RefreshGroupTotals(ValueTextConverter.ToDouble(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210824))))
                                         End If
                                     End If
                                 Catch ex As Exception

@@ -39,7 +39,7 @@ Partial Public Class Frm_Excel
             ' exists yet, Remove throws, the catch swallows it, and the new table is not added.
             App.AppSettings.ExportData.Tables.Remove("DtsDataSetDetail")
             App.AppSettings.ExportData.Tables.Add(dt_datasetdetail)
-            App.TableCleaner.ybv(App.AppSettings.ExportData)
+            App.TableCleaner.Clean(App.AppSettings.ExportData)
         Catch ex As Exception
         End Try
     End Sub
@@ -290,9 +290,9 @@ L3:
             ' This local shadows the dt_taxonomy field, so the field used in
             ' ShowContextMenuForNode is left unchanged.
             Dim dt_taxonomy As DataTable = New DataTable
-            App.SessionState.gwb(App.EnumLookup.GetInt(212284), App.EnumLookup.GetInt(212288))
+            App.SessionState.BeginProgress(App.EnumLookup.GetInt(212284), App.EnumLookup.GetInt(212288))
             App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321362), App.EnumLookup.GetInt(212292), App.EnumLookup.GetInt(212296))
-            _remoteServer.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath, App.AppPaths2.wzx(), 7)
+            _remoteServer.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath, App.AppPaths2.StartupPath(), 7)
             _remoteServer.GetDataTable(App.AppSettings.Connection, _
                               App.ManifestDataHolder.GetString2(321777), _
                               App.AppSettings.ConnectionStatus, dt_taxonomy, App.ManifestDataHolder.GetString2(321615))
@@ -306,40 +306,40 @@ L3:
                     ' FileMode.Create overwrites an earlier file for the same Pid. The stream must
                     ' be closed before the path is read back on the next line.
                     Using ms As System.IO.FileStream = New System.IO.FileStream( _
-                        CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
+                        CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
                         Dim docbyte As Byte() = rw("Value")
                         ms.Write(docbyte, 0, docbyte.Length)
                     End Using
-                    Dim tempr As String = App.SessionState.addo(App.Base64Encoder.vzx( _
-                        CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
+                    Dim tempr As String = App.SessionState.DecodeText(App.Base64Encoder.EncodeText( _
+                        CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
-                    App.FormDataBinder.zsd(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
+                    App.FormDataBinder.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
                     App.FormRegistry.WordForm.SendOption1(1)
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(82547), App.EnumLookup.GetInt(212348), App.EnumLookup.GetInt(212352))
                     App.FormRegistry.WordForm.Show()
                     App.FormRegistry.WordForm.sendoption(tempr, CInt(Val(rw.Item(App.ManifestDataHolder.GetString2(26016)))))
-                    App.SessionState.gwc()
+                    App.SessionState.StopProgress()
                 ElseIf App.TextNormalizer.Normalize(CStr(rw("MimeType"))) = App.ManifestDataHolder.GetString2(275026) Or _
             App.TextNormalizer.Normalize(CStr(rw("MimeType"))) = App.ManifestDataHolder.GetString2(275017) Or _
                      App.TextNormalizer.Normalize(CStr(rw("MimeType"))) = App.ManifestDataHolder.GetString2(38302) Then
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321630), App.EnumLookup.GetInt(212380), App.EnumLookup.GetInt(212384))
                     Using ms As System.IO.FileStream = New System.IO.FileStream( _
-                        CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
+                        CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087)), System.IO.FileMode.Create)
                         Dim docbyte As Byte() = rw("Value")
                         ms.Write(docbyte, 0, docbyte.Length)
                     End Using
-                    Dim tempr As String = App.SessionState.addo(App.Base64Encoder.vzx( _
-                        CStr(App.AppPaths2.wzx() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
+                    Dim tempr As String = App.SessionState.DecodeText(App.Base64Encoder.EncodeText( _
+                        CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
-                    App.FormDataBinder.zsd(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
+                    App.FormDataBinder.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
                     App.FormRegistry.WordForm.SendOption1(1)
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(82547), App.EnumLookup.GetInt(212400), App.EnumLookup.GetInt(212404))
                     App.FormRegistry.WordForm.Show()
                     App.FormRegistry.WordForm.sendoption(tempr, CInt(Val(rw.Item(App.ManifestDataHolder.GetString2(26016)))))
-                    App.SessionState.gwc()
+                    App.SessionState.StopProgress()
                 End If
             Else
-                App.SessionState.gwc()
+                App.SessionState.StopProgress()
                 ' One Frm_worddoc is reused. A new one is created only when none exists or the old
                 ' one is disposed, and an open instance only gets focus.
                 If App.FormRegistry.WorddocForm Is Nothing Then
@@ -369,7 +369,7 @@ L3:
 
         If jbj.Length > 0 Then
             ' Only the first matching row decides the report kind.
-            Dim sa As String = App.ComboValueReader.ylc(App.StringConverter2.AsString(App.SessionState.Clean(jbj(0)(App.ManifestDataHolder.GetString2(158391)))))
+            Dim sa As String = App.ComboValueReader.ToUpper(App.StringConverter2.AsString(App.SessionState.Clean(jbj(0)(App.ManifestDataHolder.GetString2(158391)))))
             If sa = "MRI" Then
                 Dim frm As New ReoGridForm
                 frm.WindowState = FormWindowState.Maximized

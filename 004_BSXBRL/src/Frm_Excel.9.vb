@@ -107,31 +107,31 @@ Partial Public Class Frm_Excel
                 PopulateTreeFromNode(tgv_Taxonomy.CurrentNode)
                 ' Panel1 is moved from its container onto the form, so its location below is in
                 ' form coordinates taken from the two split containers.
-                AppHelpers.SingletonHolder4012.Remove(AppHelpers.ControlsAccessor.GetControls(AppHelpers.SingletonHolder2474.GetParent(Panel1)), Panel1)
+                AppHelpers.ControlRemover.Remove(AppHelpers.ControlsAccessor.GetControls(AppHelpers.ParentControlGetter.GetParent(Panel1)), Panel1)
                 AppHelpers.FontSetter3.SetWidth(Panel1, AppHelpers.PanelWidth.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212652))
-                AppHelpers.SingletonHolder3912.SetHeight(Panel1, AppHelpers.SingletonHolder074.GetHeight(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212656))
+                AppHelpers.ControlHeightSetter.SetHeight(Panel1, AppHelpers.ControlHeightReader.GetHeight(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212656))
                 AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetFormControls(Me), Panel1)
-                AppHelpers.LocationSetter.SetLocation(Panel1, New Point(AppHelpers.SingletonHolder0812.GetOffset(SplitContainer3) + AppHelpers.ManifestKeyHolder.GetInt(212660), AppHelpers.SingletonHolder0812.GetOffset(SplitContainer1) + AppHelpers.ManifestKeyHolder.GetInt(212664)))
+                AppHelpers.LocationSetter.SetLocation(Panel1, New Point(AppHelpers.SplitterLayoutReader.GetOffset(SplitContainer3) + AppHelpers.ManifestKeyHolder.GetInt(212660), AppHelpers.SplitterLayoutReader.GetOffset(SplitContainer1) + AppHelpers.ManifestKeyHolder.GetInt(212664)))
                 AppHelpers.ControlRefresher2.Refresh(Panel1)
-                AppHelpers.SingletonHolder3912.SetHeight(SecondaryTree, AppHelpers.ControlHeight.GetHeight(Panel1) - AppHelpers.ManifestKeyHolder.GetInt(212668))
+                AppHelpers.ControlHeightSetter.SetHeight(SecondaryTree, AppHelpers.ControlHeight.GetHeight(Panel1) - AppHelpers.ManifestKeyHolder.GetInt(212668))
                 AppHelpers.LabelTextSetter.SetText(lbl_LineItm, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.ManifestKeyHolder.GetInt(212672)))))
                 ' The first column takes the tree width left over after the other columns; one
                 ' column's width counts only according to its visibility.
-                AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.SingletonHolder1113.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212676)), AppHelpers.IntConverter.GetParentKey(AppHelpers.SingletonHolder180.Add(AppHelpers.SingletonHolder180.Add(AppHelpers.ControlWidth.GetWidth(SecondaryTree) - AppHelpers.SharedInstanceType001.GetWidth(AppHelpers.SingletonHolder1113.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212680))) - AppHelpers.SharedInstanceType001.GetWidth(AppHelpers.SingletonHolder1113.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212684))), AppHelpers.ConditionalText.Choose(If(AppHelpers.SingletonHolder4072.IsVisible(AppHelpers.SingletonHolder1113.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212688))), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(212692), AppHelpers.ManifestKeyHolder.GetInt(212696), AppHelpers.SharedInstanceType001.GetWidth(AppHelpers.SingletonHolder1113.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212700))))), AppHelpers.ManifestKeyHolder.GetInt(212704))))
+                AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212676)), AppHelpers.IntConverter.GetParentKey(AppHelpers.WidthAdder.Add(AppHelpers.WidthAdder.Add(AppHelpers.ControlWidth.GetWidth(SecondaryTree) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212680))) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212684))), AppHelpers.ConditionalText.Choose(If(AppHelpers.ColumnVisibilityReader.IsVisible(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212688))), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(212692), AppHelpers.ManifestKeyHolder.GetInt(212696), AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212700))))), AppHelpers.ManifestKeyHolder.GetInt(212704))))
                 ' The search box is emptied before SetSearchPlaceholder so the placeholder applies
                 ' to an empty box.
-                AppHelpers.SingletonHolder438.SetText(txt_MemberSearch, "")
+                AppHelpers.ControlTextWriter.SetText(txt_MemberSearch, "")
                 SetSearchPlaceholder(Nothing, Nothing)
                 ' Visible and Enabled come from configured integers; any nonzero value means True.
                 AppHelpers.VisibilitySetter.SetVisible(Panel1, AppHelpers.ManifestKeyHolder.GetInt(212708) <> 0)
-                AppHelpers.SingletonHolder0912.SetEnabled(tgv_Taxonomy, AppHelpers.ManifestKeyHolder.GetInt(212712) <> 0)
+                AppHelpers.EnabledStateSetter.SetEnabled(tgv_Taxonomy, AppHelpers.ManifestKeyHolder.GetInt(212712) <> 0)
                 AppHelpers.ComboValueReader2.Focus(SecondaryTree)
                 Exit Sub
             End If
 
             ' For this kind of node the click only expands it and never collapses it, unlike the
             ' toggle at the end.
-            If AppHelpers.SingletonHolder2373.Matches(AppHelpers.SingletonHolder4372.Convert(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.SingletonHolder276.GetValue()) Then
+            If AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleBackColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.BlankColorProvider.GetValue()) Then
                 If tgv_Taxonomy.CurrentNode.HasChildren Then
                     If Not tgv_Taxonomy.CurrentNode.Expanded Then
                         tgv_Taxonomy.CurrentNode.Expand()
@@ -147,18 +147,18 @@ Partial Public Class Frm_Excel
                 If status = AppHelpers.ManifestKeyHolder.GetInt(212716) Or status = AppHelpers.ManifestKeyHolder.GetInt(212720) Then
                     ' Rows are written, then taxonomy data saved, then node rows synced; every
                     ' write path below keeps this order.
-                    SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SingletonHolder441.GetActiveWorksheet(Spreadsheet), "", "", "")
+                    SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SpreadsheetStateReader.GetActiveWorksheet(Spreadsheet), "", "", "")
                     SaveTaxonomyData()
                     SyncNodeRows(tgv_Taxonomy.CurrentNode)
                 End If
                 Exit Sub
             End If
 
-            If AppHelpers.SingletonHolder2424.Matches(AppHelpers.SingletonHolder4332.Convert(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.SingletonHolder2922.CreateDefault()) Then
+            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                 Dim selection As Integer = GetSelectionStatus()
                 ' A zero status writes without asking, and only this path calls ReorderNode.
                 If selection = 0 Then
-                    SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SingletonHolder441.GetActiveWorksheet(Spreadsheet), "", "", "")
+                    SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SpreadsheetStateReader.GetActiveWorksheet(Spreadsheet), "", "", "")
                     SaveTaxonomyData()
                     SyncNodeRows(tgv_Taxonomy.CurrentNode)
                     Dim tagArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212724) - 1) {}
@@ -169,7 +169,7 @@ Partial Public Class Frm_Excel
                     ' Sheet rows are rebuilt only when the user gives the expected answer; any
                     ' other answer leaves the sheet as is.
                     If AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(361577), AppHelpers.ManifestDataHolder.GetString2(81721), AppHelpers.ManifestKeyHolder.GetInt(212740), AppHelpers.ManifestKeyHolder.GetInt(212744)) = AppHelpers.ManifestKeyHolder.GetInt(212748) Then
-                        RebuildTaxonomyRows(AppHelpers.SingletonHolder441.GetActiveWorksheet(Spreadsheet))
+                        RebuildTaxonomyRows(AppHelpers.SpreadsheetStateReader.GetActiveWorksheet(Spreadsheet))
                         AppHelpers.ContextMenuShower.Show(ContextMenuStrip2, tgv_Taxonomy, _contextMenuX, _columnIndex)
                         Exit Sub
                     End If
@@ -181,8 +181,8 @@ Partial Public Class Frm_Excel
                     If AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(361577), AppHelpers.ManifestDataHolder.GetString2(81721), AppHelpers.ManifestKeyHolder.GetInt(212760), AppHelpers.ManifestKeyHolder.GetInt(212764)) = AppHelpers.ManifestKeyHolder.GetInt(212768) Then
                         ' After confirmation the sheet rows are rebuilt first, then the node's
                         ' rows are written over the result.
-                        RebuildTaxonomyRows(AppHelpers.SingletonHolder441.GetActiveWorksheet(Spreadsheet))
-                        SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SingletonHolder441.GetActiveWorksheet(Spreadsheet), "", "", "")
+                        RebuildTaxonomyRows(AppHelpers.SpreadsheetStateReader.GetActiveWorksheet(Spreadsheet))
+                        SaveNodeRows(tgv_Taxonomy.CurrentNode, AppHelpers.SpreadsheetStateReader.GetActiveWorksheet(Spreadsheet), "", "", "")
                         SaveTaxonomyData()
                         SyncNodeRows(tgv_Taxonomy.CurrentNode)
                         Dim rowArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212772) - 1) {}

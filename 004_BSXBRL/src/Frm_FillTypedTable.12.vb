@@ -35,11 +35,11 @@ Partial Public Class Frm_FillTypedTable
                 answer = MessageBoxPresenter.Show(ManifestDataHolder.GetString2(139856), ManifestDataHolder.GetString2(1138), CType(EnumLookup.GetInt(113828), MessageBoxButtons), CType(EnumLookup.GetInt(113832), MessageBoxIcon))
                 If answer = EnumLookup.GetInt(113836) Then
                     Try
-                        If Not SharedInstanceType180.IsVisible(grp_year) Then
+                        If Not ControlStateChecker.IsVisible(grp_year) Then
                             _convertedYear = CodeConverter.ToYear(AppSettings.Original)
-                        ElseIf SingletonHolder1412.GetSelectedIndex(cmb_year) = 0 Then
+                        ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = 0 Then
                             _convertedYear = CodeConverter.ToYear(AppSettings.Original)
-                        ElseIf SingletonHolder1412.GetSelectedIndex(cmb_year) = EnumLookup.GetInt(113840) Then
+                        ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = EnumLookup.GetInt(113840) Then
                             _convertedYear = CodeConverter.ToYear(AppSettings.Current)
                         Else
                             MessageDisplayer.Show(ManifestDataHolder.GetString2(139897))
@@ -49,17 +49,17 @@ Partial Public Class Frm_FillTypedTable
                         SessionState.ToStr(ManifestDataHolder.GetString2(139936), EnumLookup.GetInt(113852), EnumLookup.GetInt(113856))
                         _clearCommand = CommandFactory.Create()
                         CommandTextSetter.SetText(_clearCommand, If(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(130717), IndexFormatter.ToText(_convertedYear)), ""))
-                        SingletonHolder4222.ClearParameters(CommandAccessor.GetParameters(_clearCommand))
+                        ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_clearCommand))
                         ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_clearCommand), ManifestDataHolder.GetString2(28440), _reportType)
                         _remoteServer.InitialiseConn(AppSettings.Connection, FilterBuilder3.BuildFilter(AppSettings.ConnectionString, AppSettings.CompanyId, ManifestDataHolder.GetString2(45517)), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(113860))
                         Dim deletedRows As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_clearCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_clearCommand)))
                         _insertCommand = CommandFactory.Create()
                         For Each dataRow As DataRow In RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.Current(_dataSet2), EnumLookup.GetInt(113864)))
                             CommandTextSetter.SetText(_insertCommand, ManifestDataHolder.GetString2(130880))
-                            SingletonHolder4222.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
+                            ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
                             ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131084), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(139965)))))
                             ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131109), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21383)))))
-                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131124), SingletonHolder0752.ToValue(_convertedYear))
+                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131124), ParamValueCopier.ToValue(_convertedYear))
                             ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(28440), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(28060)))))
                             _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_insertCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_insertCommand))
                         Next
@@ -69,10 +69,10 @@ Partial Public Class Frm_FillTypedTable
                         For Each sourceRow As DataRow In RowCollectionProvider.GetRows(sourceTable)
                             If StringContains.Matches(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(59025), TextNormalizer.Normalize(StringConverter2.AsString(_reportType)))) Then
                                 Dim clearedRows As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(140433), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965))))), ManifestDataHolder.GetString2(21329)), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(53881)))), AppSettings.ConnectionStatus, Nothing))
-                                SingletonHolder4222.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
+                                ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(37901), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140516), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42269)))))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140543), SingletonHolder0752.ToValue(_convertedYear))
+                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140543), ParamValueCopier.ToValue(_convertedYear))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140556), EnumLookup.GetInt(113876))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140573), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140600)))))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140625), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140650)))))
@@ -88,7 +88,7 @@ Partial Public Class Frm_FillTypedTable
                     SessionState.ToStr(ManifestDataHolder.GetString2(140710), EnumLookup.GetInt(113880), EnumLookup.GetInt(113884))
                     Try
                         LoadDataTable()
-                        SingletonHolder1382.Activate(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), FilterBuilder.BuildFilter(ColumnLetter(EnumLookup.GetInt(113888) + _columnSpan), IndexFormatter.ToText(AppSettings.ScrollOffsetY))))
+                        RangeActivator.Activate(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), FilterBuilder.BuildFilter(ColumnLetter(EnumLookup.GetInt(113888) + _columnSpan), IndexFormatter.ToText(AppSettings.ScrollOffsetY))))
                         UpdateSheetRules()
                         RefreshSheetLayout()
                     Catch ex As Exception
@@ -105,7 +105,7 @@ Partial Public Class Frm_FillTypedTable
                     Dim lookupKey As String
                     Dim rowOffset, baseColumn As Integer
                     Try
-                        AppSettings.ScrollOffsetY = CInt(IntegerConverter.ToInteger(NumberConverter.Format(StringSlicer.Substring(SingletonHolder378.GetActiveAddress(ExcelObj), CharIndexFinder.IndexOf(SingletonHolder378.GetActiveAddress(ExcelObj), ManifestDataHolder.GetString2(58819)) + EnumLookup.GetInt(113896)))))
+                        AppSettings.ScrollOffsetY = CInt(IntegerConverter.ToInteger(NumberConverter.Format(StringSlicer.Substring(ActiveCellAddressReader.GetActiveAddress(ExcelObj), CharIndexFinder.IndexOf(ActiveCellAddressReader.GetActiveAddress(ExcelObj), ManifestDataHolder.GetString2(58819)) + EnumLookup.GetInt(113896)))))
                     Catch ex As Exception
                         AppSettings.ScrollOffsetY = EnumLookup.GetInt(113900)
                     End Try
@@ -118,9 +118,9 @@ Partial Public Class Frm_FillTypedTable
                     Try
                         For column = EnumLookup.GetInt(113912) To AppSettings.ScrollOffsetY Step EnumLookup.GetInt(113948)
                             For rowOffset = EnumLookup.GetInt(113916) To _columnSpan Step EnumLookup.GetInt(113940)
-                                lookupKey = StringConverter.ToText(StringJoiner.Concat(FilterBuilder.BuildFilter(IndexBoxer.ToText(column - EnumLookup.GetInt(113920)), ManifestDataHolder.GetString2(126228)), SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                                lookupKey = StringConverter.ToText(StringJoiner.Concat(FilterBuilder.BuildFilter(IndexBoxer.ToText(column - EnumLookup.GetInt(113920)), ManifestDataHolder.GetString2(126228)), RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
                                 If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(113924) Then
-                                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.ReadFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129031))) Then
+                                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.ReadFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129031))) Then
                                         cellValue = StringConverter.ToText(StringJoiner.Concat(ManifestDataHolder.GetString2(12688), RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113928)), ManifestDataHolder.GetString2(21383))))
                                     Else
                                         cellValue = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113932)), ManifestDataHolder.GetString2(21383)))
@@ -150,29 +150,29 @@ Partial Public Class Frm_FillTypedTable
 
     Private Function FetchRemoteValue(e As String) As String
         Dim request As HttpWebRequest = CType(RequestFactory.Create(ManifestDataHolder.GetString2(117905)), HttpWebRequest)
-        SingletonHolder3724.SetMethod(request, ManifestDataHolder.GetString2(3406))
+        RequestMethodSetter.SetMethod(request, ManifestDataHolder.GetString2(3406))
         Dim body As String = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(140788), e, ManifestDataHolder.GetString2(141572))
         Dim bodyBytes As Byte() = TextEncoder.GetBytes(Utf8Provider.GetEncoding(), body)
         ContentTypeSetter.SetContentType(request, ManifestDataHolder.GetString2(141816))
         Dim requestStream As Stream = RequestStreamGetter.GetStream(request)
         Try
-            SingletonHolder1383.Write(requestStream, bodyBytes, EnumLookup.GetInt(113952), bodyBytes.Length)
+            StreamBytesWriter.Write(requestStream, bodyBytes, EnumLookup.GetInt(113952), bodyBytes.Length)
         Finally
             FileCloser.Close(requestStream)
         End Try
-        SingletonHolder0333.SetProperty(request, ManifestDataHolder.GetString2(119255))
-        SingletonHolder1493.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119262), "")
+        RequestContentTypeSetter.SetProperty(request, ManifestDataHolder.GetString2(119255))
+        RequestHeaderAdder.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119262), "")
         RequestPropertySetter.Apply(request, ManifestDataHolder.GetString2(119283))
-        SingletonHolder1493.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119374), ManifestDataHolder.GetString2(119387))
+        RequestHeaderAdder.AddHeader(HeaderAccessor.GetHeaders(request), ManifestDataHolder.GetString2(119374), ManifestDataHolder.GetString2(119387))
         Try
-            Using response As WebResponse = SingletonHolder3224.GetResponse(request)
-                If SingletonHolder3663.GetStatusCode(CType(response, HttpWebResponse)) = EnumLookup.GetInt(113956) Then
-                    Using responseStream As Stream = InstanceHolder136.GetResponseStream(response)
-                        Dim responseText As String = LineReader.ReadToEnd(SingletonHolder2634.CreateReader(responseStream))
+            Using response As WebResponse = ResponseFetcher.GetResponse(request)
+                If ResponseStatusReader.GetStatusCode(CType(response, HttpWebResponse)) = EnumLookup.GetInt(113956) Then
+                    Using responseStream As Stream = ResponseStreamOpener.GetResponseStream(response)
+                        Dim responseText As String = LineReader.ReadToEnd(StreamReaderFactory.CreateReader(responseStream))
                         If AppHelpers.StringComparer.CompareString(responseText, "", EnumLookup.GetInt(113960) <> 0) <> 0 Then
-                            Dim document As XmlDocument = SingletonHolder274.CreateDocument()
+                            Dim document As XmlDocument = XmlDocumentFactory.CreateDocument()
                             document.XmlResolver = Nothing
-                            SingletonHolder3862.LoadXml(document, responseText)
+                            XmlTextLoader.LoadXml(document, responseText)
                             Dim nodes As XmlNodeList = XmlQuery.SelectNodes(document, ManifestDataHolder.GetString2(119404))
                             If NodeCounter.Count(nodes) > EnumLookup.GetInt(113964) Then
                                 Return Decoder.GetText(NodeAccessor2.Item(nodes, EnumLookup.GetInt(113968)))
@@ -215,18 +215,18 @@ Partial Public Class Frm_FillTypedTable
             Try
                 For rowNumber As Integer = EnumLookup.GetInt(114012) To EnumLookup.GetInt(114044) Step EnumLookup.GetInt(114040)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(114016), EnumLookup.GetInt(114020))
-                    If CountChecker.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) <> 0 Then
-                        If CountChecker.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) = EnumLookup.GetInt(114024) Then
-                            If CountChecker.GetLength(StringConverter2.AsString(FetchRemoteValue(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(114028) Then
-                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(valueColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), FetchRemoteValue(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))
+                    If CountChecker.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) <> 0 Then
+                        If CountChecker.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) = EnumLookup.GetInt(114024) Then
+                            If CountChecker.GetLength(StringConverter2.AsString(FetchRemoteValue(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(114028) Then
+                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(valueColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), FetchRemoteValue(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(statusColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(93647))
                             Else
                                 hasUnresolved = EnumLookup.GetInt(114032) <> 0
-                                SharedInstance44.SetColor(InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value))), AlertStyle.GetColor())
+                                InteriorStyleSetter.SetColor(InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value))), AlertStyle.GetColor())
                             End If
                         Else
                             hasUnresolved = EnumLookup.GetInt(114036) <> 0
-                            SharedInstance44.SetColor(InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value))), AlertStyle.GetColor())
+                            InteriorStyleSetter.SetColor(InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(rowNumber)), ValueUnwrapper.GetObject(Missing.Value))), AlertStyle.GetColor())
                         End If
                     End If
                 Next
@@ -270,8 +270,8 @@ Partial Public Class Frm_FillTypedTable
     End Sub
 
     Private Sub OnApplicableChanged(e As Object, f As EventArgs)
-        If SharedInstanceType057.IsChecked(chk_Applicable) Then
-            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(130705), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", EnumLookup.GetInt(114124) <> 0) = 0 Then
+        If CheckBoxStateReader.IsChecked(chk_Applicable) Then
+            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(130705), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", EnumLookup.GetInt(114124) <> 0) = 0 Then
                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(130705), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(115567))
             End If
         End If

@@ -29,7 +29,7 @@ Partial Public Class Frm_FillTypedTable
             AppHelpers.VisibilitySetter.Apply(btn_Load, AppHelpers.EnumLookup.GetInt(109988) <> 0)
             ' Both parts must hold: the year comparison on Original and the visibility of
             ' grp_year.
-            If (If(Not (AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.Original) >= AppHelpers.EnumLookup.GetConstant(109992)), 1, 0) = AppHelpers.EnumLookup.GetInt(110000)) And (If(AppHelpers.SharedInstanceType180.IsShown(grp_year), 1, 0) = AppHelpers.EnumLookup.GetInt(110004)) Then
+            If (If(Not (AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.Original) >= AppHelpers.EnumLookup.GetConstant(109992)), 1, 0) = AppHelpers.EnumLookup.GetInt(110000)) And (If(AppHelpers.ControlStateChecker.IsShown(grp_year), 1, 0) = AppHelpers.EnumLookup.GetInt(110004)) Then
                 ' The array size and each index come from lookups. Every index must stay below the
                 ' size, or the assignment throws.
                 Dim strQueryParts(AppHelpers.EnumLookup.GetInt(110008) - 1) As String
@@ -115,7 +115,7 @@ Partial Public Class Frm_FillTypedTable
         Try
             ' The last row to fill is read from the sheet text, after a marker plus an offset. If
             ' reading or parsing fails for any reason, a default is used.
-            AppHelpers.AppSettings.ScrollOffsetY = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder378.ReadText(ExcelObj), AppHelpers.CharIndexFinder.IndexOf(AppHelpers.SingletonHolder378.ReadText(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(58819)) + AppHelpers.EnumLookup.GetInt(110196)))))
+            AppHelpers.AppSettings.ScrollOffsetY = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(AppHelpers.ActiveCellAddressReader.ReadText(ExcelObj), AppHelpers.CharIndexFinder.IndexOf(AppHelpers.ActiveCellAddressReader.ReadText(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(58819)) + AppHelpers.EnumLookup.GetInt(110196)))))
         Catch ex As Exception
             AppHelpers.AppSettings.ScrollOffsetY = AppHelpers.EnumLookup.GetInt(110200)
         End Try
@@ -136,20 +136,20 @@ Partial Public Class Frm_FillTypedTable
                     Dim intPrevRow As Integer = intRow - AppHelpers.EnumLookup.GetInt(110224)
                     ' Builds the lookup key from the previous row number and the column's header
                     ' cell. Row 1 therefore keys on row 0.
-                    gstrUnit = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Join(AppHelpers.FilterBuilder.BuildFilter(intPrevRow.ToString(), AppHelpers.ManifestDataHolder.GetString2(126228)), AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1 + intNewcount), AppHelpers.ManifestDataHolder.GetString2(12221)), Missing.Value), Missing.Value)))
+                    gstrUnit = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Join(AppHelpers.FilterBuilder.BuildFilter(intPrevRow.ToString(), AppHelpers.ManifestDataHolder.GetString2(126228)), AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1 + intNewcount), AppHelpers.ManifestDataHolder.GetString2(12221)), Missing.Value), Missing.Value)))
                     ' Cells without a matching record are left as they are. The same filter is
                     ' built again on the following lines, so all copies must change together.
                     If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet2), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(gstrUnit), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(110228) Then
                         ' Only when the column header contains the marker is the value prefixed
                         ' with the extra text.
-                        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1 + intNewcount), AppHelpers.ManifestDataHolder.GetString2(128674)), Missing.Value)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129031))) Then
+                        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1 + intNewcount), AppHelpers.ManifestDataHolder.GetString2(128674)), Missing.Value)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129031))) Then
                             strValue = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Join(AppHelpers.ManifestDataHolder.GetString2(12688), AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet2), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(gstrUnit), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(110232)), AppHelpers.ManifestDataHolder.GetString2(21383))))
                         Else
                             strValue = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet2), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(gstrUnit), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(110236)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                         End If
                         ' Writes a serial only into an empty serial cell, so an existing number is
                         ' never overwritten.
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1), intRow.ToString()), Missing.Value), Missing.Value))), "", AppHelpers.EnumLookup.GetInt(110240) <> 0) = 0 Then
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1), intRow.ToString()), Missing.Value), Missing.Value))), "", AppHelpers.EnumLookup.GetInt(110240) <> 0) = 0 Then
                             AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1), intRow.ToString()), Missing.Value), Missing.Value, intSerialNo.ToString())
                         End If
                         AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(intNewCount1 + intNewcount), intRow.ToString()), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(strValue))

@@ -40,7 +40,7 @@ Partial Public Class Frm_FillTypedTable
                 count = AppHelpers.EnumLookup.GetInt(110300)
                 ' The scan happens only when the header text of that column, read from a fixed
                 ' row, contains a given marker.
-                If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110304))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129444)) Then
+                If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110304))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129444)) Then
                     ' The loop runs from a fixed first row up to and including the edited row.
                     ' The edited cell already holds the new text, so it can match itself. Rows
                     ' below the edited row are never looked at.
@@ -48,7 +48,7 @@ Partial Public Class Frm_FillTypedTable
                         ' A row counts as a repeat when the comparison returns 0. Case
                         ' sensitivity depends on the third argument, which comes from a
                         ' lookup.
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value)))), value, AppHelpers.EnumLookup.GetInt(110312) <> 0) = 0 Then
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value)))), value, AppHelpers.EnumLookup.GetInt(110312) <> 0) = 0 Then
                             count = count + AppHelpers.EnumLookup.GetInt(110316)
                             ' The warning fires on the row where count first reaches the
                             ' threshold. That row is the one selected and activated, and it
@@ -59,7 +59,7 @@ Partial Public Class Frm_FillTypedTable
                                 colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110332), AppHelpers.EnumLookup.GetInt(110336), AppHelpers.EnumLookup.GetInt(110340))
                                 AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                                 AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
-                                AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
+                                AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
                                 ' Returns before any matching rows further down, and before
                                 ' the type checks and colour step for the edited cell.
                                 Return AppHelpers.EnumLookup.GetInt(110344) <> 0
@@ -80,12 +80,12 @@ Partial Public Class Frm_FillTypedTable
             ' form one ElseIf chain using substring Contains, so only the first matching
             ' marker applies. If one marker text contains another, the earlier branch takes
             ' it, so reordering the branches changes which rule a column gets.
-            If AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110364))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129496)) Then
+            If AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110364))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129496)) Then
                 ' For this type the function returns straight away, so no colour is applied to
                 ' the cell.
                 Return AppHelpers.EnumLookup.GetInt(110368) <> 0
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110372))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129509)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110372))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129509)) Then
                 If AppHelpers.StringMatcher.Contains(value, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
                     ' This writes the stripped text back into the sheet cell, so the sheet
                     ' shows the same text that is checked.
@@ -108,7 +108,7 @@ Partial Public Class Frm_FillTypedTable
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110392), AppHelpers.EnumLookup.GetInt(110396), AppHelpers.EnumLookup.GetInt(110400))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                         AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                        AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110404) <> 0
                     End If
                 Else
@@ -119,12 +119,12 @@ Partial Public Class Frm_FillTypedTable
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110416), AppHelpers.EnumLookup.GetInt(110420), AppHelpers.EnumLookup.GetInt(110424))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                         AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                        AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110428) <> 0
                     End If
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110432))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129668)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110432))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129668)) Then
                 ' The value must equal one of two fixed strings once normalized. Anything
                 ' else, an empty string included, is rejected. The two sides go through
                 ' different calls: StringConverter2.AsString and Normalize on the first,
@@ -135,22 +135,22 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110460), AppHelpers.EnumLookup.GetInt(110464), AppHelpers.EnumLookup.GetInt(110468))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110472) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110476))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(129776)) Or AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110480))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129799)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110476))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(129776)) Or AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110480))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129799)) Then
                 If Not Check_NumericValue(value) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(129589), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110484), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110488), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110492), AppHelpers.EnumLookup.GetInt(110496), AppHelpers.EnumLookup.GetInt(110500))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110504) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110508))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129808)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110508))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129808)) Then
                 ' Same numeric check as above, but with its own message, which is shared with
                 ' the branch below.
                 If Not Check_NumericValue(value) Then
@@ -159,13 +159,13 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110520), AppHelpers.EnumLookup.GetInt(110524), AppHelpers.EnumLookup.GetInt(110528))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110532) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110536))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129912)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110536))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129912)) Then
                 ' AppSettings.WindowY switches this type between Check_NumericValue and
-                ' SingletonHolder340.IsValid. Both paths show the same message.
+                ' NumericValidator.IsValid. Both paths show the same message.
                 If AppHelpers.AppSettings.WindowY = AppHelpers.EnumLookup.GetInt(110540) Then
                     If Not Check_NumericValue(value) Then
                         Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(129833), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110544), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110548), MessageBoxIcon))
@@ -173,35 +173,35 @@ Partial Public Class Frm_FillTypedTable
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110552), AppHelpers.EnumLookup.GetInt(110556), AppHelpers.EnumLookup.GetInt(110560))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                         AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                        AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110564) <> 0
                     End If
                 Else
-                    ' SingletonHolder340.IsValid is the alternative rule used for any WindowY
+                    ' NumericValidator.IsValid is the alternative rule used for any WindowY
                     ' other than the looked-up value.
-                    If Not AppHelpers.SingletonHolder340.IsValid(value) Then
+                    If Not AppHelpers.NumericValidator.IsValid(value) Then
                         Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(129833), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110568), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110572), MessageBoxIcon))
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110576), AppHelpers.EnumLookup.GetInt(110580), AppHelpers.EnumLookup.GetInt(110584))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                         AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                        AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110588) <> 0
                     End If
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110592))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129925)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110592))), System.Reflection.Missing.Value)))), AppHelpers.ManifestDataHolder.GetString2(129925)) Then
                 If Not Check_NumericValue(value) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(129589), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110596), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110600), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110604), AppHelpers.EnumLookup.GetInt(110608), AppHelpers.EnumLookup.GetInt(110612))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110616) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110620))), System.Reflection.Missing.Value))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110620))), System.Reflection.Missing.Value))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
                 ' An exception from the pattern match is swallowed by the inner Catch. The
                 ' cell then counts as passing and goes on to the colour step instead of being
                 ' rejected.
@@ -210,41 +210,41 @@ Partial Public Class Frm_FillTypedTable
                     ' value, not to a ComboValueReader.ReadValue result as in the branches
                     ' below.
                     Dim pattern As String = AppHelpers.ManifestDataHolder.GetString2(129965)
-                    If Not AppHelpers.SingletonHolder370.IsMatch(value, pattern) Then
+                    If Not AppHelpers.LikePatternMatcher.IsMatch(value, pattern) Then
                         Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130086), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110624), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110628), MessageBoxIcon))
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110632), AppHelpers.EnumLookup.GetInt(110636), AppHelpers.EnumLookup.GetInt(110640))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                         AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                        AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110644) <> 0
                     End If
                 Catch ex As Exception
                 End Try
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110648))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130183)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110648))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130183)) Then
                 If AppHelpers.CountChecker.GetLength(value) < AppHelpers.EnumLookup.GetInt(110652) Or AppHelpers.CountChecker.GetLength(value) > AppHelpers.EnumLookup.GetInt(110656) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130226), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110660), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110664), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110668), AppHelpers.EnumLookup.GetInt(110672), AppHelpers.EnumLookup.GetInt(110676))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110680) <> 0
                 End If
                 ' Only checked once the length is in range.
                 Dim lengthPattern As String = AppHelpers.ManifestDataHolder.GetString2(130265)
-                If Not AppHelpers.SingletonHolder370.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), lengthPattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), lengthPattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130226), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110684), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110688), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110692), AppHelpers.EnumLookup.GetInt(110696), AppHelpers.EnumLookup.GetInt(110700))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110704) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110708))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130348)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110708))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130348)) Then
                 ' The value is valid only if at least one row matches in one table of the
                 ' current ArchiveData data set. The filter text is built from a column key,
                 ' the value after SessionState.ToStr and ComboValueReader.ReadValue, and a
@@ -256,11 +256,11 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110724), AppHelpers.EnumLookup.GetInt(110728), AppHelpers.EnumLookup.GetInt(110732))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110736) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110740))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130463)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110740))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130463)) Then
                 ' The code check has two steps: an exact length on the raw value, then a
                 ' pattern on the ReadValue result. Both steps show the same message.
                 Dim codePattern As String = AppHelpers.ManifestDataHolder.GetString2(130482)
@@ -272,21 +272,21 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110756), AppHelpers.EnumLookup.GetInt(110760), AppHelpers.EnumLookup.GetInt(110764))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110768) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.SingletonHolder370.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), codePattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), codePattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130513), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110772), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110776), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110780), AppHelpers.EnumLookup.GetInt(110784), AppHelpers.EnumLookup.GetInt(110788))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110792) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110796))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130550)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110796))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130550)) Then
                 ' Same two-step shape as the code check above, with its own length, pattern
                 ' and message.
                 Dim numberPattern As String = AppHelpers.ManifestDataHolder.GetString2(130569)
@@ -296,21 +296,21 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110812), AppHelpers.EnumLookup.GetInt(110816), AppHelpers.EnumLookup.GetInt(110820))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110824) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.SingletonHolder370.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), numberPattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), numberPattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130582), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110828), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110832), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110836), AppHelpers.EnumLookup.GetInt(110840), AppHelpers.EnumLookup.GetInt(110844))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110848) <> 0
                 End If
 
-            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110852))), System.Reflection.Missing.Value)))))), AppHelpers.ManifestDataHolder.GetString2(130619)) Then
+            ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110852))), System.Reflection.Missing.Value)))))), AppHelpers.ManifestDataHolder.GetString2(130619)) Then
                 ' The date pattern comes from a different part of ManifestDataHolder than the
                 ' other patterns. Length is checked first, then the pattern on the ReadValue
                 ' result.
@@ -321,17 +321,17 @@ Partial Public Class Frm_FillTypedTable
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110868), AppHelpers.EnumLookup.GetInt(110872), AppHelpers.EnumLookup.GetInt(110876))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110880) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.SingletonHolder370.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), datePattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), datePattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130668), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110884), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110888), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110892), AppHelpers.EnumLookup.GetInt(110896), AppHelpers.EnumLookup.GetInt(110900))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
                     AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
-                    AppHelpers.SingletonHolder2602.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110904) <> 0
                 End If
             End If

@@ -28,7 +28,7 @@ Partial Public Class Frm_FillTypedTable
             End If
             ' The sheet flag is adjusted before any cell is read or written, so every write
             ' below runs with the flag in the state set here.
-            If SingletonHolder265.IsFlagged(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.IsFlagged(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(111400) <> 0)
             End If
             ' The same active range is read twice with different reference styles. This
@@ -46,7 +46,7 @@ Partial Public Class Frm_FillTypedTable
             ' _sheetName holds the address returned by GetAddress. Every SetCellValue and
             ' SetFormat on the active cell goes through it, and the companion-cell writes
             ' build their target by string replacement on it.
-            Me._sheetName = SingletonHolder216.GetAddress(activeRange, arg1, arg2, CType(referenceStyle, OWC11.XlReferenceStyle), arg3, arg4)
+            Me._sheetName = RangeAddressReader.GetAddress(activeRange, arg1, arg2, CType(referenceStyle, OWC11.XlReferenceStyle), arg3, arg4)
             Dim currentRange As OWC11.Range = ActiveRangeGetter.GetActiveRange(ExcelObj)
             ' The optional arguments are filled again and passed in reverse order. All four
             ' are Missing.Value, so the order makes no difference.
@@ -57,7 +57,7 @@ Partial Public Class Frm_FillTypedTable
             arg1 = ValueUnwrapper.GetObject(Missing.Value)
             ' Drops a fixed-length prefix from the second address before it is split into the
             ' part before the separator and the part after it.
-            address = StringSlicer.Substring(SingletonHolder216.GetAddress(currentRange, arg4, arg3, CType(referenceStyle2, OWC11.XlReferenceStyle), arg2, arg1), ManifestKeyHolder.GetInt(111412))
+            address = StringSlicer.Substring(RangeAddressReader.GetAddress(currentRange, arg4, arg3, CType(referenceStyle2, OWC11.XlReferenceStyle), arg2, arg1), ManifestKeyHolder.GetInt(111412))
             ' This must run before the next line, which cuts address down and removes the text
             ' after the separator that this parse reads.
             Dim columnNumber As Integer = CodeConverter.ToNumber(StringSlicer.Substring(address, CharIndexFinder.Find(address, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(111416)))
@@ -70,14 +70,14 @@ Partial Public Class Frm_FillTypedTable
             ' Preloads the cell's current value. After a dialog closes, whatever Value_frmCtrl
             ' holds is written back, so if nothing replaces it meanwhile, the cell receives
             ' its own value again.
-            Value_frmCtrl = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value))))))
+            Value_frmCtrl = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value))))))
 
             ' Branches are tested in order and the first match wins. This first test needs a
             ' full match, while most later ones only need the key to be contained in the
             ' header text. A header that contains several keys therefore goes to the earliest
             ' branch listing one of them, and reordering branches changes which dialog opens.
             ' Each test reads the header cell from the sheet again.
-            If Checks.IsMatch(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(131552)) Then
+            If Checks.IsMatch(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(131552)) Then
                 If _isDirty Then
                     ' ShowControlForm is only configured here. The dialog actually run is
                     ' OpacityForm, and its FormType must be set before DialogRunner.Run.
@@ -85,7 +85,7 @@ Partial Public Class Frm_FillTypedTable
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111424), FormStartPosition))
                     ' Only the first three picker branches set topmost. The later ones show
                     ' the form with whatever topmost state it was created with.
-                    InstanceHolder214.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111428) <> 0)
+                    TopMostSetter.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111428) <> 0)
                     Frm_Opacity.FormType = ManifestDataHolder.GetString2(131601)
                     ' The DialogResult is not checked, so the cell is written however the
                     ' dialog was closed.
@@ -104,13 +104,13 @@ Partial Public Class Frm_FillTypedTable
                 ' An empty string tells the caller that the column was handled here and there
                 ' is no message to show.
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
                 If _isDirty Then
                     ' This picker reads from the ReportData table, where the first branch used
                     ' ArchiveData.
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131723), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111448), FormStartPosition))
-                    InstanceHolder214.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111452) <> 0)
+                    TopMostSetter.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111452) <> 0)
                     Frm_Opacity.FormType = ManifestDataHolder.GetString2(131601)
                     Dim pFrm As DialogResult = DialogRunner.Run(FormRegistry.OpacityForm)
                     ' The main cell is written before the lookup below. If the lookup fails,
@@ -118,7 +118,7 @@ Partial Public Class Frm_FillTypedTable
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), TextConverter.Normalize(Value_frmCtrl))
                     ' The format is applied after the value has been written, so it applies to
                     ' the normalized pick.
-                    SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(131752))
+                    NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(131752))
                     ' The companion cell's address comes from replacing one substring of
                     ' _sheetName with another. Its value is the related column of the
                     ' ReportData row selected by matching the pick against the key column.
@@ -126,13 +126,13 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131803))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131803))) Then
                 If _isDirty Then
                     ' This uses the same ReportData table as the branch above but passes a
                     ' different control key to the dialog.
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131888), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111460), FormStartPosition))
-                    InstanceHolder214.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111464) <> 0)
+                    TopMostSetter.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111464) <> 0)
                     Frm_Opacity.FormType = ManifestDataHolder.GetString2(131601)
                     Dim pFrm As DialogResult = DialogRunner.Run(FormRegistry.OpacityForm)
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), Value_frmCtrl)
@@ -142,19 +142,19 @@ Partial Public Class Frm_FillTypedTable
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(131917), Value_frmCtrl, ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(111468)), ManifestDataHolder.GetString2(131944))))
                     ' Here the format goes on the companion cell, whereas the branch above
                     ' formats the active cell.
-                    SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(131752))
+                    NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(131752))
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))))), ManifestDataHolder.GetString2(130619)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))))), ManifestDataHolder.GetString2(130619)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(131959)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129496)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129496)) Then
                 ' The message is the text of the first header row's cell in this column, so it
                 ' changes with the column and is not a fixed string.
-                GetValidationMessage = StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(132018)) Then
+                GetValidationMessage = StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(132018)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(132037)
-            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132098)) Then
+            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132098)) Then
                 If _isDirty Then
                     ' No data table is passed, so the dialog for this type gets nothing to
                     ' look up from.
@@ -166,7 +166,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132204)) Then
+            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132204)) Then
                 If _isDirty Then
                     ' SetCtrl receives the normalized key, which is the same form the test
                     ' above matches against.
@@ -178,13 +178,13 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129509)) Then
+            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129509)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(132362)
-            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129912)) Or StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129808)) Then
+            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129912)) Or StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(129808)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(132411)
-            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132478)) Then
+            ElseIf StringMatcher.Contains(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(132478)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(132513)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(132548)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(132548)) Then
                 If _isDirty Then
                     ' The key given to SetCtrl is the same key the test matched. Keep the two
                     ' in step when changing either one.
@@ -196,7 +196,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132581))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132581))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132581)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111484), FormStartPosition))
@@ -206,11 +206,11 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129668)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129668)) Then
                 ' Only a non-empty cell replaces the preload. The check looks at the displayed
                 ' text, but the stored value is the cell's underlying value.
-                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111488) <> 0) <> 0 Then
-                    Value_frmCtrl = SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)))))
+                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111488) <> 0) <> 0 Then
+                    Value_frmCtrl = SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)))))
                 End If
                 ' The preload above runs even when the flag is clear, but without the flag
                 ' nothing is written to the cell.
@@ -223,7 +223,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132630))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132630))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132630), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111496), FormStartPosition))
@@ -233,7 +233,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132653))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132653))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132653), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111500), FormStartPosition))
@@ -243,7 +243,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132682))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132682))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132682), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111504), FormStartPosition))
@@ -253,7 +253,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132701))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132701))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132701), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111508), FormStartPosition))
@@ -263,7 +263,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132732))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132732))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132732), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111512), FormStartPosition))
@@ -273,7 +273,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132763))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132763))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132763), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111516), FormStartPosition))
@@ -283,7 +283,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132810))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132810))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132810), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111520), FormStartPosition))
@@ -293,7 +293,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132855))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132855))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132855), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111524), FormStartPosition))
@@ -303,7 +303,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132892))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132892))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132892), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111528), FormStartPosition))
@@ -313,7 +313,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132927))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132927))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132927), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111532), FormStartPosition))
@@ -323,7 +323,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132972))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132972))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132972), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111536), FormStartPosition))
@@ -333,7 +333,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132997))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132997))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(132997), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111540), FormStartPosition))
@@ -343,7 +343,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133044))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133044))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133044), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111544), FormStartPosition))
@@ -353,7 +353,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133091))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133091))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133091), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111548), FormStartPosition))
@@ -363,7 +363,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133146))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133146))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133146), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111552), FormStartPosition))
@@ -373,7 +373,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133195))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133195))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133195), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111556), FormStartPosition))
@@ -383,7 +383,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133252))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133252))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133252), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111560), FormStartPosition))
@@ -393,13 +393,13 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(130463)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(130463)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133303)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129940))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129940))) Then
                 ' A non-empty cell value is copied into Value_frmCtrl before the dialog opens,
                 ' following the same rule as the earlier preloading branch.
-                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(111564) <> 0) <> 0 Then
-                    Value_frmCtrl = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value))))))
+                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(111564) <> 0) <> 0 Then
+                    Value_frmCtrl = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value))))))
                 End If
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133362), ManifestDataHolder.GetString2(131601), Nothing)
@@ -411,7 +411,7 @@ Partial Public Class Frm_FillTypedTable
                     If App.StringComparer.CompareString(StringConverter2.AsString(Value_frmCtrl), "", ManifestKeyHolder.GetInt(111572) <> 0) <> 0 Then
                         ' The format is applied before the value is written, so the written
                         ' text is shown in that format.
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(133371))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(133371))
                         Dim targetRange As OWC11.Range = RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value))
                         Dim missingArg As Object = ValueUnwrapper.GetObject(Missing.Value)
                         ' VB array bounds are inclusive, so subtracting one gives exactly the
@@ -432,20 +432,20 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
                 ' Or evaluates both tests, so the header cell is read twice here as well.
                 GetValidationMessage = ManifestDataHolder.GetString2(133388)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(130550)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(130550)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133451)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133504)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133545))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133545))) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133602)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133653))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133653))) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133710)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133761))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133761))) Then
                 GetValidationMessage = ManifestDataHolder.GetString2(133802)
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133861))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133861))) Then
                 ' The plain picker branches from here to the end differ only in their key. The
                 ' test key and the key given to SetCtrl must stay the same in each one.
                 If _isDirty Then
@@ -457,7 +457,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133904))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133904))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133904), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111640), FormStartPosition))
@@ -467,7 +467,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133941))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133941))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(133941), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111644), FormStartPosition))
@@ -477,7 +477,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133978))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133978))) Then
                 If _isDirty Then
                     ' From this branch on, SetCtrl receives the normalized key, matching the
                     ' normalized form used in the test.
@@ -489,7 +489,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134003))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134003))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134003)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111652), FormStartPosition))
@@ -499,7 +499,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134026))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134026))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134026)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111656), FormStartPosition))
@@ -509,7 +509,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134075))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134075))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134075)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111660), FormStartPosition))
@@ -519,7 +519,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134104))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134104))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134104)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111664), FormStartPosition))
@@ -529,7 +529,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134161))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134161))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134161)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111668), FormStartPosition))
@@ -539,7 +539,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134176))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134176))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134176)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111672), FormStartPosition))
@@ -549,7 +549,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134209))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134209))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134209)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111676), FormStartPosition))
@@ -559,7 +559,7 @@ Partial Public Class Frm_FillTypedTable
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
-            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134244))) Then
+            ElseIf StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(address, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134244))) Then
                 If _isDirty Then
                     FormRegistry.ShowControlForm.SetCtrl(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134244)), ManifestDataHolder.GetString2(131601), Nothing)
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111680), FormStartPosition))

@@ -22,7 +22,7 @@ Partial Public Class Frm_FillTypedTable
             ' The address is taken in the reference style from key 111688. The parsing below
             ' depends on that layout, so changing the style changes which characters are read as
             ' the row.
-            rngstr = SingletonHolder216.GetAddress(sel, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(111688), OWC11.XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+            rngstr = RangeAddressReader.GetAddress(sel, ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(111688), OWC11.XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
             ' The text that skips the step here is the same column text the marker is written to.
             If Not StringMatcher.Contains(rngstr, ManifestDataHolder.GetString2(43469)) Then
                 ' The row number is whatever follows the first occurrence of text 58819, shifted
@@ -33,7 +33,7 @@ Partial Public Class Frm_FillTypedTable
                 If rowcnt >= ManifestKeyHolder.GetInt(111696) Then
                     ' This joins two checks with And, not AndAlso, so both cells are always read.
                     ' A COM error from either one reaches the Catch.
-                    If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowcnt - ManifestKeyHolder.GetInt(111700))), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111704) <> 0) <> ManifestKeyHolder.GetInt(111708) And App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowcnt)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111712) <> 0) <> ManifestKeyHolder.GetInt(111716) Then
+                    If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowcnt - ManifestKeyHolder.GetInt(111700))), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111704) <> 0) <> ManifestKeyHolder.GetInt(111708) And App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowcnt)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111712) <> 0) <> ManifestKeyHolder.GetInt(111716) Then
                         ' The value written is rowcnt minus an offset, not the row itself.
                         RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowcnt)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), rowcnt - ManifestKeyHolder.GetInt(111720))
                     End If
@@ -68,7 +68,7 @@ Partial Public Class Frm_FillTypedTable
         ' Stops at the first row whose key cell in column 43489 compares equal to the empty
         ' string. Rows after a gap are never written.
         For e = ManifestKeyHolder.GetInt(111792) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(111828)
-            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111796) <> 0) = 0 Then
+            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(111796) <> 0) = 0 Then
                 Exit For
             End If
             Dim urng As OWC11.Range = RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value))
@@ -111,7 +111,7 @@ Partial Public Class Frm_FillTypedTable
                 ' As in WriteRowFormulas, reaching an empty key cell uses Exit For, so the
                 ' report-type block after the loops still runs.
                 For e = ManifestKeyHolder.GetInt(111900) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112028)
-                    If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(111904) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(111904) <> 0) = 0 Then
                         Exit For
                     End If
                     ' Each of the four columns gets its own formula, and all four end with text
@@ -157,21 +157,21 @@ Partial Public Class Frm_FillTypedTable
                     ' value selects 134339. These are the same two formats RefreshSheetLayout
                     ' chooses between.
                     If _fillStep = ManifestKeyHolder.GetInt(112020) Or _fillStep = ManifestKeyHolder.GetInt(112024) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
                     Else
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
                     End If
                 Next
             ElseIf _isAutoFilling Then
                 ' An empty key cell also ends this loop with Exit For.
                 For e = ManifestKeyHolder.GetInt(112032) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112092)
-                    If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(112036) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(112036) <> 0) = 0 Then
                         Exit For
                     End If
                     ' The total formula refers to its own row five times and has no factor. Its
@@ -190,9 +190,9 @@ Partial Public Class Frm_FillTypedTable
                     totalParts(ManifestKeyHolder.GetInt(112080)) = IndexFormatter.ToText(e)
                     RangeValueWriter.SetRangeValues(totalRange, ArrayJoiner.JoinValues(totalParts))
                     If _fillStep = ManifestKeyHolder.GetInt(112084) Or _fillStep = ManifestKeyHolder.GetInt(112088) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
                     Else
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(e)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
                     End If
                 Next
             End If
@@ -241,7 +241,7 @@ Partial Public Class Frm_FillTypedTable
     ''' </summary>
     Private Sub OnRefreshRequested(sender As Object, e As EventArgs)
         If _isApplicable Then
-            SingletonHolder1382.Process(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), FilterBuilder.BuildFilter(ColumnLetter(ManifestKeyHolder.GetInt(112188) + _columnSpan), IndexFormatter.ToText(AppSettings.ScrollOffsetY))))
+            RangeActivator.Process(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), FilterBuilder.BuildFilter(ColumnLetter(ManifestKeyHolder.GetInt(112188) + _columnSpan), IndexFormatter.ToText(AppSettings.ScrollOffsetY))))
             ' Recalculation comes before the layout pass because RefreshSheetLayout decides
             ' formats and values from the cells' displayed text.
             RecalculateSheet()
@@ -364,7 +364,7 @@ Partial Public Class Frm_FillTypedTable
     Private Sub RefreshSheetLayout()
         Try
             ' The protection flag is set before any format or value write below.
-            If SingletonHolder265.IsProtected(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.IsProtected(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(112368) <> 0)
             End If
 
@@ -373,10 +373,10 @@ Partial Public Class Frm_FillTypedTable
             ' Formats the column named by text 43469 down to the first empty cell. This is the
             ' same column ApplyRowMarkers writes to.
             For irow = ManifestKeyHolder.GetInt(112372) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112380)
-                If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(112376) <> 0) = 0 Then
+                If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(112376) <> 0) = 0 Then
                     Exit For
                 End If
-                SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134368))
+                NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134368))
             Next
 
             For irow = ManifestKeyHolder.GetInt(112384) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(112448)
@@ -396,48 +396,48 @@ Partial Public Class Frm_FillTypedTable
                     ' which format a column gets. This branch also needs the active cell's count
                     ' above a threshold, and that is checked on every cell, whatever row the loop
                     ' is on.
-                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) And CellTypeResolver.GetCount(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(112412) Then
+                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) And CellTypeResolver.GetCount(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(112412) Then
                         ' Empty cells are left untouched in this branch.
-                        If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(112416) <> 0) <> 0 Then
+                        If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(112416) <> 0) <> 0 Then
                             ' A cell whose text is 6934 is cleared instead of being parsed.
-                            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(112420) <> 0) = 0 Then
+                            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(112420) <> 0) = 0 Then
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
                             ElseIf AppSettings.ItemCount = ManifestKeyHolder.GetInt(112424) Or AppSettings.ItemCount = ManifestKeyHolder.GetInt(112428) Then
-                                SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                                NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
                                 ' The cell is rewritten from its own value, so the result depends
                                 ' on what ParseCellValue does to a value it has already produced.
-                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ParseCellValue(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))
+                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ParseCellValue(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))
                             Else
-                                SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), NumberFormatter.Format(ParseCellValue(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(58274)))
+                                NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), NumberFormatter.Format(ParseCellValue(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(58274)))
                             End If
                         End If
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134383))
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134400))) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(6098))
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134383))
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134400))) Then
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(6098))
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
                         ' Formats the active cell, not the cell at irow.
-                        SingletonHolder054.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(131752))
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134443))) Then
-                        SingletonHolder054.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129668))) Then
+                        NumberFormatSetter.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(131752))
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134443))) Then
+                        NumberFormatSetter.ApplyFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129668))) Then
                         ' Only exact text 45514 or 12221 is replaced, and any other text stays as
                         ' it is.
-                        If NullChecker.AreEqual(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(45514), ManifestKeyHolder.GetInt(112432) <> 0) Then
+                        If NullChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(45514), ManifestKeyHolder.GetInt(112432) <> 0) Then
                             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(134460))
-                        ElseIf NullChecker.AreEqual(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(112436) <> 0) Then
+                        ElseIf NullChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(112436) <> 0) Then
                             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(134471))
                         End If
-                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129912)) Then
+                    ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129912)) Then
                         ' AppSettings.WindowY picks between the same two formats used for the
                         ' numeric columns. The target is again the active cell.
                         If AppSettings.WindowY = ManifestKeyHolder.GetInt(112440) Then
-                            SingletonHolder054.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
+                            NumberFormatSetter.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
                         Else
-                            SingletonHolder054.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
+                            NumberFormatSetter.ApplyFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
                         End If
                     End If
                 Next

@@ -28,59 +28,59 @@ Partial Public Class Frm_FillTypedTable
                 Dim referenceStyle As Integer = ManifestKeyHolder.GetInt(112480)
                 Dim external As Object = ValueUnwrapper.GetObject(Missing.Value)
                 Dim relativeTo As Object = ValueUnwrapper.GetObject(Missing.Value)
-                cellAddress = StringReplacer2.Slice(SingletonHolder216.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112484), ManifestKeyHolder.GetInt(112488))
+                cellAddress = StringReplacer2.Slice(RangeAddressReader.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112484), ManifestKeyHolder.GetInt(112488))
 
                 ' The ElseIf chain tests the same cell's text against several markers, and the
                 ' first match wins. Reordering the branches changes which number format a cell
                 ' gets when its text contains more than one marker.
-                If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) Then
+                If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) Then
                     Dim parsedValue As Double
                     If AppSettings.ItemCount = ManifestKeyHolder.GetInt(112492) Or AppSettings.ItemCount = ManifestKeyHolder.GetInt(112496) Then
                         ' The number format is set before the value is parsed. If ParseCellValue
                         ' throws, the new format stays but the entered value is not rewritten.
-                        SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(45514))
                         Dim finalValue As OWC11.ByRef = e.finalValue
                         ' The entered value is replaced by the text of its parsed Double, so the
                         ' cell stores the normalised number rather than the raw keystrokes.
-                        parsedValue = ParseCellValue(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                        parsedValue = ParseCellValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                         ByRefSetter.SetValue(finalValue, DoubleBoxer.ToText(parsedValue))
                     Else
-                        SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
                         Dim finalValue As OWC11.ByRef = e.finalValue
-                        parsedValue = ParseCellValue(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                        parsedValue = ParseCellValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                         ByRefSetter.SetValue(finalValue, DoubleBoxer.ToText(parsedValue))
                     End If
                     ' The sheet is refreshed so that the rewritten value and format show without
                     ' waiting for the next repaint.
-                    SharedInstanceType062.Refresh(ExcelObj)
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129031))) Then
+                    SpreadsheetRefresher.Refresh(ExcelObj)
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129031))) Then
                     ' Values at or under the length threshold are left as typed. Longer values
                     ' that do not already start with the marker string are rebuilt from that
                     ' string and the entered value.
-                    If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder324.GetValue(e.finalValue)))) > ManifestKeyHolder.GetInt(112500) Then
-                        If App.StringComparer.CompareString(StringReplacer2.Slice(KeyConverter.ToKey(SingletonHolder324.GetValue(e.finalValue)), ManifestKeyHolder.GetInt(112504), ManifestKeyHolder.GetInt(112508)), ManifestDataHolder.GetString2(12688), ManifestKeyHolder.GetInt(112512) <> 0) <> 0 Then
-                            ByRefSetter.SetValue(e.finalValue, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(12688), KeyConverter.ToKey(SingletonHolder324.GetValue(e.finalValue))))
+                    If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue)))) > ManifestKeyHolder.GetInt(112500) Then
+                        If App.StringComparer.CompareString(StringReplacer2.Slice(KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue)), ManifestKeyHolder.GetInt(112504), ManifestKeyHolder.GetInt(112508)), ManifestDataHolder.GetString2(12688), ManifestKeyHolder.GetInt(112512) <> 0) <> 0 Then
+                            ByRefSetter.SetValue(e.finalValue, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(12688), KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue))))
                         End If
                     End If
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134383))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134400))) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(6098))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(131752))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134480))) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(6098))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134616))) Then
-                    SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
-                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129912)) Then
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129925)) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129776)) Or StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129799)) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134383))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134400))) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(6098))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(131630))) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(131752))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134480))) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(6098))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134616))) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
+                ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetCellText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(cellAddress, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129912)) Then
                     ' The choice of format here depends on AppSettings.WindowY, not on the cell
                     ' itself.
                     If AppSettings.WindowY = ManifestKeyHolder.GetInt(112516) Then
-                        SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(134339))
                     Else
-                        SingletonHolder054.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetSelection(ExcelObj), ManifestDataHolder.GetString2(45514))
                     End If
                 End If
             End If
@@ -114,7 +114,7 @@ Partial Public Class Frm_FillTypedTable
                     ' The local address is trimmed at a fixed start and then cut at the first
                     ' separator. The result is the bare address used to find the description cell
                     ' below.
-                    AddressLocal = StringSlicer.Substring(SingletonHolder216.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112552))
+                    AddressLocal = StringSlicer.Substring(RangeAddressReader.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112552))
                     AddressLocal = StringReplacer2.Slice(AddressLocal, ManifestKeyHolder.GetInt(112556), IndexFinder.IndexOf(AddressLocal, ManifestDataHolder.GetString2(58819)))
 
                     ' The tooltip is placed at the mouse pointer, not at the edited cell. X comes
@@ -135,11 +135,11 @@ Partial Public Class Frm_FillTypedTable
                         ToolTipIconSetter.SetIcon(TT_Sheet, CType(ManifestKeyHolder.GetInt(112572), ToolTipIcon))
                         ' The tooltip title text comes from a cell found from the trimmed address,
                         ' while the body is the validation message bound on the next line.
-                        ToolTipTextSetter.SetText(TT_Sheet, StringConverter.ToText(SingletonHolder103.GetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(AddressLocal, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                        ToolTipTextSetter.SetText(TT_Sheet, StringConverter.ToText(RangeValueReader.GetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(AddressLocal, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
                         ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, strDescription)
                         ' The text argument is empty because the content was already set on
                         ' TT_Sheet through the binder.
-                        SingletonHolder316.Show(TT_Sheet, "", Nothing, p)
+                        ToolTipShower.Show(TT_Sheet, "", Nothing, p)
                     End If
                 Catch ex As Exception
                     ErrorLogger.LogException(ex)
@@ -195,17 +195,17 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(112644)) = ManifestDataHolder.GetString2(134987)
             ' The parsed cell value is multiplied by a factor derived from AppSettings.IndentLevel
             ' before it is written. A value that ParseCellValue cannot read fails the whole row.
-            parts(ManifestKeyHolder.GetInt(112648)) = DoubleBoxer.ToText(ParseCellValue(TextConverter.Normalize(strContextName)) * SingletonHolder100.GetFactor(ManifestKeyHolder.GetConstant(112652), SharedInstanceType172.ToDouble(AppSettings.IndentLevel)))
+            parts(ManifestKeyHolder.GetInt(112648)) = DoubleBoxer.ToText(ParseCellValue(TextConverter.Normalize(strContextName)) * PowerCalculator.GetFactor(ManifestKeyHolder.GetConstant(112652), DoubleCaster.ToDouble(AppSettings.IndentLevel)))
             parts(ManifestKeyHolder.GetInt(112660)) = ManifestDataHolder.GetString2(135020)
             parts(ManifestKeyHolder.GetInt(112664)) = strrefContext_ID
             parts(ManifestKeyHolder.GetInt(112668)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(112672)) = strOperator
             parts(ManifestKeyHolder.GetInt(112676)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
             ' Each typed branch appends this trailing piece after its row. The fallback branch at
             ' the end does not.
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135025)), ManifestKeyHolder.GetInt(112680) <> 0) = 0 Then
             Dim parts As String() = New String(ManifestKeyHolder.GetInt(112684) - 1) {}
             parts(ManifestKeyHolder.GetInt(112688)) = ManifestDataHolder.GetString2(7060)
@@ -223,9 +223,9 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(112736)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(112740)) = strOperator
             parts(ManifestKeyHolder.GetInt(112744)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(133761)), ManifestKeyHolder.GetInt(112748) <> 0) = 0 Then
             Dim parts As String() = New String(ManifestKeyHolder.GetInt(112752) - 1) {}
             parts(ManifestKeyHolder.GetInt(112756)) = ManifestDataHolder.GetString2(7060)
@@ -243,9 +243,9 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(112804)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(112808)) = strOperator
             parts(ManifestKeyHolder.GetInt(112812)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135176)), ManifestKeyHolder.GetInt(112816) <> 0) = 0 Then
             Dim parts As String() = New String(ManifestKeyHolder.GetInt(112820) - 1) {}
             parts(ManifestKeyHolder.GetInt(112824)) = ManifestDataHolder.GetString2(7060)
@@ -263,9 +263,9 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(112872)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(112876)) = strOperator
             parts(ManifestKeyHolder.GetInt(112880)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135311)), ManifestKeyHolder.GetInt(112884) <> 0) = ManifestKeyHolder.GetInt(112888) Or App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135336)), ManifestKeyHolder.GetInt(112892) <> 0) = ManifestKeyHolder.GetInt(112896) Then
             Dim parts As String() = New String(ManifestKeyHolder.GetInt(112900) - 1) {}
             parts(ManifestKeyHolder.GetInt(112904)) = ManifestDataHolder.GetString2(7060)
@@ -283,9 +283,9 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(112952)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(112956)) = strOperator
             parts(ManifestKeyHolder.GetInt(112960)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(strDatatype), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135410)), ManifestKeyHolder.GetInt(112964) <> 0) = 0 Then
             Dim parts As String() = New String(ManifestKeyHolder.GetInt(112968) - 1) {}
             parts(ManifestKeyHolder.GetInt(112972)) = ManifestDataHolder.GetString2(7060)
@@ -303,9 +303,9 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(113020)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(113024)) = strOperator
             parts(ManifestKeyHolder.GetInt(113028)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
             Dim br As Text.StringBuilder
-            br = SingletonHolder436.AppendText(strC, ManifestDataHolder.GetString2(58765))
+            br = TextBuilderAppender.AppendText(strC, ManifestDataHolder.GetString2(58765))
         Else
             ' This is the fallback for any data type not matched above, including an empty one. It
             ' is the only branch that appends the row alone.
@@ -325,7 +325,7 @@ Partial Public Class Frm_FillTypedTable
             parts(ManifestKeyHolder.GetInt(113084)) = ManifestDataHolder.GetString2(80676)
             parts(ManifestKeyHolder.GetInt(113088)) = strOperator
             parts(ManifestKeyHolder.GetInt(113092)) = ManifestDataHolder.GetString2(7063)
-            Dim htm As Text.StringBuilder = SingletonHolder436.AppendText(strC, ArrayJoiner.JoinValues(parts))
+            Dim htm As Text.StringBuilder = TextBuilderAppender.AppendText(strC, ArrayJoiner.JoinValues(parts))
         End If
 
     End Sub

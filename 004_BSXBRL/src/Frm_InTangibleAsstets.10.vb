@@ -5,7 +5,7 @@ Partial Public Class Frm_InTangibleAsstets
     Inherits System.Windows.Forms.Form
 
     Private Sub RefreshButtonState()
-        If SingletonHolder1412.GetComboValue(WebCombo1) = EnumLookup.GetInt(32236) Then
+        If ComboSelectedIndexReader.GetComboValue(WebCombo1) = EnumLookup.GetInt(32236) Then
             Try
                 _reportSet = DataSetFactory.Create()
                 ' VB sizes arrays by upper bound, so the lookup value minus 1 yields exactly that
@@ -104,17 +104,17 @@ Partial Public Class Frm_InTangibleAsstets
                 If _pageIndex = EnumLookup.GetInt(32316) Or _pageIndex = EnumLookup.GetInt(32320) Then
                     ' ExcelObj and AxSpreadsheet1 receive the same value in every branch, so both
                     ' sheets stay in step.
-                    SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                    SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
 
                 Else
-                    SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                    SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
                 End If
             Else
-                SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                SingletonHolder054.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
             End If
 
@@ -214,38 +214,38 @@ Partial Public Class Frm_InTangibleAsstets
         For j = EnumLookup.GetInt(32400) To EnumLookup.GetInt(32416) Step EnumLookup.GetInt(32412)
             ' The key cell is tested on the length of its value, the other cells on the text from
             ' GetText. A row therefore counts as filled by value but is validated by text.
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32404) Then
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32404) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(j)), Missing.Value))
                 End If
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(j)), Missing.Value))
                 End If
                 ' Rows that pass the filled test advance j by an extra lookup amount on top of the
@@ -276,11 +276,11 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub ApplyRowFormat()
         Dim j As Integer
         For j = EnumLookup.GetInt(32424) To EnumLookup.GetInt(32436) Step EnumLookup.GetInt(32432)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32428) Then
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32428) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value))
                 Else
-                    Dim con As Integer = CodeConverter.ToCode(CleanNumericText(StringReplacer.Replace(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value))), ManifestDataHolder.GetString2(44521), "")))
+                    Dim con As Integer = CodeConverter.ToCode(CleanNumericText(StringReplacer.Replace(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value))), ManifestDataHolder.GetString2(44521), "")))
                 End If
             End If
         Next
@@ -295,8 +295,8 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub MarkFilledCells()
         Dim j As Integer
         For j = EnumLookup.GetInt(32444) To EnumLookup.GetInt(32460) Step EnumLookup.GetInt(32456)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32448) Then
-                If Not IsDelimitedNumbers(StringConverter.ToText(SingletonHolder103.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value))))) > EnumLookup.GetInt(32448) Then
+                If Not IsDelimitedNumbers(StringConverter.ToText(RangeValueReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) Then
                     ResetRangeFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(j)), Missing.Value))
                 End If
                 ' This is the same extra advance as in HighlightEmptyCells. Only rows whose key

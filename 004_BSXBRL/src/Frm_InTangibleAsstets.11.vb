@@ -14,23 +14,23 @@ Partial Public Class Frm_InTangibleAsstets
             TimerIntervalHelper.SetInterval(Timer1, ManifestKeyHolder.GetInt(32920))
             ' The stored value is the row count of the used range plus a configured offset.
             ' For a used range of 20 rows it is 20 plus that offset.
-            SessionState.Store(ManifestKeyHolder.GetInt(32924), SingletonHolder3792.GetCount(RowCountProvider.GetRows(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) + ManifestKeyHolder.GetInt(32928))
+            SessionState.Store(ManifestKeyHolder.GetInt(32924), RangeItemCounter.GetCount(RowCountProvider.GetRows(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) + ManifestKeyHolder.GetInt(32928))
             WindowStateSetter.SetState(Me, CType(ManifestKeyHolder.GetInt(32932), FormWindowState))
             VisibilitySetter.SetVisible(ExcelObj, ManifestKeyHolder.GetInt(32936) <> 0)
             _isDirty = ManifestKeyHolder.GetInt(32940) <> 0
             If NumberConverter.Format(AppSettings.ErrorText) = ManifestKeyHolder.GetConstant(32944) Then
-                SharedInstance49.SetEnabled(CheckBox1, ManifestKeyHolder.GetInt(32952) <> 0)
+                CheckBoxStateSetter.SetEnabled(CheckBox1, ManifestKeyHolder.GetInt(32952) <> 0)
             Else
-                SharedInstance49.SetEnabled(CheckBox1, ManifestKeyHolder.GetInt(32956) <> 0)
+                CheckBoxStateSetter.SetEnabled(CheckBox1, ManifestKeyHolder.GetInt(32956) <> 0)
             End If
             ' This assignment replaces the value set above, so this is the value _isDirty
             ' holds after load.
             _isDirty = ManifestKeyHolder.GetInt(32960) <> 0
-            InstanceHolder134.SetProtected(ExcelObj, ManifestKeyHolder.GetInt(32964) <> 0)
+            SheetProtectionSetter.SetProtected(ExcelObj, ManifestKeyHolder.GetInt(32964) <> 0)
             ComponentTagSetter.SetTag(GroupBox1, ManifestDataHolder.GetString2(58699))
             ComponentTagSetter.SetTag(GroupBox2, ManifestDataHolder.GetString2(58699))
             ' The timer state is set last, after its interval and the sheet setup above.
-            SingletonHolder3842.SetEnabled(Timer1, ManifestKeyHolder.GetInt(32968) <> 0)
+            TimerEnabler.SetEnabled(Timer1, ManifestKeyHolder.GetInt(32968) <> 0)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
@@ -60,11 +60,11 @@ Partial Public Class Frm_InTangibleAsstets
         For R As Integer = ManifestKeyHolder.GetInt(32980) To ManifestKeyHolder.GetInt(33012) Step ManifestKeyHolder.GetInt(33008)
             ' Only rows whose label cell text passes this check are summed. A row without a
             ' label adds nothing, even if its amount cell has a value.
-            If CountChecker.Check(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(R)), Missing.Value))))) > ManifestKeyHolder.GetInt(32984) Then
-                Dim lb As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
+            If CountChecker.Check(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(R)), Missing.Value))))) > ManifestKeyHolder.GetInt(32984) Then
+                Dim lb As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
                 ' Empty cell text is replaced by a fixed value before conversion, so a blank
                 ' amount contributes that value instead of being converted from empty text.
-                Dim amount As Double = SingletonHolder0272.ToDouble(ConditionalText.Choose(App.StringComparer.CompareString(lb, "", ManifestKeyHolder.GetInt(32996) <> 0) = ManifestKeyHolder.GetInt(33000), CObj(ManifestKeyHolder.GetInt(33004)), lb))
+                Dim amount As Double = DoubleValueConverter.ToDouble(ConditionalText.Choose(App.StringComparer.CompareString(lb, "", ManifestKeyHolder.GetInt(32996) <> 0) = ManifestKeyHolder.GetInt(33000), CObj(ManifestKeyHolder.GetInt(33004)), lb))
                 Total += amount
             End If
         Next
@@ -99,7 +99,7 @@ Partial Public Class Frm_InTangibleAsstets
         If App.StringComparer.CompareString(KeyConverter.ToKey(sender), ManifestDataHolder.GetString2(58722), ManifestKeyHolder.GetInt(33048) <> 0) = 0 Then
             If CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33052) Then
                 Try
-                    Dim str As String = KeyConverter.ToKey(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value))
+                    Dim str As String = KeyConverter.ToKey(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value))
                     ' A VB array bound is the upper index, so this array has exactly the
                     ' configured number of elements. Only one of them is assigned here.
                     Dim delim As Char() = New Char(ManifestKeyHolder.GetInt(33056) - 1) {}
@@ -107,12 +107,12 @@ Partial Public Class Frm_InTangibleAsstets
                     Dim tmp As String() = StringSplitter2.Split(str, delim)
                     Dim y As Integer
                     For y = ManifestKeyHolder.GetInt(33072) To tmp.Length - ManifestKeyHolder.GetInt(33068) Step ManifestKeyHolder.GetInt(33084)
-                        LabelTextSetter.SetText(Label38, FilterBuilder3.BuildFilter(SingletonHolder270.GetText(Label38), ManifestDataHolder.GetString2(4552), TextConverter.Normalize(tmp(y))))
+                        LabelTextSetter.SetText(Label38, FilterBuilder3.BuildFilter(LabelTextReader.GetText(Label38), ManifestDataHolder.GetString2(4552), TextConverter.Normalize(tmp(y))))
                         ' A separator is appended after each part whose offset index is a
                         ' multiple of the configured divisor, which splits the label text into
                         ' groups.
                         If (y + ManifestKeyHolder.GetInt(33076)) Mod ManifestKeyHolder.GetInt(33080) = 0 Then
-                            LabelTextSetter.SetText(Label38, FilterBuilder.BuildFilter(SingletonHolder270.GetText(Label38), ManifestDataHolder.GetString2(58765)))
+                            LabelTextSetter.SetText(Label38, FilterBuilder.BuildFilter(LabelTextReader.GetText(Label38), ManifestDataHolder.GetString2(58765)))
                         End If
                     Next
                     VisibilitySetter.SetVisible(Label38, ManifestKeyHolder.GetInt(33088) <> 0)
@@ -130,7 +130,7 @@ Partial Public Class Frm_InTangibleAsstets
         ResetGrid(ManifestKeyHolder.GetInt(33092))
         ' The adjustments box appears only when IncludeAdjustmentsCheck is checked and the
         ' active cell matches. And evaluates both sides even when the first is false.
-        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33096) And SharedInstanceType057.IsChecked(IncludeAdjustmentsCheck) Then
+        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33096) And CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
             VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(33100) <> 0)
             LocationSetter.SetLocation(AiGroupBox, New System.Drawing.Point(ManifestKeyHolder.GetInt(33104), ManifestKeyHolder.GetInt(33108)))
             ExcelCleanup.Update(ExcelObj)
@@ -140,7 +140,7 @@ Partial Public Class Frm_InTangibleAsstets
         ' here. For the listed cell positions, the flag is set only when not already set, and
         ' a message and a log entry follow. Anywhere else the flag is set on every call.
         If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33112) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33116) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33120) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33124) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33128) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33132) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33136) Then
-            If Not SingletonHolder265.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If Not EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33140) <> 0)
             End If
             MessageDisplay.Show(ManifestKeyHolder.GetInt(33144))
@@ -163,9 +163,9 @@ Partial Public Class Frm_InTangibleAsstets
             ' The name read before saving is handed back to the control afterwards, so the
             ' save leaves it in the same state. If Save throws, the restore is skipped and the
             ' failure is reported.
-            Dim BookMark As String = SingletonHolder378.GetName(ExcelObj)
+            Dim BookMark As String = ActiveCellAddressReader.GetName(ExcelObj)
             WorkbookSaver.Save(ExcelObj, FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(44455)))
-            SingletonHolder162.Restore(ExcelObj, BookMark)
+            ActiveSheetRangeSelector.Restore(ExcelObj, BookMark)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
@@ -181,7 +181,7 @@ Partial Public Class Frm_InTangibleAsstets
         Try
             ' The sheet flag is changed before any cell is touched, so every clear and rewrite
             ' in the loops runs under that flag value.
-            If SingletonHolder265.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33164) <> 0)
             End If
             For rowIndex As Integer = ManifestKeyHolder.GetInt(33168) To ManifestKeyHolder.GetInt(33720) Step ManifestKeyHolder.GetInt(33716)
@@ -189,7 +189,7 @@ Partial Public Class Frm_InTangibleAsstets
                 ' its own fixed row.
                 If rowIndex <> ManifestKeyHolder.GetInt(33172) Then
                     For colIndex As Integer = ManifestKeyHolder.GetInt(33176) To ManifestKeyHolder.GetInt(33712) Step ManifestKeyHolder.GetInt(33708)
-                        Dim headerRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(ManifestKeyHolder.GetInt(33180)), Missing.Value)
+                        Dim headerRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(ManifestKeyHolder.GetInt(33180)), Missing.Value)
                         Dim headerMember As String = ManifestDataHolder.GetString2(49567)
                         Dim headerArgs As Object() = New Object(ManifestKeyHolder.GetInt(33184) - 1) {}
                         headerArgs(ManifestKeyHolder.GetInt(33188)) = colIndex
@@ -203,10 +203,10 @@ Partial Public Class Frm_InTangibleAsstets
                             ' copyBack reports that, colIndex takes the returned value.
                             ' Changing colIndex inside its own For loop also changes which
                             ' columns the loop visits next.
-                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33208)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33208)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         Dim headerEmpty As Boolean = NullChecker.Matches(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33212) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(33216) <> 0)
-                        Dim textRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                        Dim textRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                         Dim textMember As String = ManifestDataHolder.GetString2(49567)
                         Dim textArgs As Object() = New Object(ManifestKeyHolder.GetInt(33220) - 1) {}
                         textArgs(ManifestKeyHolder.GetInt(33224)) = colIndex
@@ -220,12 +220,12 @@ Partial Public Class Frm_InTangibleAsstets
                         copyBack = textCopyBack
                         Dim textCell As Object = MemberInvoker2.InvokeSheetMember(textRow, Nothing, textMember, textArgs, Nothing, Nothing, textCopyBack)
                         If copyBack(ManifestKeyHolder.GetInt(33240)) Then
-                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33244)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33244)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ' Cells with empty text are left as they are, so blank cells keep
                         ' their current format.
                         If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(textCell, Nothing, ManifestDataHolder.GetString2(58785), New Object(ManifestKeyHolder.GetInt(33248) - 1) {}, Nothing, Nothing, Nothing))), "", ManifestKeyHolder.GetInt(33252) <> 0) <> 0 Then
-                            Dim checkRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                            Dim checkRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                             Dim checkMember As String = ManifestDataHolder.GetString2(49567)
                             Dim checkArgs As Object() = New Object(ManifestKeyHolder.GetInt(33256) - 1) {}
                             checkArgs(ManifestKeyHolder.GetInt(33260)) = colIndex
@@ -235,13 +235,13 @@ Partial Public Class Frm_InTangibleAsstets
                             copyBack = checkCopyBack
                             Dim checkCell As Object = MemberInvoker2.InvokeSheetMember(checkRow, Nothing, checkMember, checkArgs, Nothing, Nothing, checkCopyBack)
                             If copyBack(ManifestKeyHolder.GetInt(33276)) Then
-                                colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33280)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33280)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             ' A cell whose text equals this marker string is emptied instead
                             ' of reformatted. The same marker makes CleanNumericText return
                             ' fixed numeric text.
                             If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(checkCell, Nothing, ManifestDataHolder.GetString2(58785), New Object(ManifestKeyHolder.GetInt(33284) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(33288) <> 0) = 0 Then
-                                Dim clearRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                Dim clearRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                 Dim clearRowMember As String = ManifestDataHolder.GetString2(49567)
                                 Dim clearRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33292) - 1) {}
                                 clearRowArgs(ManifestKeyHolder.GetInt(33296)) = colIndex
@@ -251,7 +251,7 @@ Partial Public Class Frm_InTangibleAsstets
                                 copyBack = clearCopyBack
                                 Dim clearCell As Object = MemberInvoker2.InvokeSheetMember(clearRow, Nothing, clearRowMember, clearRowArgs, Nothing, Nothing, clearCopyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(33312)) Then
-                                    colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33316)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33316)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 Dim clearMember As String = ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(ManifestKeyHolder.GetInt(33320) - 1) {}
@@ -265,7 +265,7 @@ Partial Public Class Frm_InTangibleAsstets
                                 ' branches differ in nothing else.
                                 If App.StringComparer.CompareString(AppSettings.DefaultDateFormat, ManifestDataHolder.GetString2(42025), ManifestKeyHolder.GetInt(33336) <> 0) = 0 Then
                                     If _pageIndex = ManifestKeyHolder.GetInt(33340) Or _pageIndex = ManifestKeyHolder.GetInt(33344) Then
-                                        Dim fmtRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim fmtRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim fmtRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim fmtRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33348) - 1) {}
                                         fmtRowArgs(ManifestKeyHolder.GetInt(33352)) = colIndex
@@ -275,7 +275,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         copyBack = fmtCopyBack
                                         Dim fmtCell As Object = MemberInvoker2.InvokeSheetMember(fmtRow, Nothing, fmtRowMember, fmtRowArgs, Nothing, Nothing, fmtCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33368)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33372)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33372)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         ' The number format is set before the value is read
                                         ' and written back. The rewritten text is produced
@@ -285,7 +285,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33376) - 1) {}
                                         formatArgs(ManifestKeyHolder.GetInt(33380)) = ManifestDataHolder.GetString2(58269)
                                         ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33384) <> 0, ManifestKeyHolder.GetInt(33388) <> 0)
-                                        Dim valueRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33392) - 1) {}
                                         valueRowArgs(ManifestKeyHolder.GetInt(33396)) = colIndex
@@ -295,13 +295,13 @@ Partial Public Class Frm_InTangibleAsstets
                                         copyBack = valueCopyBack
                                         Dim valueCell As Object = MemberInvoker2.InvokeSheetMember(valueRow, Nothing, valueRowMember, valueRowArgs, Nothing, Nothing, valueCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33412)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33416)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33416)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         Dim setMember As String = ManifestDataHolder.GetString2(33016)
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(33420) - 1) {}
                                         Dim setTarget As Object() = setArgs
                                         Dim setIndex As Integer = ManifestKeyHolder.GetInt(33424)
-                                        Dim sourceRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim sourceRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim sourceRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim sourceRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33428) - 1) {}
                                         sourceRowArgs(ManifestKeyHolder.GetInt(33432)) = colIndex
@@ -315,13 +315,13 @@ Partial Public Class Frm_InTangibleAsstets
                                         ' to one cell.
                                         Dim sourceCell As Object = MemberInvoker2.InvokeSheetMember(sourceRow, Nothing, sourceRowMember, sourceRowArgs, Nothing, Nothing, sourceCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33448)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33452)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33452)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33456) - 1) {}, Nothing, Nothing, Nothing)))
                                         setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58269))
                                         ComMethodInvoker.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33460) <> 0, ManifestKeyHolder.GetInt(33464) <> 0)
                                     Else
-                                        Dim fmtRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim fmtRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim fmtRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim fmtRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33468) - 1) {}
                                         fmtRowArgs(ManifestKeyHolder.GetInt(33472)) = colIndex
@@ -331,13 +331,13 @@ Partial Public Class Frm_InTangibleAsstets
                                         copyBack = fmtCopyBack
                                         Dim fmtCell As Object = MemberInvoker2.InvokeSheetMember(fmtRow, Nothing, fmtRowMember, fmtRowArgs, Nothing, Nothing, fmtCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33488)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33492)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33492)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         Dim formatMember As String = ManifestDataHolder.GetString2(58794)
                                         Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33496) - 1) {}
                                         formatArgs(ManifestKeyHolder.GetInt(33500)) = ManifestDataHolder.GetString2(58274)
                                         ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33504) <> 0, ManifestKeyHolder.GetInt(33508) <> 0)
-                                        Dim valueRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33512) - 1) {}
                                         valueRowArgs(ManifestKeyHolder.GetInt(33516)) = colIndex
@@ -347,13 +347,13 @@ Partial Public Class Frm_InTangibleAsstets
                                         copyBack = valueCopyBack
                                         Dim valueCell As Object = MemberInvoker2.InvokeSheetMember(valueRow, Nothing, valueRowMember, valueRowArgs, Nothing, Nothing, valueCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33532)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33536)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33536)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         Dim setMember As String = ManifestDataHolder.GetString2(33016)
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(33540) - 1) {}
                                         Dim setTarget As Object() = setArgs
                                         Dim setIndex As Integer = ManifestKeyHolder.GetInt(33544)
-                                        Dim sourceRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                        Dim sourceRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim sourceRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim sourceRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33548) - 1) {}
                                         sourceRowArgs(ManifestKeyHolder.GetInt(33552)) = colIndex
@@ -363,14 +363,14 @@ Partial Public Class Frm_InTangibleAsstets
                                         copyBack = sourceCopyBack
                                         Dim sourceCell As Object = MemberInvoker2.InvokeSheetMember(sourceRow, Nothing, sourceRowMember, sourceRowArgs, Nothing, Nothing, sourceCopyBack)
                                         If copyBack(ManifestKeyHolder.GetInt(33568)) Then
-                                            colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33572)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                            colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33572)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                         End If
                                         amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33576) - 1) {}, Nothing, Nothing, Nothing)))
                                         setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58274))
                                         ComMethodInvoker.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33580) <> 0, ManifestKeyHolder.GetInt(33584) <> 0)
                                     End If
                                 Else
-                                    Dim fmtRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                    Dim fmtRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                     Dim fmtRowMember As String = ManifestDataHolder.GetString2(49567)
                                     Dim fmtRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33588) - 1) {}
                                     fmtRowArgs(ManifestKeyHolder.GetInt(33592)) = colIndex
@@ -380,13 +380,13 @@ Partial Public Class Frm_InTangibleAsstets
                                     copyBack = fmtCopyBack
                                     Dim fmtCell As Object = MemberInvoker2.InvokeSheetMember(fmtRow, Nothing, fmtRowMember, fmtRowArgs, Nothing, Nothing, fmtCopyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(33608)) Then
-                                        colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33612)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33612)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim formatMember As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33616) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(33620)) = ManifestDataHolder.GetString2(58274)
                                     ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33624) <> 0, ManifestKeyHolder.GetInt(33628) <> 0)
-                                    Dim valueRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                    Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                     Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                     Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33632) - 1) {}
                                     valueRowArgs(ManifestKeyHolder.GetInt(33636)) = colIndex
@@ -396,13 +396,13 @@ Partial Public Class Frm_InTangibleAsstets
                                     copyBack = valueCopyBack
                                     Dim valueCell As Object = MemberInvoker2.InvokeSheetMember(valueRow, Nothing, valueRowMember, valueRowArgs, Nothing, Nothing, valueCopyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(33652)) Then
-                                        colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33656)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33656)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim setMember As String = ManifestDataHolder.GetString2(33016)
                                     Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(33660) - 1) {}
                                     Dim setTarget As Object() = setArgs
                                     Dim setIndex As Integer = ManifestKeyHolder.GetInt(33664)
-                                    Dim sourceRow As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
+                                    Dim sourceRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                     Dim sourceRowMember As String = ManifestDataHolder.GetString2(49567)
                                     Dim sourceRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33668) - 1) {}
                                     sourceRowArgs(ManifestKeyHolder.GetInt(33672)) = colIndex
@@ -412,7 +412,7 @@ Partial Public Class Frm_InTangibleAsstets
                                     copyBack = sourceCopyBack
                                     Dim sourceCell As Object = MemberInvoker2.InvokeSheetMember(sourceRow, Nothing, sourceRowMember, sourceRowArgs, Nothing, Nothing, sourceCopyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(33688)) Then
-                                        colIndex = CInt(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(33692)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33692)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33696) - 1) {}, Nothing, Nothing, Nothing)))
                                     setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58274))
@@ -432,12 +432,12 @@ Partial Public Class Frm_InTangibleAsstets
         ' Only this one command triggers the clearing and recalculation steps. Every other
         ' command passes through unchanged.
         If NullChecker.Matches(e.command, ManifestKeyHolder.GetInt(33724), ManifestKeyHolder.GetInt(33728) <> 0) Then
-            If Not SharedInstanceType057.IsChecked(IncludeAdjustmentsCheck) Then
+            If Not CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
                 ' This clearing runs only when adjustments are excluded. It stops at the first
                 ' row whose label cell is empty after cleaning, so rows below a gap keep their
                 ' values.
                 For i As Integer = ManifestKeyHolder.GetInt(33732) To ManifestKeyHolder.GetInt(33744) Step ManifestKeyHolder.GetInt(33740)
-                    If App.StringComparer.CompareString(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(i)), Missing.Value), Missing.Value)))), "", ManifestKeyHolder.GetInt(33736) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(i)), Missing.Value), Missing.Value)))), "", ManifestKeyHolder.GetInt(33736) <> 0) = 0 Then
                         Exit For
                     End If
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44554), IndexFormatter.ToText(i)), Missing.Value), Missing.Value, "")
@@ -466,14 +466,14 @@ Partial Public Class Frm_InTangibleAsstets
                 ' Both page-index branches perform the same parse and write-back.
                 If _pageIndex = ManifestKeyHolder.GetInt(33760) Or _pageIndex = ManifestKeyHolder.GetInt(33764) Then
                     Dim finalValue As OWC11.ByRef = e.finalValue
-                    amount = ParseCellAmount(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseCellAmount(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                     ByRefSetter.SetValue(finalValue, DoubleBoxer.Box(amount))
                 Else
                     Dim finalValue As OWC11.ByRef = e.finalValue
-                    amount = ParseCellAmount(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseCellAmount(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                     ByRefSetter.SetValue(finalValue, DoubleBoxer.Box(amount))
                 End If
-                SharedInstanceType062.Calculate(ExcelObj)
+                SpreadsheetRefresher.Calculate(ExcelObj)
                 ResetGrid(ManifestKeyHolder.GetInt(33768))
             End If
             If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33772) And If(CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33776), 1, 0) = ManifestKeyHolder.GetInt(33780) Then
@@ -486,7 +486,7 @@ Partial Public Class Frm_InTangibleAsstets
                 Dim relativeTo As Object = Missing.Value
                 ' C is parsed from the text after the marker in the address. It is then used
                 ' as the row number for the label-column lookup below.
-                Dim CellAddress As String = SingletonHolder216.GetAddress(activeRange, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
+                Dim CellAddress As String = RangeAddressReader.GetAddress(activeRange, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
                 Dim currentRange As OWC11.Range = ActiveRangeGetter.GetActiveRange(ExcelObj)
                 relativeTo = Missing.Value
                 external = Missing.Value
@@ -495,12 +495,12 @@ Partial Public Class Frm_InTangibleAsstets
                 Dim currentStyle As Integer = ManifestKeyHolder.GetInt(33788)
                 columnAbsolute = Missing.Value
                 rowAbsolute = Missing.Value
-                Dim CollAddress As String = StringSlicer.Substring(SingletonHolder216.GetAddress(currentRange, relativeTo, external, CType(currentStyle, OWC11.XlReferenceStyle), columnAbsolute, rowAbsolute), ManifestKeyHolder.GetInt(33792))
+                Dim CollAddress As String = StringSlicer.Substring(RangeAddressReader.GetAddress(currentRange, relativeTo, external, CType(currentStyle, OWC11.XlReferenceStyle), columnAbsolute, rowAbsolute), ManifestKeyHolder.GetInt(33792))
                 C = CodeConverter.ToInteger(StringSlicer.Substring(CollAddress, CharIndexFinder.IndexOf(CollAddress, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(33796)))
                 ' For the matching report title, the entered value is discarded unless one of
                 ' the two comparisons on the label cell in row C gives its configured result.
                 If App.StringComparer.CompareString(TextNormalizer.Normalize(_reportTitle), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(42126)), ManifestKeyHolder.GetInt(33800) <> 0) = 0 Then
-                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(C)), Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44563)), ManifestKeyHolder.GetInt(33804) <> 0) = ManifestKeyHolder.GetInt(33808) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(C)), Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44668)), ManifestKeyHolder.GetInt(33812) <> 0) = ManifestKeyHolder.GetInt(33816)) Then
+                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(C)), Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44563)), ManifestKeyHolder.GetInt(33804) <> 0) = ManifestKeyHolder.GetInt(33808) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(C)), Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44668)), ManifestKeyHolder.GetInt(33812) <> 0) = ManifestKeyHolder.GetInt(33816)) Then
                         ByRefSetter.SetValue(e.finalValue, "")
                     End If
                 End If

@@ -24,19 +24,19 @@ Partial Public Class Frm_InTangibleAsstets
             ' Walks the key column (43469) row by row. Only rows whose normalized text is
             ' non-empty start a level check.
             For SN = ManifestKeyHolder.GetInt(29276) To ManifestKeyHolder.GetInt(29480) Step ManifestKeyHolder.GetInt(29476)
-                If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))) > ManifestKeyHolder.GetInt(29280) Then
+                If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))) > ManifestKeyHolder.GetInt(29280) Then
 
-                    Dim ValueLevel1 As String = SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
+                    Dim ValueLevel1 As String = SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
                     ' LoadAssetList turns this cell's text into the list FFLA. The item at the
                     ' fixed index becomes Lvl1Col, the key used for every table lookup in this
                     ' group.
-                    Dim FFLA As ArrayList = LoadAssetList(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
-                    Dim Lvl1Col As Integer = CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(FFLA, ManifestKeyHolder.GetInt(29284))))))
+                    Dim FFLA As ArrayList = LoadAssetList(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(SN)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
+                    Dim Lvl1Col As Integer = CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(FFLA, ManifestKeyHolder.GetInt(29284))))))
                     ' Scans rows below SN up to a fixed end row. The scan does not stop at the
                     ' next group row, so rows that begin later groups are also compared
                     ' against this group's Lvl1Col.
                     For M As Integer = SN + ManifestKeyHolder.GetInt(29288) To ManifestKeyHolder.GetInt(29472) Step ManifestKeyHolder.GetInt(29468)
-                        If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))) > ManifestKeyHolder.GetInt(29292) Then
+                        If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))) > ManifestKeyHolder.GetInt(29292) Then
 
                             ' Selects every table row whose 49043 column equals Lvl1Col. The
                             ' trailing & "" forces a string filter. When nothing matches, the
@@ -46,24 +46,24 @@ Partial Public Class Frm_InTangibleAsstets
                                 Dim Dr As DataRow = matchRows(rowPos)
                                 ' The cell text at row M is parsed the same way as the group
                                 ' row, giving LvlAry for this row.
-                                Dim LvlAry As ArrayList = LoadAssetList(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
+                                Dim LvlAry As ArrayList = LoadAssetList(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
                                 ' Looks up the table row keyed by the LvlAry item and reads
                                 ' its 49073 field. The result of Select is indexed directly,
                                 ' so if no row matches, indexing throws, and the Catch ends
                                 ' validation with False.
-                                Dim Lvl2Col As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29300)))))) & "")(ManifestKeyHolder.GetInt(29304)), ManifestDataHolder.GetString2(49073)))))))
+                                Dim Lvl2Col As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29300)))))) & "")(ManifestKeyHolder.GetInt(29304)), ManifestDataHolder.GetString2(49073)))))))
                                 ' Display label for the Lvl1Col row: two of its fields joined
                                 ' with the separator string. It is used only inside the
                                 ' message text.
                                 Dim ValueLevel25 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(Lvl1Col)) & "")(ManifestKeyHolder.GetInt(29308)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(Lvl1Col)) & "")(ManifestKeyHolder.GetInt(29312)), ManifestDataHolder.GetString2(45859)))))
                                 ' Display label for the row keyed by the LvlAry item, built
                                 ' the same way as ValueLevel25.
-                                Dim ValueLevel23 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29316)))))) & "")(ManifestKeyHolder.GetInt(29320)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29324)))))) & "")(ManifestKeyHolder.GetInt(29328)), ManifestDataHolder.GetString2(45859)))))
+                                Dim ValueLevel23 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29316)))))) & "")(ManifestKeyHolder.GetInt(29320)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29324)))))) & "")(ManifestKeyHolder.GetInt(29328)), ManifestDataHolder.GetString2(45859)))))
                                 ' Reports a wrong-level category when either row M's own entry
                                 ' or its looked-up Lvl2Col equals field 49090 of a row under
                                 ' Lvl1Col. Or does not short-circuit, so both sides are always
                                 ' evaluated, and both lookups above must succeed.
-                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29332)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49090))))) Or Lvl2Col = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49090))))) Then
+                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29332)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49090))))) Or Lvl2Col = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49090))))) Then
                                     ' The message is built in a fixed order: text,
                                     ' ValueLevel23, text, ValueLevel25, closing text. The
                                     ' parts are then joined without a separator.
@@ -87,13 +87,13 @@ Partial Public Class Frm_InTangibleAsstets
                                 Dim Dr As DataRow = detailRows(detailPos)
                                 ' Row M is parsed again here, because this loop has its own
                                 ' LvlAry scope.
-                                Dim LvlAry As ArrayList = LoadAssetList(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
+                                Dim LvlAry As ArrayList = LoadAssetList(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(M)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
                                 ' Same lookup as Lvl2Col above. A missing table row throws and
                                 ' ends validation through the Catch.
-                                Dim Lvl2Col As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29368)))))) & "")(ManifestKeyHolder.GetInt(29372)), ManifestDataHolder.GetString2(49073)))))))
+                                Dim Lvl2Col As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29368)))))) & "")(ManifestKeyHolder.GetInt(29372)), ManifestDataHolder.GetString2(49073)))))))
                                 Dim ValueLevel25 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(Lvl1Col)) & "")(ManifestKeyHolder.GetInt(29376)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(Lvl1Col)) & "")(ManifestKeyHolder.GetInt(29380)), ManifestDataHolder.GetString2(45859)))))
-                                Dim ValueLevel23 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29384)))))) & "")(ManifestKeyHolder.GetInt(29388)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(FFLA, ManifestKeyHolder.GetInt(29392)))))) & "")(ManifestKeyHolder.GetInt(29396)), ManifestDataHolder.GetString2(45859)))))
-                                Dim ValueLevel12 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29400)))))) & "")(ManifestKeyHolder.GetInt(29404)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29408)))))) & "")(ManifestKeyHolder.GetInt(29412)), ManifestDataHolder.GetString2(45859)))))
+                                Dim ValueLevel23 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29384)))))) & "")(ManifestKeyHolder.GetInt(29388)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(FFLA, ManifestKeyHolder.GetInt(29392)))))) & "")(ManifestKeyHolder.GetInt(29396)), ManifestDataHolder.GetString2(45859)))))
+                                Dim ValueLevel12 As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29400)))))) & "")(ManifestKeyHolder.GetInt(29404)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29408)))))) & "")(ManifestKeyHolder.GetInt(29412)), ManifestDataHolder.GetString2(45859)))))
                                 '=====Dont Remove Logic======'
                                 If Lvl2Col <> 0 Then
                                     ' A non-zero Lvl2Col replaces the label with the one for
@@ -104,7 +104,7 @@ Partial Public Class Frm_InTangibleAsstets
                                 End If
                                 ' Reports when row M's entry equals field 49073 of a row under
                                 ' Lvl1Col. Field 49073 is the same field Lvl2Col is read from.
-                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(LvlAry, ManifestKeyHolder.GetInt(29424)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49073))))) Then
+                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(LvlAry, ManifestKeyHolder.GetInt(29424)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Dr, ManifestDataHolder.GetString2(49073))))) Then
                                     ' Same five-part message layout as above, but with
                                     ' different fixed texts around the two labels.
                                     Dim messageParts As String() = New String(ManifestKeyHolder.GetInt(29428) - 1) {}
@@ -142,9 +142,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29496)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29500) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29504)) = ManifestKeyHolder.GetInt(29508) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29488), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29488), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29512)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29516))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29516))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' A cell counts as holding a value when member 33016 returns anything other
                 ' than Nothing. An empty string therefore still counts as a value here.
@@ -154,9 +154,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29532)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29536) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29540)) = ManifestKeyHolder.GetInt(29544) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29524), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29524), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29548)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29552))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29552))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' Or does not short-circuit, so all four cells are read even after one has a
                 ' value.
@@ -166,9 +166,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29568)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29572) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29576)) = ManifestKeyHolder.GetInt(29580) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29560), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29560), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29584)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29588))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29588))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 hasValue = hasValue Or MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(29592) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing
 
@@ -176,9 +176,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29604)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29608) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29612)) = ManifestKeyHolder.GetInt(29616) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29596), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29596), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29620)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29624))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29624))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' The fourth cell is folded directly into the condition instead of into
                 ' hasValue. The row passes if any of the four cells is non-Nothing.
@@ -188,9 +188,9 @@ Partial Public Class Frm_InTangibleAsstets
                     lateArgs(ManifestKeyHolder.GetInt(29640)) = I
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(29644) - 1) {}
                     copyBack(ManifestKeyHolder.GetInt(29648)) = ManifestKeyHolder.GetInt(29652) <> 0
-                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29632), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29632), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                     If copyBack(ManifestKeyHolder.GetInt(29656)) Then
-                        I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29660))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29660))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' In this scan only a value of Nothing marks the name cell as missing. An
                     ' empty string passes.
@@ -205,9 +205,9 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(29680)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(29684) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(29688)) = ManifestKeyHolder.GetInt(29692) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29672), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29672), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(29696)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29700))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29700))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
@@ -215,13 +215,13 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(29712)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(29716) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(29720)) = ManifestKeyHolder.GetInt(29724) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29704), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29704), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(29728)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29732))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29732))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ' Activating the cell is the last step before returning. The remaining
                         ' scans, all colouring and the errorCount warning are skipped.
-                        SingletonHolder2602.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        RangeFormatter.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         Return ManifestKeyHolder.GetInt(29736) <> 0
                     End If
                 End If
@@ -234,9 +234,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29760)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29764) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29768)) = ManifestKeyHolder.GetInt(29772) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29752), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29752), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29776)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29780))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29780))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(29784) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing Then
                     'find Eng Com Leve5 Name
@@ -244,9 +244,9 @@ Partial Public Class Frm_InTangibleAsstets
                     lateArgs(ManifestKeyHolder.GetInt(29796)) = I
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(29800) - 1) {}
                     copyBack(ManifestKeyHolder.GetInt(29804)) = ManifestKeyHolder.GetInt(29808) <> 0
-                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29788), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29788), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                     If copyBack(ManifestKeyHolder.GetInt(29812)) Then
-                        I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29816))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29816))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     'find Eng Com Leve5 Value
                     If CountChecker.GetLength(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(29820) - 1) {}, Nothing, Nothing, Nothing)))))) = 0 Then
@@ -261,9 +261,9 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(29836)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(29840) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(29844)) = ManifestKeyHolder.GetInt(29848) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29828), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29828), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(29852)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29856))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29856))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
@@ -271,11 +271,11 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(29868)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(29872) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(29876)) = ManifestKeyHolder.GetInt(29880) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29860), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29860), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(29884)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29888))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29888))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        SingletonHolder2602.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        RangeFormatter.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         ' Returns at the first missing name. The third scan and all colouring
                         ' are skipped.
                         Return ManifestKeyHolder.GetInt(29892) <> 0
@@ -290,9 +290,9 @@ Partial Public Class Frm_InTangibleAsstets
                 lateArgs(ManifestKeyHolder.GetInt(29916)) = I
                 copyBack = New Boolean(ManifestKeyHolder.GetInt(29920) - 1) {}
                 copyBack(ManifestKeyHolder.GetInt(29924)) = ManifestKeyHolder.GetInt(29928) <> 0
-                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29908), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29908), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                 If copyBack(ManifestKeyHolder.GetInt(29932)) Then
-                    I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29936))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29936))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(29940) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing Then
                     'find Eng Com Leve5 Name
@@ -300,9 +300,9 @@ Partial Public Class Frm_InTangibleAsstets
                     lateArgs(ManifestKeyHolder.GetInt(29952)) = I
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(29956) - 1) {}
                     copyBack(ManifestKeyHolder.GetInt(29960)) = ManifestKeyHolder.GetInt(29964) <> 0
-                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29944), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29944), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                     If copyBack(ManifestKeyHolder.GetInt(29968)) Then
-                        I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29972))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29972))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     'find Eng Com Leve5 Value
                     If CountChecker.GetLength(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(29976) - 1) {}, Nothing, Nothing, Nothing)))))) = 0 Then
@@ -312,9 +312,9 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(29992)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(29996) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(30000)) = ManifestKeyHolder.GetInt(30004) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29984), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(29984), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(30008)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30012))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30012))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
@@ -322,11 +322,11 @@ Partial Public Class Frm_InTangibleAsstets
                         lateArgs(ManifestKeyHolder.GetInt(30024)) = I
                         copyBack = New Boolean(ManifestKeyHolder.GetInt(30028) - 1) {}
                         copyBack(ManifestKeyHolder.GetInt(30032)) = ManifestKeyHolder.GetInt(30036) <> 0
-                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(30016), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                        cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(30016), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(30040)) Then
-                            I = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30044))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30044))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        SingletonHolder2602.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        RangeFormatter.ActivateRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         ' Returns at the first missing name. Colouring and the final warning
                         ' are skipped.
                         Return ManifestKeyHolder.GetInt(30048) <> 0
@@ -343,9 +343,9 @@ Partial Public Class Frm_InTangibleAsstets
                     lateArgs(ManifestKeyHolder.GetInt(30072)) = row
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30076) - 1) {}
                     copyBack(ManifestKeyHolder.GetInt(30080)) = ManifestKeyHolder.GetInt(30084) <> 0
-                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                     If copyBack(ManifestKeyHolder.GetInt(30088)) Then
-                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30092))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30092))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' Cells whose value is Nothing are skipped entirely, so they keep whatever
                     ' font colour they already had.
@@ -364,9 +364,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30128)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30132) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30136)) = ManifestKeyHolder.GetInt(30140) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30144)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30148))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30148))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ManifestDataHolder.GetString2(43797)
@@ -375,9 +375,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30156)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30160) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30164)) = ManifestKeyHolder.GetInt(30168) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30172)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30176))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30176))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' A value that fails IsFirstAccount gets the error colour and
                                 ' is counted.
@@ -387,9 +387,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30188)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30192) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30196)) = ManifestKeyHolder.GetInt(30200) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30204)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30208))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30208))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30212)
@@ -406,9 +406,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30240)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30244) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30248)) = ManifestKeyHolder.GetInt(30252) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30256)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30260))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30260))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' A value that fails IsOtherAccount gets the error colour and
                                 ' is counted.
@@ -418,9 +418,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30272)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30276) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30280)) = ManifestKeyHolder.GetInt(30284) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30288)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30292))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30292))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30296)
@@ -435,9 +435,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30308)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30312) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30316)) = ManifestKeyHolder.GetInt(30320) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30324)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30328))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30328))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(30332), ManifestKeyHolder.GetInt(30336), ManifestKeyHolder.GetInt(30340))
@@ -446,9 +446,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30348)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30352) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30356)) = ManifestKeyHolder.GetInt(30360) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30364)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30368))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30368))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' A value that fails IsFirstAccount gets the error colour and
                                 ' is counted.
@@ -458,9 +458,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30380)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30384) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30388)) = ManifestKeyHolder.GetInt(30392) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30396)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30400))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30400))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30404)
@@ -479,9 +479,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30428)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30432) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30436)) = ManifestKeyHolder.GetInt(30440) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30444)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30448))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30448))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ManifestDataHolder.GetString2(43797)
@@ -490,9 +490,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30456)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30460) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30464)) = ManifestKeyHolder.GetInt(30468) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30472)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30476))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30476))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' A value that fails IsFirstAccount gets the error colour and
                                 ' is counted.
@@ -502,9 +502,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30488)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30492) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30496)) = ManifestKeyHolder.GetInt(30500) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30504)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30508))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30508))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30512)
@@ -518,9 +518,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30540)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30544) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30548)) = ManifestKeyHolder.GetInt(30552) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30556)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30560))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30560))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If Not IsOtherAccount(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(30564) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                     targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
@@ -528,9 +528,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30572)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30576) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30580)) = ManifestKeyHolder.GetInt(30584) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30588)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30592))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30592))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30596)
@@ -545,9 +545,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30608)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30612) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30616)) = ManifestKeyHolder.GetInt(30620) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30624)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30628))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30628))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(30632), ManifestKeyHolder.GetInt(30636), ManifestKeyHolder.GetInt(30640))
@@ -556,9 +556,9 @@ Partial Public Class Frm_InTangibleAsstets
                                 lateArgs(ManifestKeyHolder.GetInt(30648)) = row
                                 copyBack = New Boolean(ManifestKeyHolder.GetInt(30652) - 1) {}
                                 copyBack(ManifestKeyHolder.GetInt(30656)) = ManifestKeyHolder.GetInt(30660) <> 0
-                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(30664)) Then
-                                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30668))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30668))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' A value that fails IsFirstAccount gets the error colour and
                                 ' is counted.
@@ -568,9 +568,9 @@ Partial Public Class Frm_InTangibleAsstets
                                     lateArgs(ManifestKeyHolder.GetInt(30680)) = row
                                     copyBack = New Boolean(ManifestKeyHolder.GetInt(30684) - 1) {}
                                     copyBack(ManifestKeyHolder.GetInt(30688)) = ManifestKeyHolder.GetInt(30692) <> 0
-                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
+                                    cell = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), Nothing, ManifestDataHolder.GetString2(49567), lateArgs, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(30696)) Then
-                                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30700))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30700))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                     fontValue = ManifestKeyHolder.GetInt(30704)
@@ -586,14 +586,14 @@ Partial Public Class Frm_InTangibleAsstets
 
             ' The adjustments sheet is checked only when this box is ticked. Otherwise its
             ' cells keep their colours and add nothing to errorCount.
-            If SharedInstanceType057.IsChecked(IncludeAdjustmentsCheck) Then
+            If CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
                 ' Walks the adjustments sheet (Excel_AI) column by column over a fixed range.
                 For col = ManifestKeyHolder.GetInt(30728) To ManifestKeyHolder.GetInt(30800) Step ManifestKeyHolder.GetInt(30796)
                     For row = ManifestKeyHolder.GetInt(30732) To ManifestKeyHolder.GetInt(30792) Step ManifestKeyHolder.GetInt(30788)
                         ' A key-column cell equal to the empty string ends the row loop for
                         ' the current column only. Rows below the first blank key cell are
                         ' never checked in any column.
-                        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(30736) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(30736) <> 0) = 0 Then
                             Exit For
                         End If
 
@@ -602,7 +602,7 @@ Partial Public Class Frm_InTangibleAsstets
                         If _pageIndex = ManifestKeyHolder.GetInt(30740) Or _pageIndex = ManifestKeyHolder.GetInt(30744) Then
                             ' The cell address is built from col converted to a column letter
                             ' plus the row number.
-                            If Not IsFirstAccount(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) Then
+                            If Not IsFirstAccount(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) Then
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ManifestKeyHolder.GetInt(30748)
                                 FontApplier.ApplyColor(targetFont, fontValue)
@@ -619,7 +619,7 @@ Partial Public Class Frm_InTangibleAsstets
                         Else
                             ' Same IsFirstAccount rule and colouring as the other page branch,
                             ' with its own constants.
-                            If Not IsFirstAccount(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) Then
+                            If Not IsFirstAccount(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) Then
                                 targetFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 fontValue = ManifestKeyHolder.GetInt(30768)
                                 FontApplier.ApplyColor(targetFont, fontValue)

@@ -30,14 +30,14 @@ Partial Public Class Frm_MultiVoucher
             Dim key As String = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sender, Nothing, GetString2(25774), New Object(GetInt(530264) - 1) {}, Nothing, Nothing, Nothing))
             Dim tb As Microsoft.Web.WebUtil.WebTextBox = sender
             Dim index = CInt(IntegerConverter.Round(NumberConverter.Format(StringReplacer2.Slice(key, CountChecker.Length(key) - GetInt(530268), GetInt(530272)))))
-            _focusedControlName = SharedInstance69.GetName(SingletonHolder2972.Resolve(Me, CType(sender, Control), GetInt(530276) <> 0))
+            _focusedControlName = ControlNameReader.GetName(NextControlFinder.Resolve(Me, CType(sender, Control), GetInt(530276) <> 0))
             If CompareString(_focusedControlName, GetString2(598952), GetInt(530280) <> 0) = GetInt(530284) Or CompareString(_focusedControlName, GetString2(598933), GetInt(530288) <> 0) = GetInt(530292) Then
 
                 ' Branches are tested in order and only the first match runs. Each needs the
                 ' focused control name, an openfile value and the flag read from tb. lst_Ledger1
                 ' and lst_Ledger2 are each reached from more than one branch, at different
                 ' positions.
-                If CompareString(_focusedControlName, GetString2(598952), GetInt(530296) <> 0) = GetInt(530300) And (openfile = GetInt(530304) Or openfile = GetInt(530308)) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530312) Then
+                If CompareString(_focusedControlName, GetString2(598952), GetInt(530296) <> 0) = GetInt(530300) And (openfile = GetInt(530304) Or openfile = GetInt(530308)) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530312) Then
                     LocationSetter.SetLocation(lst_Ledger1, New Point(GetInt(530316), GetInt(530320)))
                     VisibilitySetter.SetVisible(lst_Ledger1, GetInt(530324) <> 0)
                     ControlRefresher2.Refresh(lst_Ledger1)
@@ -46,7 +46,7 @@ Partial Public Class Frm_MultiVoucher
                     ' LoadVoucherEditor, so changing the list a branch binds changes which editor
                     ' runs on a key press.
                     tb.ListView = lst_Ledger1
-                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530328) <> 0) = GetInt(530332) And openfile = GetInt(530336) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530340) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530328) <> 0) = GetInt(530332) And openfile = GetInt(530336) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530340) Then
 
                     LocationSetter.SetLocation(lst_Ledger3, New Point(GetInt(530344), GetInt(530348)))
                     VisibilitySetter.SetVisible(lst_Ledger3, GetInt(530352) <> 0)
@@ -54,13 +54,13 @@ Partial Public Class Frm_MultiVoucher
                     tb.ListView = lst_Ledger3
 
 
-                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530356) <> 0) = GetInt(530360) And openfile = GetInt(530364) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530368) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530356) <> 0) = GetInt(530360) And openfile = GetInt(530364) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530368) Then
 
                     LocationSetter.SetLocation(lst_Ledger2, New Point(GetInt(530372), GetInt(530376)))
                     VisibilitySetter.SetVisible(lst_Ledger2, GetInt(530380) <> 0)
                     ControlRefresher2.Refresh(lst_Ledger2)
                     tb.ListView = lst_Ledger2
-                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530384) <> 0) = GetInt(530388) And openfile = GetInt(530392) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530396) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530384) <> 0) = GetInt(530388) And openfile = GetInt(530392) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530396) Then
 
 
                     LocationSetter.SetLocation(lst_Ledger4, New Point(GetInt(530400), GetInt(530404)))
@@ -68,13 +68,13 @@ Partial Public Class Frm_MultiVoucher
                     ControlRefresher2.Refresh(lst_Ledger4)
                     tb.ListView = lst_Ledger4
 
-                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530412) <> 0) = GetInt(530416) And openfile = GetInt(530420) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530424) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530412) <> 0) = GetInt(530416) And openfile = GetInt(530420) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530424) Then
 
                     LocationSetter.SetLocation(lst_Ledger5, New Point(GetInt(530428), GetInt(530432)))
                     VisibilitySetter.SetVisible(lst_Ledger5, GetInt(530436) <> 0)
                     ControlRefresher2.Refresh(lst_Ledger5)
                     tb.ListView = lst_Ledger5
-                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530440) <> 0) = GetInt(530444) And openfile = GetInt(530448) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530452) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530440) <> 0) = GetInt(530444) And openfile = GetInt(530448) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530452) Then
 
 
                     LocationSetter.SetLocation(lst_Ledger6, New Point(GetInt(530456), GetInt(530460)))
@@ -82,21 +82,21 @@ Partial Public Class Frm_MultiVoucher
                     ControlRefresher2.Refresh(lst_Ledger6)
                     tb.ListView = lst_Ledger6
 
-                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530468) <> 0) = GetInt(530472) And openfile = GetInt(530476) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530480) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530468) <> 0) = GetInt(530472) And openfile = GetInt(530476) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530480) Then
 
 
                     LocationSetter.SetLocation(lst_Ledger1, New Point(GetInt(530484), GetInt(530488)))
                     VisibilitySetter.SetVisible(lst_Ledger1, GetInt(530492) <> 0)
                     ControlRefresher2.Refresh(lst_Ledger1)
                     tb.ListView = lst_Ledger1
-                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530496) <> 0) = GetInt(530500) And openfile = GetInt(530504) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530508) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598933), GetInt(530496) <> 0) = GetInt(530500) And openfile = GetInt(530504) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530508) Then
 
 
                     LocationSetter.SetLocation(lst_Ledger1, New Point(GetInt(530512), GetInt(530516)))
                     VisibilitySetter.SetVisible(lst_Ledger1, GetInt(530520) <> 0)
                     ControlRefresher2.Refresh(lst_Ledger1)
                     tb.ListView = lst_Ledger1
-                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530524) <> 0) = GetInt(530528) And openfile = GetInt(530532) And If(SingletonHolder3042.GetFlag(tb), 1, 0) = GetInt(530536) Then
+                ElseIf CompareString(_focusedControlName, GetString2(598952), GetInt(530524) <> 0) = GetInt(530528) And openfile = GetInt(530532) And If(ReadOnlyFlagReader.GetFlag(tb), 1, 0) = GetInt(530536) Then
 
                     LocationSetter.SetLocation(lst_Ledger2, New Point(GetInt(530540), GetInt(530544)))
                     VisibilitySetter.SetVisible(lst_Ledger2, GetInt(530548) <> 0)
@@ -132,7 +132,7 @@ Partial Public Class Frm_MultiVoucher
             Else
                 ' The focused control's name matched neither account box name, so no list is shown
                 ' and the resolved control gets focus instead.
-                Dim chk_trnf = ComboValueReader2.Focus(SingletonHolder2972.Resolve(Me, CType(sender, Control), GetInt(530600) <> 0))
+                Dim chk_trnf = ComboValueReader2.Focus(NextControlFinder.Resolve(Me, CType(sender, Control), GetInt(530600) <> 0))
             End If
         End If
     End Sub
@@ -150,21 +150,21 @@ Partial Public Class Frm_MultiVoucher
         ' Two parameter values set up only txt_Debit01, two only txt_Credit01, and one sets
         ' read-only and colour on both. Any other value changes only the lists.
         If parameter = GetInt(530628) Or parameter = GetInt(530632) Then
-            SingletonHolder4022.SetReadOnly(txt_Debit01, GetInt(530636) <> 0)
-            SharedInstanceType203.SetTabStop(txt_Debit01, GetInt(530640) <> 0)
-            SingletonHolder0972.Apply(txt_Debit01, SingletonHolder276.GetDefault())
+            TextBoxReadOnlySetter.SetReadOnly(txt_Debit01, GetInt(530636) <> 0)
+            ControlTabStopSetter.SetTabStop(txt_Debit01, GetInt(530640) <> 0)
+            ControlBackColorSetter.Apply(txt_Debit01, BlankColorProvider.GetDefault())
 
         ElseIf parameter = GetInt(530644) Or parameter = GetInt(530648) Then
-            SingletonHolder4022.SetReadOnly(txt_Credit01, GetInt(530652) <> 0)
-            SharedInstanceType203.SetTabStop(txt_Credit01, GetInt(530656) <> 0)
-            SingletonHolder0972.Apply(txt_Credit01, SingletonHolder276.GetDefault())
+            TextBoxReadOnlySetter.SetReadOnly(txt_Credit01, GetInt(530652) <> 0)
+            ControlTabStopSetter.SetTabStop(txt_Credit01, GetInt(530656) <> 0)
+            ControlBackColorSetter.Apply(txt_Credit01, BlankColorProvider.GetDefault())
 
         ElseIf parameter = GetInt(530660) Then
 
-            SingletonHolder4022.SetReadOnly(txt_Credit01, GetInt(530664) <> 0)
-            SingletonHolder0972.Apply(txt_Credit01, ColorProvider.GetValue())
-            SingletonHolder4022.SetReadOnly(txt_Debit01, GetInt(530668) <> 0)
-            SingletonHolder0972.Apply(txt_Debit01, ColorProvider.GetValue())
+            TextBoxReadOnlySetter.SetReadOnly(txt_Credit01, GetInt(530664) <> 0)
+            ControlBackColorSetter.Apply(txt_Credit01, ColorProvider.GetValue())
+            TextBoxReadOnlySetter.SetReadOnly(txt_Debit01, GetInt(530668) <> 0)
+            ControlBackColorSetter.Apply(txt_Debit01, ColorProvider.GetValue())
         End If
 
     End Sub
@@ -183,7 +183,7 @@ Partial Public Class Frm_MultiVoucher
 
 
             Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ParseInt(indx), GetString2(150242))))
-            If CompareString(SharedInstance69.GetName(ctrl), GetString2(598933), GetInt(530932) <> 0) = 0 Then
+            If CompareString(ControlNameReader.GetName(ctrl), GetString2(598933), GetInt(530932) <> 0) = 0 Then
                 ' The array length is fixed before the scan, so it must be at least the number of
                 ' matching controls in the range. One more match raises IndexOutOfRangeException.
                 ' Unused slots stay Nothing, and SaveVoucher skips them.
@@ -206,7 +206,7 @@ Partial Public Class Frm_MultiVoucher
         Do
             Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ParseInt(indx), GetString2(150242))))
 
-            If CompareString(SharedInstance69.GetName(ctrl), GetString2(598952), GetInt(530904) <> 0) = 0 Then
+            If CompareString(ControlNameReader.GetName(ctrl), GetString2(598952), GetInt(530904) <> 0) = 0 Then
                 ctrls(ControlCounter) = ctrl
                 ControlCounter = ControlCounter + GetInt(530908)
             End If
@@ -246,7 +246,7 @@ Partial Public Class Frm_MultiVoucher
         _voucherBll.obj_Vouchers.VoucherDate = DateNumberConverter.Convert(WebControlCS.UtilHelper.DateToNumber(DateConverter.GetValue(dtp_JournalDate)))
         ' The list reference is replaced before the rows are read, so entries from an earlier call
         ' are not carried into this one.
-        _debitEntries = SingletonHolder3102.Create()
+        _debitEntries = DebitEntryListFactory.Create()
 
         Dim debitControls As Control() = GetDebitInputs()
         Dim debitIndex As Integer = GetInt(530952)
@@ -272,20 +272,20 @@ Partial Public Class Frm_MultiVoucher
                     ' Flag_C2 is parsed from the last characters of the Tag string.
                     _currentDebitEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(530984))))
                     Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
-                    If Not SharedInstanceType180.IsFilled(amountBox) Then
+                    If Not ControlStateChecker.IsFilled(amountBox) Then
                         ' The debit side reads the amount from the first box of the row and falls
                         ' back to the second only when the first is not filled. The credit loop
                         ' uses the same two boxes in the opposite order.
                         amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _currentDebitEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
-                    SingletonHolder3062.Add(_debitEntries, _currentDebitEntry)
+                    DebitEntryAdder.Add(_debitEntries, _currentDebitEntry)
                 End If
             End If
             debitIndex = debitIndex + GetInt(530988)
         Loop
 
-        _creditEntries = SingletonHolder2892.Create()
+        _creditEntries = CreditListFactory.Create()
         Dim creditControls As Control() = GetCreditInputs()
         Dim creditIndex As Integer = GetInt(530992)
         Do While creditIndex < creditControls.Length
@@ -304,11 +304,11 @@ Partial Public Class Frm_MultiVoucher
                     _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     _creditLedgerEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(531024))))
                     Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
-                    If Not SharedInstanceType180.IsFilled(amountBox) Then
+                    If Not ControlStateChecker.IsFilled(amountBox) Then
                         amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _creditLedgerEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
-                    SingletonHolder3082.Add(_creditEntries, _creditLedgerEntry)
+                    CreditEntryAdder.Add(_creditEntries, _creditLedgerEntry)
                 End If
             End If
             creditIndex = creditIndex + GetInt(531028)
@@ -382,7 +382,7 @@ Partial Public Class Frm_MultiVoucher
                     ComboValueReader2.Focus(txt_Description)
                     Exit Sub
                 End If
-                If SingletonHolder2642.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531224) Then
+                If ControlKeyChecker.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531224) Then
                     ' origin1 gets one value when txt_CrorDbAcc01 holds focus as the modifier
                     ' chord is pressed, and another in every other case.
                     If ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Then
@@ -438,7 +438,7 @@ Partial Public Class Frm_MultiVoucher
                     ComboValueReader2.Focus(txt_Description)
                     Exit Sub
                 End If
-                If SingletonHolder2642.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531432) Then
+                If ControlKeyChecker.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531432) Then
                     If ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Then
                         origin1 = GetInt(531436)
                         Exit Sub

@@ -13,7 +13,7 @@ Partial Public Class Frm_Splash
         Try
             str_ReturnMessage = ""
             Dim str_FilePath As String = FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(277850))
-            Dim xmlUpdatedDoc As XmlDocument = SingletonHolder274.CreateXmlDocument()
+            Dim xmlUpdatedDoc As XmlDocument = XmlDocumentFactory.CreateXmlDocument()
             Dim int_TotalCount As Integer
             Dim int_emailCount As Integer
 
@@ -24,14 +24,14 @@ Partial Public Class Frm_Splash
                 Return str_ReturnMessage
             End Try
 
-            int_TotalCount = InstanceHolder157.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172256))))
-            int_emailCount = InstanceHolder157.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172260))))
+            int_TotalCount = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172256))))
+            int_emailCount = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172260))))
             Dim ArrReturnValues(ManifestKeyHolder.GetInt(172264) - 1) As String
             ArrReturnValues(ManifestKeyHolder.GetInt(172268)) = IndexFormatter.ToText(int_TotalCount)
             ArrReturnValues(ManifestKeyHolder.GetInt(172272)) = ManifestDataHolder.GetString2(4308)
             ArrReturnValues(ManifestKeyHolder.GetInt(172276)) = IndexFormatter.ToText(int_emailCount)
             ArrReturnValues(ManifestKeyHolder.GetInt(172280)) = ManifestDataHolder.GetString2(4308)
-            ArrReturnValues(ManifestKeyHolder.GetInt(172284)) = StringConverter2.AsString(ComboValueReader.ReadValue(SharedInstanceType067.GetHostAddress()))
+            ArrReturnValues(ManifestKeyHolder.GetInt(172284)) = StringConverter2.AsString(ComboValueReader.ReadValue(MachineInfoProvider.GetHostAddress()))
             ArrReturnValues(ManifestKeyHolder.GetInt(172288)) = ManifestDataHolder.GetString2(4308)
             ArrReturnValues(ManifestKeyHolder.GetInt(172292)) = ComboValueReader.ReadValue(TextConverter.Normalize(AppPaths2.GetApplicationPath()))
             str_ReturnMessage = ArrayJoiner.JoinValues(ArrReturnValues)
@@ -47,8 +47,8 @@ Partial Public Class Frm_Splash
             Dim CurrFilePath As String = FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(277850))
             Dim UpdFilePath As String = FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(284876))
 
-            Dim xmlUpdatedDoc As XmlDocument = SingletonHolder274.CreateXmlDocument()
-            Dim xmlCurrentDoc As XmlDocument = SingletonHolder274.CreateXmlDocument()
+            Dim xmlUpdatedDoc As XmlDocument = XmlDocumentFactory.CreateXmlDocument()
+            Dim xmlCurrentDoc As XmlDocument = XmlDocumentFactory.CreateXmlDocument()
             Dim intUpdMajVerVal As Integer
             Dim intUpdMinVerVal As Integer
             Dim intCurrMajVerVal As Integer
@@ -69,8 +69,8 @@ Partial Public Class Frm_Splash
             End Try
 
             'Get Major and Minor Version Value
-            intUpdMajVerVal = InstanceHolder157.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172656))))
-            intUpdMinVerVal = InstanceHolder157.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172660))))
+            intUpdMajVerVal = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172656))))
+            intUpdMinVerVal = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172660))))
 
             Dim currMajorNodes As XmlNodeList = XmlQuery.SelectNodes(xmlCurrentDoc, ManifestDataHolder.GetString2(283862))
             intCurrMajVerVal = AppSettings.ColumnWidthMin
@@ -97,7 +97,7 @@ Partial Public Class Frm_Splash
 
         Try
             If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(279014))) Then
-                Dim xmlLicenseDetails As XmlDocument = SingletonHolder274.CreateXmlDocument()
+                Dim xmlLicenseDetails As XmlDocument = XmlDocumentFactory.CreateXmlDocument()
                 XmlLoader.Load(xmlLicenseDetails, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(279014)))
                 str_RetLicenceType = StringConverter2.AsString(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlLicenseDetails, ManifestDataHolder.GetString2(283981)), ManifestKeyHolder.GetInt(172304))))
                 If App.StringComparer.CompareString(str_RetLicenceType, ManifestDataHolder.GetString2(283996), ManifestKeyHolder.GetInt(172308) <> 0) = 0 Then
@@ -124,7 +124,7 @@ Partial Public Class Frm_Splash
         End Try
         Dim arrDebugLicense(ManifestKeyHolder.GetInt(172344) - 1) As String
         arrDebugLicense(ManifestKeyHolder.GetInt(172348)) = ManifestDataHolder.GetString2(284138)
-        arrDebugLicense(ManifestKeyHolder.GetInt(172352)) = SingletonHolder070.ToText(DetermineActivation)
+        arrDebugLicense(ManifestKeyHolder.GetInt(172352)) = BoolTextConverter.ToText(DetermineActivation)
         arrDebugLicense(ManifestKeyHolder.GetInt(172356)) = ManifestDataHolder.GetString2(284215)
         arrDebugLicense(ManifestKeyHolder.GetInt(172360)) = XBRL.Type.ToString()
         arrDebugLicense(ManifestKeyHolder.GetInt(172364)) = ManifestDataHolder.GetString2(4552)
@@ -150,7 +150,7 @@ Partial Public Class Frm_Splash
 
         If FileChecker.Exists(FilterBuilder2.Build(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(101818), AppSettings.UserName, ManifestDataHolder.GetString2(45517))) Then
             Try
-                SingletonHolder275.CopyFile(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(148688)), FilterBuilder2.Build(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(171400), AppSettings.UserName, ManifestDataHolder.GetString2(45517)), ManifestKeyHolder.GetInt(172388) <> 0)
+                FileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(148688)), FilterBuilder2.Build(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(171400), AppSettings.UserName, ManifestDataHolder.GetString2(45517)), ManifestKeyHolder.GetInt(172388) <> 0)
 
                 Dim arrConn(ManifestKeyHolder.GetInt(172392) - 1) As String
                 arrConn(ManifestKeyHolder.GetInt(172396)) = ManifestDataHolder.GetString2(57823)
@@ -227,7 +227,7 @@ Partial Public Class Frm_Splash
 
                 SessionState.ShowError(ManifestDataHolder.GetString2(284462))
 
-                SingletonHolder3842.SetEnabled(tmr_Registration, ManifestKeyHolder.GetInt(172592) <> 0)
+                TimerEnabler.SetEnabled(tmr_Registration, ManifestKeyHolder.GetInt(172592) <> 0)
 
                 SessionState.ShowError(ManifestDataHolder.GetString2(284525))
             Catch ex As Exception
@@ -263,10 +263,10 @@ Partial Public Class Frm_Splash
                 _registrationChecked = ManifestKeyHolder.GetInt(172604) <> 0
                 _progressValue = _progressValue + _progressStep
                 ProgressBar1.Value = _progressValue
-                SharedInstanceType226.HideForm(Me)
+                FormHider.HideForm(Me)
                 SessionState.ShowError(ManifestDataHolder.GetString2(284688))
 
-                SingletonHolder3842.SetEnabled(tmr_Registration, ManifestKeyHolder.GetInt(172608) <> 0)
+                TimerEnabler.SetEnabled(tmr_Registration, ManifestKeyHolder.GetInt(172608) <> 0)
 
                 FormRegistry.MainForm = New frm_Main
                 FormRegistry.LoginForm = New login
@@ -275,7 +275,7 @@ Partial Public Class Frm_Splash
                 SessionState.ShowError(ManifestDataHolder.GetString2(284727))
 
                 If AppSettings.ShowGridLines Then
-                    If SharedInstanceType180.IsVisible(Me) Then
+                    If ControlStateChecker.IsVisible(Me) Then
                         VisibilitySetter.SetVisible(Me, ManifestKeyHolder.GetInt(172612) <> 0)
                     End If
 
@@ -311,7 +311,7 @@ Partial Public Class Frm_Splash
             Dim clsMain As Microsoft.Web.WebUtil.ClsMain
             clsMain = New Microsoft.Web.WebUtil.ClsMain
             Dim retActivatedDisk As Long
-            retActivatedDisk = SharedInstance18.ToLong(clsMain.GetDiskNumber())
+            retActivatedDisk = LongConverter.ToLong(clsMain.GetDiskNumber())
 
             If Not clsMain.CheckSettings(clsMain.GetActKey()) Then
                 clsMain.ShowRegister()
@@ -336,8 +336,8 @@ Partial Public Class Frm_Splash
 
 WaitForSplash:
         Do
-            SharedInstanceType226.HideForm(Me)
-        Loop While SharedInstanceType180.IsVisible(Me)
+            FormHider.HideForm(Me)
+        Loop While ControlStateChecker.IsVisible(Me)
 
         Dim loginResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.LoginForm)
 
@@ -361,9 +361,9 @@ WaitForSplash:
     End Sub
 
     Private Sub StartWorkerThread()
-        _splashThread = SingletonHolder1793.CreateThread(New System.Threading.ThreadStart(AddressOf CheckLicenseAndLaunch))
-        SingletonHolder023.SetPriority(_splashThread, CType(ManifestKeyHolder.GetInt(172676), System.Threading.ThreadPriority))
-        SingletonHolder2875.StartThread(_splashThread)
+        _splashThread = ThreadFactory.CreateThread(New System.Threading.ThreadStart(AddressOf CheckLicenseAndLaunch))
+        ThreadPrioritySetter.SetPriority(_splashThread, CType(ManifestKeyHolder.GetInt(172676), System.Threading.ThreadPriority))
+        ThreadStarter.StartThread(_splashThread)
     End Sub
 
     Private Sub CheckLicenseAndLaunch()
@@ -372,7 +372,7 @@ WaitForSplash:
                 SessionState.ShowError(ManifestDataHolder.GetString2(284927))
 
                 If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(284992))) Then
-                    SingletonHolder3842.SetEnabled(tmr_Exit, ManifestKeyHolder.GetInt(172680) <> 0)
+                    TimerEnabler.SetEnabled(tmr_Exit, ManifestKeyHolder.GetInt(172680) <> 0)
 
                     glb_frm_duplicacy = New frmDuplicacy
 
@@ -404,11 +404,11 @@ WaitForSplash:
                 Dim proxyPwd As String
 
                 Try
-                    SingletonHolder429.Configure(ManifestKeyHolder.GetInt(172684) <> 0)
+                    CrossThreadCheckSetter.Configure(ManifestKeyHolder.GetInt(172684) <> 0)
                 Catch ex As Exception
                 End Try
                 Try
-                    InstanceHolder103.SetSecurityProtocol(CType(ManifestKeyHolder.GetInt(172688), System.Net.SecurityProtocolType))
+                    SecurityProtocolSetter.SetSecurityProtocol(CType(ManifestKeyHolder.GetInt(172688), System.Net.SecurityProtocolType))
                 Catch ex As Exception
                 End Try
 
@@ -420,16 +420,16 @@ WaitForSplash:
                 SessionState.GetProxySettings(AppPaths2.GetApplicationPath(), location, version, proxyUser, proxyPwd)
                 If CountChecker.GetLength(location) > ManifestKeyHolder.GetInt(172696) And version > ManifestKeyHolder.GetInt(172700) Then
 
-                    Dim proxyObject As System.Net.WebProxy = SingletonHolder2622.CreateProxy(FilterBuilder2.Build(ManifestDataHolder.GetString2(158636), location, ManifestDataHolder.GetString2(80676), IndexFormatter.ToText(version)))
+                    Dim proxyObject As System.Net.WebProxy = WebProxyFactory.CreateProxy(FilterBuilder2.Build(ManifestDataHolder.GetString2(158636), location, ManifestDataHolder.GetString2(80676), IndexFormatter.ToText(version)))
                     If (App.StringComparer.CompareString(proxyUser, "", ManifestKeyHolder.GetInt(172704) <> 0) <> ManifestKeyHolder.GetInt(172708)) And (App.StringComparer.CompareString(proxyPwd, "", ManifestKeyHolder.GetInt(172712) <> 0) <> ManifestKeyHolder.GetInt(172716)) Then
 
-                        Dim proxyCredentials As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(proxyUser, proxyPwd)
-                        SingletonHolder1432.SetCredentials(proxyObject, proxyCredentials)
+                        Dim proxyCredentials As System.Net.NetworkCredential = CredentialFactory.CreateCredential(proxyUser, proxyPwd)
+                        ProxyCredentialsSetter.SetCredentials(proxyObject, proxyCredentials)
                     Else
-                        SingletonHolder1432.SetCredentials(proxyObject, SingletonHolder105.GetDefaultCredentials())
+                        ProxyCredentialsSetter.SetCredentials(proxyObject, DefaultCredentialsProvider.GetDefaultCredentials())
                     End If
 
-                    SingletonHolder2984.SetProxy(_licenseService, proxyObject)
+                    ServiceProxySetter.SetProxy(_licenseService, proxyObject)
                 End If
 
                 _licenseService.AuthHeaderValue = AuthTest
@@ -438,11 +438,11 @@ WaitForSplash:
                 If Not _licenseService.CheckLastRegistration(XBRL.CDKeyFull, XBRL.RegistrationID) Then
 
                     Try
-                        Dim fsRegClientPath As FileStream = ArchiveStreamFactory.CreateFile(FilterBuilder.BuildFilter(SharedInstance72.GetDirectory(SingletonHolder3532.GetStartupPath()), ManifestDataHolder.GetString2(284992)))
+                        Dim fsRegClientPath As FileStream = ArchiveStreamFactory.CreateFile(FilterBuilder.BuildFilter(DirectoryNameReader.GetDirectory(ApplicationPathReader.GetStartupPath()), ManifestDataHolder.GetString2(284992)))
                     Catch ex As Exception
                     End Try
 
-                    SingletonHolder3842.SetEnabled(tmr_Exit, ManifestKeyHolder.GetInt(172720) <> 0)
+                    TimerEnabler.SetEnabled(tmr_Exit, ManifestKeyHolder.GetInt(172720) <> 0)
 
                     glb_frm_duplicacy = New frmDuplicacy
 
@@ -464,15 +464,15 @@ WaitForSplash:
         Dim str_RegkeyValue As String = StringReplacer2.Extract(str_RegkeyName, ManifestKeyHolder.GetInt(172724), CountChecker.GetLength(str_RegkeyName) - ManifestKeyHolder.GetInt(172728))
 
         Try
-            SharedInstanceType181.DeleteSubKeyTree(Microsoft.Win32.Registry.CurrentUser, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName))
+            RegistryKeyDeleter.DeleteSubKeyTree(Microsoft.Win32.Registry.CurrentUser, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName))
         Catch ex As Exception
             SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272984), ExceptionFormatter.FormatMessage(ex)))
         End Try
 
         Try
-            SingletonHolder1472.SetValue(SingletonHolder109.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName)), "", str_RegkeyName, CType(ManifestKeyHolder.GetInt(172732), Microsoft.Win32.RegistryValueKind))
-            SingletonHolder3333.SetValue(SingletonHolder109.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName, ManifestDataHolder.GetString2(285197))), "", FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285222)))
-            SingletonHolder1472.SetValue(SingletonHolder109.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName, ManifestDataHolder.GetString2(273049))), "", FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285241)), CType(ManifestKeyHolder.GetInt(172736), Microsoft.Win32.RegistryValueKind))
+            RegistryValueWriter.SetValue(RegistrySubKeyCreator.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName)), "", str_RegkeyName, CType(ManifestKeyHolder.GetInt(172732), Microsoft.Win32.RegistryValueKind))
+            RegistryPlainValueWriter.SetValue(RegistrySubKeyCreator.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName, ManifestDataHolder.GetString2(285197))), "", FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285222)))
+            RegistryValueWriter.SetValue(RegistrySubKeyCreator.CreateSubKey(Microsoft.Win32.Registry.CurrentUser, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName, ManifestDataHolder.GetString2(273049))), "", FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285241)), CType(ManifestKeyHolder.GetInt(172736), Microsoft.Win32.RegistryValueKind))
         Catch ex As Exception
         End Try
 
@@ -480,7 +480,7 @@ WaitForSplash:
 
     Private Sub OnPingCompleted(ByVal sender As Object, ByVal e As System.Net.NetworkInformation.PingCompletedEventArgs)
         Dim pingS As System.Net.NetworkInformation.IPStatus
-        pingS = SharedInstanceType059.GetStatus(InstanceHolder211.GetReply(e))
+        pingS = PingStatusReader.GetStatus(PingReplyReader.GetReply(e))
     End Sub
 
     Private Sub OnIdleCheck(ByVal sender As Object, ByVal e As EventArgs) Handles tmr_Exit.Tick
@@ -492,28 +492,28 @@ WaitForSplash:
             If Not XBRL.IsDemo Then
                 Dim strDestLoc As String = Version
                 SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(285276), Version))
-                If SingletonHolder3882.DirectoryExists(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596))) Then
-                    SingletonHolder1074.DeleteDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), ManifestKeyHolder.GetInt(172740) <> 0)
+                If PathExistenceChecker.DirectoryExists(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596))) Then
+                    DirectoryDeleter.DeleteDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), ManifestKeyHolder.GetInt(172740) <> 0)
                     Dim dirInfo As DirectoryInfo = DirectoryLocator.CreateDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)))
                 Else
                     Dim dirInfo As DirectoryInfo = DirectoryLocator.CreateDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)))
                 End If
                 Try
-                    SingletonHolder275.CopyFile(strDestLoc, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285305)), ManifestKeyHolder.GetInt(172744) <> 0)
-                    SingletonHolder275.CopyFile(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285305)), FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285320)), ManifestKeyHolder.GetInt(172748) <> 0)
+                    FileCopier.CopyFile(strDestLoc, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285305)), ManifestKeyHolder.GetInt(172744) <> 0)
+                    FileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285305)), FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285320)), ManifestKeyHolder.GetInt(172748) <> 0)
                 Catch ex As Exception
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(TextConverter.Normalize(ExceptionFormatter.FormatMessage(ex)))
                 End Try
 
-                Dim ZipFileNew As ZipFile = SingletonHolder239.ReadZip(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285320)))
+                Dim ZipFileNew As ZipFile = ZipFileOpener.ReadZip(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(285320)))
                 Try
-                    SingletonHolder4412.ExtractAll(ZipFileNew, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), CType(ManifestKeyHolder.GetInt(172752), ExtractExistingFileAction))
+                    ZipExtractor.ExtractAll(ZipFileNew, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), CType(ManifestKeyHolder.GetInt(172752), ExtractExistingFileAction))
                 Finally
                     ZipCloser.Release(ZipFileNew)
                 End Try
                 Try
                     ProcessRegistrationData()
-                    SingletonHolder1074.DeleteDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), ManifestKeyHolder.GetInt(172756) <> 0)
+                    DirectoryDeleter.DeleteDirectory(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(158596)), ManifestKeyHolder.GetInt(172756) <> 0)
                 Catch ex As Exception
                     SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(285347), ExceptionFormatter.FormatMessage(ex)))
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(TextConverter.Normalize(ExceptionFormatter.FormatMessage(ex)))
@@ -530,10 +530,10 @@ WaitForSplash:
                 End If
 
                 If _installState <> ManifestKeyHolder.GetInt(172784) Then
-                    Dim objFile As StreamWriter = SingletonHolder004.AppendText(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(280344)), ManifestKeyHolder.GetInt(172788) <> 0)
+                    Dim objFile As StreamWriter = StreamWriterFactory.AppendText(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(280344)), ManifestKeyHolder.GetInt(172788) <> 0)
                     ReportWriter.WriteLine(objFile, _registrationKey)
-                    SingletonHolder220.CloseWriter(objFile)
-                    SharedInstanceType066.DisposeWriter(objFile)
+                    WriterFlusher.CloseWriter(objFile)
+                    WriterCloser.DisposeWriter(objFile)
                 End If
             End If
         Catch ex As Exception

@@ -11,7 +11,7 @@ Partial Public Class Frm_Splash
         ' this method's handler and reaches the caller.
         objRemoteServerRemote.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(57823), AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(108691)), AppHelpers.AppPaths2.GetDataPath(), AppHelpers.EnumLookup.GetInt(172804))
         Try
-            Dim MainFilePath As String = AppHelpers.SingletonHolder120.ReadText(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(285638)))
+            Dim MainFilePath As String = AppHelpers.FileTextReader.ReadText(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(285638)))
             Dim StrCode As String
             Dim StrFile As String
             Dim UpdateID As Integer
@@ -126,7 +126,7 @@ Partial Public Class Frm_Splash
 
         Try
 
-            If AppHelpers.SingletonHolder3882.DirectoryExists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286025))) = False Then
+            If AppHelpers.PathExistenceChecker.DirectoryExists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286025))) = False Then
                 Dim sDirID As DirectoryInfo = AppHelpers.DirectoryLocator.GetDirectory(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286025)))
             End If
 
@@ -139,7 +139,7 @@ Partial Public Class Frm_Splash
             ' delete runs only after CopyFile returns, so a failed copy leaves the source in place
             ' for the next start.
             If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286048))) Then
-                AppHelpers.SingletonHolder275.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286048)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286077)), AppHelpers.EnumLookup.GetInt(172984) <> 0)
+                AppHelpers.FileCopier.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286048)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286077)), AppHelpers.EnumLookup.GetInt(172984) <> 0)
                 AppHelpers.FileDeleter.Delete(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286048)))
             End If
 
@@ -148,7 +148,7 @@ Partial Public Class Frm_Splash
         Try
 
             If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286128))) Then
-                AppHelpers.SingletonHolder275.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286128)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286157)), AppHelpers.EnumLookup.GetInt(172988) <> 0)
+                AppHelpers.FileCopier.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286128)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286157)), AppHelpers.EnumLookup.GetInt(172988) <> 0)
                 AppHelpers.FileDeleter.Delete(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286128)))
             End If
         Catch ex As Exception
@@ -156,7 +156,7 @@ Partial Public Class Frm_Splash
         Try
 
             If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286208))) Then
-                AppHelpers.SingletonHolder275.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286208)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286237)), AppHelpers.EnumLookup.GetInt(172992) <> 0)
+                AppHelpers.FileCopier.CopyFile(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286208)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286237)), AppHelpers.EnumLookup.GetInt(172992) <> 0)
                 AppHelpers.FileDeleter.Delete(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286208)))
             End If
 
@@ -168,7 +168,7 @@ Partial Public Class Frm_Splash
             ' marker exists and no file with the first move's original name is in the special
             ' folder.
             If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286077))) Then
-                If Not AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.SharedInstanceType244.GetFolderPath(CType(AppHelpers.EnumLookup.GetInt(172996), Environment.SpecialFolder)), AppHelpers.ManifestDataHolder.GetString2(286048))) Then
+                If Not AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.SpecialFolderResolver.GetFolderPath(CType(AppHelpers.EnumLookup.GetInt(172996), Environment.SpecialFolder)), AppHelpers.ManifestDataHolder.GetString2(286048))) Then
                     If WebControlCS.clsOSVersion.Is64BitOS() Then
                         If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286237))) Then
                             Dim TourStarter As Process = AppHelpers.ProcessStarter.Start(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286237)))

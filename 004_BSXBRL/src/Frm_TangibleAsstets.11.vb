@@ -119,24 +119,24 @@ Partial Public Class Frm_TangibleAsstets
             ' Stores the used-range row count plus a manifest offset; 40 used rows with an offset
             ' of 1 stores 41. This is computed once at load, so rows added later are not
             ' reflected.
-            Call AppHelpers.SessionState.SetValue(AppHelpers.ManifestKeyHolder.GetInt(44924), AppHelpers.SingletonHolder3792.GetCount(AppHelpers.RowCountProvider.GetRows(AppHelpers.UsedRangeProvider.GetUsedRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)))) + AppHelpers.ManifestKeyHolder.GetInt(44928))
+            Call AppHelpers.SessionState.SetValue(AppHelpers.ManifestKeyHolder.GetInt(44924), AppHelpers.RangeItemCounter.GetCount(AppHelpers.RowCountProvider.GetRows(AppHelpers.UsedRangeProvider.GetUsedRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)))) + AppHelpers.ManifestKeyHolder.GetInt(44928))
             Call AppHelpers.WindowStateSetter.SetWindowState(Me, CType(AppHelpers.ManifestKeyHolder.GetInt(44932), FormWindowState))
             _isDirty = AppHelpers.ManifestKeyHolder.GetInt(44936) <> 0
             ' The initial state of CheckBox1 depends on whether the formatted error text equals
             ' the manifest constant.
             If AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.ErrorText) = AppHelpers.ManifestKeyHolder.GetConstant(44940) Then
-                Call AppHelpers.SharedInstance49.SetChecked(CheckBox1, AppHelpers.ManifestKeyHolder.GetInt(44948) <> 0)
+                Call AppHelpers.CheckBoxStateSetter.SetChecked(CheckBox1, AppHelpers.ManifestKeyHolder.GetInt(44948) <> 0)
             Else
-                Call AppHelpers.SharedInstance49.SetChecked(CheckBox1, AppHelpers.ManifestKeyHolder.GetInt(44952) <> 0)
+                Call AppHelpers.CheckBoxStateSetter.SetChecked(CheckBox1, AppHelpers.ManifestKeyHolder.GetInt(44952) <> 0)
             End If
             _isDirty = AppHelpers.ManifestKeyHolder.GetInt(44956) <> 0
             Call AppHelpers.VisibilitySetter.SetVisible(ExcelObj, AppHelpers.ManifestKeyHolder.GetInt(44960) <> 0)
-            Call AppHelpers.InstanceHolder134.SetState(ExcelObj, AppHelpers.ManifestKeyHolder.GetInt(44964) <> 0)
+            Call AppHelpers.SheetProtectionSetter.SetState(ExcelObj, AppHelpers.ManifestKeyHolder.GetInt(44964) <> 0)
             Call AppHelpers.ComponentTagSetter.SetTag(GroupBox1, AppHelpers.ManifestDataHolder.GetString2(58699))
             Call AppHelpers.ComponentTagSetter.SetTag(GroupBox2, AppHelpers.ManifestDataHolder.GetString2(58699))
             ' The timer is enabled last, after its interval was set at the start of load, so it
             ' cannot start before the other setup steps here have run.
-            Call AppHelpers.SingletonHolder3842.SetEnabled(Timer1, AppHelpers.ManifestKeyHolder.GetInt(44968) <> 0)
+            Call AppHelpers.TimerEnabler.SetEnabled(Timer1, AppHelpers.ManifestKeyHolder.GetInt(44968) <> 0)
         Catch ex As Exception
             Call AppHelpers.ErrorLogger.LogException(ex)
             Call AppHelpers.ErrorHandler.Recover()
@@ -145,7 +145,7 @@ Partial Public Class Frm_TangibleAsstets
 
     Private Sub ShowMouseCoordinates(sender As Object, e As MouseEventArgs) Handles ExcelObj.MouseMove
         ' Only the X coordinate of the mouse is shown, appended to a prefix string.
-        Call AppHelpers.LabelTextSetter.SetText(Label131, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(67122), AppHelpers.SharedInstance53.GetX(e).ToString()))
+        Call AppHelpers.LabelTextSetter.SetText(Label131, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(67122), AppHelpers.MousePositionReader.GetX(e).ToString()))
     End Sub
 
     Private Sub CloseForm(sender As Object, e As EventArgs) Handles btn_Close.Click
@@ -173,12 +173,12 @@ Partial Public Class Frm_TangibleAsstets
         Do
             ' A row counts only when the text in the key column is longer than the manifest
             ' threshold. Rows failing this test add nothing, rather than being read as zero.
-            If AppHelpers.CountChecker.GetLength(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) > AppHelpers.ManifestKeyHolder.GetInt(44984) Then
+            If AppHelpers.CountChecker.GetLength(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))) > AppHelpers.ManifestKeyHolder.GetInt(44984) Then
                 ' The amount cell address joins the letter for columnIndex with the row number, so
                 ' columnIndex must map to a real sheet column. The text passes through a VbStrConv
                 ' conversion before FILTER_Part.
-                Dim cellText As String = AppHelpers.StringConverter2.AsString(FILTER_Part(AppHelpers.FilterPart.Convert(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToIndex(columnIndex)), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))), CType(AppHelpers.ManifestKeyHolder.GetInt(44988), VbStrConv), AppHelpers.ManifestKeyHolder.GetInt(44992))))
-                Dim amount As Double = AppHelpers.SingletonHolder0272.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.StringComparer.CompareString(cellText, "", AppHelpers.ManifestKeyHolder.GetInt(44996) <> 0) = AppHelpers.ManifestKeyHolder.GetInt(45000), AppHelpers.ManifestKeyHolder.GetInt(45004), cellText)))
+                Dim cellText As String = AppHelpers.StringConverter2.AsString(FILTER_Part(AppHelpers.FilterPart.Convert(AppHelpers.StringConverter.ToText(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToIndex(columnIndex)), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))), CType(AppHelpers.ManifestKeyHolder.GetInt(44988), VbStrConv), AppHelpers.ManifestKeyHolder.GetInt(44992))))
+                Dim amount As Double = AppHelpers.DoubleValueConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.StringComparer.CompareString(cellText, "", AppHelpers.ManifestKeyHolder.GetInt(44996) <> 0) = AppHelpers.ManifestKeyHolder.GetInt(45000), AppHelpers.ManifestKeyHolder.GetInt(45004), cellText)))
                 total += amount
             End If
             rowIndex += AppHelpers.ManifestKeyHolder.GetInt(45008)
@@ -218,7 +218,7 @@ Partial Public Class Frm_TangibleAsstets
         If AppHelpers.StringComparer.CompareString(AppHelpers.KeyConverter.ToKey(sender), AppHelpers.ManifestDataHolder.GetString2(58722), AppHelpers.ManifestKeyHolder.GetInt(45048) <> 0) = 0 Then
             If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45052) Then
                 Try
-                    Dim StrSer As String = AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder103.GetValue(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    Dim StrSer As String = AppHelpers.KeyConverter.ToKey(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ' Only one slot of StrArr is set. Unset Char elements default to ChrW(0), so
                     ' any extra slots also act as a ChrW(0) separator in the split.
                     Dim StrArr(AppHelpers.ManifestKeyHolder.GetInt(45056) - 1) As Char
@@ -229,12 +229,12 @@ Partial Public Class Frm_TangibleAsstets
                     Dim j As Integer = s.Length - AppHelpers.ManifestKeyHolder.GetInt(45068)
                     Dim i As Integer = AppHelpers.ManifestKeyHolder.GetInt(45072)
                     Do While i <= j
-                        Call AppHelpers.LabelTextSetter.SetText(Label38, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label38), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(s(i))))
+                        Call AppHelpers.LabelTextSetter.SetText(Label38, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.LabelTextReader.GetText(Label38), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(s(i))))
                         ' The extra text goes in after every Nth part, where N is the manifest
                         ' modulus. A modulus of zero makes Mod throw DivideByZeroException, which
                         ' the Catch below logs.
                         If (i + AppHelpers.ManifestKeyHolder.GetInt(45076)) Mod AppHelpers.ManifestKeyHolder.GetInt(45080) = 0 Then
-                            Call AppHelpers.LabelTextSetter.SetText(Label38, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label38), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                            Call AppHelpers.LabelTextSetter.SetText(Label38, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.LabelTextReader.GetText(Label38), AppHelpers.ManifestDataHolder.GetString2(58765)))
                         End If
                         i += AppHelpers.ManifestKeyHolder.GetInt(45084)
                     Loop
@@ -255,7 +255,7 @@ Partial Public Class Frm_TangibleAsstets
         Call ResetStep(AppHelpers.ManifestKeyHolder.GetInt(45092))
         ' And is not short-circuit, so IsChecked is read even when the cell-type test fails.
         ' AiGroupBox is shown only when both hold, and it is never hidden here when they don't.
-        If AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45096) And AppHelpers.SharedInstanceType057.IsChecked(AiCheckBox) Then
+        If AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45096) And AppHelpers.CheckBoxStateReader.IsChecked(AiCheckBox) Then
             Call AppHelpers.VisibilitySetter.SetVisible(AiGroupBox, AppHelpers.ManifestKeyHolder.GetInt(45100) <> 0)
             Call AppHelpers.LocationSetter.SetLocation(AiGroupBox, New Point(AppHelpers.ManifestKeyHolder.GetInt(45104), AppHelpers.ManifestKeyHolder.GetInt(45108)))
             Call AppHelpers.ExcelCleanup.Apply(ExcelObj)
@@ -267,7 +267,7 @@ Partial Public Class Frm_TangibleAsstets
         If AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45112) Or AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45116) Or AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45120) Or AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45124) Or AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45128) Or AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45132) Or AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45136) Or AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.ManifestKeyHolder.GetInt(45140) Then
             ' On a matching cell the sheet flag is written only if it is not already set. In the
             ' Else branch it is written every time, so the flag follows the latest selection.
-            If Not AppHelpers.SingletonHolder265.IsSet(AppHelpers.ComObjectAccess.GetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If Not AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Call AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestKeyHolder.GetInt(45144) <> 0)
             End If
             Call AppHelpers.MessageDisplay.Show(AppHelpers.ManifestKeyHolder.GetInt(45148))

@@ -139,15 +139,15 @@ Partial Public Class Frm_TangibleAsstets
         Try
             ' The flag on ExcelObj is changed before any writes, and only when it is currently
             ' set.
-            If SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46732) <> 0)
             End If
             For row As Integer = ManifestKeyHolder.GetInt(46736) To ManifestKeyHolder.GetInt(46748) Step ManifestKeyHolder.GetInt(46744)
                 ' Rows whose source value is empty are skipped, not cleared, so any earlier
                 ' content in the target cells of those rows is kept.
-                If StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) <> "" Then
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44551), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44554), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
+                If StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) <> "" Then
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44551), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44554), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
                 End If
             Next
             ResetStep(ManifestKeyHolder.GetInt(46752))
@@ -163,7 +163,7 @@ Partial Public Class Frm_TangibleAsstets
 
     Private Sub HandleAiToggle(sender As Object, e As EventArgs) Handles AiCheckBox.CheckedChanged
         Try
-            If SharedInstanceType057.GetChecked(AiCheckBox) Then
+            If CheckBoxStateReader.GetChecked(AiCheckBox) Then
 
                 VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(46760) <> 0)
                 ' The group box goes to a fixed point, so its placement does not follow the form
@@ -172,11 +172,11 @@ Partial Public Class Frm_TangibleAsstets
                 ExcelCleanup.Run(ExcelObj)
                 ControlRefresher2.RefreshControl(AiGroupBox)
 
-            ElseIf Not SharedInstanceType057.GetChecked(AiCheckBox) Then
+            ElseIf Not CheckBoxStateReader.GetChecked(AiCheckBox) Then
 
                 For row As Integer = ManifestKeyHolder.GetInt(46772) To ManifestKeyHolder.GetInt(46852) Step ManifestKeyHolder.GetInt(46848)
 
-                    If StringConverter2.AsString(SessionState.Clean(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Or StringConverter2.AsString(SessionState.Clean(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Or StringConverter2.AsString(SessionState.Clean(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Then
+                    If StringConverter2.AsString(SessionState.Clean(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Or StringConverter2.AsString(SessionState.Clean(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Or StringConverter2.AsString(SessionState.Clean(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), Missing.Value)))) <> "" Then
 
                         ' Only the first row found with content prompts. Whatever the answer, the
                         ' check box is set and the loop exits, so there is at most one prompt per
@@ -186,10 +186,10 @@ Partial Public Class Frm_TangibleAsstets
 
                             ' Each sheet's flag is changed only when it is currently set, and
                             ' always before the clearing writes below.
-                            If SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
+                            If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
                                 Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46812) <> 0)
                             End If
-                            If SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                            If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
                                 Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46816) <> 0)
                             End If
 
@@ -210,7 +210,7 @@ Partial Public Class Frm_TangibleAsstets
                         End If
 
                         ' This runs for both answers, since it sits outside the confirmation test.
-                        SharedInstance49.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(46844) <> 0)
+                        CheckBoxStateSetter.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(46844) <> 0)
                         Exit For
 
                     End If
@@ -228,8 +228,8 @@ Partial Public Class Frm_TangibleAsstets
         ControlRefresher2.RefreshControl(ExcelObj)
         ' The check state is reset only when this single cell on the AI sheet is empty. Other
         ' filled cells do not prevent the reset.
-        If StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(59013), Missing.Value), Missing.Value))) = "" Then
-            SingletonHolder108.SetCheckState(AiCheckBox, CType(ManifestKeyHolder.GetInt(46864), CheckState))
+        If StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(59013), Missing.Value), Missing.Value))) = "" Then
+            CheckStateSetter.SetCheckState(AiCheckBox, CType(ManifestKeyHolder.GetInt(46864), CheckState))
         End If
     End Sub
 
@@ -250,15 +250,15 @@ Partial Public Class Frm_TangibleAsstets
     End Sub
 
     Private Sub CopyGroupRows(sender As Object, e As EventArgs)
-        If SharedInstanceType180.GetVisible(AiGroupBox) Then
+        If ControlStateChecker.GetVisible(AiGroupBox) Then
             For row As Integer = ManifestKeyHolder.GetInt(46888) To ManifestKeyHolder.GetInt(46900) Step ManifestKeyHolder.GetInt(46896)
                 ' Copying stops at the first row with an empty key cell. Rows after a gap are
                 ' never copied.
-                If StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) = "" Then
+                If StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) = "" Then
                     Exit For
                 End If
-                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
-                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
+                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
+                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), Missing.Value), Missing.Value, RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))
             Next
         End If
     End Sub
@@ -274,7 +274,7 @@ Partial Public Class Frm_TangibleAsstets
                 ' The whole used range of the AI sheet is emptied, not only the columns copied
                 ' into it.
                 RangeWriter.SetCellValue(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(Excel_AI)), Missing.Value, "")
-                SharedInstance49.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(46904) <> 0)
+                CheckBoxStateSetter.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(46904) <> 0)
                 ApplyWorkbookFormatting()
                 FillExcelSheet()
                 FillReportHeaders(ManifestKeyHolder.GetInt(46908))
@@ -282,7 +282,7 @@ Partial Public Class Frm_TangibleAsstets
                 ApplyCellStyles()
                 ' This reads the check state set a few lines above, so whether rows are synced
                 ' depends on that value.
-                If SharedInstanceType057.GetChecked(AiCheckBox) Then
+                If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                     SyncAiSheetRows(sender, e)
                 End If
             Catch ex As Exception
@@ -297,7 +297,7 @@ Partial Public Class Frm_TangibleAsstets
         For k As Integer = ManifestKeyHolder.GetInt(46920) To ManifestKeyHolder.GetInt(46932) Step ManifestKeyHolder.GetInt(46928)
             ' This uses the same stop rule as CopyGroupRows: the type text is written only up to
             ' the first empty key cell.
-            If StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(k)), Missing.Value), Missing.Value))) = "" Then
+            If StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(k)), Missing.Value), Missing.Value))) = "" Then
                 Exit For
             End If
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44278), IndexFormatter.ToText(k)), Missing.Value), Missing.Value, StringConverter2.AsString(ComboSelection.GetText(cmb_type)))
@@ -323,7 +323,7 @@ Partial Public Class Frm_TangibleAsstets
                 If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46948) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46952) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46956) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46960) Then
                     ' Here the flag is written only when it is not already set. The else branch
                     ' writes it on every keystroke.
-                    If Not SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
+                    If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46964) <> 0)
                     End If
                     MessageDisplay.Show(ManifestKeyHolder.GetInt(46968))
@@ -336,7 +336,7 @@ Partial Public Class Frm_TangibleAsstets
             If ControlValidity.IsActive(ExcelObj) Then
                 ' The same rule applies to ExcelObj, with six locked columns and two locked rows.
                 If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46976) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46980) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46984) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46988) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46992) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46996) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47000) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47004) Then
-                    If Not SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                    If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47008) <> 0)
                     End If
                     MessageDisplay.Show(ManifestKeyHolder.GetInt(47012))
@@ -349,7 +349,7 @@ Partial Public Class Frm_TangibleAsstets
             If ControlValidity.IsActive(AxSpreadsheet1) Then
                 ' The same rule applies to AxSpreadsheet1, with columns only.
                 If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47020) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47024) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47028) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47032) Then
-                    If Not SingletonHolder265.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+                    If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47036) <> 0)
                     End If
                     MessageDisplay.Show(ManifestKeyHolder.GetInt(47040))
@@ -362,7 +362,7 @@ Partial Public Class Frm_TangibleAsstets
         End Try
 
         Try
-            If SingletonHolder2642.IsModifierDown(e) And KeyCodeReader.GetKeyCode(e) = ManifestKeyHolder.GetInt(47048) Then
+            If ControlKeyChecker.IsModifierDown(e) And KeyCodeReader.GetKeyCode(e) = ManifestKeyHolder.GetInt(47048) Then
                 Try
                     Dim textsource As Integer = ManifestKeyHolder.GetInt(47052)
 
@@ -441,7 +441,7 @@ Partial Public Class Frm_TangibleAsstets
             If parts.Length = 0 Then
                 Return ""
             End If
-            BuildFootNote = parts(ManifestKeyHolder.GetInt(47096)) & ManifestDataHolder.GetString2(12799) & textsource & ManifestDataHolder.GetString2(59025) & parts(ManifestKeyHolder.GetInt(47116)) & ManifestDataHolder.GetString2(59025) & ReadSplitValue(SessionState.Clean(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) & ManifestDataHolder.GetString2(67117)
+            BuildFootNote = parts(ManifestKeyHolder.GetInt(47096)) & ManifestDataHolder.GetString2(12799) & textsource & ManifestDataHolder.GetString2(59025) & parts(ManifestKeyHolder.GetInt(47116)) & ManifestDataHolder.GetString2(59025) & ReadSplitValue(SessionState.Clean(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), Missing.Value), Missing.Value))) & ManifestDataHolder.GetString2(67117)
         Catch ex As Exception
             BuildFootNote = ""
         End Try
@@ -495,7 +495,7 @@ Partial Public Class Frm_TangibleAsstets
             FillReportHeaders(ManifestKeyHolder.GetInt(47136))
             ResetStep(ManifestKeyHolder.GetInt(47140))
             ApplyCellStyles()
-            If SharedInstanceType057.GetChecked(AiCheckBox) Then
+            If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 SyncAiSheetRows(sender, e)
             End If
         Catch ex As Exception
@@ -518,13 +518,13 @@ Partial Public Class Frm_TangibleAsstets
     ''' </summary>
     Private Sub HandleWorkCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillData.RunWorkerCompleted
         ApplyCellStyles()
-        If SharedInstanceType057.GetChecked(AiCheckBox) Then
+        If CheckBoxStateReader.GetChecked(AiCheckBox) Then
             SyncAiSheetRows(sender, e)
         End If
     End Sub
 
     Private Sub OnTimerTick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        SingletonHolder3842.SetEnabled(Timer1, ManifestKeyHolder.GetInt(47144) <> 0)
+        TimerEnabler.SetEnabled(Timer1, ManifestKeyHolder.GetInt(47144) <> 0)
         RefreshAll()
         VisibilitySetter.SetVisible(ExcelObj, ManifestKeyHolder.GetInt(47148) <> 0)
         ' ApplyCellStyles is bracketed by two SessionState calls with the same string key and
@@ -532,7 +532,7 @@ Partial Public Class Frm_TangibleAsstets
         SessionState.ToStr(ManifestDataHolder.GetString2(43812), ManifestKeyHolder.GetInt(47152), ManifestKeyHolder.GetInt(47156))
         ApplyCellStyles()
         SessionState.ToStr(ManifestDataHolder.GetString2(43812), ManifestKeyHolder.GetInt(47160), ManifestKeyHolder.GetInt(47164))
-        If SharedInstanceType057.GetChecked(AiCheckBox) Then
+        If CheckBoxStateReader.GetChecked(AiCheckBox) Then
             SyncAiSheetRows(Nothing, Nothing)
         End If
         Try
@@ -542,7 +542,7 @@ Partial Public Class Frm_TangibleAsstets
             SplitterDistanceSetter.SetDistance(SplitContainer1, ControlHeight.GetHeight(SplitContainer1) - ManifestKeyHolder.GetInt(47168))
         Catch ex As Exception
         End Try
-        InstanceHolder134.SetState(ExcelObj, ManifestKeyHolder.GetInt(47172) <> 0)
+        SheetProtectionSetter.SetState(ExcelObj, ManifestKeyHolder.GetInt(47172) <> 0)
         SessionState.Flush()
     End Sub
 
@@ -566,7 +566,7 @@ Partial Public Class Frm_TangibleAsstets
         ' Nothing is sent unless _isDirty is set. The checked state only selects which of the two
         ' values is saved.
         If _isDirty Then
-            If SharedInstanceType057.GetChecked(CheckBox1) Then
+            If CheckBoxStateReader.GetChecked(CheckBox1) Then
                 SaveRecord(ManifestKeyHolder.GetInt(47184))
             Else
                 SaveRecord(ManifestKeyHolder.GetInt(47188))

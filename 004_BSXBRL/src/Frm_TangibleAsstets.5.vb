@@ -14,7 +14,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub ProcessAssetTree(ByVal value As Double, ByVal conceptid As String, ByVal nod As String, ByRef Command As OleDbCommand, ByVal dimension As String)
         Dim like_html As String = ""
         Try
-            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39780))
+            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39780))
             Dim sql As String
             Dim strsplit As String = ""
             ' Nothing is written when strsplit is still empty after this call.
@@ -32,7 +32,7 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39800))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39800))
                             sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             ' An error is shown only when no row was affected and the status text
                             ' is not empty. Zero rows with an empty status passes silently, as
@@ -44,7 +44,7 @@ Partial Public Class Frm_TangibleAsstets
                             ' SyncAssetTree reads this cache to build parent totals, so it must be
                             ' refreshed before the roll-up call below.
                             _currentData = New DataSet()
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39844))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39844))
                             sql = App.ManifestDataHolder.GetString2(44984)
                             _remoteServer3.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _currentData, App.ManifestDataHolder.GetString2(45037))
                         Else
@@ -52,7 +52,7 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39864))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39864))
                             sql = App.ManifestDataHolder.GetString2(46273) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
@@ -60,7 +60,7 @@ Partial Public Class Frm_TangibleAsstets
                             ' Non-member writes under a "Member" entry land in the summary cache.
                             ' Reload that one, not _currentData.
                             _summaryDataSet = New DataSet()
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39908))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39908))
                             sql = App.ManifestDataHolder.GetString2(45062)
                             _remoteServer3.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _summaryDataSet, App.ManifestDataHolder.GetString2(45131))
                         End If
@@ -71,12 +71,12 @@ Partial Public Class Frm_TangibleAsstets
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             sql = App.ManifestDataHolder.GetString2(46066) & CInt(rowmain.Item(App.ManifestDataHolder.GetString2(26016))) & App.ManifestDataHolder.GetString2(43338) & value.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39968))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39968))
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _currentData = New DataSet()
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(39988))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(39988))
                             sql = App.ManifestDataHolder.GetString2(44984)
                             _remoteServer3.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _currentData, App.ManifestDataHolder.GetString2(45037))
                         End If
@@ -107,7 +107,7 @@ Partial Public Class Frm_TangibleAsstets
     ''' call in Current mode writes nothing.
     ''' </summary>
     Private Sub SyncAssetTree(ByVal conceptid As String, ByRef Command As OleDbCommand, ByVal mode As Integer, Optional ByVal dimension As String = "")
-        _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40008))
+        _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40008))
         Dim sql As String
         If mode = App.AppSettings.Original Then
             Dim isMember As Boolean = App.TextNormalizer.Normalize(conceptid).Contains(App.ManifestDataHolder.GetString2(46461))
@@ -166,12 +166,12 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40152))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40152))
                             sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40196))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40196))
                             ' Reload before recursing: the next level sums this parent's new value
                             ' from the summary cache.
                             _summaryDataSet = New DataSet()
@@ -185,7 +185,7 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40216))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40216))
                             sql = App.ManifestDataHolder.GetString2(46066) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
@@ -193,7 +193,7 @@ Partial Public Class Frm_TangibleAsstets
                             ' Reload before recursing: the next level sums this parent's new value
                             ' from _currentData.
                             _currentData = New DataSet()
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40260))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40260))
                             sql = App.ManifestDataHolder.GetString2(44984)
                             _remoteServer3.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _currentData, App.ManifestDataHolder.GetString2(45037))
                             SyncAssetTree(CStr(parentRow.Item(App.ManifestDataHolder.GetString2(25774))), Command, mode, dimension)
@@ -241,7 +241,7 @@ Partial Public Class Frm_TangibleAsstets
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
                             End If
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40376))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40376))
                             sql = App.ManifestDataHolder.GetString2(46273) & assetId & App.ManifestDataHolder.GetString2(43338) & total.ToString(System.Globalization.CultureInfo.InvariantCulture) & App.ManifestDataHolder.GetString2(46171)
                             If Not (_remoteServer3.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing) > 0 Or App.AppSettings.ConnectionStatus = "") Then
                                 Dim res As DialogResult = MessageBox.Show(App.AppSettings.ConnectionStatus)
@@ -249,7 +249,7 @@ Partial Public Class Frm_TangibleAsstets
                             ' Reload before recursing, so the parent's fresh total is in the cache
                             ' the next level reads.
                             _summaryDataSet = New DataSet()
-                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.wzx(), App.EnumLookup.GetInt(40420))
+                            _remoteServer3.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.CompanyId & App.ManifestDataHolder.GetString2(45517), App.AppPaths2.StartupPath(), App.EnumLookup.GetInt(40420))
                             sql = App.ManifestDataHolder.GetString2(45062)
                             _remoteServer3.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _summaryDataSet, App.ManifestDataHolder.GetString2(45131))
                             SyncAssetTree(CStr(parentRow.Item(App.ManifestDataHolder.GetString2(25774))), Command, mode, dimension)

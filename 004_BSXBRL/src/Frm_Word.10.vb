@@ -149,7 +149,7 @@ Partial Public Class Frm_Word
                             If copyBack(App.ManifestKeyHolder.GetInt(374752)) Then
                                 ' gmd is replaced only when the call reports a change, and the new
                                 ' value is converted to String first.
-                                gmd = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(374756))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                gmd = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(374756))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(374760) - 1) {}
                             sourceRow = childRow
@@ -216,7 +216,7 @@ Partial Public Class Frm_Word
                             copyBack(App.ManifestKeyHolder.GetInt(374976)) = App.ManifestKeyHolder.GetInt(374980) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(LN), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(374984) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(374988)) Then
-                                gmd = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(374992))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                gmd = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(374992))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(374996) - 1) {}
                             sourceRow = childRow
@@ -268,7 +268,7 @@ Partial Public Class Frm_Word
                         If App.HashLookup.GetValue(_elementLookup, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             App.HashAdder.AddEntry(_elementLookup, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(LN))
                         Else
-                            App.SingletonHolder2572.Append(_logBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), NName), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(LN.Parent.Cells, App.ManifestKeyHolder.GetInt(375128)))), App.ManifestDataHolder.GetString2(58765)))
+                            App.TextAppender.Append(_logBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), NName), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(LN.Parent.Cells, App.ManifestKeyHolder.GetInt(375128)))), App.ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                         App.ErrorLogger.LogException(ex)
@@ -377,7 +377,7 @@ Partial Public Class Frm_Word
                     ' is why dropping an empty image node has to happen here and not before the
                     ' recursion.
                     If LN.HasChildren Then 'Kiểm tra xem có con không
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(LN), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(LN), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375388) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375392)) = App.ManifestKeyHolder.GetInt(375396)
                         If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then

@@ -272,7 +272,7 @@ Partial Public Class Frm_Word
             End If
             LocateNode()
             Dim focused As Boolean = tgv_Taxonomy.Focus()
-            LinkFontSetter.SetFont(SingletonHolder0082.GetControl(FormLocator.GetForm(InstanceHolder007.GetInstance())), New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(376864)))
+            LinkFontSetter.SetFont(ActiveControlReader.GetControl(FormLocator.GetForm(FormInstanceProvider.GetInstance())), New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(376864)))
             ' If Current converts to 3, the button reads "否(2)3".
             Dim remaining As Double = NumberConverter.Format(AppSettings.Current) - 1
             Btn_Whether.Text = "否(" & remaining & ")" & AppSettings.Current

@@ -22,7 +22,7 @@ Partial Public Class Frm_Word
 
             ' Applied before any branching, so the editor's visibility follows the setting even on
             ' the link path that returns early.
-            SingletonHolder425.SetVisible(HtmlEditor1, ManifestKeyHolder.GetInt(376960) <> 0)
+            EditorVisibilitySetter.SetVisible(HtmlEditor1, ManifestKeyHolder.GetInt(376960) <> 0)
             Dim oCurrentNode As TreeGridNode
 
             ' Used only for the link update below; the other reads go through
@@ -31,14 +31,14 @@ Partial Public Class Frm_Word
             oCurrentNode = tgv_Taxonomy.CurrentNode
             ' The mode doubles as a column index. On the link path this value selects the cell
             ' handed to TreeNodeValueSetter.
-            Dim ntGrid As Integer = RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy))
+            Dim ntGrid As Integer = RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy))
             ' Each mode keeps the element's value in a different column, so the seed for
             ' Value_frmCtrl comes from the column that belongs to the mode.
-            If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376964) Then
+            If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376964) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(376968))))
-            ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376972) Then
+            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376972) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(376976))))
-            ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376980) Then
+            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376980) Then
                 ' CompareString returns an integer. It is compared with a configured value rather
                 ' than tested as a Boolean, and the third argument turns a configured flag into
                 ' the comparison option.
@@ -90,16 +90,16 @@ Partial Public Class Frm_Word
                 rr1 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
                 ' The mode is read again from the grid here rather than taken from ntGrid.
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377040) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377040) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377044)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377048) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377048) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377052)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377056)), Value_frmCtrl)
                 End If
                 ' The editor receives the same text as the grid cell, so both show the entered
                 ' value.
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 ' Called with Nothing for both sender and event args, so that handler must not
                 ' depend on either.
                 RefreshNodeEditor(Nothing, Nothing)
@@ -113,14 +113,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr3 As System.Windows.Forms.DialogResult
                 rr3 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377068) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377068) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377072)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377076) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377076) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377080)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377084)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377088)))))), ManifestDataHolder.GetString2(132163)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -130,14 +130,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim bc As System.Windows.Forms.DialogResult
                 bc = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377096) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377096) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377100)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377104) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377104) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377108)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377112)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377116))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132548)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -147,14 +147,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr9 As System.Windows.Forms.DialogResult
                 rr9 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377124) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377124) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377128)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377132) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377132) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377136)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377140)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377144))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(388371)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -166,14 +166,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr10 As System.Windows.Forms.DialogResult
                 rr10 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377152) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377152) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377156)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377160) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377160) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377164)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377168)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377172))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132927)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -183,14 +183,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr11 As System.Windows.Forms.DialogResult
                 rr11 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377180) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377180) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377184)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377188) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377188) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377192)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377196)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377200))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129668)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -200,14 +200,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr18 As System.Windows.Forms.DialogResult
                 rr18 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377208) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377208) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377212)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377216) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377216) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377220)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377224)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377228))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132630)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -217,14 +217,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr20 As System.Windows.Forms.DialogResult
                 rr20 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377236) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377236) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377240)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377244) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377244) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377248)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377252)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377256))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132653)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -234,14 +234,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr5 As System.Windows.Forms.DialogResult
                 rr5 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377264) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377264) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377268)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377272) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377272) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377276)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377280)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377284))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132682)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -254,7 +254,7 @@ Partial Public Class Frm_Word
 
                 ' This branch writes one fixed column whatever the mode.
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377292)), Value_frmCtrl)
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377296))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132701)))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -264,14 +264,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr13 As System.Windows.Forms.DialogResult
                 rr13 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377304) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377304) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377308)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377312) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377312) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377316)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377320)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377324)))))), ManifestDataHolder.GetString2(132732)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -281,14 +281,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr12 As System.Windows.Forms.DialogResult
                 rr12 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377332) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377332) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377336)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377340) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377340) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377344)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377348)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377352)))))), ManifestDataHolder.GetString2(132763)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -298,14 +298,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr14 As System.Windows.Forms.DialogResult
                 rr14 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377360) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377360) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377364)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377368) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377368) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377372)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377376)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377380)))))), ManifestDataHolder.GetString2(132972)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -315,14 +315,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr15 As System.Windows.Forms.DialogResult
                 rr15 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377388) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377388) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377392)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377396) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377396) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377400)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377404)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377408)))))), ManifestDataHolder.GetString2(133861)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -332,14 +332,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr17 As System.Windows.Forms.DialogResult
                 rr17 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377416) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377416) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377420)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377424) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377424) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377428)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377432)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377436)))))), ManifestDataHolder.GetString2(133904)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -349,14 +349,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr19 As System.Windows.Forms.DialogResult
                 rr19 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377444) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377444) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377448)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377452) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377452) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377456)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377460)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377464)))))), ManifestDataHolder.GetString2(134244)) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -366,14 +366,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr21 As System.Windows.Forms.DialogResult
                 rr21 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377472) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377472) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377476)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377480) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377480) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377484)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377488)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377492)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134209))) Then
                 FormRegistry.ShowControlForm = New frm_ShowCtlr()
@@ -385,14 +385,14 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr22 As System.Windows.Forms.DialogResult
                 rr22 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377500) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377500) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377504)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(SingletonHolder286.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377508) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377508) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377512)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377516)), Value_frmCtrl)
                 End If
-                SingletonHolder209.SetEditorValue(HtmlEditor1, Value_frmCtrl)
+                EditorHtmlSetter.SetEditorValue(HtmlEditor1, Value_frmCtrl)
                 RefreshNodeEditor(Nothing, Nothing)
             Else
                 If StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377520)))))), ManifestDataHolder.GetString2(129509)) Then

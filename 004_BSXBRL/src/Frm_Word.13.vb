@@ -21,18 +21,18 @@ Partial Public Class Frm_Word
 
     Private Sub StartNodeDrag(e As Object, f As MouseEventArgs)
 
-        If AppHelpers.SingletonHolder2373.IsEqual(AppHelpers.SingletonHolder4332.GetValue(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.DefaultStyle.GetStyle()) Then
+        If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.DefaultStyle.GetStyle()) Then
             Dim hti As DataGridView.HitTestInfo
-            hti = AppHelpers.SingletonHolder0994.HitTest(tgv_Taxonomy, AppHelpers.CellMouseRowReader.Read(f), AppHelpers.CellMouseColumnReader.Read(f))
+            hti = AppHelpers.GridHitTester.HitTest(tgv_Taxonomy, AppHelpers.CellMouseRowReader.Read(f), AppHelpers.CellMouseColumnReader.Read(f))
             ' Clicks on rows below the threshold, such as headers, start no drag.
-            If AppHelpers.SingletonHolder2603.GetRowIndex(hti) < AppHelpers.EnumLookup.GetInt(378244) Then Exit Sub
+            If AppHelpers.CurrentRowIndexReader.GetRowIndex(hti) < AppHelpers.EnumLookup.GetInt(378244) Then Exit Sub
 
             Dim toadd As DataRowView
-            toadd = CType(AppHelpers.SingletonHolder1392.GetDataBoundItem(AppHelpers.GridRowGetter.GetRow(tgv_Taxonomy.Rows, AppHelpers.SingletonHolder2603.GetRowIndex(hti))), DataRowView)
+            toadd = CType(AppHelpers.BoundItemReader.GetDataBoundItem(AppHelpers.GridRowGetter.GetRow(tgv_Taxonomy.Rows, AppHelpers.CurrentRowIndexReader.GetRowIndex(hti))), DataRowView)
             Dim DROP As DragDropEffects
             ' The payload is the CurrentNode cell text with one substring replaced and the same
             ' string added on both sides. The hit-tested row only decides whether a drag starts.
-            DROP = AppHelpers.SingletonHolder0412.DoDragDrop(tgv_Taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(58819), AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378248))))), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(58819)), CType(AppHelpers.EnumLookup.GetInt(378252), DragDropEffects))
+            DROP = AppHelpers.DragDropStarter.DoDragDrop(tgv_Taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(58819), AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378248))))), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(58819)), CType(AppHelpers.EnumLookup.GetInt(378252), DragDropEffects))
         End If
 
     End Sub
@@ -61,9 +61,9 @@ Partial Public Class Frm_Word
                 ' And evaluates both sides, so NodeHasData queries the note table for every child,
                 ' even one with no children.
                 If NodeHasData(var) And var.HasChildren Then
-                    AppHelpers.SingletonHolder170.SetValue(AppHelpers.SharedInstanceType242.GetNodeChildren(var), AppHelpers.ColorPalette.GetColor())
+                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(var), AppHelpers.ColorPalette.GetColor())
                 Else
-                    AppHelpers.SingletonHolder170.SetValue(AppHelpers.SharedInstanceType242.GetNodeChildren(var), AppHelpers.ColorProvider.GetColor())
+                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(var), AppHelpers.ColorProvider.GetColor())
                 End If
             Catch ex As Exception
             End Try
@@ -79,11 +79,11 @@ Partial Public Class Frm_Word
             ' of showing the previous node's note.
             AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
 
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378292) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378292) Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378296)))))
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378300) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378300) Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378304)))))
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378308) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378308) Then
             Else
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378312)))))
             End If
@@ -98,31 +98,31 @@ Partial Public Class Frm_Word
         If AppHelpers.RangeEquality.AreEqual(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378316))), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.Nodes(AppHelpers.EnumLookup.GetInt(378320)).Cells, AppHelpers.EnumLookup.GetInt(378324))), AppHelpers.EnumLookup.GetInt(378328) <> 0) Then
 
             ' A node whose value equals the default gets an alert instead of a drag.
-            If AppHelpers.SingletonHolder2373.IsEqual(AppHelpers.SingletonHolder4332.GetValue(AppHelpers.SharedInstanceType242.GetNodeChildren(tgv_Financial.CurrentNode)), AppHelpers.SingletonHolder2922.CreateDefault()) Then
-                AppHelpers.SingletonHolder0222.ShowAlert()
+            If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Financial.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+                AppHelpers.AlertBeeper.ShowAlert()
             Else
                 Dim hti As DataGridView.HitTestInfo
-                hti = AppHelpers.SingletonHolder0994.HitTest(tgv_Financial, AppHelpers.CellMouseRowReader.Read(f), AppHelpers.CellMouseColumnReader.Read(f))
-                If AppHelpers.SingletonHolder2603.GetRowIndex(hti) < AppHelpers.EnumLookup.GetInt(378332) Then Exit Sub
+                hti = AppHelpers.GridHitTester.HitTest(tgv_Financial, AppHelpers.CellMouseRowReader.Read(f), AppHelpers.CellMouseColumnReader.Read(f))
+                If AppHelpers.CurrentRowIndexReader.GetRowIndex(hti) < AppHelpers.EnumLookup.GetInt(378332) Then Exit Sub
 
                 Dim toadd As DataRowView
-                toadd = CType(AppHelpers.SingletonHolder1392.GetDataBoundItem(AppHelpers.GridRowGetter.GetRow(tgv_Financial.Rows, AppHelpers.SingletonHolder2603.GetRowIndex(hti))), DataRowView)
+                toadd = CType(AppHelpers.BoundItemReader.GetDataBoundItem(AppHelpers.GridRowGetter.GetRow(tgv_Financial.Rows, AppHelpers.CurrentRowIndexReader.GetRowIndex(hti))), DataRowView)
                 Dim DROP As DragDropEffects
-                DROP = AppHelpers.SingletonHolder0412.DoDragDrop(Me.tgv_Financial, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(58819), AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378336))))), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(58819)), CType(AppHelpers.EnumLookup.GetInt(378340), DragDropEffects))
+                DROP = AppHelpers.DragDropStarter.DoDragDrop(Me.tgv_Financial, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(58819), AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378336))))), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(58819)), CType(AppHelpers.EnumLookup.GetInt(378340), DragDropEffects))
             End If
         End If
     End Sub
 
     Private Sub ToggleFinancialPanel(sender As Object, e As EventArgs) Handles Button4.Click
-        If AppHelpers.SingletonHolder101.IsCollapsed(SplitContainer4) = False Then
+        If AppHelpers.PanelCollapsedReader.IsCollapsed(SplitContainer4) = False Then
             AppHelpers.PanelCollapser.SetCollapsed(SplitContainer4, AppHelpers.EnumLookup.GetInt(378344) <> 0)
             ' When the panel is collapsed, the button moves to a fixed x. When it is expanded, the
             ' button goes back to the container x plus SplitterDistance.
-            AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.EnumLookup.GetInt(378348), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
+            AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.EnumLookup.GetInt(378348), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button4))))
             AppHelpers.ButtonTextSetter.SetText(Button4, AppHelpers.ManifestDataHolder.GetString2(385309))
         Else
             AppHelpers.PanelCollapser.SetCollapsed(SplitContainer4, AppHelpers.EnumLookup.GetInt(378352) <> 0)
-            AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer4)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer4), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
+            AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.ControlLocationReader.GetLocation(SplitContainer4)) + AppHelpers.SplitterLayoutReader.GetSplitterDistance(SplitContainer4), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button4))))
             AppHelpers.ButtonTextSetter.SetText(Button4, AppHelpers.ManifestDataHolder.GetString2(385361))
         End If
     End Sub
@@ -132,21 +132,21 @@ Partial Public Class Frm_Word
     ''' in ToggleFinancialPanel.
     ''' </summary>
     Private Sub AlignButton4WithSplitter(sender As Object, e As SplitterEventArgs) Handles SplitContainer4.SplitterMoved
-        AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer4)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer4), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
+        AppHelpers.LocationSetter.SetLocation(Button4, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.ControlLocationReader.GetLocation(SplitContainer4)) + AppHelpers.SplitterLayoutReader.GetSplitterDistance(SplitContainer4), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button4))))
     End Sub
 
     Private Sub ToggleTaxonomyPanel2(sender As Object, e As EventArgs) Handles Button5.Click
-        If AppHelpers.SingletonHolder2582.IsCollapsed(SplitContainer1) = False Then
-            AppHelpers.SharedInstanceType173.SetCollapsed(SplitContainer1, AppHelpers.EnumLookup.GetInt(378356) <> 0)
+        If AppHelpers.SplitPanelCollapseReader.IsCollapsed(SplitContainer1) = False Then
+            AppHelpers.SplitPanelCollapser.SetCollapsed(SplitContainer1, AppHelpers.EnumLookup.GetInt(378356) <> 0)
             ' When the panel is collapsed, Button5 sits at the form's right edge, inset by its
             ' width and a margin.
-            AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.ControlWidth.GetFormWidth(Me) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378360), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button5))))
+            AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.ControlWidth.GetFormWidth(Me) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378360), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button5))))
             AppHelpers.ButtonTextSetter.SetText(Button5, AppHelpers.ManifestDataHolder.GetString2(385361))
         Else
-            AppHelpers.SharedInstanceType173.SetCollapsed(SplitContainer1, AppHelpers.EnumLookup.GetInt(378364) <> 0)
+            AppHelpers.SplitPanelCollapser.SetCollapsed(SplitContainer1, AppHelpers.EnumLookup.GetInt(378364) <> 0)
             ' Button5 sits to the left of the splitter by its own width plus a margin. It takes
             ' its Y from Button4, so the two stay on one row.
-            AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer1)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer1) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378368), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
+            AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.ControlLocationReader.GetLocation(SplitContainer1)) + AppHelpers.SplitterLayoutReader.GetSplitterDistance(SplitContainer1) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378368), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button4))))
             AppHelpers.ButtonTextSetter.SetText(Button5, AppHelpers.ManifestDataHolder.GetString2(385309))
         End If
     End Sub
@@ -154,7 +154,7 @@ Partial Public Class Frm_Word
     Private Sub AlignButton5WithSplitter(sender As Object, e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         ' Uses the same formula as the expanded case in ToggleTaxonomyPanel2, so both must change
         ' together.
-        AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.SingletonHolder2864.GetLocation(SplitContainer1)) + AppHelpers.SingletonHolder0812.GetSplitterDistance(SplitContainer1) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378372), AppHelpers.YCoordinateReader.GetY(AppHelpers.SingletonHolder2864.GetLocation(Button4))))
+        AppHelpers.LocationSetter.SetLocation(Button5, New Point(AppHelpers.XCoordinateReader.GetX(AppHelpers.ControlLocationReader.GetLocation(SplitContainer1)) + AppHelpers.SplitterLayoutReader.GetSplitterDistance(SplitContainer1) - AppHelpers.ControlWidth.GetWidth(Button5) - AppHelpers.EnumLookup.GetInt(378372), AppHelpers.YCoordinateReader.GetY(AppHelpers.ControlLocationReader.GetLocation(Button4))))
     End Sub
 #End Region ''' ''''''' SplitPanel & TreeView Design '''''''''''''''''''
 
@@ -177,13 +177,13 @@ Partial Public Class Frm_Word
             Dim bmardownTaxdiI As ArrayList = AppHelpers.ListFactory.CreateStyle()
 
             For n As Integer = AppHelpers.EnumLookup.GetInt(378380) To AppHelpers.ParagraphCounter.Count(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument)) - AppHelpers.EnumLookup.GetInt(378376) Step AppHelpers.EnumLookup.GetInt(378392)
-                If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetText(AppHelpers.SingletonHolder047.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetText(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
                     ' The filter is built as _currentRowIndex, a separator and the bookmark text.
                     ' SaveTaxonomyNode passes a key in the same format to BuildNodeKey, so both
                     ' places must change together or every bookmark stops matching its row and is
                     ' removed here.
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(AppHelpers.SingletonHolder047.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
-                        Dim added As Integer = AppHelpers.ListIndexer.Add(bmardownTaxdiI, AppHelpers.SingletonHolder047.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)) 'tag 
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
+                        Dim added As Integer = AppHelpers.ListIndexer.Add(bmardownTaxdiI, AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)) 'tag 
                     End If
                 End If
             Next
@@ -214,7 +214,7 @@ Partial Public Class Frm_Word
         ' When the flag is off, the document is neither written to disk nor stored.
         If _autoExpandEnabled = True Then
             Try
-                AppHelpers.SingletonHolder1503.SaveDocument(_richDocument, _currentFilePath, DevExpress.XtraRichEdit.DocumentFormat.Doc)
+                AppHelpers.DocumentSaver.SaveDocument(_richDocument, _currentFilePath, DevExpress.XtraRichEdit.DocumentFormat.Doc)
                 ' The copy path is built from the application path, a fixed part, and the tail of
                 ' _currentFilePath starting at the found character. The database step works on
                 ' this copy.
@@ -224,7 +224,7 @@ Partial Public Class Frm_Word
                 Try
                     ' A failed copy is reported but does not stop the save. The encode step still
                     ' runs on the copy path.
-                    AppHelpers.SingletonHolder275.CopyFile(_currentFilePath, filenameAddbsx, AppHelpers.EnumLookup.GetInt(378396) <> 0)
+                    AppHelpers.FileCopier.CopyFile(_currentFilePath, filenameAddbsx, AppHelpers.EnumLookup.GetInt(378396) <> 0)
                 Catch ex As Exception
                     Dim erroor As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(388657), AppHelpers.ExceptionFormatter.FormatMessage(ex)))
                 End Try
@@ -254,8 +254,8 @@ Partial Public Class Frm_Word
                     ' If the delete fails, every process with the fixed name is killed and the
                     ' delete is tried once more. A second failure only shows a message.
                     Try
-                        For Each sUIn__1 As System.Diagnostics.Process In AppHelpers.SingletonHolder3892.GetProcessesByName(AppHelpers.ManifestDataHolder.GetString2(12475))
-                            AppHelpers.SingletonHolder1083.Kill(sUIn__1)
+                        For Each sUIn__1 As System.Diagnostics.Process In AppHelpers.RunningProcessFinder.GetProcessesByName(AppHelpers.ManifestDataHolder.GetString2(12475))
+                            AppHelpers.ProcessKiller.Kill(sUIn__1)
                         Next
 
 
@@ -282,16 +282,16 @@ Partial Public Class Frm_Word
             ' happen before the clipboard is read, so an empty clipboard still leaves the new
             ' bookmark in the document.
             RemoveBookmarks(tgv_Taxonomy.CurrentNode)
-            Dim bokmark As Bookmark = AppHelpers.SingletonHolder317.CreateBookmark(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), AppHelpers.SingletonHolder2493.GetRange(_richDocument), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75992), AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378428)))))
+            Dim bokmark As Bookmark = AppHelpers.BookmarkCreator.CreateBookmark(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), AppHelpers.DocumentSelectionReader.GetRange(_richDocument), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75992), AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378428)))))
             Dim noteid As String = ""
-            AppHelpers.SharedInstanceType055.Focus(WordEditor)
+            AppHelpers.EditorCommandInvoker.Focus(WordEditor)
             AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(378432))
             AppHelpers.ApplicationExiter.Run()
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ClipboardReader.GetText())), "", AppHelpers.EnumLookup.GetInt(378436) <> 0) <> 0 Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
                 ' The editor is cleared before the paste, so noteid holds only the pasted content
                 ' and none of the earlier note.
-                AppHelpers.SingletonHolder3772.Paste(HtmlEditor1)
+                AppHelpers.EditorActionRunner.Paste(HtmlEditor1)
                 AppHelpers.ErrorNotifier.Notify(AppHelpers.ManifestDataHolder.GetString2(386391))
                 noteid = AppHelpers.StringConverter2.AsString(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1))
             Else
@@ -304,7 +304,7 @@ Partial Public Class Frm_Word
             ' RefreshNodeEditor. Each branch here uses the same AppSettings value that
             ' RefreshNodeEditor uses for that tag. The third tag value ends the handler and saves
             ' nothing.
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378440) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378440) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378444)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 nodeCells(AppHelpers.EnumLookup.GetInt(378456)) = AppHelpers.RangeTextReader.GetText(bokmark)
@@ -313,21 +313,21 @@ Partial Public Class Frm_Word
                 BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.ElapsedSeconds, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
                 ' SaveDocumentToDatabase does nothing unless _autoExpandEnabled is True, so a note
                 ' can reach the grid without the document being stored.
-                SaveDocumentToDatabase(Nothing, AppHelpers.SingletonHolder0202.CreateArgs())
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378472) Then
+                SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378472) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378476)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 nodeCells(AppHelpers.EnumLookup.GetInt(378488)) = AppHelpers.RangeTextReader.GetText(bokmark)
                 BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Current, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
-                SaveDocumentToDatabase(Nothing, AppHelpers.SingletonHolder0202.CreateArgs())
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378504) Then
+                SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378504) Then
                 Exit Sub
             Else
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378508)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 nodeCells(AppHelpers.EnumLookup.GetInt(378520)) = AppHelpers.RangeTextReader.GetText(bokmark)
                 BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Original, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
-                SaveDocumentToDatabase(Nothing, AppHelpers.SingletonHolder0202.CreateArgs())
+                SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
             End If
         Catch ex As Exception
         End Try
@@ -342,7 +342,7 @@ Partial Public Class Frm_Word
 
         ' Empty segments are skipped. The first non-empty segment indexes the root nodes, and each
         ' later one indexes the children of the node before it.
-        For i As Integer = AppHelpers.SingletonHolder398.GetLength(arr) - AppHelpers.EnumLookup.GetInt(378548) To AppHelpers.EnumLookup.GetInt(378560) Step AppHelpers.EnumLookup.GetInt(378556)
+        For i As Integer = AppHelpers.ArrayLengthReader.GetLength(arr) - AppHelpers.EnumLookup.GetInt(378548) To AppHelpers.EnumLookup.GetInt(378560) Step AppHelpers.EnumLookup.GetInt(378556)
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ArrayAccess.GetItem(arr, i))), "", AppHelpers.EnumLookup.GetInt(378552) <> 0) <> 0 Then
                 If lastnodeaa IsNot Nothing Then
                     ' The parent node is expanded before its child is taken by index.
@@ -368,7 +368,7 @@ Partial Public Class Frm_Word
             If isSelected = True Then
                 AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378576)))
                 ' Scrolls so the selected row sits a fixed number of rows below the top.
-                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378580))) - AppHelpers.EnumLookup.GetInt(378584)))
+                AppHelpers.GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.CellIndexReader.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378580))) - AppHelpers.EnumLookup.GetInt(378584)))
             End If
         End If
 
@@ -376,7 +376,7 @@ Partial Public Class Frm_Word
     End Sub
 
     Private Sub OpenNodeDetails(node As AdvancedDataGridView.TreeGridNode)
-        AppHelpers.SingletonHolder170.SetValue(AppHelpers.SharedInstanceType242.GetNodeChildren(node), AppHelpers.EmptyArgsProvider.GetValue())
+        AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.EmptyArgsProvider.GetValue())
     End Sub
 
 
@@ -386,8 +386,8 @@ Partial Public Class Frm_Word
 #Region "TextBox"
     Private Sub ResetWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         ' Clears the text and resets the colour. SetWebTextBoxDefault restores both.
-        Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
-        Call AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
+        Call AppHelpers.ControlTextWriter.SetText(WebTextBox1, "")
+        Call AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
     End Sub
 
     Private Sub OpenNodeSearch(sender As Object, e As KeyEventArgs) Handles WebTextBox1.KeyDown
@@ -398,10 +398,10 @@ Partial Public Class Frm_Word
 
 
             ' The dialog opens at the location of WordEditor.
-            Call AppHelpers.SingletonHolder4283.SetLocation(fnd, New Point(AppHelpers.PointX.ToInt(AppHelpers.SingletonHolder2864.GetLocation(WordEditor))))
+            Call AppHelpers.ControlLocationSetter.SetLocation(fnd, New Point(AppHelpers.PointX.ToInt(AppHelpers.ControlLocationReader.GetLocation(WordEditor))))
 
-            Call AppHelpers.SingletonHolder438.SetText(fnd.txt_Search, "")
-            Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
+            Call AppHelpers.ControlTextWriter.SetText(fnd.txt_Search, "")
+            Call AppHelpers.ControlTextWriter.SetText(WebTextBox1, "")
 
             ' The dialog is modal, so the IsAutoSave check below runs only after it closes.
             Dim starterRes As DialogResult = AppHelpers.DialogRunner.ShowDialog(fnd)
@@ -422,20 +422,20 @@ Partial Public Class Frm_Word
                 AppHelpers.AppSettings.OutputFile = ""
 
             End If
-            Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
+            Call AppHelpers.ControlTextWriter.SetText(WebTextBox1, "")
         End If
     End Sub
 
     Private Sub SetWebTextBoxDefault(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
-        Call AppHelpers.SingletonHolder438.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
-        Call AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.SingletonHolder276.GetColor())
+        Call AppHelpers.ControlTextWriter.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
+        Call AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.BlankColorProvider.GetColor())
     End Sub
 #End Region
 
 #Region "Radio Button"
     Private Sub RefreshNodeEditor(sender As Object, e As EventArgs)
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378604) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378604) Then
 
                 Dim level As String = ""
 
@@ -445,7 +445,7 @@ Partial Public Class Frm_Word
                 ' A node whose key matches the fixed string gets an empty editor first. In every
                 ' case, the cell receives whatever HTML the editor then holds.
                 If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378616))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(471871)), AppHelpers.EnumLookup.GetInt(378620) <> 0) = 0 Then
-                    Call AppHelpers.SingletonHolder359.Clear(HtmlEditor1)
+                    Call AppHelpers.EditorBodyClearer.Clear(HtmlEditor1)
                     level = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1)))
                 Else
                     level = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1)))
@@ -459,14 +459,14 @@ Partial Public Class Frm_Word
                 AppHelpers.VisibilitySetter.SetVisible(btn_SaveData, AppHelpers.EnumLookup.GetInt(378628) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ControlParentAccessor.GetParent(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378632) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ContainerAccessor.GetContainer(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378636) <> 0)
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378640) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378640) Then
 
                 Dim level As String = ""
 
                 RemoveBookmarks(tgv_Taxonomy.CurrentNode)
 
                 If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378652))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(471871)), AppHelpers.EnumLookup.GetInt(378656) <> 0) = 0 Then
-                    Call AppHelpers.SingletonHolder359.Clear(HtmlEditor1)
+                    Call AppHelpers.EditorBodyClearer.Clear(HtmlEditor1)
                     level = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1)))
                 Else
                     level = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1)))
@@ -478,7 +478,7 @@ Partial Public Class Frm_Word
                 AppHelpers.VisibilitySetter.SetVisible(btn_SaveData, AppHelpers.EnumLookup.GetInt(378664) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ControlParentAccessor.GetParent(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378668) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ContainerAccessor.GetContainer(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378672) <> 0)
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378676) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378676) Then
             Else
                 Dim level As String = ""
 
@@ -487,7 +487,7 @@ Partial Public Class Frm_Word
 
                 If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378688))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(471871)), AppHelpers.EnumLookup.GetInt(378692) <> 0) = 0 Then
 
-                    Call AppHelpers.SingletonHolder359.Clear(HtmlEditor1)
+                    Call AppHelpers.EditorBodyClearer.Clear(HtmlEditor1)
                     level = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.HtmlTextReader.GetHtml(HtmlEditor1)))
 
 
@@ -539,24 +539,24 @@ Partial Public Class Frm_Word
 
         ' Protection is applied only to an unprotected sheet. A sheet that is already protected
         ' keeps its earlier permissions, even after switching to another level.
-        If Not AppHelpers.SingletonHolder327.IsProtected(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor)) Then
-            AppHelpers.SharedInstanceType065.Protect(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378720), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
+        If Not AppHelpers.SheetProtectionChecker.IsProtected(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor)) Then
+            AppHelpers.WorksheetProtector.Protect(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378720), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
         End If
     End Sub
     Private Sub ApplySheetProtectionLevelTwo(sender As Object, e As EventArgs)
         AppHelpers.ControlEnabler.SetEnabled(SpreadsheetEditor, AppHelpers.EnumLookup.GetInt(378724) <> 0)
 
 
-        If Not AppHelpers.SingletonHolder327.IsProtected(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor)) Then
-            AppHelpers.SharedInstanceType065.Protect(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378728), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
+        If Not AppHelpers.SheetProtectionChecker.IsProtected(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor)) Then
+            AppHelpers.WorksheetProtector.Protect(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378728), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
         End If
     End Sub
     Private Sub ApplySheetProtectionLevelThree(sender As Object, e As EventArgs)
         AppHelpers.ControlEnabler.SetEnabled(SpreadsheetEditor, AppHelpers.EnumLookup.GetInt(378732) <> 0)
 
 
-        If Not AppHelpers.SingletonHolder327.IsProtected(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor)) Then
-            AppHelpers.SharedInstanceType065.Protect(AppHelpers.SingletonHolder3972.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378736), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
+        If Not AppHelpers.SheetProtectionChecker.IsProtected(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor)) Then
+            AppHelpers.WorksheetProtector.Protect(AppHelpers.SpreadsheetPartReader.GetActiveWorksheet(SpreadsheetEditor), AppHelpers.ManifestDataHolder.GetString2(272207), CType(AppHelpers.EnumLookup.GetInt(378736), DevExpress.Spreadsheet.WorksheetProtectionPermissions))
         End If
     End Sub
 
@@ -564,9 +564,9 @@ Partial Public Class Frm_Word
     Private Sub HtmlEditorKeyDown(sender As Object, e As KeyEventArgs) Handles HtmlEditor1.KeyDown
         ' And evaluates both checks. Only one Ctrl-key combination is suppressed, and other keys
         ' reach the editor.
-        If AppHelpers.SingletonHolder2642.IsControl(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(378740) Then
+        If AppHelpers.ControlKeyChecker.IsControl(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(378740) Then
 
-            AppHelpers.InstanceHolder191.SetSuppress(e, AppHelpers.EnumLookup.GetInt(378744) <> 0)
+            AppHelpers.KeyEventFlagSetter.SetSuppress(e, AppHelpers.EnumLookup.GetInt(378744) <> 0)
         End If
     End Sub
 

@@ -114,44 +114,44 @@ Partial Public Class Frm_Word
                             ' This branch writes only when the target cell is empty. The ElseIf
                             ' branch below has no emptiness check, so that answer overwrites
                             ' whatever the cell holds.
-                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378828), App.SingletonHolder208.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378832))), "", App.ManifestKeyHolder.GetInt(378836) <> 0))) Then
+                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378828), App.ValueEqualityChecker.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378832))), "", App.ManifestKeyHolder.GetInt(378836) <> 0))) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378840)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378844) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378848)) = App.ManifestKeyHolder.GetInt(378852)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             ElseIf XX = App.ManifestKeyHolder.GetInt(378856) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378860)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378864) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378868)) = App.ManifestKeyHolder.GetInt(378872)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             End If
                         ElseIf App.StringComparer.CompareString(KK, "", App.ManifestKeyHolder.GetInt(378876) <> 0) = 0 Then
-                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378880), App.SingletonHolder208.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378884))), "", App.ManifestKeyHolder.GetInt(378888) <> 0))) Then
+                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378880), App.ValueEqualityChecker.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378884))), "", App.ManifestKeyHolder.GetInt(378888) <> 0))) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378892)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378896) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378900)) = App.ManifestKeyHolder.GetInt(378904)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             ElseIf XX = App.ManifestKeyHolder.GetInt(378908) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378912)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378916) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378920)) = App.ManifestKeyHolder.GetInt(378924)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             End If
                         End If
                     Next
@@ -167,24 +167,24 @@ Partial Public Class Frm_Word
                         For Each dr As DataRow In drw
                             ' Same rule as above. The first answer fills only empty cells, and the
                             ' ElseIf answer writes unconditionally.
-                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378944), App.SingletonHolder208.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378948))), "", App.ManifestKeyHolder.GetInt(378952) <> 0))) Then
+                            If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(378944), App.ValueEqualityChecker.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378948))), "", App.ManifestKeyHolder.GetInt(378952) <> 0))) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378956)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378960) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378964)) = App.ManifestKeyHolder.GetInt(378968)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             ElseIf XX = App.ManifestKeyHolder.GetInt(378972) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(378976)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                                drow = App.SingletonHolder4402.NewRow(_rowSource)
+                                drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378980) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378984)) = App.ManifestKeyHolder.GetInt(378988)
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
-                                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                             End If
                         Next
                     End If
@@ -193,24 +193,24 @@ Partial Public Class Frm_Word
                     ' Current tag is written last and ends up in the cell.
                     Dim drx As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)), filter)
                     For Each dr As DataRow In drx
-                        If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(379000), App.SingletonHolder208.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379004))), "", App.ManifestKeyHolder.GetInt(379008) <> 0))) Then
+                        If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(379000), App.ValueEqualityChecker.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379004))), "", App.ManifestKeyHolder.GetInt(379008) <> 0))) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379012)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                            drow = App.SingletonHolder4402.NewRow(_rowSource)
+                            drow = App.DataRowFactory.NewRow(_rowSource)
                             Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(379016) - 1) {}
                             cellArgs(App.ManifestKeyHolder.GetInt(379020)) = App.ManifestKeyHolder.GetInt(379024)
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
-                            App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                            App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                         ElseIf XX = App.ManifestKeyHolder.GetInt(379028) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379032)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
-                            drow = App.SingletonHolder4402.NewRow(_rowSource)
+                            drow = App.DataRowFactory.NewRow(_rowSource)
                             Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(379036) - 1) {}
                             cellArgs(App.ManifestKeyHolder.GetInt(379040)) = App.ManifestKeyHolder.GetInt(379044)
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
-                            App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
+                            App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
                         End If
                     Next
                 End If
@@ -291,7 +291,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Sub OpenSelectedLink(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            OpenReportForm(App.CodeConverter.ToInteger(App.TextConverter.Normalize(App.StringConverter3.ToText(App.CellAccess.GetSubItem(App.ItemAccess.GetSubItems(App.SingletonHolder2164.GetItem(App.SharedInstance55.GetSelectedItems(Lst_LinkTbLists), App.ManifestKeyHolder.GetInt(379084))), App.ManifestKeyHolder.GetInt(379088))))))
+            OpenReportForm(App.CodeConverter.ToInteger(App.TextConverter.Normalize(App.StringConverter3.ToText(App.CellAccess.GetSubItem(App.ItemAccess.GetSubItems(App.SelectedItemReader.GetItem(App.ListViewSelectionReader.GetSelectedItems(Lst_LinkTbLists), App.ManifestKeyHolder.GetInt(379084))), App.ManifestKeyHolder.GetInt(379088))))))
         Catch ex As Exception
 
         End Try
@@ -304,12 +304,12 @@ Partial Public Class Frm_Word
             ' A special cursor is shown only over cells whose cleaned text equals the stored
             ' marker. Every other case falls back to the default cursor.
             If App.StringComparer.CompareString(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(379104)))), App.ManifestDataHolder.GetString2(468620), App.ManifestKeyHolder.GetInt(379108) <> 0) = 0 Then
-                App.SingletonHolder0913.SetCursor(tgv_Taxonomy, App.SingletonHolder442.GetCursor())
+                App.ControlCursorSetter.SetCursor(tgv_Taxonomy, App.TreeCursorProvider.GetCursor())
             Else
-                App.SingletonHolder0913.SetCursor(tgv_Taxonomy, App.DefaultProvider.GetCursor())
+                App.ControlCursorSetter.SetCursor(tgv_Taxonomy, App.DefaultProvider.GetCursor())
             End If
         Else
-            App.SingletonHolder0913.SetCursor(tgv_Taxonomy, App.DefaultProvider.GetCursor())
+            App.ControlCursorSetter.SetCursor(tgv_Taxonomy, App.DefaultProvider.GetCursor())
         End If
     End Sub
 
@@ -321,9 +321,9 @@ Partial Public Class Frm_Word
                 ' The search text is read into the dialog here, before both search boxes are
                 ' cleared below. Reordering these lines would pass an empty search.
                 Frm_Tags.SendOption(App.AppSettings.ExportData, App.SessionState.Clean(App.TextBoxReader.GetText(WebTextBox1)), ResultTable)
-                App.SingletonHolder4283.SetLocation(Frm_Tags, New System.Drawing.Point(App.PointX.GetPoint(App.SingletonHolder2864.GetLocation(WordEditor))))
-                App.SingletonHolder438.SetText(Frm_Tags.txt_Search, "")
-                App.SingletonHolder438.SetText(WebTextBox1, "")
+                App.ControlLocationSetter.SetLocation(Frm_Tags, New System.Drawing.Point(App.PointX.GetPoint(App.ControlLocationReader.GetLocation(WordEditor))))
+                App.ControlTextWriter.SetText(Frm_Tags.txt_Search, "")
+                App.ControlTextWriter.SetText(WebTextBox1, "")
                 Dim result As DialogResult = App.DialogRunner.Run(Frm_Tags)
                 ' The auto-save flag is set outside this method. It is reset before
                 ' SelectNodeByPath runs, so it acts once per dialog.
@@ -353,8 +353,8 @@ Partial Public Class Frm_Word
     ''' in both places.
     ''' </summary>
     Private Function CreateDataView(ByVal dtt As DataTable) As DataView
-        Dim dtv As DataView = App.SingletonHolder3032.CreateView(dtt)
-        App.SingletonHolder197.SetSort(dtv, App.ManifestDataHolder.GetString2(6338))
+        Dim dtv As DataView = App.TableViewFactory.CreateView(dtt)
+        App.ViewSortSetter.SetSort(dtv, App.ManifestDataHolder.GetString2(6338))
         Return dtv
     End Function
 
@@ -366,18 +366,18 @@ Partial Public Class Frm_Word
     Private Function BuildTableFromHashtable(ByVal entries As Hashtable) As DataTable
 
         _convertedTable = App.ConnectionFactory.CreateTable()
-        App.SharedInstanceType043.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.SingletonHolder305.CreateColumn(App.ManifestDataHolder.GetString2(272931)))
-        App.SharedInstanceType043.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.SingletonHolder305.CreateColumn(App.ManifestDataHolder.GetString2(6338)))
+        App.DataColumnAdder.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.DataColumnFactory.CreateColumn(App.ManifestDataHolder.GetString2(272931)))
+        App.DataColumnAdder.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.DataColumnFactory.CreateColumn(App.ManifestDataHolder.GetString2(6338)))
 
-        Dim enumerator As IDictionaryEnumerator = App.SingletonHolder1173.GetEnumerator(entries)
+        Dim enumerator As IDictionaryEnumerator = App.EnumeratorProvider.GetEnumerator(entries)
         Do While App.EnumeratorMoveNext.MoveNext(enumerator)
 
             Dim entry As DictionaryEntry = CType(App.EnumeratorCurrent.GetCurrent(enumerator), DictionaryEntry)
 
-            Dim drow As DataRow = App.SingletonHolder4402.NewRow(_convertedTable)
+            Dim drow As DataRow = App.DataRowFactory.NewRow(_convertedTable)
             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(272931), App.ByRefReader.GetKey(entry))
             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(6338), App.ReferenceValueReader.GetValue(entry))
-            App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
+            App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
         Loop
         Return _convertedTable
     End Function
@@ -435,11 +435,11 @@ nn:
             ' The row is deleted and a fresh row is appended rather than edited in place. As a
             ' result, the replaced entry moves to the end of the table.
             If found Then
-                App.SharedInstanceType017.Delete(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_convertedTable), index))
-                Dim drow As DataRow = App.SingletonHolder4402.NewRow(_convertedTable)
+                App.RowDeleter.Delete(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_convertedTable), index))
+                Dim drow As DataRow = App.DataRowFactory.NewRow(_convertedTable)
                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(272931), key)
                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(6338), text)
-                App.SingletonHolder4362.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
+                App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
                 ' Saved only when a row was actually replaced.
                 App.TableRefresher.SaveTable(_convertedTable)
             End If
@@ -452,7 +452,7 @@ nn:
                         Dim mind As ListViewItem = App.ListItemIndexer.GetItem(App.ControlAccess.GetItems(App.FormRegistry.WhetherMandatoryForm.Lst_Mandatory), i)
                         ' Items without enough sub-items are skipped, so reading the compared
                         ' sub-item cannot go out of range.
-                        If App.SingletonHolder3812.Count(App.ItemAccess.GetSubItems(App.ListItemIndexer.GetItem(App.ControlAccess.GetItems(App.FormRegistry.WhetherMandatoryForm.Lst_Mandatory), i))) > App.ManifestKeyHolder.GetInt(379196) Then
+                        If App.SubItemCounter.Count(App.ItemAccess.GetSubItems(App.ListItemIndexer.GetItem(App.ControlAccess.GetItems(App.FormRegistry.WhetherMandatoryForm.Lst_Mandatory), i))) > App.ManifestKeyHolder.GetInt(379196) Then
                             If tagType = App.CommandTypeLookup.GetValue(App.AppSettings.Original) Then
                                 ' Uses the same suffix as the _convertedTable comparison for this
                                 ' tagType, so the list and the table agree on what matches.

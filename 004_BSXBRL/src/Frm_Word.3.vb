@@ -44,11 +44,11 @@ Partial Public Class Frm_Word
             ' Maps the clicked column to the column that holds existing text. Any column not
             ' listed falls back to the last value.
             Dim columnIndex As Integer = App.ManifestKeyHolder.GetInt(368568)
-            If App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368572) Then
+            If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368572) Then
                 columnIndex = App.ManifestKeyHolder.GetInt(368576)
-            ElseIf App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368580) Then
+            ElseIf App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368580) Then
                 columnIndex = App.ManifestKeyHolder.GetInt(368584)
-            ElseIf App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368588) Then
+            ElseIf App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368588) Then
                 columnIndex = App.ManifestKeyHolder.GetInt(368592)
             Else
                 columnIndex = App.ManifestKeyHolder.GetInt(368596)
@@ -71,10 +71,10 @@ Partial Public Class Frm_Word
     Private Sub SaveNodeContent(Optional content As String = "")
         ' The save is skipped when the current column is the one excluded here. Every other column
         ' selects a text column and a note type below.
-        If App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) <> App.ManifestKeyHolder.GetInt(368620) Then
+        If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) <> App.ManifestKeyHolder.GetInt(368620) Then
             Dim node As TreeGridNode = tgv_Taxonomy.CurrentNode
-            Dim columnIndex As Integer = App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy))
-            Dim hasChildren As Boolean = App.SingletonHolder2373.Evaluate(App.SingletonHolder4372.GetValue(App.SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.SingletonHolder276.GetValue())
+            Dim columnIndex As Integer = App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy))
+            Dim hasChildren As Boolean = App.ObjectEqualityChecker.Evaluate(App.StyleBackColorReader.GetValue(App.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.BlankColorProvider.GetValue())
             Dim rowCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim rowArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368624) - 1) {}
             rowArgs(App.ManifestKeyHolder.GetInt(368628)) = App.ManifestKeyHolder.GetInt(368632)
@@ -96,8 +96,8 @@ Partial Public Class Frm_Word
                         ' stored text is therefore the editor's output, not the raw string passed
                         ' in.
                         App.HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                        App.SingletonHolder3772.Apply(HtmlEditor1)
-                        App.SingletonHolder209.Load(HtmlEditor1, content)
+                        App.EditorActionRunner.Apply(HtmlEditor1)
+                        App.EditorHtmlSetter.Load(HtmlEditor1, content)
                         Dim formatCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368656) - 1) {}
                         formatArgs(App.ManifestKeyHolder.GetInt(368660)) = App.ManifestKeyHolder.GetInt(368664)
@@ -109,7 +109,7 @@ Partial Public Class Frm_Word
                         ' The clicked column chooses both the cell that receives the text and the
                         ' note type setting. The same three-way split is repeated in every branch,
                         ' so a new column must be added to all three.
-                        If App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368668) Then
+                        If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368668) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368672)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368676) - 1) {}
@@ -120,8 +120,8 @@ Partial Public Class Frm_Word
                             ' save carries no document reference.
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368692) <> 0, App.ManifestKeyHolder.GetInt(368696) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.DefaultCurrencyFormat, "")
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
-                        ElseIf App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368700) Then
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
+                        ElseIf App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368700) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368704)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368708) - 1) {}
@@ -129,7 +129,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368720)) = ""
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368724) <> 0, App.ManifestKeyHolder.GetInt(368728) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Current, "")
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         Else
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368732)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
@@ -138,7 +138,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368748)) = ""
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368752) <> 0, App.ManifestKeyHolder.GetInt(368756) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Original, "")
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         End If
                     Catch ex As Exception
                     End Try
@@ -148,14 +148,14 @@ Partial Public Class Frm_Word
                         ' The new bookmark's name is built from the same node key.
                         RemoveBookmarks(tgv_Taxonomy.CurrentNode)
                         Dim bookmarks As DevExpress.XtraRichEdit.API.Native.BookmarkCollection = App.DocumentAccessor.GetBookmarks(_richDocument)
-                        Dim selection As DevExpress.XtraRichEdit.API.Native.DocumentRange = App.SingletonHolder2493.GetRange(_richDocument)
+                        Dim selection As DevExpress.XtraRichEdit.API.Native.DocumentRange = App.DocumentSelectionReader.GetRange(_richDocument)
                         Dim prefix As String = App.ManifestDataHolder.GetString2(75992)
                         Dim nameCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         Dim nameArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368760) - 1) {}
                         nameArgs(App.ManifestKeyHolder.GetInt(368764)) = App.ManifestKeyHolder.GetInt(368768)
-                        Dim bookmark As DevExpress.XtraRichEdit.API.Native.Bookmark = App.SingletonHolder317.Create(bookmarks, selection, App.FilterBuilder.BuildFilter(prefix, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(nameCells, nameArgs, Nothing))))
+                        Dim bookmark As DevExpress.XtraRichEdit.API.Native.Bookmark = App.BookmarkCreator.Create(bookmarks, selection, App.FilterBuilder.BuildFilter(prefix, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(nameCells, nameArgs, Nothing))))
                         Dim text As String = ""
-                        App.SharedInstanceType055.CopySelection(WordEditor)
+                        App.EditorCommandInvoker.CopySelection(WordEditor)
                         ' The copy goes through the clipboard. The pause and the event processing
                         ' that follow come before the clipboard is read, so the text reflects this
                         ' copy.
@@ -163,7 +163,7 @@ Partial Public Class Frm_Word
                         App.ApplicationExiter.Process()
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ClipboardReader.GetText())), "", App.ManifestKeyHolder.GetInt(368776) <> 0) <> 0 Then
                             App.HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                            App.SingletonHolder3772.Apply(HtmlEditor1)
+                            App.EditorActionRunner.Apply(HtmlEditor1)
                             App.ErrorNotifier.Send(App.ManifestDataHolder.GetString2(386391))
                             Dim formatCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368780) - 1) {}
@@ -183,7 +183,7 @@ Partial Public Class Frm_Word
                         ' column test below then picks the target of the original click, whatever
                         ' the copy and wait did to the grid.
                         App.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, App.CellCollectionAccessor.GetCell(node.Cells, columnIndex))
-                        If App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368792) Then
+                        If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368792) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368796)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368800) - 1) {}
@@ -194,8 +194,8 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368812)) = App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark))
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368816) <> 0, App.ManifestKeyHolder.GetInt(368820) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.DefaultCurrencyFormat, App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark)))
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
-                        ElseIf App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368824) Then
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
+                        ElseIf App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368824) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368828)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368832) - 1) {}
@@ -203,7 +203,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368844)) = App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark))
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368848) <> 0, App.ManifestKeyHolder.GetInt(368852) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Current, App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark)))
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         Else
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368856)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
@@ -212,7 +212,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368872)) = App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark))
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368876) <> 0, App.ManifestKeyHolder.GetInt(368880) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Original, App.FilterBuilder3.BuildFilter(App.IndexFormatter.ToText(_currentRowIndex), App.ManifestDataHolder.GetString2(59025), App.RangeTextReader.GetName(bookmark)))
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         End If
                     Catch ex As Exception
                     End Try
@@ -225,7 +225,7 @@ Partial Public Class Frm_Word
                     addressParts(App.ManifestKeyHolder.GetInt(368896)) = App.IndexFormatter.ToText(App.SheetColumnCount.GetCount(App.SheetAccessor.GetWorksheet(ExcelSpreadsheet)))
                     addressParts(App.ManifestKeyHolder.GetInt(368900)) = App.ManifestDataHolder.GetString2(285665)
                     Dim rangeKey, text As String
-                    addressParts(App.ManifestKeyHolder.GetInt(368904)) = App.SingletonHolder216.GetAddress(App.SingletonHolder3083.GetSelection(ExcelSpreadsheet), System.Reflection.Missing.Value, System.Reflection.Missing.Value, CType(App.ManifestKeyHolder.GetInt(368908), OWC11.XlReferenceStyle), System.Reflection.Missing.Value, System.Reflection.Missing.Value)
+                    addressParts(App.ManifestKeyHolder.GetInt(368904)) = App.RangeAddressReader.GetAddress(App.SpreadsheetSelectionReader.GetSelection(ExcelSpreadsheet), System.Reflection.Missing.Value, System.Reflection.Missing.Value, CType(App.ManifestKeyHolder.GetInt(368908), OWC11.XlReferenceStyle), System.Reflection.Missing.Value, System.Reflection.Missing.Value)
                     Dim excelAddress As String = App.ArrayJoiner.JoinValues(addressParts)
                     Dim rangeParts As String() = New String(App.ManifestKeyHolder.GetInt(368912) - 1) {}
                     rangeParts(App.ManifestKeyHolder.GetInt(368916)) = App.IndexFormatter.ToText(_currentRowIndex)
@@ -233,20 +233,20 @@ Partial Public Class Frm_Word
                     ' The sheet index from the selection is shifted by a fixed offset before it
                     ' goes into the key. Any code that parses rangeKey back into a sheet must undo
                     ' the same offset.
-                    rangeParts(App.ManifestKeyHolder.GetInt(368924)) = App.IndexFormatter.ToText(App.SingletonHolder4112.GetIndex(App.SingletonHolder3972.GetSelection(SpreadsheetEditor)) + App.ManifestKeyHolder.GetInt(368928))
+                    rangeParts(App.ManifestKeyHolder.GetInt(368924)) = App.IndexFormatter.ToText(App.SheetIndexReader.GetIndex(App.SpreadsheetPartReader.GetSelection(SpreadsheetEditor)) + App.ManifestKeyHolder.GetInt(368928))
                     rangeParts(App.ManifestKeyHolder.GetInt(368932)) = App.ManifestDataHolder.GetString2(285665)
-                    rangeParts(App.ManifestKeyHolder.GetInt(368936)) = App.SingletonHolder155.GetAddress(App.SingletonHolder371.GetSelection(SpreadsheetEditor))
+                    rangeParts(App.ManifestKeyHolder.GetInt(368936)) = App.RangeReferenceFormatter.GetAddress(App.SpreadsheetCursorReader.GetSelection(SpreadsheetEditor))
                     ' rangeKey is stored in the reference cell and passed to BuildNodeKey. It
                     ' starts with _currentRowIndex, then the sheet index and the selection
                     ' address, each joined by a separator string.
                     rangeKey = App.ArrayJoiner.JoinValues(rangeParts)
                     text = ""
-                    App.InstanceHolder019.Copy(App.SingletonHolder263.GetSelection(SpreadsheetEditor))
+                    App.SelectionCopier.Copy(App.ViewSelectionReader.GetSelection(SpreadsheetEditor))
                     App.MessageDisplay.Wait(App.ManifestKeyHolder.GetInt(368940))
                     App.ApplicationExiter.Process()
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ClipboardReader.GetText())), "", App.ManifestKeyHolder.GetInt(368944) <> 0) <> 0 Then
                         App.HtmlEditorClearer.SetContent(HtmlEditor1, "")
-                        App.SingletonHolder3772.Apply(HtmlEditor1)
+                        App.EditorActionRunner.Apply(HtmlEditor1)
                         App.ErrorNotifier.Send(App.ManifestDataHolder.GetString2(386391))
                         Dim formatCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368948) - 1) {}
@@ -257,7 +257,7 @@ Partial Public Class Frm_Word
                             text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
                         End If
                         App.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, App.CellCollectionAccessor.GetCell(node.Cells, columnIndex))
-                        If App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368960) Then
+                        If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368960) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368964)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368968) - 1) {}
@@ -265,8 +265,8 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(368980)) = rangeKey
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(368984) <> 0, App.ManifestKeyHolder.GetInt(368988) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.DefaultCurrencyFormat, rangeKey)
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
-                        ElseIf App.RowIndexer.GetColumnIndex(App.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368992) Then
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
+                        ElseIf App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368992) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(368996)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                             Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(369000) - 1) {}
@@ -274,7 +274,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(369012)) = rangeKey
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(369016) <> 0, App.ManifestKeyHolder.GetInt(369020) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Current, rangeKey)
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         Else
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, App.ManifestKeyHolder.GetInt(369024)), text)
                             Dim setCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
@@ -283,7 +283,7 @@ Partial Public Class Frm_Word
                             setArgs(App.ManifestKeyHolder.GetInt(369040)) = rangeKey
                             App.ActionRunner.InvokeSet(setCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(369044) <> 0, App.ManifestKeyHolder.GetInt(369048) <> 0)
                             BuildNodeKey(tgv_Taxonomy.CurrentNode, text, App.AppSettings.Original, rangeKey)
-                            SaveDocumentToDatabase(Nothing, App.SingletonHolder0202.GetEmpty())
+                            SaveDocumentToDatabase(Nothing, App.EmptyEventArgsProvider.GetEmpty())
                         End If
                     End If
                 End If

@@ -81,7 +81,7 @@ Partial Public Class Frm_Word
                 ' The row's name column is turned into a key and used as the text of a TreeNode
                 ' that exists only here. That node is never added to the grid.
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
-                App.SingletonHolder277.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
+                App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
                 App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
 
@@ -121,7 +121,7 @@ Partial Public Class Frm_Word
 
                 ' This changes the helper TreeNode's text using the row's label column. The text
                 ' that ends up in the grid cell is read back from that node.
-                App.SingletonHolder0772.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
+                App.NodeNameSetter.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
                 ' This has its own handler, so a failed cell write still lets the row's children
                 ' be built below.
                 Try
@@ -262,7 +262,7 @@ Partial Public Class Frm_Word
                 Dim tncnodemain As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(369248))
                 Dim nodenodename As TreeNode = App.TreeNodeFactory.CreateNode()
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
-                App.SingletonHolder277.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
+                App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
                 App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
 
@@ -295,12 +295,12 @@ Partial Public Class Frm_Word
                     App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(218176), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(argValues(App.ManifestKeyHolder.GetInt(369312)))))
                 End If
 
-                App.SingletonHolder0772.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
+                App.NodeNameSetter.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
                 Try
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tncnodemain.Cells, App.ManifestKeyHolder.GetInt(369316)), App.NodeKeyProvider.GetText(nodenodename))
                     ' Runs inside the per-row handler, so a failure here is logged and the row's
                     ' children are still built.
-                    App.ColumnReadOnlySetter.SetReadOnly(App.SingletonHolder1113.GetColumn(App.ColumnsAccessor.GetColumns(tgv_Taxonomy), App.ManifestKeyHolder.GetInt(369320)), App.ManifestKeyHolder.GetInt(369324) <> 0)
+                    App.ColumnReadOnlySetter.SetReadOnly(App.GridColumnReader.GetColumn(App.ColumnsAccessor.GetColumns(tgv_Taxonomy), App.ManifestKeyHolder.GetInt(369320)), App.ManifestKeyHolder.GetInt(369324) <> 0)
                 Catch ex As Exception
                     App.ErrorLogger.LogException(ex)
                     App.ErrorHandler.Recover()
@@ -379,7 +379,7 @@ Partial Public Class Frm_Word
                 Dim tncnodemain As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(369360))
                 Dim nodenodename As TreeNode = App.TreeNodeFactory.CreateNode()
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
-                App.SingletonHolder277.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
+                App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
                 App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
 
@@ -412,7 +412,7 @@ Partial Public Class Frm_Word
                     App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(218176), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(argValues(App.ManifestKeyHolder.GetInt(369424)))))
                 End If
 
-                App.SingletonHolder0772.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
+                App.NodeNameSetter.Apply(nodenodename, App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(26016))))
                 Try
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(tncnodemain.Cells, App.ManifestKeyHolder.GetInt(369428)), App.NodeKeyProvider.GetText(nodenodename))
                 Catch ex As Exception
@@ -671,7 +671,7 @@ Partial Public Class Frm_Word
                     ' When the cleaned column does not contain the manifest text, a default child
                     ' node is added under the node. Otherwise the node is kept in NodeList.
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(tncnodemain), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(tncnodemain), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         Dim index As Integer = App.ListIndexer.AddItem(NodeList, tncnodemain)
                     End If

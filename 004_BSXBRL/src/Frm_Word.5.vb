@@ -53,7 +53,7 @@ Partial Public Class Frm_Word
                 ' Runs after the recursive call so the children passed on are already fully
                 ' populated.
                 If x.HasChildren Then
-                    App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(x), App.SingletonHolder2922.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(x), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         Else
@@ -62,7 +62,7 @@ Partial Public Class Frm_Word
             If currDetailTable.Select(colid.FieldName & "=" & icol).Length = 1 Then
                 PopulateNodes(e, currDetailTable.Select(colid.FieldName & "=" & icol)(0).Item(TypeColumnName), currDetailTable, rowid, searchCol, strnumofRowCount, strrowID, strcolname)
                 If e.HasChildren Then
-                    App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(e), App.SingletonHolder2922.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(e), App.NodeStyleColorProvider.CreateDefault())
                 End If
                 Exit Sub
             End If
@@ -191,7 +191,7 @@ Partial Public Class Frm_Word
                     ' becomes their parent number.
                     PopulateNodes(newNode, dr.Item(TypeColumnName), currDetailTable, App.SessionState.Clean(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370988))), searchCol, RowSequence, strrowID, strcolname)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(newNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -135,7 +135,7 @@ Partial Public Class Frm_Word
                     ' ChildIndex.
                     LoadChildNodes(mNode, App.IntConverter.GetParentKey(dr(App.ManifestDataHolder.GetString2(26016))), drv, RowSequence, sheetId, strTabref)
                     If mNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(mNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(mNode), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' A conditionally shown node with no children is removed. Its lookup
                         ' entries and results row remain.

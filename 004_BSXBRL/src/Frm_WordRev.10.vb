@@ -16,12 +16,12 @@ Partial Public Class Frm_WordRev
                 _columnCount = e.Y
             End If
 
-            Call SingletonHolder425.SetEditorVisible(HtmlEditor1, EnumLookup.GetInt(474696) <> 0)
+            Call EditorVisibilitySetter.SetEditorVisible(HtmlEditor1, EnumLookup.GetInt(474696) <> 0)
 
             ' This seeds the shared Value_frmCtrl from one of two cells, picked by the tree's
             ' element type, before any dialog opens. The branches below write the same variable
             ' back after the dialog, so this value is kept when nothing replaces it.
-            If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474700) Then
+            If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474700) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474704))))
             Else
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474708))))
@@ -47,12 +47,12 @@ Partial Public Class Frm_WordRev
                 ' editor whether or not it was changed.
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474720) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474720) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474724)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474728)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 ' OnApplyTaxonomyClick is called directly with Nothing for sender and args, so
                 ' that handler must not depend on either.
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
@@ -67,12 +67,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474740) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474740) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474744)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474748)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474752)))))), ManifestDataHolder.GetString2(132163)) Then
@@ -85,12 +85,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474760) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474760) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474764)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474768)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474772))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132548)))) Then
@@ -100,12 +100,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474780) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474780) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474784)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474788)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474792))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(388371)))) Then
@@ -117,12 +117,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474800) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474800) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474804)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474808)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474812))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132927)))) Then
@@ -132,12 +132,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474820) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474820) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474824)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474828)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474832))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129668)))) Then
@@ -147,12 +147,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474840) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474840) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474844)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474848)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474852))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132630)))) Then
@@ -162,12 +162,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474860) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474860) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474864)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474868)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474872))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132653)))) Then
@@ -177,12 +177,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474880) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474880) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474884)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474888)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474892))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132682)))) Then
@@ -195,7 +195,7 @@ Partial Public Class Frm_WordRev
                 ' Unlike the other branches, this write-back ignores the element type and always
                 ' targets a single cell.
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474900)), Value_frmCtrl)
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474904))))), StringConverter2.AsString(TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132701)))) Then
@@ -205,12 +205,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474912) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474912) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474916)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474920)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474924)))))), ManifestDataHolder.GetString2(132732)) Then
@@ -220,12 +220,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474932) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474932) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474936)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474940)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474944)))))), ManifestDataHolder.GetString2(132763)) Then
@@ -235,12 +235,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474952) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474952) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474956)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474960)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474964)))))), ManifestDataHolder.GetString2(132972)) Then
@@ -250,12 +250,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474972) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474972) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474976)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474980)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474984)))))), ManifestDataHolder.GetString2(133861)) Then
@@ -265,12 +265,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474992) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474992) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474996)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475000)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475004)))))), ManifestDataHolder.GetString2(133904)) Then
@@ -280,12 +280,12 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475012) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475012) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475016)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475020)), Value_frmCtrl)
                 End If
-                Call SingletonHolder209.SetHtml(HtmlEditor1, Value_frmCtrl)
+                Call EditorHtmlSetter.SetHtml(HtmlEditor1, Value_frmCtrl)
                 Call OnApplyTaxonomyClick(Nothing, Nothing)
 
             ElseIf Not StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475024)))))), ManifestDataHolder.GetString2(129509)) Then
@@ -377,7 +377,7 @@ Partial Public Class Frm_WordRev
 
             ' The element type decides whether the Current or the Original column is cleared.
             ' UpdateNodeValue uses the same value to choose which cell to empty.
-            If RowIndexer.ToIndex(SingletonHolder286.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475072) Then
+            If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475072) Then
                 Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Current))
             Else
                 Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Original))
@@ -400,7 +400,7 @@ Partial Public Class Frm_WordRev
 
         ElseIf e.KeyCode = EnumLookup.GetInt(475092) Then
 
-            Call SingletonHolder2763.SetCellState(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475096)), EnumLookup.GetInt(475100) <> 0)
+            Call NodeCellReadOnlySetter.SetCellState(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475096)), EnumLookup.GetInt(475100) <> 0)
             ' Apply runs after the state change, so it works on the updated cell.
             Call TreeNodeValueSetter.Apply(Me.tgv_Taxonomy, CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475104)))
 
@@ -469,11 +469,11 @@ Partial Public Class Frm_WordRev
         ' A drag starts only when the current node reports children. The payload comes from
         ' CurrentNode, not from the row under the mouse; the hit test only checks that the press
         ' landed on a row.
-        If SingletonHolder2373.IsEqual(SingletonHolder4332.HasChildren(SharedInstanceType242.GetNodeChildren(Me.tgv_Taxonomy.CurrentNode)), DefaultStyle.GetTrue()) Then
+        If ObjectEqualityChecker.IsEqual(StyleColorReader.HasChildren(DefaultCellStyleReader.GetNodeChildren(Me.tgv_Taxonomy.CurrentNode)), DefaultStyle.GetTrue()) Then
             Dim hit As DataGridView.HitTestInfo = tgv_Taxonomy.HitTest(e.X, e.Y)
             ' HitTestInfo.RowIndex is -1 when the press is on a header or on empty grid area.
             If hit.RowIndex >= EnumLookup.GetInt(475152) Then
-                Dim ltreenode As DataRowView = CType(SingletonHolder1392.GetBoundItem(Me.tgv_Taxonomy.Rows(hit.RowIndex)), DataRowView)
+                Dim ltreenode As DataRowView = CType(BoundItemReader.GetBoundItem(Me.tgv_Taxonomy.Rows(hit.RowIndex)), DataRowView)
 
                 ' The payload is the column value wrapped in the same marker at both ends, with
                 ' one substring replaced by the separator also used in bookmark matching.
@@ -512,9 +512,9 @@ Partial Public Class Frm_WordRev
                 ' VB's And does not short-circuit, so HasChildRecords queries the table even for
                 ' children without nodes.
                 If HasChildRecords(l) And l.HasChildren Then
-                    SingletonHolder170.SetIcon(SharedInstanceType242.GetNodeChildren(l), ColorPalette.GetDotIcon())
+                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetNodeChildren(l), ColorPalette.GetDotIcon())
                 Else
-                    SingletonHolder170.SetIcon(SharedInstanceType242.GetNodeChildren(l), ColorProvider.GetBlankIcon())
+                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetNodeChildren(l), ColorProvider.GetBlankIcon())
                 End If
 
             Catch ex As Exception

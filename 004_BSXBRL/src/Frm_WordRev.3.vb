@@ -42,7 +42,7 @@ Partial Public Class Frm_WordRev
 
                                         AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
 
-                                        AppHelpers.SingletonHolder3772.Prepare(HtmlEditor1)
+                                        AppHelpers.EditorActionRunner.Prepare(HtmlEditor1)
 
                                         AppHelpers.ErrorNotifier.Send(AppHelpers.ManifestDataHolder.GetString2(386391))
 
@@ -211,7 +211,7 @@ Partial Public Class Frm_WordRev
 
                     AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
 
-                    AppHelpers.SingletonHolder3772.Prepare(HtmlEditor1)
+                    AppHelpers.EditorActionRunner.Prepare(HtmlEditor1)
 
                     AppHelpers.ErrorNotifier.Send(AppHelpers.ManifestDataHolder.GetString2(386391))
 
@@ -227,7 +227,7 @@ Partial Public Class Frm_WordRev
 
                 ' The current cell's position decides two things: which cell receives the text,
                 ' and whether the value is saved with the Current or the Original setting.
-                If AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(468812) Then
+                If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(468812) Then
                     tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(468816)).Value = strText
                     ' Stored reference: selected index + separator + bookmark name. It must keep
                     ' the format that SyncBookmarks filters on.
@@ -254,19 +254,19 @@ Partial Public Class Frm_WordRev
             ' Spreadsheet reference: selected index + separator + worksheet index + second
             ' separator + selection address, in the reference style given by the constant. No
             ' bookmark is created in this branch.
-            ColVal = CStr(_selectedIndex) & AppHelpers.ManifestDataHolder.GetString2(59025) & CStr(AppHelpers.SheetColumnCount.GetIndex(AppHelpers.SheetAccessor.GetWorksheet(Spreadsheet))) & AppHelpers.ManifestDataHolder.GetString2(285665) & AppHelpers.SingletonHolder216.GetAddress(AppHelpers.SingletonHolder3083.GetSelection(Spreadsheet), System.Reflection.Missing.Value, System.Reflection.Missing.Value, CType(AppHelpers.EnumLookup.GetInt(468896), OWC11.XlReferenceStyle), System.Reflection.Missing.Value, System.Reflection.Missing.Value)
+            ColVal = CStr(_selectedIndex) & AppHelpers.ManifestDataHolder.GetString2(59025) & CStr(AppHelpers.SheetColumnCount.GetIndex(AppHelpers.SheetAccessor.GetWorksheet(Spreadsheet))) & AppHelpers.ManifestDataHolder.GetString2(285665) & AppHelpers.RangeAddressReader.GetAddress(AppHelpers.SpreadsheetSelectionReader.GetSelection(Spreadsheet), System.Reflection.Missing.Value, System.Reflection.Missing.Value, CType(AppHelpers.EnumLookup.GetInt(468896), OWC11.XlReferenceStyle), System.Reflection.Missing.Value, System.Reflection.Missing.Value)
 
             strText = ""
 
             ' This branch has no Try, so failures propagate to the caller.
-            AppHelpers.SingletonHolder430.CopyRange(AppHelpers.SingletonHolder3083.GetSelection(Spreadsheet), System.Reflection.Missing.Value)
+            AppHelpers.RangeCopier.CopyRange(AppHelpers.SpreadsheetSelectionReader.GetSelection(Spreadsheet), System.Reflection.Missing.Value)
             AppHelpers.MessageDisplay.Pause(AppHelpers.EnumLookup.GetInt(468900))
             AppHelpers.ApplicationExiter.Process()
 
             If CStr(AppHelpers.ClipboardReader.GetData()) <> "" Then
 
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
-                AppHelpers.SingletonHolder3772.Prepare(HtmlEditor1)
+                AppHelpers.EditorActionRunner.Prepare(HtmlEditor1)
                 AppHelpers.ErrorNotifier.Send(AppHelpers.ManifestDataHolder.GetString2(386391))
                 If AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(468916)))).Contains(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(132478))) Then
                     strText = CStr(AppHelpers.HtmlTextReader.ReadHtml(HtmlEditor1))
@@ -275,7 +275,7 @@ Partial Public Class Frm_WordRev
                 End If
 
 
-                If AppHelpers.RowIndexer.GetIndex(AppHelpers.SingletonHolder286.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(468920) Then
+                If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(468920) Then
                     tgv_Taxonomy.CurrentNode.Cells(AppHelpers.EnumLookup.GetInt(468924)).Value = strText
                     AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(468936)) = ColVal
                     SaveNodeRecord(tgv_Taxonomy.CurrentNode, strText, CDbl(AppHelpers.AppSettings.Current), ColVal)

@@ -14,7 +14,7 @@ Partial Public Class Frm_WordRev
     Private Sub LoadTaxonomyTree()
         Dim aryGr As ArrayList = ListFactory.CreateStyle()
 
-        Dim dvPrsnt As DataView = SingletonHolder3032.CreateView(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(217804)))
+        Dim dvPrsnt As DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(217804)))
 
         Dim iCnt As Integer = EnumLookup.GetInt(469100)
         Dim aryCol(0) As String
@@ -23,7 +23,7 @@ Partial Public Class Frm_WordRev
 
         ' Only the pre_code column is kept. The table is used only to count matches against the
         ' key built from each row.
-        Dim tblPrsnt As DataTable = SingletonHolder178.ToTable(dvPrsnt, iCnt <> 0, aryCol)
+        Dim tblPrsnt As DataTable = ViewTableBuilder.ToTable(dvPrsnt, iCnt <> 0, aryCol)
 
         ' Cleared first so that reloading does not duplicate nodes.
         tgv_Taxonomy.Nodes.Clear()
@@ -93,7 +93,7 @@ Partial Public Class Frm_WordRev
                         If lateCopyBack(EnumLookup.GetInt(469224)) Then
                             ' The written-back value is converted to String and kept only in str.
                             ' Unlike the other calls, it is not stored in the row.
-                            str = CStr(SharedInstanceType175.ChangeType(lateArgs(EnumLookup.GetInt(469228)), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            str = CStr(ValueTypeChanger.ChangeType(lateArgs(EnumLookup.GetInt(469228)), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         lateArgs = New Object(EnumLookup.GetInt(469232) - 1) {}
@@ -218,7 +218,7 @@ Partial Public Class Frm_WordRev
                 Dim trNode As TreeGridNode = node
                 Dim tn As TreeNode = TreeNodeFactory.Create()
                 TreeNodeBinder.SetText(tn, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
-                SingletonHolder277.SetName(tn, NodeKeyProvider.GetText(tn))
+                NodeKeySetter.SetName(tn, NodeKeyProvider.GetText(tn))
 
                 NodeStyler.ApplyStyle(trNode, ListFactory.CreateStyle())
 
@@ -242,7 +242,7 @@ Partial Public Class Frm_WordRev
 
                 ' This reads the field after the copy-back above, so the key reflects any value
                 ' the cell wrote back.
-                SingletonHolder0772.SetKey(tn, StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
+                NodeNameSetter.SetKey(tn, StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
 
                 Try
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode.Cells, EnumLookup.GetInt(469524)), NodeKeyProvider.GetText(tn))

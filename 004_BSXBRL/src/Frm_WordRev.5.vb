@@ -22,7 +22,7 @@ Partial Public Class Frm_WordRev
                 PopulateTree(child, layer, data, labelText, addIndex, ManifestKeyHolder.GetInt(469568), "", "")
                 If child.HasChildren Then
                     ' Runs only after the recursive call has filled the child's subtree.
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(child), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469572) Then
@@ -31,7 +31,7 @@ Partial Public Class Frm_WordRev
             ' changes; all other arguments pass through unchanged.
             PopulateTree(node, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer)))(ManifestKeyHolder.GetInt(469576)), ManifestDataHolder.GetString2(26016))), data, labelText, addIndex, parentRow, code, labelCode)
             If node.HasChildren Then
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469580) And addIndex = ManifestKeyHolder.GetInt(469584) Then
             ' Only reached when the layer's row count and addIndex both equal their keyed
@@ -101,7 +101,7 @@ Partial Public Class Frm_WordRev
                                 ' value copied back while handling one row is what the next
                                 ' row in this loop compares and writes. The recursive call
                                 ' does not receive it; it gets the child's cell value instead.
-                                labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469684))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469684))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         ElseIf AppHelpersCompare(labelText, ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(469688)) Then
                             args = New Object(ManifestKeyHolder.GetInt(469692) - 1) {}
@@ -118,7 +118,7 @@ Partial Public Class Frm_WordRev
                             callCopyBack(ManifestKeyHolder.GetInt(469732)) = ManifestKeyHolder.GetInt(469736) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(469740) <> 0)
                             If callCopyBack(ManifestKeyHolder.GetInt(469744)) Then
-                                labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469748))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469748))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         End If
 
@@ -138,7 +138,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(469788)) = ManifestKeyHolder.GetInt(469792) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(469796) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(469800)) Then
-                            fullPath = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469804))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            fullPath = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469804))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         sourceRow = row
@@ -167,7 +167,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(469884)) = ManifestKeyHolder.GetInt(469888) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(469892) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(469896)) Then
-                            labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469900))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469900))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         ' The empty string is written last, after the label, in both branches.
@@ -186,7 +186,7 @@ Partial Public Class Frm_WordRev
                             callCopyBack(ManifestKeyHolder.GetInt(469936)) = ManifestKeyHolder.GetInt(469940) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(469944) <> 0)
                             If callCopyBack(ManifestKeyHolder.GetInt(469948)) Then
-                                labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469952))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(469952))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         ElseIf AppHelpersCompare(labelText, ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(469956)) Then
                             args = New Object(ManifestKeyHolder.GetInt(469960) - 1) {}
@@ -203,7 +203,7 @@ Partial Public Class Frm_WordRev
                             callCopyBack(ManifestKeyHolder.GetInt(470000)) = ManifestKeyHolder.GetInt(470004) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(470008) <> 0)
                             If callCopyBack(ManifestKeyHolder.GetInt(470012)) Then
-                                labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470016))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470016))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         End If
 
@@ -223,7 +223,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(470064)) = ManifestKeyHolder.GetInt(470068) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(470072) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(470076)) Then
-                            fullPath = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470080))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            fullPath = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470080))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         sourceRow = row
@@ -252,7 +252,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(470160)) = ManifestKeyHolder.GetInt(470164) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(470168) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(470172)) Then
-                            labelText = CStr(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470176))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            labelText = CStr(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470176))), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
 
                         args = New Object(ManifestKeyHolder.GetInt(470180) - 1) {}
@@ -297,7 +297,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(470268)) = ManifestKeyHolder.GetInt(470272) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(470276) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(470280)) Then
-                            previousValue = CDbl(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470284))), TypeResolver.ResolveType(GetType(Double).TypeHandle)))
+                            previousValue = CDbl(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470284))), TypeResolver.ResolveType(GetType(Double).TypeHandle)))
                         End If
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(470288) - 1) {}
@@ -306,7 +306,7 @@ Partial Public Class Frm_WordRev
                         callCopyBack(ManifestKeyHolder.GetInt(470300)) = ManifestKeyHolder.GetInt(470304) <> 0
                         MemberInvoker.CallMember(NodeAccessor.GetCells(child), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, callCopyBack, ManifestKeyHolder.GetInt(470308) <> 0)
                         If callCopyBack(ManifestKeyHolder.GetInt(470312)) Then
-                            currentValue = CDbl(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470316))), TypeResolver.ResolveType(GetType(Double).TypeHandle)))
+                            currentValue = CDbl(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(470316))), TypeResolver.ResolveType(GetType(Double).TypeHandle)))
                         End If
 
                         ' PendingNodes receives only children that passed the substring test
@@ -415,7 +415,7 @@ Partial Public Class Frm_WordRev
                     PopulateTree(child, childLayer, data, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), addIndex, RowCounter, code, labelCode)
 
                     If child.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(child), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     WriteErrorLog(ex)

@@ -119,7 +119,7 @@ Partial Public Class Frm_WordRev
                         copyBack(App.ManifestKeyHolder.GetInt(471780)) = App.ManifestKeyHolder.GetInt(471784) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(node), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(471788) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(471792)) Then
-                            nodePath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(471796))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodePath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(471796))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         ' The next three calls pass row fields with copy-back, so the cell call
@@ -198,7 +198,7 @@ Partial Public Class Frm_WordRev
                         copyBack(App.ManifestKeyHolder.GetInt(472016)) = App.ManifestKeyHolder.GetInt(472020) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(node), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(472024) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(472028)) Then
-                            nodePath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(472032))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodePath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(472032))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(472036) - 1) {}
@@ -251,7 +251,7 @@ Partial Public Class Frm_WordRev
                     Else
                         ' Each log entry holds the key, the name and the parent node's cell value,
                         ' joined with separators and closed with a fixed suffix.
-                        App.SingletonHolder2572.Append(_logBuilder, App.StringJoiner2.Join(
+                        App.TextAppender.Append(_logBuilder, App.StringJoiner2.Join(
                             App.StringJoiner2.Join(
                             App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))),
                                     App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Parent.Cells, App.ManifestKeyHolder.GetInt(472168)))), App.ManifestDataHolder.GetString2(58765)))
@@ -365,7 +365,7 @@ Partial Public Class Frm_WordRev
                     ' during recursion is already gone. A chain of isSpecial headings with nothing
                     ' under them therefore collapses from the bottom up.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(node), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         If isSpecial Then
                             ' Only the tree node is removed. The results row, the NodeIndex entry

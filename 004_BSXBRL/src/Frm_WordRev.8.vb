@@ -58,7 +58,7 @@ Partial Public Class Frm_WordRev
                         ' groups, the parent node can receive the default entry more than
                         ' once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Input-data rows are fully handled by PopulateTree above. Returning here
@@ -163,7 +163,7 @@ Partial Public Class Frm_WordRev
                                 ' later code reads that replaced value.
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(itemNode), Nothing, ManifestDataHolder.GetString2(218048), argValues, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(472620) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(472624)) Then
-                                    fullPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(472628))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    fullPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(472628))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
                                 argValues = New Object(ManifestKeyHolder.GetInt(472632) - 1) {}
                                 argValues(ManifestKeyHolder.GetInt(472636)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128439))
@@ -230,7 +230,7 @@ Partial Public Class Frm_WordRev
                                 copyBack(ManifestKeyHolder.GetInt(472848)) = ManifestKeyHolder.GetInt(472852) <> 0
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(itemNode), Nothing, ManifestDataHolder.GetString2(218048), argValues, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(472856) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(472860)) Then
-                                    fullPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(472864))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    fullPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(472864))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
                                 argValues = New Object(ManifestKeyHolder.GetInt(472868) - 1) {}
                                 argValues(ManifestKeyHolder.GetInt(472872)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128439))
@@ -276,7 +276,7 @@ Partial Public Class Frm_WordRev
                             If HashLookup.GetValue(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 HashAdder.AddEntry(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(itemNode))
                             Else
-                                SingletonHolder2572.Append(_logBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Parent.Cells, ManifestKeyHolder.GetInt(473000)))), ManifestDataHolder.GetString2(58765)))
+                                TextAppender.Append(_logBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Parent.Cells, ManifestKeyHolder.GetInt(473000)))), ManifestDataHolder.GetString2(58765)))
                             End If
                             ' Only non-optional items get comparative figures, and the two
                             ' lookups run one after the other. Each lookup sits in its own
@@ -361,7 +361,7 @@ Partial Public Class Frm_WordRev
                             ' item that turned out to have descendants stays in the tree. A
                             ' non-optional item stays even when it has no children.
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(itemNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(itemNode), NodeStyleColorProvider.CreateDefault())
                             ElseIf isOptional Then
                                 parentNode.Nodes.Remove(itemNode)
                             End If
@@ -467,7 +467,7 @@ Partial Public Class Frm_WordRev
                             copyBack(ManifestKeyHolder.GetInt(473404)) = ManifestKeyHolder.GetInt(473408) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(childNode), Nothing, ManifestDataHolder.GetString2(218048), argValues, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(473412) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(473416)) Then
-                                childPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(473420))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                childPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(473420))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             argValues = New Object(ManifestKeyHolder.GetInt(473424) - 1) {}
                             argValues(ManifestKeyHolder.GetInt(473428)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128439))
@@ -527,7 +527,7 @@ Partial Public Class Frm_WordRev
                             copyBack(ManifestKeyHolder.GetInt(473640)) = ManifestKeyHolder.GetInt(473644) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(childNode), Nothing, ManifestDataHolder.GetString2(218048), argValues, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(473648) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(473652)) Then
-                                childPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(473656))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                childPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argValues(ManifestKeyHolder.GetInt(473656))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             argValues = New Object(ManifestKeyHolder.GetInt(473660) - 1) {}
                             argValues(ManifestKeyHolder.GetInt(473664)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128439))
@@ -571,7 +571,7 @@ Partial Public Class Frm_WordRev
                         If HashLookup.GetValue(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
                         Else
-                            SingletonHolder2572.Append(_logBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), title), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(473792)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(_logBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), title), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(473792)))), ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -645,7 +645,7 @@ Partial Public Class Frm_WordRev
                     ' recursive call above. An optional child is removed only when nothing was
                     ' added beneath it, and non-optional leaves are always kept.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     ElseIf isOptional Then
                         ' Remove this node from the tree.
                         parentNode.Nodes.Remove(childNode)

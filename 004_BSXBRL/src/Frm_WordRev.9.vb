@@ -67,7 +67,7 @@ Partial Public Class Frm_WordRev
                         copyBack(App.ManifestKeyHolder.GetInt(474092)) = App.ManifestKeyHolder.GetInt(474096) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(nod), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(474100) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(474104)) Then
-                            ShortNmae = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(474108))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            ShortNmae = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(474108))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
                         args = New Object(App.ManifestKeyHolder.GetInt(474112) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(474116)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(128439))
@@ -179,8 +179,8 @@ Partial Public Class Frm_WordRev
                     If nod.HasChildren Then
                         ' This runs after the recursive call, so HasChildren reflects the rows
                         ' just added under nod. Only nodes with children get the extra entry from
-                        ' SingletonHolder2922.
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nod), App.SingletonHolder2922.CreateDefault())
+                        ' NodeStyleColorProvider.
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nod), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474404) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474408)) = App.ManifestKeyHolder.GetInt(474412)
                         ' The entry is added only when the key is absent, so on a duplicate key
@@ -300,7 +300,7 @@ Partial Public Class Frm_WordRev
             ' The timer is configured and started only after the tree exists. Any exception
             ' earlier in this method skips it silently.
             App.TimerIntervalHelper.SetInterval(Timer1, App.ManifestKeyHolder.GetInt(474524))
-            App.SingletonHolder3842.SetEnabled(Timer1, App.ManifestKeyHolder.GetInt(474528) <> 0)
+            App.TimerEnabler.SetEnabled(Timer1, App.ManifestKeyHolder.GetInt(474528) <> 0)
         Catch ex As Exception
 
         End Try
@@ -375,7 +375,7 @@ Partial Public Class Frm_WordRev
             If Not objNodeId Is Nothing Then
                 strElmntNodeId = App.KeyConverter.ToKey(objNodeId)
             Else
-                strElmntNodeId = App.SingletonHolder070.GetDefault(App.ManifestKeyHolder.GetInt(474572) <> 0)
+                strElmntNodeId = App.BoolTextConverter.GetDefault(App.ManifestKeyHolder.GetInt(474572) <> 0)
             End If
         Catch ex As Exception
 
@@ -415,11 +415,11 @@ Partial Public Class Frm_WordRev
                 App.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
                 ' The cell read depends on the grid's column count. A node whose cell is empty
                 ' collapses the panel; otherwise the panel opens and the cell's HTML is loaded.
-                If App.RowIndexer.GetCount(App.SingletonHolder286.GetColumns(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(474608) Then
+                If App.RowIndexer.GetCount(App.TreeGridCellReader.GetColumns(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(474608) Then
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474612)))))), "", App.ManifestKeyHolder.GetInt(474616) <> 0) = 0 Then
-                        App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474620) <> 0)
+                        App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474620) <> 0)
                     Else
-                        App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474624) <> 0)
+                        App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474624) <> 0)
                         ' The splitter position is a fixed fraction of the container's current
                         ' size, rounded to whole pixels, so it follows the container when the form
                         ' is resized between selections.
@@ -427,17 +427,17 @@ Partial Public Class Frm_WordRev
                         App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474636))))))
                     End If
                 ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474640)))))), "", App.ManifestKeyHolder.GetInt(474644) <> 0) = 0 Then
-                    App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474648) <> 0)
+                    App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474648) <> 0)
                 Else
-                    App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474652) <> 0)
+                    App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474652) <> 0)
                     App.SplitterDistanceSetter.SetDistance(SplitContainer3, CInt(App.IntegerConverter.Round(App.ManifestKeyHolder.GetConstant(474656) * App.ControlHeight.GetScale(SplitContainer3))))
                     App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474664))))))
                 End If
             Catch ex As Exception
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474668)))))), "", App.ManifestKeyHolder.GetInt(474672) <> 0) = 0 Then
-                    App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474676) <> 0)
+                    App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474676) <> 0)
                 Else
-                    App.SharedInstanceType173.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474680) <> 0)
+                    App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474680) <> 0)
                     App.SplitterDistanceSetter.SetDistance(SplitContainer3, CInt(App.IntegerConverter.Round(App.ManifestKeyHolder.GetConstant(474684) * App.ControlHeight.GetScale(SplitContainer3))))
                     App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474692))))))
                 End If

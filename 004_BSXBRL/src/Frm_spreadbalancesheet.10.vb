@@ -30,7 +30,7 @@ Partial Public Class Frm_spreadbalancesheet
             If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319244) Then
                 Exit Try
             End If
-            If AppHelpers.SingletonHolder265.Exists(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If AppHelpers.EnabledFlagReader.Exists(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(319248) <> 0)
             End If
 
@@ -39,10 +39,10 @@ Partial Public Class Frm_spreadbalancesheet
             ' _companyName holds the active cell's address in one reference style. Every later
             ' read and write to the cell goes through this address, so it must stay the active
             ' cell's address until the method returns.
-            _companyName = AppHelpers.SingletonHolder216.GetAddress(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj), Missing.Value, Missing.Value, CType(AppHelpers.EnumLookup.GetInt(319252), OWC11.XlReferenceStyle), Missing.Value, Missing.Value)
+            _companyName = AppHelpers.RangeAddressReader.GetAddress(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj), Missing.Value, Missing.Value, CType(AppHelpers.EnumLookup.GetInt(319252), OWC11.XlReferenceStyle), Missing.Value, Missing.Value)
             ' sAddress takes the same address in a second reference style, with the leading
             ' characters dropped. The next two lines split it at the same separator.
-            sAddress = AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder216.GetAddress(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj), Missing.Value, Missing.Value, CType(AppHelpers.EnumLookup.GetInt(319256), OWC11.XlReferenceStyle), Missing.Value, Missing.Value), AppHelpers.EnumLookup.GetInt(319260))
+            sAddress = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj), Missing.Value, Missing.Value, CType(AppHelpers.EnumLookup.GetInt(319256), OWC11.XlReferenceStyle), Missing.Value, Missing.Value), AppHelpers.EnumLookup.GetInt(319260))
             ' The text after the separator parses as the row index used in the row scans. Text
             ' that does not convert throws into the empty Catch.
             iRowIndex = AppHelpers.CodeConverter.ToInteger(AppHelpers.StringSlicer.Substring(sAddress, AppHelpers.CharIndexFinder.IndexOf(sAddress, AppHelpers.ManifestDataHolder.GetString2(58819)) + AppHelpers.EnumLookup.GetInt(319264)))
@@ -52,7 +52,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The cell's current value is primed here. Each picker branch writes Value_frmCtrl
             ' back after its dialog, so this value is what lands in the cell unless something
             ' changes it while the dialog is open.
-            Value_frmCtrl = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value))))
+            Value_frmCtrl = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value))))
             ' Both headings must start empty. Each scan below stops as soon as its text is
             ' non-empty, so a leftover value would skip the scan entirely.
             _filterText2 = ""
@@ -71,7 +71,7 @@ Partial Public Class Frm_spreadbalancesheet
                     ' This reads the displayed text of the cell at column sAddress and the current
                     ' _currentRow. Only the column part of the address is kept fixed while the row
                     ' moves.
-                    _filterText2 = AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(sAddress, AppHelpers.IndexBoxer.Box(_currentRow)), Missing.Value), Missing.Value))
+                    _filterText2 = AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(sAddress, AppHelpers.IndexBoxer.Box(_currentRow)), Missing.Value), Missing.Value))
                     _currentRow = _currentRow + AppHelpers.EnumLookup.GetInt(319288)
                 Loop
 
@@ -84,7 +84,7 @@ Partial Public Class Frm_spreadbalancesheet
                     End If
                     ' This reads along the active row: the column comes from ColumnLetter(i) and
                     ' the row stays at iRowIndex.
-                    _filterText3 = AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(i), AppHelpers.IndexBoxer.Box(iRowIndex)), Missing.Value), Missing.Value))
+                    _filterText3 = AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(i), AppHelpers.IndexBoxer.Box(iRowIndex)), Missing.Value), Missing.Value))
                     i = i + AppHelpers.EnumLookup.GetInt(319304)
                 Loop
             Else
@@ -95,7 +95,7 @@ Partial Public Class Frm_spreadbalancesheet
                     If AppHelpers.StringComparer.CompareString(_filterText3, "", AppHelpers.EnumLookup.GetInt(319316) <> 0) <> 0 Then
                         Exit Do
                     End If
-                    _filterText3 = AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(sAddress, AppHelpers.IndexBoxer.Box(_currentRow)), Missing.Value), Missing.Value))
+                    _filterText3 = AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(sAddress, AppHelpers.IndexBoxer.Box(_currentRow)), Missing.Value), Missing.Value))
                     _currentRow = _currentRow + AppHelpers.EnumLookup.GetInt(319320)
                 Loop
 
@@ -107,7 +107,7 @@ Partial Public Class Frm_spreadbalancesheet
                     If AppHelpers.StringComparer.CompareString(_filterText2, "", AppHelpers.EnumLookup.GetInt(319332) <> 0) <> 0 Then
                         Exit Do
                     End If
-                    _filterText2 = AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(i), AppHelpers.IndexBoxer.Box(iRowIndex)), Missing.Value), Missing.Value))
+                    _filterText2 = AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(i), AppHelpers.IndexBoxer.Box(iRowIndex)), Missing.Value), Missing.Value))
                     i = i + AppHelpers.EnumLookup.GetInt(319336)
                 Loop
             End If
@@ -137,7 +137,7 @@ Partial Public Class Frm_spreadbalancesheet
                     AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(119540), AppHelpers.ManifestDataHolder.GetString2(444046), AppHelpers.TableAccess.GetItem(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ArchiveData), AppHelpers.EnumLookup.GetInt(319352)))
                     AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(319356), FormStartPosition))
                     ' Only this branch sets TopMost on the control form.
-                    AppHelpers.InstanceHolder214.SetTopMost(AppHelpers.FormRegistry.ShowControlForm, AppHelpers.EnumLookup.GetInt(319360) <> 0)
+                    AppHelpers.TopMostSetter.SetTopMost(AppHelpers.FormRegistry.ShowControlForm, AppHelpers.EnumLookup.GetInt(319360) <> 0)
                     ' FormType is set on Frm_Opacity, not on the OpacityForm instance, and must be
                     ' set before ShowDialog. Finally clears it again.
                     Frm_Opacity.FormType = AppHelpers.ManifestDataHolder.GetString2(444046)
@@ -241,8 +241,8 @@ Partial Public Class Frm_spreadbalancesheet
             End If
 
             If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(_currentKey)), AppHelpers.ManifestDataHolder.GetString2(129668)) Then
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value), Missing.Value))), "", AppHelpers.EnumLookup.GetInt(319484) <> 0) <> 0 Then
-                    Value_frmCtrl = AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value)))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value), Missing.Value))), "", AppHelpers.EnumLookup.GetInt(319484) <> 0) <> 0 Then
+                    Value_frmCtrl = AppHelpers.SessionState.Clean(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value)))
                 End If
                 If _isReadOnly Then
                     AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(129668), AppHelpers.ManifestDataHolder.GetString2(444046), Nothing)
@@ -489,8 +489,8 @@ Partial Public Class Frm_spreadbalancesheet
             End If
 
             If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(_currentKey)), AppHelpers.ManifestDataHolder.GetString2(133362)) Then
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value)))), "", AppHelpers.EnumLookup.GetInt(319588) <> 0) <> 0 Then
-                    Value_frmCtrl = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value))))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value)))), "", AppHelpers.EnumLookup.GetInt(319588) <> 0) <> 0 Then
+                    Value_frmCtrl = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value))))
                 End If
                 If _isReadOnly Then
                     AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(133362), AppHelpers.ManifestDataHolder.GetString2(444046), Nothing)
@@ -502,7 +502,7 @@ Partial Public Class Frm_spreadbalancesheet
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(Value_frmCtrl), "", AppHelpers.EnumLookup.GetInt(319596) <> 0) <> 0 Then
                         ' The format is set first, so the value written below goes into a cell
                         ' that already carries it.
-                        AppHelpers.SingletonHolder054.SetFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value), AppHelpers.ManifestDataHolder.GetString2(133371))
+                        AppHelpers.NumberFormatSetter.SetFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value), AppHelpers.ManifestDataHolder.GetString2(133371))
                         Dim targetRange As OWC11.Range = AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), _companyName, Missing.Value)
                         ' Three fixed slices of Value_frmCtrl are joined with a fixed separator. A
                         ' value shorter than the slice offsets makes Slice throw into the empty

@@ -31,7 +31,7 @@ Partial Public Class Frm_spreadbalancesheet
                 ' A failure while splitting or placing the label is swallowed here, so the tooltip
                 ' part below still runs.
                 Try
-                    Dim cellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder103.GetValue(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
+                    Dim cellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
                     ' Only one separator character is used. The array length and slot come from
                     ' lookups, and they must agree or the assignment below throws into the inner
                     ' Catch.
@@ -42,9 +42,9 @@ Partial Public Class Frm_spreadbalancesheet
                     ' every Nth part an extra fixed string is added, so a long value is broken
                     ' into groups. An empty cell still gives one part.
                     For index As Integer = AppHelpers.EnumLookup.GetInt(319804) To parts.Length - AppHelpers.EnumLookup.GetInt(319800) Step AppHelpers.EnumLookup.GetInt(319816)
-                        AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(parts(index))))
+                        AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.LabelTextReader.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(parts(index))))
                         If (index + AppHelpers.EnumLookup.GetInt(319808)) Mod AppHelpers.EnumLookup.GetInt(319812) = 0 Then
-                            AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                            AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.LabelTextReader.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(58765)))
                         End If
                     Next
                     AppHelpers.VisibilitySetter.SetVisible(Label2, CBool(AppHelpers.EnumLookup.GetInt(319820)))
@@ -68,7 +68,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The address is trimmed from a fixed start index and then rewritten around the first
             ' occurrence of a marker string. The result is used below as a reference prefix, so it
             ' must contain that marker.
-            address = AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder216.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319828))
+            address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319828))
             address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319832), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
             mousePoint = AppHelpers.PointFactory.Create()
             Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
@@ -84,9 +84,9 @@ Partial Public Class Frm_spreadbalancesheet
                 ' The balloon body is read from another cell, whose reference is the trimmed
                 ' address plus a fixed suffix. The BuildSelectionResult text is passed separately
                 ' to Bind.
-                AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))
+                AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))
                 AppHelpers.ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, tipText)
-                AppHelpers.SingletonHolder316.Show(TT_Sheet, "", Nothing, tipPosition)
+                AppHelpers.ToolTipShower.Show(TT_Sheet, "", Nothing, tipPosition)
             End If
         Catch ex As Exception
         End Try
@@ -110,7 +110,7 @@ Partial Public Class Frm_spreadbalancesheet
             Dim styleValue As Integer = AppHelpers.EnumLookup.GetInt(319852)
             Dim optional3 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
             Dim optional4 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
-            address = AppHelpers.SingletonHolder216.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4)
+            address = AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4)
             ' The step is skipped when the address contains the same text that prefixes the
             ' written column. Without this check, selecting a cell in that column would rewrite
             ' it.
@@ -122,8 +122,8 @@ Partial Public Class Frm_spreadbalancesheet
                     ' The first check looks at the written column one row above, and the second
                     ' looks at a different column in the current row. Both must pass before the
                     ' current row is filled, so values only continue an existing run.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowNumber - AppHelpers.EnumLookup.GetInt(319864))), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(319868))) <> AppHelpers.EnumLookup.GetInt(319872) And
-                       AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(rowNumber)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(319876))) <> AppHelpers.EnumLookup.GetInt(319880) Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowNumber - AppHelpers.EnumLookup.GetInt(319864))), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(319868))) <> AppHelpers.EnumLookup.GetInt(319872) And
+                       AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(rowNumber)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(319876))) <> AppHelpers.EnumLookup.GetInt(319880) Then
                         ' The value written is the row number minus a fixed offset, so consecutive
                         ' rows get consecutive values and the result does not depend on what was
                         ' typed.
@@ -155,7 +155,7 @@ Partial Public Class Frm_spreadbalancesheet
                     Dim styleValue As Integer = AppHelpers.EnumLookup.GetInt(319916)
                     Dim optional3 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
                     Dim optional4 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
-                    address = AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder216.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319920))
+                    address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319920))
                     address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319924), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
                     Dim mousePoint As Point = AppHelpers.PointFactory.Create()
                     Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
@@ -170,9 +170,9 @@ Partial Public Class Frm_spreadbalancesheet
                         AppHelpers.ToolTipTitleSetter.SetValue(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319932)))
                         AppHelpers.SheetFlagSetter.SetFlag(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319936)))
                         AppHelpers.ToolTipIconSetter.SetIcon(TT_Sheet, CType(AppHelpers.EnumLookup.GetInt(319940), ToolTipIcon))
-                        AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))
+                        AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))
                         AppHelpers.ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, tipText)
-                        AppHelpers.SingletonHolder316.Show(TT_Sheet, "", Nothing, tipPosition)
+                        AppHelpers.ToolTipShower.Show(TT_Sheet, "", Nothing, tipPosition)
                     End If
                 Catch ex As Exception
                 End Try
@@ -180,7 +180,7 @@ Partial Public Class Frm_spreadbalancesheet
                 ' The message and log entry appear only on the first blocked key, because the flag
                 ' set here is checked first. Later keys in the same state stay silent.
                 If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319944) Then
-                    If Not AppHelpers.SingletonHolder265.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                    If Not AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319948)))
                         AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(319952))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
@@ -207,10 +207,10 @@ Partial Public Class Frm_spreadbalancesheet
         Dim styleValue As Integer = AppHelpers.EnumLookup.GetInt(319960)
         Dim optional3 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
         Dim optional4 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
-        address = AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder216.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319964))
+        address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319964))
         ' The first block depends on the cell's fill colour alone. Cells painted with the matched
         ' colour cannot be typed into, whatever their position.
-        If AppHelpers.NullChecker.Check(AppHelpers.SingletonHolder2083.GetValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), address, AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))), AppHelpers.EnumLookup.GetInt(319968), CBool(AppHelpers.EnumLookup.GetInt(319972))) Then
+        If AppHelpers.NullChecker.Check(AppHelpers.InteriorColorReader.GetValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), address, AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))), AppHelpers.EnumLookup.GetInt(319968), CBool(AppHelpers.EnumLookup.GetInt(319972))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319976)))
             AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(319980))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
@@ -248,7 +248,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' </summary>
     Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Load.Click
         Try
-            RemoveUnderline(AppHelpers.SingletonHolder262.GetRange(AppHelpers.SingletonHolder424.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
+            RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
             AppHelpers.ComboBinder.Bind(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
             ' The three ItemData lists are recorded together. Later lookups index ItemData1 and
             ' ItemData2 with the combo's selected index, so these lists must stay aligned with the
@@ -258,7 +258,7 @@ Partial Public Class Frm_spreadbalancesheet
             AppHelpers.ItemRecorder.Record(cmb_memb.ItemData2)
             ' The cmb_EqPref selection picks which of two filter prefixes is used. Each branch
             ' walks its own fixed index range.
-            If AppHelpers.SingletonHolder1412.GetIndex(cmb_EqPref) = 0 Then
+            If AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_EqPref) = 0 Then
                 Dim index As Integer = AppHelpers.EnumLookup.GetInt(320048)
                 ' Do...Loop While runs the body once even when the start index is already past the
                 ' end value.
@@ -275,14 +275,14 @@ Partial Public Class Frm_spreadbalancesheet
                     index = index + AppHelpers.EnumLookup.GetInt(320072)
                 Loop While index <= AppHelpers.EnumLookup.GetInt(320076)
             End If
-            If AppHelpers.SharedInstanceType180.IsVisible(cmb_TypMembers) Then
+            If AppHelpers.ControlStateChecker.IsVisible(cmb_TypMembers) Then
                 ' A cell is filled from cmb_TypMembers only when it is empty after cleaning. This
                 ' happens only while that combo is visible.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445045), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320080))) = 0 Then
-                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445045), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder163.GetValue(cmb_TypMembers)))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445045), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320080))) = 0 Then
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445045), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.ComboSelectedValueReader.GetValue(cmb_TypMembers)))
                 End If
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445050), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320084))) = 0 Then
-                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445050), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder163.GetValue(cmb_TypMembers)))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445050), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320084))) = 0 Then
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445050), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.ComboSelectedValueReader.GetValue(cmb_TypMembers)))
                 End If
                 ' This range is recoloured every time the lists are filled, not only when a
                 ' default is written.
@@ -290,25 +290,25 @@ Partial Public Class Frm_spreadbalancesheet
                 Dim colorValue As Object
                 Dim fillColor As Color = ColorTranslator.FromOle(AppHelpers.ColorCodeProvider.GetColor())
                 colorValue = AppHelpers.ColorBoxer.Box(fillColor)
-                AppHelpers.SharedInstance44.SetColor(interior, colorValue)
+                AppHelpers.InteriorStyleSetter.SetColor(interior, colorValue)
                 ' Which extra cells are defaulted depends on SessionKey. The second key value
                 ' leads to a branch that writes nothing.
                 If AppHelpers.StringMatcher.Contains(SessionKey, AppHelpers.ManifestDataHolder.GetString2(307034)) Then
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445074), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320088))) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445074), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320088))) = 0 Then
                         ' ItemData2 feeds these two cells and ItemData1 the next two, always at
                         ' the cmb_TypMembers selected index. A selection with no matching entry
                         ' throws into the outer Catch, and the remaining cells are left as they
                         ' were.
-                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445074), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData2, AppHelpers.SingletonHolder1412.GetIndex(cmb_TypMembers))))
+                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445074), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData2, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_TypMembers))))
                     End If
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(265900), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320092))) = 0 Then
-                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(265900), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData2, AppHelpers.SingletonHolder1412.GetIndex(cmb_TypMembers))))
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(265900), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320092))) = 0 Then
+                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(265900), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData2, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_TypMembers))))
                     End If
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(130705), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320096))) = 0 Then
-                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(130705), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData1, AppHelpers.SingletonHolder1412.GetIndex(cmb_TypMembers))))
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(130705), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320096))) = 0 Then
+                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(130705), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData1, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_TypMembers))))
                     End If
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445079), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320100))) = 0 Then
-                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445079), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData1, AppHelpers.SingletonHolder1412.GetIndex(cmb_TypMembers))))
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445079), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))), "", CBool(AppHelpers.EnumLookup.GetInt(320100))) = 0 Then
+                        AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(445079), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData1, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_TypMembers))))
                     End If
                 ElseIf AppHelpers.StringMatcher.Contains(SessionKey, AppHelpers.ManifestDataHolder.GetString2(306870)) Then
                 End If
@@ -325,21 +325,21 @@ Partial Public Class Frm_spreadbalancesheet
         If _hasSavedState Then
             ' The order matters: clear the underline, apply SavedValues, write the key cell, then
             ' PopulateSheet. Redrawing before the write would show the old value.
-            RemoveUnderline(AppHelpers.SingletonHolder262.GetRange(AppHelpers.SingletonHolder424.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
-            AppHelpers.SingletonHolder338.Apply(SavedValues)
+            RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
+            AppHelpers.ValuesClearer.Apply(SavedValues)
             ' The target column number is the numeric sum of StartColumn and EndColumn; for
             ' example, 2 and 5 give column 7 before ColumnLetter. The row is the EndColumn lookup
             ' plus a fixed offset, and the value combines _currentKey2 and _endColumnText.
-            AppHelpers.SingletonHolder1382.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
 
     Private Sub SaveBalanceTotal(ByVal sender As Object, ByVal e As EventArgs) Handles cmb_TypMembers.SelectedIndexChanged
         If _hasSavedState Then
-            RemoveUnderline(AppHelpers.SingletonHolder262.GetRange(AppHelpers.SingletonHolder424.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
-            AppHelpers.SingletonHolder338.Apply(SavedValues)
-            AppHelpers.SingletonHolder1382.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
+            AppHelpers.ValuesClearer.Apply(SavedValues)
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
@@ -349,10 +349,10 @@ Partial Public Class Frm_spreadbalancesheet
     ''' released. After that the name can no longer be read.
     ''' </summary>
     Private Sub ReleaseSheet(ByVal sender As Object, ByVal e As EventArgs) Handles Me.FormClosed
-        If AppHelpers.SingletonHolder265.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
         End If
-        AppHelpers.SingletonHolder1462.Release(ExcelObj)
+        AppHelpers.SpreadsheetActionRunner.Release(ExcelObj)
     End Sub
 
     ''' <summary>

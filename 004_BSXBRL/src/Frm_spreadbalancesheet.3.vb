@@ -228,7 +228,7 @@ Partial Public Class Frm_spreadbalancesheet
 
         ' Apply receives text built from the combo value of _currentKey2 and the numeric form of
         ' _endColumnText.
-        SingletonHolder162.Apply(ExcelObj, ManifestDataHolder.GetString2(126656) & ComboValueReader.Read(_currentKey2) & ManifestDataHolder.GetString2(58819) & NumberConverter.Format(_endColumnText).ToString())
+        ActiveSheetRangeSelector.Apply(ExcelObj, ManifestDataHolder.GetString2(126656) & ComboValueReader.Read(_currentKey2) & ManifestDataHolder.GetString2(58819) & NumberConverter.Format(_endColumnText).ToString())
 
         FormatSheetCells()
 

@@ -40,11 +40,11 @@ Partial Public Class Frm_spreadbalancesheet
                 App.VisibilitySetter.SetVisible(cmb_year, App.ManifestKeyHolder.GetInt(316568) <> 0)
                 App.VisibilitySetter.SetVisible(Label3, App.ManifestKeyHolder.GetInt(316572) <> 0)
                 PeriodYear = App.ManifestKeyHolder.GetInt(316576)
-                App.SingletonHolder2884.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
+                App.ComboTextAssigner.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
             Else
                 App.VisibilitySetter.SetVisible(cmb_year, App.ManifestKeyHolder.GetInt(316580) <> 0)
                 App.VisibilitySetter.SetVisible(Label3, App.ManifestKeyHolder.GetInt(316584) <> 0)
-                App.SingletonHolder2884.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
+                App.ComboTextAssigner.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
             End If
 
             Dim firstNode As TreeGridNode
@@ -56,13 +56,13 @@ Partial Public Class Frm_spreadbalancesheet
             ' had succeeded. _filterText keeps whatever it held before.
             Try
                 coEqDTRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230623), App.IndexFormatter.ToText(_periodId)))
-                ReportMode = App.SingletonHolder4162.ToDouble(App.RowFieldReader.GetColumnValue(coEqDTRow(App.ManifestKeyHolder.GetInt(316588)), App.ManifestDataHolder.GetString2(148082)))
+                ReportMode = App.ValueTextConverter.ToDouble(App.RowFieldReader.GetColumnValue(coEqDTRow(App.ManifestKeyHolder.GetInt(316588)), App.ManifestDataHolder.GetString2(148082)))
                 _filterText = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(coEqDTRow(App.ManifestKeyHolder.GetInt(316592)), App.ManifestDataHolder.GetString2(21113)))
             Catch ex As Exception
                 ReportMode = App.ManifestKeyHolder.GetConstant(316596)
             End Try
 
-            _dataTable = App.SingletonHolder164.AsTable(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)))
+            _dataTable = App.DataTableCopier.AsTable(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)))
 
             ' Appends a blank row sized from a constant. New Object(n - 1) gives n elements
             ' because VB array bounds are inclusive. The lines below then fill rows chosen by
@@ -119,7 +119,7 @@ Partial Public Class Frm_spreadbalancesheet
             Next
 
             ' _resultList must hold entries at both indices read here.
-            LoadTrailRows(App.IntConverter.GetParentKey(App.SingletonHolder319.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316696))), App.IntConverter.GetParentKey(App.SingletonHolder319.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316700))), App.ManifestKeyHolder.GetInt(316704) <> 0)
+            LoadTrailRows(App.IntConverter.GetParentKey(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316696))), App.IntConverter.GetParentKey(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316700))), App.ManifestKeyHolder.GetInt(316704) <> 0)
             ' Clearing first makes a repeat call rebuild the grid rather than add a second pair of
             ' roots.
             TreeGrid.Nodes.Clear()
@@ -235,11 +235,11 @@ Partial Public Class Frm_spreadbalancesheet
             Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(128367), App.DoubleBoxer.ToText(e)))
 
             For Each drr As DataRow In Tnode
-                Dim adNewRow As DataRow = App.SingletonHolder4402.NewRow(_dataTable)
+                Dim adNewRow As DataRow = App.DataRowFactory.NewRow(_dataTable)
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(75992), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(128651), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))))(App.ManifestKeyHolder.GetInt(316876)), App.ManifestDataHolder.GetString2(128651))))
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(28330), e)
-                App.SingletonHolder4362.Add(App.RowCollectionProvider.GetRows(_dataTable), adNewRow)
+                App.DataRowAdder.Add(App.RowCollectionProvider.GetRows(_dataTable), adNewRow)
                 App.TableRefresher.SaveTable(_dataTable)
                 WriteValueRows(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
             Next
@@ -315,7 +315,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' </summary>
     Private Sub FormatRangeStyles(ByVal e As Object)
         Try
-            If App.SingletonHolder3792.GetCount(App.SingletonHolder4163.GetColumns(CType(e, OWC11.Range))) <= App.ManifestKeyHolder.GetInt(316924) Then
+            If App.RangeItemCounter.GetCount(App.RangeColumnsGetter.GetColumns(CType(e, OWC11.Range))) <= App.ManifestKeyHolder.GetInt(316924) Then
                 Dim target1 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(440826), New Object(App.ManifestKeyHolder.GetInt(316928) - 1) {}, Nothing, Nothing, Nothing)
                 Dim memberName1 As String = App.ManifestDataHolder.GetString2(440853)
                 Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(316932) - 1) {}
@@ -360,7 +360,7 @@ Partial Public Class Frm_spreadbalancesheet
             args7(App.ManifestKeyHolder.GetInt(317060)) = App.ColorFactory4.FromRgb(App.ManifestKeyHolder.GetInt(317064), App.ManifestKeyHolder.GetInt(317068), App.ManifestKeyHolder.GetInt(317072))
             App.ComMethodInvoker.SetMember(target7, Nothing, memberName7, args7, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317076) <> 0, App.ManifestKeyHolder.GetInt(317080) <> 0)
 
-            Dim matched As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder103.GetText(CType(e, OWC11.Range), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), App.ManifestDataHolder.GetString2(105579))
+            Dim matched As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RangeValueReader.GetText(CType(e, OWC11.Range), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), App.ManifestDataHolder.GetString2(105579))
         Catch ex As Exception
         End Try
     End Sub

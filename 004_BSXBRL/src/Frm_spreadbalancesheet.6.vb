@@ -102,7 +102,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 labelParts(AppHelpers.EnumLookup.GetInt(317888)) = AppHelpers.ComboSelection.GetText(cmb_EqPref)
                                 columnLabel = AppHelpers.ArrayJoiner.JoinValues(labelParts)
                             ElseIf TypeFilterEnabled Or MemberTypeEnabled Then
-                                columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.ManifestDataHolder.GetString2(12799)), AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_TypMembers))))
+                                columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.ManifestDataHolder.GetString2(12799)), AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData, AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_TypMembers))))
                             End If
 
                             ' Both halves are cleaned and normalized before joining, and the
@@ -125,7 +125,7 @@ Partial Public Class Frm_spreadbalancesheet
 
                             ' Alignment is set only in the detail branch; the totals branch
                             ' writes the value without it.
-                            AppHelpers.SingletonHolder058.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
+                            AppHelpers.HorizontalAlignmentSetter.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
                             AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(cellValue))
 
                             ' Formatting errors are swallowed here so that a failure on one
@@ -134,7 +134,7 @@ Partial Public Class Frm_spreadbalancesheet
                             Try
                                 ' Footnote underlining is only applied when the type-member
                                 ' combo is disabled.
-                                If Not AppHelpers.SharedInstanceType180.IsEnabled(cmb_TypMembers) Then
+                                If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
                                     footNote = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     ' An empty result from LookupYearCode means no row was
                                     ' found for this footnote and year, or the lookup failed.
@@ -187,7 +187,7 @@ Partial Public Class Frm_spreadbalancesheet
                                     Try
                                         Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
-                                        AppHelpers.SharedInstance44.SetColor(cellInterior, highlightColor)
+                                        AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
                                     End Try
                                 End If
@@ -238,7 +238,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 labelParts(AppHelpers.EnumLookup.GetInt(318024)) = AppHelpers.ComboSelection.GetText(cmb_EqPref)
                                 totalRowLabel = AppHelpers.ArrayJoiner.JoinValues(labelParts)
                             ElseIf TypeFilterEnabled Or MemberTypeEnabled Then
-                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.FilterBuilder.BuildFilter(totalRowLabel, AppHelpers.ManifestDataHolder.GetString2(12799)), AppHelpers.SingletonHolder319.GetItem(cmb_TypMembers.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_TypMembers))))
+                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner.Concat(AppHelpers.FilterBuilder.BuildFilter(totalRowLabel, AppHelpers.ManifestDataHolder.GetString2(12799)), AppHelpers.IndexedItemReader.GetItem(cmb_TypMembers.ItemData, AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_TypMembers))))
                             End If
 
                             ' This key is row label then column label, and it is not
@@ -277,7 +277,7 @@ Partial Public Class Frm_spreadbalancesheet
                                     Try
                                         Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
-                                        AppHelpers.SharedInstance44.SetColor(cellInterior, highlightColor)
+                                        AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
                                     End Try
                                 End If
@@ -294,7 +294,7 @@ Partial Public Class Frm_spreadbalancesheet
                             AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(totalValue))
 
                             Try
-                                If Not AppHelpers.SharedInstanceType180.IsEnabled(cmb_TypMembers) Then
+                                If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
                                     Dim totalFootNote As String = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(LookupYearCode(totalFootNote)), "", AppHelpers.EnumLookup.GetInt(318116) <> 0) = 0 Then
                                         RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))

@@ -25,11 +25,11 @@ Partial Public Class FrmfixedassetsExcel3
             ' Both sheets have the same cell cleared in either branch, so the two sheets stay in
             ' step; only the address depends on the mode.
             If _assetMode = EnumLookup.GetInt(69032) Or _assetMode = EnumLookup.GetInt(69036) Then
-                SingletonHolder054.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                SingletonHolder054.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
             Else
-                SingletonHolder054.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                SingletonHolder054.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.ClearCell(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
             End If
             ' FillSpreadsheet and LoadAssetData run only when the active data set is set.
             ' Otherwise the sheets keep just the cleared cell, and _reportData keeps whatever it
@@ -131,38 +131,38 @@ Partial Public Class FrmfixedassetsExcel3
             ' A row is checked only when its first-column text is longer than the threshold. The
             ' eleven checks below cover the same columns LoadAssetDataSet writes after its first
             ' cell, here read from ExcelObj.
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69120) Then
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69120) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
                 row = row + EnumLookup.GetInt(69124)
@@ -190,13 +190,13 @@ Partial Public Class FrmfixedassetsExcel3
     Private Sub ClearEmptyRows()
         Dim row As Integer = EnumLookup.GetInt(69140)
         Do
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69144) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69144) Then
                 ' Here the first column's own value is validated, but the cell that gets coloured
                 ' is the one in the second column of the same row.
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 Else
-                    Dim code As Integer = CodeConverter.ToCode(NormalizeText(StringReplacer.Replace(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(44521), "")))
+                    Dim code As Integer = CodeConverter.ToCode(NormalizeText(StringReplacer.Replace(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(44521), "")))
                 End If
             End If
 
@@ -213,8 +213,8 @@ Partial Public Class FrmfixedassetsExcel3
     Private Sub ValidateRows()
         Dim row As Integer = EnumLookup.GetInt(69160)
         Do
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69164) Then
-                If Not IsValidIdList(StringConverter.ToText(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))) > EnumLookup.GetInt(69164) Then
+                If Not IsValidIdList(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     SetRangeFontColor(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
                 ' This extra step runs only for filled rows, so, as in HighlightFilledRows, the
@@ -363,7 +363,7 @@ Partial Public Class FrmfixedassetsExcel3
     Private Sub FormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         WindowStateSetter.SetWindowState(Me, CType(EnumLookup.GetInt(69636), FormWindowState))
         ' Only ExcelObj is protected here; AxSpreadsheet1 is left as it is.
-        InstanceHolder134.Protect(ExcelObj, EnumLookup.GetInt(69640) <> 0)
+        SheetProtectionSetter.Protect(ExcelObj, EnumLookup.GetInt(69640) <> 0)
         ComponentTagSetter.SetText(GroupBox1, ManifestDataHolder.GetString2(58699))
         ComponentTagSetter.SetText(GroupBox2, ManifestDataHolder.GetString2(58699))
 
@@ -384,14 +384,14 @@ Partial Public Class FrmfixedassetsExcel3
         ApplyCellColors()
         ' CopyAiRows runs only when the additions box is already checked at load, and only after
         ' data loading and cell colouring.
-        If SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+        If CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
             CopyAiRows(ValueUnwrapper.GetObject(sender), e)
         End If
     End Sub
 
     Private Sub ShowMousePosition(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseMove
         ' The label is rewritten on each mouse event with the cell under the pointer.
-        LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), SharedInstance53.GetCell(e).ToString()))
+        LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), MousePositionReader.GetCell(e).ToString()))
     End Sub
 
     Private Sub OnCloseClick(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Close.Click

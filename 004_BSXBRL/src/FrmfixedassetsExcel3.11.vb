@@ -68,12 +68,12 @@ Partial Public Class FrmfixedassetsExcel3
         For X As Integer = App.ManifestKeyHolder.GetInt(69812) To App.ManifestKeyHolder.GetInt(69844) Step App.ManifestKeyHolder.GetInt(69840)
             ' A row counts only when the text in its key column passes the count threshold. Other
             ' rows add nothing, even when the summed column holds a value.
-            If App.CountChecker.GetCount(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(X)), Missing.Value))))) > App.ManifestKeyHolder.GetInt(69816) Then
-                Dim tv As String = App.StringConverter2.AsString(FILTER_Part(App.FilterPart.Convert(App.StringConverter.ToText(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(row)), App.IndexFormatter.ToText(X)), Missing.Value))), CType(App.ManifestKeyHolder.GetInt(69820), VbStrConv), App.ManifestKeyHolder.GetInt(69824))))
+            If App.CountChecker.GetCount(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(X)), Missing.Value))))) > App.ManifestKeyHolder.GetInt(69816) Then
+                Dim tv As String = App.StringConverter2.AsString(FILTER_Part(App.FilterPart.Convert(App.StringConverter.ToText(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(row)), App.IndexFormatter.ToText(X)), Missing.Value))), CType(App.ManifestKeyHolder.GetInt(69820), VbStrConv), App.ManifestKeyHolder.GetInt(69824))))
                 ' Blank text is swapped for a fixed fallback before conversion, so an empty cell
                 ' adds that fallback instead of reaching the converter. If conversion throws for
                 ' other text, the exception leaves this function and no partial total is returned.
-                Dim value As Double = App.SingletonHolder0272.ToDouble(App.ConditionalText.Choose(App.StringComparer.CompareString(tv, "", App.ManifestKeyHolder.GetInt(69828) <> 0) = App.ManifestKeyHolder.GetInt(69832), App.ManifestKeyHolder.GetInt(69836), tv))
+                Dim value As Double = App.DoubleValueConverter.ToDouble(App.ConditionalText.Choose(App.StringComparer.CompareString(tv, "", App.ManifestKeyHolder.GetInt(69828) <> 0) = App.ManifestKeyHolder.GetInt(69832), App.ManifestKeyHolder.GetInt(69836), tv))
                 t01 += value
             End If
         Next
@@ -105,7 +105,7 @@ Partial Public Class FrmfixedassetsExcel3
                 ' An error while building leaves Label38 holding whatever text had been appended
                 ' so far.
                 Try
-                    Dim tx As String = App.KeyConverter.ToKey(App.SingletonHolder103.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))
+                    Dim tx As String = App.KeyConverter.ToKey(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))
                     ' A VB array bound is the upper index, so New Char(n - 1) holds n elements.
                     ' Any slot not filled below keeps the default character.
                     Dim separators As Char() = New Char(App.ManifestKeyHolder.GetInt(69888) - 1) {}
@@ -115,8 +115,8 @@ Partial Public Class FrmfixedassetsExcel3
                     For I = App.ManifestKeyHolder.GetInt(69904) To spl.Length - App.ManifestKeyHolder.GetInt(69900) Step App.ManifestKeyHolder.GetInt(69916)
                         ' Each part is appended to the current label text after a fixed prefix, so
                         ' the label grows in part order.
-                        App.LabelTextSetter.SetText(Label38, App.FilterBuilder3.BuildFilter(App.SingletonHolder270.GetText(Label38), App.ManifestDataHolder.GetString2(4552), App.TextConverter.Normalize(spl(I))))
-                        If (I + App.ManifestKeyHolder.GetInt(69908)) Mod App.ManifestKeyHolder.GetInt(69912) = 0 Then App.LabelTextSetter.SetText(Label38, App.FilterBuilder.BuildFilter(App.SingletonHolder270.GetText(Label38), App.ManifestDataHolder.GetString2(58765)))
+                        App.LabelTextSetter.SetText(Label38, App.FilterBuilder3.BuildFilter(App.LabelTextReader.GetText(Label38), App.ManifestDataHolder.GetString2(4552), App.TextConverter.Normalize(spl(I))))
+                        If (I + App.ManifestKeyHolder.GetInt(69908)) Mod App.ManifestKeyHolder.GetInt(69912) = 0 Then App.LabelTextSetter.SetText(Label38, App.FilterBuilder.BuildFilter(App.LabelTextReader.GetText(Label38), App.ManifestDataHolder.GetString2(58765)))
                     Next
                     App.VisibilitySetter.SetVisible(Label38, App.ManifestKeyHolder.GetInt(69920) <> 0)
                     App.ControlRefresher2.Refresh(Label38)
@@ -134,7 +134,7 @@ Partial Public Class FrmfixedassetsExcel3
         RefreshLabelsForIndex(App.ManifestKeyHolder.GetInt(69924))
         ' And evaluates both sides, so IsChecked runs even when the column test fails. The group
         ' box appears only when both conditions hold.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69928) And App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69928) And App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
             App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(69932) <> 0)
             App.LocationSetter.SetLocation(AutoIncludeGroupBox, New Point(App.ManifestKeyHolder.GetInt(69936), App.ManifestKeyHolder.GetInt(69940)))
             App.ExcelCleanup.Clear(ExcelObj)
@@ -145,7 +145,7 @@ Partial Public Class FrmfixedassetsExcel3
         ' the flag is written only when it currently reads false, while the message and log entry
         ' follow every time.
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69944) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69948) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69952) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69956) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69960) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69964) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69968) Then
-            If Not App.SingletonHolder265.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69972) <> 0)
+            If Not App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69972) <> 0)
             App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(69976))
             App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
         Else
@@ -170,12 +170,12 @@ Partial Public Class FrmfixedassetsExcel3
         Try
             ' The flag is written only when it currently reads true; otherwise it is left as it
             ' is.
-            If App.SingletonHolder265.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70020) <> 0)
+            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70020) <> 0)
             For X As Integer = App.ManifestKeyHolder.GetInt(70024) To App.ManifestKeyHolder.GetInt(70452) Step App.ManifestKeyHolder.GetInt(70448)
                 If X <> App.ManifestKeyHolder.GetInt(70028) Then
                     For Y As Integer = App.ManifestKeyHolder.GetInt(70032) To App.ManifestKeyHolder.GetInt(70444) Step App.ManifestKeyHolder.GetInt(70440)
                         ' This first read targets a fixed row at column Y, not row X.
-                        Dim rowItem As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70036), Missing.Value)
+                        Dim rowItem As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70036), Missing.Value)
                         Dim memberName As String = App.ManifestDataHolder.GetString2(49567)
                         Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(70040) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(70044)) = Y
@@ -185,41 +185,41 @@ Partial Public Class FrmfixedassetsExcel3
                         ' Y is the For loop variable. When the late-bound call copies its argument
                         ' back, the new value replaces Y and shifts the column walk for the rest
                         ' of this row. Every copy-back below works the same way.
-                        If copyBack(App.ManifestKeyHolder.GetInt(70060)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70064)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        If copyBack(App.ManifestKeyHolder.GetInt(70060)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70064)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         Dim headerEmpty As Boolean = App.NullChecker.AreEqual(App.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70068) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestKeyHolder.GetInt(70072) <> 0)
 
-                        rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                        rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                         memberName = App.ManifestDataHolder.GetString2(49567)
                         args = New Object(App.ManifestKeyHolder.GetInt(70076) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(70080)) = Y
                         copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70084) - 1) {}
                         copyBack(App.ManifestKeyHolder.GetInt(70088)) = App.ManifestKeyHolder.GetInt(70092) <> 0
                         Dim textCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                        If copyBack(App.ManifestKeyHolder.GetInt(70096)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70100)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        If copyBack(App.ManifestKeyHolder.GetInt(70096)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70100)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
 
                         ' Cells whose text is empty are left untouched. Only cells with text are
                         ' cleared or reformatted.
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(textCell, Nothing, App.ManifestDataHolder.GetString2(58785), New Object(App.ManifestKeyHolder.GetInt(70104) - 1) {}, Nothing, Nothing, Nothing))), "", App.ManifestKeyHolder.GetInt(70108) <> 0) <> 0 Then
-                            rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                            rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                             memberName = App.ManifestDataHolder.GetString2(49567)
                             args = New Object(App.ManifestKeyHolder.GetInt(70112) - 1) {}
                             args(App.ManifestKeyHolder.GetInt(70116)) = Y
                             copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70120) - 1) {}
                             copyBack(App.ManifestKeyHolder.GetInt(70124)) = App.ManifestKeyHolder.GetInt(70128) <> 0
                             Dim checkCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                            If copyBack(App.ManifestKeyHolder.GetInt(70132)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70136)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            If copyBack(App.ManifestKeyHolder.GetInt(70132)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70136)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
 
                             ' A cell whose text equals this marker string is blanked instead of
                             ' being reformatted.
                             If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(checkCell, Nothing, App.ManifestDataHolder.GetString2(58785), New Object(App.ManifestKeyHolder.GetInt(70140) - 1) {}, Nothing, Nothing, Nothing))), App.ManifestDataHolder.GetString2(6934), App.ManifestKeyHolder.GetInt(70144) <> 0) = 0 Then
-                                rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                 memberName = App.ManifestDataHolder.GetString2(49567)
                                 args = New Object(App.ManifestKeyHolder.GetInt(70148) - 1) {}
                                 args(App.ManifestKeyHolder.GetInt(70152)) = Y
                                 copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70156) - 1) {}
                                 copyBack(App.ManifestKeyHolder.GetInt(70160)) = App.ManifestKeyHolder.GetInt(70164) <> 0
                                 Dim clearCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                If copyBack(App.ManifestKeyHolder.GetInt(70168)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70172)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                If copyBack(App.ManifestKeyHolder.GetInt(70168)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70172)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 Dim valueName As String = App.ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70176) - 1) {}
                                 clearArgs(App.ManifestKeyHolder.GetInt(70180)) = ""
@@ -231,39 +231,39 @@ Partial Public Class FrmfixedassetsExcel3
                                 ' applies the same string to both the cell format and the value
                                 ' written back, so the two stay consistent.
                                 If _assetMode = App.ManifestKeyHolder.GetInt(70192) Or _assetMode = App.ManifestKeyHolder.GetInt(70196) Then
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70200) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70204)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70208) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70212)) = App.ManifestKeyHolder.GetInt(70216) <> 0
                                     Dim formatCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70220)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70224)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70220)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70224)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     Dim formatName As String = App.ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70228) - 1) {}
                                     formatArgs(App.ManifestKeyHolder.GetInt(70232)) = App.ManifestDataHolder.GetString2(58269)
                                     App.ComMethodInvoker.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70236) <> 0, App.ManifestKeyHolder.GetInt(70240) <> 0)
 
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70244) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70248)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70252) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70256)) = App.ManifestKeyHolder.GetInt(70260) <> 0
                                     Dim targetCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70264)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70268)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70264)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70268)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     Dim valueName As String = App.ManifestDataHolder.GetString2(33016)
                                     Dim valueArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70272) - 1) {}
                                     Dim valueIndex As Integer = App.ManifestKeyHolder.GetInt(70276)
 
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70280) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70284)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70288) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70292)) = App.ManifestKeyHolder.GetInt(70296) <> 0
                                     Dim sourceCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70300)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70304)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70300)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70304)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     ' The value is read from cell (X, Y), parsed, and written back
                                     ' as formatted text. The cell is fetched afresh before each
                                     ' step instead of being reused.
@@ -271,39 +271,39 @@ Partial Public Class FrmfixedassetsExcel3
                                     valueArgs(valueIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58269))
                                     App.ComMethodInvoker.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70312) <> 0, App.ManifestKeyHolder.GetInt(70316) <> 0)
                                 Else
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70320) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70324)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70328) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70332)) = App.ManifestKeyHolder.GetInt(70336) <> 0
                                     Dim formatCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70340)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70344)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70340)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70344)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     Dim formatName As String = App.ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70348) - 1) {}
                                     formatArgs(App.ManifestKeyHolder.GetInt(70352)) = App.ManifestDataHolder.GetString2(58274)
                                     App.ComMethodInvoker.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70356) <> 0, App.ManifestKeyHolder.GetInt(70360) <> 0)
 
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70364) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70368)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70372) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70376)) = App.ManifestKeyHolder.GetInt(70380) <> 0
                                     Dim targetCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70384)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70388)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70384)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70388)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     Dim valueName As String = App.ManifestDataHolder.GetString2(33016)
                                     Dim valueArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70392) - 1) {}
                                     Dim valueIndex As Integer = App.ManifestKeyHolder.GetInt(70396)
 
-                                    rowItem = App.ComInvoker.GetItem(App.SingletonHolder049.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
+                                    rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
                                     args = New Object(App.ManifestKeyHolder.GetInt(70400) - 1) {}
                                     args(App.ManifestKeyHolder.GetInt(70404)) = Y
                                     copyBack = New Boolean(App.ManifestKeyHolder.GetInt(70408) - 1) {}
                                     copyBack(App.ManifestKeyHolder.GetInt(70412)) = App.ManifestKeyHolder.GetInt(70416) <> 0
                                     Dim sourceCell As Object = App.MemberInvoker2.InvokeSheetMember(rowItem, Nothing, memberName, args, Nothing, Nothing, copyBack)
-                                    If copyBack(App.ManifestKeyHolder.GetInt(70420)) Then Y = CInt(App.SharedInstanceType175.ChangeType(args(App.ManifestKeyHolder.GetInt(70424)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    If copyBack(App.ManifestKeyHolder.GetInt(70420)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70424)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     amount = ParseCellValue(App.StringConverter.ToText(App.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70428) - 1) {}, Nothing, Nothing, Nothing)))
                                     valueArgs(valueIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58274))
                                     App.ComMethodInvoker.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70432) <> 0, App.ManifestKeyHolder.GetInt(70436) <> 0)
@@ -320,12 +320,12 @@ Partial Public Class FrmfixedassetsExcel3
     Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only one command id triggers this block; all other commands pass through untouched.
         If App.NullChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(70456), App.ManifestKeyHolder.GetInt(70460) <> 0) Then
-            If Not App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+            If Not App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 ' Clearing only happens while AdditionsCheckBox is unchecked. It stops at the
                 ' first row whose key cell is blank after cleaning and normalizing; rows below
                 ' that stay as they are.
                 For X As Integer = App.ManifestKeyHolder.GetInt(70464) To App.ManifestKeyHolder.GetInt(70476) Step App.ManifestKeyHolder.GetInt(70472)
-                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(X)), Missing.Value), Missing.Value)))), "", App.ManifestKeyHolder.GetInt(70468) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SessionState.Clean(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(X)), Missing.Value), Missing.Value)))), "", App.ManifestKeyHolder.GetInt(70468) <> 0) = 0 Then
                         Exit For
                     End If
                     App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3173), App.IndexFormatter.ToText(X)), Missing.Value), Missing.Value, "")
@@ -361,16 +361,16 @@ Partial Public Class FrmfixedassetsExcel3
                     ' the parsed Double through it makes the cell store a number instead of the
                     ' typed text.
                     Dim finalValue As OWC11.[ByRef] = e.finalValue
-                    amount = ParseCellValue(App.StringConverter.ToText(App.SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseCellValue(App.StringConverter.ToText(App.EditValueCopier.GetValue(e.finalValue)))
                     App.ByRefSetter.SetValue(finalValue, App.DoubleBoxer.Box(amount))
                 Else
                     Dim finalValue As OWC11.[ByRef] = e.finalValue
-                    amount = ParseCellValue(App.StringConverter.ToText(App.SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseCellValue(App.StringConverter.ToText(App.EditValueCopier.GetValue(e.finalValue)))
                     App.ByRefSetter.SetValue(finalValue, App.DoubleBoxer.Box(amount))
                 End If
                 ' After the value is replaced, the sheet is updated and then the totals are
                 ' refreshed.
-                App.SharedInstanceType062.Update(ExcelObj)
+                App.SpreadsheetRefresher.Update(ExcelObj)
                 RefreshLabelsForIndex(App.ManifestKeyHolder.GetInt(70500))
             End If
 
@@ -383,7 +383,7 @@ Partial Public Class FrmfixedassetsExcel3
                 Dim referenceStyle As Integer = App.ManifestKeyHolder.GetInt(70516)
                 Dim external As Object = Missing.Value
                 Dim relativeTo As Object = Missing.Value
-                Dim address As String = App.SingletonHolder216.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
+                Dim address As String = App.RangeAddressReader.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
                 Dim activeCell2 As OWC11.Range = App.ActiveRangeGetter.GetActiveCell(ExcelObj)
                 relativeTo = Missing.Value
                 external = Missing.Value
@@ -392,17 +392,17 @@ Partial Public Class FrmfixedassetsExcel3
                 rowAbsolute = Missing.Value
                 ' The address is trimmed by a fixed offset, and the row number t3 is parsed from
                 ' the text after the marker character.
-                Dim tx As String = App.StringSlicer.Substring(App.SingletonHolder216.GetAddress(activeCell2, relativeTo, external, CType(referenceStyle2, OWC11.XlReferenceStyle), columnAbsolute, rowAbsolute), App.ManifestKeyHolder.GetInt(70524))
+                Dim tx As String = App.StringSlicer.Substring(App.RangeAddressReader.GetAddress(activeCell2, relativeTo, external, CType(referenceStyle2, OWC11.XlReferenceStyle), columnAbsolute, rowAbsolute), App.ManifestKeyHolder.GetInt(70524))
                 t3 = App.CodeConverter.ToInt(App.StringSlicer.Substring(tx, App.CharIndexFinder.IndexOf(tx, App.ManifestDataHolder.GetString2(58819)) + App.ManifestKeyHolder.GetInt(70528)))
                 ' For the two named asset keys, the entry is blanked unless that row's key-column
                 ' text matches one of the listed values. For any other key the entry is kept as
                 ' typed.
                 If App.StringComparer.CompareString(App.TextNormalizer.Normalize(_assetKey), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(42074)), App.ManifestKeyHolder.GetInt(70532) <> 0) = 0 Then
-                    If Not (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62287)), App.ManifestKeyHolder.GetInt(70536) <> 0) = App.ManifestKeyHolder.GetInt(70540) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62378)), App.ManifestKeyHolder.GetInt(70544) <> 0) = App.ManifestKeyHolder.GetInt(70548) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62449)), App.ManifestKeyHolder.GetInt(70552) <> 0) = App.ManifestKeyHolder.GetInt(70556)) Then
+                    If Not (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62287)), App.ManifestKeyHolder.GetInt(70536) <> 0) = App.ManifestKeyHolder.GetInt(70540) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62378)), App.ManifestKeyHolder.GetInt(70544) <> 0) = App.ManifestKeyHolder.GetInt(70548) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(62449)), App.ManifestKeyHolder.GetInt(70552) <> 0) = App.ManifestKeyHolder.GetInt(70556)) Then
                         App.ByRefSetter.SetValue(e.finalValue, "")
                     End If
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(_assetKey), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(42126)), App.ManifestKeyHolder.GetInt(70560) <> 0) = 0 Then
-                    If Not (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(44563)), App.ManifestKeyHolder.GetInt(70564) <> 0) = App.ManifestKeyHolder.GetInt(70568) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(44668)), App.ManifestKeyHolder.GetInt(70572) <> 0) = App.ManifestKeyHolder.GetInt(70576)) Then
+                    If Not (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(44563)), App.ManifestKeyHolder.GetInt(70564) <> 0) = App.ManifestKeyHolder.GetInt(70568) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.Box(t3)), Missing.Value))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(44668)), App.ManifestKeyHolder.GetInt(70572) <> 0) = App.ManifestKeyHolder.GetInt(70576)) Then
                         App.ByRefSetter.SetValue(e.finalValue, "")
                     End If
                 End If
@@ -429,8 +429,8 @@ Partial Public Class FrmfixedassetsExcel3
                     ' result of -1 becomes 4294967295 and ranks above 1. A cell that sorts before
                     ' the empty string therefore passes this "greater than" test just as one that
                     ' sorts after it does.
-                    If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70620) And App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70624) And App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70628) And (CLng(App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))), "", App.ManifestKeyHolder.GetInt(70632) <> 0)) And &HFFFFFFFFL) > (CLng(App.ManifestKeyHolder.GetInt(70636)) And &HFFFFFFFFL) Then
-                        App.RangeWriter.SetCellValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value, ParseCellValue(App.StringConverter.ToText(App.SingletonHolder103.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))))
+                    If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70620) And App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70624) And App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70628) And (CLng(App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))), "", App.ManifestKeyHolder.GetInt(70632) <> 0)) And &HFFFFFFFFL) > (CLng(App.ManifestKeyHolder.GetInt(70636)) And &HFFFFFFFFL) Then
+                        App.RangeWriter.SetCellValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value, ParseCellValue(App.StringConverter.ToText(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))))
                     End If
                 End If
                 ' This check runs for every key that gets past the guard, not only the keys listed

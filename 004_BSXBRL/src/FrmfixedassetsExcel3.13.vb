@@ -136,17 +136,17 @@ End Function
         Try
             ' The flag on the main sheet is changed only when it is currently set, so writes below
             ' reach the cells.
-            If App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71464) <> 0)
             End If
             ' A row is copied only when its source cell has a value, so blank rows leave existing
             ' main-sheet values untouched.
             For j As Integer = App.ManifestKeyHolder.GetInt(71468) To App.ManifestKeyHolder.GetInt(71480) Step App.ManifestKeyHolder.GetInt(71476)
-                If App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) <> "" Then
+                If App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) <> "" Then
                     ' The source column used for the emptiness test is the same one copied into
                     ' this target.
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3173), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44542), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3173), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44542), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
 
                 End If
             Next
@@ -168,24 +168,24 @@ End Function
         Try
             ' When checked, the additions group box is placed at a fixed position and brought in
             ' front of the main sheet.
-            If App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+            If App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(71492) <> 0)
 
 
                 App.LocationSetter.SetLocation(AutoIncludeGroupBox, New Point(App.ManifestKeyHolder.GetInt(71496), App.ManifestKeyHolder.GetInt(71500)))
                 App.ExcelCleanup.SendToBack(ExcelObj)
                 App.ControlRefresher2.BringToFront(AutoIncludeGroupBox)
-            ElseIf Not App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+            ElseIf Not App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 ' Only the first row with data in any of the three checked columns triggers the
                 ' prompt. After it, the loop exits whether the answer was yes or no. If no row has
                 ' data, nothing changes and the box stays unchecked.
                 For j As Integer = App.ManifestKeyHolder.GetInt(71504) To App.ManifestKeyHolder.GetInt(71584) Step App.ManifestKeyHolder.GetInt(71580)
-                    If App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Or App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Or App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Then
+                    If App.StringConverter2.AsString(App.SessionState.Clean(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Or App.StringConverter2.AsString(App.SessionState.Clean(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Or App.StringConverter2.AsString(App.SessionState.Clean(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(j)), Missing.Value)))) <> "" Then
                         If App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(58885), App.ManifestDataHolder.GetString2(58988), App.ManifestKeyHolder.GetInt(71532), App.ManifestKeyHolder.GetInt(71536)) = App.ManifestKeyHolder.GetInt(71540) Then
                             ' The flags on both sheets are changed only if set, before either
                             ' sheet is cleared.
-                            If App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71544) <> 0)
-                            If App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71548) <> 0)
+                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71544) <> 0)
+                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71548) <> 0)
                             ' The clearing pass blanks four columns, one more than the three
                             ' tested above. A value that sits only in that extra column does not
                             ' trigger the prompt.
@@ -207,7 +207,7 @@ End Function
 
                         End If
                         ' This runs whatever the answer to the prompt was.
-                        App.SharedInstance49.SetChecked(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71576) <> 0)
+                        App.CheckBoxStateSetter.SetChecked(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71576) <> 0)
                         Exit For
                     End If
                 Next
@@ -229,8 +229,8 @@ End Function
         App.ControlRefresher2.BringToFront(ExcelObj)
         ' If the checked cell on the additions sheet is empty, the check box state is reset, so an
         ' empty additions sheet does not leave additions marked as included.
-        If App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), Missing.Value), Missing.Value))) = "" Then
-            App.SingletonHolder108.SetCheckState(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71596))
+        If App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), Missing.Value), Missing.Value))) = "" Then
+            App.CheckStateSetter.SetCheckState(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71596))
 
         End If
     End Sub
@@ -251,17 +251,17 @@ End Function
     End Sub
     Private Sub CopyAiFormulas(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Copying happens only while the additions group box is visible.
-        If App.SharedInstanceType180.IsVisible(AutoIncludeGroupBox) Then
+        If App.ControlStateChecker.IsVisible(AutoIncludeGroupBox) Then
             For j As Integer = App.ManifestKeyHolder.GetInt(71620) To App.ManifestKeyHolder.GetInt(71632) Step App.ManifestKeyHolder.GetInt(71628)
                 ' Copying stops at the first row whose first column is empty. Rows after a gap are
                 ' not copied.
-                If App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) = "" Then
+                If App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) = "" Then
                     Exit For
                 End If
                 ' The same two columns are copied at the same row index. The two sheets must share
                 ' their row layout.
-                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
-                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
+                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
+                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))
             Next
         End If
     End Sub
@@ -276,7 +276,7 @@ End Function
                 ' so stale rows are not carried into the new fill.
                 App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.ManifestDataHolder.GetString2(43747), App.ManifestDataHolder.GetString2(74523)), Missing.Value, "")
                 App.RangeWriter.SetCellValue(App.UsedRangeProvider.GetUsedRange(App.SheetAccessor.GetWorksheet(Excel_AI)), Missing.Value, "")
-                App.SharedInstance49.SetChecked(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71636) <> 0)
+                App.CheckBoxStateSetter.SetChecked(AdditionsCheckBox, App.ManifestKeyHolder.GetInt(71636) <> 0)
                 FormatReport()
                 FillSpreadsheet()
                 WriteSheetHeaders(App.ManifestKeyHolder.GetInt(71640))
@@ -284,7 +284,7 @@ End Function
                 ApplyCellColors()
                 ' The check box is read after it was set above, so the additions copy depends on
                 ' the value written there.
-                If App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+                If App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                     CopyAiRows(sender, e)
                 End If
             Catch ex As Exception
@@ -301,7 +301,7 @@ End Function
         ' Rows are filled until the first empty cell in the first column. Every filled row gets
         ' the same selected combo value.
         For j As Integer = App.ManifestKeyHolder.GetInt(71652) To App.ManifestKeyHolder.GetInt(71664) Step App.ManifestKeyHolder.GetInt(71660)
-            If App.StringConverter2.AsString(App.SessionState.Clean(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) = "" Then
+            If App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value))) = "" Then
                 Exit For
             End If
             App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44278), App.IndexFormatter.ToText(j)), Missing.Value), Missing.Value, App.StringConverter2.AsString(App.ComboSelection.GetSelectedValue(cmb_type)))
@@ -325,7 +325,7 @@ End Function
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71680) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71684) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71688) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71692) Then
                     ' The flag is set only when it is not already on. The message and log entry
                     ' appear on every such keystroke.
-                    If Not App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71696) <> 0)
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71696) <> 0)
                     App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71700))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
 
@@ -343,7 +343,7 @@ End Function
                 ' The main sheet checks six resolved types plus one read type. The additions sheet
                 ' checks only three plus one.
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71708) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71712) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71716) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71720) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71724) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71728) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71732) Then
-                    If Not App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71736) <> 0)
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71736) <> 0)
                     App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71740))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
@@ -357,7 +357,7 @@ End Function
             If App.ControlValidity.IsVisible(AxSpreadsheet1) = True Then
                 ' This sheet uses only resolved types, with no CellTypeReader check.
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71748) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71752) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71756) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71760) Then
-                    If Not App.SingletonHolder265.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71764) <> 0)
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71764) <> 0)
                     App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71768))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
@@ -382,7 +382,7 @@ End Function
             ApplyCellColors()
             ' The additions rows are copied only when the box is already checked at load. Any
             ' failure is swallowed.
-            If App.SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+            If App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 CopyAiRows(sender, e)
             End If
         Catch ex As Exception

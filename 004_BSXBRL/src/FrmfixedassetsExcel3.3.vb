@@ -56,20 +56,20 @@ Partial Public Class FrmfixedassetsExcel3
             Catch ex As Exception
             End Try
 
-            Dim firstColumn As Object = SingletonHolder049.Invoke(ExcelObj.ActiveSheet).Item(ManifestKeyHolder.GetInt(63596))
+            Dim firstColumn As Object = WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet).Item(ManifestKeyHolder.GetInt(63596))
             ' Each width is a constant scaled by _scaleFactor. A constant of 10 with a factor of
             ' 1.5 gives 15. While _scaleFactor is still 0, every width set here becomes 0.
             CallByName(firstColumn, ManifestDataHolder.GetString2(43724), CallType.Let, ManifestKeyHolder.GetConstant(63608) * _scaleFactor)
-            Dim secondColumn As Object = SingletonHolder049.Invoke(ExcelObj.ActiveSheet).Item(ManifestKeyHolder.GetInt(63624))
+            Dim secondColumn As Object = WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet).Item(ManifestKeyHolder.GetInt(63624))
             CallByName(secondColumn, ManifestDataHolder.GetString2(43724), CallType.Let, ManifestKeyHolder.GetConstant(63636) * _scaleFactor)
 
             For col = ManifestKeyHolder.GetInt(63652) To ManifestKeyHolder.GetInt(63684) Step ManifestKeyHolder.GetInt(63680)
-                Dim column As Object = SingletonHolder049.Invoke(ExcelObj.ActiveSheet).Item(col)
+                Dim column As Object = WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet).Item(col)
                 CallByName(column, ManifestDataHolder.GetString2(43724), CallType.Let, ManifestKeyHolder.GetConstant(63664) * _scaleFactor)
             Next
 
             For col = ManifestKeyHolder.GetInt(63688) To ManifestKeyHolder.GetInt(63720) Step ManifestKeyHolder.GetInt(63716)
-                Dim column As Object = SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet).Item(col)
+                Dim column As Object = WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet).Item(col)
                 CallByName(column, ManifestDataHolder.GetString2(43724), CallType.Let, ManifestKeyHolder.GetConstant(63700) * _scaleFactor)
             Next
 
@@ -108,13 +108,13 @@ Partial Public Class FrmfixedassetsExcel3
                 FontApplier.Invoke(adFont, fontColor)
             Next
 
-            Dim firstTarget As Object = CallByName(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63748)), ManifestDataHolder.GetString2(69239), CallType.Get)
+            Dim firstTarget As Object = CallByName(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63748)), ManifestDataHolder.GetString2(69239), CallType.Get)
             CallByName(firstTarget, ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            Dim secondTarget As Object = CallByName(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63772)), ManifestDataHolder.GetString2(69239), CallType.Get)
+            Dim secondTarget As Object = CallByName(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63772)), ManifestDataHolder.GetString2(69239), CallType.Get)
             CallByName(secondTarget, ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            Dim thirdTarget As Object = CallByName(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63796)), ManifestDataHolder.GetString2(69239), CallType.Get)
+            Dim thirdTarget As Object = CallByName(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63796)), ManifestDataHolder.GetString2(69239), CallType.Get)
             CallByName(thirdTarget, ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            Dim fourthTarget As Object = CallByName(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63820)), ManifestDataHolder.GetString2(69239), CallType.Get)
+            Dim fourthTarget As Object = CallByName(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet).Item(ManifestKeyHolder.GetInt(63820)), ManifestDataHolder.GetString2(69239), CallType.Get)
             CallByName(fourthTarget, ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
 
             ' AxSpreadsheet1 is moved only after its formatting succeeds. An earlier exception
@@ -142,13 +142,13 @@ Partial Public Class FrmfixedassetsExcel3
 
         ' The flag is set separately on each sheet, and only when the check on that sheet returns
         ' True.
-        If (SingletonHolder265.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet))) Then
+        If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet))) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), True)
         End If
-        If (SingletonHolder265.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet))) Then
+        If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet))) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), True)
         End If
-        If (SingletonHolder265.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet))) Then
+        If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet))) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), True)
         End If
 

@@ -41,30 +41,30 @@ Partial Public Class FrmfixedassetsExcel3
                 ' The same cell is read three times: for this length test, for cellText, and
                 ' for LoadDropdownItems. Each read goes back to the worksheet through
                 ' ExcelObj.
-                If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(65724) Then
-                    Dim cellText As String = SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))
+                If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(65724) Then
+                    Dim cellText As String = SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))
                     ' LoadDropdownItems turns the cell text into an ArrayList, and the lookups
                     ' below take items from it at fixed indexes. Any exception raised by these
                     ' lookups ends in the outer Catch, so the function returns False with no
                     ' message.
-                    currentItems = LoadDropdownItems(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))
+                    currentItems = LoadDropdownItems(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))))
                     ' AssetId passes through ParseInt, RoundValue and CInt. It is then matched
                     ' against the table by its text form through IndexFormatter.ToText.
-                    assetId = CInt(IntegerConverter.RoundValue(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(currentItems, EnumLookup.GetInt(65728))))))
+                    assetId = CInt(IntegerConverter.RoundValue(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(currentItems, EnumLookup.GetInt(65728))))))
                     For nextRow = row + EnumLookup.GetInt(65732) To EnumLookup.GetInt(65916) Step EnumLookup.GetInt(65912)
-                        If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(65736) Then
+                        If CountChecker.GetLength(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value))))))) > EnumLookup.GetInt(65736) Then
                             ' The table rows tested here are those whose GetString2(49043)
                             ' column equals assetId. Each one is compared against the later
                             ' row's items below.
                             For Each assetRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49043), IndexFormatter.ToText(assetId)))
-                                otherItems = LoadDropdownItems(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value)))))
+                                otherItems = LoadDropdownItems(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value)))))
                                 ' LinkedId comes from the later row's item at a fixed index.
                                 ' That item is looked up in the same table by the
                                 ' GetString2(49062) column, and the GetString2(49073) field of
                                 ' the result row at a fixed position is used. If the lookup
                                 ' yields fewer rows than that position, the indexing throws
                                 ' and the outer Catch returns False.
-                                linkedId = CInt(IntegerConverter.RoundValue(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65744)))))))(EnumLookup.GetInt(65748)), ManifestDataHolder.GetString2(49073)))))))
+                                linkedId = CInt(IntegerConverter.RoundValue(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65744)))))))(EnumLookup.GetInt(65748)), ManifestDataHolder.GetString2(49073)))))))
                                 ' Names are built by FilterBuilder3.BuildFilter from two
                                 ' fields of one table row, with the GetString2(4552) text
                                 ' placed between them. Here the row is the one selected by
@@ -72,12 +72,12 @@ Partial Public Class FrmfixedassetsExcel3
                                 linkedName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(assetId)))(EnumLookup.GetInt(65752)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(assetId)))(EnumLookup.GetInt(65756)), ManifestDataHolder.GetString2(45859)))))
                                 ' The same two-field name, this time for the asset selected by
                                 ' the later row's item.
-                                assetName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65760)))))))(EnumLookup.GetInt(65764)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65768)))))))(EnumLookup.GetInt(65772)), ManifestDataHolder.GetString2(45859)))))
+                                assetName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65760)))))))(EnumLookup.GetInt(65764)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65768)))))))(EnumLookup.GetInt(65772)), ManifestDataHolder.GetString2(45859)))))
                                 ' Two conditions count as a clash: the later row's item equals
                                 ' the GetString2(49090) field of assetRow, or linkedId equals
                                 ' that same field. Or does not short-circuit, so both sides
                                 ' are evaluated, including both conversions of the field.
-                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65776)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(49090))))) Or linkedId = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(49090))))) Then
+                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65776)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(49090))))) Or linkedId = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(49090))))) Then
                                     ' The message has five slots, joined by
                                     ' ArrayJoiner.JoinValues: fixed text, assetName, fixed
                                     ' text, linkedName, fixed text. The array size and the
@@ -102,11 +102,11 @@ Partial Public Class FrmfixedassetsExcel3
                             ' GetString2(49062) column equals assetId, and the later row's
                             ' list is reloaded for each one.
                             For Each checkRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(assetId)))
-                                otherItems = LoadDropdownItems(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value)))))
-                                linkedId = CInt(IntegerConverter.RoundValue(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65812)))))))(EnumLookup.GetInt(65816)), ManifestDataHolder.GetString2(49073)))))))
+                                otherItems = LoadDropdownItems(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(nextRow)), ValueUnwrapper.GetObject(Missing.Value)))))
+                                linkedId = CInt(IntegerConverter.RoundValue(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65812)))))))(EnumLookup.GetInt(65816)), ManifestDataHolder.GetString2(49073)))))))
                                 assetName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(assetId)))(EnumLookup.GetInt(65820)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), IndexFormatter.ToText(assetId)))(EnumLookup.GetInt(65824)), ManifestDataHolder.GetString2(45859)))))
-                                linkedName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65828)))))))(EnumLookup.GetInt(65832)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(currentItems, EnumLookup.GetInt(65836)))))))(EnumLookup.GetInt(65840)), ManifestDataHolder.GetString2(45859)))))
-                                Dim otherName As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65844)))))))(EnumLookup.GetInt(65848)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65852)))))))(EnumLookup.GetInt(65856)), ManifestDataHolder.GetString2(45859)))))
+                                linkedName = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65828)))))))(EnumLookup.GetInt(65832)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(currentItems, EnumLookup.GetInt(65836)))))))(EnumLookup.GetInt(65840)), ManifestDataHolder.GetString2(45859)))))
+                                Dim otherName As String = FilterBuilder3.BuildFilter(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65844)))))))(EnumLookup.GetInt(65848)), ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(4552), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_reportData), ManifestDataHolder.GetString2(45816)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(49062), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65852)))))))(EnumLookup.GetInt(65856)), ManifestDataHolder.GetString2(45859)))))
                                 ' A zero linkedId leaves linkedName as built just above, from
                                 ' the two lookups keyed on the item lists. Only a non-zero
                                 ' linkedId replaces it with the name of the asset that id
@@ -117,7 +117,7 @@ Partial Public Class FrmfixedassetsExcel3
                                 ' A clash here means the later row's item equals the
                                 ' GetString2(49073) field of checkRow. This is the same field
                                 ' that linkedId is read from above.
-                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(SingletonHolder319.GetItem(otherItems, EnumLookup.GetInt(65868)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(checkRow, ManifestDataHolder.GetString2(49073))))) Then
+                                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(otherItems, EnumLookup.GetInt(65868)))) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(checkRow, ManifestDataHolder.GetString2(49073))))) Then
                                     Dim message As String() = New String(EnumLookup.GetInt(65872) - 1) {}
                                     message(EnumLookup.GetInt(65876)) = ManifestDataHolder.GetString2(49332)
                                     ' This message puts linkedName before assetName, the
@@ -138,7 +138,7 @@ Partial Public Class FrmfixedassetsExcel3
             Next
 
             For row = EnumLookup.GetInt(65928) To EnumLookup.GetInt(66188) Step EnumLookup.GetInt(66184)
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(65932), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(65932), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(65936) - 1) {}
                 args(EnumLookup.GetInt(65940)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(65944) - 1) {}
@@ -151,53 +151,53 @@ Partial Public Class FrmfixedassetsExcel3
                     ' moves where the loop continues. Every later lookup in this pass follows
                     ' the same pattern, and each one can shift row again before the next cell
                     ' is read.
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(65960))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(65960))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' A cell counts as filled when the member call returns anything other than
                 ' Nothing. An empty string therefore counts as filled in this pass.
                 Dim hasValue As Boolean = MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(65964) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(65968), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(65968), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(65972) - 1) {}
                 args(EnumLookup.GetInt(65976)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(65980) - 1) {}
                 copyBack(EnumLookup.GetInt(65984)) = EnumLookup.GetInt(65988) <> 0
                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                 If copyBack(EnumLookup.GetInt(65992)) Then
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(65996))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(65996))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' Or, not OrElse, so every one of these cells is read even when an earlier one
                 ' already has a value. Each read also runs the copy-back step on row.
                 hasValue = hasValue Or MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66000) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66004), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66004), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(66008) - 1) {}
                 args(EnumLookup.GetInt(66012)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(66016) - 1) {}
                 copyBack(EnumLookup.GetInt(66020)) = EnumLookup.GetInt(66024) <> 0
                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                 If copyBack(EnumLookup.GetInt(66028)) Then
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66032))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66032))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 hasValue = hasValue Or MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66036) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66040), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66040), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(66044) - 1) {}
                 args(EnumLookup.GetInt(66048)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(66052) - 1) {}
                 copyBack(EnumLookup.GetInt(66056)) = EnumLookup.GetInt(66060) <> 0
                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                 If copyBack(EnumLookup.GetInt(66064)) Then
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66068))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66068))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 ' The fifth cell is only checked when at least one of the four cells before it
                 ' has a value. A row with all four empty is treated as unused and skipped.
                 If hasValue Or MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66072) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing Then
-                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66076), ValueUnwrapper.GetObject(Missing.Value))
+                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66076), ValueUnwrapper.GetObject(Missing.Value))
                     args = New Object(EnumLookup.GetInt(66080) - 1) {}
                     args(EnumLookup.GetInt(66084)) = row
                     copyBack = New Boolean(EnumLookup.GetInt(66088) - 1) {}
                     copyBack(EnumLookup.GetInt(66092)) = EnumLookup.GetInt(66096) <> 0
                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                     If copyBack(EnumLookup.GetInt(66100)) Then
-                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66104))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66104))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' Missing here means only Is Nothing. A cell that holds blank text passes
                     ' this test, unlike the two passes below, which also test the cleaned
@@ -207,30 +207,30 @@ Partial Public Class FrmfixedassetsExcel3
                         ' sheet row.
                         Dim dr As DialogResult = MessageDisplayer.Show(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(49578), IndexFormatter.ToText(row - EnumLookup.GetInt(66112)), ManifestDataHolder.GetString2(49643)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66116), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66116), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66120) - 1) {}
                         args(EnumLookup.GetInt(66124)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66128) - 1) {}
                         copyBack(EnumLookup.GetInt(66132)) = EnumLookup.GetInt(66136) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66140)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66144))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66144))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ' The same cell address is resolved twice, once for
-                        ' ComReleaser.Release and once for SingletonHolder2602.Run. Both
+                        ' ComReleaser.Release and once for RangeFormatter.Run. Both
                         ' lookups go through copy-back, so row can change between them.
                         ComReleaser.Release(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66148), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66148), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66152) - 1) {}
                         args(EnumLookup.GetInt(66156)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66160) - 1) {}
                         copyBack(EnumLookup.GetInt(66164)) = EnumLookup.GetInt(66168) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66172)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66176))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66176))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        SingletonHolder2602.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        RangeFormatter.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         ' This is the first missing cell. The function ends here, before the
                         ' colouring passes and the error-count check.
                         result = EnumLookup.GetInt(66180) <> 0
@@ -243,24 +243,24 @@ Partial Public Class FrmfixedassetsExcel3
             ' value present but empty after SessionState.Clean and TextConverter.Normalize is
             ' reported, and the first such row ends the function.
             For row = EnumLookup.GetInt(66192) To EnumLookup.GetInt(66344) Step EnumLookup.GetInt(66340)
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66196), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66196), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(66200) - 1) {}
                 args(EnumLookup.GetInt(66204)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(66208) - 1) {}
                 copyBack(EnumLookup.GetInt(66212)) = EnumLookup.GetInt(66216) <> 0
                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                 If copyBack(EnumLookup.GetInt(66220)) Then
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66224))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66224))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66228) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing Then
-                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66232), ValueUnwrapper.GetObject(Missing.Value))
+                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66232), ValueUnwrapper.GetObject(Missing.Value))
                     args = New Object(EnumLookup.GetInt(66236) - 1) {}
                     args(EnumLookup.GetInt(66240)) = row
                     copyBack = New Boolean(EnumLookup.GetInt(66244) - 1) {}
                     copyBack(EnumLookup.GetInt(66248)) = EnumLookup.GetInt(66252) <> 0
                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                     If copyBack(EnumLookup.GetInt(66256)) Then
-                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66260))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66260))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' The length test runs on the cleaned and normalised text, so a value that
                     ' reduces to nothing counts as missing. A value the sheet returns as
@@ -270,27 +270,27 @@ Partial Public Class FrmfixedassetsExcel3
                         ' offset. Only the message text differs.
                         Dim dr As DialogResult = MessageDisplayer.Show(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(49648), IndexFormatter.ToText(row - EnumLookup.GetInt(66268)), ManifestDataHolder.GetString2(49643)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66272), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66272), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66276) - 1) {}
                         args(EnumLookup.GetInt(66280)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66284) - 1) {}
                         copyBack(EnumLookup.GetInt(66288)) = EnumLookup.GetInt(66292) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66296)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66300))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66300))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ComReleaser.Release(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66304), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66304), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66308) - 1) {}
                         args(EnumLookup.GetInt(66312)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66316) - 1) {}
                         copyBack(EnumLookup.GetInt(66320)) = EnumLookup.GetInt(66324) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66328)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66332))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66332))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        SingletonHolder2602.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        RangeFormatter.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         ' Ends the function at the first blank cell, in the same way as the
                         ' previous pass.
                         result = EnumLookup.GetInt(66336) <> 0
@@ -303,51 +303,51 @@ Partial Public Class FrmfixedassetsExcel3
             ' message text. A row that fails both columns is only reported by whichever pass
             ' reaches it first.
             For row = EnumLookup.GetInt(66348) To EnumLookup.GetInt(66500) Step EnumLookup.GetInt(66496)
-                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66352), ValueUnwrapper.GetObject(Missing.Value))
+                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66352), ValueUnwrapper.GetObject(Missing.Value))
                 args = New Object(EnumLookup.GetInt(66356) - 1) {}
                 args(EnumLookup.GetInt(66360)) = row
                 copyBack = New Boolean(EnumLookup.GetInt(66364) - 1) {}
                 copyBack(EnumLookup.GetInt(66368)) = EnumLookup.GetInt(66372) <> 0
                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                 If copyBack(EnumLookup.GetInt(66376)) Then
-                    row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66380))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66380))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66384) - 1) {}, Nothing, Nothing, Nothing) IsNot Nothing Then
-                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66388), ValueUnwrapper.GetObject(Missing.Value))
+                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66388), ValueUnwrapper.GetObject(Missing.Value))
                     args = New Object(EnumLookup.GetInt(66392) - 1) {}
                     args(EnumLookup.GetInt(66396)) = row
                     copyBack = New Boolean(EnumLookup.GetInt(66400) - 1) {}
                     copyBack(EnumLookup.GetInt(66404)) = EnumLookup.GetInt(66408) <> 0
                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                     If copyBack(EnumLookup.GetInt(66412)) Then
-                        row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66416))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66416))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' Blank means zero length after cleaning and normalising, as in the
                     ' previous pass.
                     If CountChecker.GetLength(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66420) - 1) {}, Nothing, Nothing, Nothing)))))) = 0 Then
                         Dim dr As DialogResult = MessageDisplayer.Show(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(49719), IndexFormatter.ToText(row - EnumLookup.GetInt(66424)), ManifestDataHolder.GetString2(49643)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66428), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66428), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66432) - 1) {}
                         args(EnumLookup.GetInt(66436)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66440) - 1) {}
                         copyBack(EnumLookup.GetInt(66444)) = EnumLookup.GetInt(66448) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66452)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66456))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66456))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ComReleaser.Release(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                        cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66460), ValueUnwrapper.GetObject(Missing.Value))
+                        cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66460), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66464) - 1) {}
                         args(EnumLookup.GetInt(66468)) = row
                         copyBack = New Boolean(EnumLookup.GetInt(66472) - 1) {}
                         copyBack(EnumLookup.GetInt(66476)) = EnumLookup.GetInt(66480) <> 0
                         cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                         If copyBack(EnumLookup.GetInt(66484)) Then
-                            row = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66488))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66488))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        SingletonHolder2602.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        RangeFormatter.Run(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         result = EnumLookup.GetInt(66492) <> 0
                         Return result
                     End If
@@ -361,7 +361,7 @@ Partial Public Class FrmfixedassetsExcel3
             ' and the loop never stops early.
             For col = EnumLookup.GetInt(66504) To EnumLookup.GetInt(67168) Step EnumLookup.GetInt(67164)
                 For cellRow = EnumLookup.GetInt(66508) To EnumLookup.GetInt(67160) Step EnumLookup.GetInt(67156)
-                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                     args = New Object(EnumLookup.GetInt(66512) - 1) {}
                     args(EnumLookup.GetInt(66516)) = cellRow
                     copyBack = New Boolean(EnumLookup.GetInt(66520) - 1) {}
@@ -372,7 +372,7 @@ Partial Public Class FrmfixedassetsExcel3
                         ' cell item directly. So only the inner loop counter can be changed by
                         ' the invoked member, and a changed cellRow alters which rows the rest
                         ' of this column visits.
-                        cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66536))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                        cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66536))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                     End If
                     ' Cells equal to Nothing are skipped entirely. They keep whatever font
                     ' colour they had and never add to errorCount.
@@ -380,14 +380,14 @@ Partial Public Class FrmfixedassetsExcel3
                         If _assetMode = EnumLookup.GetInt(66548) Or _assetMode = EnumLookup.GetInt(66552) Then
                             If col = EnumLookup.GetInt(66556) Or col = EnumLookup.GetInt(66560) Or col = EnumLookup.GetInt(66564) Then
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66568) - 1) {}
                                 args(EnumLookup.GetInt(66572)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66576) - 1) {}
                                 copyBack(EnumLookup.GetInt(66580)) = EnumLookup.GetInt(66584) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66588)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66592))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66592))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                 ' The font colour is set before validating, so a cell that now
@@ -396,25 +396,25 @@ Partial Public Class FrmfixedassetsExcel3
                                 ' lookup of the same address.
                                 fontColor = ManifestDataHolder.GetString2(43797)
                                 FontApplier.SetColor(cellFont, fontColor)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66596) - 1) {}
                                 args(EnumLookup.GetInt(66600)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66604) - 1) {}
                                 copyBack(EnumLookup.GetInt(66608)) = EnumLookup.GetInt(66612) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66616)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66620))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66620))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If Not IsValidIdList(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66624) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                     sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                     args = New Object(EnumLookup.GetInt(66628) - 1) {}
                                     args(EnumLookup.GetInt(66632)) = cellRow
                                     copyBack = New Boolean(EnumLookup.GetInt(66636) - 1) {}
                                     copyBack(EnumLookup.GetInt(66640)) = EnumLookup.GetInt(66644) <> 0
                                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                     If copyBack(EnumLookup.GetInt(66648)) Then
-                                        cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66652))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66652))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                     ' This error colour overrides the reset above. The count
@@ -425,27 +425,27 @@ Partial Public Class FrmfixedassetsExcel3
                                     errorCount = errorCount + EnumLookup.GetInt(66660)
                                 End If
                             ElseIf col = EnumLookup.GetInt(66664) Or col = EnumLookup.GetInt(66668) Or col = EnumLookup.GetInt(66672) Or col = EnumLookup.GetInt(66676) Then
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66680) - 1) {}
                                 args(EnumLookup.GetInt(66684)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66688) - 1) {}
                                 copyBack(EnumLookup.GetInt(66692)) = EnumLookup.GetInt(66696) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66700)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66704))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66704))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' In the location columns, IsLocationMatch decides, and the
                                 ' cell is only touched when it fails.
                                 If Not IsLocationMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66708) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                     sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                     args = New Object(EnumLookup.GetInt(66712) - 1) {}
                                     args(EnumLookup.GetInt(66716)) = cellRow
                                     copyBack = New Boolean(EnumLookup.GetInt(66720) - 1) {}
                                     copyBack(EnumLookup.GetInt(66724)) = EnumLookup.GetInt(66728) <> 0
                                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                     If copyBack(EnumLookup.GetInt(66732)) Then
-                                        cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66736))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66736))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                     fontColor = EnumLookup.GetInt(66740)
@@ -454,14 +454,14 @@ Partial Public Class FrmfixedassetsExcel3
                                 End If
                             Else
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66748) - 1) {}
                                 args(EnumLookup.GetInt(66752)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66756) - 1) {}
                                 copyBack(EnumLookup.GetInt(66760)) = EnumLookup.GetInt(66764) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66768)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66772))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66772))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                 ' This reset uses an RGB value rather than the string colour
@@ -469,27 +469,27 @@ Partial Public Class FrmfixedassetsExcel3
                                 ' not named in the two groups above.
                                 fontColor = ColorFactory4.FromRgb(EnumLookup.GetInt(66776), EnumLookup.GetInt(66780), EnumLookup.GetInt(66784))
                                 FontApplier.SetColor(cellFont, fontColor)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66788) - 1) {}
                                 args(EnumLookup.GetInt(66792)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66796) - 1) {}
                                 copyBack(EnumLookup.GetInt(66800)) = EnumLookup.GetInt(66804) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66808)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66812))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66812))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' Under these _assetMode values, the remaining columns are
                                 ' validated as id lists, the same as the first group.
                                 If Not IsValidIdList(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66816) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                     sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                    cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                    cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                     args = New Object(EnumLookup.GetInt(66820) - 1) {}
                                     args(EnumLookup.GetInt(66824)) = cellRow
                                     copyBack = New Boolean(EnumLookup.GetInt(66828) - 1) {}
                                     copyBack(EnumLookup.GetInt(66832)) = EnumLookup.GetInt(66836) <> 0
                                     cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                     If copyBack(EnumLookup.GetInt(66840)) Then
-                                        cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66844))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66844))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                     fontColor = EnumLookup.GetInt(66848)
@@ -499,14 +499,14 @@ Partial Public Class FrmfixedassetsExcel3
                             End If
                         ElseIf col = EnumLookup.GetInt(66856) Or col = EnumLookup.GetInt(66860) Or col = EnumLookup.GetInt(66864) Then
                             sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                            cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                            cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                             args = New Object(EnumLookup.GetInt(66868) - 1) {}
                             args(EnumLookup.GetInt(66872)) = cellRow
                             copyBack = New Boolean(EnumLookup.GetInt(66876) - 1) {}
                             copyBack(EnumLookup.GetInt(66880)) = EnumLookup.GetInt(66884) <> 0
                             cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                             If copyBack(EnumLookup.GetInt(66888)) Then
-                                cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66892))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66892))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                             ' Outside those modes, this group is reset with the same string
@@ -514,25 +514,25 @@ Partial Public Class FrmfixedassetsExcel3
                             ' IsValidIdList.
                             fontColor = ManifestDataHolder.GetString2(43797)
                             FontApplier.SetColor(cellFont, fontColor)
-                            cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                            cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                             args = New Object(EnumLookup.GetInt(66896) - 1) {}
                             args(EnumLookup.GetInt(66900)) = cellRow
                             copyBack = New Boolean(EnumLookup.GetInt(66904) - 1) {}
                             copyBack(EnumLookup.GetInt(66908)) = EnumLookup.GetInt(66912) <> 0
                             cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                             If copyBack(EnumLookup.GetInt(66916)) Then
-                                cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66920))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66920))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66924) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(66928) - 1) {}
                                 args(EnumLookup.GetInt(66932)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(66936) - 1) {}
                                 copyBack(EnumLookup.GetInt(66940)) = EnumLookup.GetInt(66944) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(66948)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66952))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66952))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(66956)
@@ -540,25 +540,25 @@ Partial Public Class FrmfixedassetsExcel3
                                 errorCount = errorCount + EnumLookup.GetInt(66960)
                             End If
                         ElseIf col = EnumLookup.GetInt(66964) Or col = EnumLookup.GetInt(66968) Or col = EnumLookup.GetInt(66972) Or col = EnumLookup.GetInt(66976) Then
-                            cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                            cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                             args = New Object(EnumLookup.GetInt(66980) - 1) {}
                             args(EnumLookup.GetInt(66984)) = cellRow
                             copyBack = New Boolean(EnumLookup.GetInt(66988) - 1) {}
                             copyBack(EnumLookup.GetInt(66992)) = EnumLookup.GetInt(66996) <> 0
                             cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                             If copyBack(EnumLookup.GetInt(67000)) Then
-                                cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67004))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67004))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             If Not IsLocationMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(67008) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(67012) - 1) {}
                                 args(EnumLookup.GetInt(67016)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(67020) - 1) {}
                                 copyBack(EnumLookup.GetInt(67024)) = EnumLookup.GetInt(67028) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(67032)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67036))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67036))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67040)
@@ -567,39 +567,39 @@ Partial Public Class FrmfixedassetsExcel3
                             End If
                         Else
                             sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                            cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                            cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                             args = New Object(EnumLookup.GetInt(67048) - 1) {}
                             args(EnumLookup.GetInt(67052)) = cellRow
                             copyBack = New Boolean(EnumLookup.GetInt(67056) - 1) {}
                             copyBack(EnumLookup.GetInt(67060)) = EnumLookup.GetInt(67064) <> 0
                             cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                             If copyBack(EnumLookup.GetInt(67068)) Then
-                                cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67072))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67072))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                             ' The columns not named in either group get the RGB reset and the
                             ' class-code check.
                             fontColor = ColorFactory4.FromRgb(EnumLookup.GetInt(67076), EnumLookup.GetInt(67080), EnumLookup.GetInt(67084))
                             FontApplier.SetColor(cellFont, fontColor)
-                            cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                            cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                             args = New Object(EnumLookup.GetInt(67088) - 1) {}
                             args(EnumLookup.GetInt(67092)) = cellRow
                             copyBack = New Boolean(EnumLookup.GetInt(67096) - 1) {}
                             copyBack(EnumLookup.GetInt(67100)) = EnumLookup.GetInt(67104) <> 0
                             cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                             If copyBack(EnumLookup.GetInt(67108)) Then
-                                cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67112))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67112))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(67116) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(67120) - 1) {}
                                 args(EnumLookup.GetInt(67124)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(67128) - 1) {}
                                 copyBack(EnumLookup.GetInt(67132)) = EnumLookup.GetInt(67136) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(67140)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67144))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67144))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67148)
@@ -623,7 +623,7 @@ Partial Public Class FrmfixedassetsExcel3
                 Try
                     ' Columns whose addressed cell is Nothing are skipped and keep their
                     ' current colour.
-                    If Not NullChecker.AreEqual(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), Nothing, EnumLookup.GetInt(67176) <> 0) Then
+                    If Not NullChecker.AreEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), Nothing, EnumLookup.GetInt(67176) <> 0) Then
                         If _assetMode = EnumLookup.GetInt(67180) Or _assetMode = EnumLookup.GetInt(67184) Then
                             ' All three letter comparisons run every time, because Or does not
                             ' short-circuit.
@@ -631,14 +631,14 @@ Partial Public Class FrmfixedassetsExcel3
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = ManifestDataHolder.GetString2(43797)
                                 FontApplier.SetColor(cellFont, fontColor)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(67212) - 1) {}
                                 args(EnumLookup.GetInt(67216)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(67220) - 1) {}
                                 copyBack(EnumLookup.GetInt(67224)) = EnumLookup.GetInt(67228) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(67232)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67236))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67236))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' The value checked here comes through the copy-back cell
                                 ' lookup, while the colour is set on the range addressed by
@@ -650,14 +650,14 @@ Partial Public Class FrmfixedassetsExcel3
                                     errorCount = errorCount + EnumLookup.GetInt(67248)
                                 End If
                             ElseIf AppHelpers.StringComparer.CompareString(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(44539), EnumLookup.GetInt(67252) <> 0) = EnumLookup.GetInt(67256) Or AppHelpers.StringComparer.CompareString(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(3176), EnumLookup.GetInt(67260) <> 0) = EnumLookup.GetInt(67264) Or AppHelpers.StringComparer.CompareString(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(44530), EnumLookup.GetInt(67268) <> 0) = EnumLookup.GetInt(67272) Then
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(67276) - 1) {}
                                 args(EnumLookup.GetInt(67280)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(67284) - 1) {}
                                 copyBack(EnumLookup.GetInt(67288)) = EnumLookup.GetInt(67292) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(67296)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67300))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67300))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' On this sheet, the second group under _assetMode is checked
                                 ' with IsValidAmountList. The main grid checks its matching
@@ -672,14 +672,14 @@ Partial Public Class FrmfixedassetsExcel3
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = ColorFactory4.FromRgb(EnumLookup.GetInt(67316), EnumLookup.GetInt(67320), EnumLookup.GetInt(67324))
                                 FontApplier.SetColor(cellFont, fontColor)
-                                cellItem = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
+                                cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), col, ValueUnwrapper.GetObject(Missing.Value))
                                 args = New Object(EnumLookup.GetInt(67328) - 1) {}
                                 args(EnumLookup.GetInt(67332)) = cellRow
                                 copyBack = New Boolean(EnumLookup.GetInt(67336) - 1) {}
                                 copyBack(EnumLookup.GetInt(67340)) = EnumLookup.GetInt(67344) <> 0
                                 cellRef = MemberInvoker2.InvokeSheetMember(cellItem, Nothing, ManifestDataHolder.GetString2(49567), args, Nothing, Nothing, copyBack)
                                 If copyBack(EnumLookup.GetInt(67348)) Then
-                                    cellRow = CInt(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67352))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    cellRow = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(67352))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If Not IsValidIdList(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(67356) - 1) {}, Nothing, Nothing, Nothing)))))) Then
                                     cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
@@ -694,7 +694,7 @@ Partial Public Class FrmfixedassetsExcel3
                             FontApplier.SetColor(cellFont, fontColor)
                             ' Outside the two modes, the value is read straight from the
                             ' addressed range rather than through the copy-back cell lookup.
-                            If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
+                            If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67392)
                                 FontApplier.SetColor(cellFont, fontColor)
@@ -704,7 +704,7 @@ Partial Public Class FrmfixedassetsExcel3
                             ' The location group on this sheet outside the modes is checked
                             ' with IsLocationMatch, and the cell is coloured only when it
                             ' fails.
-                            If Not IsLocationMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
+                            If Not IsLocationMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67424)
                                 FontApplier.SetColor(cellFont, fontColor)
@@ -716,7 +716,7 @@ Partial Public Class FrmfixedassetsExcel3
                             ' failing cells end up in the error colour.
                             fontColor = ColorFactory4.FromRgb(EnumLookup.GetInt(67432), EnumLookup.GetInt(67436), EnumLookup.GetInt(67440))
                             FontApplier.SetColor(cellFont, fontColor)
-                            If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
+                            If Not IsClassCodeMatch(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))))) Then
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67444)
                                 FontApplier.SetColor(cellFont, fontColor)
@@ -730,14 +730,14 @@ Partial Public Class FrmfixedassetsExcel3
 
             ' Excel_AI is checked only when AdditionsCheckBox is checked. Otherwise its cells
             ' keep their colours and add nothing to errorCount.
-            If SharedInstanceType057.IsChecked(AdditionsCheckBox) Then
+            If CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 For col = EnumLookup.GetInt(67460) To EnumLookup.GetInt(67532) Step EnumLookup.GetInt(67528)
                     For cellRow = EnumLookup.GetInt(67464) To EnumLookup.GetInt(67524) Step EnumLookup.GetInt(67520)
                         ' The row loop stops at the first row whose cell in the
                         ' GetString2(43469) column is empty text after SessionState.Clean.
                         ' Exit For leaves only the row loop, so every column is scanned down
                         ' to the same first blank row, and rows below a gap are never checked.
-                        If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", EnumLookup.GetInt(67468) <> 0) = 0 Then
+                        If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", EnumLookup.GetInt(67468) <> 0) = 0 Then
                             Exit For
                         End If
                         ' Under the two _assetMode values, cells are checked as id lists.
@@ -745,7 +745,7 @@ Partial Public Class FrmfixedassetsExcel3
                         ' branches are exclusive, so a cell gets either the error colour or
                         ' the RGB colour, never both in turn.
                         If _assetMode = EnumLookup.GetInt(67472) Or _assetMode = EnumLookup.GetInt(67476) Then
-                            If Not IsValidIdList(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) Then
+                            If Not IsValidIdList(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) Then
                                 cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)))
                                 fontColor = EnumLookup.GetInt(67480)
                                 FontApplier.SetColor(cellFont, fontColor)
@@ -755,7 +755,7 @@ Partial Public Class FrmfixedassetsExcel3
                                 fontColor = ColorFactory4.FromRgb(EnumLookup.GetInt(67488), EnumLookup.GetInt(67492), EnumLookup.GetInt(67496))
                                 FontApplier.SetColor(cellFont, fontColor)
                             End If
-                        ElseIf Not IsClassCodeMatch(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) Then
+                        ElseIf Not IsClassCodeMatch(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))) Then
                             cellFont = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), IndexFormatter.ToText(cellRow)), ValueUnwrapper.GetObject(Missing.Value)))
                             fontColor = EnumLookup.GetInt(67500)
                             FontApplier.SetColor(cellFont, fontColor)

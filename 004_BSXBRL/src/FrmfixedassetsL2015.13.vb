@@ -155,10 +155,10 @@ Partial Public Class FrmfixedassetsL2015
             server.GetDataSet(App.AppSettings.Connection, query, App.AppSettings.ConnectionStatus, _assetDataSet, App.ManifestDataHolder.GetString2(58431))
             ' When the folder is missing it is created. When it exists it is deleted and created
             ' again, so files from an earlier run are not carried over.
-            If App.SingletonHolder3882.Exists(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328))) = False Then
+            If App.PathExistenceChecker.Exists(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328))) = False Then
                 Dim createdFolder As System.IO.DirectoryInfo = App.DirectoryLocator.CreateDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328)))
             Else
-                App.SingletonHolder1074.Delete(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(59272) <> 0)
+                App.DirectoryDeleter.Delete(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(59272) <> 0)
                 Dim recreatedFolder As System.IO.DirectoryInfo = App.DirectoryLocator.CreateDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(74328)))
             End If
         Catch ex As Exception
@@ -175,7 +175,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub FillExcelData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             ' Protection is switched off first because the loop below writes into ExcelObj.
-            If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
+            If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59276) <> 0)
             End If
 
@@ -183,9 +183,9 @@ Partial Public Class FrmfixedassetsL2015
                 ' Rows with an empty source cell in Excel_AI are skipped, not treated as the end.
                 ' This differs from CopyFormulas and WriteTypeColumn, which stop at the first
                 ' empty row.
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59284) <> 0) <> 0 Then
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44554), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44545), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59284) <> 0) <> 0 Then
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44554), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44545), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
                 End If
             Next
             HandleStep(App.ManifestKeyHolder.GetInt(59296))
@@ -209,28 +209,28 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub OnAiCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AdjustmentCheckBox.CheckedChanged
 
         Try
-            If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
+            If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
                 App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(59304) <> 0)
                 App.LocationSetter.SetLocation(AiGroupBox, New System.Drawing.Point(App.ManifestKeyHolder.GetInt(59308), App.ManifestKeyHolder.GetInt(59312)))
                 App.ExcelCleanup.SendToBack(ExcelObj)
                 App.ControlRefresher2.BringToFront(AiGroupBox)
             Else
-                If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = False Then
+                If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = False Then
                     ' Only the first row found with content matters. Exit For below makes sure the
                     ' prompt appears at most once.
                     For row As Integer = App.ManifestKeyHolder.GetInt(59316) To App.ManifestKeyHolder.GetInt(59396) Step App.ManifestKeyHolder.GetInt(59392)
 
                         ' A row counts when any of its three Excel_AI cells makes its comparison
                         ' differ from the paired key value.
-                        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59320) <> 0) <> App.ManifestKeyHolder.GetInt(59324) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59328) <> 0) <> App.ManifestKeyHolder.GetInt(59332) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59336) <> 0) <> App.ManifestKeyHolder.GetInt(59340) Then
+                        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59320) <> 0) <> App.ManifestKeyHolder.GetInt(59324) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59328) <> 0) <> App.ManifestKeyHolder.GetInt(59332) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)))))), "", App.ManifestKeyHolder.GetInt(59336) <> 0) <> App.ManifestKeyHolder.GetInt(59340) Then
                             Select Case App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(58885), App.ManifestDataHolder.GetString2(58988), App.ManifestKeyHolder.GetInt(59344), App.ManifestKeyHolder.GetInt(59348))
                                 Case App.ManifestKeyHolder.GetInt(59352)
                                     ' Both sheets have protection removed before clearing, because
                                     ' both are written below.
-                                    If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = True Then
+                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = True Then
                                         App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59356) <> 0)
                                     End If
-                                    If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
+                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
                                         App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59360) <> 0)
                                     End If
                                     ' The clearing loops take their own bounds from the keys. The
@@ -250,7 +250,7 @@ Partial Public Class FrmfixedassetsL2015
                             ' This runs whatever answer the user gave. Changing Checked raises
                             ' CheckedChanged again when the value differs, which re-enters this
                             ' handler.
-                            App.SharedInstance49.SetChecked(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59388) <> 0)
+                            App.CheckBoxStateSetter.SetChecked(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59388) <> 0)
 
                             Exit For
                         End If
@@ -277,10 +277,10 @@ Partial Public Class FrmfixedassetsL2015
         App.ExcelCleanup.SendToBack(AiGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
 
-        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59404) <> 0) = 0 Then
+        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59404) <> 0) = 0 Then
             ' A change of state here raises the checkbox events, so OnAiCheckChanged can run from
             ' this point.
-            App.SingletonHolder108.SetCheckState(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59408))
+            App.CheckStateSetter.SetCheckState(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59408))
         End If
     End Sub
 
@@ -303,11 +303,11 @@ Partial Public Class FrmfixedassetsL2015
     ''' Excel_AI row by row, using the values read through GetValue.
     ''' </summary>
     Private Sub CopyFormulas(ByVal sender As Object, ByVal e As System.EventArgs)
-        If App.SharedInstanceType180.GetVisible(AiGroupBox) Then
+        If App.ControlStateChecker.GetVisible(AiGroupBox) Then
             For row As Integer = App.ManifestKeyHolder.GetInt(59432) To App.ManifestKeyHolder.GetInt(59444) Step App.ManifestKeyHolder.GetInt(59440)
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59436) <> 0) <> 0 Then
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59436) <> 0) <> 0 Then
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))
                 Else
                     ' The first empty row ends the copy, so any rows after a gap are never copied.
                     Exit For
@@ -329,13 +329,13 @@ Partial Public Class FrmfixedassetsL2015
                 ' Excel_AI is cleared before the checkbox is reset. If the reset unchecks the box,
                 ' OnAiCheckChanged then finds no filled rows and shows no prompt.
                 App.RangeWriter.SetCellValue(App.UsedRangeProvider.GetUsedRange(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ValueUnwrapper.GetObject(Type.Missing), "")
-                App.SharedInstance49.SetChecked(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59448) <> 0)
+                App.CheckBoxStateSetter.SetChecked(AdjustmentCheckBox, App.ManifestKeyHolder.GetInt(59448) <> 0)
                 GenerateReport()
                 FillExcelSheet()
                 FillAssetSheets(App.ManifestKeyHolder.GetInt(59452))
                 HandleStep(App.ManifestKeyHolder.GetInt(59456))
                 ApplyStateFormatting()
-                If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
+                If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
                     FillExcelData(App.ValueUnwrapper.GetObject(sender), e)
                 End If
             Catch ex As Exception
@@ -350,7 +350,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub WriteTypeColumn(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Stamps the text of cmb_type on each row until the first row whose key column is empty.
         For row As Integer = App.ManifestKeyHolder.GetInt(59464) To App.ManifestKeyHolder.GetInt(59476) Step App.ManifestKeyHolder.GetInt(59472)
-            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59468) <> 0) <> 0 Then
+            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59468) <> 0) <> 0 Then
                 App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44557), App.IndexFormatter.ToText(row)), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing), App.StringConverter2.AsString(App.ComboSelection.GetText(cmb_type)))
             Else
                 Exit For
@@ -378,7 +378,7 @@ Partial Public Class FrmfixedassetsL2015
             ' logged. Any other cell type writes the other flag value.
             If App.ControlValidity.IsFocused(Excel_AI) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59492) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59496) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59500) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59504) Then
-                    If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = False Then
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = False Then
                         App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59508) <> 0)
                     End If
 
@@ -391,7 +391,7 @@ Partial Public Class FrmfixedassetsL2015
 
             If App.ControlValidity.IsFocused(ExcelObj) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59520) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59524) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59528) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59532) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59536) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59540) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59544) Then
-                    If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = False Then
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = False Then
                         App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59548) <> 0)
                     End If
 
@@ -405,7 +405,7 @@ Partial Public Class FrmfixedassetsL2015
 
             If App.ControlValidity.IsFocused(AxSpreadsheet1) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59560) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59564) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59568) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59572) Then
-                    If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) = False Then
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) = False Then
                         App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59576) <> 0)
                     End If
                     App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(59580))
@@ -426,7 +426,7 @@ Partial Public Class FrmfixedassetsL2015
 
             ' Ctrl plus the key from the manifest opens the footnote dialog for the active cell of
             ' ExcelObj.
-            If App.SingletonHolder2642.IsControlDown(e) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(59588) Then
+            If App.ControlKeyChecker.IsControlDown(e) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(59588) Then
                 Try
 
                     Dim valueType As Integer = App.ManifestKeyHolder.GetInt(59592)
@@ -534,7 +534,7 @@ Partial Public Class FrmfixedassetsL2015
 
             HandleStep(App.ManifestKeyHolder.GetInt(59624))
             ApplyStateFormatting()
-            If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
+            If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
                 FillExcelData(App.ValueUnwrapper.GetObject(sender), e)
             End If
         Catch ex As Exception
@@ -558,7 +558,7 @@ Partial Public Class FrmfixedassetsL2015
 
     Private Sub OnWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillData.RunWorkerCompleted
         ApplyStateFormatting()
-        If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
+        If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
             ' RunWorkerCompletedEventArgs derives from EventArgs, so it can be passed here.
             ' FillExcelData does not read it.
             FillExcelData(App.ValueUnwrapper.GetObject(sender), e)
@@ -566,14 +566,14 @@ Partial Public Class FrmfixedassetsL2015
     End Sub
 
     Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        App.SingletonHolder3842.SetEnabled(Timer1, App.ManifestKeyHolder.GetInt(59628) <> 0)
+        App.TimerEnabler.SetEnabled(Timer1, App.ManifestKeyHolder.GetInt(59628) <> 0)
         InitializeReport()
         App.VisibilitySetter.SetVisible(ExcelObj, App.ManifestKeyHolder.GetInt(59632) <> 0)
         App.SessionState.ToStr(App.ManifestDataHolder.GetString2(43812), App.ManifestKeyHolder.GetInt(59636), App.ManifestKeyHolder.GetInt(59640))
         ApplyStateFormatting()
 
         App.SessionState.ToStr(App.ManifestDataHolder.GetString2(43812), App.ManifestKeyHolder.GetInt(59644), App.ManifestKeyHolder.GetInt(59648))
-        If App.SharedInstanceType057.GetChecked(AdjustmentCheckBox) = True Then
+        If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
             FillExcelData(Nothing, Nothing)
         End If
 
@@ -587,7 +587,7 @@ Partial Public Class FrmfixedassetsL2015
             App.ErrorHandler.Recover()
         End Try
 
-        App.InstanceHolder134.SetEnabled(ExcelObj, App.ManifestKeyHolder.GetInt(59656) <> 0)
+        App.SheetProtectionSetter.SetEnabled(ExcelObj, App.ManifestKeyHolder.GetInt(59656) <> 0)
         ' Kept as the last step, after both ToStr calls and the enabling of ExcelObj.
         App.SessionState.Finish()
     End Sub

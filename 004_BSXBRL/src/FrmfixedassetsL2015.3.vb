@@ -24,7 +24,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub FormatReportSheets()
         ' The sheet flag is written only when the active window reports it enabled. Otherwise the
         ' window keeps its current state.
-        If App.SingletonHolder265.IsEnabled(App.ComObjectAccess.GetActiveWindow(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetActiveWindow(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
             App.Handler.SetSheetFlag(App.ComObjectAccess.GetActiveWindow(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(51412) <> 0)
 
         End If
@@ -49,7 +49,7 @@ Partial Public Class FrmfixedassetsL2015
             ' The value sent to this row is a looked-up constant times _depreciationTotal, so it
             ' scales with that field. The member name is resolved at run time. A wrong name raises
             ' inside the outer Try and stops the rest of the method.
-            Dim totalRow As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(51432), Type.Missing)
+            Dim totalRow As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(51432), Type.Missing)
             Dim totalMember As String = App.ManifestDataHolder.GetString2(43724)
             ' New Object(n - 1) {} holds n elements. The index looked up on the next line must be
             ' below n, or an IndexOutOfRangeException ends the method.
@@ -58,7 +58,7 @@ Partial Public Class FrmfixedassetsL2015
             App.ComMethodInvoker.InvokeMember(totalRow, Nothing, totalMember, totalArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(51452) <> 0, App.ManifestKeyHolder.GetInt(51456) <> 0)
 
             ' Same late-bound call as above for a second fixed row, with its own constant.
-            Dim tagRow As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(51460), Type.Missing)
+            Dim tagRow As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(51460), Type.Missing)
             Dim tagMember As String = App.ManifestDataHolder.GetString2(43724)
             Dim tagArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51464) - 1) {}
             tagArgs(App.ManifestKeyHolder.GetInt(51468)) = App.ManifestKeyHolder.GetConstant(51472) * _depreciationTotal
@@ -80,7 +80,7 @@ Partial Public Class FrmfixedassetsL2015
                     App.ExcelCellSetter.SetWidth(App.ComObjectReleaser.Track(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51552) + q)), App.IndexFormatter.ToText(App.ManifestKeyHolder.GetInt(51556))), Type.Missing)), App.ManifestKeyHolder.GetConstant(51560))
                 Else
                     ' Every other q gets the same late-bound row call as the fixed rows above.
-                    Dim headerRow As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), q, Type.Missing)
+                    Dim headerRow As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), q, Type.Missing)
                     Dim headerMember As String = App.ManifestDataHolder.GetString2(43724)
                     Dim headerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51568) - 1) {}
                     headerArgs(App.ManifestKeyHolder.GetInt(51572)) = App.ManifestKeyHolder.GetConstant(51576) * _depreciationTotal
@@ -92,7 +92,7 @@ Partial Public Class FrmfixedassetsL2015
             ' Same row call for a span of rows on AxSpreadsheet1. Its bounds and step are also
             ' read only once.
             For j As Integer = App.ManifestKeyHolder.GetInt(51600) To App.ManifestKeyHolder.GetInt(51632) Step App.ManifestKeyHolder.GetInt(51628)
-                Dim periodRow As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), j, Type.Missing)
+                Dim periodRow As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), j, Type.Missing)
                 Dim periodMember As String = App.ManifestDataHolder.GetString2(43724)
                 Dim periodArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51604) - 1) {}
                 periodArgs(App.ManifestKeyHolder.GetInt(51608)) = App.ManifestKeyHolder.GetConstant(51612) * _depreciationTotal
@@ -119,25 +119,25 @@ Partial Public Class FrmfixedassetsL2015
             ' Despite the variable names, each of these four blocks addresses a row of
             ' AxSpreadsheet1. A member is read from the row with no arguments, then a second
             ' member is called on the result with the font name.
-            Dim firstColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51648), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51652) - 1) {}, Nothing, Nothing, Nothing)
+            Dim firstColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51648), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51652) - 1) {}, Nothing, Nothing, Nothing)
             Dim firstColumnMember As String = App.ManifestDataHolder.GetString2(69248)
             Dim firstColumnArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51656) - 1) {}
             firstColumnArgs(App.ManifestKeyHolder.GetInt(51660)) = App.ManifestDataHolder.GetString2(43797)
             App.ComMethodInvoker.InvokeMember(firstColumnFont, Nothing, firstColumnMember, firstColumnArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(51664) <> 0, App.ManifestKeyHolder.GetInt(51668) <> 0)
 
-            Dim secondColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51672), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51676) - 1) {}, Nothing, Nothing, Nothing)
+            Dim secondColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51672), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51676) - 1) {}, Nothing, Nothing, Nothing)
             Dim secondColumnMember As String = App.ManifestDataHolder.GetString2(69248)
             Dim secondColumnArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51680) - 1) {}
             secondColumnArgs(App.ManifestKeyHolder.GetInt(51684)) = App.ManifestDataHolder.GetString2(43797)
             App.ComMethodInvoker.InvokeMember(secondColumnFont, Nothing, secondColumnMember, secondColumnArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(51688) <> 0, App.ManifestKeyHolder.GetInt(51692) <> 0)
 
-            Dim thirdColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51696), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51700) - 1) {}, Nothing, Nothing, Nothing)
+            Dim thirdColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51696), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51700) - 1) {}, Nothing, Nothing, Nothing)
             Dim thirdColumnMember As String = App.ManifestDataHolder.GetString2(69248)
             Dim thirdColumnArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51704) - 1) {}
             thirdColumnArgs(App.ManifestKeyHolder.GetInt(51708)) = App.ManifestDataHolder.GetString2(43797)
             App.ComMethodInvoker.InvokeMember(thirdColumnFont, Nothing, thirdColumnMember, thirdColumnArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(51712) <> 0, App.ManifestKeyHolder.GetInt(51716) <> 0)
 
-            Dim fourthColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51720), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51724) - 1) {}, Nothing, Nothing, Nothing)
+            Dim fourthColumnFont As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(51720), Type.Missing), Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(51724) - 1) {}, Nothing, Nothing, Nothing)
             Dim fourthColumnMember As String = App.ManifestDataHolder.GetString2(69248)
             Dim fourthColumnArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(51728) - 1) {}
             fourthColumnArgs(App.ManifestKeyHolder.GetInt(51732)) = App.ManifestDataHolder.GetString2(43797)
@@ -153,7 +153,7 @@ Partial Public Class FrmfixedassetsL2015
             Try
                 ' The end bound is the used-range row count taken at loop start. Cells filled
                 ' during the loop do not extend it.
-                For i As Integer = App.ManifestKeyHolder.GetInt(51752) To App.SingletonHolder3792.ToInt(App.RowCountProvider.GetRowCount(App.UsedRangeProvider.GetUsedRange(App.SheetAccessor.GetWorksheet(ExcelObj)))) Step App.ManifestKeyHolder.GetInt(52136)
+                For i As Integer = App.ManifestKeyHolder.GetInt(51752) To App.RangeItemCounter.ToInt(App.RowCountProvider.GetRowCount(App.UsedRangeProvider.GetUsedRange(App.SheetAccessor.GetWorksheet(ExcelObj)))) Step App.ManifestKeyHolder.GetInt(52136)
 
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(43812), App.ManifestKeyHolder.GetInt(51756), App.ManifestKeyHolder.GetInt(51760))
 
@@ -179,7 +179,7 @@ Partial Public Class FrmfixedassetsL2015
 
                         Dim headerInterior As OWC11.Interior = App.InteriorGetter.GetInterior(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51804) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51808))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51812) + App.CellTypeResolver.GetIntValue(R))), App.ManifestDataHolder.GetString2(44493)), Type.Missing))
                         g = App.ManifestDataHolder.GetString2(43757)
-                        App.SharedInstance44.SetColor(headerInterior, g)
+                        App.InteriorStyleSetter.SetColor(headerInterior, g)
 
                         Dim headerFont As OWC11.Font = App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51816) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51820))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51824) + App.CellTypeResolver.GetIntValue(R))), App.ManifestDataHolder.GetString2(44493)), Type.Missing))
                         g = App.ManifestDataHolder.GetString2(43772)
@@ -199,7 +199,7 @@ Partial Public Class FrmfixedassetsL2015
                         App.BorderStyleSetter2.SetColor(headerBorders, g)
 
                         App.VerticalAlignSetter.SetVerticalAlignment(App.AlignmentProvider.GetAlignTarget(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51904) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51908))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51912) + App.CellTypeResolver.GetIntValue(R))), App.ManifestDataHolder.GetString2(44493)), Type.Missing)), CType(App.ManifestKeyHolder.GetInt(51916), OWC11.XlVAlign))
-                        App.SingletonHolder058.SetHorizontalAlignment(App.AlignmentProvider.GetAlignTarget(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51920) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51924))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51928) + App.CellTypeResolver.GetIntValue(R))), App.ManifestDataHolder.GetString2(44493)), Type.Missing)), CType(App.ManifestKeyHolder.GetInt(51932), OWC11.XlHAlign))
+                        App.HorizontalAlignmentSetter.SetHorizontalAlignment(App.AlignmentProvider.GetAlignTarget(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51920) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51924))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51928) + App.CellTypeResolver.GetIntValue(R))), App.ManifestDataHolder.GetString2(44493)), Type.Missing)), CType(App.ManifestKeyHolder.GetInt(51932), OWC11.XlHAlign))
                     ElseIf App.CellTypeResolver.GetIntValue(R) <> App.ManifestKeyHolder.GetInt(51936) Then
 
                         ' This branch subtracts an offset at both ends of the address, so its
@@ -209,7 +209,7 @@ Partial Public Class FrmfixedassetsL2015
 
                         Dim itemInterior As OWC11.Interior = App.InteriorGetter.GetInterior(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51960) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51964))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51968) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51972))), App.ManifestDataHolder.GetString2(44493)), Type.Missing))
                         g = App.ManifestDataHolder.GetString2(43757)
-                        App.SharedInstance44.SetColor(itemInterior, g)
+                        App.InteriorStyleSetter.SetColor(itemInterior, g)
 
                         Dim itemFont As OWC11.Font = App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder2.JoinParts(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51976) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51980))), App.ManifestDataHolder.GetString2(44486), App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.FromIndex(App.ManifestKeyHolder.GetInt(51984) + App.CellTypeResolver.GetIntValue(R) - App.ManifestKeyHolder.GetInt(51988))), App.ManifestDataHolder.GetString2(44493)), Type.Missing))
                         g = App.ManifestDataHolder.GetString2(43772)

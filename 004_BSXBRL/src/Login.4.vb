@@ -80,9 +80,9 @@ Partial Public Class login
                 App.SessionState.ShowError(App.ManifestDataHolder.GetString2(351264))
                 dsValue = App.DataSetFactory.Create()
                 If App.AppSettings.RowCount = App.ManifestKeyHolder.GetInt(202780) Then
-                    Dim readMode As XmlReadMode = App.SingletonHolder2744.ReadXml(dsValue, App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(351307)))
+                    Dim readMode As XmlReadMode = App.DataSetXmlReader.ReadXml(dsValue, App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(351307)))
                 ElseIf App.AppSettings.RowCount = App.ManifestKeyHolder.GetInt(202784) Then
-                    Dim readMode As XmlReadMode = App.SingletonHolder2744.ReadXml(dsValue, App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(351330)))
+                    Dim readMode As XmlReadMode = App.DataSetXmlReader.ReadXml(dsValue, App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(351330)))
                 Else
                     Return
                 End If
@@ -103,20 +103,20 @@ Partial Public Class login
                                 Try
                                     drSelectedRowCategory = Nothing
                                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(id)), App.ManifestDataHolder.GetString2(351501), App.ManifestKeyHolder.GetInt(202824) <> 0) = 0 Then
-                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCategory, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
+                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCategory, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
                                     ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(id)), App.ManifestDataHolder.GetString2(351533), App.ManifestKeyHolder.GetInt(202828) <> 0) = 0 Then
-                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCustomCategory, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
+                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCustomCategory, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
                                     ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(id)), App.ManifestDataHolder.GetString2(351552), App.ManifestKeyHolder.GetInt(202832) <> 0) = 0 Then
-                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCustomInstance, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
+                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCustomInstance, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
                                     ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(id)), App.ManifestDataHolder.GetString2(351583), App.ManifestKeyHolder.GetInt(202836) <> 0) = 0 Then
-                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCatValue, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
+                                        drSelectedRowCategory = App.RowSelector2.Select(dtbCatValue, App.FilterBuilder2.BuildFilter(App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt)), App.ManifestDataHolder.GetString2(351516), App.SessionState.ToText(CObj(sPeriod)), App.ManifestDataHolder.GetString2(14665)))
                                     End If
 
                                     bEdit = (App.ManifestKeyHolder.GetInt(202840) And &HFF) <> 0
                                     For Each rowCategory As DataRow In drSelectedRowCategory
-                                        If Not App.StringMatcher.Contains(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowCategory, App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt))))), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(285665), App.TextNormalizer.Normalize(sDelFlag), App.ManifestDataHolder.GetString2(285665))) Then
+                                        If Not App.StringMatcher.Contains(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowCategory, App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt))))), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(285665), App.TextNormalizer.Normalize(sDelFlag), App.ManifestDataHolder.GetString2(285665))) Then
                                             bEdit = (App.ManifestKeyHolder.GetInt(202848) And &HFF) <> 0
-                                            sOldEncode = App.StringReplacer.Replace(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowCategory, App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt)))))), App.TextNormalizer.Normalize(sPeriod), App.TextNormalizer.Normalize(sDelFlag))
+                                            sOldEncode = App.StringReplacer.Replace(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowCategory, App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt)))))), App.TextNormalizer.Normalize(sPeriod), App.TextNormalizer.Normalize(sDelFlag))
                                             If App.StringComparer.CompareString(App.AppSettings.DefaultDateFormat, App.ManifestDataHolder.GetString2(117699), App.ManifestKeyHolder.GetInt(202852) <> 0) = App.ManifestKeyHolder.GetInt(202856) Or App.StringComparer.CompareString(App.AppSettings.DefaultDateFormat, App.ManifestDataHolder.GetString2(117708), App.ManifestKeyHolder.GetInt(202860) <> 0) = App.ManifestKeyHolder.GetInt(202864) Then
                                                 If App.AppSettings.RowCount = App.ManifestKeyHolder.GetInt(202868) Then
                                                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(sPeriod)), App.StringConverter2.AsString(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(351602))), App.ManifestKeyHolder.GetInt(202872) <> 0) = 0 Then
@@ -124,7 +124,7 @@ Partial Public Class login
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202880)) = App.ManifestDataHolder.GetString2(55258)
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202884)) = id
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202888)) = App.ManifestDataHolder.GetString2(351705)
-                                                        sQueryParts(App.ManifestKeyHolder.GetInt(202892)) = App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt))
+                                                        sQueryParts(App.ManifestKeyHolder.GetInt(202892)) = App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt))
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202896)) = App.ManifestDataHolder.GetString2(351718)
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202900)) = App.SessionState.ToStr(CObj(sOldEncode))
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202904)) = App.ManifestDataHolder.GetString2(351723)
@@ -137,7 +137,7 @@ Partial Public Class login
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202924)) = App.ManifestDataHolder.GetString2(55258)
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202928)) = id
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202932)) = App.ManifestDataHolder.GetString2(351705)
-                                                        sQueryParts(App.ManifestKeyHolder.GetInt(202936)) = App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt))
+                                                        sQueryParts(App.ManifestKeyHolder.GetInt(202936)) = App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt))
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202940)) = App.ManifestDataHolder.GetString2(351718)
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202944)) = App.SessionState.ToStr(CObj(sOldEncode))
                                                         sQueryParts(App.ManifestKeyHolder.GetInt(202948)) = App.ManifestDataHolder.GetString2(351787)
@@ -149,7 +149,7 @@ Partial Public Class login
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202960)) = App.ManifestDataHolder.GetString2(55258)
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202964)) = id
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202968)) = App.ManifestDataHolder.GetString2(351705)
-                                                    sQueryParts(App.ManifestKeyHolder.GetInt(202972)) = App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt))
+                                                    sQueryParts(App.ManifestKeyHolder.GetInt(202972)) = App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt))
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202976)) = App.ManifestDataHolder.GetString2(351718)
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202980)) = App.SessionState.ToStr(CObj(sOldEncode))
                                                     sQueryParts(App.ManifestKeyHolder.GetInt(202984)) = App.ManifestDataHolder.GetString2(351787)
@@ -161,7 +161,7 @@ Partial Public Class login
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(202996)) = App.ManifestDataHolder.GetString2(55258)
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203000)) = id
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203004)) = App.ManifestDataHolder.GetString2(351705)
-                                                sQueryParts(App.ManifestKeyHolder.GetInt(203008)) = App.KeyConverter.ToKey(App.SingletonHolder319.Item(alParams, iColumnCnt))
+                                                sQueryParts(App.ManifestKeyHolder.GetInt(203008)) = App.KeyConverter.ToKey(App.IndexedItemReader.Item(alParams, iColumnCnt))
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203012)) = App.ManifestDataHolder.GetString2(351718)
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203016)) = App.SessionState.ToStr(CObj(sOldEncode))
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203020)) = App.ManifestDataHolder.GetString2(351787)
@@ -230,13 +230,13 @@ Partial Public Class login
         _flagOne = App.ManifestKeyHolder.GetInt(203080) <> 0
         If App.FileChecker.Exists(App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(271772))) Then
             Try
-                Dim oFileRead As StreamReader = App.SingletonHolder271.OpenText(App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(271772)))
+                Dim oFileRead As StreamReader = App.TextFileOpener.OpenText(App.FilterBuilder.BuildFilter(App.AppPaths2.StartupPath(), App.ManifestDataHolder.GetString2(271772)))
                 Dim sData As String = ""
-                sData = App.InstanceHolder027.ReadToEnd(oFileRead)
+                sData = App.FileContentReader.ReadToEnd(oFileRead)
                 App.ReaderHelper.Close(oFileRead)
                 App.ReaderCloser.Release(oFileRead)
                 If sData IsNot Nothing Then
-                    App.SingletonHolder330.SetText(cmb_Year, sData)
+                    App.ComboTextSetter.SetText(cmb_Year, sData)
                 End If
             Catch ex As Exception
                 App.ComboRefresher.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203084))
@@ -355,7 +355,7 @@ Partial Public Class login
         Catch ex As Exception
         End Try
         Try
-            App.AppSettings.LastFolderPath = App.SingletonHolder392.ToPath(App.SessionState.Clean(CObj(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(dtConsInfo), App.ManifestKeyHolder.GetInt(203232)), App.ManifestDataHolder.GetString2(352382))))))
+            App.AppSettings.LastFolderPath = App.TextTrimmer.ToPath(App.SessionState.Clean(CObj(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(dtConsInfo), App.ManifestKeyHolder.GetInt(203232)), App.ManifestDataHolder.GetString2(352382))))))
         Catch ex As Exception
         End Try
 

@@ -47,7 +47,7 @@ Partial Public Class ReoGridForm
     ''' values rather than the method name.
     ''' </summary>
     Public Function ContainsSpecialChars(ByVal s As String) As Boolean
-        Return If(App.SharedInstanceType093.FindIndex(s, App.SharedInstanceType101.ToText(App.ManifestDataHolder.GetString2(494709))) = App.ManifestKeyHolder.GetInt(408264), 1, 0) = App.ManifestKeyHolder.GetInt(408268)
+        Return If(App.TextIndexFinder.FindIndex(s, App.SearchTextConverter.ToText(App.ManifestDataHolder.GetString2(494709))) = App.ManifestKeyHolder.GetInt(408264), 1, 0) = App.ManifestKeyHolder.GetInt(408268)
     End Function
 
     ''' <summary>
@@ -93,7 +93,7 @@ Partial Public Class ReoGridForm
                         ' Rows whose column key has no entry in _cellMap are skipped without
                         ' error.
                         If address IsNot Nothing Then
-                            Dim valueCell As Cell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), rowIndex, App.SingletonHolder1252.GetColumn(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)))
+                            Dim valueCell As Cell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), rowIndex, App.CellColumnIndexReader.GetColumn(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)))
                             ' The node's DataType decides whether the row value is added to the
                             ' cell or overwrites it.
                             Dim node As ElementNode = ResolveElementNode(valueCell)
@@ -108,20 +108,20 @@ Partial Public Class ReoGridForm
                                 ' the last listed type, the value is joined to the existing cell
                                 ' text instead of being added numerically.
                                 If ContainsSpecialChars(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))) Then
-                                    App.SingletonHolder195.SetData(valueCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(valueCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
+                                    App.CellDataWriter.SetData(valueCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.CellDataReader.ReadContent(valueCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
                                 ElseIf App.StringComparer.CompareString(node.DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(408340) <> 0) = 0 Then
-                                    App.SingletonHolder195.SetData(valueCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(valueCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
+                                    App.CellDataWriter.SetData(valueCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.CellDataReader.ReadContent(valueCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
                                 Else
                                     ' In the numeric case the current content and the row value
                                     ' are both converted and summed. For example, a cell holding
                                     ' 1200 and a row value of 300 becomes 1500.
-                                    App.SingletonHolder195.SetData(valueCell, App.DoubleBoxer.Box(App.NumberConverter.Format(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(valueCell))) + App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
+                                    App.CellDataWriter.SetData(valueCell, App.DoubleBoxer.Box(App.NumberConverter.Format(App.SessionState.Clean(App.CellDataReader.ReadContent(valueCell))) + App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))))
                                 End If
 
                                 ' The detail list is created only once per cell, so every matching
                                 ' row appends its own CellDetails entry.
                                 If App.CellDataAccessor.GetTag(valueCell) Is Nothing Then
-                                    App.SingletonHolder201.SetTag(valueCell, App.ListFactory.CreateStyle())
+                                    App.CellTagSetter.SetTag(valueCell, App.ListFactory.CreateStyle())
                                 End If
                                 Dim cellItem As New CellDetails
                                 cellItem.CellData = App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))
@@ -133,8 +133,8 @@ Partial Public Class ReoGridForm
                                 ' Non-accumulating types keep only the latest row: the value is
                                 ' overwritten and the tag is replaced with a new list before the
                                 ' single entry is added.
-                                App.SingletonHolder195.SetData(valueCell, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))
-                                App.SingletonHolder201.SetTag(valueCell, App.ListFactory.CreateStyle())
+                                App.CellDataWriter.SetData(valueCell, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383)))))
+                                App.CellTagSetter.SetTag(valueCell, App.ListFactory.CreateStyle())
                                 Dim textItem As New CellDetails
                                 textItem.CellData = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21383))))
                                 textItem.CellRef = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(219197))))
@@ -152,9 +152,9 @@ Partial Public Class ReoGridForm
                 ' FillSummaryCells repeats this calculation, so both methods filter on the same
                 ' value.
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(AmountText), "", App.ManifestKeyHolder.GetInt(408352) <> 0) <> 0 Then
-                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.SingletonHolder1412.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408356)))
+                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408356)))
                 Else
-                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SharedInstanceType095.GetSelectedValue(ComboBox2)))))
+                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
                 End If
 
                 If Not (_isDesignMode) Then
@@ -172,7 +172,7 @@ Partial Public Class ReoGridForm
                         ' _hasData is set only when a row maps to a cell, so a result with no
                         ' mapped rows keeps the reset value.
                         _hasData = App.ManifestKeyHolder.GetInt(408396) <> 0
-                        Dim masterCell As Cell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
+                        Dim masterCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
                         ' The node is read through two late-bound index steps into the cell tag. A
                         ' tag of another shape throws, and the handler below then ends the whole
                         ' fill.
@@ -186,9 +186,9 @@ Partial Public Class ReoGridForm
                             ' numerically and formatted with the format string from
                             ' ManifestDataHolder.
                             If App.StringComparer.CompareString(masterNode.DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(408456) <> 0) = 0 Then
-                                App.SingletonHolder195.SetData(masterCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(masterCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383)))))))
+                                App.CellDataWriter.SetData(masterCell, App.TextConverter.Normalize(App.FilterBuilder.BuildFilter(App.SessionState.Clean(App.CellDataReader.ReadContent(masterCell)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383)))))))
                             Else
-                                App.SingletonHolder195.SetData(masterCell, App.NumberFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(masterCell))) + App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383))))), App.ManifestDataHolder.GetString2(495020)))
+                                App.CellDataWriter.SetData(masterCell, App.NumberFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.CellDataReader.ReadContent(masterCell))) + App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383))))), App.ManifestDataHolder.GetString2(495020)))
                             End If
 
                             Dim cellItem As New CellDetails
@@ -200,7 +200,7 @@ Partial Public Class ReoGridForm
                             ' an ArrayList already.
                             Dim result2 As Integer = App.ListIndexer.Add(DirectCast(App.CellDataAccessor.GetTag(masterCell), ArrayList), cellItem)
                         Else
-                            App.SingletonHolder195.SetData(masterCell, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383)))))
+                            App.CellDataWriter.SetData(masterCell, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383)))))
                             Dim textItem As New CellDetails
                             textItem.CellData = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(21383))))
                             textItem.CellRef = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(219197))))
@@ -209,7 +209,7 @@ Partial Public Class ReoGridForm
                             ' fixed index is replaced instead of appended, so repeated text rows
                             ' do not keep growing the list.
                             If App.ListCounter.Count(DirectCast(App.CellDataAccessor.GetTag(masterCell), ArrayList)) > App.ManifestKeyHolder.GetInt(408460) Then
-                                App.SingletonHolder171.SetItem(DirectCast(App.CellDataAccessor.GetTag(masterCell), ArrayList), App.ManifestKeyHolder.GetInt(408464), textItem)
+                                App.IndexedItemWriter.SetItem(DirectCast(App.CellDataAccessor.GetTag(masterCell), ArrayList), App.ManifestKeyHolder.GetInt(408464), textItem)
                             Else
                                 Dim result2 As Integer = App.ListIndexer.Add(DirectCast(App.CellDataAccessor.GetTag(masterCell), ArrayList), textItem)
                             End If
@@ -257,27 +257,27 @@ Partial Public Class ReoGridForm
 
                     ' Rows whose address compares equal to an empty string are skipped.
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(address)), "", App.ManifestKeyHolder.GetInt(408564) <> 0) <> 0 Then
-                        Dim noteCell As Cell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
+                        Dim noteCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
                         ' The column comes from the mapped address and the row from the number in
                         ' the key.
-                        noteCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), CInt(App.IntegerConverter.RoundValue(App.NumberConverter.Format(parts(App.ManifestKeyHolder.GetInt(408568))))), App.SingletonHolder1252.GetColumn(noteCell))
+                        noteCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), CInt(App.IntegerConverter.RoundValue(App.NumberConverter.Format(parts(App.ManifestKeyHolder.GetInt(408568))))), App.CellColumnIndexReader.GetColumn(noteCell))
                         ' The full key and two row fields are joined with the same separator, so
                         ' the list entry can be split back into its three parts.
                         Dim noteText As String = App.ArrayJoiner.JoinValues(New String() {App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666))), App.ManifestDataHolder.GetString2(495188), App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(42269))))), App.ManifestDataHolder.GetString2(495188), App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(42294)))))})
                         ' The target cell's tag must already be an ArrayList, because no list is
                         ' created here.
                         Dim result2 As Integer = App.ListIndexer.Add(DirectCast(App.CellDataAccessor.GetTag(noteCell), ArrayList), noteText)
-                        Dim noteRange As ReferenceRange = App.SingletonHolder2502.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                         ' The range starts and ends at the same position, so only the target cell
                         ' is filled.
                         ApplyRangeFill(noteRange)
                     End If
-                ElseIf Not App.SharedInstanceType180.IsVisible(GroupBox1) Then
+                ElseIf Not App.ControlStateChecker.IsVisible(GroupBox1) Then
                     Dim address As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellMap, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))))
 
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(address)), "", App.ManifestKeyHolder.GetInt(408596) <> 0) <> 0 Then
-                        Dim noteCell As Cell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
-                        Dim noteRange As ReferenceRange = App.SingletonHolder2502.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                        Dim noteCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
+                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                         ApplyRangeFill(noteRange)
                     End If
                 Else
@@ -285,9 +285,9 @@ Partial Public Class ReoGridForm
                     ' FillReportCells, so the prefix filter below matches the detail data loaded
                     ' there.
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(AmountText), "", App.ManifestKeyHolder.GetInt(408600) <> 0) <> 0 Then
-                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.SingletonHolder1412.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408604)))
+                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408604)))
                     Else
-                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SharedInstanceType095.GetSelectedValue(ComboBox2)))))
+                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
                     End If
 
                     Dim key As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))
@@ -302,8 +302,8 @@ Partial Public Class ReoGridForm
                             Dim address As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellMap, key))
 
                             If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(address)), "", App.ManifestKeyHolder.GetInt(408620) <> 0) <> 0 Then
-                                Dim noteCell As Cell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
-                                Dim noteRange As ReferenceRange = App.SingletonHolder2502.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                                Dim noteCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
+                                Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                                 ApplyRangeFill(noteRange)
                             End If
                         End If
@@ -324,50 +324,50 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Private Sub FillElementRows(ByVal nodes As List(Of ElementNode))
         _currentRow2 += App.ManifestKeyHolder.GetInt(408628)
-        For i As Integer = App.ManifestKeyHolder.GetInt(408636) To App.SingletonHolder1002.Count(nodes) - App.ManifestKeyHolder.GetInt(408632) Step App.ManifestKeyHolder.GetInt(408680)
-            App.SingletonHolder195.SetData(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2))), App.SharedInstanceType111.ItemAt(nodes, i).DisplayName)
+        For i As Integer = App.ManifestKeyHolder.GetInt(408636) To App.NodeCollectionCounter.Count(nodes) - App.ManifestKeyHolder.GetInt(408632) Step App.ManifestKeyHolder.GetInt(408680)
+            App.CellDataWriter.SetData(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2))), App.NodeItemReader.ItemAt(nodes, i).DisplayName)
             ' Nodes whose Flag_N2 equals the ManifestKeyHolder value get the fixed background
             ' colour.
-            If App.DecimalCompare.Compare(App.SharedInstanceType111.ItemAt(nodes, i).Flag_N2, New Decimal(CLng(App.ManifestKeyHolder.GetInt(408640)))) = 0 Then
-                App.SharedInstanceType099.SetBackColor(App.SingletonHolder147.GetStyle(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))), New SolidColor(App.ManifestDataHolder.GetString2(495226)))
+            If App.DecimalCompare.Compare(App.NodeItemReader.ItemAt(nodes, i).Flag_N2, New Decimal(CLng(App.ManifestKeyHolder.GetInt(408640)))) = 0 Then
+                App.CellStyleBackColorSetter.SetBackColor(App.CellStyleReader.GetStyle(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))), New SolidColor(App.ManifestDataHolder.GetString2(495226)))
             End If
             ' The node is stored in the cell tag; later lookups read it back from there.
-            App.SingletonHolder201.SetTag(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2))), App.SharedInstanceType111.ItemAt(nodes, i))
+            App.CellTagSetter.SetTag(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2))), App.NodeItemReader.ItemAt(nodes, i))
 
             Dim startRow As Integer = _currentRow2
             Dim headerRow As Integer
             Dim styledCell As Cell
             ' Styling follows ElementName. An exact match gets _baseColor, a name containing the
             ' marker gets _borderColor2, and all others get no colour.
-            If App.StringComparer.CompareString(App.SharedInstanceType111.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(408644) <> 0) = 0 Then
-                styledCell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
+            If App.StringComparer.CompareString(App.NodeItemReader.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(408644) <> 0) = 0 Then
+                styledCell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
                 StyleCell(styledCell, _baseColor)
-            ElseIf App.StringContains.Contains(App.SharedInstanceType111.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(218113)) Then
-                styledCell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
+            ElseIf App.StringContains.Contains(App.NodeItemReader.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(218113)) Then
+                styledCell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
                 StyleCell(styledCell, _borderColor2)
             Else
-                styledCell = App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
+                styledCell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(_currentRow2)))
                 StyleCell(styledCell, Nothing)
             End If
 
             ' Row headers are indexed by position while addresses are built from _currentRow2,
             ' hence the ManifestKeyHolder offset when addressing the header.
-            App.SingletonHolder0942.SetExpanded(App.SingletonHolder1312.GetRow(App.SingletonHolder093.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentRow2 - App.ManifestKeyHolder.GetInt(408648)), App.ManifestKeyHolder.GetInt(408652) <> 0)
+            App.RowHeaderFlagSetter.SetExpanded(App.HeaderItemReader.GetRow(App.SheetRowHeadersReader.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentRow2 - App.ManifestKeyHolder.GetInt(408648)), App.ManifestKeyHolder.GetInt(408652) <> 0)
             ' headerRow keeps this node's row, because the recursive call moves _currentRow2 past
             ' the children.
             headerRow = _currentRow2
             _currentRow2 += App.ManifestKeyHolder.GetInt(408656)
             ' The returned count is not used; _currentRow2 already reflects the rows written.
-            Dim childRows As Integer = FillTreeRows(App.SharedInstanceType111.ItemAt(nodes, i).ChildNodes)
-            If App.SingletonHolder1002.Count(App.SharedInstanceType111.ItemAt(nodes, i).ChildNodes) > App.ManifestKeyHolder.GetInt(408660) Then
+            Dim childRows As Integer = FillTreeRows(App.NodeItemReader.ItemAt(nodes, i).ChildNodes)
+            If App.NodeCollectionCounter.Count(App.NodeItemReader.ItemAt(nodes, i).ChildNodes) > App.ManifestKeyHolder.GetInt(408660) Then
                 ' Only nodes with children get the marker joined to their label and a simulated
                 ' mouse down on their row, so leaf rows stay plain.
-                App.SingletonHolder195.SetData(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))), App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(147983), App.SingletonHolder411.GetValue(App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))))))
-                OnCellMouseDown(Nothing, App.SharedInstanceType129.CreateMouseArgs(App.GridAccessor.GetWorksheet(ReoGridControl1), App.SingletonHolder0122.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))), New unvell.ReoGrid.Graphics.Point(), New unvell.ReoGrid.Graphics.Point(), CType(App.ManifestKeyHolder.GetInt(408664), unvell.ReoGrid.Interaction.MouseButtons), App.ManifestKeyHolder.GetInt(408668)))
+                App.CellDataWriter.SetData(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))), App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(147983), App.GridCellDataReader.GetValue(App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))))))
+                OnCellMouseDown(Nothing, App.CellMouseArgsFactory.CreateMouseArgs(App.GridAccessor.GetWorksheet(ReoGridControl1), App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexBoxer.ToText(headerRow))), New unvell.ReoGrid.Graphics.Point(), New unvell.ReoGrid.Graphics.Point(), CType(App.ManifestKeyHolder.GetInt(408664), unvell.ReoGrid.Interaction.MouseButtons), App.ManifestKeyHolder.GetInt(408668)))
             End If
             ' Visibility is applied after the children are written, using startRow saved before
             ' the recursion.
-            App.RowVisibilitySetter.SetVisible(App.SingletonHolder1312.GetRow(App.SingletonHolder093.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), startRow - App.ManifestKeyHolder.GetInt(408672)), App.ManifestKeyHolder.GetInt(408676) <> 0)
+            App.RowVisibilitySetter.SetVisible(App.HeaderItemReader.GetRow(App.SheetRowHeadersReader.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), startRow - App.ManifestKeyHolder.GetInt(408672)), App.ManifestKeyHolder.GetInt(408676) <> 0)
         Next
     End Sub
 
@@ -379,46 +379,46 @@ Partial Public Class ReoGridForm
         Dim depth As Integer = App.ManifestKeyHolder.GetInt(408684)
         _currentRow2 = App.ManifestKeyHolder.GetInt(408688)
 
-        For i As Integer = App.ManifestKeyHolder.GetInt(408696) To App.SingletonHolder1002.Count(nodes) - App.ManifestKeyHolder.GetInt(408692) Step App.ManifestKeyHolder.GetInt(408764)
+        For i As Integer = App.ManifestKeyHolder.GetInt(408696) To App.NodeCollectionCounter.Count(nodes) - App.ManifestKeyHolder.GetInt(408692) Step App.ManifestKeyHolder.GetInt(408764)
             App.RowSizer.SetHeight(App.RowAccessor.GetHeader(App.RowHeaderProvider.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentColumn), CUShort(_rowHeight))
-            If App.DecimalCompare.Compare(App.SharedInstanceType111.ItemAt(nodes, i).Flag_N2, New Decimal(CLng(App.ManifestKeyHolder.GetInt(408700)))) = 0 Then
-                App.SharedInstanceType099.SetBackColor(App.SingletonHolder147.GetStyle(App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408704), _currentColumn)), New SolidColor(App.ManifestDataHolder.GetString2(495226)))
+            If App.DecimalCompare.Compare(App.NodeItemReader.ItemAt(nodes, i).Flag_N2, New Decimal(CLng(App.ManifestKeyHolder.GetInt(408700)))) = 0 Then
+                App.CellStyleBackColorSetter.SetBackColor(App.CellStyleReader.GetStyle(App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408704), _currentColumn)), New SolidColor(App.ManifestDataHolder.GetString2(495226)))
             End If
-            App.SingletonHolder195.SetData(App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408708), _currentColumn), App.SharedInstanceType111.ItemAt(nodes, i).DisplayName)
+            App.CellDataWriter.SetData(App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408708), _currentColumn), App.NodeItemReader.ItemAt(nodes, i).DisplayName)
             ' As in FillElementRows, the node is stored in the header cell's tag.
-            App.SingletonHolder201.SetTag(App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408712), _currentColumn), App.SharedInstanceType111.ItemAt(nodes, i))
+            App.CellTagSetter.SetTag(App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408712), _currentColumn), App.NodeItemReader.ItemAt(nodes, i))
 
             Dim firstCell As Cell
             Dim lastCell As Cell
             Dim styledCell As Cell
-            If App.StringComparer.CompareString(App.SharedInstanceType111.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(408716) <> 0) = 0 Then
-                styledCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408720), _currentColumn)
+            If App.StringComparer.CompareString(App.NodeItemReader.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(408716) <> 0) = 0 Then
+                styledCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408720), _currentColumn)
                 StyleCell(styledCell, _baseColor)
-            ElseIf App.StringContains.Contains(App.SharedInstanceType111.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(218113)) Then
-                styledCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408724), _currentColumn)
+            ElseIf App.StringContains.Contains(App.NodeItemReader.ItemAt(nodes, i).ElementName, App.ManifestDataHolder.GetString2(218113)) Then
+                styledCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408724), _currentColumn)
                 StyleCell(styledCell, _borderColor2)
             Else
-                styledCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408728), _currentColumn)
+                styledCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408728), _currentColumn)
                 StyleCell(styledCell, Nothing)
             End If
 
-            App.SharedInstanceType105.SetVisible(App.RowAccessor.GetHeader(App.RowHeaderProvider.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentColumn), App.ManifestKeyHolder.GetInt(408732) <> 0)
+            App.HeaderVisibilitySetter.SetVisible(App.RowAccessor.GetHeader(App.RowHeaderProvider.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentColumn), App.ManifestKeyHolder.GetInt(408732) <> 0)
             ' firstCell is fixed before the children are filled, so the merge below spans from
             ' this column to wherever _currentColumn ends up.
-            firstCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408736), _currentColumn)
-            Dim childRows As Integer = FillNodeRows(App.SharedInstanceType111.ItemAt(nodes, i).ChildNodes)
+            firstCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408736), _currentColumn)
+            Dim childRows As Integer = FillNodeRows(App.NodeItemReader.ItemAt(nodes, i).ChildNodes)
             ' In the matching _viewMode, a node with children also gets a row written for itself
             ' at depth plus the offset, and takes one more column.
-            If App.SingletonHolder1002.Count(App.SharedInstanceType111.ItemAt(nodes, i).ChildNodes) > App.ManifestKeyHolder.GetInt(408740) And _viewMode = App.ManifestKeyHolder.GetInt(408744) Then
-                WriteNodeRow(App.SharedInstanceType111.ItemAt(nodes, i), depth + App.ManifestKeyHolder.GetInt(408748))
+            If App.NodeCollectionCounter.Count(App.NodeItemReader.ItemAt(nodes, i).ChildNodes) > App.ManifestKeyHolder.GetInt(408740) And _viewMode = App.ManifestKeyHolder.GetInt(408744) Then
+                WriteNodeRow(App.NodeItemReader.ItemAt(nodes, i), depth + App.ManifestKeyHolder.GetInt(408748))
                 _currentColumn += App.ManifestKeyHolder.GetInt(408752)
             End If
-            lastCell = App.SingletonHolder303.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408756), _currentColumn)
+            lastCell = App.IndexedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ManifestKeyHolder.GetInt(408756), _currentColumn)
             ' The header is merged only when it spans more than one column. The node is copied
             ' into lastCell's tag so either end of the merged header yields it.
-            If App.SingletonHolder1252.GetColumn(firstCell) <> App.SingletonHolder1252.GetColumn(lastCell) Then
-                App.SingletonHolder033.Merge(App.SingletonHolder2502.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
-                App.SingletonHolder201.SetTag(lastCell, App.ValueUnwrapper.GetObject(App.CellDataAccessor.GetTag(firstCell)))
+            If App.CellColumnIndexReader.GetColumn(firstCell) <> App.CellColumnIndexReader.GetColumn(lastCell) Then
+                App.RangeMerger.Merge(App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
+                App.CellTagSetter.SetTag(lastCell, App.ValueUnwrapper.GetObject(App.CellDataAccessor.GetTag(firstCell)))
             End If
             ' Moves on to the column for the next top-level node.
             _currentColumn += App.ManifestKeyHolder.GetInt(408760)

@@ -12,7 +12,7 @@ Partial Public Class ReoGridForm
     Private Overloads Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Me.Dispose(ManifestKeyHolder.GetInt(410612) <> 0)
-            SingletonHolder213.Release()
+            MemoryReleaser.Release()
         Catch ex As Exception
         End Try
     End Sub
@@ -84,15 +84,15 @@ Partial Public Class ReoGridForm
     Private Sub OnShowClicked(sender As Object, e As EventArgs)
         Try
             If CInt(MessageBoxPresenter.Show(ManifestDataHolder.GetString2(213983), ManifestDataHolder.GetString2(5520), CType(ManifestKeyHolder.GetInt(410720), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(410724), MessageBoxIcon))) = ManifestKeyHolder.GetInt(410728) Then
-                Dim SelYear As Integer = SingletonHolder1412.GetSelectedIndex(cmb_Year)
+                Dim SelYear As Integer = ComboSelectedIndexReader.GetSelectedIndex(cmb_Year)
                 ButtonTextSetter.SetText(btn_Shw, ManifestDataHolder.GetString2(488272))
                 _currentRow2 = ManifestKeyHolder.GetInt(410732)
                 _currentColumn = ManifestKeyHolder.GetInt(410736)
-                Dim flag As Boolean = SheetStateChecker.IsCurrent(InstanceHolder063.GetCurrentWorksheet(ReoGridControl1), GridAccessor.GetWorksheet(ReoGridControl1))
+                Dim flag As Boolean = SheetStateChecker.IsCurrent(CurrentWorksheetReader.GetCurrentWorksheet(ReoGridControl1), GridAccessor.GetWorksheet(ReoGridControl1))
 
                 Dim OldSheet As Worksheet
-                OldSheet = InstanceHolder171.GetSheet(ReoGridControl1, Nothing)
-                SharedInstanceType083.DeleteRows(ReoGridControl1, SingletonHolder4013.GetRowCount(InstanceHolder063.GetCurrentWorksheet(ReoGridControl1), ManifestKeyHolder.GetInt(410740)))
+                OldSheet = GridSheetFinder.GetSheet(ReoGridControl1, Nothing)
+                GridRowCountSetter.DeleteRows(ReoGridControl1, RowCountLimiter.GetRowCount(CurrentWorksheetReader.GetCurrentWorksheet(ReoGridControl1), ManifestKeyHolder.GetInt(410740)))
                 If _viewMode = ManifestKeyHolder.GetInt(410744) Then
                     _viewMode = ManifestKeyHolder.GetInt(410748)
                 Else
@@ -273,7 +273,7 @@ Partial Public Class ReoGridForm
                 _ElementNode.ElementName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130)))
                 _ElementNode.DisplayName = StringReplacer.Replace(TextConverter.Normalize(_ElementNode.ElementName), ManifestDataHolder.GetString2(28034), "")
                 _ElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
-                _ElementNode.IsAbstract = SingletonHolder4322.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
+                _ElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
                 _ElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                 _ElementNode.Order = i
 
@@ -284,14 +284,14 @@ Partial Public Class ReoGridForm
                 _ElementNode.ChildNodes = IsDisplayable(_ElementNode, _ElementNode.Id, Order)
                 _ElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                 _ElementNode.ParentNode = element
-                SingletonHolder387.AddNode(NodeList, _ElementNode)
-                SingletonHolder387.AddNode(_allNodes2, _ElementNode)
+                NodeAdder.AddNode(NodeList, _ElementNode)
+                NodeAdder.AddNode(_allNodes2, _ElementNode)
             End If
         Next
 WhileCheck:
-        If SingletonHolder1002.CountOf(NodeList) = ManifestKeyHolder.GetInt(410464) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410468) Then
+        If NodeCollectionCounter.CountOf(NodeList) = ManifestKeyHolder.GetInt(410464) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410468) Then
 
-            ParentId = IntConverter.GetParentKey(SingletonHolder319.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410472)))
+            ParentId = IntConverter.GetParentKey(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410472)))
 
 Check:
             dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
@@ -326,8 +326,8 @@ Check:
                         _NewElementNode.ChildNodes = IsDisplayable(_NewElementNode, _NewElementNode.Id, Order + ManifestKeyHolder.GetInt(410512))
                         _NewElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                         _NewElementNode.ParentNode = element
-                        SingletonHolder387.AddNode(NodeList, _NewElementNode)
-                        SingletonHolder387.AddNode(_allNodes2, _NewElementNode)
+                        NodeAdder.AddNode(NodeList, _NewElementNode)
+                        NodeAdder.AddNode(_allNodes2, _NewElementNode)
                     End If
                 Next
             End If
@@ -360,7 +360,7 @@ Check:
                 nameArguments(ManifestKeyHolder.GetInt(410544)) = ""
                 _ElementNode.ElementName = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130)), Nothing, ManifestDataHolder.GetString2(76585), nameArguments, Nothing, Nothing, Nothing))
                 _ElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
-                _ElementNode.IsAbstract = SingletonHolder4322.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
+                _ElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
                 _ElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                 _ElementNode.Order = i
 
@@ -371,13 +371,13 @@ Check:
                 _ElementNode.ChildNodes = IsDisplayable(_ElementNode, _ElementNode.Id, Order)
                 _ElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                 _ElementNode.ParentNode = element
-                SingletonHolder387.AddNode(NodeList, _ElementNode)
+                NodeAdder.AddNode(NodeList, _ElementNode)
             End If
         Next
 WhileCheck:
-        If SingletonHolder1002.CountOf(NodeList) = ManifestKeyHolder.GetInt(410556) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410560) Then
+        If NodeCollectionCounter.CountOf(NodeList) = ManifestKeyHolder.GetInt(410556) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410560) Then
 
-            ParentId = IntConverter.GetParentKey(SingletonHolder319.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410564)))
+            ParentId = IntConverter.GetParentKey(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410564)))
 
 Check:
             dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
@@ -403,7 +403,7 @@ Check:
                         nameArguments(ManifestKeyHolder.GetInt(410596)) = ""
                         _NewElementNode.ElementName = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130)), Nothing, ManifestDataHolder.GetString2(76585), nameArguments, Nothing, Nothing, Nothing))
                         _NewElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
-                        _NewElementNode.IsAbstract = SingletonHolder4322.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
+                        _NewElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
                         _NewElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                         _NewElementNode.Order = i
 
@@ -414,7 +414,7 @@ Check:
                         _NewElementNode.ChildNodes = IsDisplayable(_NewElementNode, _NewElementNode.Id, Order + ManifestKeyHolder.GetInt(410604))
                         _NewElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                         _NewElementNode.ParentNode = element
-                        SingletonHolder387.AddNode(NodeList, _NewElementNode)
+                        NodeAdder.AddNode(NodeList, _NewElementNode)
                     End If
                 Next
             End If

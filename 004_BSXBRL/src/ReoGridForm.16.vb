@@ -38,16 +38,16 @@ Partial Public Class ReoGridForm
         ' ToCell is Nothing when the parent has no entry in _cellMap. In that case nothing is
         ' cleared or written.
         If ToCell IsNot Nothing Then
-            Dim ToCll As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), ToCell)
+            Dim ToCll As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), ToCell)
             ' Only a target whose text colour equals _highlightColor is recalculated. Cells in
             ' other colours keep whatever the user typed.
-            If App.SharedInstance32.AreEqual(App.SingletonHolder249.GetTextColor(App.SingletonHolder147.GetStyle(ToCll)), _highlightColor) Then
+            If App.ObjectEqualsComparer.AreEqual(App.CellStyleColorReader.GetTextColor(App.CellStyleReader.GetStyle(ToCll)), _highlightColor) Then
                 ' _isDirty is set around the clearing write, so any code that reads it while
                 ' SetData runs sees the first value, and the second value afterwards.
                 _isDirty = App.ManifestKeyHolder.GetInt(410764) <> 0
                 ' The target is emptied before any sibling is read. If a lookup or cast below
                 ' throws, the cell is left blank rather than showing a stale total.
-                App.SingletonHolder195.SetData(ToCll, "")
+                App.CellDataWriter.SetData(ToCll, "")
                 _isDirty = App.ManifestKeyHolder.GetInt(410768) <> 0
 
                 Dim collestNode As List(Of ElementNode)
@@ -62,8 +62,8 @@ Partial Public Class ReoGridForm
                 For Each CxtNode As ElementNode In collestNode
                     strCellContent = App.StringConverter.ToText(App.HashLookup.GetValue(_cellMap, App.StringReplacer.Replace(App.FilterBuilder.BuildFilter(CxtNode.FullPath, App.TextConverter.Normalize(nse.FullPath)), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))))
                     If strCellContent IsNot Nothing Then
-                        Dim SblngCll As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), strCellContent)
-                        SiblingCellValue = App.StringConverter2.AsString(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(SblngCll)))
+                        Dim SblngCll As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), strCellContent)
+                        SiblingCellValue = App.StringConverter2.AsString(App.SessionState.Clean(App.CellDataReader.ReadContent(SblngCll)))
                         ' Empty sibling cells add nothing and do not change ColStyleEnabled.
                         If App.StringComparer.CompareString(App.StringConverter2.AsString(SiblingCellValue), "", App.ManifestKeyHolder.GetInt(410776) <> 0) <> 0 Then
                             ColStyleEnabled = App.ManifestKeyHolder.GetInt(410780) <> 0
@@ -101,13 +101,13 @@ Partial Public Class ReoGridForm
                     ' every other report code the total is always written when the flags allow.
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(_reportCode), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(491686)), App.ManifestKeyHolder.GetInt(410844) <> 0) = 0 Then
                         If App.StringComparer.CompareString(SBS.ParentNode.DisplayName, App.ManifestDataHolder.GetString2(497430), App.ManifestKeyHolder.GetInt(410848) <> 0) <> 0 Then
-                            App.SingletonHolder195.SetData(ToCll, TotalValue)
+                            App.CellDataWriter.SetData(ToCll, TotalValue)
                         End If
                     Else
-                        App.SingletonHolder195.SetData(ToCll, TotalValue)
+                        App.CellDataWriter.SetData(ToCll, TotalValue)
                     End If
                 Else
-                    App.SingletonHolder195.SetData(ToCll, "")
+                    App.CellDataWriter.SetData(ToCll, "")
                 End If
             End If
         End If
@@ -183,17 +183,17 @@ Partial Public Class ReoGridForm
         Try
             ' Columns are addressed as firstCol plus an offset, up to the sheet's column count
             ' less a fixed amount.
-            Dim lastCol As Integer = App.SingletonHolder3014.GetColumnCount(App.GridAccessor.GetWorksheet(ReoGridControl1)) - App.ManifestKeyHolder.GetInt(411100)
+            Dim lastCol As Integer = App.ColumnCountReader.GetColumnCount(App.GridAccessor.GetWorksheet(ReoGridControl1)) - App.ManifestKeyHolder.GetInt(411100)
             For row As Integer = App.ManifestKeyHolder.GetInt(411104) To App.ManifestKeyHolder.GetInt(411176) Step App.ManifestKeyHolder.GetInt(411172)
                 ' Only rows whose cell in this fixed column passes the two chained member calls
                 ' and the equality check are compared. Every other row is skipped, whatever its
                 ' paired columns hold.
-                If App.ResultChecker.IsEqual(App.MemberInvoker2.InvokeSheetMember(App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexBoxer.Box(row)))), Nothing, App.ManifestDataHolder.GetString2(131201), New Object(App.ManifestKeyHolder.GetInt(411108) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestDataHolder.GetString2(124805), New Object(App.ManifestKeyHolder.GetInt(411112) - 1) {}, Nothing, Nothing, Nothing), App.ManifestKeyHolder.GetInt(411116), App.ManifestKeyHolder.GetInt(411120) <> 0) Then
+                If App.ResultChecker.IsEqual(App.MemberInvoker2.InvokeSheetMember(App.MemberInvoker2.InvokeSheetMember(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexBoxer.Box(row)))), Nothing, App.ManifestDataHolder.GetString2(131201), New Object(App.ManifestKeyHolder.GetInt(411108) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestDataHolder.GetString2(124805), New Object(App.ManifestKeyHolder.GetInt(411112) - 1) {}, Nothing, Nothing, Nothing), App.ManifestKeyHolder.GetInt(411116), App.ManifestKeyHolder.GetInt(411120) <> 0) Then
                     For col As Integer = App.ManifestKeyHolder.GetInt(411124) To lastCol Step App.ManifestKeyHolder.GetInt(411168)
-                        If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.TextConverter.Normalize(App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(134480))) Then
+                        If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.TextConverter.Normalize(App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(134480))) Then
                             Dim firstValue As String = ""
-                            If App.CommandTypeLookup.Lookup(App.SessionState.Clean(App.CountChecker.Check(App.KeyConverter.ToKey(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row)))))))) = App.ManifestKeyHolder.GetConstant(411128) Then
-                                firstValue = App.StringReplacer2.Extract(App.KeyConverter.ToKey(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row))))), App.ManifestKeyHolder.GetInt(411136), App.ManifestKeyHolder.GetInt(411140))
+                            If App.CommandTypeLookup.Lookup(App.SessionState.Clean(App.CountChecker.Check(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row)))))))) = App.ManifestKeyHolder.GetConstant(411128) Then
+                                firstValue = App.StringReplacer2.Extract(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row))))), App.ManifestKeyHolder.GetInt(411136), App.ManifestKeyHolder.GetInt(411140))
                             Else
                                 matched = App.ManifestKeyHolder.GetInt(411144) <> 0
                                 ' Every early Return hands back result, which is still False at
@@ -202,8 +202,8 @@ Partial Public Class ReoGridForm
                                 Return result
                             End If
                             For otherCol As Integer = App.ManifestKeyHolder.GetInt(411148) To lastCol Step App.ManifestKeyHolder.GetInt(411164)
-                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + otherCol), App.TextConverter.Normalize(App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131630))) Then
-                                    Dim otherValue As String = App.KeyConverter.ToKey(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + otherCol), App.IndexBoxer.Box(row)))))
+                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + otherCol), App.TextConverter.Normalize(App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131630))) Then
+                                    Dim otherValue As String = App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + otherCol), App.IndexBoxer.Box(row)))))
                                     If App.StringComparer.CompareString(firstValue, otherValue, App.ManifestKeyHolder.GetInt(411152) <> 0) = 0 Then
                                         matched = App.ManifestKeyHolder.GetInt(411156) <> 0
                                     Else
@@ -252,7 +252,7 @@ Partial Public Class ReoGridForm
                 If App.StringComparer.CompareString(ResolveElementNode(currentCell).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(411196) <> 0) = 0 Then
                     ' Only cells of the matching data type whose text colour equals _autoColour
                     ' are examined. All other selected cells are neither recorded nor recoloured.
-                    If App.SingletonHolder1934.Compare(App.SingletonHolder249.GetTextColor(App.SingletonHolder147.GetStyle(currentCell)), App.SingletonHolder039.ToSolidColor(App.SingletonHolder1953.ToColor(_autoColour))) Then
+                    If App.ColorEqualityChecker.Compare(App.CellStyleColorReader.GetTextColor(App.CellStyleReader.GetStyle(currentCell)), App.SolidColorConverter.ToSolidColor(App.ArgbColorFactory.ToColor(_autoColour))) Then
                         If Not checkAll Then
                             Dim tagIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(411200) - 1) {}
                             tagIndex(App.ManifestKeyHolder.GetInt(411204)) = App.ManifestKeyHolder.GetInt(411208)
@@ -263,18 +263,18 @@ Partial Public Class ReoGridForm
                             ' skipped completely. With checkAll on, they are treated like any
                             ' other cell.
                             If App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(tagItem, nodeIndex, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(411224) <> 0) <> 0 Then
-                                If App.NumberConverter.Format(App.SharedInstanceType041.ReadContent(currentCell)) > App.ManifestKeyHolder.GetConstant(411228) Then
+                                If App.NumberConverter.Format(App.CellDataReader.ReadContent(currentCell)) > App.ManifestKeyHolder.GetConstant(411228) Then
                                     App.ListIndexer.Add(_cellList, App.ItemKeyResolver.GetKey(currentCell))
                                 Else
                                     ' A value at or below the threshold only gets its background
                                     ' reset and is not recorded, so it is not flagged later.
-                                    App.SharedInstanceType085.SetBackColor(App.SingletonHolder147.GetStyle(currentCell), App.SingletonHolder037.ToSolidColor(App.ColorFactory3.Create()))
+                                    App.StyleBackColorSetter.SetBackColor(App.CellStyleReader.GetStyle(currentCell), App.GridSolidColorMaker.ToSolidColor(App.ColorFactory3.Create()))
                                 End If
                             End If
-                        ElseIf App.NumberConverter.Format(App.SharedInstanceType041.ReadContent(currentCell)) > App.ManifestKeyHolder.GetConstant(411236) Then
+                        ElseIf App.NumberConverter.Format(App.CellDataReader.ReadContent(currentCell)) > App.ManifestKeyHolder.GetConstant(411236) Then
                             App.ListIndexer.Add(_cellList, App.ItemKeyResolver.GetKey(currentCell))
                         Else
-                            App.SharedInstanceType085.SetBackColor(App.SingletonHolder147.GetStyle(currentCell), App.SingletonHolder037.ToSolidColor(App.ColorFactory3.Create()))
+                            App.StyleBackColorSetter.SetBackColor(App.CellStyleReader.GetStyle(currentCell), App.GridSolidColorMaker.ToSolidColor(App.ColorFactory3.Create()))
                         End If
                     End If
                 End If
@@ -287,7 +287,7 @@ Partial Public Class ReoGridForm
                     Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(411256) - 1) {}
                     Dim list As ArrayList = _cellList
                     Dim position As Integer = index
-                    args(App.ManifestKeyHolder.GetInt(411260)) = App.SingletonHolder319.GetItem(list, position)
+                    args(App.ManifestKeyHolder.GetInt(411260)) = App.IndexedItemReader.GetItem(list, position)
                     Dim copyBack As Boolean() = New Boolean(App.ManifestKeyHolder.GetInt(411264) - 1) {}
                     copyBack(App.ManifestKeyHolder.GetInt(411268)) = App.ManifestKeyHolder.GetInt(411272) <> 0
                     ' Looks up the recorded cell key through a late-bound member call on the sheet
@@ -295,7 +295,7 @@ Partial Public Class ReoGridForm
                     ' back into _cellList at the same position.
                     Dim cellObject As Object = App.MemberInvoker2.InvokeSheetMember(sheetCells, Nothing, memberName, args, Nothing, Nothing, copyBack)
                     If copyBack(App.ManifestKeyHolder.GetInt(411276)) Then
-                        App.SingletonHolder171.SetItem(list, position, App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(411280)))))
+                        App.IndexedItemWriter.SetItem(list, position, App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(411280)))))
                     End If
                     Dim styleObject As Object = App.MemberInvoker2.InvokeSheetMember(cellObject, Nothing, App.ManifestDataHolder.GetString2(377285), New Object(App.ManifestKeyHolder.GetInt(411284) - 1) {}, Nothing, Nothing, Nothing)
                     Dim setterName As String = App.ManifestDataHolder.GetString2(497473)

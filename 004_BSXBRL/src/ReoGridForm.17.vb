@@ -8,13 +8,13 @@ Partial Public Class ReoGridForm
         Try
             ' The button state is set on entry. The matching call at EnableSave or before each
             ' Exit Sub sets it again.
-            SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411312) <> 0)
+            EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411312) <> 0)
             ' Ending the edit first lets the value still being typed count in the checks and
             ' the save. A failure here is ignored, and the cell keeps whatever value it
             ' already held.
-            If GridValidator.IsEditing(GridAccessor.ywv(ReoGridControl1)) Then
+            If GridValidator.IsEditing(GridAccessor.GetCurrentWorksheet(ReoGridControl1)) Then
                 Try
-                    Dim editEnded As Boolean = CellEditor.EndEdit(GridAccessor.ywv(ReoGridControl1),
+                    Dim editEnded As Boolean = CellEditor.EndEdit(GridAccessor.GetCurrentWorksheet(ReoGridControl1),
                                                               CType(ManifestKeyHolder.GetInt(411316), EndEditReason))
                 Catch ex As Exception
                 End Try
@@ -27,9 +27,9 @@ Partial Public Class ReoGridForm
             ' The dialog result is discarded, so the message gives no way to continue.
             If App.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(127754), ManifestKeyHolder.GetInt(411324) <> 0) = 0 Then
                 If Not HasBlankCells() Then
-                    Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(497531),
+                    Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(497531),
                                                                    ManifestDataHolder.GetString2(39993))
-                    SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411328) <> 0)
+                    EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411328) <> 0)
                     Exit Sub
                 End If
             End If
@@ -46,12 +46,12 @@ Partial Public Class ReoGridForm
                             ' the one configured answer. Any other answer refreshes the grid,
                             ' resets the button and returns. The same pattern repeats for each
                             ' prompting check below.
-                            If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(497602),
+                            If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(497602),
                                                         ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411336), MessageBoxButtons),
                                                         CType(ManifestKeyHolder.GetInt(411340), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411344) Then
 
-                                GridRefresher.uva(ReoGridControl1)
-                                SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411348) <> 0)
+                                GridRefresher.Refresh(ReoGridControl1)
+                                EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411348) <> 0)
                                 Exit Sub
                             End If
                         End If
@@ -73,18 +73,18 @@ Partial Public Class ReoGridForm
                     ' ignored. A False from ValidateAndFillColumns instead lets the user
                     ' choose to continue.
                     If Not CheckDuplicateRows() Then
-                        Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(497765),
+                        Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(497765),
                                                                        ManifestDataHolder.GetString2(39993))
-                        GridRefresher.uva(ReoGridControl1)
-                        SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411356) <> 0)
+                        GridRefresher.Refresh(ReoGridControl1)
+                        EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411356) <> 0)
                         Exit Sub
                     Else
                         If Not ValidateAndFillColumns() Then
-                            If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(497814),
+                            If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(497814),
                                                         ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411360), MessageBoxButtons),
                                                         CType(ManifestKeyHolder.GetInt(411364), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411368) Then
-                                GridRefresher.uva(ReoGridControl1)
-                                SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411372) <> 0)
+                                GridRefresher.Refresh(ReoGridControl1)
+                                EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411372) <> 0)
                                 Exit Sub
                             End If
                         End If
@@ -94,12 +94,12 @@ Partial Public Class ReoGridForm
 
             If HashLookup.GetValue(SignatoryColumns, _reportCode) IsNot Nothing Then
                 If Not ValidateAndFillRows() Then
-                    If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(497976),
+                    If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(497976),
                                                 ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411376), MessageBoxButtons),
                                                 CType(ManifestKeyHolder.GetInt(411380), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411384) Then
 
-                        GridRefresher.uva(ReoGridControl1)
-                        SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411388) <> 0)
+                        GridRefresher.Refresh(ReoGridControl1)
+                        EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411388) <> 0)
                         Exit Sub
                     End If
                 End If
@@ -108,10 +108,10 @@ Partial Public Class ReoGridForm
             ' This check runs for every report and is not gated by HelpText. A failure always
             ' ends the save.
             If Not ValidateColumns() Then
-                Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(442953),
+                Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(442953),
                                                                ManifestDataHolder.GetString2(498110))
-                GridRefresher.uva(ReoGridControl1)
-                SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411392) <> 0)
+                GridRefresher.Refresh(ReoGridControl1)
+                EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411392) <> 0)
                 Exit Sub
             End If
 
@@ -119,10 +119,10 @@ Partial Public Class ReoGridForm
             If App.StringComparer.CompareString(TextNormalizer.Normalize(_reportCode), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(445205)), ManifestKeyHolder.GetInt(411396) <> 0) = 0 Then
 
                 If Not ValidateRowPairs() Then
-                    Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(498131),
+                    Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(498131),
                                                                    ManifestDataHolder.GetString2(39993))
-                    GridRefresher.uva(ReoGridControl1)
-                    SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411400) <> 0)
+                    GridRefresher.Refresh(ReoGridControl1)
+                    EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411400) <> 0)
                     Exit Sub
                 End If
             End If
@@ -132,15 +132,15 @@ Partial Public Class ReoGridForm
                 If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411404) <> 0) = 0 Then
                     If HashLookup.GetValue(_ratioTable, _reportCode) IsNot Nothing Then
                         If Not LoadReportData() Then
-                            If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(498176),
+                            If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(498176),
                                                         ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411408), MessageBoxButtons),
                                                         CType(ManifestKeyHolder.GetInt(411412), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411416) Then
 
                                 ' The early exit sits inside this count check. When
                                 ' _collectedItems holds no more than that many items, the save
                                 ' continues even after the user turns the prompt down.
-                                If ListCounter.vxz(_collectedItems) > ManifestKeyHolder.GetInt(411420) Then
-                                    Dim lastIndex As Integer = ListCounter.vxz(_collectedItems) - ManifestKeyHolder.GetInt(411424)
+                                If ListCounter.GetCount(_collectedItems) > ManifestKeyHolder.GetInt(411420) Then
+                                    Dim lastIndex As Integer = ListCounter.GetCount(_collectedItems) - ManifestKeyHolder.GetInt(411424)
 
                                     For itemIndex As Integer = ManifestKeyHolder.GetInt(411428) To lastIndex
 
@@ -148,17 +148,17 @@ Partial Public Class ReoGridForm
                                         ' collected item joined around a separator.
                                         Dim address As String = StringConverter.ToText(StringJoiner2.Join(
                                             StringJoiner2.Join(
-                                                SingletonHolder319.xkv(_collectedItems, itemIndex), ManifestDataHolder.GetString2(80676)), SingletonHolder319.xkv(_collectedItems, itemIndex)))
-                                        SingletonHolder3672.abgp(GridAccessor.ywv(ReoGridControl1))
-                                        RangeSelector.ujd(GridAccessor.ywv(ReoGridControl1), New RangePosition(address))
-                                        SelectionStyler.uzs(GridAccessor.ywv(ReoGridControl1), CType(ManifestKeyHolder.GetInt(411432), WorksheetSelectionStyle))
-                                        GridRefresher.uva(ReoGridControl1)
+                                                IndexedItemReader.GetItem(_collectedItems, itemIndex), ManifestDataHolder.GetString2(80676)), IndexedItemReader.GetItem(_collectedItems, itemIndex)))
+                                        SheetSelectionRangeReader.GetSelection(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                                        RangeSelector.SelectRange(GridAccessor.GetCurrentWorksheet(ReoGridControl1), New RangePosition(address))
+                                        SelectionStyler.SetSelectionStyle(GridAccessor.GetCurrentWorksheet(ReoGridControl1), CType(ManifestKeyHolder.GetInt(411432), WorksheetSelectionStyle))
+                                        GridRefresher.Refresh(ReoGridControl1)
                                         ' This Exit For ends the loop after the first pass, so
                                         ' only the first collected item is selected and styled
                                         ' before returning.
                                         Exit For
                                     Next
-                                    SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411436) <> 0)
+                                    EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411436) <> 0)
                                     Exit Sub
                                 End If
                             End If
@@ -168,11 +168,11 @@ Partial Public Class ReoGridForm
                 If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411440) <> 0) = 0 Then
                     If HashLookup.GetValue(_detailTable3, _reportCode) IsNot Nothing Then
                         If Not CheckDuplicateColumns() Then
-                            If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(498299),
+                            If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(498299),
                                                         ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411444), MessageBoxButtons),
                                                         CType(ManifestKeyHolder.GetInt(411448), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411452) Then
-                                GridRefresher.uva(ReoGridControl1)
-                                SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411456) <> 0)
+                                GridRefresher.Refresh(ReoGridControl1)
+                                EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411456) <> 0)
                                 Exit Sub
                             End If
                         End If
@@ -188,12 +188,12 @@ Partial Public Class ReoGridForm
             ' save through the outer catch.
             If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411460) <> 0) = 0 Then
                 If Not ApplyCellValues() Then
-                    If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(498398),
+                    If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(498398),
                                                 ManifestDataHolder.GetString2(39993), CType(ManifestKeyHolder.GetInt(411464), MessageBoxButtons),
                                                 CType(ManifestKeyHolder.GetInt(411468), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411472) Then
 
-                        GridRefresher.uva(ReoGridControl1)
-                        SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411476) <> 0)
+                        GridRefresher.Refresh(ReoGridControl1)
+                        EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411476) <> 0)
                         Exit Sub
                     End If
                 End If
@@ -206,7 +206,7 @@ Partial Public Class ReoGridForm
                 If Not ValidateRangeRows() Then
                     If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411484) <> 0) = 0 Then
 
-                        If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(498528),
+                        If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(498528),
                                                     ManifestDataHolder.GetString2(5520), CType(ManifestKeyHolder.GetInt(411488), MessageBoxButtons),
                                                     CType(ManifestKeyHolder.GetInt(411492), MessageBoxIcon)) = ManifestKeyHolder.GetInt(411496) Then
 
@@ -222,27 +222,27 @@ Partial Public Class ReoGridForm
                 ' a number. With start n and step s, the qualifying rows get n, n+s, n+2s and
                 ' so on.
                 Dim nextNumber As Integer = ManifestKeyHolder.GetInt(411500)
-                Dim position As CellPosition = CellPositionFactory.zhh(_selectedRange)
-                Dim firstRow = SharedInstanceType115.acbt(position) + ManifestKeyHolder.GetInt(411504)
-                position = SharedInstanceType159.acgn(_selectedRange)
-                Dim lastRow = SharedInstanceType115.acbt(position) + ManifestKeyHolder.GetInt(411508)
+                Dim position As CellPosition = CellPositionFactory.GetStartPosition(_selectedRange)
+                Dim firstRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411504)
+                position = RangeCornerReader.GetEndPosition(_selectedRange)
+                Dim lastRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411508)
                 For rowIndex As Integer = firstRow To lastRow
                     If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(
-                                    SingletonHolder411.xuf(
-                                        SingletonHolder0122.zth(
-                                            SheetAccessor2.vlj(
-                                              GridAccessor.ywv(ReoGridControl1)),
+                                    GridCellDataReader.GetData(
+                                        AddressedCellReader.GetCellByAddress(
+                                            SheetAccessor2.GetCells(
+                                              GridAccessor.GetCurrentWorksheet(ReoGridControl1)),
                                             FilterBuilder.BuildFilter(
                                                 ManifestDataHolder.GetString2(43469),
-                                                IndexBoxer.aaez(
+                                                IndexBoxer.ToText(
                                                     rowIndex)))))) <> ManifestKeyHolder.GetConstant(411512) Then
-                        SingletonHolder195.wxz(
-                            SingletonHolder0122.zth(
-                                SheetAccessor2.vlj(
-                                  GridAccessor.ywv(ReoGridControl1)),
+                        CellDataWriter.SetData(
+                            AddressedCellReader.GetCellByAddress(
+                                SheetAccessor2.GetCells(
+                                  GridAccessor.GetCurrentWorksheet(ReoGridControl1)),
                                 FilterBuilder.BuildFilter(
                                     ManifestDataHolder.GetString2(43469),
-                                    IndexBoxer.aaez(rowIndex))), IndexBoxer.aaez(
+                                    IndexBoxer.ToText(rowIndex))), IndexBoxer.ToText(
                                         nextNumber))
                         nextNumber += ManifestKeyHolder.GetInt(411520)
                     End If
@@ -253,42 +253,42 @@ Partial Public Class ReoGridForm
                 If App.StringComparer.CompareString(TextNormalizer.Normalize(_reportCode),
                           TextNormalizer.NormalizeKey(
                               ManifestDataHolder.GetString2(498653)), ManifestKeyHolder.GetInt(411528) <> 0) = 0 Then
-                    position = CellPositionFactory.zhh(_selectedRange)
-                    Dim firstDataRow = SharedInstanceType115.acbt(position) + ManifestKeyHolder.GetInt(411532)
-                    position = SharedInstanceType159.acgn(_selectedRange)
-                    Dim lastDataRow = SharedInstanceType115.acbt(position) + ManifestKeyHolder.GetInt(411536)
+                    position = CellPositionFactory.GetStartPosition(_selectedRange)
+                    Dim firstDataRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411532)
+                    position = RangeCornerReader.GetEndPosition(_selectedRange)
+                    Dim lastDataRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411536)
                     For dataRowIndex As Integer = firstDataRow To lastDataRow
                         If App.StringComparer.CompareString(
-                            SingletonHolder392.xsh(
+                            TextTrimmer.Trim(
                                 StringConverter.ToText(
-                                    SingletonHolder411.xuf(
-                                        SingletonHolder0122.zth(
-                                          SheetAccessor2.vlj(
-                                            GridAccessor.ywv(ReoGridControl1)),
+                                    GridCellDataReader.GetData(
+                                        AddressedCellReader.GetCellByAddress(
+                                          SheetAccessor2.GetCells(
+                                            GridAccessor.GetCurrentWorksheet(ReoGridControl1)),
                                           FilterBuilder.BuildFilter(
                                               ManifestDataHolder.GetString2(43489),
-                                              IndexBoxer.aaez(dataRowIndex)))))), "",
+                                              IndexBoxer.ToText(dataRowIndex)))))), "",
                                 ManifestKeyHolder.GetInt(411540) <> 0) <> 0 Then
                             If App.StringComparer.CompareString(
-                                SingletonHolder392.xsh(
+                                TextTrimmer.Trim(
                                   StringConverter.ToText(
-                                    SingletonHolder411.xuf(
-                                        SingletonHolder0122.zth(
-                                          SheetAccessor2.vlj(
-                                            GridAccessor.ywv(ReoGridControl1)),
+                                    GridCellDataReader.GetData(
+                                        AddressedCellReader.GetCellByAddress(
+                                          SheetAccessor2.GetCells(
+                                            GridAccessor.GetCurrentWorksheet(ReoGridControl1)),
                                           FilterBuilder.BuildFilter(
                                               ManifestDataHolder.GetString2(43634),
-                                              IndexBoxer.aaez(dataRowIndex)))))), "",
+                                              IndexBoxer.ToText(dataRowIndex)))))), "",
                                 ManifestKeyHolder.GetInt(411544) <> 0) = 0 Then
-                                If MessageBoxPresenter.aamn(
+                                If MessageBoxPresenter.ShowMessage(
                                     ManifestDataHolder.GetString2(498770),
                                     ManifestDataHolder.GetString2(5520), CType(ManifestKeyHolder.GetInt(411548), MessageBoxButtons),
                                     CType(ManifestKeyHolder.GetInt(411552), MessageBoxIcon)) <> ManifestKeyHolder.GetInt(411556) Then
 
                                     Exit For
                                 Else
-                                    GridRefresher.uva(ReoGridControl1)
-                                    SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411560) <> 0)
+                                    GridRefresher.Refresh(ReoGridControl1)
+                                    EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411560) <> 0)
                                     Exit Sub
                                 End If
                             End If
@@ -301,83 +301,83 @@ Partial Public Class ReoGridForm
                     ' LINQ ordering is stable, so cells are grouped by column while keeping
                     ' CellCollector's order within each column. Rows are added to SourceTable
                     ' in that order.
-                    Dim orderedCells As List(Of Cell) = (From d In CellCollector.ylt(_selectedRange)
+                    Dim orderedCells As List(Of Cell) = (From d In CellCollector.Collect(_selectedRange)
                                                          Where d.SetMisc = ManifestKeyHolder.GetInt(411564) <> 0
                                                          Order By d.Column
                                                          Select d).ToList()
 
                     For Each sourceCell As Cell In orderedCells
-                        Dim targetCell As Cell = SingletonHolder303.xjb(SheetAccessor2.vlj(GridAccessor.ywv(ReoGridControl1)), RowIndexer2.vkz(sourceCell), ManifestKeyHolder.GetInt(411568))
+                        Dim targetCell As Cell = IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), RowIndexer2.GetRow(sourceCell), ManifestKeyHolder.GetInt(411568))
                         ' The target cell is only written when it reads as empty. The content
                         ' stored at the last field is read back after that write, so it is the
                         ' value just placed, cleaned.
-                        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(targetCell))), "", ManifestKeyHolder.GetInt(411572) <> 0) = 0 Then
-                            SingletonHolder195.wxz(targetCell, RowIndexer2.vkz(sourceCell))
+                        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(targetCell))), "", ManifestKeyHolder.GetInt(411572) <> 0) = 0 Then
+                            CellDataWriter.SetData(targetCell, RowIndexer2.GetRow(sourceCell))
                             ' Each cell-level row stores the element name, key, a blank third
                             ' field, report code, CurrentRound and cleaned content. Detail
                             ' rows below put CellRef in that third field and add AccountName.
-                            Dim sourceRow As DataRow = SingletonHolder4402.abpb(SourceTable)
+                            Dim sourceRow As DataRow = DataRowFactory.NewRow(SourceTable)
                             RowValueWriter.SetRowValue(sourceRow,
                             ManifestDataHolder.GetString2(362122), ResolveElementNode(targetCell).ElementName)
-                            ' The key field is the vkz value for the source cell, a fixed
+                            ' The key field is the GetRow value for the source cell, a fixed
                             ' separator, then the element name. The same layout is used at
                             ' each key write below and for DetailTable, so all of them must
                             ' change together.
                             RowValueWriter.SetRowValue(sourceRow,
-                            ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.aaez(RowIndexer2.vkz(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(targetCell).ElementName))
+                            ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.ToText(RowIndexer2.GetRow(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(targetCell).ElementName))
                             RowValueWriter.SetRowValue(sourceRow,
                             ManifestDataHolder.GetString2(219197), "")
                             RowValueWriter.SetRowValue(sourceRow,
                             ManifestDataHolder.GetString2(28060), _reportCode)
                             RowValueWriter.SetRowValue(sourceRow,
-                            ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
+                            ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
                             RowValueWriter.SetRowValue(sourceRow,
-                            ManifestDataHolder.GetString2(21383), SessionState.Clean(SharedInstanceType041.ReadContent(targetCell)))
-                            SingletonHolder4362.abop(RowCollectionProvider.GetRows(SourceTable), sourceRow)
+                            ManifestDataHolder.GetString2(21383), SessionState.Clean(CellDataReader.ReadContent(targetCell)))
+                            DataRowAdder.AddRow(RowCollectionProvider.GetRows(SourceTable), sourceRow)
                         End If
                         ' The second argument selects which duplicate test applies. The result
                         ' branch below uses a different constant.
                         If Not IsDuplicateCell(sourceCell, ManifestKeyHolder.GetInt(411576)) Then
-                            Dim sourceRow2 As DataRow = SingletonHolder4402.abpb(SourceTable)
+                            Dim sourceRow2 As DataRow = DataRowFactory.NewRow(SourceTable)
                             RowValueWriter.SetRowValue(sourceRow2,
                             ManifestDataHolder.GetString2(362122), ResolveElementNode(sourceCell).ElementName)
                             RowValueWriter.SetRowValue(sourceRow2,
-                            ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.aaez(RowIndexer2.vkz(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(sourceCell).ElementName))
+                            ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.ToText(RowIndexer2.GetRow(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(sourceCell).ElementName))
                             RowValueWriter.SetRowValue(sourceRow2,
                             ManifestDataHolder.GetString2(219197), "")
                             RowValueWriter.SetRowValue(sourceRow2,
                             ManifestDataHolder.GetString2(28060), _reportCode)
                             RowValueWriter.SetRowValue(sourceRow2,
-                            ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
+                            ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
                             RowValueWriter.SetRowValue(sourceRow2,
-                            ManifestDataHolder.GetString2(21383), SessionState.Clean(SharedInstanceType041.ReadContent(sourceCell)))
-                            SingletonHolder4362.abop(RowCollectionProvider.GetRows(SourceTable), sourceRow2)
+                            ManifestDataHolder.GetString2(21383), SessionState.Clean(CellDataReader.ReadContent(sourceCell)))
+                            DataRowAdder.AddRow(RowCollectionProvider.GetRows(SourceTable), sourceRow2)
                         Else
                             ' One SourceTable row is added per detail entry whose key contains
                             ' the marker text. An empty detail list adds nothing for this
                             ' cell.
-                            For detailIndex As Integer = ManifestKeyHolder.GetInt(411584) To ListCounter.vxz(
-                                CellDataAccessor.ujj(sourceCell)) - ManifestKeyHolder.GetInt(411580)
-                                If StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(sourceCell), New Object() {detailIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
-                                    Dim sourceRow3 As DataRow = SingletonHolder4402.abpb(SourceTable)
+                            For detailIndex As Integer = ManifestKeyHolder.GetInt(411584) To ListCounter.GetCount(
+                                CellDataAccessor.GetTag(sourceCell)) - ManifestKeyHolder.GetInt(411580)
+                                If StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {detailIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
+                                    Dim sourceRow3 As DataRow = DataRowFactory.NewRow(SourceTable)
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(362122), ResolveElementNode(sourceCell).ElementName)
                                     RowValueWriter.SetRowValue(sourceRow3,
-                                    ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.aaez(RowIndexer2.vkz(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(sourceCell).ElementName))
+                                    ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.ToText(RowIndexer2.GetRow(sourceCell)), ManifestDataHolder.GetString2(126228), ResolveElementNode(sourceCell).ElementName))
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(218258), SessionState.Clean(
-                                        DirectCast(SingletonHolder319.xkv(CellDataAccessor.ujj(sourceCell), detailIndex), CellDetails).AccountName))
+                                        DirectCast(IndexedItemReader.GetItem(CellDataAccessor.GetTag(sourceCell), detailIndex), CellDetails).AccountName))
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(219197), SessionState.Clean(
-                                        DirectCast(SingletonHolder319.xkv(CellDataAccessor.ujj(sourceCell), detailIndex), CellDetails).CellRef))
+                                        DirectCast(IndexedItemReader.GetItem(CellDataAccessor.GetTag(sourceCell), detailIndex), CellDetails).CellRef))
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(28060), _reportCode)
                                     RowValueWriter.SetRowValue(sourceRow3,
-                                    ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
+                                    ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(21383), SessionState.Clean(
-                                        DirectCast(SingletonHolder319.xkv(CellDataAccessor.ujj(sourceCell), detailIndex), CellDetails).CellData))
-                                    SingletonHolder4362.abop(RowCollectionProvider.GetRows(SourceTable), sourceRow3)
+                                        DirectCast(IndexedItemReader.GetItem(CellDataAccessor.GetTag(sourceCell), detailIndex), CellDetails).CellData))
+                                    DataRowAdder.AddRow(RowCollectionProvider.GetRows(SourceTable), sourceRow3)
                                 End If
                             Next
                         End If
@@ -386,11 +386,11 @@ Partial Public Class ReoGridForm
                         ' DetailTable row. The Exit For ignores later entries. An entry whose
                         ' inner split is shorter than expected throws, and the catch then
                         ' reports it and abandons the save.
-                        For partIndex As Integer = ManifestKeyHolder.GetInt(411604) To ListCounter.vxz(
-                            CellDataAccessor.ujj(sourceCell)) - ManifestKeyHolder.GetInt(411600)
-                            If Not StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(sourceCell), New Object() {partIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
+                        For partIndex As Integer = ManifestKeyHolder.GetInt(411604) To ListCounter.GetCount(
+                            CellDataAccessor.GetTag(sourceCell)) - ManifestKeyHolder.GetInt(411600)
+                            If Not StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
                                 Dim parts() As String = MemberInvoker2.InvokeSheetMember(
-                                                            App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(sourceCell), New Object() {partIndex}, Nothing), Nothing,
+                                                            App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing), Nothing,
                                                             ManifestDataHolder.GetString2(59201), New Object() {
                                                                            New String() {
                                                                                ManifestDataHolder.GetString2(495188)},
@@ -399,14 +399,14 @@ Partial Public Class ReoGridForm
                                     Nothing)
 
                                 If parts.Count() > ManifestKeyHolder.GetInt(411648) Then
-                                    Dim keyIndex As Integer = ListIndexer.zrl(SelectedKeys, parts(ManifestKeyHolder.GetInt(411652)))
-                                    Dim detailRow As DataRow = SingletonHolder4402.abpb(DetailTable)
+                                    Dim keyIndex As Integer = ListIndexer.Add(SelectedKeys, parts(ManifestKeyHolder.GetInt(411652)))
+                                    Dim detailRow As DataRow = DataRowFactory.NewRow(DetailTable)
                                     RowValueWriter.SetRowValue(detailRow,
-                                    ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.aaez(RowIndexer2.vkz(sourceCell)), ManifestDataHolder.GetString2(126228), StringSplitter.Split(parts(ManifestKeyHolder.GetInt(411656)), New String() {ManifestDataHolder.GetString2(12799)}, CType(ManifestKeyHolder.GetInt(411668), StringSplitOptions))(ManifestKeyHolder.GetInt(411672))))
+                                    ManifestDataHolder.GetString2(135666), FilterBuilder3.BuildFilter(IndexBoxer.ToText(RowIndexer2.GetRow(sourceCell)), ManifestDataHolder.GetString2(126228), StringSplitter.Split(parts(ManifestKeyHolder.GetInt(411656)), New String() {ManifestDataHolder.GetString2(12799)}, CType(ManifestKeyHolder.GetInt(411668), StringSplitOptions))(ManifestKeyHolder.GetInt(411672))))
                                     RowValueWriter.SetRowValue(detailRow,
                                     ManifestDataHolder.GetString2(42269), TextConverter.Normalize(parts(ManifestKeyHolder.GetInt(411676))))
                                     RowValueWriter.SetRowValue(detailRow,
-                                    ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
+                                    ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
                                     ' Date and number formats are taken from AppSettings at
                                     ' save time, not from the cell.
                                     RowValueWriter.SetRowValue(detailRow,
@@ -417,7 +417,7 @@ Partial Public Class ReoGridForm
                                     ManifestDataHolder.GetString2(140650), AppSettings.DefaultNumberFormat)
                                     RowValueWriter.SetRowValue(detailRow,
                                     ManifestDataHolder.GetString2(42294), TextConverter.Normalize(parts(ManifestKeyHolder.GetInt(411684))))
-                                    SingletonHolder4362.abop(RowCollectionProvider.GetRows(DetailTable), detailRow)
+                                    DataRowAdder.AddRow(RowCollectionProvider.GetRows(DetailTable), detailRow)
                                     Exit For
                                 End If
                             End If
@@ -432,15 +432,15 @@ Partial Public Class ReoGridForm
             Else
 
                 If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411692) <> 0) = 0 Then
-                    If SharedInstanceType180.aciw(GroupBox1) Then
+                    If ControlStateChecker.IsVisible(GroupBox1) Then
                         ' With GroupBox1 in the tested state and ComboBox2 below the
                         ' threshold, the user is told and the save is skipped through
                         ' EnableSave. Nothing is written.
-                        If SingletonHolder1412.aahv(ComboBox2) < ManifestKeyHolder.GetInt(411696) Then
-                            Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(499012),
+                        If ComboSelectedIndexReader.GetSelectedIndex(ComboBox2) < ManifestKeyHolder.GetInt(411696) Then
+                            Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(499012),
                                                                            ManifestDataHolder.GetString2(99458))
 
-                            Dim comboFocused As Boolean = ComboValueReader2.vks(ComboBox2)
+                            Dim comboFocused As Boolean = ComboValueReader2.Focus(ComboBox2)
                             GoTo EnableSave
                         End If
                     End If
@@ -450,7 +450,7 @@ Partial Public Class ReoGridForm
                 FillGridCells()
                 If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411700) <> 0) = 0 Then
                     If Not ValidateRangeRows() Then
-                        If MessageBoxPresenter.aamn(ManifestDataHolder.GetString2(498528),
+                        If MessageBoxPresenter.ShowMessage(ManifestDataHolder.GetString2(498528),
                                                     ManifestDataHolder.GetString2(499049), CType(ManifestKeyHolder.GetInt(411704), MessageBoxButtons),
                                                     CType(ManifestKeyHolder.GetInt(411708), MessageBoxIcon)) = ManifestKeyHolder.GetInt(411712) Then
 
@@ -473,18 +473,18 @@ Partial Public Class ReoGridForm
                         ' This selection uses a different SetMisc constant from the one used
                         ' for the result rows below.
                         Dim flaggedCells As List(Of Cell) = (From d As Cell
-                                                             In CellCollector.ylt(_selectedRange)
+                                                             In CellCollector.Collect(_selectedRange)
                                                              Where d.SetMisc = ManifestKeyHolder.GetInt(411736) <> 0
                                                              Select d
                                                              ).ToList()
                         For Each flaggedCell As Cell In flaggedCells
-                            If NullChecker.xib(SingletonHolder411.xuf(flaggedCell), ManifestDataHolder.GetString2(45514),
+                            If NullChecker.IsEqual(GridCellDataReader.GetData(flaggedCell), ManifestDataHolder.GetString2(45514),
                                                ManifestKeyHolder.GetInt(411728) <> 0) Then
-                                Dim answer As DialogResult = MessageService.yrz(ManifestDataHolder.GetString2(499070),
+                                Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(499070),
                                                                                ManifestDataHolder.GetString2(39993))
 
-                                GridRefresher.uva(ReoGridControl1)
-                                SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411732) <> 0)
+                                GridRefresher.Refresh(ReoGridControl1)
+                                EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411732) <> 0)
                                 Exit Sub
 
                             End If
@@ -492,7 +492,7 @@ Partial Public Class ReoGridForm
                     End If
                 End If
 
-                Dim resultCells As List(Of Cell) = (From d As Cell In CellCollector.ylt(_selectedRange)
+                Dim resultCells As List(Of Cell) = (From d As Cell In CellCollector.Collect(_selectedRange)
                                                     Where d.SetMisc = ManifestKeyHolder.GetInt(411740) <> 0
                                                     Select d
                                                     ).ToList()
@@ -500,68 +500,68 @@ Partial Public Class ReoGridForm
                 ' per detail entry, with no marker filter, unlike the source branch above.
                 For Each resultCell As Cell In resultCells
                     If Not IsDuplicateCell(resultCell, ManifestKeyHolder.GetInt(411736)) Then
-                        Dim resultRow As DataRow = SingletonHolder4402.abpb(ResultTable)
-                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(362122), SharedInstanceType111.acbh(
+                        Dim resultRow As DataRow = DataRowFactory.NewRow(ResultTable)
+                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(362122), NodeItemReader.GetItem(
                             DirectCast(
-                                  SingletonHolder319.xkv(CellDataAccessor.ujj(resultCell), ManifestKeyHolder.GetInt(411740)),
+                                  IndexedItemReader.GetItem(CellDataAccessor.GetTag(resultCell), ManifestKeyHolder.GetInt(411740)),
                                       List(Of ElementNode)), ManifestKeyHolder.GetInt(411744)).ElementName)
                         RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(135666), ValueUnwrapper.GetObject(
-                            SingletonHolder319.xkv(CellDataAccessor.ujj(resultCell), ManifestKeyHolder.GetInt(411748))))
+                            IndexedItemReader.GetItem(CellDataAccessor.GetTag(resultCell), ManifestKeyHolder.GetInt(411748))))
                         RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(351251), _reportCode)
-                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
-                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(21383), SessionState.Clean(SharedInstanceType041.ReadContent(resultCell)))
+                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
+                        RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(21383), SessionState.Clean(CellDataReader.ReadContent(resultCell)))
                         ' The flag field records whether the element node taken from the
                         ' cell's data has no parent node. One constant is stored for a missing
                         ' parent, another otherwise.
-                        If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(resultCell), New Object() {ManifestKeyHolder.GetInt(411760)}, Nothing),
+                        If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411760)}, Nothing),
                                                                   New Object() {ManifestKeyHolder.GetInt(411772)}, Nothing), ElementNode).ParentNode Is Nothing Then
                             RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411776))
                         Else
                             RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411780))
                         End If
 
-                        SingletonHolder4362.abop(RowCollectionProvider.GetRows(ResultTable), resultRow)
+                        DataRowAdder.AddRow(RowCollectionProvider.GetRows(ResultTable), resultRow)
                     Else
                         ' Element name, key and the parent flag come from fixed list
                         ' positions, so they are the same on every row for this cell. Only
                         ' CellData, AccountName and CellRef vary with detailIndex.
-                        For detailIndex As Integer = ManifestKeyHolder.GetInt(411788) To ListCounter.vxz(CellDataAccessor.ujj(resultCell)) - ManifestKeyHolder.GetInt(411784)
-                            Dim resultRow2 As DataRow = SingletonHolder4402.abpb(ResultTable)
+                        For detailIndex As Integer = ManifestKeyHolder.GetInt(411788) To ListCounter.GetCount(CellDataAccessor.GetTag(resultCell)) - ManifestKeyHolder.GetInt(411784)
+                            Dim resultRow2 As DataRow = DataRowFactory.NewRow(ResultTable)
 
                             RowValueWriter.SetRowValue(resultRow2, ManifestDataHolder.GetString2(362122),
-                                SharedInstanceType111.acbh(
+                                NodeItemReader.GetItem(
                                     DirectCast(
-                                      SingletonHolder319.xkv(
-                                        CellDataAccessor.ujj(resultCell), ManifestKeyHolder.GetInt(411792)),
+                                      IndexedItemReader.GetItem(
+                                        CellDataAccessor.GetTag(resultCell), ManifestKeyHolder.GetInt(411792)),
                                       List(Of ElementNode)), ManifestKeyHolder.GetInt(411796)).ElementName)
                             RowValueWriter.SetRowValue(resultRow2, ManifestDataHolder.GetString2(135666),
                                 ValueUnwrapper.GetObject(
-                                    SingletonHolder319.xkv(
-                                        CellDataAccessor.ujj(resultCell), ManifestKeyHolder.GetInt(411800))))
+                                    IndexedItemReader.GetItem(
+                                        CellDataAccessor.GetTag(resultCell), ManifestKeyHolder.GetInt(411800))))
                             RowValueWriter.SetRowValue(resultRow2,
                             ManifestDataHolder.GetString2(351251), _reportCode)
                             RowValueWriter.SetRowValue(resultRow2,
-                            ManifestDataHolder.GetString2(45848), IndexBoxer.aaez(CurrentRound))
+                            ManifestDataHolder.GetString2(45848), IndexBoxer.ToText(CurrentRound))
                             RowValueWriter.SetRowValue(resultRow2,
                             ManifestDataHolder.GetString2(21383), SessionState.Clean(DirectCast(
-                                  SingletonHolder319.xkv(
-                                    CellDataAccessor.ujj(resultCell), detailIndex), CellDetails).CellData))
+                                  IndexedItemReader.GetItem(
+                                    CellDataAccessor.GetTag(resultCell), detailIndex), CellDetails).CellData))
                             RowValueWriter.SetRowValue(resultRow2,
                             ManifestDataHolder.GetString2(218258), SessionState.Clean(DirectCast(
-                                  SingletonHolder319.xkv(
-                                    CellDataAccessor.ujj(resultCell), detailIndex), CellDetails).AccountName))
+                                  IndexedItemReader.GetItem(
+                                    CellDataAccessor.GetTag(resultCell), detailIndex), CellDetails).AccountName))
                             RowValueWriter.SetRowValue(resultRow2,
                             ManifestDataHolder.GetString2(219197), SessionState.Clean(DirectCast(
-                                  SingletonHolder319.xkv(
-                                    CellDataAccessor.ujj(resultCell), detailIndex), CellDetails).CellRef))
-                            If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.ujj(resultCell), New Object() {ManifestKeyHolder.GetInt(411812)}, Nothing),
+                                  IndexedItemReader.GetItem(
+                                    CellDataAccessor.GetTag(resultCell), detailIndex), CellDetails).CellRef))
+                            If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411812)}, Nothing),
                                                                       New Object() {ManifestKeyHolder.GetInt(411824)}, Nothing), ElementNode).ParentNode Is Nothing Then
                                 RowValueWriter.SetRowValue(resultRow2, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411828))
                             Else
                                 RowValueWriter.SetRowValue(resultRow2, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411832))
                             End If
 
-                            SingletonHolder4362.abop(RowCollectionProvider.GetRows(ResultTable), resultRow2)
+                            DataRowAdder.AddRow(RowCollectionProvider.GetRows(ResultTable), resultRow2)
                         Next
                     End If
                 Next
@@ -578,9 +578,9 @@ Partial Public Class ReoGridForm
             LoadReferenceData()
             RefreshView()
             CollectMismatchedCells()
-            If ListCounter.vxz(_collectedItems) > ManifestKeyHolder.GetInt(411840) Then
+            If ListCounter.GetCount(_collectedItems) > ManifestKeyHolder.GetInt(411840) Then
                 Dim firstPending As Integer = ManifestKeyHolder.GetInt(411844)
-                For itemIndex As Integer = ManifestKeyHolder.GetInt(411852) To ListCounter.vxz(_collectedItems) - ManifestKeyHolder.GetInt(411848)
+                For itemIndex As Integer = ManifestKeyHolder.GetInt(411852) To ListCounter.GetCount(_collectedItems) - ManifestKeyHolder.GetInt(411848)
                     ' The select-and-style block runs only while firstPending equals zero. The
                     ' assignment below changes it, so only the first item is selected,
                     ' provided that value is not zero. Every item, the first included, still
@@ -590,33 +590,33 @@ Partial Public Class ReoGridForm
                         firstPending = ManifestKeyHolder.GetInt(411856)
                         Dim address As String = StringConverter.ToText(StringJoiner2.Join(
                                                 StringJoiner2.Join(
-                                              SingletonHolder319.xkv(_collectedItems, itemIndex), ManifestDataHolder.GetString2(80676)), SingletonHolder319.xkv(_collectedItems, itemIndex)))
-                        SingletonHolder3672.abgp(GridAccessor.ywv(ReoGridControl1))
+                                              IndexedItemReader.GetItem(_collectedItems, itemIndex), ManifestDataHolder.GetString2(80676)), IndexedItemReader.GetItem(_collectedItems, itemIndex)))
+                        SheetSelectionRangeReader.GetSelection(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
 
-                        RangeSelector.ujd(GridAccessor.ywv(ReoGridControl1), New RangePosition(address))
-                        SelectionStyler.uzs(GridAccessor.ywv(ReoGridControl1), CType(ManifestKeyHolder.GetInt(411860), WorksheetSelectionStyle))
+                        RangeSelector.SelectRange(GridAccessor.GetCurrentWorksheet(ReoGridControl1), New RangePosition(address))
+                        SelectionStyler.SetSelectionStyle(GridAccessor.GetCurrentWorksheet(ReoGridControl1), CType(ManifestKeyHolder.GetInt(411860), WorksheetSelectionStyle))
                     End If
 
                     ' rangeArgs is passed by reference through the late-bound call. When
                     ' copyBack comes back marked, the value the callee left in rangeArgs is
                     ' written back into _collectedItems at the same index.
-                    Dim rangeArgs As Object() = New Object() {SingletonHolder319.xkv(_collectedItems, itemIndex)}
+                    Dim rangeArgs As Object() = New Object() {IndexedItemReader.GetItem(_collectedItems, itemIndex)}
                     Dim copyBack As Boolean() = New Boolean() {ManifestKeyHolder.GetInt(411880) <> 0}
-                    Dim rangeObject As Object = MemberInvoker2.InvokeSheetMember(SheetAccessor2.vlj(GridAccessor.ywv(ReoGridControl1)), Nothing,
+                    Dim rangeObject As Object = MemberInvoker2.InvokeSheetMember(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), Nothing,
                                                                                  ManifestDataHolder.GetString2(334167),
                                                                                  rangeArgs, Nothing, Nothing, copyBack)
                     If copyBack(ManifestKeyHolder.GetInt(411884)) Then
-                        SingletonHolder171.wvk(_collectedItems, itemIndex, ValueUnwrapper.GetObject(ValueUnwrapper.GetObject(rangeArgs(ManifestKeyHolder.GetInt(411888)))))
+                        IndexedItemWriter.SetItem(_collectedItems, itemIndex, ValueUnwrapper.GetObject(ValueUnwrapper.GetObject(rangeArgs(ManifestKeyHolder.GetInt(411888)))))
                     End If
 
                     Dim styleTarget As Object = MemberInvoker2.InvokeSheetMember(rangeObject, Nothing,
                                                                                  ManifestDataHolder.GetString2(377285),
                                                                                  New Object() {}, Nothing, Nothing,
                                                                                  Nothing)
-                    ComMethodInvoker.zrx(styleTarget, Nothing,
+                    ComMethodInvoker.InvokeSet(styleTarget, Nothing,
                                          ManifestDataHolder.GetString2(497473),
                                          New Object() {
-                                             AlertStyle.vbn()
+                                             AlertStyle.GetColor()
                                          }, Nothing, Nothing, ManifestKeyHolder.GetInt(411904) <> 0,
                                          ManifestKeyHolder.GetInt(411908) <> 0)
                 Next
@@ -625,7 +625,7 @@ Partial Public Class ReoGridForm
 
             ' Redraw after styling so the highlighted ranges show. The summary refresh follows
             ' the same HelpText gate as the checks.
-            GridRefresher.uva(ReoGridControl1)
+            GridRefresher.Refresh(ReoGridControl1)
             If App.StringComparer.CompareString(AppSettings.HelpText, "", ManifestKeyHolder.GetInt(411916) <> 0) = 0 Then
                 RefreshSummary()
             End If
@@ -645,7 +645,7 @@ Partial Public Class ReoGridForm
 ' the btn_Save call made here first, so no return path leaves the button in the state set on
 ' entry.
 EnableSave:
-        SingletonHolder0912.aacn(btn_Save, ManifestKeyHolder.GetInt(411924) <> 0)
+        EnabledStateSetter.SetEnabled(btn_Save, ManifestKeyHolder.GetInt(411924) <> 0)
     End Sub
 
 End Class

@@ -25,27 +25,27 @@ Partial Public Class ReoGridForm
                     ' In this view mode the start and end rows are shifted by configured
                     ' constants. In the other mode the selection rows are used as they are.
                     Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeStartReader.GetStartRow(_selectedRange))) - App.ManifestKeyHolder.GetConstant(411940))))
-                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.SingletonHolder0102.GetEndRow(_selectedRange))) + App.ManifestKeyHolder.GetConstant(411948))))
+                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeRowReader.GetEndRow(_selectedRange))) + App.ManifestKeyHolder.GetConstant(411948))))
 
                     ' The end column letter is a character code plus startRow, so a later start
                     ' row gives a later letter.
                     letterChar = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(411956) + startRow)
                     endLetter = App.CharToString.Convert(letterChar)
-                    headerText = App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(endRow)))))
-                    firstCell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(startLetter, App.IndexFormatter.ToText(endRow)))
-                    lastCell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
+                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(endRow)))))
+                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(startLetter, App.IndexFormatter.ToText(endRow)))
+                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
                 Else
                     Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeStartReader.GetStartRow(_selectedRange))))))
-                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.SingletonHolder0102.GetEndRow(_selectedRange))))))
+                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeRowReader.GetEndRow(_selectedRange))))))
 
                     letterChar = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(411960) + startRow)
                     endLetter = App.CharToString.Convert(letterChar)
-                    headerText = App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(12221)))))
-                    firstCell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(77933)))
-                    lastCell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
+                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(12221)))))
+                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(77933)))
+                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
                 End If
 
-                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SingletonHolder2502.GetRange(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
+                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
 
                 ' Only header cells whose display text is not blank after trimming are counted.
                 ' This count is the divisor for the average below.
@@ -58,7 +58,7 @@ Partial Public Class ReoGridForm
                 ' minimum.
                 If (App.ListCounter3.Count(valueCells) > App.ManifestKeyHolder.GetInt(411964)) Then
 
-                    Dim lastValue As Double = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0062.GetItem(valueCells, App.ListCounter3.Count(valueCells) - App.ManifestKeyHolder.GetInt(411968)))))
+                    Dim lastValue As Double = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.CellListReader.GetItem(valueCells, App.ListCounter3.Count(valueCells) - App.ManifestKeyHolder.GetInt(411968)))))
                     If (App.StringComparer.CompareString(App.TextNormalizer.Normalize(headerText), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(499194)), App.ManifestKeyHolder.GetInt(411972) <> 0) = 0) Then
 
                         ' For example, a lastValue of 1200 with 4 filled header cells gives 300
@@ -78,7 +78,7 @@ Partial Public Class ReoGridForm
 
                         ' This first row carries the average. Both rows share CurrentRound and an
                         ' empty value in the same column, and they are added in this order.
-                        Dim insRow As DataRow = App.SingletonHolder4402.NewRow(ResultTable)
+                        Dim insRow As DataRow = App.DataRowFactory.NewRow(ResultTable)
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(362122), App.ManifestDataHolder.GetString2(499392))
                         ' The Encoding setting picks the row label. The log below uses the same
                         ' test and the same label strings, so a label changed here must also
@@ -92,10 +92,10 @@ Partial Public Class ReoGridForm
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(45848), App.IndexBoxer.Box(CurrentRound))
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(21383), average)
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(362086), App.ManifestKeyHolder.GetInt(412012))
-                        App.SingletonHolder4362.Add(App.RowCollectionProvider.GetRows(ResultTable), insRow)
+                        App.DataRowAdder.Add(App.RowCollectionProvider.GetRows(ResultTable), insRow)
 
                         ' This second row carries the threshold.
-                        insRow = App.SingletonHolder4402.NewRow(ResultTable)
+                        insRow = App.DataRowFactory.NewRow(ResultTable)
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(362122), App.ManifestDataHolder.GetString2(500349))
                         If (App.StringComparer.CompareString(App.AppSettings.Encoding, App.ManifestDataHolder.GetString2(21567), App.ManifestKeyHolder.GetInt(412016) <> 0) = 0) Then
                             App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(135666), App.ManifestDataHolder.GetString2(500402))
@@ -106,7 +106,7 @@ Partial Public Class ReoGridForm
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(45848), App.IndexBoxer.Box(CurrentRound))
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(21383), threshold)
                         App.RowValueWriter.SetRowValue(insRow, App.ManifestDataHolder.GetString2(362086), App.ManifestKeyHolder.GetInt(412020))
-                        App.SingletonHolder4362.Add(App.RowCollectionProvider.GetRows(ResultTable), insRow)
+                        App.DataRowAdder.Add(App.RowCollectionProvider.GetRows(ResultTable), insRow)
 
                     End If
                 End If

@@ -11,21 +11,21 @@ Partial Public Class ReoGridForm
         Dim text As String = String.Empty
         ' Every match is joined in order before conversion. For example, matches "12" and "3" give
         ' 123.
-        Dim matches As MatchCollection = SingletonHolder2774.Matches(value, ManifestDataHolder.GetString2(329481))
+        Dim matches As MatchCollection = RegexMatchFinder.Matches(value, ManifestDataHolder.GetString2(329481))
         For Each item As Match In matches
-            text = FilterBuilder.BuildFilter(text, InstanceHolder147.GetValue(item))
+            text = FilterBuilder.BuildFilter(text, MatchValueReader.GetValue(item))
         Next
         Return App.Converter.ToInteger(text)
     End Function
 
     Private Shared Function ExtractFirstGroup(value As String) As String
         Dim text As String = String.Empty
-        Dim found As Match = SingletonHolder415.Match(value, ManifestDataHolder.GetString2(501530))
+        Dim found As Match = PatternMatchFinder.Match(value, ManifestDataHolder.GetString2(501530))
         ' Only the first match is read, and its group is taken only when the match succeeded.
         If BoolParser.IsSuccess(found) Then
-            text = SingletonHolder307.GetValue(SingletonHolder2393.GetItem(GroupAccessor.GetGroups(found), ManifestKeyHolder.GetInt(413072)))
+            text = GroupValueReader.GetValue(MatchGroupReader.GetItem(GroupAccessor.GetGroups(found), ManifestKeyHolder.GetInt(413072)))
         End If
-        Return SharedInstanceType045.ToText(text)
+        Return MatchTextConverter.ToText(text)
     End Function
 
     Private Function ValidateColumns() As Boolean
@@ -53,14 +53,14 @@ Partial Public Class ReoGridForm
             formulaTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540))
             If _viewMode = ManifestKeyHolder.GetInt(413084) Or _viewMode = ManifestKeyHolder.GetInt(413088) Then
                 position = CellPositionFactory.GetStartPosition(_selectedRange)
-                Dim startColumn As Integer = SingletonHolder087.GetColumn(position) + ManifestKeyHolder.GetInt(413092)
-                position = SharedInstanceType159.GetEndPosition(_selectedRange)
+                Dim startColumn As Integer = GridPositionReader.GetColumn(position) + ManifestKeyHolder.GetInt(413092)
+                position = RangeCornerReader.GetEndPosition(_selectedRange)
                 ' Columns are scanned from just after the selection start to the end column of the
                 ' selection.
-                For col As Integer = startColumn To SingletonHolder087.GetColumn(position) Step ManifestKeyHolder.GetInt(413172)
+                For col As Integer = startColumn To GridPositionReader.GetColumn(position) Step ManifestKeyHolder.GetInt(413172)
                     ' The element node comes from the tag of a fixed header row. A column with no
                     ' tagged header cell gets no check.
-                    node = CType(CellDataAccessor.GetTag(SingletonHolder303.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), ManifestKeyHolder.GetInt(413096), col)), ElementNode)
+                    node = CType(CellDataAccessor.GetTag(IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), ManifestKeyHolder.GetInt(413096), col)), ElementNode)
                     ' The column label is found by adding col to a fixed character code, and
                     ' continues past the last letter as two or more letters.
                     letter = CharConverter.ToChar(ManifestKeyHolder.GetInt(413100) + col)
@@ -76,20 +76,20 @@ Partial Public Class ReoGridForm
                             ' from the selected range.
                             lastRow = ManifestKeyHolder.GetInt(413104)
                             position = CellPositionFactory.GetStartPosition(_selectedRange)
-                            Dim startRow As Integer = SharedInstanceType115.GetRow(position) + ManifestKeyHolder.GetInt(413108)
+                            Dim startRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413108)
                             For rowIndex As Integer = startRow To lastRow Step ManifestKeyHolder.GetInt(413140)
                                 ' Cells already painted in _autoColour are skipped entirely, so
                                 ' they are never compared, recoloured or collected.
-                                If Not SingletonHolder253.AreEqual(SingletonHolder249.GetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex))))), SingletonHolder039.ToStyleColor(SingletonHolder1953.GetColor(_autoColour))) Then
+                                If Not BackColorMatcher.AreEqual(CellStyleColorReader.GetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex))))), SolidColorConverter.ToStyleColor(ArgbColorFactory.GetColor(_autoColour))) Then
                                     ' Only cells whose cleaned content is non-blank are compared.
                                     ' Blank cells are neither checked nor collected.
-                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), "", ManifestKeyHolder.GetInt(413112) <> 0) <> 0 Then
+                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), "", ManifestKeyHolder.GetInt(413112) <> 0) <> 0 Then
                                         ' When the allowed list is empty this loop does not run,
                                         ' and result keeps the value left by the previous cell, or
                                         ' its starting value on the first cell.
-                                        For itemIndex As Integer = ManifestKeyHolder.GetInt(413120) To SingletonHolder412.Count(allowedValues) - ManifestKeyHolder.GetInt(413116) Step ManifestKeyHolder.GetInt(413136)
-                                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), StringConverter2.AsString(ListAccess.GetItem(allowedValues, itemIndex)), ManifestKeyHolder.GetInt(413124) <> 0) = 0 Then
-                                                SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))), SingletonHolder037.FromColor(ColorFactory3.GetColor()))
+                                        For itemIndex As Integer = ManifestKeyHolder.GetInt(413120) To KeyListCounter.Count(allowedValues) - ManifestKeyHolder.GetInt(413116) Step ManifestKeyHolder.GetInt(413136)
+                                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), StringConverter2.AsString(ListAccess.GetItem(allowedValues, itemIndex)), ManifestKeyHolder.GetInt(413124) <> 0) = 0 Then
+                                                StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))), GridSolidColorMaker.FromColor(ColorFactory3.GetColor()))
                                                 result = ManifestKeyHolder.GetInt(413128) <> 0
                                                 Exit For
                                             End If
@@ -111,21 +111,21 @@ Partial Public Class ReoGridForm
                             ' In view mode 0 the scan ends at the last row of the selection. In
                             ' other modes it ends at a fixed row.
                             If _viewMode = 0 Then
-                                position = SharedInstanceType159.GetEndPosition(_selectedRange)
-                                lastRow = SharedInstanceType115.GetRow(position)
+                                position = RangeCornerReader.GetEndPosition(_selectedRange)
+                                lastRow = PositionRowReader.GetRow(position)
                             Else
                                 lastRow = ManifestKeyHolder.GetInt(413144)
                             End If
                             position = CellPositionFactory.GetStartPosition(_selectedRange)
-                            Dim firstRow As Integer = SharedInstanceType115.GetRow(position) + ManifestKeyHolder.GetInt(413148)
+                            Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413148)
                             For rowIndex As Integer = firstRow To lastRow Step ManifestKeyHolder.GetInt(413168)
-                                If Not SingletonHolder253.AreEqual(SingletonHolder249.GetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex))))), SingletonHolder039.ToStyleColor(SingletonHolder1953.GetColor(_autoColour))) Then
-                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), "", ManifestKeyHolder.GetInt(413152) <> 0) <> 0 Then
+                                If Not BackColorMatcher.AreEqual(CellStyleColorReader.GetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex))))), SolidColorConverter.ToStyleColor(ArgbColorFactory.GetColor(_autoColour))) Then
+                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), "", ManifestKeyHolder.GetInt(413152) <> 0) <> 0 Then
                                         ' The cell passes as soon as it equals any formula row
                                         ' value, and that row's match recolours it.
                                         For Each row As DataRow In RowCollectionProvider.GetRows(formulaTable)
-                                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(102132)))), ManifestKeyHolder.GetInt(413156) <> 0) = 0 Then
-                                                SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))), SingletonHolder037.FromColor(ColorFactory3.GetColor()))
+                                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))))), StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(102132)))), ManifestKeyHolder.GetInt(413156) <> 0) = 0 Then
+                                                StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex)))), GridSolidColorMaker.FromColor(ColorFactory3.GetColor()))
                                                 result = ManifestKeyHolder.GetInt(413160) <> 0
                                                 Exit For
                                             End If
@@ -143,17 +143,17 @@ Partial Public Class ReoGridForm
                     End If
                 Next
             ElseIf _viewMode = ManifestKeyHolder.GetInt(413176) Then
-                position = SharedInstanceType159.GetEndPosition(_selectedRange)
-                lastColumn = SingletonHolder087.GetColumn(position) - ManifestKeyHolder.GetInt(413180)
-                lastColumnName = ToColumnName(SharedInstanceType103.GetColumns(_selectedRange) + ManifestKeyHolder.GetInt(413184))
+                position = RangeCornerReader.GetEndPosition(_selectedRange)
+                lastColumn = GridPositionReader.GetColumn(position) - ManifestKeyHolder.GetInt(413180)
+                lastColumnName = ToColumnName(RangeEndColumnReader.GetColumns(_selectedRange) + ManifestKeyHolder.GetInt(413184))
                 position = CellPositionFactory.GetStartPosition(_selectedRange)
-                Dim startRow As Integer = SharedInstanceType115.GetRow(position) + ManifestKeyHolder.GetInt(413188)
-                position = SharedInstanceType159.GetEndPosition(_selectedRange)
+                Dim startRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413188)
+                position = RangeCornerReader.GetEndPosition(_selectedRange)
                 ' Each row whose cell in the fixed column contains the marker overwrites
                 ' multiColumn, so the last such row wins. With no such row it stays at its Integer
                 ' default of 0.
-                For rowIndex As Integer = startRow To SharedInstanceType115.GetRow(position) + ManifestKeyHolder.GetInt(413192) Step ManifestKeyHolder.GetInt(413196)
-                    If StringMatcher.Contains(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)))), ManifestDataHolder.GetString2(501567)) Then
+                For rowIndex As Integer = startRow To PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413192) Step ManifestKeyHolder.GetInt(413196)
+                    If StringMatcher.Contains(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)))), ManifestDataHolder.GetString2(501567)) Then
                         multiColumn = rowIndex
                     End If
                 Next
@@ -161,11 +161,11 @@ Partial Public Class ReoGridForm
                 If multiColumn > ManifestKeyHolder.GetInt(413200) Then
                     For columnIndex = ManifestKeyHolder.GetInt(413204) To lastColumn Step ManifestKeyHolder.GetInt(413228)
                         columnName = ToColumnLabel(columnIndex)
-                        If Not SingletonHolder253.AreEqual(SingletonHolder249.GetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn))))), SingletonHolder039.ToStyleColor(SingletonHolder1953.GetColor(_autoColour))) Then
-                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))))), "", ManifestKeyHolder.GetInt(413208) <> 0) <> 0 Then
+                        If Not BackColorMatcher.AreEqual(CellStyleColorReader.GetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn))))), SolidColorConverter.ToStyleColor(ArgbColorFactory.GetColor(_autoColour))) Then
+                            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))))), "", ManifestKeyHolder.GetInt(413208) <> 0) <> 0 Then
                                 For Each row As DataRow In RowCollectionProvider.GetRows(formulaTable)
-                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))))), StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(102132)))), ManifestKeyHolder.GetInt(413212) <> 0) = 0 Then
-                                        SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))), SingletonHolder037.FromColor(ColorFactory3.GetColor()))
+                                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))))), StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(102132)))), ManifestKeyHolder.GetInt(413212) <> 0) = 0 Then
+                                        StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(multiColumn)))), GridSolidColorMaker.FromColor(ColorFactory3.GetColor()))
                                         result = ManifestKeyHolder.GetInt(413216) <> 0
                                         Exit For
                                     End If
@@ -192,7 +192,7 @@ Partial Public Class ReoGridForm
                     Dim arguments As Object() = New Object(ManifestKeyHolder.GetInt(413244) - 1) {}
                     Dim items As ArrayList = _collectedItems
                     Dim itemIndex As Integer = index
-                    arguments(ManifestKeyHolder.GetInt(413248)) = SingletonHolder319.GetItem(items, itemIndex)
+                    arguments(ManifestKeyHolder.GetInt(413248)) = IndexedItemReader.GetItem(items, itemIndex)
                     Dim copyBack As Boolean() = New Boolean(ManifestKeyHolder.GetInt(413252) - 1) {}
                     copyBack(ManifestKeyHolder.GetInt(413256)) = ManifestKeyHolder.GetInt(413260) <> 0
                     ' This call is late-bound on the cell collection, with the address as its
@@ -202,7 +202,7 @@ Partial Public Class ReoGridForm
                     If copyBack(ManifestKeyHolder.GetInt(413264)) Then
                         ' The list entry is replaced only when the late-bound call reports a
                         ' copy-back, so the list always matches what the call used.
-                        SingletonHolder171.SetItem(items, itemIndex, ValueUnwrapper.GetObject(ValueUnwrapper.GetObject(arguments(ManifestKeyHolder.GetInt(413268)))))
+                        IndexedItemWriter.SetItem(items, itemIndex, ValueUnwrapper.GetObject(ValueUnwrapper.GetObject(arguments(ManifestKeyHolder.GetInt(413268)))))
                     End If
                     Dim style As Object = MemberInvoker2.InvokeSheetMember(target, Nothing, ManifestDataHolder.GetString2(377285), New Object(ManifestKeyHolder.GetInt(413272) - 1) {}, Nothing, Nothing, Nothing)
                     Dim methodName As String = ManifestDataHolder.GetString2(497473)
@@ -264,12 +264,12 @@ Partial Public Class ReoGridForm
                             ' The running total is stored as text and converted again on each
                             ' step. For example, parts 100 and 50 leave total at 150, which must
                             ' equal the cell's cleaned value.
-                            Dim amount As Double = NumberConverter.Format(total) + NumberConverter.Format(SessionState.Clean(CType(SingletonHolder319.GetItem(CType(CellDataAccessor.GetTag(cell), ArrayList), index), CellDetails).CellData))
+                            Dim amount As Double = NumberConverter.Format(total) + NumberConverter.Format(SessionState.Clean(CType(IndexedItemReader.GetItem(CType(CellDataAccessor.GetTag(cell), ArrayList), index), CellDetails).CellData))
                             total = DoubleBoxer.ToText(amount)
                         End If
                     Next
                     ' The sum and the cell value are compared as Doubles with no tolerance.
-                    If NumberConverter.Format(total) = NumberConverter.Format(SessionState.Clean(SharedInstanceType041.ReadContent(cell))) Then
+                    If NumberConverter.Format(total) = NumberConverter.Format(SessionState.Clean(CellDataReader.ReadContent(cell))) Then
                         result = ManifestKeyHolder.GetInt(413404) <> 0
                     Else
                         result = ManifestKeyHolder.GetInt(413396) <> 0

@@ -83,9 +83,9 @@ Partial Public Class ReoGridForm
             End If
         Else
             If App.StringConverter2.AsString(AmountText) <> "" Then
-                ComboValue = CInt(App.DoubleConverter.ParseInt(App.SingletonHolder1412.GetComboText(ComboBox2)) + App.EnumLookup.GetConstant(413652))
+                ComboValue = CInt(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetComboText(ComboBox2)) + App.EnumLookup.GetConstant(413652))
             Else
-                ComboValue = CInt(App.DoubleConverter.ParseInt(App.SharedInstanceType095.GetSelectedValue(ComboBox2)))
+                ComboValue = CInt(App.DoubleConverter.ParseInt(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))
             End If
             If CInt(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.ManifestDataHolder.GetString2(505443) & App.SessionState.ToStr(App.SessionState.Clean(ReferenceCode)) & App.ManifestDataHolder.GetString2(505498) & App.SessionState.ToStr(OperatorId) & App.ManifestDataHolder.GetString2(505535) & CurrentRound & App.ManifestDataHolder.GetString2(505606) & ComboValue & App.ManifestDataHolder.GetString2(505635) & App.SessionState.ToStr(App.SessionState.Clean(ReferenceCode)) & App.ManifestDataHolder.GetString2(505712) & App.SessionState.ToStr(OperatorId) & App.ManifestDataHolder.GetString2(322526), App.AppSettings.ConnectionStatus, Nothing)) > App.EnumLookup.GetInt(413716) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413720) <> 0) = App.EnumLookup.GetInt(413724) Then
                 If App.AppSettings.EmptyText = "" Then
@@ -169,7 +169,7 @@ Partial Public Class ReoGridForm
                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath, App.AppPaths2.DatabasePath(), App.EnumLookup.GetInt(413844))
                     Dim isUpdated As Boolean = CInt(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.ManifestDataHolder.GetString2(505816) & App.SessionState.ToStr(App.SessionState.Clean(CurrentRemark)) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(OperatorId) & App.ManifestDataHolder.GetString2(505885), App.AppSettings.ConnectionStatus, Nothing)) > App.EnumLookup.GetInt(413872) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413876) <> 0) = App.EnumLookup.GetInt(413880)
                     cmd = App.CommandFactory.CreateCommand()
-                    comboTable = CType(App.SingletonHolder2933.GetDataSource(ComboBox2), DataTable)
+                    comboTable = CType(App.DataSourceReader.GetDataSource(ComboBox2), DataTable)
                     For Each row As DataRow In comboTable.Rows
                         Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), App.ManifestDataHolder.GetString2(12799) & App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(96981))) & App.ManifestDataHolder.GetString2(126228) & CurrentRemark)
                         Dim element As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")

@@ -62,7 +62,7 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Public Sub btn_Close_Click(sender As Object, e As EventArgs) Handles btn_Close.Click
         If HasChanges Then
-            Dim d As DialogResult = App.SingletonHolder382.ShowMessage(App.ManifestDataHolder.GetString2(508578), App.ManifestDataHolder.GetString2(499049), CType(App.ManifestKeyHolder.GetInt(413936), System.Windows.Forms.MessageBoxButtons))
+            Dim d As DialogResult = App.ConfirmDialogShower.ShowMessage(App.ManifestDataHolder.GetString2(508578), App.ManifestDataHolder.GetString2(499049), CType(App.ManifestKeyHolder.GetInt(413936), System.Windows.Forms.MessageBoxButtons))
 
             ' There is no Case Else, so any other answer to the prompt leaves the form open and
             ' the changes unsaved.
@@ -96,7 +96,7 @@ Partial Public Class ReoGridForm
 
         ' Starts from the collapse count of e's direct children; each child's own subtree count is
         ' added by the loop below.
-        Dim iChild As Integer = App.SingletonHolder1002.GetCollapseCount(e.ChildNodes)
+        Dim iChild As Integer = App.NodeCollectionCounter.GetCollapseCount(e.ChildNodes)
 
         For Each c As ElementNode In e.ChildNodes
             iChild += CountDescendants(c)
@@ -137,22 +137,22 @@ Partial Public Class ReoGridForm
                 Dim sRowEnd As String = App.FilterBuilder.BuildFilter(App.CharToString.FromChar(aCcol), App.IndexFormatter.ToText(irow))
 
 
-                Dim cBegin As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sRowBegin)
-                Dim cEnd As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sRowEnd)
+                Dim cBegin As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sRowBegin)
+                Dim cEnd As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sRowEnd)
                 ' Only cells in the span that are currently selected are merged; unselected cells
                 ' in between are left alone.
-                Dim dvCell = App.CellCollector.ToCells(App.SingletonHolder2502.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd))).Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
+                Dim dvCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd))).Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
                 ' Merging runs only when the selected count is at most the width; with more
                 ' selected cells nothing is merged and div is not touched.
                 If App.ListCounter3.Count(dvCell) < intNumberColumn Then
                     For iChild As Integer = App.ManifestKeyHolder.GetInt(413976) To App.ListCounter3.Count(dvCell) - App.ManifestKeyHolder.GetInt(413972) Step App.ManifestKeyHolder.GetInt(413988)
-                        App.SharedInstanceType165.SetMerge(App.SingletonHolder141.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetAddress(App.SingletonHolder0062.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(413980) <> 0)
+                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(413980) <> 0)
                         div = App.ManifestKeyHolder.GetInt(413984) <> 0
                     Next
                 ElseIf App.ListCounter3.Count(dvCell) = intNumberColumn Then
                     For iChild As Integer = App.ManifestKeyHolder.GetInt(413996) To App.ListCounter3.Count(dvCell) - App.ManifestKeyHolder.GetInt(413992) Step App.ManifestKeyHolder.GetInt(414008)
-                        App.SharedInstanceType165.SetMerge(App.SingletonHolder141.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetAddress(App.SingletonHolder0062.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(414000) <> 0)
+                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(414000) <> 0)
                         div = App.ManifestKeyHolder.GetInt(414004) <> 0
                     Next
                 End If
@@ -160,7 +160,7 @@ Partial Public Class ReoGridForm
                 ' nothing.
                 If div Then
 
-                    Dim rgeRow = App.CellCollector.ToCells(App.SingletonHolder2502.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd)))
+                    Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd)))
 
                     Dim spCellRow = rgeRow.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
@@ -170,7 +170,7 @@ Partial Public Class ReoGridForm
                         ' The element name comes from the cell's data through two late-bound
                         ' indexed gets. The result must cast to ElementNode, or the Catch below
                         ' reports the failure.
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder0062.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414016)))
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.CellListReader.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414016)))
                         Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(414020) - 1) {}
                         args1(App.ManifestKeyHolder.GetInt(414024)) = App.ManifestKeyHolder.GetInt(414028)
                         Dim nodeData As Object = App.MethodInvoker.InvokeGet(cellData, args1, Nothing)
@@ -195,19 +195,19 @@ Partial Public Class ReoGridForm
 
             ' The span starts at the selection's start row plus a fixed offset, not at irow, which
             ' this path ignores.
-            Dim sBegin As String = App.FilterBuilder.BuildFilter(sRowText, App.IndexFormatter.ToText(App.SharedInstanceType115.GetRow(startPos) + App.ManifestKeyHolder.GetInt(414056)))
+            Dim sBegin As String = App.FilterBuilder.BuildFilter(sRowText, App.IndexFormatter.ToText(App.PositionRowReader.GetRow(startPos) + App.ManifestKeyHolder.GetInt(414056)))
 
             sRow = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(414060) + intNumberColumn)
 
             ' The span ends on the selection's last row, so it covers every selected row in the
             ' end column.
-            Dim sEnd As String = App.FilterBuilder.BuildFilter(App.CharToString.FromChar(sRow), App.IndexFormatter.ToText(App.SharedInstanceType087.GetEndRow(_selectedRange)))
+            Dim sEnd As String = App.FilterBuilder.BuildFilter(App.CharToString.FromChar(sRow), App.IndexFormatter.ToText(App.EndRowReader.GetEndRow(_selectedRange)))
 
 
-            Dim _begin As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sBegin)
-            Dim _end As Cell = App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sEnd)
+            Dim _begin As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sBegin)
+            Dim _end As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sEnd)
 
-            Dim listCell = App.CellCollector.ToCells(App.SingletonHolder2502.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
+            Dim listCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
 
             Dim rngRow = listCell.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
@@ -215,24 +215,24 @@ Partial Public Class ReoGridForm
             ' width.
             If App.ListCounter3.Count(rngRow) < intNumberColumn Then
                 For iChild As Integer = App.ManifestKeyHolder.GetInt(414068) To App.ListCounter3.Count(rngRow) - App.ManifestKeyHolder.GetInt(414064) Step App.ManifestKeyHolder.GetInt(414080)
-                    App.SharedInstanceType165.SetMerge(App.SingletonHolder141.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetAddress(App.SingletonHolder0062.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414072) <> 0)
+                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414072) <> 0)
                     div = App.ManifestKeyHolder.GetInt(414076) <> 0
                 Next
             ElseIf App.ListCounter3.Count(rngRow) = intNumberColumn Then
                 For iChild As Integer = App.ManifestKeyHolder.GetInt(414088) To App.ListCounter3.Count(rngRow) - App.ManifestKeyHolder.GetInt(414084) Step App.ManifestKeyHolder.GetInt(414100)
-                    App.SharedInstanceType165.SetMerge(App.SingletonHolder141.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetAddress(App.SingletonHolder0062.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414092) <> 0)
+                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414092) <> 0)
                     div = App.ManifestKeyHolder.GetInt(414096) <> 0
                 Next
             End If
             If div Then
 
-                Dim rgeRow = App.CellCollector.ToCells(App.SingletonHolder2502.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
+                Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
                 Dim spCellRow = rgeRow.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
                 ' As above, only an empty strscope produces the message.
                 If App.StringComparer.CompareString(strscope, "", App.ManifestKeyHolder.GetInt(414104) <> 0) = 0 Then
                     Dim s As String = App.ManifestDataHolder.GetString2(386817)
-                    Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder0062.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414108)))
+                    Dim cellData As Object = App.CellDataAccessor.GetData(App.CellListReader.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414108)))
                     Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(414112) - 1) {}
                     args1(App.ManifestKeyHolder.GetInt(414116)) = App.ManifestKeyHolder.GetInt(414120)
                     Dim nodeData As Object = App.MethodInvoker.InvokeGet(cellData, args1, Nothing)

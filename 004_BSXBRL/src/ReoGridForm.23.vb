@@ -13,35 +13,35 @@ Partial Class ReoGridForm
             ' _anchorRow takes the X reading and _anchorColumn the Y reading of the cursor at
             ' the moment of the click. PopupBalloon adds its offsets to these, so every
             ' balloon raised during this click appears relative to that point.
-            Dim cursorPoint As Point = App.SingletonHolder4073.GetPosition()
+            Dim cursorPoint As Point = App.CursorPositionReader.GetPosition()
             Me._anchorRow = App.XCoordinateReader.GetX(cursorPoint)
-            cursorPoint = App.SingletonHolder4073.GetPosition()
+            cursorPoint = App.CursorPositionReader.GetPosition()
             Me._anchorColumn = App.YCoordinateReader.GetY(cursorPoint)
             Dim clicks As Integer = App.MouseArgsReader.GetValue(e)
             App.ManifestKeyHolder.GetInt(414204)
-            If App.SingletonHolder1404.GetButtons(e) = App.ManifestKeyHolder.GetInt(414208) Then
+            If App.PressedButtonReader.GetButtons(e) = App.ManifestKeyHolder.GetInt(414208) Then
                 ' Cells styled with _borderColour get only ContextMenuStrip1. The handler
                 ' returns before the selection check, so these cells never get
                 ' ContextMenuStrip3.
-                If App.ContainsChecker.AreEqual(App.SingletonHolder249.GetColor(App.SingletonHolder147.GetStyle(App.CellArgsReader.GetCell(e))), _borderColour) Then
+                If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _borderColour) Then
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508783))
-                    App.ContextMenuShower.ShowAt(ContextMenuStrip1, App.SingletonHolder4073.GetPosition())
+                    App.ContextMenuShower.ShowAt(ContextMenuStrip1, App.CursorPositionReader.GetPosition())
                     Return
                 End If
                 ' And does not short-circuit, so the cell tag is read even when the click
                 ' falls outside _selectedRange.
-                If App.InstanceHolder069.ContainsPosition(_selectedRange, App.InstanceHolder177.GetPosition(e)) And If(App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e)) Is Nothing, 1, 0) = App.ManifestKeyHolder.GetInt(414212) Then
+                If App.RangePositionChecker.ContainsPosition(_selectedRange, App.CellPositionReader.GetPosition(e)) And If(App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e)) Is Nothing, 1, 0) = App.ManifestKeyHolder.GetInt(414212) Then
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508814))
-                    App.ContextMenuShower.ShowAt(ContextMenuStrip3, App.SingletonHolder4073.GetPosition())
+                    App.ContextMenuShower.ShowAt(ContextMenuStrip3, App.CursorPositionReader.GetPosition())
                     Return
                 End If
-            ElseIf App.SingletonHolder1404.GetButtons(e) = App.ManifestKeyHolder.GetInt(414216) Then
+            ElseIf App.PressedButtonReader.GetButtons(e) = App.ManifestKeyHolder.GetInt(414216) Then
                 ' Clicks in this column return before any editor or balloon logic, whether or
                 ' not ProcessCellEdit ran. A non-null tag must be an ElementNode here, or the
                 ' DirectCast throws into the outer Catch.
-                If App.SingletonHolder1252.GetColumn(App.CellArgsReader.GetCell(e)) = App.ManifestKeyHolder.GetInt(414220) And If(_viewMode = App.ManifestKeyHolder.GetInt(414224), 1, 0) = App.ManifestKeyHolder.GetInt(414228) Then
+                If App.CellColumnIndexReader.GetColumn(App.CellArgsReader.GetCell(e)) = App.ManifestKeyHolder.GetInt(414220) And If(_viewMode = App.ManifestKeyHolder.GetInt(414224), 1, 0) = App.ManifestKeyHolder.GetInt(414228) Then
                     If App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e)) IsNot Nothing Then
-                        If App.SingletonHolder1002.GetCount(DirectCast(App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e)), ElementNode).ChildNodes) > App.ManifestKeyHolder.GetInt(414232) Then
+                        If App.NodeCollectionCounter.GetCount(DirectCast(App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e)), ElementNode).ChildNodes) > App.ManifestKeyHolder.GetInt(414232) Then
                             ProcessCellEdit(App.CellArgsReader.GetCell(e))
                         End If
                     End If
@@ -52,9 +52,9 @@ Partial Class ReoGridForm
                 ' be placed. _lastCellKey is reassigned only when a new editor is placed.
                 If App.StringComparer.CompareString(_lastCellKey, "", App.ManifestKeyHolder.GetInt(414236) <> 0) <> 0 Then
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508845))
-                    App.SingletonHolder2482.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), _lastCellKey, New WebControlCS.TextBoxCell())
+                    App.CellBodySetter.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), _lastCellKey, New WebControlCS.TextBoxCell())
                 End If
-                If If(App.RowIndexer2.GetRow(App.CellArgsReader.GetCell(e)) < App.RowIndexer2.GetRow(_anchorCell) + App.ManifestKeyHolder.GetInt(414240), 1, 0) = App.ManifestKeyHolder.GetInt(414244) And If(App.SingletonHolder1252.GetColumn(App.CellArgsReader.GetCell(e)) < App.ManifestKeyHolder.GetInt(414248), 1, 0) = App.ManifestKeyHolder.GetInt(414252) Then
+                If If(App.RowIndexer2.GetRow(App.CellArgsReader.GetCell(e)) < App.RowIndexer2.GetRow(_anchorCell) + App.ManifestKeyHolder.GetInt(414240), 1, 0) = App.ManifestKeyHolder.GetInt(414244) And If(App.CellColumnIndexReader.GetColumn(App.CellArgsReader.GetCell(e)) < App.ManifestKeyHolder.GetInt(414248), 1, 0) = App.ManifestKeyHolder.GetInt(414252) Then
                     Dim dataType As String
                     Dim elementName As String
                     Dim node As ElementNode
@@ -85,11 +85,11 @@ Partial Class ReoGridForm
                     ' Only cells styled with _highlightColor2 get the hint balloon. Failures
                     ' in this block are logged and recovered, so the editor setup below still
                     ' runs.
-                    If App.ContainsChecker.AreEqual(App.SingletonHolder249.GetColor(App.SingletonHolder147.GetStyle(App.CellArgsReader.GetCell(e))), _highlightColor2) Then
+                    If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _highlightColor2) Then
                         Try
                             App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508938))
                             Dim hint As String = ""
-                            Dim selectionText As String = BuildSelectionText(App.SingletonHolder309.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))))
+                            Dim selectionText As String = BuildSelectionText(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))))
                             If DisplayMode = App.ManifestKeyHolder.GetInt(414312) Then
                                 App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508969))
                                 hint = LookupFieldValue(selectionText, App.CodeConverter.ToInteger(App.AppSettings.DefaultNumberFormat))
@@ -146,7 +146,7 @@ Partial Class ReoGridForm
                                     ' If any part of this lookup throws, balloonText still
                                     ' holds the label text joined above. The Catch below then
                                     ' pops that text up, so the user still gets a balloon.
-                                    balloonText = App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(509659), App.ConditionalText.IfText(App.SingletonHolder1412.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(414412), App.ManifestDataHolder.GetString2(74323), App.ManifestDataHolder.GetString2(58431))), App.ManifestDataHolder.GetString2(509686)), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ImportData), App.ManifestDataHolder.GetString2(12130)), App.StringConverter.ToText(App.StringJoiner2.Join(App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), yearKind, App.ManifestDataHolder.GetString2(42244)), App.ConditionalText.IfText(App.SingletonHolder1412.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(414416), App.AppSettings.DefaultDateFormat, App.AppSettings.DefaultNumberFormat))))(App.ManifestKeyHolder.GetInt(414420)), App.ManifestDataHolder.GetString2(21383)))))))
+                                    balloonText = App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(509659), App.ConditionalText.IfText(App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(414412), App.ManifestDataHolder.GetString2(74323), App.ManifestDataHolder.GetString2(58431))), App.ManifestDataHolder.GetString2(509686)), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ImportData), App.ManifestDataHolder.GetString2(12130)), App.StringConverter.ToText(App.StringJoiner2.Join(App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), yearKind, App.ManifestDataHolder.GetString2(42244)), App.ConditionalText.IfText(App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(414416), App.AppSettings.DefaultDateFormat, App.AppSettings.DefaultNumberFormat))))(App.ManifestKeyHolder.GetInt(414420)), App.ManifestDataHolder.GetString2(21383)))))))
                                     amountShown = True
                                 End If
                             End If
@@ -184,12 +184,12 @@ Partial Class ReoGridForm
                     If items IsNot Nothing Then
                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510222))
                         Dim comboCell As New WebControlCS.ComboBoxCell(items, App.ManifestKeyHolder.GetInt(414492), App.ManifestKeyHolder.GetInt(414496), App.ManifestKeyHolder.GetInt(414500) <> 0, App.CellArgsReader.GetCell(e))
-                        App.SingletonHolder2482.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), comboCell)
+                        App.CellBodySetter.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), comboCell)
                         _lastCellKey = App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))
                     ElseIf App.StringComparer.CompareString(dataType, App.ManifestDataHolder.GetString2(510255), App.ManifestKeyHolder.GetInt(414504) <> 0) = 0 Then
                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510292))
                         Dim calendarCell As New WebControlCS.MonthCalendarCell()
-                        App.SingletonHolder2482.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), calendarCell)
+                        App.CellBodySetter.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), calendarCell)
                         _lastCellKey = App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))
                     ElseIf App.Checks.Matches(elementName, App.ManifestDataHolder.GetString2(119540)) Then
                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510325))
@@ -197,13 +197,13 @@ Partial Class ReoGridForm
                         ' _cashFlowTable has no entry for _reportCode. Otherwise the dialog
                         ' path below handles the cell.
                         If App.HashLookup.GetValue(_cashFlowTable, _reportCode) Is Nothing Then
-                            items = App.SingletonHolder390.CreateList()
+                            items = App.StringListFactory.CreateList()
                             Dim listCell As WebControlCS.ComboBoxCell
                             Try
                                 rowEnumerator = App.EnumeratorFactory4.GetEnumerator(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ArchiveData), App.ManifestDataHolder.GetString2(119540))))
                                 While App.EnumeratorMoveNext.MoveNext(rowEnumerator)
                                     Dim row As DataRow = DirectCast(App.EnumeratorCurrent.GetCurrent(rowEnumerator), DataRow)
-                                    App.SingletonHolder444.Add(items, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(102132))))
+                                    App.StringListAdder.Add(items, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(102132))))
                                 End While
                             Finally
                                 ' The enumerator is disposed only when it implements
@@ -214,11 +214,11 @@ Partial Class ReoGridForm
                                 End If
                             End Try
                             listCell = New WebControlCS.ComboBoxCell(items, App.ManifestKeyHolder.GetInt(414508), App.ManifestKeyHolder.GetInt(414512), App.ManifestKeyHolder.GetInt(414516) <> 0, App.CellArgsReader.GetCell(e))
-                            App.SingletonHolder2482.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), listCell)
+                            App.CellBodySetter.SetCellBody(App.GridAccessor.GetWorksheet(ReoGridControl1), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), listCell)
                             _lastCellKey = App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))
                         End If
                     End If
-                ElseIf App.SingletonHolder1252.GetColumn(App.CellArgsReader.GetCell(e)) = App.ManifestKeyHolder.GetInt(414520) And _viewMode = App.ManifestKeyHolder.GetInt(414524) Then
+                ElseIf App.CellColumnIndexReader.GetColumn(App.CellArgsReader.GetCell(e)) = App.ManifestKeyHolder.GetInt(414520) And _viewMode = App.ManifestKeyHolder.GetInt(414524) Then
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510358))
                     PopupBalloon(App.ManifestDataHolder.GetString2(510391), ReoGridControl1, CType(App.ManifestKeyHolder.GetInt(414528), ToolTipIcon), App.ManifestDataHolder.GetString2(510488), App.ManifestKeyHolder.GetInt(414532), App.ManifestKeyHolder.GetInt(414536))
                 End If
@@ -243,7 +243,7 @@ Partial Class ReoGridForm
                             ' rewritten with whatever Value_frmReo then holds, so a dialog
                             ' that leaves it alone leaves the cell's content as it was.
                             Value_frmReo = ""
-                            Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
+                            Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                             ' Only rows whose numeric row part exceeds this constant are
                             ' offered a dialog.
                             If App.CommandTypeLookup.ToNumber(rowPart) > App.ManifestKeyHolder.GetConstant(414560) Then
@@ -252,42 +252,42 @@ Partial Class ReoGridForm
                                 ' than one dialog, one after another, on the same click. The
                                 ' text tested comes from the cell addressed by the column part
                                 ' plus a fixed suffix, not from the clicked cell itself.
-                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131630))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510530))) Then
+                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131630))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510530))) Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510633))
                                     App.FormRegistry.ShowControlForm.SetCtrl(App.ManifestDataHolder.GetString2(131723), App.ManifestDataHolder.GetString2(510666), App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)))
                                     App.FormStartPositionSetter.Apply(App.FormRegistry.ShowControlForm, CType(App.ManifestKeyHolder.GetInt(414568), FormStartPosition))
-                                    App.InstanceHolder214.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414572) <> 0)
+                                    App.TopMostSetter.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414572) <> 0)
                                     Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(510666)
                                     Dim firstResult As DialogResult = App.DialogRunner.Run(App.FormRegistry.OpacityForm)
-                                    App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
+                                    App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
                                     ' The value goes into a sibling cell. Its address is the
                                     ' clicked address with one fragment-plus-rowPart swapped
                                     ' for another, and the next branch swaps in the opposite
                                     ' direction. If this lookup fails, the exception reaches
                                     ' the Catch below after the clicked cell has already been
                                     ' rewritten.
-                                    App.SharedInstanceType047.SetValue(App.SingletonHolder309.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131761), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414576)), App.ManifestDataHolder.GetString2(131780))))
-                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
+                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131761), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414576)), App.ManifestDataHolder.GetString2(131780))))
+                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
-                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131803))) Then
+                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131803))) Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510683))
                                     App.FormRegistry.ShowControlForm.SetCtrl(App.ManifestDataHolder.GetString2(131888), App.ManifestDataHolder.GetString2(510666), App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)))
                                     App.FormStartPositionSetter.Apply(App.FormRegistry.ShowControlForm, CType(App.ManifestKeyHolder.GetInt(414580), FormStartPosition))
-                                    App.InstanceHolder214.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414584) <> 0)
+                                    App.TopMostSetter.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414584) <> 0)
                                     Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(510666)
                                     Dim secondResult As DialogResult = App.DialogRunner.Run(App.FormRegistry.OpacityForm)
-                                    App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
-                                    App.SharedInstanceType047.SetValue(App.SingletonHolder309.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131917), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414588)), App.ManifestDataHolder.GetString2(131944))))
-                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
+                                    App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
+                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131917), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414588)), App.ManifestDataHolder.GetString2(131944))))
+                                    Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
-                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510716))) Then
+                                If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510716))) Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510819))
                                     App.FormRegistry.ShowControlForm.SetCtrl(App.ManifestDataHolder.GetString2(119540), App.ManifestDataHolder.GetString2(510666), App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ArchiveData), App.ManifestDataHolder.GetString2(119540)))
                                     App.FormStartPositionSetter.Apply(App.FormRegistry.ShowControlForm, CType(App.ManifestKeyHolder.GetInt(414592), FormStartPosition))
-                                    App.InstanceHolder214.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414596) <> 0)
+                                    App.TopMostSetter.SetFlag(App.FormRegistry.ShowControlForm, App.ManifestKeyHolder.GetInt(414596) <> 0)
                                     Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(510666)
                                     Dim thirdResult As DialogResult = App.DialogRunner.Run(App.FormRegistry.OpacityForm)
-                                    App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
+                                    App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
                                     ' The target column is written only when
                                     ' FindCellAddressByText found one. It gets the LookupTable
                                     ' entry for the chosen value, or is blanked when there is
@@ -295,9 +295,9 @@ Partial Class ReoGridForm
                                     If App.StringComparer.CompareString(targetColumn, "", App.ManifestKeyHolder.GetInt(414600) <> 0) <> 0 Then
                                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510852))
                                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo))))), "", App.ManifestKeyHolder.GetInt(414604) <> 0) <> 0 Then
-                                            App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), App.ComboValueReader.ReadValue(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo)))))))
+                                            App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), App.ComboValueReader.ReadValue(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo)))))))
                                         Else
-                                            App.SingletonHolder195.SetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), "")
+                                            App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), "")
                                         End If
                                     End If
                                     Value_frmReo = ""
@@ -327,16 +327,16 @@ Partial Class ReoGridForm
                     Dim startPosition As CellPosition
                     If _viewMode = App.ManifestKeyHolder.GetInt(414612) Then
                         Dim startRow As Integer = App.RowIndexer2.GetRow(App.CellArgsReader.GetCell(e)) + App.ManifestKeyHolder.GetInt(414616)
-                        startPosition = App.SharedInstanceType159.GetStart(_selectedRange)
-                        Dim startColumn As Integer = App.SingletonHolder087.GetColumn(startPosition) + App.ManifestKeyHolder.GetInt(414620)
+                        startPosition = App.RangeCornerReader.GetStart(_selectedRange)
+                        Dim startColumn As Integer = App.GridPositionReader.GetColumn(startPosition) + App.ManifestKeyHolder.GetInt(414620)
                         fillAll = App.ManifestKeyHolder.GetInt(414624) <> 0
-                        FillCellRange(startRow, startColumn, fillAll, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
+                        FillCellRange(startRow, startColumn, fillAll, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                     Else
                         Dim startRow As Integer = App.RowIndexer2.GetRow(App.CellArgsReader.GetCell(e)) + App.ManifestKeyHolder.GetInt(414628)
                         startPosition = App.CellAddressor.GetPosition(App.CellArgsReader.GetCell(e))
-                        Dim startColumn As Integer = App.SingletonHolder087.GetColumn(startPosition) + App.ManifestKeyHolder.GetInt(414632)
+                        Dim startColumn As Integer = App.GridPositionReader.GetColumn(startPosition) + App.ManifestKeyHolder.GetInt(414632)
                         fillAll = App.ManifestKeyHolder.GetInt(414636) <> 0
-                        FillCellRange(startRow, startColumn, fillAll, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder411.GetData(App.SingletonHolder0122.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
+                        FillCellRange(startRow, startColumn, fillAll, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                     End If
                 End If
             End If
@@ -358,9 +358,9 @@ Partial Class ReoGridForm
         App.SheetFlagSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414640) <> 0)
         App.ToolTipTextSetter.SetTitle(_balloonTip, _TipTitle)
         App.ToolTipIconSetter.SetIcon(_balloonTip, _TipIcon)
-        App.SingletonHolder0433.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414644) <> 0)
-        App.SingletonHolder0073.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414648) <> 0)
-        App.SingletonHolder3643.Show(_balloonTip, _Message, App.FormRegistry.MdiForm, _anchorRow + addXaXIS, _anchorColumn + addyaXIS, App.ManifestKeyHolder.GetInt(414652))
+        App.ToolTipBalloonSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414644) <> 0)
+        App.ShowAlwaysSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414648) <> 0)
+        App.ToolTipPresenter.Show(_balloonTip, _Message, App.FormRegistry.MdiForm, _anchorRow + addXaXIS, _anchorColumn + addyaXIS, App.ManifestKeyHolder.GetInt(414652))
     End Sub
 
     ''' <summary>
@@ -370,17 +370,17 @@ Partial Class ReoGridForm
     Private Sub ClearSelectedCells()
         Dim cellEnumerator As IEnumerator(Of Cell) = Nothing
         Try
-            cellEnumerator = App.SharedInstanceType079.GetEnumerator(App.CellCollector.GetCells(_selectedRange))
+            cellEnumerator = App.CellEnumeratorFactory.GetEnumerator(App.CellCollector.GetCells(_selectedRange))
             While App.EnumeratorMoveNext.MoveNext(cellEnumerator)
-                Dim currentCell As Cell = App.SharedInstanceType069.GetCurrent(cellEnumerator)
+                Dim currentCell As Cell = App.EnumeratedCellReader.GetCurrent(cellEnumerator)
                 ' _isDirty is set before each write and set again right after it. Handlers
                 ' reacting to the data change therefore see the first value while the write is
                 ' in progress.
                 _isDirty = App.ManifestKeyHolder.GetInt(414656) <> 0
-                App.SingletonHolder195.SetData(currentCell, "")
+                App.CellDataWriter.SetData(currentCell, "")
                 _isDirty = App.ManifestKeyHolder.GetInt(414660) <> 0
                 If _viewMode = App.ManifestKeyHolder.GetInt(414664) Then
-                    App.SingletonHolder201.SetStyle(currentCell, App.ListFactory.CreateStyle())
+                    App.CellTagSetter.SetStyle(currentCell, App.ListFactory.CreateStyle())
                 End If
             End While
         Finally
@@ -402,15 +402,15 @@ Partial Class ReoGridForm
             Dim currentCell As Cell
             Dim cellValue As Double
             Try
-                cellEnumerator = App.SharedInstanceType079.GetEnumerator(App.CellCollector.GetCells(range))
+                cellEnumerator = App.CellEnumeratorFactory.GetEnumerator(App.CellCollector.GetCells(range))
                 While App.EnumeratorMoveNext.MoveNext(cellEnumerator)
-                    currentCell = App.SharedInstanceType069.GetCurrent(cellEnumerator)
+                    currentCell = App.EnumeratedCellReader.GetCurrent(cellEnumerator)
                     ' The running total passes through Double on every iteration and is
                     ' wrapped back into Decimal, so the sum carries Double precision. Example:
                     ' 0.1 + 0.2 gives 0.30000000000000004 as a Double, which New Decimal
                     ' rounds to 15 significant digits, giving 0.3.
                     Dim runningTotal As Double = App.DecimalAccessor.ToDouble(total)
-                    cellValue = App.NumberConverter.Format(App.SessionState.Clean(App.SharedInstanceType041.ReadContent(currentCell)))
+                    cellValue = App.NumberConverter.Format(App.SessionState.Clean(App.CellDataReader.ReadContent(currentCell)))
                     ' Each value goes through a format string and back to a number before it
                     ' is added. The total is therefore the sum of the formatted values, not
                     ' the raw ones.
@@ -425,7 +425,7 @@ Partial Class ReoGridForm
             Dim template As String = App.ManifestDataHolder.GetString2(510959)
             ' The count includes every cell in the range, whatever its content.
             Dim cellCount As Integer = Enumerable.ToArray(Of Cell)(App.CellCollector.GetCells(range)).Length
-            App.LabelTextSetter.SetText(targetLabel, App.FilterBuilder2.BuildFilter(template, App.IndexBoxer.ToText(cellCount), App.ManifestDataHolder.GetString2(510976), App.SingletonHolder0692.ToText(total)))
+            App.LabelTextSetter.SetText(targetLabel, App.FilterBuilder2.BuildFilter(template, App.IndexBoxer.ToText(cellCount), App.ManifestDataHolder.GetString2(510976), App.CellValueFormatter.ToText(total)))
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
             App.ErrorHandler.Recover()
@@ -441,9 +441,9 @@ Partial Class ReoGridForm
     ''' </summary>
     Public Sub SelectionRangeChanging(sender As Object, e As unvell.ReoGrid.Events.RangeEventArgs)
         App.LabelTextSetter.SetText(lblVal, "")
-        Dim position As RangePosition = App.SingletonHolder357.GetRange(e)
-        If Not App.SharedInstance38.IsEmpty(position) Then
-            BuildElementLabel(App.SingletonHolder141.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(e)))
+        Dim position As RangePosition = App.RangeArgsReader.GetRange(e)
+        If Not App.PositionEmptyChecker.IsEmpty(position) Then
+            BuildElementLabel(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
         End If
     End Sub
 
@@ -455,17 +455,17 @@ Partial Class ReoGridForm
     Public Sub SelectionRangeChanged(sender As Object, e As unvell.ReoGrid.Events.RangeEventArgs)
         App.LabelTextSetter.SetText(Label1, "")
         SelectionRange = Nothing
-        Dim position As RangePosition = App.SingletonHolder357.GetRange(e)
-        If Not App.SharedInstance38.IsEmpty(position) Then
-            BuildElementLabel(App.SingletonHolder141.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(e)))
-            SelectionRange = App.SingletonHolder141.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(e))
+        Dim position As RangePosition = App.RangeArgsReader.GetRange(e)
+        If Not App.PositionEmptyChecker.IsEmpty(position) Then
+            BuildElementLabel(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
+            SelectionRange = App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
             Return
         End If
         If _viewMode = App.ManifestKeyHolder.GetInt(414668) Then
             Try
                 Dim sheetCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                position = App.SingletonHolder357.GetRange(e)
-                Dim node As ElementNode = ResolveElementNode(App.SingletonHolder3074.GetCell(sheetCells, App.SingletonHolder043.GetStart(position)))
+                position = App.RangeArgsReader.GetRange(e)
+                Dim node As ElementNode = ResolveElementNode(App.PositionCellReader.GetCell(sheetCells, App.RangeStartPosReader.GetStart(position)))
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)
                 App.ErrorHandler.Recover()
@@ -473,8 +473,8 @@ Partial Class ReoGridForm
         Else
             Try
                 Dim sheetCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                position = App.SingletonHolder357.GetRange(e)
-                Dim tag As Object = App.CellDataAccessor.GetTag(App.SingletonHolder3074.GetCell(sheetCells, App.SingletonHolder043.GetStart(position)))
+                position = App.RangeArgsReader.GetRange(e)
+                Dim tag As Object = App.CellDataAccessor.GetTag(App.PositionCellReader.GetCell(sheetCells, App.RangeStartPosReader.GetStart(position)))
                 Dim outerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414672) - 1) {}
                 outerArgs(App.ManifestKeyHolder.GetInt(414676)) = App.ManifestKeyHolder.GetInt(414680)
                 Dim rowItem As Object = App.MethodInvoker.InvokeGet(tag, outerArgs, Nothing)
@@ -494,9 +494,9 @@ Partial Class ReoGridForm
     ''' reference, so ReferenceCells may hold different Cell objects for the same positions.
     ''' </summary>
     Private Sub OnBeforeCellKeyDown(sender As Object, e As unvell.ReoGrid.Events.BeforeCellKeyDownEventArgs)
-        If App.SingletonHolder3732.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(414696) Then
+        If App.EventKeyCodeGetter.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(414696) Then
             LoadGridData()
-            Dim selectedCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SingletonHolder141.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder3672.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectedCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim predicate As Func(Of Cell, Boolean) = AddressOf CellSelectorCache.Instance.HasNonEmptyValueY
             Dim filtered As IEnumerable(Of Cell) = Enumerable.Where(Of Cell)(selectedCells, predicate)
             Dim selector As Func(Of Cell, Cell) = AddressOf CellSelectorCache.Instance.IdentityCell56
@@ -504,9 +504,9 @@ Partial Class ReoGridForm
             If App.ListCounter3.GetCount(editedCells) > App.ManifestKeyHolder.GetInt(414700) Then
                 For i As Integer = App.ManifestKeyHolder.GetInt(414708) To App.ListCounter3.GetCount(editedCells) - App.ManifestKeyHolder.GetInt(414704) Step App.ManifestKeyHolder.GetInt(414732)
                     For j As Integer = App.ManifestKeyHolder.GetInt(414716) To App.ListCounter3.GetCount(ReferenceCells) - App.ManifestKeyHolder.GetInt(414712) Step App.ManifestKeyHolder.GetInt(414728)
-                        If App.StringComparer.CompareString(App.SingletonHolder0924.GetAddress(App.SingletonHolder0062.GetItem(editedCells, i)), App.SingletonHolder0924.GetAddress(App.SingletonHolder0062.GetItem(ReferenceCells, j)), App.ManifestKeyHolder.GetInt(414720) <> 0) = 0 Then
-                            If App.SingletonHolder2534.IsLocked(App.SingletonHolder0062.GetItem(ReferenceCells, j)) Then
-                                App.SingletonHolder1994.SetCancel(e, App.ManifestKeyHolder.GetInt(414724) <> 0)
+                        If App.StringComparer.CompareString(App.CellAddressReader.GetAddress(App.CellListReader.GetItem(editedCells, i)), App.CellAddressReader.GetAddress(App.CellListReader.GetItem(ReferenceCells, j)), App.ManifestKeyHolder.GetInt(414720) <> 0) = 0 Then
+                            If App.CellReadOnlyChecker.IsLocked(App.CellListReader.GetItem(ReferenceCells, j)) Then
+                                App.EventCancelSetter.SetCancel(e, App.ManifestKeyHolder.GetInt(414724) <> 0)
                                 ' Exit For leaves only the inner loop and the outer loop goes
                                 ' on. Once Cancel is set, nothing later in these loops clears
                                 ' it.

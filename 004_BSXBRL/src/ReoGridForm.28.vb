@@ -30,7 +30,7 @@ Partial Public Class ReoGridForm
         ElseIf AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, If(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode), ""), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416444) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416448) <> 0) = AppHelpers.EnumLookup.GetInt(416452) Then
             ' The selection text spans the worksheet from its start position to its end position,
             ' not the user's current selection.
-            Dim selectionText As String = BuildSelectionText(AppHelpers.SingletonHolder141.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SingletonHolder3672.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416456), MsgBoxStyle), Nothing)
@@ -60,7 +60,7 @@ Partial Public Class ReoGridForm
             Dim found As Integer
             ' With a year selected, the existence check includes the year; without one, it uses
             ' the three-part filter with no year.
-            If AppHelpers.SharedInstanceType180.HasSelection(cmb_Year) Then
+            If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) Then
                 found = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
             Else
                 found = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
@@ -71,7 +71,7 @@ Partial Public Class ReoGridForm
                 Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416492), MsgBoxStyle), Nothing)
             End If
         ElseIf AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode, AppHelpers.ManifestDataHolder.GetString2(512809), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416496) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416500) <> 0) = AppHelpers.EnumLookup.GetInt(416504) Then
-            Dim selectionText As String = BuildSelectionText(AppHelpers.SingletonHolder141.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SingletonHolder3672.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416508), MsgBoxStyle), Nothing)
@@ -102,26 +102,26 @@ Partial Public Class ReoGridForm
             AppHelpers.LabelTextSetter.SetText(lblVal, "")
             ' The combo item is removed before any index is chosen below, so those indexes refer
             ' to the shortened list.
-            If AppHelpers.AppSettings.ColumnCount = AppHelpers.EnumLookup.GetInt(416516) And AppHelpers.SingletonHolder2123.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416520) Then
-                AppHelpers.SingletonHolder3552.RemoveAt(AppHelpers.ComboItemsProvider.GetItems(cmb_Year), AppHelpers.EnumLookup.GetInt(416524))
+            If AppHelpers.AppSettings.ColumnCount = AppHelpers.EnumLookup.GetInt(416516) And AppHelpers.ItemCountReader.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416520) Then
+                AppHelpers.IndexedItemRemover.RemoveAt(AppHelpers.ComboItemsProvider.GetItems(cmb_Year), AppHelpers.EnumLookup.GetInt(416524))
             End If
 
             ' indexSet records whether a folder-specific rule picked the year. If none applied,
             ' the fallback below sets the index only when the combo has enough items.
             Dim indexSet As Boolean = False
             If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.OutputFolder, AppHelpers.ManifestDataHolder.GetString2(77933), AppHelpers.EnumLookup.GetInt(416528) <> 0) = 0 Then
-                If AppHelpers.SharedInstanceType180.HasSelection(cmb_Year) Then
+                If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) Then
                     AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416532))
                     indexSet = True
                 End If
             ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.OutputFolder, AppHelpers.ManifestDataHolder.GetString2(80673), AppHelpers.EnumLookup.GetInt(416536) <> 0) = 0 Then
-                If AppHelpers.SharedInstanceType180.HasSelection(cmb_Year) And AppHelpers.SingletonHolder2123.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416540) Then
+                If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) And AppHelpers.ItemCountReader.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416540) Then
                     AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416544))
                     indexSet = True
                 End If
             End If
             If Not indexSet Then
-                If AppHelpers.SingletonHolder2123.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416548) Then
+                If AppHelpers.ItemCountReader.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416548) Then
                     AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416552))
                 End If
             End If
@@ -169,11 +169,11 @@ Partial Public Class ReoGridForm
 
             If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(127061)), AppHelpers.EnumLookup.GetInt(416632) <> 0) = 0 Then
                 AppHelpers.VisibilitySetter.SetVisible(lbl_Amount, AppHelpers.EnumLookup.GetInt(416636) <> 0)
-                AppHelpers.BackColorSetter2.SetBackColor(lbl_Amount, AppHelpers.SharedInstance74.GetColor())
+                AppHelpers.BackColorSetter2.SetBackColor(lbl_Amount, AppHelpers.LabelBackColorProvider.GetColor())
                 AppHelpers.LabelTextSetter.SetText(lbl_Amount, AppHelpers.ManifestDataHolder.GetString2(513349))
             ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(127754)), AppHelpers.EnumLookup.GetInt(416640) <> 0) = 0 Then
                 AppHelpers.VisibilitySetter.SetVisible(lbl_Amount, AppHelpers.EnumLookup.GetInt(416644) <> 0)
-                AppHelpers.BackColorSetter2.SetBackColor(lbl_Amount, AppHelpers.SharedInstance74.GetColor())
+                AppHelpers.BackColorSetter2.SetBackColor(lbl_Amount, AppHelpers.LabelBackColorProvider.GetColor())
                 AppHelpers.LabelTextSetter.SetText(lbl_Amount, AppHelpers.ManifestDataHolder.GetString2(513521))
             Else
                 Dim comparison As Integer = AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(126308)), AppHelpers.EnumLookup.GetInt(416648) <> 0)
@@ -217,7 +217,7 @@ Partial Public Class ReoGridForm
             End If
             ' The background worker starts last. Any exception earlier jumps to the catch block,
             ' so the remaining setup and the worker start are skipped.
-            AppHelpers.SingletonHolder012.Start(bkw_promptMsg)
+            AppHelpers.WorkerRunner.Start(bkw_promptMsg)
         Catch ex As Exception
             Dim result As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
@@ -233,7 +233,7 @@ Partial Public Class ReoGridForm
             If AppHelpers.ListCounter3.Count(cells) > AppHelpers.EnumLookup.GetInt(416728) Then
                 ' The column is passed through a double parse and rounded before use, so
                 ' lastColumn is always a whole number.
-                Dim lastColumn As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.SingletonHolder1252.GetColumn(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(416732))))))
+                Dim lastColumn As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellColumnIndexReader.GetColumn(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(416732))))))
                 Dim lastLabel As String = ToColumnLabel(lastColumn)
                 ' The masked constant decides the starting state. The scan only ever sets found
                 ' from another masked constant and stops at the first hit.
@@ -242,11 +242,11 @@ Partial Public Class ReoGridForm
                 For cellIndex As Integer = AppHelpers.EnumLookup.GetInt(416744) To AppHelpers.ListCounter3.Count(cells) - AppHelpers.EnumLookup.GetInt(416740) Step AppHelpers.EnumLookup.GetInt(416792)
                     ' The offset turns the grid row index into the row part of the address built
                     ' with FilterBuilder from the column label.
-                    Dim rowNumber As Integer = AppHelpers.RowIndexer2.GetRow(AppHelpers.SingletonHolder0062.GetItem(cells, cellIndex)) + AppHelpers.EnumLookup.GetInt(416748)
+                    Dim rowNumber As Integer = AppHelpers.RowIndexer2.GetRow(AppHelpers.CellListReader.GetItem(cells, cellIndex)) + AppHelpers.EnumLookup.GetInt(416748)
                     ' The scan runs up to the cell's own column but breaks on reaching lastLabel.
                     ' The last column is therefore never range-checked here; it is only read as
                     ' the comparison value below.
-                    For column As Integer = AppHelpers.EnumLookup.GetInt(416752) To AppHelpers.SingletonHolder1252.GetColumn(AppHelpers.SingletonHolder0062.GetItem(cells, cellIndex)) Step AppHelpers.EnumLookup.GetInt(416788)
+                    For column As Integer = AppHelpers.EnumLookup.GetInt(416752) To AppHelpers.CellColumnIndexReader.GetColumn(AppHelpers.CellListReader.GetItem(cells, cellIndex)) Step AppHelpers.EnumLookup.GetInt(416788)
                         columnLabel = ToColumnLabel(column)
                         ' An unmapped column gives an empty label. If the last column is also
                         ' unmapped, this test stops the scan at the first unmapped column rather
@@ -257,8 +257,8 @@ Partial Public Class ReoGridForm
                         ' Each cell is read again for every comparison, so the lower and upper
                         ' bound tests, and the last-column test, each fetch the content
                         ' separately.
-                        If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0122.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) > AppHelpers.EnumLookup.GetConstant(416760) Or AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0122.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) < AppHelpers.EnumLookup.GetConstant(416768) Then
-                            If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0122.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(lastLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) = AppHelpers.EnumLookup.GetConstant(416776) Then
+                        If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) > AppHelpers.EnumLookup.GetConstant(416760) Or AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) < AppHelpers.EnumLookup.GetConstant(416768) Then
+                            If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(lastLabel, AppHelpers.IndexFormatter.ToText(rowNumber))))))) = AppHelpers.EnumLookup.GetConstant(416776) Then
                                 ' This Exit For leaves only the column loop; the check after the
                                 ' loop is what ends the outer cell loop.
                                 found = (AppHelpers.EnumLookup.GetInt(416784) And &HFF) <> 0
@@ -361,7 +361,7 @@ Partial Public Class ReoGridForm
         ' The whole search runs only when IsAutoSave is set on entry.
         If AppHelpers.AppSettings.IsAutoSave Then
             Dim handle As IntPtr = AppHelpers.WindowHandleProvider.GetHandle(Me)
-            Dim result As Integer = Interop.SetForegroundWindow(AppHelpers.SingletonHolder448.ToWindowHandle(handle))
+            Dim result As Integer = Interop.SetForegroundWindow(AppHelpers.WindowHandleConverter.ToWindowHandle(handle))
             ' IsAutoSave is reassigned before any Return below, so every path past this point
             ' leaves it at the same value.
             AppHelpers.AppSettings.IsAutoSave = AppHelpers.EnumLookup.GetInt(417128) <> 0
@@ -387,14 +387,14 @@ Partial Public Class ReoGridForm
                     ' In this view mode the first matching cell is selected directly, with no
                     ' search for a neighbouring cell.
                     If _viewMode = AppHelpers.EnumLookup.GetInt(417152) Then
-                        AppHelpers.InstanceHolder105.SelectRange(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1), AppHelpers.ItemKeyResolver.GetAddress(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(417156))))
+                        AppHelpers.SheetRangeSelector.SelectRange(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1), AppHelpers.ItemKeyResolver.GetAddress(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(417156))))
                         Return
                     End If
                     Dim target As Cell
                     If _isFiltered Then
-                        target = FindCellBefore(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(417160)))
+                        target = FindCellBefore(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(417160)))
                     Else
-                        target = FindCellAfter(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(417164)))
+                        target = FindCellAfter(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(417164)))
                     End If
                     ' When no neighbouring cell is found, nothing is selected and no message is
                     ' shown.
@@ -403,12 +403,12 @@ Partial Public Class ReoGridForm
                         ' not at the target. A zero-height row triggers the upward walk; failing
                         ' that, a zero-width column toggles the show state. The target is selected
                         ' either way.
-                        If AppHelpers.SharedInstanceType081.GetHeight(AppHelpers.SingletonHolder1312.GetRowHeader(AppHelpers.SingletonHolder093.GetRowHeaders(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(417168))))) = 0 Then
+                        If AppHelpers.RowHeaderHeightReader.GetHeight(AppHelpers.HeaderItemReader.GetRowHeader(AppHelpers.SheetRowHeadersReader.GetRowHeaders(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(417168))))) = 0 Then
                             SelectMatchingCell(target)
-                        ElseIf AppHelpers.SingletonHolder025.GetWidth(AppHelpers.RowAccessor.GetColumnHeader(AppHelpers.RowHeaderProvider.GetColumnHeaders(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SingletonHolder1252.GetColumn(AppHelpers.SingletonHolder0062.GetItem(cells, AppHelpers.EnumLookup.GetInt(417172))))) = 0 Then
+                        ElseIf AppHelpers.HeaderSizeReader.GetWidth(AppHelpers.RowAccessor.GetColumnHeader(AppHelpers.RowHeaderProvider.GetColumnHeaders(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellColumnIndexReader.GetColumn(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(417172))))) = 0 Then
                             ToggleShowButton(Nothing, Nothing)
                         End If
-                        AppHelpers.InstanceHolder105.SelectRange(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1), AppHelpers.ItemKeyResolver.GetAddress(target))
+                        AppHelpers.SheetRangeSelector.SelectRange(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1), AppHelpers.ItemKeyResolver.GetAddress(target))
                         Return
                     End If
                 ElseIf AppHelpers.AppSettings.DecimalPlaces <> EntityId Then
@@ -434,7 +434,7 @@ Partial Public Class ReoGridForm
         Dim scope As New CellScope()
         scope.Cell = cell
         If scope.Cell IsNot Nothing Then
-            If AppHelpers.Checks.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(scope.Cell))), AppHelpers.ManifestDataHolder.GetString2(508773)) Then
+            If AppHelpers.Checks.Contains(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(scope.Cell))), AppHelpers.ManifestDataHolder.GetString2(508773)) Then
                 ProcessCellEdit(scope.Cell)
             End If
             If CType(AppHelpers.CellDataAccessor.GetTag(scope.Cell), ElementNode).ParentNode IsNot Nothing Then
@@ -443,10 +443,10 @@ Partial Public Class ReoGridForm
                     ' _isFiltered is left over from the last LocateNode search, so the walk up the
                     ' tree moves in the same direction as the first match did.
                     If _isFiltered Then
-                        SelectMatchingCell(FindCellBefore(AppHelpers.SingletonHolder0062.GetItem(matches, AppHelpers.EnumLookup.GetInt(417196))))
+                        SelectMatchingCell(FindCellBefore(AppHelpers.CellListReader.GetItem(matches, AppHelpers.EnumLookup.GetInt(417196))))
                         Return
                     End If
-                    SelectMatchingCell(FindCellAfter(AppHelpers.SingletonHolder0062.GetItem(matches, AppHelpers.EnumLookup.GetInt(417200))))
+                    SelectMatchingCell(FindCellAfter(AppHelpers.CellListReader.GetItem(matches, AppHelpers.EnumLookup.GetInt(417200))))
                 End If
             End If
         End If

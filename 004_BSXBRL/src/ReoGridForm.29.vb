@@ -60,8 +60,8 @@ Partial Public Class ReoGridForm
         Try
             ' Keep the current selection before the data source is cleared, so it can be restored
             ' once the items are rebuilt.
-            Dim HeadSg As Object = SharedInstanceType095.GetSelectedValue(ComboBox2)
-            SingletonHolder4432.SetDataSource(ComboBox2, Nothing)
+            Dim HeadSg As Object = ComboSelectionReader.GetSelectedValue(ComboBox2)
+            DataSourceSetter.SetDataSource(ComboBox2, Nothing)
             ComboBinder.ClearItems(ComboItemsProvider.GetItems(ComboBox2))
             ItemRecorder.ClearItems(ComboBox2.ItemData)
             ' With text in AmountText, items are added directly with no DataSource, so no value
@@ -149,7 +149,7 @@ Partial Public Class ReoGridForm
                         ' Each row's prefix has the trimmed character removed and is converted to
                         ' a number that becomes the value column, so the prefix must be numeric
                         ' after trimming.
-                        PstTem = CInt(NumberConverter.Format(SingletonHolder013.TrimChars(Prf, V)))
+                        PstTem = CInt(NumberConverter.Format(CharTrimmer.TrimChars(Prf, V)))
 
                         ' The first column holds the numeric code used as ValueMember, the second
                         ' the text used as DisplayMember.
@@ -161,11 +161,11 @@ Partial Public Class ReoGridForm
                     ' and Refresh, does not trigger RefreshView on a half-built list.
                     _isLoadingCombo = ManifestKeyHolder.GetInt(417352) <> 0
 
-                    SingletonHolder4432.SetDataSource(ComboBox2, HdTab)
+                    DataSourceSetter.SetDataSource(ComboBox2, HdTab)
 
                     DisplayMemberSetter.SetDisplayMember(ComboBox2, ManifestDataHolder.GetString2(25774))
 
-                    InstanceHolder213.SetValueMember(ComboBox2, ManifestDataHolder.GetString2(75992))
+                    ValueMemberSetter.SetValueMember(ComboBox2, ManifestDataHolder.GetString2(75992))
 
                     ComboRefresher.Refresh(ComboBox2, ManifestKeyHolder.GetInt(417356))
 
@@ -179,13 +179,13 @@ Partial Public Class ReoGridForm
 
             ' Reselect the previous value only when the rebuilt source still holds a matching row;
             ' otherwise the combo keeps its default selection.
-            If Not HeadSg Is Nothing AndAlso TypeOf SingletonHolder2933.GetDataSource(ComboBox2) Is DataTable Then
+            If Not HeadSg Is Nothing AndAlso TypeOf DataSourceReader.GetDataSource(ComboBox2) Is DataTable Then
 
-                Dim dr() As DataRow = DirectCast(SingletonHolder2933.GetDataSource(ComboBox2), DataTable).Select(ManifestDataHolder.GetString2(515198) & CStr(HeadSg) & ManifestDataHolder.GetString2(12688))
+                Dim dr() As DataRow = DirectCast(DataSourceReader.GetDataSource(ComboBox2), DataTable).Select(ManifestDataHolder.GetString2(515198) & CStr(HeadSg) & ManifestDataHolder.GetString2(12688))
 
                 If ResultChecker.CheckResult(CallByName(dr, ManifestDataHolder.GetString2(124805), CallType.Get), ManifestKeyHolder.GetInt(417368), ManifestKeyHolder.GetInt(417372) <> 0) Then
 
-                    SingletonHolder3353.SetSelectedValue(ComboBox2, HeadSg)
+                    ComboSelectionSetter.SetSelectedValue(ComboBox2, HeadSg)
 
                 End If
             End If
@@ -222,13 +222,13 @@ Partial Public Class ReoGridForm
         ' _currentRow2 is used here as the column index for the new selection.
         Dim col As Integer = _currentRow2
 
-        Dim selRange As RangePosition = SingletonHolder3672.GetSelection(ReoGridControl1.CurrentWorksheet)
+        Dim selRange As RangePosition = SheetSelectionRangeReader.GetSelection(ReoGridControl1.CurrentWorksheet)
 
-        Dim startPos As CellPosition = SingletonHolder133.GetStartPos(selRange)
+        Dim startPos As CellPosition = RangeStartPositionGetter.GetStartPos(selRange)
 
         ' The row is taken from the start of the current selection plus an offset, not from the
         ' active cell.
-        SingletonHolder363.SelectCell(objsheet, col, SingletonHolder087.GetRow(startPos) + ManifestKeyHolder.GetInt(417380))
+        GridCellSelector.SelectCell(objsheet, col, GridPositionReader.GetRow(startPos) + ManifestKeyHolder.GetInt(417380))
 
     End Sub
 
@@ -259,24 +259,24 @@ Partial Public Class ReoGridForm
             If _viewMode = ManifestKeyHolder.GetInt(417408) Then
                 ' IIf evaluates both branches; both are plain property reads, so picking either
                 ' year source has no side effects.
-                _remoteServer.GetDataSet(_Con, CStr(ManifestDataHolder.GetString2(494728) & SessionState.ToStr(_reportCode) & ManifestDataHolder.GetString2(42244) & IIf(SingletonHolder1412.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(417412), AppSettings.ElapsedSeconds, TextConverter.Normalize(AppSettings.Current))), AppSettings.ConnectionStatus, _dataSet, ManifestDataHolder.GetString2(19943))
+                _remoteServer.GetDataSet(_Con, CStr(ManifestDataHolder.GetString2(494728) & SessionState.ToStr(_reportCode) & ManifestDataHolder.GetString2(42244) & IIf(ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(417412), AppSettings.ElapsedSeconds, TextConverter.Normalize(AppSettings.Current))), AppSettings.ConnectionStatus, _dataSet, ManifestDataHolder.GetString2(19943))
             Else
                 If StringConverter2.AsString(AmountText) <> "" Then
                     ' With text in AmountText the combo was filled without values (see
                     ' LoadComboItems), so the section number comes from the selected index plus an
                     ' offset; otherwise it comes from the bound value column.
-                    ComboValue = CInt(DoubleConverter.ParseInt(SingletonHolder1412.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(417420))
+                    ComboValue = CInt(DoubleConverter.ParseInt(ComboSelectedIndexReader.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(417420))
                 Else
-                    ComboValue = CInt(DoubleConverter.ParseInt(SharedInstanceType095.GetSelectedValue(ComboBox2)))
+                    ComboValue = CInt(DoubleConverter.ParseInt(ComboSelectionReader.GetSelectedValue(ComboBox2)))
                 End If
 
-                _remoteServer.GetDataSet(_Con, CStr(ManifestDataHolder.GetString2(494909) & ComboValue.ToString() & ManifestDataHolder.GetString2(494984) & SessionState.ToStr(ReferenceCode) & ManifestDataHolder.GetString2(230771) & IIf(SingletonHolder1412.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(417452), AppSettings.ElapsedSeconds, TextConverter.Normalize(AppSettings.Current))), AppSettings.ConnectionStatus, _dataSet, ManifestDataHolder.GetString2(19943))
+                _remoteServer.GetDataSet(_Con, CStr(ManifestDataHolder.GetString2(494909) & ComboValue.ToString() & ManifestDataHolder.GetString2(494984) & SessionState.ToStr(ReferenceCode) & ManifestDataHolder.GetString2(230771) & IIf(ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(417452), AppSettings.ElapsedSeconds, TextConverter.Normalize(AppSettings.Current))), AppSettings.ConnectionStatus, _dataSet, ManifestDataHolder.GetString2(19943))
 
                 IsInitialised = ManifestKeyHolder.GetInt(417456) <> 0
 
                 ' When the combo is still empty and AmountText is blank, it is refilled from the
                 ' current-year source with a non-empty cmode before InsertComboItems runs.
-                If SingletonHolder2123.GetCount(ComboItemsProvider.GetItems(ComboBox2)) = 0 Then
+                If ItemCountReader.GetCount(ComboItemsProvider.GetItems(ComboBox2)) = 0 Then
                     If StringConverter2.AsString(AmountText) = "" Then
                         Dim hd As String = ManifestDataHolder.GetString2(515246)
                         LoadComboItems(hd)
@@ -368,7 +368,7 @@ Partial Public Class ReoGridForm
                         ' text.
                         Dim clm As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), SessionState.Clean(Dr(ManifestDataHolder.GetString2(139965))))
                         Dim dgr As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140516), SessionState.Clean(Dr(ManifestDataHolder.GetString2(42269))))
-                        Dim dtt As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140543), SingletonHolder0752.ConvertValue(CurrentRound))
+                        Dim dtt As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140543), ParamValueCopier.ConvertValue(CurrentRound))
                         Dim fmt As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140556), ManifestKeyHolder.GetInt(417528))
                         Dim img As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140573), SessionState.Clean(Dr(ManifestDataHolder.GetString2(140600))))
                         Dim nde As OleDbParameter = myCommand.Parameters.AddWithValue(ManifestDataHolder.GetString2(140625), SessionState.Clean(Dr(ManifestDataHolder.GetString2(140650))))
@@ -435,7 +435,7 @@ Partial Public Class ReoGridForm
             ' are ignored here.
             If SplitContainer2.Height > ManifestKeyHolder.GetInt(417556) Then
 
-                If Not SingletonHolder101.IsPanelCollapsed(SplitContainer2) Then
+                If Not PanelCollapsedReader.IsPanelCollapsed(SplitContainer2) Then
 
                     SplitContainer2.SplitterDistance = ManifestKeyHolder.GetInt(417560)
 
@@ -457,7 +457,7 @@ Partial Public Class ReoGridForm
             ' Rows run from just below the anchor cell to an offset before _currentRow2; if that
             ' end is below the start, no row is replayed.
             For rowindex As Integer = FirstRow To _currentRow2 - ManifestKeyHolder.GetInt(417572) Step ManifestKeyHolder.GetInt(417584)
-                OnCellMouseDown(Nothing, SharedInstanceType129.CreateMouseArgs(ReoGridControl1.CurrentWorksheet, ReoGridControl1.CurrentWorksheet.Cells(ManifestDataHolder.GetString2(43469) & rowindex.ToString()), New unvell.ReoGrid.Graphics.Point(), New unvell.ReoGrid.Graphics.Point(), CType(ManifestKeyHolder.GetInt(417576), unvell.ReoGrid.Interaction.MouseButtons), ManifestKeyHolder.GetInt(417580)))
+                OnCellMouseDown(Nothing, CellMouseArgsFactory.CreateMouseArgs(ReoGridControl1.CurrentWorksheet, ReoGridControl1.CurrentWorksheet.Cells(ManifestDataHolder.GetString2(43469) & rowindex.ToString()), New unvell.ReoGrid.Graphics.Point(), New unvell.ReoGrid.Graphics.Point(), CType(ManifestKeyHolder.GetInt(417576), unvell.ReoGrid.Interaction.MouseButtons), ManifestKeyHolder.GetInt(417580)))
             Next
         Catch ex As Exception
             _suppressAutoFill = ManifestKeyHolder.GetInt(417588) <> 0
@@ -465,13 +465,13 @@ Partial Public Class ReoGridForm
         Try
             Dim SaveDlg As SaveFileDialog = New SaveFileDialog()
             SaveDlg.Filter = ManifestDataHolder.GetString2(515638)
-            SingletonHolder067.SetDialogText(SaveDlg, ManifestDataHolder.GetString2(515689))
+            SaveDialogTitleSetter.SetDialogText(SaveDlg, ManifestDataHolder.GetString2(515689))
             Dim Result As DialogResult = SaveDlg.ShowDialog()
             ' FileName is checked rather than Result; a cancelled dialog leaves it empty, so
             ' nothing is saved or opened.
             If SaveDlg.FileName <> "" Then
                 With ReoGridControl1
-                    SingletonHolder187.SetSheetName(.CurrentWorksheet, ManifestDataHolder.GetString2(36402))
+                    SheetNameSetter.SetSheetName(.CurrentWorksheet, ManifestDataHolder.GetString2(36402))
                     .Save(SaveDlg.FileName, CType(ManifestKeyHolder.GetInt(417596), unvell.ReoGrid.IO.FileFormat))
                 End With
                 ' Process.Start opens the saved file in whatever application is associated with

@@ -23,7 +23,7 @@ Partial Public Class ReoGridForm
             If FormRegistry.MdiForm Is Nothing OrElse Not TaggingGuard.IsAvailable(FormRegistry.MdiForm) Then
                 FormRegistry.MdiForm = New frm_MDI()
                 WindowStateSetter.Apply(FormRegistry.MdiForm, CType(GetInt(403356), FormWindowState))
-                SingletonHolder071.Apply(FormRegistry.MdiForm)
+                FormDisplayer.Apply(FormRegistry.MdiForm)
             Else
                 Dim lv As Boolean = ComboValueReader2.Read(FormRegistry.MdiForm)
             End If
@@ -46,7 +46,7 @@ Partial Public Class ReoGridForm
                 ' is absent, _columnCount keeps its earlier value, which is 0 on a new form.
                 ' Any read or parse failure falls back to a fixed count.
                 If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetFolder(), GetString2(490388))) Then
-                    _columnCount = CInt(Fix(IntegerConverter.Convert(NumberConverter.Format(SessionState.Clean(SingletonHolder120.ReadAll(FilterBuilder.BuildFilter(AppPaths2.GetFolder(), GetString2(490388))))))))
+                    _columnCount = CInt(Fix(IntegerConverter.Convert(NumberConverter.Format(SessionState.Clean(FileTextReader.ReadAll(FilterBuilder.BuildFilter(AppPaths2.GetFolder(), GetString2(490388))))))))
                 End If
             Catch countEx As Exception
                 _columnCount = GetInt(403388)
@@ -59,7 +59,7 @@ Partial Public Class ReoGridForm
             ' These are provisional sheet sizes. Both are replaced after the fill steps, once
             ' the real row and column counters are known.
             RowCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), GetInt(403400))
-            SingletonHolder417.Apply(GridAccessor.GetSheet(ReoGridControl1), _columnCount)
+            ColumnCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), _columnCount)
             _reportCode = tbname
             ReferenceCode = ""
             If DispTyp <> GetInt(403404) Then
@@ -112,15 +112,15 @@ Partial Public Class ReoGridForm
                     filterParts(GetInt(403492)) = GetString2(12688)
                     Dim dt_root() As DataRow = RowSelector2.Select(templateTable, ArrayJoiner.JoinValues(filterParts))
                     If dt_root.Length > GetInt(403496) Then
-                        SingletonHolder2884.Apply(cmb_Round, SessionState.Clean(RowFieldReader.GetColumnValue(dt_root(GetInt(403500)), GetString2(490733))))
+                        ComboTextAssigner.Apply(cmb_Round, SessionState.Clean(RowFieldReader.GetColumnValue(dt_root(GetInt(403500)), GetString2(490733))))
                     Else
-                        SingletonHolder2884.Apply(cmb_Round, unit)
+                        ComboTextAssigner.Apply(cmb_Round, unit)
                     End If
                 Else
                     ComboBinder.Clear(ComboItemsProvider.GetItems(cmb_Round))
                     Dim def_round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), GetString2(78515))
                     VisibilitySetter.Apply(cmb_Round, GetInt(403504) <> 0)
-                    SingletonHolder2884.Apply(cmb_Round, GetString2(78515))
+                    ComboTextAssigner.Apply(cmb_Round, GetString2(78515))
                 End If
             Else
                 VisibilitySetter.Apply(cmb_Round, GetInt(403508) <> 0)
@@ -237,22 +237,22 @@ Partial Public Class ReoGridForm
 
                 ' This must run after FillTopLevelRows, because _currentRow2 is set by the
                 ' fill and fixes the last cell of the header range.
-                Dim firstCell As Cell = SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
-                Dim lastCell As Cell = SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), FilterBuilder.BuildFilter(GetString2(43469), IndexBoxer.ToText(_currentRow2)))
+                Dim firstCell As Cell = AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
+                Dim lastCell As Cell = AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), FilterBuilder.BuildFilter(GetString2(43469), IndexBoxer.ToText(_currentRow2)))
                 _anchorCell = lastCell
 
                 ' Each styling call below rebuilds the same range from firstCell and lastCell.
                 ' If one address changes, all of them must change.
-                SingletonHolder033.Apply(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)))
-                SharedInstanceType047.SetValue(SingletonHolder309.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), _reportCode)
-                SingletonHolder2974.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), GetInt(403672) <> 0)
-                SharedInstance28.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403676), TextWrapMode))
-                AlignmentSetter.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403680), ReoGridHorAlign))
-                InstanceHolder167.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403684), ReoGridVerAlign))
-                InstanceHolder059.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), DecodeFloat(403688))
-                ColorSetter.Apply(SingletonHolder3973.GetStyle(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), _borderColor)
-                SharedInstanceType165.Apply(SingletonHolder2502.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)), GetInt(403692) <> 0)
-                SingletonHolder363.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2, GetInt(403696))
+                RangeMerger.Apply(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)))
+                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), _reportCode)
+                StyleBoldSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), GetInt(403672) <> 0)
+                StyleTextWrapSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403676), TextWrapMode))
+                AlignmentSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403680), ReoGridHorAlign))
+                RangeVerticalAligner.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403684), ReoGridVerAlign))
+                FontSizeSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), DecodeFloat(403688))
+                ColorSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), _borderColor)
+                RangeMergeSetter.Apply(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)), GetInt(403692) <> 0)
+                GridCellSelector.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2, GetInt(403696))
 
                 If CompareString(AppSettings.EmptyText, "", GetInt(403700) <> 0) = 0 Then
                     SessionState.ToStr(FilterBuilder3.BuildFilter(GetString2(490839), tbname, GetString2(26516)), GetInt(403704), GetInt(403708))
@@ -260,7 +260,7 @@ Partial Public Class ReoGridForm
                 ' Sets visibility on each row header up to the row count the top-level fill
                 ' reached.
                 For ChkPrio As Integer = GetInt(403716) To _currentRow2 - GetInt(403712) Step GetInt(403724)
-                    RowVisibilitySetter.Apply(SingletonHolder1312.GetItem(SingletonHolder093.GetHeaders(GridAccessor.GetSheet(ReoGridControl1)), ChkPrio), GetInt(403720) <> 0)
+                    RowVisibilitySetter.Apply(HeaderItemReader.GetItem(SheetRowHeadersReader.GetHeaders(GridAccessor.GetSheet(ReoGridControl1)), ChkPrio), GetInt(403720) <> 0)
                 Next
 
                 If _viewMode = GetInt(403728) Then
@@ -271,7 +271,7 @@ Partial Public Class ReoGridForm
                 ' The final sheet size comes from the counters left by FillElementRows, so
                 ' these two calls must stay after it.
                 RowCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentColumn)
-                SingletonHolder417.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2 - GetInt(403732))
+                ColumnCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2 - GetInt(403732))
                 ApplyCellFormatting()
                 ' The flag is set again only after the grid is filled, so anything the fill
                 ' steps did to it is overwritten.
@@ -290,7 +290,7 @@ Partial Public Class ReoGridForm
 
                 AlignColumnHeaders()
                 RowCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentColumn)
-                SharedInstanceType047.SetValue(SingletonHolder309.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), GetString2(490951))
+                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), GetString2(490951))
                 ' Placeholder node for the header cell. It has no parent, no path and an empty
                 ' child list, so code reading the cell tag still finds a node.
                 Dim chldSL As New ElementNode
@@ -301,16 +301,16 @@ Partial Public Class ReoGridForm
                 chldSL.Id = GetInt(403764)
                 chldSL.LabelName = GetString2(490978)
                 chldSL.ParentNode = Nothing
-                SingletonHolder201.Apply(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), chldSL)
-                SingletonHolder363.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2, GetInt(403768))
+                CellTagSetter.Apply(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), chldSL)
+                GridCellSelector.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2, GetInt(403768))
                 ApplyCellFormatting()
 
-                Dim cel As Cell = SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
+                Dim cel As Cell = AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
                 StyleCell(cel, Nothing)
-                SingletonHolder255.Apply(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))), CType(GetInt(403772), ReoGridVerAlign))
+                CellVerticalAligner.Apply(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))), CType(GetInt(403772), ReoGridVerAlign))
 
                 ' In this branch the anchor is the header cell itself, not the end of a range.
-                _anchorCell = SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
+                _anchorCell = AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747))
             End If
             ' And evaluates both sides. ToggleShowButton is called with Nothing for sender and
             ' event args, so it must not depend on them.

@@ -30,11 +30,11 @@ Partial Public Class ReoGridForm
                     Dim columnName As String
                     ' The last column is derived from the selection's column plus an offset.
                     ' Both column loops stop when the generated name equals it.
-                    Dim lastColumn As String = ToColumnName(SharedInstanceType103.GetColumn(_selectedRange) + EnumLookup.GetInt(418352))
+                    Dim lastColumn As String = ToColumnName(RangeEndColumnReader.GetColumn(_selectedRange) + EnumLookup.GetInt(418352))
                     position = CellPositionFactory.GetStartPosition(_selectedRange)
-                    Dim startRow As Integer = SharedInstanceType115.GetRow(position) + EnumLookup.GetInt(418356)
-                    position = SharedInstanceType159.GetEndPosition(_selectedRange)
-                    For row As Integer = startRow To SharedInstanceType115.GetRow(position) + EnumLookup.GetInt(418360) Step EnumLookup.GetInt(418372)
+                    Dim startRow As Integer = PositionRowReader.GetRow(position) + EnumLookup.GetInt(418356)
+                    position = RangeCornerReader.GetEndPosition(_selectedRange)
+                    For row As Integer = startRow To PositionRowReader.GetRow(position) + EnumLookup.GetInt(418360) Step EnumLookup.GetInt(418372)
                         ' The entries from the validation list are resolved to column
                         ' addresses for the row.
                         firstColumn = FindColumnAddress(ListAccess.GetItem(columns, EnumLookup.GetInt(418364)), row)
@@ -47,9 +47,9 @@ Partial Public Class ReoGridForm
                         columnName = CharToString.FromChar(letter)
                         ' A column address equal to the fixed marker string is not checked.
                         If AppHelpers.StringComparer.CompareString(firstColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418384) <> 0) <> 0 Then
-                            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))))), "", EnumLookup.GetInt(418388) <> 0) <> 0 Then
-                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
-                                    SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))), SingletonHolder037.ToSolidColor(AlertStyle.GetColor()))
+                            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))))), "", EnumLookup.GetInt(418388) <> 0) <> 0 Then
+                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
+                                    StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418400) <> 0
                                     ' Leaves the column loop after the first highlighted cell.
                                     ' The second column on the same letter is not checked in
@@ -59,9 +59,9 @@ Partial Public Class ReoGridForm
                             End If
                         End If
                         If AppHelpers.StringComparer.CompareString(secondColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418404) <> 0) <> 0 Then
-                            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))))), "", EnumLookup.GetInt(418408) <> 0) <> 0 Then
-                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
-                                    SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))), SingletonHolder037.ToSolidColor(AlertStyle.GetColor()))
+                            If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))))), "", EnumLookup.GetInt(418408) <> 0) <> 0 Then
+                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
+                                    StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418420) <> 0
                                     Exit For
                                 End If
@@ -73,15 +73,15 @@ Partial Public Class ReoGridForm
                         End If
                     Next
                 Else
-                    Dim lastColumn As String = ToColumnName(SharedInstanceType103.GetColumn(_selectedRange) + EnumLookup.GetInt(418436))
+                    Dim lastColumn As String = ToColumnName(RangeEndColumnReader.GetColumn(_selectedRange) + EnumLookup.GetInt(418436))
                     position = CellPositionFactory.GetStartPosition(_selectedRange)
-                    Dim startRow As Integer = SharedInstanceType115.GetRow(position) + EnumLookup.GetInt(418440)
-                    position = SharedInstanceType159.GetEndPosition(_selectedRange)
-                    For row As Integer = startRow To SharedInstanceType115.GetRow(position) + EnumLookup.GetInt(418444) Step EnumLookup.GetInt(418472)
+                    Dim startRow As Integer = PositionRowReader.GetRow(position) + EnumLookup.GetInt(418440)
+                    position = RangeCornerReader.GetEndPosition(_selectedRange)
+                    For row As Integer = startRow To PositionRowReader.GetRow(position) + EnumLookup.GetInt(418444) Step EnumLookup.GetInt(418472)
                         ' A row is collected when the text in the key column equals either of
                         ' the first two configured entries. Only those rows have their value
                         ' columns checked below.
-                        If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)))))), StringConverter2.AsString(ListAccess.GetItem(columns, EnumLookup.GetInt(418448))), EnumLookup.GetInt(418452) <> 0) = EnumLookup.GetInt(418456) Or AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)))))), StringConverter2.AsString(ListAccess.GetItem(columns, EnumLookup.GetInt(418460))), EnumLookup.GetInt(418464) <> 0) = EnumLookup.GetInt(418468) Then
+                        If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)))))), StringConverter2.AsString(ListAccess.GetItem(columns, EnumLookup.GetInt(418448))), EnumLookup.GetInt(418452) <> 0) = EnumLookup.GetInt(418456) Or AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)))))), StringConverter2.AsString(ListAccess.GetItem(columns, EnumLookup.GetInt(418460))), EnumLookup.GetInt(418464) <> 0) = EnumLookup.GetInt(418468) Then
                             ListIndexer.Add(rowNumbers, row)
                         End If
                     Next
@@ -104,7 +104,7 @@ Partial Public Class ReoGridForm
                             Dim cells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                             Dim memberName As String = ManifestDataHolder.GetString2(334167)
                             Dim arguments(EnumLookup.GetInt(418508) - 1) As Object
-                            arguments(EnumLookup.GetInt(418512)) = StringJoiner2.Join(columnName, SingletonHolder319.GetItem(rowNumbers, item))
+                            arguments(EnumLookup.GetInt(418512)) = StringJoiner2.Join(columnName, IndexedItemReader.GetItem(rowNumbers, item))
                             ' Cells here are reached by late-bound member calls. The argument
                             ' array holds one address, built by joining the column name and
                             ' the recorded row number. The first call fetches the cell and the
@@ -113,7 +113,7 @@ Partial Public Class ReoGridForm
                                 Dim lengthCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                 Dim lengthMember As String = ManifestDataHolder.GetString2(334167)
                                 Dim lengthArguments(EnumLookup.GetInt(418524) - 1) As Object
-                                lengthArguments(EnumLookup.GetInt(418528)) = StringJoiner2.Join(columnName, SingletonHolder319.GetItem(rowNumbers, item))
+                                lengthArguments(EnumLookup.GetInt(418528)) = StringJoiner2.Join(columnName, IndexedItemReader.GetItem(rowNumbers, item))
                                 ' Only a non-empty value shorter than the configured length is
                                 ' flagged. An empty cell passes, so a blank field is never
                                 ' highlighted by this check.
@@ -121,7 +121,7 @@ Partial Public Class ReoGridForm
                                     Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                     Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                     Dim targetArguments(EnumLookup.GetInt(418544) - 1) As Object
-                                    targetArguments(EnumLookup.GetInt(418548)) = StringJoiner2.Join(columnName, SingletonHolder319.GetItem(rowNumbers, item))
+                                    targetArguments(EnumLookup.GetInt(418548)) = StringJoiner2.Join(columnName, IndexedItemReader.GetItem(rowNumbers, item))
                                     Dim targetCell As Object = MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(targetCells, Nothing, targetMember, targetArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377285), New Object(EnumLookup.GetInt(418552) - 1) {}, Nothing, Nothing, Nothing)
                                     Dim colorMember As String = ManifestDataHolder.GetString2(497473)
                                     Dim colorArguments(EnumLookup.GetInt(418556) - 1) As Object
@@ -152,10 +152,10 @@ Partial Public Class ReoGridForm
                         ' Rows whose value is below the configured limit are only recorded
                         ' here. Any other row is coloured straight away with a fixed colour,
                         ' so a row lands in exactly one of the two paths.
-                        If NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(index))))))) < EnumLookup.GetConstant(418608) Then
+                        If NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(index))))))) < EnumLookup.GetConstant(418608) Then
                             ListIndexer.Add(rowNumbers, index)
                         Else
-                            SharedInstanceType085.SetBackColor(SingletonHolder147.GetStyle(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(index)))), New unvell.ReoGrid.Graphics.SolidColor(EnumLookup.GetInt(418616), EnumLookup.GetInt(418620), EnumLookup.GetInt(418624), EnumLookup.GetInt(418628)))
+                            StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(index)))), New unvell.ReoGrid.Graphics.SolidColor(EnumLookup.GetInt(418616), EnumLookup.GetInt(418620), EnumLookup.GetInt(418624), EnumLookup.GetInt(418628)))
                         End If
                     Next
                     ' Every recorded row is checked and there is no early return. Unlike the
@@ -165,17 +165,17 @@ Partial Public Class ReoGridForm
                         Dim cells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim memberName As String = ManifestDataHolder.GetString2(334167)
                         Dim arguments(EnumLookup.GetInt(418648) - 1) As Object
-                        arguments(EnumLookup.GetInt(418652)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), SingletonHolder319.GetItem(rowNumbers, item))
+                        arguments(EnumLookup.GetInt(418652)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), IndexedItemReader.GetItem(rowNumbers, item))
                         If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(cells, Nothing, memberName, arguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418656) - 1) {}, Nothing, Nothing, Nothing)))), "", EnumLookup.GetInt(418660) <> 0) <> 0 Then
                             Dim lengthCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                             Dim lengthMember As String = ManifestDataHolder.GetString2(334167)
                             Dim lengthArguments(EnumLookup.GetInt(418664) - 1) As Object
-                            lengthArguments(EnumLookup.GetInt(418668)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), SingletonHolder319.GetItem(rowNumbers, item))
+                            lengthArguments(EnumLookup.GetInt(418668)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), IndexedItemReader.GetItem(rowNumbers, item))
                             If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418672) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418676) Then
                                 Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                 Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                 Dim targetArguments(EnumLookup.GetInt(418684) - 1) As Object
-                                targetArguments(EnumLookup.GetInt(418688)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), SingletonHolder319.GetItem(rowNumbers, item))
+                                targetArguments(EnumLookup.GetInt(418688)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), IndexedItemReader.GetItem(rowNumbers, item))
                                 Dim targetCell As Object = MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(targetCells, Nothing, targetMember, targetArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377285), New Object(EnumLookup.GetInt(418692) - 1) {}, Nothing, Nothing, Nothing)
                                 Dim colorMember As String = ManifestDataHolder.GetString2(497473)
                                 Dim colorArguments(EnumLookup.GetInt(418696) - 1) As Object
@@ -220,7 +220,7 @@ Partial Public Class ReoGridForm
             Try
                 For row As Integer = EnumLookup.GetInt(418740) To EnumLookup.GetInt(418764) Step EnumLookup.GetInt(418760)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(418744), EnumLookup.GetInt(418748))
-                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) <> 0 Then
+                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) <> 0 Then
                         ' The cookie container is created once, on the first row that has a
                         ' value, and then kept in the field. Later rows and later calls reuse
                         ' it, so session cookies carry over between requests.
@@ -229,9 +229,9 @@ Partial Public Class ReoGridForm
                         End If
                         ' The same cell is read twice. A row is processed only when the count
                         ' is non-zero and also above the configured threshold.
-                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418752) Then
+                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418752) Then
                             If AppHelpers.StringComparer.CompareString(targetColumn, "", EnumLookup.GetInt(418756) <> 0) <> 0 Then
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(targetColumn, IndexFormatter.ToText(row))), SendAuthenticatedRequest(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))), _cookies))
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(targetColumn, IndexFormatter.ToText(row))), SendAuthenticatedRequest(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))), _cookies))
                             End If
                         End If
                     End If
@@ -266,12 +266,12 @@ Partial Public Class ReoGridForm
             Try
                 For row As Integer = EnumLookup.GetInt(418792) To EnumLookup.GetInt(418816) Step EnumLookup.GetInt(418812)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(418796), EnumLookup.GetInt(418800))
-                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) <> 0 Then
-                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418804) Then
+                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) <> 0 Then
+                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418804) Then
                             ' With no target column found, the row is skipped without a
                             ' browser query.
                             If AppHelpers.StringComparer.CompareString(targetColumn, "", EnumLookup.GetInt(418808) <> 0) <> 0 Then
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(targetColumn, IndexFormatter.ToText(row))), QueryBrowserValue(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row)))))))
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(targetColumn, IndexFormatter.ToText(row))), QueryBrowserValue(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(sourceColumn, IndexFormatter.ToText(row)))))))
                             End If
                         End If
                     End If
@@ -339,22 +339,22 @@ Partial Public Class ReoGridForm
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(418944), EnumLookup.GetInt(418948))
                     ' A row is skipped unless its key cell is non-empty and its count is above
                     ' the threshold.
-                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row))))))) <> 0 Then
-                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418952) Then
+                    If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row))))))) <> 0 Then
+                        If CountChecker.GetCount(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row))))))) > EnumLookup.GetInt(418952) Then
                             ' The prefill record is looked up once per row by the key cell's
                             ' text, and every column written for that row comes from it.
-                            Dim signatory As Cls_SignatoriesPrefil = SessionState.GetSignatory(StringConverter2.AsString(SessionState.Clean(SharedInstanceType041.ReadContent(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row)))))))
+                            Dim signatory As Cls_SignatoriesPrefil = SessionState.GetSignatory(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(keyColumn, IndexFormatter.ToText(row)))))))
                             ' The report code tests here repeat the ones used to resolve the
                             ' columns above. A code must appear in both places, or its columns
                             ' stay empty and writes go to the wrong addresses.
                             If AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(126669), EnumLookup.GetInt(418956) <> 0) = EnumLookup.GetInt(418960) Or AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(127305), EnumLookup.GetInt(418964) <> 0) = EnumLookup.GetInt(418968) Then
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(firstNameColumn, IndexFormatter.ToText(row))), signatory.First_Name)
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(middleNameColumn, IndexFormatter.ToText(row))), signatory.Middle_Name)
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(lastNameColumn, IndexFormatter.ToText(row))), signatory.Last_Name)
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(firstNameColumn, IndexFormatter.ToText(row))), signatory.First_Name)
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(middleNameColumn, IndexFormatter.ToText(row))), signatory.Middle_Name)
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(lastNameColumn, IndexFormatter.ToText(row))), signatory.Last_Name)
                                 ' The designation is written only when the cell is empty, so a
                                 ' designation the user already typed is kept.
-                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder411.GetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(418972) <> 0) = 0 Then
-                                    SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
+                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(GridCellDataReader.GetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(418972) <> 0) = 0 Then
+                                    CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
                                 End If
                             ElseIf AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(512832), EnumLookup.GetInt(418976) <> 0) = EnumLookup.GetInt(418980) Or AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(522614), EnumLookup.GetInt(418984) <> 0) = EnumLookup.GetInt(418988) Then
                                 ' The full name starts with the first name. The middle and
@@ -365,26 +365,26 @@ Partial Public Class ReoGridForm
                                 ' &HFFFFFFFF turns a negative result into a large unsigned
                                 ' number, so both "less" and "greater" pass the greater-than
                                 ' test.
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(418992) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(418996)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419000) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419004)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
-                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder411.GetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419008) <> 0) = 0 Then
-                                    SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(418992) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(418996)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419000) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419004)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
+                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(GridCellDataReader.GetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419008) <> 0) = 0 Then
+                                    CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
                                 End If
                             ElseIf AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(127061), EnumLookup.GetInt(419012) <> 0) = 0 Then
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(419016) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419020)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419024) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419028)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(panColumn, IndexFormatter.ToText(row))), signatory.Pan_No)
-                                Dim birthDateCell As unvell.ReoGrid.Cell = SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(birthDateColumn, IndexFormatter.ToText(row)))
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(419016) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419020)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419024) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419028)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(panColumn, IndexFormatter.ToText(row))), signatory.Pan_No)
+                                Dim birthDateCell As unvell.ReoGrid.Cell = AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(birthDateColumn, IndexFormatter.ToText(row)))
                                 Dim birthDate As DateTime = signatory.Date_of_Birth
                                 ' The birth date is written as text in a fixed format, not as
                                 ' a DateTime, so the cell shows the same layout whatever the
                                 ' machine's culture.
-                                SingletonHolder195.SetData(birthDateCell, SingletonHolder3762.FormatDate(birthDate, ManifestDataHolder.GetString2(124384)))
-                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder411.GetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419032) <> 0) = 0 Then
-                                    SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
+                                CellDataWriter.SetData(birthDateCell, DateTextFormatter.FormatDate(birthDate, ManifestDataHolder.GetString2(124384)))
+                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(GridCellDataReader.GetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419032) <> 0) = 0 Then
+                                    CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
                                 End If
                             ElseIf AppHelpers.StringComparer.CompareString(_reportCode, ManifestDataHolder.GetString2(522954), EnumLookup.GetInt(419036) <> 0) = 0 Then
-                                SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(419040) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419044)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419048) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419052)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
-                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder411.GetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419056) <> 0) = 0 Then
-                                    SingletonHolder195.SetData(SingletonHolder0122.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
+                                CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(fullNameColumn, IndexFormatter.ToText(row))), SessionState.Clean(StringJoiner2.Join(StringJoiner2.Join(signatory.First_Name, ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Middle_Name), "", EnumLookup.GetInt(419040) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419044)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Middle_Name)), "")), ConditionalText.Choose((CLng(AppHelpers.StringComparer.CompareString(StringConverter2.AsString(signatory.Last_Name), "", EnumLookup.GetInt(419048) <> 0)) And &HFFFFFFFFL) > (CLng(EnumLookup.GetInt(419052)) And &HFFFFFFFFL), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(4552), StringConverter2.AsString(signatory.Last_Name)), ""))))
+                                If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(GridCellDataReader.GetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row)))))), "", EnumLookup.GetInt(419056) <> 0) = 0 Then
+                                    CellDataWriter.SetData(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(designationColumn, IndexFormatter.ToText(row))), signatory.Designation)
                                 End If
                             End If
                         End If

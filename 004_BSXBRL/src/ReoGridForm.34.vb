@@ -99,7 +99,7 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Private Sub RefreshCellRow(ByVal cell As Cell, ByVal cellData As String, Optional ByVal cellRef As String = "")
         Try
-            App.SingletonHolder195.SetCellValue(cell, "")
+            App.CellDataWriter.SetCellValue(cell, "")
             Dim startIndex As Integer = App.ManifestKeyHolder.GetInt(420000)
             If _viewMode <> App.ManifestKeyHolder.GetInt(420004) Then
                 startIndex = App.ManifestKeyHolder.GetInt(420008)
@@ -115,7 +115,7 @@ Partial Public Class ReoGridForm
                     ' Only entries whose key text contains the marker are cast to CellDetails.
                     ' Other entries are passed over.
                     If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
-                        Dim detailRef As String = App.SessionState.Clean(CType(App.SingletonHolder319.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails).CellRef)
+                        Dim detailRef As String = App.SessionState.Clean(CType(App.IndexedItemReader.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails).CellRef)
                         ' Highlight removal needs both a non-empty reference and an open DocForm.
                         If App.StringComparer.CompareString(detailRef, "", App.ManifestKeyHolder.GetInt(420028) <> 0) <> 0 AndAlso App.FormRegistry.DocForm IsNot Nothing Then
                             App.FormRegistry.DocForm.RemoveColor(detailRef)
@@ -129,11 +129,11 @@ Partial Public Class ReoGridForm
                         ' The range fill is cleared only when the list is longer than the
                         ' threshold.
                         If App.ListCounter.Count(App.CellDataAccessor.GetDetails(cell)) > App.ManifestKeyHolder.GetInt(420040) Then
-                            App.SingletonHolder201.ApplyStyle(cell, App.ListFactory.CreateStyle())
-                            ClearRangeFill(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(cell)))
+                            App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
+                            ClearRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(cell)))
                         End If
                     Else
-                        App.SingletonHolder201.ApplyStyle(cell, App.ListFactory.CreateStyle())
+                        App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
                     End If
                 Else
                     ' Walks backwards so each RemoveAt only shifts entries already visited. A
@@ -143,7 +143,7 @@ Partial Public Class ReoGridForm
                         Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(420048) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(420052)) = index
                         If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
-                            App.SingletonHolder290.RemoveAt(App.CellDataAccessor.GetDetails(cell), index)
+                            App.ListItemRemover.RemoveAt(App.CellDataAccessor.GetDetails(cell), index)
                         End If
                     Next
                 End If
@@ -174,15 +174,15 @@ Partial Public Class ReoGridForm
         Try
             Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
             Dim keyCell As Cell
-            Dim selection As RangePosition = App.SingletonHolder3672.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
+            Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
             ' The selection is resolved to its named range, and the key cell is taken at a fixed
             ' index. A multi-cell selection therefore maps to the same key cell wherever the click
             ' landed.
-            keyCell = App.SingletonHolder0062.ElementAt(CType(App.CellCollector.GetCells(App.SingletonHolder309.Lookup(ranges, App.SingletonHolder2354.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420060))
-            If App.ContainsChecker.AreEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(keyCell)), _highlightColor) And App.AppSettings.ExportFormat = App.ManifestKeyHolder.GetInt(420064) Then
+            keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420060))
+            If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor) And App.AppSettings.ExportFormat = App.ManifestKeyHolder.GetInt(420064) Then
                 Exit Sub
             End If
-            App.SingletonHolder0912.SetPanel1Collapsed(SplitContainer1, App.ManifestKeyHolder.GetInt(420068) <> 0)
+            App.EnabledStateSetter.SetPanel1Collapsed(SplitContainer1, App.ManifestKeyHolder.GetInt(420068) <> 0)
             PushDetailsToGrid(keyCell)
             App.ControlRefresher2.Refresh(GroupBox2)
             App.LocationSetter.SetLocation(GroupBox2, New Point(App.ManifestKeyHolder.GetInt(420072), App.ManifestKeyHolder.GetInt(420076)))
@@ -197,11 +197,11 @@ Partial Public Class ReoGridForm
     Private Sub OnCellActivated(ByVal sender As Object, ByVal e As EventArgs)
         Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
         Dim keyCell As Cell
-        Dim selection As RangePosition = App.SingletonHolder3672.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
-        keyCell = App.SingletonHolder0062.ElementAt(CType(App.CellCollector.GetCells(App.SingletonHolder309.Lookup(ranges, App.SingletonHolder2354.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420080))
+        Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
+        keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420080))
         FillCellDetails(keyCell)
-        If App.ContainsChecker.AreEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(keyCell)), _highlightColor2) Then
-            ClearRangeFill(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(keyCell)))
+        If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor2) Then
+            ClearRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
         End If
     End Sub
 
@@ -210,12 +210,12 @@ Partial Public Class ReoGridForm
         ' In this mode the existing detail entries are not removed, so the rows read below are
         ' appended after whatever the cell already holds.
         If _viewMode = App.ManifestKeyHolder.GetInt(420084) Then
-            App.SingletonHolder201.ApplyStyle(cell, App.ListFactory.CreateStyle())
+            App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
         Else
             ' Removes entries from the end down to the lower bound, backwards for the same reason
             ' as in RefreshCellRow. Entries below that bound survive.
             For index As Integer = App.ListCounter.Count(App.CellDataAccessor.GetDetails(cell)) - App.ManifestKeyHolder.GetInt(420088) To App.ManifestKeyHolder.GetInt(420096) Step App.ManifestKeyHolder.GetInt(420092)
-                App.SingletonHolder290.RemoveAt(App.CellDataAccessor.GetDetails(cell), index)
+                App.ListItemRemover.RemoveAt(App.CellDataAccessor.GetDetails(cell), index)
             Next
         End If
         ' A Decimal set to Nothing starts at zero. Each row's CalculateAmount result is added
@@ -243,7 +243,7 @@ Partial Public Class ReoGridForm
             details.AccountName = App.StringConverter2.AsString(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(row), App.ManifestKeyHolder.GetInt(420128)))))
             Dim added As Integer = App.ListIndexer.Add(App.CellDataAccessor.GetDetails(cell), details)
         Next
-        App.SingletonHolder195.SetCellValue(cell, App.SingletonHolder0692.Box(total))
+        App.CellDataWriter.SetCellValue(cell, App.CellValueFormatter.Box(total))
         ' Collapses the side panel once the cell total has been written.
         OnToggleSplitPanel(Nothing, Nothing)
     End Sub
@@ -251,14 +251,14 @@ Partial Public Class ReoGridForm
     Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button6.Click
         Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
         Dim keyCell As Cell
-        Dim selection As RangePosition = App.SingletonHolder3672.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
-        keyCell = App.SingletonHolder0062.ElementAt(CType(App.CellCollector.GetCells(App.SingletonHolder309.Lookup(ranges, App.SingletonHolder2354.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420136))
+        Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
+        keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420136))
         ' Rebuilds the details and _loginToken from the side grid first, so both save paths work
         ' from what is on screen rather than from earlier state.
         FillCellDetails(keyCell)
         If _viewMode = App.ManifestKeyHolder.GetInt(420140) Then
             If App.StringComparer.CompareString(App.StringConverter2.AsString(_loginToken), "", App.ManifestKeyHolder.GetInt(420144) <> 0) <> 0 Then
-                Dim selectionText As String = BuildSelectionText(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(keyCell)))
+                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' The joined entry is selection text, marker, token, marker, token, in that order,
                 ' so the token appears twice.
                 Dim parts As String() = New String(App.ManifestKeyHolder.GetInt(420148) - 1) {}
@@ -272,7 +272,7 @@ Partial Public Class ReoGridForm
                 ' elsewhere cast to CellDetails only after testing an entry's key text for the
                 ' marker.
                 Dim added As Integer = App.ListIndexer.Add(App.CellDataAccessor.GetDetails(keyCell), joined)
-                ApplyRangeFill(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(keyCell)))
+                ApplyRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' Exits without touching the database, so in this view mode the entry exists only
                 ' in the cell's detail list.
                 Exit Sub
@@ -281,9 +281,9 @@ Partial Public Class ReoGridForm
             Dim instanceDate As String
             ' The year combo picks the date setting the save is filed under. Any other index,
             ' including no selection, falls through to Original.
-            If App.SingletonHolder1412.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(420172) Then
+            If App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(420172) Then
                 instanceDate = App.AppSettings.ElapsedSeconds
-            ElseIf App.SingletonHolder1412.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(420176) Then
+            ElseIf App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = App.ManifestKeyHolder.GetInt(420176) Then
                 instanceDate = App.AppSettings.Current
             Else
                 instanceDate = App.AppSettings.Original
@@ -291,7 +291,7 @@ Partial Public Class ReoGridForm
             ' If FillCellDetails added no text to _loginToken, nothing is saved and no message is
             ' shown.
             If App.StringComparer.CompareString(App.StringConverter2.AsString(_loginToken), "", App.ManifestKeyHolder.GetInt(420180) <> 0) <> 0 Then
-                Dim selectionText As String = BuildSelectionText(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(keyCell)))
+                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' newValue and previousValue carry the same _loginToken, so the statement receives
                 ' identical text for both.
                 Dim newValue As String = _loginToken
@@ -317,7 +317,7 @@ Partial Public Class ReoGridForm
                 ' sheet reloaded. Otherwise ConnectionStatus is shown as the error and the fill
                 ' stays as it was.
                 If App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetText(command), App.AppSettings.ConnectionStatus, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(420192) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(420196) <> 0) = App.ManifestKeyHolder.GetInt(420200) Then
-                    ApplyRangeFill(App.SingletonHolder141.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder1292.GetPosition(keyCell)))
+                    ApplyRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                     LoadData()
                     Exit Sub
                 End If
@@ -331,7 +331,7 @@ Partial Public Class ReoGridForm
     ''' calls leave the panel the same.
     ''' </summary>
     Private Sub OnToggleSplitPanel(ByVal sender As Object, ByVal e As EventArgs)
-        App.SingletonHolder0912.SetPanel1Collapsed(SplitContainer1, App.ManifestKeyHolder.GetInt(420204) <> 0)
+        App.EnabledStateSetter.SetPanel1Collapsed(SplitContainer1, App.ManifestKeyHolder.GetInt(420204) <> 0)
         App.ControlRefresher2.Refresh(SplitContainer1)
     End Sub
 
@@ -353,7 +353,7 @@ Partial Public Class ReoGridForm
                 Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(420228) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(420232)) = index
                 If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
-                    Dim detail As CellDetails = CType(App.SingletonHolder319.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails)
+                    Dim detail As CellDetails = CType(App.IndexedItemReader.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails)
                     Dim currentIndex As Integer = App.GridRowCounter2.GetCurrentIndex(App.GridAccessor2.GetRows(_dataGrid))
                     ' Each entry is written into the row near the end of the grid. AccountName and
                     ' CellData each fill two columns.
@@ -452,7 +452,7 @@ Partial Public Class ReoGridForm
     End Sub
 
     Private Sub OnTitleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lbl_Title.Click
-        App.SingletonHolder1003.Show(App.SingletonHolder270.GetControl(lbl_Title))
+        App.TextActionHelper.Show(App.LabelTextReader.GetControl(lbl_Title))
     End Sub
 
     Private Sub OpenCompanyPrefill()
@@ -469,8 +469,8 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Private Sub WaitForBrowserLoad()
         Try
-            App.SingletonHolder4122.Navigate(AxWebBrowser1, App.ManifestDataHolder.GetString2(533310))
-            While App.SingletonHolder4202.IsBusy(AxWebBrowser1) Or (If(App.SharedInstanceType126.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420380), 1, 0) = App.ManifestKeyHolder.GetInt(420384))
+            App.BrowserNavigator.Navigate(AxWebBrowser1, App.ManifestDataHolder.GetString2(533310))
+            While App.BrowserBusyChecker.IsBusy(AxWebBrowser1) Or (If(App.ReadyStateReader.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420380), 1, 0) = App.ManifestKeyHolder.GetInt(420384))
                 App.ApplicationExiter.DoEvents()
             End While
         Catch ex As Exception
@@ -490,8 +490,8 @@ Partial Public Class ReoGridForm
             Dim state As WebBrowserReadyState
             Do
                 App.ApplicationExiter.DoEvents()
-                notBusy = If(App.SingletonHolder4202.IsBusy(AxWebBrowser1), 1, 0) = App.ManifestKeyHolder.GetInt(420392)
-                state = App.SharedInstanceType126.GetReadyState(AxWebBrowser1)
+                notBusy = If(App.BrowserBusyChecker.IsBusy(AxWebBrowser1), 1, 0) = App.ManifestKeyHolder.GetInt(420392)
+                state = App.ReadyStateReader.GetReadyState(AxWebBrowser1)
             Loop Until notBusy And state = App.ManifestKeyHolder.GetInt(420396)
             If waitAfter Then
                 App.MessageDisplay.Wait(delay)
@@ -510,27 +510,27 @@ Partial Public Class ReoGridForm
         WaitForBrowserReady(App.ManifestKeyHolder.GetInt(420400) <> 0, App.ManifestKeyHolder.GetInt(420404))
         ' _htmlElements and _htmlElement are fields reused for each lookup, so after the call they
         ' hold the last element found.
-        _htmlElements = App.InstanceHolder067.GetElementsByTagName(App.InstanceHolder175.GetBody(App.SingletonHolder3562.GetDocument(AxWebBrowser1)), App.ManifestDataHolder.GetString2(533371))
-        _htmlElement = App.SingletonHolder2362.ElementAt(_htmlElements, App.ManifestKeyHolder.GetInt(420408))
-        App.SingletonHolder4053.SetInnerText(_htmlElement, App.SessionState.Clean(App.StringConverter2.AsString(value)))
-        _htmlElements = App.SingletonHolder1283.GetElementsByTagName(App.SingletonHolder3562.GetDocument(AxWebBrowser1), App.ManifestDataHolder.GetString2(533376))
-        _htmlElement = App.SingletonHolder2362.ElementAt(_htmlElements, App.ManifestKeyHolder.GetInt(420412))
+        _htmlElements = App.HtmlElementFinder.GetElementsByTagName(App.DocumentBodyReader.GetBody(App.BrowserDocumentReader.GetDocument(AxWebBrowser1)), App.ManifestDataHolder.GetString2(533371))
+        _htmlElement = App.HtmlElementIndexer.ElementAt(_htmlElements, App.ManifestKeyHolder.GetInt(420408))
+        App.InnerTextSetter.SetInnerText(_htmlElement, App.SessionState.Clean(App.StringConverter2.AsString(value)))
+        _htmlElements = App.TagElementsReader.GetElementsByTagName(App.BrowserDocumentReader.GetDocument(AxWebBrowser1), App.ManifestDataHolder.GetString2(533376))
+        _htmlElement = App.HtmlElementIndexer.ElementAt(_htmlElements, App.ManifestKeyHolder.GetInt(420412))
         Dim invokeResult As Object = App.ElementInvoker.InvokeMember(_htmlElement, App.ManifestDataHolder.GetString2(533387))
         ' One DoEvents before the loop gives the invoked action a chance to start before the busy
         ' state is checked.
         App.ApplicationExiter.DoEvents()
-        While App.SingletonHolder4202.IsBusy(AxWebBrowser1) Or (If(App.SharedInstanceType126.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420416), 1, 0) = App.ManifestKeyHolder.GetInt(420420))
+        While App.BrowserBusyChecker.IsBusy(AxWebBrowser1) Or (If(App.ReadyStateReader.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420416), 1, 0) = App.ManifestKeyHolder.GetInt(420420))
             App.ApplicationExiter.DoEvents()
         End While
-        Dim cellText As String = App.TextConverter.Normalize(App.SingletonHolder2902.GetInnerText(App.SingletonHolder2362.ElementAt(App.SingletonHolder1283.GetElementsByTagName(App.SingletonHolder3562.GetDocument(AxWebBrowser1), App.ManifestDataHolder.GetString2(533398)), App.ManifestKeyHolder.GetInt(420424))))
+        Dim cellText As String = App.TextConverter.Normalize(App.ElementTextReader.GetInnerText(App.HtmlElementIndexer.ElementAt(App.TagElementsReader.GetElementsByTagName(App.BrowserDocumentReader.GetDocument(AxWebBrowser1), App.ManifestDataHolder.GetString2(533398)), App.ManifestKeyHolder.GetInt(420424))))
         Dim separators As Char() = New Char(App.ManifestKeyHolder.GetInt(420428) - 1) {}
         separators(App.ManifestKeyHolder.GetInt(420432)) = ChrW(App.ManifestKeyHolder.GetInt(420436))
         result = App.StringConverter2.AsString(App.TextConverter.Normalize(App.StringSplitter2.Split(cellText, separators)(App.ManifestKeyHolder.GetInt(420440))))
         ' When the body text equals a fixed string, the user is told and the result is replaced,
         ' discarding the split value.
-        If App.StringComparer.CompareString(App.SharedInstanceType133.GetText(App.SharedInstanceType151.GetBody(App.SingletonHolder3562.GetDocument(AxWebBrowser1))), App.ManifestDataHolder.GetString2(533403), App.ManifestKeyHolder.GetInt(420444) <> 0) = 0 Then
+        If App.StringComparer.CompareString(App.BodyTextReader.GetText(App.HtmlBodyReader.GetBody(App.BrowserDocumentReader.GetDocument(AxWebBrowser1))), App.ManifestDataHolder.GetString2(533403), App.ManifestKeyHolder.GetInt(420444) <> 0) = 0 Then
             Dim answer As MsgBoxResult = App.MessageBoxHelper.Show(App.ManifestDataHolder.GetString2(533414), App.ManifestKeyHolder.GetInt(420448), App.ManifestDataHolder.GetString2(533445))
-            result = App.SingletonHolder070.Reset(App.ManifestKeyHolder.GetInt(420452) <> 0)
+            result = App.BoolTextConverter.Reset(App.ManifestKeyHolder.GetInt(420452) <> 0)
         End If
         Return result
     End Function

@@ -12,23 +12,23 @@ Partial Class ReoGridForm
                 Dim ranges As Worksheet.ReoGridRangeCollection = AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
                 Dim rowIndex As Integer
                 Dim columnLetter, lastColumn As String
-                Dim selection As RangePosition = AppHelpers.SingletonHolder3672.GetSelection(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
-                Dim range As ReferenceRange = AppHelpers.SingletonHolder309.GetRange(ranges, AppHelpers.SingletonHolder2354.ToAddress(selection))
+                Dim selection As RangePosition = AppHelpers.SheetSelectionRangeReader.GetSelection(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
+                Dim range As ReferenceRange = AppHelpers.AddressRangeResolver.GetRange(ranges, AppHelpers.RangeAddressFormatter.ToAddress(selection))
                 columnLetter = ""
-                lastColumn = ToColumnName(AppHelpers.SharedInstanceType103.GetEndColumn(_selectedRange) + AppHelpers.EnumLookup.GetInt(420464))
-                Dim firstRow As Integer = AppHelpers.SingletonHolder3533.GetFirstRow(range) + AppHelpers.EnumLookup.GetInt(420468)
-                Dim lastRow As Integer = AppHelpers.SharedInstanceType087.GetLastRow(range) + AppHelpers.EnumLookup.GetInt(420472)
+                lastColumn = ToColumnName(AppHelpers.RangeEndColumnReader.GetEndColumn(_selectedRange) + AppHelpers.EnumLookup.GetInt(420464))
+                Dim firstRow As Integer = AppHelpers.RangeFirstRowReader.GetFirstRow(range) + AppHelpers.EnumLookup.GetInt(420468)
+                Dim lastRow As Integer = AppHelpers.EndRowReader.GetLastRow(range) + AppHelpers.EnumLookup.GetInt(420472)
                 For rowIndex = firstRow To lastRow Step AppHelpers.EnumLookup.GetInt(420512)
                     rowOffset = rowIndex - rowOffset
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.SingletonHolder392.TrimText(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder411.GetData(AppHelpers.SingletonHolder0122.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetSheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexBoxer.ToText(rowIndex)))))), "", AppHelpers.EnumLookup.GetInt(420476) <> 0) <> 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.TextTrimmer.TrimText(AppHelpers.StringConverter.ToText(AppHelpers.GridCellDataReader.GetData(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetSheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexBoxer.ToText(rowIndex)))))), "", AppHelpers.EnumLookup.GetInt(420476) <> 0) <> 0 Then
                         _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(494909), AppHelpers.IndexBoxer.ToText(rowOffset), AppHelpers.ManifestDataHolder.GetString2(533462), AppHelpers.IndexBoxer.ToText(CurrentRound)), AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(19943))
                         If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(20119)))) > AppHelpers.EnumLookup.GetInt(420480) Then
-                            AppHelpers.SingletonHolder1693.Clear(ds)
+                            AppHelpers.DataSetClearer.Clear(ds)
                         ElseIf rowIndex > AppHelpers.EnumLookup.GetInt(420484) Then
                             For col As Integer = AppHelpers.EnumLookup.GetInt(420488) To AppHelpers.EnumLookup.GetInt(420504) Step AppHelpers.EnumLookup.GetInt(420500)
                                 Dim letter As Char = AppHelpers.CharConverter.ToChar(AppHelpers.EnumLookup.GetInt(420492) + col)
                                 columnLetter = AppHelpers.CharToString.ToText(letter)
-                                AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0122.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetSheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLetter, AppHelpers.IndexFormatter.ToText(rowIndex))), "")
+                                AppHelpers.CellDataWriter.SetData(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetSheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(columnLetter, AppHelpers.IndexFormatter.ToText(rowIndex))), "")
                                 If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(columnLetter), AppHelpers.StringConverter2.AsString(lastColumn), AppHelpers.EnumLookup.GetInt(420496) <> 0) = 0 Then
                                     Exit For
                                 End If
@@ -114,8 +114,8 @@ Partial Class ReoGridForm
     Private Sub RefreshTable()
         Try
             If AppHelpers.FormRegistry.ExcelForm IsNot Nothing Then
-                If AppHelpers.SingletonHolder2285.IsVisible(AppHelpers.FormRegistry.ExcelForm) Then
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.SingletonHolder3522.GetText(AppHelpers.FormRegistry.ExcelForm), AppHelpers.ManifestDataHolder.GetString2(152028), AppHelpers.EnumLookup.GetInt(420696) <> 0) = 0 Then
+                If AppHelpers.FormVisibleChecker.IsVisible(AppHelpers.FormRegistry.ExcelForm) Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.FormTextReader.GetText(AppHelpers.FormRegistry.ExcelForm), AppHelpers.ManifestDataHolder.GetString2(152028), AppHelpers.EnumLookup.GetInt(420696) <> 0) = 0 Then
                         AppHelpers.FormRegistry.ExcelForm.GetTableRefresh(_reportCode)
                         Return
                     End If
@@ -187,24 +187,24 @@ Partial Class ReoGridForm
             Try
                 If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) > AppHelpers.EnumLookup.GetInt(420728) Then
                     For rowIndex As Integer = AppHelpers.EnumLookup.GetInt(420736) To AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) - AppHelpers.EnumLookup.GetInt(420732) Step AppHelpers.EnumLookup.GetInt(420836)
-                        For Each key As String In AppHelpers.InstanceHolder186.GetKeys(columnMap)
+                        For Each key As String In AppHelpers.MapKeysReader.GetKeys(columnMap)
                             address = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellMap, AppHelpers.TextNormalizer.Normalize(key)))
                             If address IsNot Nothing Then
-                                Dim cell As Cell = AppHelpers.SingletonHolder0122.GetCell(AppHelpers.CellCollector.GetCells(_selectedRange), address)
+                                Dim cell As Cell = AppHelpers.AddressedCellReader.GetCell(AppHelpers.CellCollector.GetCells(_selectedRange), address)
                                 If cell IsNot Nothing Then
-                                    cell = AppHelpers.SingletonHolder303.GetCellAt(AppHelpers.CellCollector.GetCells(_selectedRange), rowIndex + AppHelpers.EnumLookup.GetInt(420740), AppHelpers.SingletonHolder1252.GetColumn(cell))
+                                    cell = AppHelpers.IndexedCellReader.GetCellAt(AppHelpers.CellCollector.GetCells(_selectedRange), rowIndex + AppHelpers.EnumLookup.GetInt(420740), AppHelpers.CellColumnIndexReader.GetColumn(cell))
                                     If AppHelpers.StringComparer.CompareString(key, AppHelpers.ManifestDataHolder.GetString2(522172), AppHelpers.EnumLookup.GetInt(420744) <> 0) = 0 Then
                                         Dim rawValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
                                         If AppHelpers.TextLengthReader.GetLength(AppHelpers.SessionState.Clean(rawValue)) > AppHelpers.EnumLookup.GetInt(420776) Then
                                             Dim dateCell As Cell = cell
                                             Dim dateValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
                                             Dim reportDate As DateTime = WebControlCS.UtilHelper.NumberToDate(AppHelpers.SessionState.Clean(dateValue))
-                                            AppHelpers.SingletonHolder195.SetData(dateCell, AppHelpers.SingletonHolder3762.FormatDate(reportDate, AppHelpers.ManifestDataHolder.GetString2(124384)))
+                                            AppHelpers.CellDataWriter.SetData(dateCell, AppHelpers.DateTextFormatter.FormatDate(reportDate, AppHelpers.ManifestDataHolder.GetString2(124384)))
                                         End If
                                     Else
                                         Dim valueCell As Cell = cell
                                         Dim value As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
-                                        AppHelpers.SingletonHolder195.SetData(valueCell, AppHelpers.SessionState.Clean(value))
+                                        AppHelpers.CellDataWriter.SetData(valueCell, AppHelpers.SessionState.Clean(value))
                                     End If
                                 End If
                             End If
@@ -224,11 +224,11 @@ Partial Class ReoGridForm
                 AppHelpers.MessageService.Show(AppHelpers.ManifestDataHolder.GetString2(499012), AppHelpers.ManifestDataHolder.GetString2(99458))
             End If
             Dim yearValue As String = ""
-            If AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year) = 0 Then
+            If AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = 0 Then
                 yearValue = AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.Original))
-            ElseIf AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420840) Then
+            ElseIf AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420840) Then
                 yearValue = AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.Current))
-            ElseIf AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420844) Then
+            ElseIf AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420844) Then
                 yearValue = AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.ElapsedSeconds))
             End If
             If AppHelpers.StringComparer.CompareString(_pendingText, "", AppHelpers.EnumLookup.GetInt(420848) <> 0) <> AppHelpers.EnumLookup.GetInt(420852) And _serverPort = AppHelpers.EnumLookup.GetInt(420856) Then
@@ -244,7 +244,7 @@ Partial Class ReoGridForm
     End Sub
 
     Private Sub OnYearMouseDown(sender As Object, e As MouseEventArgs) Handles cmb_Year.MouseDown
-        Dim index As Integer = AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year)
+        Dim index As Integer = AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year)
         _monthIndex = AppHelpers.CodeConverter.ToInt(AppHelpers.IndexBoxer.ToText(index))
         _changeStage = AppHelpers.EnumLookup.GetInt(420892)
     End Sub
@@ -267,7 +267,7 @@ Partial Class ReoGridForm
             If IsNameUnused() Then
                 AppHelpers.MessageBoxPresenter.Show(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535486), _roundValue), AppHelpers.ManifestDataHolder.GetString2(496129), CType(AppHelpers.EnumLookup.GetInt(420912), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(420916), MessageBoxIcon))
             End If
-            If If(AppHelpers.AppSettings.ShowPrintDialog, 1, 0) = AppHelpers.EnumLookup.GetInt(420920) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.EmptyText, "", AppHelpers.EnumLookup.GetInt(420924) <> 0) = AppHelpers.EnumLookup.GetInt(420928) And AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420932) Then
+            If If(AppHelpers.AppSettings.ShowPrintDialog, 1, 0) = AppHelpers.EnumLookup.GetInt(420920) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.EmptyText, "", AppHelpers.EnumLookup.GetInt(420924) <> 0) = AppHelpers.EnumLookup.GetInt(420928) And AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = AppHelpers.EnumLookup.GetInt(420932) Then
                 If LoadYearRecord(AppHelpers.IndexFormatter.ToText(EntityId)) Then
                     If AppHelpers.StringComparer.CompareString(_pendingText, "", AppHelpers.EnumLookup.GetInt(420936) <> 0) <> 0 Then
                         Dim separators As Char() = New Char(AppHelpers.EnumLookup.GetInt(420940) - 1) {}
@@ -289,7 +289,7 @@ Partial Class ReoGridForm
     End Sub
 
     Private Sub ToggleGroupBox(sender As Object, e As EventArgs) Handles btn_hidevalidate.Click
-        If Not AppHelpers.SharedInstanceType180.IsVisible(GroupBox3) Then
+        If Not AppHelpers.ControlStateChecker.IsVisible(GroupBox3) Then
             AppHelpers.VisibilitySetter.SetVisible(GroupBox3, AppHelpers.EnumLookup.GetInt(420980) <> 0)
         Else
             AppHelpers.VisibilitySetter.SetVisible(GroupBox3, AppHelpers.EnumLookup.GetInt(420984) <> 0)

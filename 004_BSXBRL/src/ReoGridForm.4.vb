@@ -40,12 +40,12 @@ Partial Public Class ReoGridForm
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         ' position is reread from the same event arguments each time, so every
                         ' read yields the same range. Row and column are both taken from it.
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The cell data is read late-bound. A cell without data makes the
                         ' InvokeGet calls below fail, and that failure lands in the Catch.
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         ' Each argument array has a configured length, and one configured slot
                         ' holds a configured index. It is passed to InvokeGet as the argument
                         ' list of the indexed read.
@@ -70,15 +70,15 @@ Partial Public Class ReoGridForm
                                 ' change event raised while SetData runs therefore sees the
                                 ' value held during the write, not the one held on entry.
                                 _isDirty = App.ManifestKeyHolder.GetInt(403852) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 ' Every target receives the content of the single cell at the
                                 ' row and column read from the changed range. A multi-cell
                                 ' edit still copies only that one value.
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(403856) <> 0
                             Next
                         End If
@@ -87,22 +87,22 @@ Partial Public Class ReoGridForm
                         ' stored prefix followed by a row number.
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The label cell's row is the edited row shifted by a configured
                         ' amount and turned into text. Here the content read is compared
                         ' without further normalization.
-                        If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403868))))), App.ManifestDataHolder.GetString2(491032), App.ManifestKeyHolder.GetInt(403872) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403868))))), App.ManifestDataHolder.GetString2(491032), App.ManifestKeyHolder.GetInt(403872) <> 0) = 0 Then
                             ' This is the same copy loop as view mode 0, with a different
                             ' filter and projection over the same _selectedRange.
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter2)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403880) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403876) Step App.ManifestKeyHolder.GetInt(403892)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403884) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(403888) <> 0
                             Next
                         End If
@@ -112,10 +112,10 @@ Partial Public Class ReoGridForm
                     ' stored key, filters and projections.
                     If _viewMode = 0 Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         Dim firstArgs(App.ManifestKeyHolder.GetInt(403900) - 1) As Object
                         firstArgs(App.ManifestKeyHolder.GetInt(403904)) = App.ManifestKeyHolder.GetInt(403908)
                         Dim firstValue As Object = App.MethodInvoker.InvokeGet(cellData, firstArgs, Nothing)
@@ -127,31 +127,31 @@ Partial Public Class ReoGridForm
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter3)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403932) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403928) Step App.ManifestKeyHolder.GetInt(403944)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403936) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(403940) <> 0
                             Next
                         End If
                     ElseIf _viewMode = App.ManifestKeyHolder.GetInt(403948) Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The label content is normalized before comparison here, unlike the
                         ' first and the last three report branches.
-                        If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403952)))))), App.ManifestDataHolder.GetString2(491275), App.ManifestKeyHolder.GetInt(403956) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(403952)))))), App.ManifestDataHolder.GetString2(491275), App.ManifestKeyHolder.GetInt(403956) <> 0) = 0 Then
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter4)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(403964) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(403960) Step App.ManifestKeyHolder.GetInt(403976)
                                 _isDirty = App.ManifestKeyHolder.GetInt(403968) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(403972) <> 0
                             Next
                         End If
@@ -159,10 +159,10 @@ Partial Public Class ReoGridForm
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(_reportCode), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(30716)), App.ManifestKeyHolder.GetInt(403980) <> 0) = 0 Then
                     If _viewMode = 0 Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         Dim firstArgs(App.ManifestKeyHolder.GetInt(403984) - 1) As Object
                         firstArgs(App.ManifestKeyHolder.GetInt(403988)) = App.ManifestKeyHolder.GetInt(403992)
                         Dim firstValue As Object = App.MethodInvoker.InvokeGet(cellData, firstArgs, Nothing)
@@ -174,31 +174,31 @@ Partial Public Class ReoGridForm
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter5)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404016) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404012) Step App.ManifestKeyHolder.GetInt(404028)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404020) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404024) <> 0
                             Next
                         End If
                     ElseIf _viewMode = App.ManifestKeyHolder.GetInt(404032) Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The label content is normalized before comparison, as in the second
                         ' report branch.
-                        If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404036)))))), App.ManifestDataHolder.GetString2(491360), App.ManifestKeyHolder.GetInt(404040) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404036)))))), App.ManifestDataHolder.GetString2(491360), App.ManifestKeyHolder.GetInt(404040) <> 0) = 0 Then
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter6)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404048) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404044) Step App.ManifestKeyHolder.GetInt(404060)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404052) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404056) <> 0
                             Next
                         End If
@@ -206,10 +206,10 @@ Partial Public Class ReoGridForm
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(_reportCode), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(30132)), App.ManifestKeyHolder.GetInt(404064) <> 0) = 0 Then
                     If _viewMode = 0 Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         Dim firstArgs(App.ManifestKeyHolder.GetInt(404068) - 1) As Object
                         firstArgs(App.ManifestKeyHolder.GetInt(404072)) = App.ManifestKeyHolder.GetInt(404076)
                         Dim firstValue As Object = App.MethodInvoker.InvokeGet(cellData, firstArgs, Nothing)
@@ -221,31 +221,31 @@ Partial Public Class ReoGridForm
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter7)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404100) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404096) Step App.ManifestKeyHolder.GetInt(404112)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404104) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404108) <> 0
                             Next
                         End If
                     ElseIf _viewMode = App.ManifestKeyHolder.GetInt(404116) Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' As in the first report branch, the label content is compared without
                         ' normalization.
-                        If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404120))))), App.ManifestDataHolder.GetString2(491449), App.ManifestKeyHolder.GetInt(404124) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404120))))), App.ManifestDataHolder.GetString2(491449), App.ManifestKeyHolder.GetInt(404124) <> 0) = 0 Then
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter8)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404132) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404128) Step App.ManifestKeyHolder.GetInt(404144)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404136) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404140) <> 0
                             Next
                         End If
@@ -253,10 +253,10 @@ Partial Public Class ReoGridForm
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(_reportCode), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(29596)), App.ManifestKeyHolder.GetInt(404148) <> 0) = 0 Then
                     If _viewMode = 0 Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         Dim firstArgs(App.ManifestKeyHolder.GetInt(404152) - 1) As Object
                         firstArgs(App.ManifestKeyHolder.GetInt(404156)) = App.ManifestKeyHolder.GetInt(404160)
                         Dim firstValue As Object = App.MethodInvoker.InvokeGet(cellData, firstArgs, Nothing)
@@ -267,30 +267,30 @@ Partial Public Class ReoGridForm
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter9)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404184) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404180) Step App.ManifestKeyHolder.GetInt(404196)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404188) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404192) <> 0
                             Next
                         End If
                     ElseIf _viewMode = App.ManifestKeyHolder.GetInt(404200) Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The label content is compared without normalization.
-                        If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404204))))), App.ManifestDataHolder.GetString2(491530), App.ManifestKeyHolder.GetInt(404208) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404204))))), App.ManifestDataHolder.GetString2(491530), App.ManifestKeyHolder.GetInt(404208) <> 0) = 0 Then
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter10)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404216) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404212) Step App.ManifestKeyHolder.GetInt(404228)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404220) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404224) <> 0
                             Next
                         End If
@@ -298,10 +298,10 @@ Partial Public Class ReoGridForm
                 ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(_reportCode), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(29392)), App.ManifestKeyHolder.GetInt(404232) <> 0) = 0 Then
                     If _viewMode = 0 Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         Dim row As Integer = App.RowIndexReader.GetRow(position)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                        Dim cellData As Object = App.CellDataAccessor.GetData(App.SingletonHolder303.GetCell(cells, row, App.SingletonHolder2353.GetCol(position)))
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                        Dim cellData As Object = App.CellDataAccessor.GetData(App.IndexedCellReader.GetCell(cells, row, App.PositionColumnReader.GetCol(position)))
                         Dim firstArgs(App.ManifestKeyHolder.GetInt(404236) - 1) As Object
                         firstArgs(App.ManifestKeyHolder.GetInt(404240)) = App.ManifestKeyHolder.GetInt(404244)
                         Dim firstValue As Object = App.MethodInvoker.InvokeGet(cellData, firstArgs, Nothing)
@@ -312,30 +312,30 @@ Partial Public Class ReoGridForm
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter11)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404268) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404264) Step App.ManifestKeyHolder.GetInt(404280)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404272) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404276) <> 0
                             Next
                         End If
                     ElseIf _viewMode = App.ManifestKeyHolder.GetInt(404284) Then
                         Dim cells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
                         Dim addressPrefix As String = App.ManifestDataHolder.GetString2(43469)
-                        position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                        position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                         ' The label content is compared without normalization.
-                        If App.StringComparer.CompareString(App.SharedInstanceType041.ReadContent(App.SingletonHolder0122.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404288))))), App.ManifestDataHolder.GetString2(491593), App.ManifestKeyHolder.GetInt(404292) <> 0) = 0 Then
+                        If App.StringComparer.CompareString(App.CellDataReader.ReadContent(App.AddressedCellReader.GetByAddress(cells, App.FilterBuilder.BuildFilter(addressPrefix, App.IndexFormatter.ToText(App.RowIndexReader.GetRow(position) + App.ManifestKeyHolder.GetInt(404288))))), App.ManifestDataHolder.GetString2(491593), App.ManifestKeyHolder.GetInt(404292) <> 0) = 0 Then
                             Dim matched As List(Of Cell) = App.CellCollector.Collect(_selectedRange).Where(New Func(Of Cell, Boolean)(AddressOf scope.RangeFilter12)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                             For index As Integer = App.ManifestKeyHolder.GetInt(404300) To App.ListCounter3.Count(matched) - App.ManifestKeyHolder.GetInt(404296) Step App.ManifestKeyHolder.GetInt(404312)
                                 _isDirty = App.ManifestKeyHolder.GetInt(404304) <> 0
-                                Dim targetCell As Cell = App.SingletonHolder0062.ItemAt(matched, index)
+                                Dim targetCell As Cell = App.CellListReader.ItemAt(matched, index)
                                 Dim sourceCells As Worksheet.CellCollection = App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1))
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
                                 Dim sourceRow As Integer = App.RowIndexReader.GetRow(position)
-                                position = App.SingletonHolder357.GetRange(scope.RangeArgs)
-                                App.SingletonHolder195.SetData(targetCell, App.SharedInstanceType041.ReadContent(App.SingletonHolder303.GetCell(sourceCells, sourceRow, App.SingletonHolder2353.GetCol(position))))
+                                position = App.RangeArgsReader.GetRange(scope.RangeArgs)
+                                App.CellDataWriter.SetData(targetCell, App.CellDataReader.ReadContent(App.IndexedCellReader.GetCell(sourceCells, sourceRow, App.PositionColumnReader.GetCol(position))))
                                 _isDirty = App.ManifestKeyHolder.GetInt(404308) <> 0
                             Next
                         End If
@@ -349,13 +349,13 @@ Partial Public Class ReoGridForm
             If _viewMode = App.ManifestKeyHolder.GetInt(404316) Then
                 ' The range is resolved on the current worksheet from the event arguments, not
                 ' from _selectedRange.
-                Dim selection As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(scope.RangeArgs))
+                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
                 Dim filledCells As List(Of Cell) = App.CellCollector.Collect(selection).Where(New Func(Of Cell, Boolean)(AddressOf IsFilledNumericCell)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 For Each filledCell As Cell In filledCells
                     ' Only cells whose background equals the highlight colour built from four
                     ' configured components get their row totals updated. Other filled cells
                     ' are left untouched.
-                    If App.ContainsChecker.IsEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(filledCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404320), App.ManifestKeyHolder.GetInt(404324), App.ManifestKeyHolder.GetInt(404328), App.ManifestKeyHolder.GetInt(404332))) Then
+                    If App.ContainsChecker.IsEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(filledCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404320), App.ManifestKeyHolder.GetInt(404324), App.ManifestKeyHolder.GetInt(404328), App.ManifestKeyHolder.GetInt(404332))) Then
                         ' A stored string is passed as the value, not the cell's own content.
                         ' The other view mode passes ExtractCellValue instead.
                         UpdateRowTotals(filledCell, App.ManifestDataHolder.GetString2(12799))
@@ -365,18 +365,18 @@ Partial Public Class ReoGridForm
                 ' to the address of the list item at a configured index. Otherwise it falls
                 ' back to the selection's position.
                 If App.ListCounter3.Count(filledCells) > App.ManifestKeyHolder.GetInt(404336) Then
-                    App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.SingletonHolder0062.ItemAt(filledCells, App.ManifestKeyHolder.GetInt(404340)))))
+                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(filledCells, App.ManifestKeyHolder.GetInt(404340)))))
                     Return
                 End If
                 If App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
-                    App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
+                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
                     Return
                 End If
             Else
                 ' For any view mode but the one above, each cell that passes the filter either
                 ' goes down the amount path or is handed to ProcessCell. Progress is reported
                 ' as one batch.
-                Dim selection As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(scope.RangeArgs))
+                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
                 Dim selectionCells As Worksheet.CellCollection = App.CellCollector.Collect(selection)
                 Dim cellsToUpdate As List(Of Cell) = selectionCells.Where(New Func(Of Cell, Boolean)(AddressOf CellSelectorCache.Instance.GetCellIndex)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 ' The batch total is the number of cells to update. EndBatch in the Finally
@@ -448,7 +448,7 @@ Partial Public Class ReoGridForm
                             ' Among typed cells, only those with the highlight colour update
                             ' totals. A typed cell with any other colour gets neither a totals
                             ' update nor ProcessCell.
-                            If App.ContainsChecker.IsEqual(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(targetCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404540), App.ManifestKeyHolder.GetInt(404544), App.ManifestKeyHolder.GetInt(404548), App.ManifestKeyHolder.GetInt(404552))) Then
+                            If App.ContainsChecker.IsEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(targetCell)), New SolidColor(App.ManifestKeyHolder.GetInt(404540), App.ManifestKeyHolder.GetInt(404544), App.ManifestKeyHolder.GetInt(404548), App.ManifestKeyHolder.GetInt(404552))) Then
                                 ' Totals take the cell's extracted value. SumMatchingCells runs
                                 ' only after that update, and only while _autoHighlight is on.
                                 UpdateRowTotals(targetCell, ExtractCellValue(targetCell))
@@ -463,9 +463,9 @@ Partial Public Class ReoGridForm
                     ' This display rule matches the other view mode but does not return, so
                     ' EndBatch is still reached.
                     If App.ListCounter3.Count(cellsToUpdate) > App.ManifestKeyHolder.GetInt(404556) Then
-                        App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.SingletonHolder0062.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
+                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
                     ElseIf App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
-                        App.SingletonHolder3632.Apply(App.SingletonHolder309.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
+                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
                     End If
                 Finally
                     ' The batch opened above is closed here, after all cells are handled and the

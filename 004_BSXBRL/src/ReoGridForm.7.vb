@@ -49,19 +49,19 @@ Partial Public Class ReoGridForm
         ' element's DataType equals the given type name, and the text contains the string tested
         ' here. Anything else is cleaned as text at 46 and never parsed, so non-numeric entries
         ' survive apart from the stripped characters.
-        If AppHelpers.StringComparer.CompareString(AppHelpers.SharedInstanceType041.ReadContent(g.Cell), "", AppHelpers.EnumLookup.GetInt(405648) <> 0) <> 0 AndAlso
+        If AppHelpers.StringComparer.CompareString(AppHelpers.CellDataReader.ReadContent(g.Cell), "", AppHelpers.EnumLookup.GetInt(405648) <> 0) <> 0 AndAlso
            AppHelpers.StringComparer.CompareString(elg.DataType, AppHelpers.ManifestDataHolder.GetString2(135336), AppHelpers.EnumLookup.GetInt(405652) <> 0) = 0 AndAlso
-           AppHelpers.StringMatcher.Contains(AppHelpers.SharedInstanceType041.ReadContent(g.Cell), AppHelpers.ManifestDataHolder.GetString2(44521)) Then
+           AppHelpers.StringMatcher.Contains(AppHelpers.CellDataReader.ReadContent(g.Cell), AppHelpers.ManifestDataHolder.GetString2(44521)) Then
             ' The string tested by Contains at 40 is removed before the Decimal conversion, so it
             ' never reaches the number. The other replacements are the same as at 46. The parsed
             ' value is multiplied by a fixed constant, and the cell receives the formatted
             ' product.
-            AppHelpers.DecimalSetter.SetValue(fmtAmount, AppHelpers.DecimalAccessor.Normalize(New Decimal(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(g.Cell)), AppHelpers.ManifestDataHolder.GetString2(44521), ""), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), AppHelpers.ManifestDataHolder.GetString2(43345), ""))))) * AppHelpers.EnumLookup.GetConstant(405656))
-            AppHelpers.SingletonHolder195.SetData(g.Cell, AppHelpers.SingletonHolder0692.FormatNumber(fmtAmount))
+            AppHelpers.DecimalSetter.SetValue(fmtAmount, AppHelpers.DecimalAccessor.Normalize(New Decimal(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(g.Cell)), AppHelpers.ManifestDataHolder.GetString2(44521), ""), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), AppHelpers.ManifestDataHolder.GetString2(43345), ""))))) * AppHelpers.EnumLookup.GetConstant(405656))
+            AppHelpers.CellDataWriter.SetData(g.Cell, AppHelpers.CellValueFormatter.FormatNumber(fmtAmount))
         Else
             ' Same cleanup as at 43, but without removing the tested string and without numeric
             ' conversion; the cell gets the cleaned string back.
-            AppHelpers.SingletonHolder195.SetData(g.Cell, AppHelpers.StringConverter2.AsString(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(g.Cell)), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), AppHelpers.ManifestDataHolder.GetString2(43345), "")))
+            AppHelpers.CellDataWriter.SetData(g.Cell, AppHelpers.StringConverter2.AsString(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(g.Cell)), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), AppHelpers.ManifestDataHolder.GetString2(43345), "")))
         End If
         _isDirty = AppHelpers.EnumLookup.GetInt(405664) <> 0
         ' And evaluates both sides. With _autoHighlight set and g.Text passing the comparison,
@@ -126,9 +126,9 @@ Partial Public Class ReoGridForm
                     ' The scanned range is the edited cell's row, from a fixed start column to the
                     ' column of _activeCell. _activeCell must already mark the last column to
                     ' include; cells beyond it are never matched.
-                    Dim startCell As unvell.ReoGrid.Cell = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.EnumLookup.GetInt(405776))
-                    Dim endCell As unvell.ReoGrid.Cell = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.SingletonHolder1252.GetColumn(_activeCell))
-                    Dim rowRange As ReferenceRange = AppHelpers.SingletonHolder2502.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(startCell), AppHelpers.CellAddressor.GetAddress(endCell))
+                    Dim startCell As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.EnumLookup.GetInt(405776))
+                    Dim endCell As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
+                    Dim rowRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(startCell), AppHelpers.CellAddressor.GetAddress(endCell))
                     Dim rowCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(rowRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf ar.Matches))
                     Dim rowSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     ' The selector delegate is created on first use and kept in a shared field for
@@ -160,7 +160,7 @@ Partial Public Class ReoGridForm
                         ' The total cell is blanked before the children are read. If it is also
                         ' picked up as a child match, it contributes empty text rather than its
                         ' old sum. It is written again at 140 or 142 either way.
-                        AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405812)), "")
+                        AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405812)), "")
                         Dim rowTotal As Decimal = 0D
                         ' The flag is set only inside the non-empty test at 127, so it records
                         ' whether any child cell had text. Together with allowTotal it chooses
@@ -183,7 +183,7 @@ Partial Public Class ReoGridForm
                             End If
                             Dim childCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(childCandidates, childSelector))
                             If AppHelpers.ListCounter3.Count(childCells) > AppHelpers.EnumLookup.GetInt(405824) Then
-                                Dim childText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0062.ItemAt(childCells, AppHelpers.EnumLookup.GetInt(405828)))))
+                                Dim childText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.CellListReader.ItemAt(childCells, AppHelpers.EnumLookup.GetInt(405828)))))
                                 If AppHelpers.StringComparer.CompareString(childText, "", AppHelpers.EnumLookup.GetInt(405832) <> 0) <> 0 Then
                                     rowHasValue = AppHelpers.EnumLookup.GetInt(405836) <> 0
                                 End If
@@ -194,17 +194,17 @@ Partial Public Class ReoGridForm
                                 ' first Combine; any other value takes the second. The same rule
                                 ' is used at 193, 315, 386 and 459, so change them together.
                                 If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ff.Row, AppHelpers.ManifestDataHolder.GetString2(219702))))) = AppHelpers.EnumLookup.GetConstant(405840) Then
-                                    rowTotal = AppHelpers.SharedInstanceType119.Combine(rowTotal, rowAmt)
+                                    rowTotal = AppHelpers.TotalAccumulator.Combine(rowTotal, rowAmt)
                                 Else
-                                    rowTotal = AppHelpers.SingletonHolder279.Combine(rowTotal, rowAmt)
+                                    rowTotal = AppHelpers.ValueAdder.Combine(rowTotal, rowAmt)
                                 End If
                             End If
                         Next
                         _isDirty = AppHelpers.EnumLookup.GetInt(405852) <> 0
                         If rowHasValue And allowTotal Then
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405856)), rowTotal)
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405856)), rowTotal)
                         Else
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405860)), "")
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(totalCells, AppHelpers.EnumLookup.GetInt(405860)), "")
                         End If
                     End If
                 Next
@@ -223,9 +223,9 @@ Partial Public Class ReoGridForm
                     lv = New DetailContext(lv)
                     lv.LinkScope = g
                     lv.Row = detailRows(detailIdx)
-                    Dim detailStart As unvell.ReoGrid.Cell = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.EnumLookup.GetInt(405876))
-                    Dim detailEnd As unvell.ReoGrid.Cell = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.SingletonHolder1252.GetColumn(_activeCell))
-                    Dim detailRange As ReferenceRange = AppHelpers.SingletonHolder2502.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(detailStart), AppHelpers.CellAddressor.GetAddress(detailEnd))
+                    Dim detailStart As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.EnumLookup.GetInt(405876))
+                    Dim detailEnd As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
+                    Dim detailRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(detailStart), AppHelpers.CellAddressor.GetAddress(detailEnd))
                     Dim detailCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(detailRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf lv.Matches))
                     Dim detailSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform32 IsNot Nothing Then
@@ -240,7 +240,7 @@ Partial Public Class ReoGridForm
                         ' the other named column.
                         x = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lv.Row, AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         _isDirty = AppHelpers.EnumLookup.GetInt(405884) <> 0
-                        AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405888)), "")
+                        AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405888)), "")
                         Dim detailTotal As Decimal = 0D
                         Dim detailHasValue As Boolean = AppHelpers.EnumLookup.GetInt(405892) <> 0
                         Dim linkedRows As DataRow() = x
@@ -258,23 +258,23 @@ Partial Public Class ReoGridForm
                             End If
                             Dim linkedCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(linkedCandidates, linkedSelector))
                             If AppHelpers.ListCounter3.Count(linkedCells) > AppHelpers.EnumLookup.GetInt(405900) Then
-                                Dim linkedText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0062.ItemAt(linkedCells, AppHelpers.EnumLookup.GetInt(405904)))))
+                                Dim linkedText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.CellListReader.ItemAt(linkedCells, AppHelpers.EnumLookup.GetInt(405904)))))
                                 If AppHelpers.StringComparer.CompareString(linkedText, "", AppHelpers.EnumLookup.GetInt(405908) <> 0) <> 0 Then
                                     detailHasValue = AppHelpers.EnumLookup.GetInt(405912) <> 0
                                 End If
                                 AppHelpers.DecimalSetter.SetValue(detailAmt, AppHelpers.NumberConverter.Format(linkedText))
                                 If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(yr.Row, AppHelpers.ManifestDataHolder.GetString2(219702))))) = AppHelpers.EnumLookup.GetConstant(405916) Then
-                                    detailTotal = AppHelpers.SharedInstanceType119.Combine(detailTotal, detailAmt)
+                                    detailTotal = AppHelpers.TotalAccumulator.Combine(detailTotal, detailAmt)
                                 Else
-                                    detailTotal = AppHelpers.SingletonHolder279.Combine(detailTotal, detailAmt)
+                                    detailTotal = AppHelpers.ValueAdder.Combine(detailTotal, detailAmt)
                                 End If
                             End If
                         Next
                         _isDirty = AppHelpers.EnumLookup.GetInt(405928) <> 0
                         If detailHasValue And allowTotal Then
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405932)), detailTotal)
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405932)), detailTotal)
                         Else
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405936)), "")
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405936)), "")
                         End If
                     End If
                 Next
@@ -295,7 +295,7 @@ Partial Public Class ReoGridForm
             argsCheckNode(AppHelpers.EnumLookup.GetInt(405960)) = AppHelpers.EnumLookup.GetInt(405964)
             ' When the node has more child nodes than the fixed count, it is rolled up from its
             ' children. The method then returns without touching the tables or any total cell.
-            If AppHelpers.SingletonHolder1002.Count(CType(AppHelpers.MethodInvoker.InvokeGet(innerCheck, argsCheckNode, Nothing), ElementNode).ChildNodes) > AppHelpers.EnumLookup.GetInt(405968) Then
+            If AppHelpers.NodeCollectionCounter.Count(CType(AppHelpers.MethodInvoker.InvokeGet(innerCheck, argsCheckNode, Nothing), ElementNode).ChildNodes) > AppHelpers.EnumLookup.GetInt(405968) Then
                 _isDirty = AppHelpers.EnumLookup.GetInt(405972) <> 0
                 Dim tagParent As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
                 Dim argsParent As Object() = New Object(AppHelpers.EnumLookup.GetInt(405976) - 1) {}
@@ -351,13 +351,13 @@ Partial Public Class ReoGridForm
                     ' _anchorCell's column plus a fixed offset across to _activeCell's column. The
                     ' same choice is repeated at 342 and 415.
                     If _viewMode = AppHelpers.EnumLookup.GetInt(406088) Then
-                        groupStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406092), AppHelpers.SingletonHolder1252.GetColumn(cmb.HoldScope.ArrayOwner.Cell))
-                        groupEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.SingletonHolder1252.GetColumn(cmb.HoldScope.ArrayOwner.Cell))
+                        groupStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406092), AppHelpers.CellColumnIndexReader.GetColumn(cmb.HoldScope.ArrayOwner.Cell))
+                        groupEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.CellColumnIndexReader.GetColumn(cmb.HoldScope.ArrayOwner.Cell))
                     Else
-                        groupStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406096))
-                        groupEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_activeCell))
+                        groupStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406096))
+                        groupEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                     End If
-                    Dim groupRange As ReferenceRange = AppHelpers.SingletonHolder2502.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(groupStart), AppHelpers.CellAddressor.GetAddress(groupEnd))
+                    Dim groupRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(groupStart), AppHelpers.CellAddressor.GetAddress(groupEnd))
                     Dim groupCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(groupRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf cmb.Matches))
                     Dim groupSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform34 IsNot Nothing Then
@@ -380,7 +380,7 @@ Partial Public Class ReoGridForm
                         ' into a separate array, so groupRows and byt.Rows are left as they are.
                         Dim memberRowsFound As DataRow() = AppHelpers.RowSelector2.Select(memberTable, AppHelpers.ArrayJoiner.JoinValues(memberParts))
                         _isDirty = AppHelpers.EnumLookup.GetInt(406132) <> 0
-                        AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406136)), "")
+                        AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406136)), "")
                         Dim groupTotal As Decimal = 0D
                         Dim groupHasValue As Boolean = AppHelpers.EnumLookup.GetInt(406140) <> 0
                         Dim memberRows As DataRow() = memberRowsFound
@@ -398,23 +398,23 @@ Partial Public Class ReoGridForm
                             End If
                             Dim memberCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(memberCandidates, memberSelector))
                             If AppHelpers.ListCounter3.Count(memberCells) > AppHelpers.EnumLookup.GetInt(406148) Then
-                                Dim memberText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0062.ItemAt(memberCells, AppHelpers.EnumLookup.GetInt(406152)))))
+                                Dim memberText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.CellListReader.ItemAt(memberCells, AppHelpers.EnumLookup.GetInt(406152)))))
                                 If AppHelpers.StringComparer.CompareString(memberText, "", AppHelpers.EnumLookup.GetInt(406156) <> 0) <> 0 Then
                                     groupHasValue = AppHelpers.EnumLookup.GetInt(406160) <> 0
                                 End If
                                 AppHelpers.DecimalSetter.SetValue(groupAmt, AppHelpers.NumberConverter.Format(memberText))
                                 If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dtp.Row, AppHelpers.ManifestDataHolder.GetString2(219702))))) = AppHelpers.EnumLookup.GetConstant(406164) Then
-                                    groupTotal = AppHelpers.SharedInstanceType119.Combine(groupTotal, groupAmt)
+                                    groupTotal = AppHelpers.TotalAccumulator.Combine(groupTotal, groupAmt)
                                 Else
-                                    groupTotal = AppHelpers.SingletonHolder279.Combine(groupTotal, groupAmt)
+                                    groupTotal = AppHelpers.ValueAdder.Combine(groupTotal, groupAmt)
                                 End If
                             End If
                         Next
                         _isDirty = AppHelpers.EnumLookup.GetInt(406176) <> 0
                         If groupHasValue And allowTotal Then
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406180)), groupTotal)
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406180)), groupTotal)
                         Else
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406184)), "")
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(groupTotalCells, AppHelpers.EnumLookup.GetInt(406184)), "")
                         End If
                     End If
                 Next
@@ -436,13 +436,13 @@ Partial Public Class ReoGridForm
                         Dim pathStart As unvell.ReoGrid.Cell
                         Dim pathEnd As unvell.ReoGrid.Cell
                         If _viewMode = AppHelpers.EnumLookup.GetInt(406220) Then
-                            pathStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406224), AppHelpers.SingletonHolder1252.GetColumn(byt.ArrayOwner.Cell))
-                            pathEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.SingletonHolder1252.GetColumn(byt.ArrayOwner.Cell))
+                            pathStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406224), AppHelpers.CellColumnIndexReader.GetColumn(byt.ArrayOwner.Cell))
+                            pathEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.CellColumnIndexReader.GetColumn(byt.ArrayOwner.Cell))
                         Else
-                            pathStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406228))
-                            pathEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_activeCell))
+                            pathStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406228))
+                            pathEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                         End If
-                        Dim pathRange As ReferenceRange = AppHelpers.SingletonHolder2502.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(pathStart), AppHelpers.CellAddressor.GetAddress(pathEnd))
+                        Dim pathRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(pathStart), AppHelpers.CellAddressor.GetAddress(pathEnd))
                         ' Candidates here are filtered by byt.MatchesFormatCell; the list branch
                         ' at 423 uses MatchesListCell over the same kind of range.
                         Dim pathCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(pathRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf byt.MatchesFormatCell))
@@ -462,7 +462,7 @@ Partial Public Class ReoGridForm
                             byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406236)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                             If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406240) Then
                                 _isDirty = AppHelpers.EnumLookup.GetInt(406244) <> 0
-                                AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406248)), "")
+                                AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406248)), "")
                                 Dim pathTotal As Decimal = 0D
                                 Dim pathHasValue As Boolean = AppHelpers.EnumLookup.GetInt(406252) <> 0
                                 ' itemRows holds the linked rows from 360; byt.Rows is not
@@ -482,23 +482,23 @@ Partial Public Class ReoGridForm
                                     End If
                                     Dim itemCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(itemCandidates, itemSelector))
                                     If AppHelpers.ListCounter3.Count(itemCells) > AppHelpers.EnumLookup.GetInt(406260) Then
-                                        Dim itemText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0062.ItemAt(itemCells, AppHelpers.EnumLookup.GetInt(406264)))))
+                                        Dim itemText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.CellListReader.ItemAt(itemCells, AppHelpers.EnumLookup.GetInt(406264)))))
                                         If AppHelpers.StringComparer.CompareString(itemText, "", AppHelpers.EnumLookup.GetInt(406268) <> 0) <> 0 Then
                                             pathHasValue = AppHelpers.EnumLookup.GetInt(406272) <> 0
                                         End If
                                         AppHelpers.DecimalSetter.SetValue(itemAmt, AppHelpers.NumberConverter.Format(itemText))
                                         If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(itemCtx.Row, AppHelpers.ManifestDataHolder.GetString2(219702))))) = AppHelpers.EnumLookup.GetConstant(406276) Then
-                                            pathTotal = AppHelpers.SharedInstanceType119.Combine(pathTotal, itemAmt)
+                                            pathTotal = AppHelpers.TotalAccumulator.Combine(pathTotal, itemAmt)
                                         Else
-                                            pathTotal = AppHelpers.SingletonHolder279.Combine(pathTotal, itemAmt)
+                                            pathTotal = AppHelpers.ValueAdder.Combine(pathTotal, itemAmt)
                                         End If
                                     End If
                                 Next
                                 _isDirty = AppHelpers.EnumLookup.GetInt(406288) <> 0
                                 If pathHasValue And allowTotal Then
-                                    AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406292)), pathTotal)
+                                    AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406292)), pathTotal)
                                 Else
-                                    AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406296)), "")
+                                    AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406296)), "")
                                 End If
                             End If
                         End If
@@ -520,13 +520,13 @@ Partial Public Class ReoGridForm
                     Dim listStart As unvell.ReoGrid.Cell
                     Dim listEnd As unvell.ReoGrid.Cell
                     If _viewMode = AppHelpers.EnumLookup.GetInt(406328) Then
-                        listStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406332), AppHelpers.SingletonHolder1252.GetColumn(byt.ArrayOwner.Cell))
-                        listEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.SingletonHolder1252.GetColumn(byt.ArrayOwner.Cell))
+                        listStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_anchorCell) + AppHelpers.EnumLookup.GetInt(406332), AppHelpers.CellColumnIndexReader.GetColumn(byt.ArrayOwner.Cell))
+                        listEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(_activeCell), AppHelpers.CellColumnIndexReader.GetColumn(byt.ArrayOwner.Cell))
                     Else
-                        listStart = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406336))
-                        listEnd = AppHelpers.SingletonHolder303.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.SingletonHolder1252.GetColumn(_activeCell))
+                        listStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406336))
+                        listEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                     End If
-                    Dim listRange As ReferenceRange = AppHelpers.SingletonHolder2502.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(listStart), AppHelpers.CellAddressor.GetAddress(listEnd))
+                    Dim listRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(listStart), AppHelpers.CellAddressor.GetAddress(listEnd))
                     Dim listCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(listRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf byt.MatchesListCell))
                     Dim listSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform38 IsNot Nothing Then
@@ -542,7 +542,7 @@ Partial Public Class ReoGridForm
                         byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406344)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406348) Then
                             _isDirty = AppHelpers.EnumLookup.GetInt(406352) <> 0
-                            AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406356)), "")
+                            AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406356)), "")
                             Dim listTotal As Decimal = 0D
                             Dim listHasValue As Boolean = AppHelpers.EnumLookup.GetInt(406360) <> 0
                             Dim setRows As DataRow() = byt.Rows
@@ -560,23 +560,23 @@ Partial Public Class ReoGridForm
                                 End If
                                 Dim setCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(setCandidates, setSelector))
                                 If AppHelpers.ListCounter3.Count(setCells) > AppHelpers.EnumLookup.GetInt(406368) Then
-                                    Dim setText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SharedInstanceType041.ReadContent(AppHelpers.SingletonHolder0062.ItemAt(setCells, AppHelpers.EnumLookup.GetInt(406372)))))
+                                    Dim setText As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.CellDataReader.ReadContent(AppHelpers.CellListReader.ItemAt(setCells, AppHelpers.EnumLookup.GetInt(406372)))))
                                     If AppHelpers.StringComparer.CompareString(setText, "", AppHelpers.EnumLookup.GetInt(406376) <> 0) <> 0 Then
                                         listHasValue = AppHelpers.EnumLookup.GetInt(406380) <> 0
                                     End If
                                     AppHelpers.DecimalSetter.SetValue(setAmt, AppHelpers.NumberConverter.Format(setText))
                                     If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(setCtx.Row, AppHelpers.ManifestDataHolder.GetString2(219702))))) = AppHelpers.EnumLookup.GetConstant(406384) Then
-                                        listTotal = AppHelpers.SharedInstanceType119.Combine(listTotal, setAmt)
+                                        listTotal = AppHelpers.TotalAccumulator.Combine(listTotal, setAmt)
                                     Else
-                                        listTotal = AppHelpers.SingletonHolder279.Combine(listTotal, setAmt)
+                                        listTotal = AppHelpers.ValueAdder.Combine(listTotal, setAmt)
                                     End If
                                 End If
                             Next
                             _isDirty = AppHelpers.EnumLookup.GetInt(406396) <> 0
                             If listHasValue And allowTotal Then
-                                AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406400)), listTotal)
+                                AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406400)), listTotal)
                             Else
-                                AppHelpers.SingletonHolder195.SetData(AppHelpers.SingletonHolder0062.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406404)), "")
+                                AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406404)), "")
                             End If
                         End If
                     End If

@@ -50,7 +50,7 @@ Partial Public Class ReoGridForm
             End If
             HasChanges = App.ManifestKeyHolder.GetInt(407324) <> 0
             ' Resolves the event's range against the current worksheet before its cells are read.
-            Dim range As ReferenceRange = App.SingletonHolder141.Resolve(App.RangeFactory.Create(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SingletonHolder357.GetRange(e))
+            Dim range As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.Create(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
             ' Every row in the range is refreshed first, so the totals and highlights below work
             ' on current rows.
             For Each cell As Cell In App.CellCollector.GetCells(range)
@@ -64,7 +64,7 @@ Partial Public Class ReoGridForm
                     ' The highlight applies only for this export format and for one of two parent
                     ' keys. Totals are updated either way.
                     If App.AppSettings.ExportFormat = App.ManifestKeyHolder.GetInt(407332) And (App.StringComparer.CompareString(_parentKey, App.ManifestDataHolder.GetString2(493595), App.ManifestKeyHolder.GetInt(407336) <> 0) = App.ManifestKeyHolder.GetInt(407340) Or App.StringComparer.CompareString(_parentKey, App.ManifestDataHolder.GetString2(493670), App.ManifestKeyHolder.GetInt(407344) <> 0) = App.ManifestKeyHolder.GetInt(407348)) Then
-                        App.SharedInstanceType085.SetBackColor(App.SingletonHolder147.GetStyle(cell), _highlightColor)
+                        App.StyleBackColorSetter.SetBackColor(App.CellStyleReader.GetStyle(cell), _highlightColor)
                     End If
                     UpdateRowTotals(cell, App.ManifestDataHolder.GetString2(12799))
                 Next
@@ -129,7 +129,7 @@ Partial Public Class ReoGridForm
                         If isType4 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem5, typeArgs5b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(407540) <> 0) = App.ManifestKeyHolder.GetInt(407544) Then
                             ' A matching data type alone is not enough. The cell's back colour must
                             ' also equal this colour before its row totals are updated.
-                            If App.ContainsChecker.Matches(App.SingletonHolder249.GetBackColor(App.SingletonHolder147.GetStyle(cell)), New unvell.ReoGrid.Graphics.SolidColor(App.ManifestKeyHolder.GetInt(407548), App.ManifestKeyHolder.GetInt(407552), App.ManifestKeyHolder.GetInt(407556), App.ManifestKeyHolder.GetInt(407560))) Then
+                            If App.ContainsChecker.Matches(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(cell)), New unvell.ReoGrid.Graphics.SolidColor(App.ManifestKeyHolder.GetInt(407548), App.ManifestKeyHolder.GetInt(407552), App.ManifestKeyHolder.GetInt(407556), App.ManifestKeyHolder.GetInt(407560))) Then
                                 UpdateRowTotals(cell, ExtractCellValue(cell))
                                 If _autoHighlight Then
                                     SumMatchingCells(cell)
@@ -165,7 +165,7 @@ Partial Public Class ReoGridForm
             result = App.FilterBuilder.BuildFilter(App.CharToString.Convert(letter), result)
             ' "/" returns a Double in Visual Basic, so the quotient is converted back to Integer
             ' before the next pass.
-            remaining = App.SharedInstanceType089.ToInt(((remaining - remainder) / App.ManifestKeyHolder.GetConstant(407576)))
+            remaining = App.IntegerCaster.ToInt(((remaining - remainder) / App.ManifestKeyHolder.GetConstant(407576)))
         End While
         Return result
     End Function

@@ -71,7 +71,7 @@ Partial Class frm_CompBackup
         '
         'Lst_Comp
         '
-        Me.Lst_Comp.BackColor = SharedInstanceType193.GetColor()
+        Me.Lst_Comp.BackColor = ListBackColorProvider.GetColor()
         Me.Lst_Comp.CheckBoxes = ManifestKeyHolder.GetInt(500216) <> 0
         Me.Lst_Comp.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2})
         Me.Lst_Comp.FullRowSelect = ManifestKeyHolder.GetInt(500232) <> 0

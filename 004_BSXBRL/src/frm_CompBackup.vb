@@ -351,7 +351,7 @@ Public Class frm_CompBackup
             AppSettings.WaitForm.Show()
             Application.DoEvents()
             fileName = sSave.FileName
-            Dim strFolder As String = SharedInstanceType189.GetPath()
+            Dim strFolder As String = CurrentDirectoryReader.GetPath()
             dateNow = Now
             CompFolder = dateNow.ToString(ManifestDataHolder.GetString2(572021))
             CompFolder = strFolder & CompFolder
@@ -1394,7 +1394,7 @@ Public Class frm_CompBackup
                         If row11 = 0 Then
                             row11 = row
                         End If
-                        Lst_Comp.Items(row).SubItems(ManifestKeyHolder.GetInt(503576)).BackColor = SingletonHolder2434.GetColor()
+                        Lst_Comp.Items(row).SubItems(ManifestKeyHolder.GetInt(503576)).BackColor = ListItemColorProvider.GetColor()
                     End If
 
                 Else

@@ -197,7 +197,7 @@ Partial Public Class frm_ExMapping
 
                 mdl_childnode.Tag = New ArrayList()
                 CallByName(mdl_childnode.Tag, ManifestDataHolder.GetString2(32923), CallType.Method, rowlbl(ManifestDataHolder.GetString2(26016)))
-                mdl_childnode.DefaultCellStyle.ForeColor = SingletonHolder2922.CreateDefault()
+                mdl_childnode.DefaultCellStyle.ForeColor = NodeStyleColorProvider.CreateDefault()
 
                 Try
                     mdl_childnode.Cells(EnumLookup.GetInt(134564)).Value = rowlbl(ManifestDataHolder.GetString2(21130))
@@ -438,7 +438,7 @@ Partial Public Class frm_ExMapping
                                 End If
                             Catch ex As Exception
                             End Try
-                            mdl_childnodes.DefaultCellStyle.ForeColor = SingletonHolder2922.CreateDefault()
+                            mdl_childnodes.DefaultCellStyle.ForeColor = NodeStyleColorProvider.CreateDefault()
                         Else
                             mdl_childnodes.DefaultCellStyle.ForeColor = ForeColorProvider.GetColor()
                         End If
@@ -510,7 +510,7 @@ Partial Public Class frm_ExMapping
                     ' id alone.
                     ChildNodeCreationConsol(rowlbl, mdl_childnodes, _dt_Consol, "", RowIndex)
                     If mdl_childnodes.HasChildren Then
-                        mdl_childnodes.DefaultCellStyle.ForeColor = SingletonHolder2922.CreateDefault()
+                        mdl_childnodes.DefaultCellStyle.ForeColor = NodeStyleColorProvider.CreateDefault()
                     End If
                 Catch ex As Exception
                 End Try

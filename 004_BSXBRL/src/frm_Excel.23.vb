@@ -246,7 +246,7 @@ Partial Public Class Frm_Excel
                                 ' value is converted to String.
                                 MemberInvoker.CallMember(cells, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(221692) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(221696)) Then
-                                    sourceKey = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(221700))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    sourceKey = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(221700))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 cells = NodeAccessor.GetCells(node)
@@ -322,7 +322,7 @@ Partial Public Class Frm_Excel
                                 copyBack(ManifestKeyHolder.GetInt(221876)) = ManifestKeyHolder.GetInt(221880) <> 0
                                 MemberInvoker.CallMember(cells, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(221884) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(221888)) Then
-                                    sourceKey = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(221892))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    sourceKey = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(221892))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 cells = NodeAccessor.GetCells(node)
@@ -459,7 +459,7 @@ Partial Public Class Frm_Excel
                         BuildTreeNodes(row, node, source, "", _rowCounter)
                         If node.HasChildren Then
 
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
 
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222160) - 1) {}

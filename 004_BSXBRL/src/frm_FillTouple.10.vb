@@ -192,7 +192,7 @@ Partial Public Class frm_FillTouple
                         Frm_Opacity.FormType = AppHelpers.ManifestDataHolder.GetString2(413357)
                         Dim answer As System.Windows.Forms.DialogResult = Frm_Opacity.ShowDialog()
                         If MyCommon.RemoveLastslash(Value_frmCtrl) <> "" Then
-                            AppHelpers.SingletonHolder054.Apply(.Range(_rangeReference), AppHelpers.ManifestDataHolder.GetString2(133371))
+                            AppHelpers.NumberFormatSetter.Apply(.Range(_rangeReference), AppHelpers.ManifestDataHolder.GetString2(133371))
                             ' The cell is written only when Value_frmCtrl is non-empty, so closing
                             ' the dialog without a choice leaves the cell as it was. In the other
                             ' dialog branches the cell is always overwritten. The new value is
@@ -348,7 +348,7 @@ Partial Public Class frm_FillTouple
         If Global_IsAllSheetProtect(ExcelObj.ActiveSheet.Name) Then
             Globals_IsProtectSheet(ExcelObj.ActiveSheet.Name, True)
         End If
-        AppHelpers.SingletonHolder1462.Execute(ExcelObj)
+        AppHelpers.SpreadsheetActionRunner.Execute(ExcelObj)
     End Sub
 
     Private Sub OnSheetKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)

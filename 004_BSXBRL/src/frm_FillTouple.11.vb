@@ -13,21 +13,21 @@ Partial Public Class frm_FillTouple
     ''' </summary>
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            SingletonHolder162.wuo(ExcelObj, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(413417), IndexBoxer.aaez(AppSettings.ScrollOffsetY)))
-            WindowStateSetter.zhl(Me, CType(ManifestKeyHolder.GetInt(282656), FormWindowState))
-            BackColorSetter.aabt(Label2, ColorFactory.xdj(ManifestKeyHolder.GetInt(282660), ManifestKeyHolder.GetInt(282664), ManifestKeyHolder.GetInt(282668)))
-            _resultDataSet = DataSetFactory.aahz()
+            ActiveSheetRangeSelector.Apply(ExcelObj, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(413417), IndexBoxer.ToText(AppSettings.ScrollOffsetY)))
+            WindowStateSetter.SetWindowState(Me, CType(ManifestKeyHolder.GetInt(282656), FormWindowState))
+            BackColorSetter.SetBackColor(Label2, ColorFactory.CreateColor(ManifestKeyHolder.GetInt(282660), ManifestKeyHolder.GetInt(282664), ManifestKeyHolder.GetInt(282668)))
+            _resultDataSet = DataSetFactory.CreateDataSet()
             Dim query As String = ManifestDataHolder.GetString2(413436)
             ' The first data set fills _resultDataSet. The second is only used to read the unit
             ' index below.
             _remoteServer.GetDataSet(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(413436), AppSettings.LastMessage, _resultDataSet, ManifestDataHolder.GetString2(388350))
             query = ManifestDataHolder.GetString2(58140)
-            Dim layerData As DataSet = DataSetFactory.aahz()
+            Dim layerData As DataSet = DataSetFactory.CreateDataSet()
             _remoteServer.GetDataSet(AppSettings.ReportSubtitle, query, AppSettings.LastMessage, layerData, ManifestDataHolder.GetString2(58217))
             ' _errorCount is read from one fixed table, row and column of the second data set, not
             ' counted. It picks the unit label here, the parse mode in ParseTimeValue, and the
             ' number format in ResetSheetValues and OnSheetEndEdit.
-            _errorCount = CInt(IntegerConverter.abgf(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.wug(RowCollectionProvider.GetRows(TableAccess.zgx(DataSetAccessor.Current(layerData), ManifestKeyHolder.GetInt(282672))), ManifestKeyHolder.GetInt(282676)), ManifestDataHolder.GetString2(58238))))))
+            _errorCount = CInt(IntegerConverter.RoundValue(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(layerData), ManifestKeyHolder.GetInt(282672))), ManifestKeyHolder.GetInt(282676)), ManifestDataHolder.GetString2(58238))))))
 
             ' WriteReportRows runs when there are no detail rows, or when there are summary rows;
             ' otherwise nothing is written at load.
@@ -37,7 +37,7 @@ Partial Public Class frm_FillTouple
                 WriteReportRows()
             End If
 
-            FormTextSetter.xen(Me, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(413485), SingletonHolder270.xft(lbl_Name)))
+            FormTextSetter.SetText(Me, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(413485), LabelTextReader.GetText(lbl_Name)))
 
             ' The unit label is only searched for when the index is above the threshold. Otherwise
             ' the fixed fallback text is shown.
@@ -49,23 +49,23 @@ Partial Public Class frm_FillTouple
                 For X As Integer = ManifestKeyHolder.GetInt(282692) To _columnCount Step ManifestKeyHolder.GetInt(282716)
                     ' Tests the header-row cell of column X1. The first matching column sets the
                     ' label and ends the scan.
-                    If BoolConverter2.aabz(BoolPairOperator.aakf(SingletonHolder208.wzn(SingletonHolder103.wol(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.vbb(ColumnIndexConverter.ukl(X1)), ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282696) <> 0), CObj(If(X1 > ManifestKeyHolder.GetInt(282700), 1, 0) = ManifestKeyHolder.GetInt(282704)))) Then
-                        LabelTextSetter.vzv(lbl_Monetory, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(413502), GetPeriodLabel(_errorCount), ManifestDataHolder.GetString2(413575)))
+                    If BoolConverter2.ToBoolean(BoolPairOperator.AndValues(ValueEqualityChecker.AreEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToChar(X1)), ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282696) <> 0), CObj(If(X1 > ManifestKeyHolder.GetInt(282700), 1, 0) = ManifestKeyHolder.GetInt(282704)))) Then
+                        LabelTextSetter.SetText(lbl_Monetory, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(413502), GetPeriodLabel(_errorCount), ManifestDataHolder.GetString2(413575)))
                         found = (ManifestKeyHolder.GetInt(282708) And 255) <> 0
                         Exit For
                     End If
                     X1 = X1 + ManifestKeyHolder.GetInt(282712)
                 Next
                 ' No column matched, so the same fallback text as the else branch is shown.
-                If found = False Then LabelTextSetter.vzv(lbl_Monetory, ManifestDataHolder.GetString2(413652))
+                If found = False Then LabelTextSetter.SetText(lbl_Monetory, ManifestDataHolder.GetString2(413652))
             Else
-                LabelTextSetter.vzv(lbl_Monetory, ManifestDataHolder.GetString2(413652))
+                LabelTextSetter.SetText(lbl_Monetory, ManifestDataHolder.GetString2(413652))
             End If
             ' Btn_FillDir is enabled or disabled depending on whether a fixed cell holds a value.
-            If NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), ValueUnwrapper.GetObject(Missing.Value))), Nothing, ManifestKeyHolder.GetInt(282720) <> 0) Then
-                SingletonHolder0912.aacn(Btn_FillDir, ManifestKeyHolder.GetInt(282724) <> 0)
+            If NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), ValueUnwrapper.GetObject(Missing.Value))), Nothing, ManifestKeyHolder.GetInt(282720) <> 0) Then
+                EnabledStateSetter.SetEnabled(Btn_FillDir, ManifestKeyHolder.GetInt(282724) <> 0)
             Else
-                SingletonHolder0912.aacn(Btn_FillDir, ManifestKeyHolder.GetInt(282728) <> 0)
+                EnabledStateSetter.SetEnabled(Btn_FillDir, ManifestKeyHolder.GetInt(282728) <> 0)
             End If
         Catch ex As Exception
             ErrorLogger.LogException(ex)
@@ -90,7 +90,7 @@ Partial Public Class frm_FillTouple
     Private Sub OnSheetCommandExecute(sender As Object, e As ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         Try
             ' Only one command id triggers the reset; other commands are left to the control.
-            If NullChecker.xib(CObj(e.command), CObj(ManifestKeyHolder.GetInt(282752)), ManifestKeyHolder.GetInt(282756) <> 0) Then
+            If NullChecker.IsEqual(CObj(e.command), CObj(ManifestKeyHolder.GetInt(282752)), ManifestKeyHolder.GetInt(282756) <> 0) Then
                 ResetSheetValues()
             End If
         Catch ex As Exception
@@ -101,18 +101,18 @@ Partial Public Class frm_FillTouple
 
     Private Sub ResetSheetValues()
         Try
-            If SingletonHolder265.xfh(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(282760) <> 0)
+            If EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(282760) <> 0)
             End If
             Dim Y, X As Integer
             Dim coldid As String = ""
             ' Stops at the first empty cell in the row-number column, so rows after a gap are not
             ' reformatted. The bound is the row count set by OnFillButtonClick.
             For X = ManifestKeyHolder.GetInt(282764) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(282772)
-                If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(282768) <> 0) = 0 Then
+                If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(282768) <> 0) = 0 Then
                     Exit For
                 End If
-                SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134368))
+                NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134368))
             Next
 
             For X = ManifestKeyHolder.GetInt(282776) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(282864)
@@ -123,47 +123,47 @@ Partial Public Class frm_FillTouple
                     ' two-letter column names. Lower indexes use a single letter.
                     If Y > ManifestKeyHolder.GetInt(282788) Then
                         Dim GC As Integer = Y - ManifestKeyHolder.GetInt(282792)
-                        coldid = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.vbb(ColumnIndexConverter.ukl(GC + ManifestKeyHolder.GetInt(282796))))
+                        coldid = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToChar(GC + ManifestKeyHolder.GetInt(282796))))
                     Else
-                        coldid = ColumnLetterConverter.vbb(ColumnIndexConverter.ukl(Y + ManifestKeyHolder.GetInt(282800)))
+                        coldid = ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToChar(Y + ManifestKeyHolder.GetInt(282800)))
                     End If
 
                     ' Combines a header-row test with a condition on the active cell's position,
                     ' so the result depends on where the cursor is.
-                    If BoolConverter2.aabz(BoolPairOperator.aakf(SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282804) <> 0), CObj(CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(282808)))) Then
+                    If BoolConverter2.ToBoolean(BoolPairOperator.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282804) <> 0), CObj(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(282808)))) Then
 
                         ' Empty cells are left alone; only cells holding text are cleared or
                         ' rewritten.
-                        If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(282812) <> 0) <> 0 Then
+                        If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(282812) <> 0) <> 0 Then
 
                             ' One specific text is blanked instead of parsed, so it never reaches
                             ' ParseTimeValue.
-                            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(282816) <> 0) = 0 Then
+                            If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(282816) <> 0) = 0 Then
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
                             ElseIf _errorCount = ManifestKeyHolder.GetInt(282820) Or _errorCount = ManifestKeyHolder.GetInt(282824) Then
-                                SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ParseTimeValue(StringConverter.ToText(SingletonHolder103.wol(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))
+                                NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ParseTimeValue(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))))
                             Else
-                                SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), NumberFormatter.vat(ParseTimeValue(StringConverter.ToText(SingletonHolder103.wol(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(58274)))
+                                NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), NumberFormatter.FormatValue(ParseTimeValue(StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(58274)))
                             End If
                         End If
 
-                    ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282828) <> 0) Then
-                        SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                    ElseIf BoolConverter2.aabz(BoolConverter.xnf(BoolConverter.xnf(SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(282832) <> 0), SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282836) <> 0)), SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(282840) <> 0))) Then
-                        SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(413737))
-                    ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(282844) <> 0) Then
-                        SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(6098))
-                    ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(282848) <> 0) Then
-                        SingletonHolder054.wjh(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                    ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(282852) <> 0) Then
+                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282828) <> 0) Then
+                        NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                    ElseIf BoolConverter2.ToBoolean(BoolConverter.AndValues(BoolConverter.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(282832) <> 0), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282836) <> 0)), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(282840) <> 0))) Then
+                        NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(413737))
+                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(282844) <> 0) Then
+                        NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(6098))
+                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(282848) <> 0) Then
+                        NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(282852) <> 0) Then
                         ' This branch formats the active cell rather than the cell at row X, with
                         ' the format chosen by AppSettings.WindowY.
                         If AppSettings.WindowY = ManifestKeyHolder.GetInt(282856) Then
-                            SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(134339))
+                            NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
                         Else
-                            SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(45514))
+                            NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
                         End If
                     End If
 
@@ -190,16 +190,16 @@ Partial Public Class frm_FillTouple
                 If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(282876) Then
                     ' Only the text after the separator is compared against the threshold; the
                     ' integer part comes from the replace call on the next line.
-                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282884) Then
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282892), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282896)
+                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282884) Then
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282892), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282896)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282904), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022))))
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282904), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
-                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282908) Then
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282916), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(282920)
+                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282908) Then
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282916), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(282920)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282928), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022))))
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282928), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
 
                 End If
@@ -213,21 +213,21 @@ Partial Public Class frm_FillTouple
             ' The amount is multiplied up and turned back into text before the separator test.
             ' Rounding therefore happens at the scaled precision, and each branch below divides by
             ' a constant to return to the entered scale.
-            value = DoubleFormatter.uyw(NumberConverter.Format(value) * ManifestKeyHolder.GetConstant(282932))
+            value = DoubleFormatter.ToText(NumberConverter.Format(value) * ManifestKeyHolder.GetConstant(282932))
             If StringMatcher.Contains(value, ManifestDataHolder.GetString2(3022)) Then
                 If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(282940) Then
 
-                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282948) Then
-                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282956), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282960)) / ManifestKeyHolder.GetConstant(282968)
+                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282948) Then
+                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282956), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282960)) / ManifestKeyHolder.GetConstant(282968)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282976), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(282980)
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282976), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(282980)
                     End If
 
                 Else
-                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282988) Then
-                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(282996), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(283000)) / ManifestKeyHolder.GetConstant(283008)
+                    If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282988) Then
+                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282996), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(283000)) / ManifestKeyHolder.GetConstant(283008)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.acdx(value, ManifestKeyHolder.GetInt(283016), CharIndexFinder.aaql(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(283020)
+                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(283016), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(283020)
                     End If
                 End If
             Else
@@ -249,42 +249,42 @@ Partial Public Class frm_FillTouple
                 ' Four column positions and one row position are locked for detail rows. The sheet
                 ' flag is set before the message so the cell is already locked when the user sees
                 ' it.
-                If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283036) Or CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283040) Or CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283044) Or CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283048) Or CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283052) Then
-                    Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283056) <> 0)
-                    MessageDisplay.yyj(ManifestKeyHolder.GetInt(283060))
-                    App.EventLog.vmx(ManifestDataHolder.GetString2(58770))
+                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283036) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283040) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283044) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283048) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283052) Then
+                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283056) <> 0)
+                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283060))
+                    App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283064) <> 0)
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283064) <> 0)
             ElseIf _hasSummaryRows = True Then
-                If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283068) Or CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283072) Then
-                    Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283076) <> 0)
-                    MessageDisplay.yyj(ManifestKeyHolder.GetInt(283080))
-                    App.EventLog.vmx(ManifestDataHolder.GetString2(58770))
+                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283068) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283072) Then
+                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283076) <> 0)
+                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283080))
+                    App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283084) <> 0)
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283084) <> 0)
             ElseIf _hasTotalRows = True Then
-                If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283088) Or CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283092) Then
-                    Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283096) <> 0)
-                    MessageDisplay.yyj(ManifestKeyHolder.GetInt(283100))
-                    App.EventLog.vmx(ManifestDataHolder.GetString2(58770))
+                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283088) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283092) Then
+                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283096) <> 0)
+                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283100))
+                    App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283104) <> 0)
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283104) <> 0)
             End If
 
             ' This column is guarded twice: by the sheet flag and, until a key-down has set
             ' _isReady, by a message that stops the edit.
-            If CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283108) Then
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283112) <> 0)
+            If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283108) Then
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283112) <> 0)
                 If _isReady = False Then
-                    MessageDisplay.yyj(ManifestKeyHolder.GetInt(283116))
-                    App.EventLog.vmx(ManifestDataHolder.GetString2(58770))
+                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283116))
+                    App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
             Else
-                Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283120) <> 0)
+                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283120) <> 0)
             End If
             ' Reached only when no branch above exited early.
             WriteReportRows()
@@ -300,44 +300,44 @@ Partial Public Class frm_FillTouple
     ''' </summary>
     Private Sub OnSheetEndEdit(sender As Object, e As ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
-            If CellTypeResolver.yvn(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
+            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
                 ' Strips the row digits from the active cell's address, leaving just the column id
                 ' used to find the header cell.
-                Dim cellAddress As String = SingletonHolder216.xaf(ActiveRangeGetter.xcx(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283132), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
-                Dim coldid As String = StringReplacer2.acdx(cellAddress, ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
+                Dim cellAddress As String = RangeAddressReader.GetAddress(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283132), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
+                Dim coldid As String = StringReplacer2.Substring(cellAddress, ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
                 ' A column id of two letters runs past the fixed cut, so the letters that follow
                 ' it are kept too.
                 For Each ch As Char In cellAddress.Substring(ManifestKeyHolder.GetInt(283136) + ManifestKeyHolder.GetInt(283140))
                     If Not Char.IsLetter(ch) Then Exit For
                     coldid &= ch
                 Next
-                If NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(283144) <> 0) = True Then
+                If NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(283144) <> 0) = True Then
 
                     If _errorCount = ManifestKeyHolder.GetInt(283148) Or _errorCount = ManifestKeyHolder.GetInt(283152) Then
-                        SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
                         ' e.finalValue is passed by reference, so the parsed amount replaces what
                         ' was typed before the cell commits. Both branches parse the same way and
                         ' differ only in format.
-                        ByRefSetter.ynh(e.finalValue, DoubleBoxer.abnb(ParseTimeValue(StringConverter.ToText(SingletonHolder324.xlh(e.finalValue)))))
+                        ByRefSetter.Assign(e.finalValue, DoubleBoxer.Box(ParseTimeValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))))
                     Else
-                        SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(134339))
-                        ByRefSetter.ynh(e.finalValue, DoubleBoxer.abnb(ParseTimeValue(StringConverter.ToText(SingletonHolder324.xlh(e.finalValue)))))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
+                        ByRefSetter.Assign(e.finalValue, DoubleBoxer.Box(ParseTimeValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))))
                     End If
-                    SharedInstanceType062.abvr(ExcelObj)
+                    SpreadsheetRefresher.Refresh(ExcelObj)
 
-                ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(283156) <> 0) Then
-                    SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(134339))
-                ElseIf BoolConverter2.aabz(BoolConverter.xnf(SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(283160) <> 0), SingletonHolder208.wzn(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(283164) <> 0))) Then
-                    SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(413737))
-                ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(283168) <> 0) Then
-                    SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(6098))
-                ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(283172) <> 0) Then
-                    SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(134339))
-                ElseIf NullChecker.xib(SingletonHolder211.wzt(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(283176) <> 0) Then
+                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(283156) <> 0) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
+                ElseIf BoolConverter2.ToBoolean(BoolConverter.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(283160) <> 0), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(283164) <> 0))) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(413737))
+                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(283168) <> 0) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(6098))
+                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(283172) <> 0) Then
+                    NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
+                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(283176) <> 0) Then
                     If AppSettings.WindowY = ManifestKeyHolder.GetInt(283180) Then
-                        SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
                     Else
-                        SingletonHolder054.wjh(ActiveRangeGetter.xcx(ExcelObj), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
                     End If
                 End If
             End If
@@ -361,23 +361,23 @@ Partial Public Class frm_FillTouple
                 Try
                     ' Cuts the address down to its column part: first by a fixed offset, then up
                     ' to a separator.
-                    Dim coldid As String = StringSlicer.Substring(SingletonHolder216.xaf(ActiveRangeGetter.xcx(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283212), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetInt(283216))
-                    coldid = StringReplacer2.acdx(coldid, ManifestKeyHolder.GetInt(283220), IndexFinder.IndexOf(coldid, ManifestDataHolder.GetString2(58819)))
-                    Dim cursorPoint As Point = New Point(XCoordinateReader.wbn(PointFactory.xzz()), YCoordinateReader.xjd(PointFactory.xzz()))
+                    Dim coldid As String = StringSlicer.Substring(RangeAddressReader.GetAddress(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283212), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetInt(283216))
+                    coldid = StringReplacer2.Substring(coldid, ManifestKeyHolder.GetInt(283220), IndexFinder.IndexOf(coldid, ManifestDataHolder.GetString2(58819)))
+                    Dim cursorPoint As Point = New Point(XCoordinateReader.GetX(PointFactory.GetCursorPosition()), YCoordinateReader.GetY(PointFactory.GetCursorPosition()))
                     Dim tipText As String = ComputeTupleValue()
                     ' An empty result from ComputeTupleValue means no tip, so the range address is
                     ' processed instead.
                     If App.StringComparer.CompareString(tipText, "", ManifestKeyHolder.GetInt(283224) <> 0) = 0 Then
                         ProcessRangeAddress()
                     Else
-                        ToolTipTitleSetter.wcz(TT_Sheet, ManifestKeyHolder.GetInt(283228) <> 0)
-                        SheetFlagSetter.acgp(TT_Sheet, ManifestKeyHolder.GetInt(283232) <> 0)
-                        ToolTipIconSetter.aagb(TT_Sheet, CType(ManifestKeyHolder.GetInt(283236), ToolTipIcon))
-                        ToolTipTextSetter.wmr(TT_Sheet, StringConverter.ToText(SingletonHolder103.wol(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
-                        ToolTipSheetBinder.ybl(TT_Sheet, ExcelObj, tipText)
+                        ToolTipTitleSetter.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(283228) <> 0)
+                        SheetFlagSetter.SetActive(TT_Sheet, ManifestKeyHolder.GetInt(283232) <> 0)
+                        ToolTipIconSetter.SetIcon(TT_Sheet, CType(ManifestKeyHolder.GetInt(283236), ToolTipIcon))
+                        ToolTipTextSetter.SetTitle(TT_Sheet, StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                        ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, tipText)
                         ' The tooltip appears at the screen cursor captured before
                         ' ComputeTupleValue ran, not at the cell.
-                        SingletonHolder316.xkp(TT_Sheet, "", Nothing, cursorPoint)
+                        ToolTipShower.Show(TT_Sheet, "", Nothing, cursorPoint)
                     End If
                 Catch ex As Exception
                     ErrorLogger.LogException(ex)
@@ -386,15 +386,15 @@ Partial Public Class frm_FillTouple
             Else
                 ' In the guarded column the flag is set and the warning shown only when the sheet
                 ' check fails; in any other column the flag is simply set.
-                If CellTypeReader.wrq(ActiveRangeGetter.xcx(ExcelObj)) = ManifestKeyHolder.GetInt(283240) Then
+                If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283240) Then
 
-                    If Not SingletonHolder265.xfh(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283244) <> 0)
-                        MessageDisplay.yyj(ManifestKeyHolder.GetInt(283248))
-                        App.EventLog.vmx(ManifestDataHolder.GetString2(58770))
+                    If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                        Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283244) <> 0)
+                        MessageDisplay.Wait(ManifestKeyHolder.GetInt(283248))
+                        App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     End If
                 Else
-                    Handler.SetSheetFlag(ComObjectAccess.ute(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283252) <> 0)
+                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283252) <> 0)
                 End If
 
             End If
@@ -412,41 +412,41 @@ Partial Public Class frm_FillTouple
 
         AppSettings.WaitForm = New frm_wait
 
-        InstanceHolder214.zrt(AppSettings.WaitForm, ManifestKeyHolder.GetInt(283256) <> 0)
-        FormShower.abhq(AppSettings.WaitForm)
+        TopMostSetter.SetTopMost(AppSettings.WaitForm, ManifestKeyHolder.GetInt(283256) <> 0)
+        FormShower.ShowForm(AppSettings.WaitForm)
 
-        ApplicationExiter.ylp()
+        ApplicationExiter.DoEvents()
         Dim m As Integer = ManifestKeyHolder.GetInt(283260)
 
         ' A selection at or below the threshold only clears the sheets; the wait form is
         ' closed before returning.
-        If SingletonHolder1412.aahv(cmb_year) <= ManifestKeyHolder.GetInt(283264) Then
+        If ComboSelectedIndexReader.GetSelectedIndex(cmb_year) <= ManifestKeyHolder.GetInt(283264) Then
             ClearWorksheets()
-            FormCloser.vgk(AppSettings.WaitForm)
+            FormCloser.CloseForm(AppSettings.WaitForm)
             Exit Sub
         End If
 
         ClearWorksheets()
 
-        If SingletonHolder1412.aahv(cmb_year) = ManifestKeyHolder.GetInt(283268) Then
-            _scaleFactor = CommandTypeLookup.ysx(AppSettings.DefaultDateFormat)
-        ElseIf SingletonHolder1412.aahv(cmb_year) = ManifestKeyHolder.GetInt(283272) Then
-            _scaleFactor = CommandTypeLookup.ysx(AppSettings.DefaultNumberFormat)
+        If ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = ManifestKeyHolder.GetInt(283268) Then
+            _scaleFactor = CommandTypeLookup.ToNumber(AppSettings.DefaultDateFormat)
+        ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = ManifestKeyHolder.GetInt(283272) Then
+            _scaleFactor = CommandTypeLookup.ToNumber(AppSettings.DefaultNumberFormat)
         End If
 
         ' The queried value sets the row bound that the reset loop in ResetSheetValues walks.
         ' Values at or below the threshold fall back to a fixed count.
-        Dim resultValue As Double = QueryResultValue(NumberConverter.Format(SingletonHolder270.xft(IdLabel)))
+        Dim resultValue As Double = QueryResultValue(NumberConverter.Format(LabelTextReader.GetText(IdLabel)))
         _adjustedValue = resultValue
         If resultValue > ManifestKeyHolder.GetConstant(283276) Then
-            AppSettings.ScrollOffsetY = CInt(IntegerConverter.abgf(resultValue + ManifestKeyHolder.GetConstant(283284)))
+            AppSettings.ScrollOffsetY = CInt(IntegerConverter.RoundValue(resultValue + ManifestKeyHolder.GetConstant(283284)))
         Else
             AppSettings.ScrollOffsetY = ManifestKeyHolder.GetInt(283292)
         End If
         ' With the group box in this state the fill is replaced by a category refresh. The combo
         ' selection is kept only when it is not empty.
-        If SharedInstanceType180.aciw(GroupBox1) Then
-            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder163.wuq(CategoryCombo)))), "", ManifestKeyHolder.GetInt(283296) <> 0) <> 0 Then _currentValue = ValueUnwrapper.GetObject(SingletonHolder163.wuq(CategoryCombo))
+        If ControlStateChecker.IsVisible(GroupBox1) Then
+            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(ComboSelectedValueReader.GetValue(CategoryCombo)))), "", ManifestKeyHolder.GetInt(283296) <> 0) <> 0 Then _currentValue = ValueUnwrapper.GetObject(ComboSelectedValueReader.GetValue(CategoryCombo))
 
             ClearWorksheets()
             RefreshCategories(_pendingValue)
@@ -454,29 +454,29 @@ Partial Public Class frm_FillTouple
 
             Try
 
-                LoadFilteredData(CommandTypeLookup.ysx(SingletonHolder270.xft(IdLabel)))
+                LoadFilteredData(CommandTypeLookup.ToNumber(LabelTextReader.GetText(IdLabel)))
 
                 ' With no rows in the first table the sheet is not cleared again, but rows are
                 ' still written and reformatted below.
-                If RowCounter.wyb(RowCollectionProvider.GetRows(TableAccess.zgx(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283300)))) > ManifestKeyHolder.GetInt(283304) Then
+                If RowCounter.GetCount(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283300)))) > ManifestKeyHolder.GetInt(283304) Then
                     ClearWorksheets()
                     For Y As Integer = ManifestKeyHolder.GetInt(283308) To _fillIndex Step ManifestKeyHolder.GetInt(283376)
                         ' Each period Y selects its rows by both the period and _scaleFactor, so a
                         ' stale factor can select rows from another scale.
-                        Dim Rowse() As DataRow = RowSelector2.Select(TableAccess.zgx(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283312)), FilterBuilder2.xrp(ManifestDataHolder.GetString2(411406), IndexFormatter.ToText(Y), ManifestDataHolder.GetString2(410717), DoubleFormatter.uyw(_scaleFactor)))
+                        Dim Rowse() As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283312)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(411406), IndexFormatter.ToText(Y), ManifestDataHolder.GetString2(410717), DoubleFormatter.ToText(_scaleFactor)))
                         For X As Integer = ManifestKeyHolder.GetInt(283316) To _columnCount Step ManifestKeyHolder.GetInt(283372)
                             Dim colid As String
                             If X >= ManifestKeyHolder.GetInt(283320) Then
                                 Dim GC As Integer = X - ManifestKeyHolder.GetInt(283324)
-                                colid = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.vbb(ColumnIndexConverter.ukl(GC + ManifestKeyHolder.GetInt(283328))))
+                                colid = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToChar(GC + ManifestKeyHolder.GetInt(283328))))
                             Else
-                                colid = ColumnLetterConverter.vbb(ColumnIndexConverter.ukl(X + ManifestKeyHolder.GetInt(283332)))
+                                colid = ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToChar(X + ManifestKeyHolder.GetInt(283332)))
                             End If
 
                             ' Finds the first row whose key matches the column's header cell. Exit
                             ' For writes at most one value per column per period.
                             For Z As Integer = ManifestKeyHolder.GetInt(283340) To Rowse.Length - ManifestKeyHolder.GetInt(283336) Step ManifestKeyHolder.GetInt(283368)
-                                If NullChecker.xib(SingletonHolder103.wol(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colid, ManifestDataHolder.GetString2(77933)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), RowFieldReader.GetColumnValue(Rowse(Z), ManifestDataHolder.GetString2(411423)), ManifestKeyHolder.GetInt(283344) <> 0) Then
+                                If NullChecker.IsEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colid, ManifestDataHolder.GetString2(77933)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), RowFieldReader.GetColumnValue(Rowse(Z), ManifestDataHolder.GetString2(411423)), ManifestKeyHolder.GetInt(283344) <> 0) Then
                                     ' The running row number m is written to the row-number column
                                     ' and advanced only when the first column finds a match. The
                                     ' other columns then write on the row m points to.
@@ -507,7 +507,7 @@ Partial Public Class frm_FillTouple
         ' Runs after the fill's own try, so the wait form is closed even when the fill failed.
         Try
 
-            FormCloser.vgk(AppSettings.WaitForm)
+            FormCloser.CloseForm(AppSettings.WaitForm)
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()

@@ -147,7 +147,7 @@ Partial Public Class frm_FillTouple
                 ' The X position is derived from the width of lbl_Name, so it depends on the
                 ' name text set just above. grp_year keeps its X and only its Y changes.
                 AppHelpers.LocationSetter.SetLocation(GroupBox1, New System.Drawing.Point(AppHelpers.IntConverter.GetParentKey(AppHelpers.StringJoiner.Join(labelWidth, AppHelpers.EnumLookup.GetInt(278756))), AppHelpers.EnumLookup.GetInt(278760)))
-                yearLocation = AppHelpers.SingletonHolder2864.GetLocation(grp_year)
+                yearLocation = AppHelpers.ControlLocationReader.GetLocation(grp_year)
                 AppHelpers.LocationSetter.SetLocation(grp_year, New System.Drawing.Point(AppHelpers.XCoordinateReader.GetX(yearLocation), AppHelpers.EnumLookup.GetInt(278764)))
                 AppHelpers.ComboStyleSetter.SetStyle(CategoryCombo, CType(AppHelpers.EnumLookup.GetInt(278768), ComboBoxStyle))
                 ' Uses parentId read from the result set, not the ID argument.
@@ -161,7 +161,7 @@ Partial Public Class frm_FillTouple
             ' Late-bound call on a sheet row object. The method name comes from a string and
             ' the argument array size from a constant, so the array must match what that
             ' method takes. The same call is made per item below with colDoubleDecimals.
-            Dim headerRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(278776), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+            Dim headerRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(278776), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
             Dim headerMethod As String = AppHelpers.ManifestDataHolder.GetString2(43724)
             Dim headerArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(278780) - 1) {}
             headerArgs(AppHelpers.EnumLookup.GetInt(278784)) = AppHelpers.EnumLookup.GetInt(278788)
@@ -171,7 +171,7 @@ Partial Public Class frm_FillTouple
             AppHelpers.FontStyleSetter.SetSize(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278804))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetConstant(278808))
             AppHelpers.FontColorSetter.SetColor(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278816))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(25327))
             AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278820))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43772))
-            AppHelpers.SharedInstance44.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278824))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
+            AppHelpers.InteriorStyleSetter.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278824))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
             AppHelpers.RowHeightSetter.SetHeight(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278828))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.EnumLookup.GetConstant(278832))
             AppHelpers.BorderStyleSetter2.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278840))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278844), AppHelpers.EnumLookup.GetInt(278848), AppHelpers.EnumLookup.GetInt(278852)))
             AppHelpers.VerticalAlignSetter.SetAlignment(AppHelpers.AlignmentProvider.GetTarget(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278856))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(278860), OWC11.XlVAlign))
@@ -213,7 +213,7 @@ Partial Public Class frm_FillTouple
                         colColumn = AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(_columnIndex))
                     End If
 
-                    Dim cellRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), _rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                    Dim cellRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), _rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                     Dim cellMethod As String = AppHelpers.ManifestDataHolder.GetString2(43724)
                     Dim cellArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(278908) - 1) {}
                     cellArgs(AppHelpers.EnumLookup.GetInt(278912)) = colDoubleDecimals
@@ -237,7 +237,7 @@ Partial Public Class frm_FillTouple
                         AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(128682))
                     End If
 
-                    AppHelpers.SharedInstance44.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
+                    AppHelpers.InteriorStyleSetter.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
                     AppHelpers.VerticalAlignSetter.SetAlignment(AppHelpers.AlignmentProvider.GetTarget(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(278948), OWC11.XlVAlign))
                     AppHelpers.BorderStyleSetter2.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278952), AppHelpers.EnumLookup.GetInt(278956), AppHelpers.EnumLookup.GetInt(278960)))
 
@@ -250,11 +250,11 @@ Partial Public Class frm_FillTouple
                     ' colColumn still names the item just written, even though the counters
                     ' have already moved on. The test reads a cell of that column back from
                     ' the sheet.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278972))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(134400), AppHelpers.EnumLookup.GetInt(278976) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278972))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(134400), AppHelpers.EnumLookup.GetInt(278976) <> 0) = 0 Then
                         ' Fills this column from the start row down to ScrollOffsetY, the same
                         ' last row used by the row formatting at the end.
                         For yearRow As Integer = AppHelpers.EnumLookup.GetInt(278980) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(278984)
-                            AppHelpers.SingletonHolder054.SetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.IndexFormatter.ToText(yearRow)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(6098))
+                            AppHelpers.NumberFormatSetter.SetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.IndexFormatter.ToText(yearRow)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(6098))
                         Next
                     End If
 
@@ -270,7 +270,7 @@ Partial Public Class frm_FillTouple
             i = _rowIndex
             _columnCount = i - AppHelpers.EnumLookup.GetInt(278992)
 
-            AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.SingletonHolder049.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))), AppHelpers.EnumLookup.GetInt(278996) <> 0)
+            AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.WorksheetRangeReader.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))), AppHelpers.EnumLookup.GetInt(278996) <> 0)
             ' Chooses between prefixed and single-letter names for the last column, matching
             ' the split used when writing. The range runs from a fixed start cell down to
             ' ScrollOffsetY.
@@ -289,19 +289,19 @@ Partial Public Class frm_FillTouple
             AppHelpers.HeadersToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279028) <> 0)
             AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279032) <> 0)
 
-            AppHelpers.RangeWrapAction.Apply(AppHelpers.InstanceHolder018.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(57809), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279036) <> 0)
-            AppHelpers.RangeWrapAction.Apply(AppHelpers.InstanceHolder018.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(400362), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279040) <> 0)
-            AppHelpers.RangeWrapAction.Apply(AppHelpers.InstanceHolder018.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(128677), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279044) <> 0)
+            AppHelpers.RangeWrapAction.Apply(AppHelpers.EntireColumnReader.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(57809), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279036) <> 0)
+            AppHelpers.RangeWrapAction.Apply(AppHelpers.EntireColumnReader.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(400362), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279040) <> 0)
+            AppHelpers.RangeWrapAction.Apply(AppHelpers.EntireColumnReader.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(128677), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279044) <> 0)
 
             ' Saved values are loaded when _isDirty is false. They are also loaded when
             ' _isDirty is true, _cachedText is Nothing and TupleName is not one of the three
             ' group-box names. The ID comes from the IdLabel text.
             If Not _isDirty Then
-                LoadFilteredData(AppHelpers.NumberConverter.Format(AppHelpers.SingletonHolder270.GetText(IdLabel)))
+                LoadFilteredData(AppHelpers.NumberConverter.Format(AppHelpers.LabelTextReader.GetText(IdLabel)))
                 ResetSheetValues()
             ElseIf _cachedText Is Nothing Then
                 If Not (AppHelpers.StringComparer.CompareString(TupleName, AppHelpers.ManifestDataHolder.GetString2(400083), AppHelpers.EnumLookup.GetInt(279048) <> 0) = AppHelpers.EnumLookup.GetInt(279052) Or AppHelpers.StringComparer.CompareString(TupleName, AppHelpers.ManifestDataHolder.GetString2(400168), AppHelpers.EnumLookup.GetInt(279056) <> 0) = AppHelpers.EnumLookup.GetInt(279060) Or AppHelpers.StringComparer.CompareString(TupleName, AppHelpers.ManifestDataHolder.GetString2(400261), AppHelpers.EnumLookup.GetInt(279064) <> 0) = AppHelpers.EnumLookup.GetInt(279068)) Then
-                    LoadFilteredData(AppHelpers.NumberConverter.Format(AppHelpers.SingletonHolder270.GetText(IdLabel)))
+                    LoadFilteredData(AppHelpers.NumberConverter.Format(AppHelpers.LabelTextReader.GetText(IdLabel)))
                     ResetSheetValues()
                 End If
             End If
@@ -314,23 +314,23 @@ Partial Public Class frm_FillTouple
                 AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279080) <> 0)
                 For i = AppHelpers.EnumLookup.GetInt(279084) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(279104)
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43682), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43682), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279088), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43682), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279088), OWC11.XlHAlign))
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(3176), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(3176), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279092), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(3176), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279092), OWC11.XlHAlign))
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44536), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44536), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279096), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44536), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279096), OWC11.XlHAlign))
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44542), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44542), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279100), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44542), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279100), OWC11.XlHAlign))
                 Next
             ElseIf _hasSummaryRows Then
                 For i = AppHelpers.EnumLookup.GetInt(279108) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(279116)
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44548), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44548), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279112), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44548), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279112), OWC11.XlHAlign))
                 Next
             ElseIf _hasTotalRows Then
                 For i = AppHelpers.EnumLookup.GetInt(279120) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(279128)
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43634), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
-                    AppHelpers.SingletonHolder058.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43634), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279124), OWC11.XlHAlign))
+                    AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43634), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279124), OWC11.XlHAlign))
                 Next
             End If
         Catch ex As Exception
@@ -370,12 +370,12 @@ Partial Public Class frm_FillTouple
                 ' compared with its own expected value. All three must match for an item that
                 ' has children to become a column.
                 If If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(25774)))), AppHelpers.ManifestDataHolder.GetString2(297260)), 1, 0) = AppHelpers.EnumLookup.GetInt(279144) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(25774)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(400386))), 1, 0) = AppHelpers.EnumLookup.GetInt(279148) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(25774)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(400487))), 1, 0) = AppHelpers.EnumLookup.GetInt(279152) Then
-                    AppHelpers.SingletonHolder0662.ImportRow(_fillTable, curRow)
+                    AppHelpers.TableRowImporter.ImportRow(_fillTable, curRow)
 
                 End If
 
             Else
-                AppHelpers.SingletonHolder0662.ImportRow(_fillTable, curRow)
+                AppHelpers.TableRowImporter.ImportRow(_fillTable, curRow)
 
             End If
 

@@ -33,7 +33,7 @@ Partial Public Class frm_FillTouple
                 For row = ManifestKeyHolder.GetInt(279224) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(279352)
                     ' The first row whose key cell is blank ends the whole method, not just this
                     ' loop. Rows below a gap are never written, even if they hold data.
-                    If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(279228) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(279228) <> 0) = 0 Then
                         Exit Sub
                     End If
                     Dim firstRange As OWC11.Range = RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))
@@ -82,15 +82,15 @@ Partial Public Class frm_FillTouple
                     ' result. Both branches format the same four columns and differ only in the
                     ' format string.
                     If _errorCount = ManifestKeyHolder.GetInt(279344) Or _errorCount = ManifestKeyHolder.GetInt(279348) Then
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
                     Else
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
                     End If
 
                 Next
@@ -100,7 +100,7 @@ Partial Public Class frm_FillTouple
                 ' The summary layout fills a single column per row but uses the same inclusive
                 ' bound and the same stop-on-blank rule as the detail layout.
                 For row = ManifestKeyHolder.GetInt(279356) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(279416)
-                    If App.StringComparer.CompareString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(279360) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), "", ManifestKeyHolder.GetInt(279360) <> 0) = 0 Then
                         Exit Sub
                     End If
                     Dim summaryRange As OWC11.Range = RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))
@@ -119,9 +119,9 @@ Partial Public Class frm_FillTouple
                     summaryParts(ManifestKeyHolder.GetInt(279404)) = IndexFormatter.ToText(row)
                     RangeValueWriter.SetRangeValues(summaryRange, ArrayJoiner.JoinValues(summaryParts))
                     If _errorCount = ManifestKeyHolder.GetInt(279408) Or _errorCount = ManifestKeyHolder.GetInt(279412) Then
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(45514))
                     Else
-                        SingletonHolder054.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
+                        NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
                     End If
 
                 Next
@@ -200,7 +200,7 @@ Partial Public Class frm_FillTouple
             ' GroupBox1 is placed horizontally from the measured label width, so it sits clear of
             ' the name text. Its Y position comes from a fixed key.
             LocationSetter.SetLocation(GroupBox1, New Point(IntConverter.GetParentKey(StringJoiner.Join(labelWidth, ManifestKeyHolder.GetInt(279492))), ManifestKeyHolder.GetInt(279496)))
-            yearLocation = SingletonHolder2864.GetLocation(grp_year)
+            yearLocation = ControlLocationReader.GetLocation(grp_year)
             ' grp_year keeps its current X and only gets a new Y.
             LocationSetter.SetLocation(grp_year, New Point(XCoordinateReader.GetX(yearLocation), ManifestKeyHolder.GetInt(279500)))
             Dim documentCells As Object = NodeAccessor.GetCells(Node.Parent)
@@ -215,7 +215,7 @@ Partial Public Class frm_FillTouple
             headerColumn = ManifestKeyHolder.GetInt(279516)
             ' The column item and the method to call on it are resolved late-bound by name, so the
             ' call is checked only at run time.
-            Dim columnsItem As Object = ComInvoker.GetItem(SingletonHolder049.Resolve(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279520), ValueUnwrapper.GetObject(Missing.Value))
+            Dim columnsItem As Object = ComInvoker.GetItem(WorksheetRangeReader.Resolve(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279520), ValueUnwrapper.GetObject(Missing.Value))
             Dim methodName As String = ManifestDataHolder.GetString2(43724)
             Dim callArgs As Object() = New Object(ManifestKeyHolder.GetInt(279524) - 1) {}
             callArgs(ManifestKeyHolder.GetInt(279528)) = ManifestKeyHolder.GetInt(279532)
@@ -231,7 +231,7 @@ Partial Public Class frm_FillTouple
             FontApplier.Apply(headerFont, styleValue)
             Dim headerInterior As OWC11.Interior = InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279568))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ManifestDataHolder.GetString2(43757)
-            SharedInstance44.Apply(headerInterior, styleValue)
+            InteriorStyleSetter.Apply(headerInterior, styleValue)
             RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279572))), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetConstant(279576))
             Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279584))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(279588), ManifestKeyHolder.GetInt(279592), ManifestKeyHolder.GetInt(279596))
@@ -252,7 +252,7 @@ Partial Public Class frm_FillTouple
                 ' Child nodes are exported in tree order, one ExportTreeNode call each.
                 nodeEnumerator = Node.Nodes.GetEnumerator()
                 While EnumeratorMoveNext.MoveNext(nodeEnumerator)
-                    chield = SingletonHolder114.Current(nodeEnumerator)
+                    chield = EnumeratedNodeReader.Current(nodeEnumerator)
                     ExportTreeNode(chield)
                 End While
             Finally
@@ -267,7 +267,7 @@ Partial Public Class frm_FillTouple
             ' it as their loop variable.
             currentRow = _rowIndex
             _columnCount = currentRow - ManifestKeyHolder.GetInt(279628)
-            RangeWrapAction.Apply(ComObjectReleaser.Resolve(SingletonHolder049.Resolve(SheetAccessor.GetWorksheet(ExcelObj))), ManifestKeyHolder.GetInt(279632) <> 0)
+            RangeWrapAction.Apply(ComObjectReleaser.Resolve(WorksheetRangeReader.Resolve(SheetAccessor.GetWorksheet(ExcelObj))), ManifestKeyHolder.GetInt(279632) <> 0)
             ' The end column of the wrapped range depends on the threshold. At or above it, the
             ' column comes from currentRow less a key; below it, it comes from _columnCount.
             ' Either way the range runs down to AppSettings.ScrollOffsetY.
@@ -287,13 +287,13 @@ Partial Public Class frm_FillTouple
             FreezePaneToggle.SetValue(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279668) <> 0)
             ' These three ranges end at a column offset from _columnCount, so their width follows
             ' the number of exported children.
-            RangeWrapAction.Apply(InstanceHolder018.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(57809), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279672))), ManifestDataHolder.GetString2(77933)))), ManifestKeyHolder.GetInt(279676) <> 0)
-            RangeWrapAction.Apply(InstanceHolder018.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(400362), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279680))), ManifestDataHolder.GetString2(80673)))), ManifestKeyHolder.GetInt(279684) <> 0)
-            RangeWrapAction.Apply(InstanceHolder018.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(128677), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279688))), ManifestDataHolder.GetString2(128674)))), ManifestKeyHolder.GetInt(279692) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(57809), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279672))), ManifestDataHolder.GetString2(77933)))), ManifestKeyHolder.GetInt(279676) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(400362), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279680))), ManifestDataHolder.GetString2(80673)))), ManifestKeyHolder.GetInt(279684) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(128677), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279688))), ManifestDataHolder.GetString2(128674)))), ManifestKeyHolder.GetInt(279692) <> 0)
             ' Saved values are loaded and reset only when _isDirty is False. The id comes from
             ' IdLabel, so the label must already be set.
             If Not _isDirty Then
-                LoadFilteredData(NumberConverter.Format(SingletonHolder270.GetText(IdLabel)))
+                LoadFilteredData(NumberConverter.Format(LabelTextReader.GetText(IdLabel)))
                 ResetSheetValues()
             End If
             ' The styling uses the same flag precedence as WriteReportRows: detail first, then
@@ -305,38 +305,38 @@ Partial Public Class frm_FillTouple
                     FontApplier.Apply(firstFont, styleValue)
                     ' The alignment is cast from a key to OWC11.XlHAlign. A key with no matching
                     ' enum member is still passed to the sheet.
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279700), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279700), OWC11.XlHAlign))
                     Dim secondFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)))
                     styleValue = ManifestDataHolder.GetString2(43797)
                     FontApplier.Apply(secondFont, styleValue)
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279704), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279704), OWC11.XlHAlign))
                     Dim thirdFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)))
                     styleValue = ManifestDataHolder.GetString2(43797)
                     FontApplier.Apply(thirdFont, styleValue)
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279708), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279708), OWC11.XlHAlign))
                     Dim fourthFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)))
                     styleValue = ManifestDataHolder.GetString2(43797)
                     FontApplier.Apply(fourthFont, styleValue)
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279712), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279712), OWC11.XlHAlign))
                 Next
             ElseIf _hasSummaryRows Then
                 For currentRow = ManifestKeyHolder.GetInt(279720) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(279728)
                     Dim summaryFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)))
                     styleValue = ManifestDataHolder.GetString2(43797)
                     FontApplier.Apply(summaryFont, styleValue)
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279724), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279724), OWC11.XlHAlign))
                 Next
             ElseIf _hasTotalRows Then
                 For currentRow = ManifestKeyHolder.GetInt(279732) To AppSettings.ScrollOffsetY Step ManifestKeyHolder.GetInt(279740)
                     Dim totalFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)))
                     styleValue = ManifestDataHolder.GetString2(43797)
                     FontApplier.Apply(totalFont, styleValue)
-                    SingletonHolder058.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279736), OWC11.XlHAlign))
+                    HorizontalAlignmentSetter.SetAlignment(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(currentRow)), ValueUnwrapper.GetObject(Missing.Value)), CType(ManifestKeyHolder.GetInt(279736), OWC11.XlHAlign))
                 Next
             End If
             ' This last range spans every row up to AppSettings.ScrollOffsetY, starting from a
             ' fixed column.
-            SingletonHolder0602.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279744) <> 0)
+            RangeLockSetter.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279744) <> 0)
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ' The error text is shown to the user, and the dialog result is not used afterwards.

@@ -224,7 +224,7 @@ Partial Public Class frm_FillTouple
 
             ' The label text decides which year text goes into the query and what Label1 shows. A
             ' comparison result of 0 means the strings match.
-            If App.StringComparer.CompareString(App.SingletonHolder270.GetText(lbl_Name), App.ManifestDataHolder.GetString2(410290), CBool(App.EnumLookup.GetInt(279752))) = 0 Then
+            If App.StringComparer.CompareString(App.LabelTextReader.GetText(lbl_Name), App.ManifestDataHolder.GetString2(410290), CBool(App.EnumLookup.GetInt(279752))) = 0 Then
                 YearVal = App.ManifestDataHolder.GetString2(410407)
                 App.LabelTextSetter.SetText(Label1, App.ManifestDataHolder.GetString2(410444))
             Else
@@ -277,7 +277,7 @@ Partial Public Class frm_FillTouple
             Try
                 ' An empty or cleaned-out current value also takes the fixed-index branch.
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(_currentValue))), "", CBool(App.EnumLookup.GetInt(279816))) <> 0 Then
-                    App.SingletonHolder330.SelectValue(CategoryCombo, App.ValueUnwrapper.GetObject(_currentValue))
+                    App.ComboTextSetter.SelectValue(CategoryCombo, App.ValueUnwrapper.GetObject(_currentValue))
                 Else
                     App.ComboRefresher.SetSelectedIndex(CategoryCombo, App.EnumLookup.GetInt(279820))
                 End If
@@ -350,7 +350,7 @@ Partial Public Class frm_FillTouple
 
             ' The row at _rowIndex is reached through late binding. The member name and its single
             ' argument come from lookups.
-            Dim rowTarget As Object = App.ComInvoker.GetItem(App.SingletonHolder049.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), _rowIndex, App.ValueUnwrapper.GetObject(Missing.Value))
+            Dim rowTarget As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetRows(App.SheetAccessor.GetWorksheet(ExcelObj)), _rowIndex, App.ValueUnwrapper.GetObject(Missing.Value))
             Dim memberName As String = App.ManifestDataHolder.GetString2(43724)
             Dim rowArgs As Object() = New Object(App.EnumLookup.GetInt(279856) - 1) {}
             rowArgs(App.EnumLookup.GetInt(279860)) = App.EnumLookup.GetInt(279864)
@@ -377,7 +377,7 @@ Partial Public Class frm_FillTouple
             Else
                 App.FontApplier.SetName(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(128682))
             End If
-            App.SharedInstance44.SetPattern(App.InteriorGetter.GetInterior(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(43757))
+            App.InteriorStyleSetter.SetPattern(App.InteriorGetter.GetInterior(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(43757))
             App.VerticalAlignSetter.SetAlignment(App.AlignmentProvider.GetTarget(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), CType(App.EnumLookup.GetInt(279932), OWC11.XlVAlign))
             App.BorderStyleSetter2.SetColor(App.BordersProvider.GetBorders(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ColorFactory4.FromRgb(App.EnumLookup.GetInt(279936), App.EnumLookup.GetInt(279940), App.EnumLookup.GetInt(279944)))
             ' The counters advance only after every write above, so the next node goes to the next
@@ -388,10 +388,10 @@ Partial Public Class frm_FillTouple
             ' When a fixed cell of this column holds the marker text, every row from the start up
             ' to AppSettings.ScrollOffsetY in this column gets the same format. The check uses
             ' columnLetter, not the advanced index.
-            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.IndexFormatter.ToText(App.EnumLookup.GetInt(279956))), App.ValueUnwrapper.GetObject(Missing.Value))))), App.ManifestDataHolder.GetString2(134400), CBool(App.EnumLookup.GetInt(279960))) = 0 Then
+            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.IndexFormatter.ToText(App.EnumLookup.GetInt(279956))), App.ValueUnwrapper.GetObject(Missing.Value))))), App.ManifestDataHolder.GetString2(134400), CBool(App.EnumLookup.GetInt(279960))) = 0 Then
                 For rowNumber As Integer = App.EnumLookup.GetInt(279964) To App.AppSettings.ScrollOffsetY Step App.EnumLookup.GetInt(279968)
 
-                    App.SingletonHolder054.ApplyFormat(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.IndexFormatter.ToText(rowNumber)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ManifestDataHolder.GetString2(6098))
+                    App.NumberFormatSetter.ApplyFormat(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.IndexFormatter.ToText(rowNumber)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ManifestDataHolder.GetString2(6098))
                 Next
             End If
         Catch ex As Exception
@@ -441,7 +441,7 @@ Partial Public Class frm_FillTouple
         Try
             Dim rowNumber As Integer
             For rowNumber = App.EnumLookup.GetInt(279992) To App.AppSettings.ScrollOffsetY Step App.EnumLookup.GetInt(280012)
-                Dim rowTarget As Object = App.ComInvoker.GetItem(App.SingletonHolder154.GetColumns(App.SheetAccessor.GetWorksheet(ExcelObj)), rowNumber, App.ValueUnwrapper.GetObject(Missing.Value))
+                Dim rowTarget As Object = App.ComInvoker.GetItem(App.SheetColumnsGetter.GetColumns(App.SheetAccessor.GetWorksheet(ExcelObj)), rowNumber, App.ValueUnwrapper.GetObject(Missing.Value))
                 Dim memberName As String = App.ManifestDataHolder.GetString2(6338)
                 Dim rowArgs As Object() = New Object(App.EnumLookup.GetInt(279996) - 1) {}
                 rowArgs(App.EnumLookup.GetInt(280000)) = ""

@@ -14,7 +14,7 @@ Partial Public Class frm_FillTouple
         _cellValues = New Hashtable
         Try
 
-            If (SingletonHolder265.IsProtected(ExcelObj.ActiveSheet.Name)) Then
+            If (EnabledFlagReader.IsProtected(ExcelObj.ActiveSheet.Name)) Then
                 Handler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280036) <> 0)
             End If
 
@@ -141,13 +141,13 @@ Partial Public Class frm_FillTouple
         Dim rowNumber As Double
         Dim columnName As String
         Try
-            AppSettings.ScrollOffsetY = CInt(NumberConverter.Format(StringSlicer.Substring(SingletonHolder378.GetAddress(ExcelObj), CharIndexFinder.IndexOf(SingletonHolder378.GetAddress(ExcelObj), ManifestDataHolder.GetString2(58819)) + EnumLookup.GetInt(280260))))
+            AppSettings.ScrollOffsetY = CInt(NumberConverter.Format(StringSlicer.Substring(ActiveCellAddressReader.GetAddress(ExcelObj), CharIndexFinder.IndexOf(ActiveCellAddressReader.GetAddress(ExcelObj), ManifestDataHolder.GetString2(58819)) + EnumLookup.GetInt(280260))))
         Catch ex As Exception
             AppSettings.ScrollOffsetY = EnumLookup.GetInt(280264)
         End Try
         If grp_year.Visible And (cmb_year.SelectedIndex > EnumLookup.GetInt(280268)) = (EnumLookup.GetInt(280272) <> 0) Then
             Dim yearResult As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(411463), ManifestDataHolder.GetString2(49885), CType(EnumLookup.GetInt(280276), MessageBoxButtons), CType(EnumLookup.GetInt(280280), MessageBoxIcon))
-            SharedInstanceType121.ActivateControl(cmb_year)
+            ControlActivator.ActivateControl(cmb_year)
             cmb_year.Focus()
             Exit Sub
         End If
@@ -161,7 +161,7 @@ Partial Public Class frm_FillTouple
         End If
         Try
             _columnTable = New Hashtable
-            If SingletonHolder265.IsProtected(ExcelObj.ActiveSheet.Name) Then
+            If EnabledFlagReader.IsProtected(ExcelObj.ActiveSheet.Name) Then
                 Handler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280292) <> 0)
             End If
             If GroupBox1.Visible Then
@@ -181,7 +181,7 @@ Partial Public Class frm_FillTouple
             End If
             Dim offsetIndex As Integer
             For rowIndex = EnumLookup.GetInt(280316) To AppSettings.ScrollOffsetY Step EnumLookup.GetInt(280372)
-                If Not (CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43469) & rowIndex))))) > EnumLookup.GetInt(280320) And CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & rowIndex))))) > EnumLookup.GetInt(280324)) Then
+                If Not (CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43469) & rowIndex))))) > EnumLookup.GetInt(280320) And CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & rowIndex))))) > EnumLookup.GetInt(280324)) Then
                     Exit For
                 End If
                 For columnIndex = EnumLookup.GetInt(280332) To _columnCount + EnumLookup.GetInt(280328) Step EnumLookup.GetInt(280368)
@@ -192,8 +192,8 @@ Partial Public Class frm_FillTouple
                         columnName = Chr(columnIndex + EnumLookup.GetInt(280348))
                     End If
                     cellText = ""
-                    cellText = StringConverter.ToText(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))
-                    If StringConverter2.AsString(cellText) = "" And SharedInstanceType054.GetColor(FontAccessor.GetFont(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(12221)))) = ManifestDataHolder.GetString2(130710) Then
+                    cellText = StringConverter.ToText(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))
+                    If StringConverter2.AsString(cellText) = "" And FontColorReader.GetColor(FontAccessor.GetFont(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(12221)))) = ManifestDataHolder.GetString2(130710) Then
                     Else
                         If StringConverter2.AsString(cellText) <> "" Then
                             If Not ValidateFillInput(cellText, columnName, rowIndex) Then
@@ -207,7 +207,7 @@ Partial Public Class frm_FillTouple
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetKey(), EnumLookup.GetInt(280376))
             Dim lookupResult As Object = RunLookupQuery()
             For rowIndex = EnumLookup.GetInt(280380) To AppSettings.ScrollOffsetY Step EnumLookup.GetInt(280460)
-                If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & rowIndex))))) > EnumLookup.GetInt(280384) Then
+                If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & rowIndex))))) > EnumLookup.GetInt(280384) Then
                     rowNumber += EnumLookup.GetConstant(280388)
                     For columnIndex = EnumLookup.GetInt(280400) To _columnCount + EnumLookup.GetInt(280396) Step EnumLookup.GetInt(280456)
                         If columnIndex > EnumLookup.GetInt(280404) Then
@@ -217,21 +217,21 @@ Partial Public Class frm_FillTouple
                             columnName = Chr(columnIndex + EnumLookup.GetInt(280416))
                         End If
                         cellText = ""
-                        If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & EnumLookup.GetInt(280420))))), ManifestDataHolder.GetString2(133362)) Then
-                            If StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))) <> "" Then
-                                cellText = SingletonHolder432.ToText(WebControlCS.UtilHelper.DateToNumber(SingletonHolder0592.ToDate(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))))
+                        If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & EnumLookup.GetInt(280420))))), ManifestDataHolder.GetString2(133362)) Then
+                            If StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))) <> "" Then
+                                cellText = TextValueConverter.ToText(WebControlCS.UtilHelper.DateToNumber(DateValueConverter.ToDate(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))))
                             End If
                         Else
-                            cellText = StringConverter.ToText(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))
+                            cellText = StringConverter.ToText(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & rowIndex)))
                         End If
                         If StringConverter2.AsString(cellText) <> "" Then
-                            If StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & EnumLookup.GetInt(280432))))) = ManifestDataHolder.GetString2(129509) Then
+                            If StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & EnumLookup.GetInt(280432))))) = ManifestDataHolder.GetString2(129509) Then
                                 If StringMatcher.Contains(cellText, ManifestDataHolder.GetString2(4555)) Then
                                     cellText = StringReplacer.Replace(cellText, ManifestDataHolder.GetString2(4555), "")
                                 End If
                             End If
-                            cellNumber = SingletonHolder4162.ToDouble(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(77933))))
-                            cellFormat = StringConverter.ToText(SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(80673))))
+                            cellNumber = ValueTextConverter.ToDouble(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(77933))))
+                            cellFormat = StringConverter.ToText(RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(columnName & ManifestDataHolder.GetString2(80673))))
                             WriteTupleRow(CInt(rowNumber), CStr(cellNumber), cellFormat, cellText)
                             If columnIndex = EnumLookup.GetInt(280440) Then
                                 If _cellValues.Count > EnumLookup.GetInt(280444) And _isDirty = (EnumLookup.GetInt(280448) <> 0) Then
@@ -252,14 +252,14 @@ Partial Public Class frm_FillTouple
             End If
             If rowIndex > EnumLookup.GetInt(280464) Then
                 MsgBox(ManifestDataHolder.GetString2(45201), CType(EnumLookup.GetInt(280468), MsgBoxStyle))
-                If SingletonHolder211.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(134363))) = Nothing Then
-                    SingletonHolder0912.SetEnabled(Btn_FillDir, EnumLookup.GetInt(280476) <> 0)
+                If RangeContentReader.ReadCell(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(134363))) = Nothing Then
+                    EnabledStateSetter.SetEnabled(Btn_FillDir, EnumLookup.GetInt(280476) <> 0)
                 Else
-                    SingletonHolder0912.SetEnabled(Btn_FillDir, EnumLookup.GetInt(280480) <> 0)
+                    EnabledStateSetter.SetEnabled(Btn_FillDir, EnumLookup.GetInt(280480) <> 0)
                 End If
             End If
             If _isDirty And GroupBox1.Visible Then
-                _cachedText = StringConverter.ToText(_cellTable(SingletonHolder163.GetSelection(CategoryCombo)))
+                _cachedText = StringConverter.ToText(_cellTable(ComboSelectedValueReader.GetSelection(CategoryCombo)))
                 Dim categoryValue As Double = QueryResultValue(CommandTypeLookup.ToNumber(_cachedText))
                 _adjustedValue = categoryValue
                 If categoryValue > EnumLookup.GetConstant(280484) Then

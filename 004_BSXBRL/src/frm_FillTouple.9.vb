@@ -27,17 +27,17 @@ Partial Public Class frm_FillTouple
                     ' This inner Try keeps a failed read or split from skipping the mode checks
                     ' that follow.
                     Try
-                        Dim cellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder103.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        Dim cellText As String = AppHelpers.KeyConverter.ToKey(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         Dim separators As Char() = New Char(AppHelpers.EnumLookup.GetInt(282184) - 1) {}
                         separators(AppHelpers.EnumLookup.GetInt(282188)) = ChrW(AppHelpers.EnumLookup.GetInt(282192))
                         Dim parts As String() = AppHelpers.StringSplitter2.Split(cellText, separators)
                         For i As Integer = AppHelpers.EnumLookup.GetInt(282200) To parts.Length - AppHelpers.EnumLookup.GetInt(282196) Step AppHelpers.EnumLookup.GetInt(282212)
-                            AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(parts(i))))
+                            AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.LabelTextReader.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(4552), AppHelpers.TextConverter.Normalize(parts(i))))
                             ' An extra fixed string is appended only when (i + offset) is a
                             ' multiple of the lookup divisor. This splits the listed parts into
                             ' equal-sized runs.
                             If (i + AppHelpers.EnumLookup.GetInt(282204)) Mod AppHelpers.EnumLookup.GetInt(282208) = 0 Then
-                                AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.SingletonHolder270.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                                AppHelpers.LabelTextSetter.SetText(Label2, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.LabelTextReader.GetText(Label2), AppHelpers.ManifestDataHolder.GetString2(58765)))
                             End If
                         Next
                         AppHelpers.VisibilitySetter.SetVisible(Label2, AppHelpers.EnumLookup.GetInt(282216) <> 0)
@@ -118,7 +118,7 @@ Partial Public Class frm_FillTouple
                 Dim referenceStyle As Integer = AppHelpers.EnumLookup.GetInt(282308)
                 Dim external As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
                 Dim relativeTo As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-                Dim address As String = AppHelpers.StringSlicer.Substring(AppHelpers.SingletonHolder216.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), AppHelpers.EnumLookup.GetInt(282312))
+                Dim address As String = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), AppHelpers.EnumLookup.GetInt(282312))
                 ' The address is cut down to the text before the first occurrence of this marker.
                 ' If the marker is absent, IndexOf's result decides the cut.
                 address = AppHelpers.StringReplacer2.Slice(address, AppHelpers.EnumLookup.GetInt(282316), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
@@ -137,9 +137,9 @@ Partial Public Class frm_FillTouple
                     AppHelpers.ToolTipIconSetter.SetIcon(TT_Sheet, CType(AppHelpers.EnumLookup.GetInt(282332), ToolTipIcon))
                     ' The tooltip body is the value of the cell at the trimmed address joined with
                     ' a fixed suffix.
-                    AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
+                    AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
                     AppHelpers.ToolTipSheetBinder.Bind(TT_Sheet, Me.ExcelObj, referenceText)
-                    AppHelpers.SingletonHolder316.Show(TT_Sheet, "", Nothing, tipLocation)
+                    AppHelpers.ToolTipShower.Show(TT_Sheet, "", Nothing, tipLocation)
                 End If
             End If
 
@@ -164,7 +164,7 @@ Partial Public Class frm_FillTouple
             Dim referenceStyle As Integer = AppHelpers.EnumLookup.GetInt(282336)
             Dim external As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
             Dim relativeTo As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-            Dim address As String = AppHelpers.SingletonHolder216.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
+            Dim address As String = AppHelpers.RangeAddressReader.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
 
             ' A selection whose address contains this column text is never filled. This stops the
             ' method from writing into the cell being edited.
@@ -177,8 +177,8 @@ Partial Public Class frm_FillTouple
                     ' Masking with &HFFFFFFFF makes the compare result unsigned. A result of -1
                     ' becomes 4294967295, so a "less than" result is tested as the largest value,
                     ' not a negative one.
-                    If ((CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowNumber - AppHelpers.EnumLookup.GetInt(282348))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(282352) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(282356)) And &HFFFFFFFFL)) And
-                        ((CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(rowNumber)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(282360) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(282364)) And &HFFFFFFFFL)) Then
+                    If ((CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowNumber - AppHelpers.EnumLookup.GetInt(282348))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(282352) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(282356)) And &HFFFFFFFFL)) And
+                        ((CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(rowNumber)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(282360) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(282364)) And &HFFFFFFFFL)) Then
                         ' The value written is the row number minus a lookup offset, not the text
                         ' of the row above. With an offset of 1, row 12 would receive 11.
                         AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowNumber)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), rowNumber - AppHelpers.EnumLookup.GetInt(282368))
@@ -205,12 +205,12 @@ Partial Public Class frm_FillTouple
                 ' Both sides are normalized before comparing, the cell text with Normalize and the
                 ' constant with NormalizeKey. A header must match after normalization, not
                 ' character for character.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder424.GetCells(ExcelObj), AppHelpers.EnumLookup.GetInt(282376), column), Nothing, AppHelpers.ManifestDataHolder.GetString2(58785), New Object(AppHelpers.EnumLookup.GetInt(282380) - 1) {}, Nothing, Nothing, Nothing))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(131487)), AppHelpers.EnumLookup.GetInt(282384) <> 0) = 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.EnumLookup.GetInt(282376), column), Nothing, AppHelpers.ManifestDataHolder.GetString2(58785), New Object(AppHelpers.EnumLookup.GetInt(282380) - 1) {}, Nothing, Nothing, Nothing))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(131487)), AppHelpers.EnumLookup.GetInt(282384) <> 0) = 0 Then
 
                     ' When the table value for key is empty, the branch is skipped and the fixed
                     ' string below is written instead.
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))), "", AppHelpers.EnumLookup.GetInt(282388) <> 0) <> 0 Then
-                        Dim targetCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder424.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
+                        Dim targetCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
                         Dim memberName As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                         Dim arguments As Object() = New Object(AppHelpers.EnumLookup.GetInt(282392) - 1) {}
                         ' The table is read again here rather than reusing the value tested above.
@@ -224,7 +224,7 @@ Partial Public Class frm_FillTouple
 
                     ' Reached only when the header matched but the looked-up value was empty. The
                     ' same active-row cell then receives this fixed string.
-                    Dim clearCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder424.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
+                    Dim clearCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
                     Dim clearMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                     Dim clearArguments As Object() = New Object(AppHelpers.EnumLookup.GetInt(282408) - 1) {}
                     clearArguments(AppHelpers.EnumLookup.GetInt(282412)) = AppHelpers.ManifestDataHolder.GetString2(317176)

@@ -9,7 +9,7 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' The protection flag is written only when it is currently set. All the cell writes
             ' below go to this same worksheet.
-            If AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291640) <> 0)
             End If
             Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(291644)
@@ -20,7 +20,7 @@ Partial Public Class frm_FixedAssetsExcel
                 If rowIndex <> AppHelpers.EnumLookup.GetInt(291648) Then
                     Dim columnIndex As Integer = AppHelpers.EnumLookup.GetInt(291652)
                     Do
-                        Dim headerRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291656), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                        Dim headerRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291656), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim headerMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                         Dim headerArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291660) - 1) {}
                         headerArgs(AppHelpers.EnumLookup.GetInt(291664)) = columnIndex
@@ -34,10 +34,10 @@ Partial Public Class frm_FixedAssetsExcel
                         ' counter becomes whatever the call returned. Every cell lookup below
                         ' repeats this pattern, and each one can move the counter.
                         If copyBack(AppHelpers.EnumLookup.GetInt(291680)) Then
-                            columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291684))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291684))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         Dim headerEmpty As Boolean = AppHelpers.NullChecker.IsEqual(AppHelpers.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(291688) - 1) {}, Nothing, Nothing, Nothing), Nothing, AppHelpers.EnumLookup.GetInt(291692) <> 0)
-                        Dim rowCells As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                        Dim rowCells As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim rowMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                         Dim rowArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291696) - 1) {}
                         rowArgs(AppHelpers.EnumLookup.GetInt(291700)) = columnIndex
@@ -47,12 +47,12 @@ Partial Public Class frm_FixedAssetsExcel
                         copyBack = rowCopyBack
                         Dim cell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(rowCells, Nothing, rowMember, rowArgs, Nothing, Nothing, rowCopyBack)
                         If copyBack(AppHelpers.EnumLookup.GetInt(291716)) Then
-                            columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291720))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                            columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291720))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ' Blank cells are left as they are. Only cells whose text is not "" are
                         ' either cleared or reformatted.
                         If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(cell, Nothing, AppHelpers.ManifestDataHolder.GetString2(58785), New Object(AppHelpers.EnumLookup.GetInt(291724) - 1) {}, Nothing, Nothing, Nothing))), "", AppHelpers.EnumLookup.GetInt(291728) <> 0) <> 0 Then
-                            Dim textRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                            Dim textRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                             Dim textMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                             Dim textArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291732) - 1) {}
                             textArgs(AppHelpers.EnumLookup.GetInt(291736)) = columnIndex
@@ -62,12 +62,12 @@ Partial Public Class frm_FixedAssetsExcel
                             copyBack = textCopyBack
                             Dim textCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(textRow, Nothing, textMember, textArgs, Nothing, Nothing, textCopyBack)
                             If copyBack(AppHelpers.EnumLookup.GetInt(291752)) Then
-                                columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291756))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291756))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             ' A cell whose text equals the marker string is emptied instead of
                             ' being reformatted.
                             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(textCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(58785), New Object(AppHelpers.EnumLookup.GetInt(291760) - 1) {}, Nothing, Nothing, Nothing))), AppHelpers.ManifestDataHolder.GetString2(6934), AppHelpers.EnumLookup.GetInt(291764) <> 0) = 0 Then
-                                Dim clearRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                Dim clearRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                 Dim clearMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                 Dim clearArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291768) - 1) {}
                                 clearArgs(AppHelpers.EnumLookup.GetInt(291772)) = columnIndex
@@ -77,7 +77,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 copyBack = clearCopyBack
                                 Dim clearCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(clearRow, Nothing, clearMember, clearArgs, Nothing, Nothing, clearCopyBack)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(291788)) Then
-                                    columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291792))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291792))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 Dim clearValueMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                                 Dim clearValueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291796) - 1) {}
@@ -91,7 +91,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 ' then parsed with ParseAmount and written back as text formatted
                                 ' with that same format string.
                                 If ColumnCount = AppHelpers.EnumLookup.GetInt(291812) Or ColumnCount = AppHelpers.EnumLookup.GetInt(291816) Then
-                                    Dim formatRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim formatRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim formatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291820) - 1) {}
                                     formatArgs(AppHelpers.EnumLookup.GetInt(291824)) = columnIndex
@@ -101,13 +101,13 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = formatCopyBack
                                     Dim formatCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(formatRow, Nothing, formatMember, formatArgs, Nothing, Nothing, formatCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(291840)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291844))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291844))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim numberFormatMember As String = AppHelpers.ManifestDataHolder.GetString2(58794)
                                     Dim numberFormatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291848) - 1) {}
                                     numberFormatArgs(AppHelpers.EnumLookup.GetInt(291852)) = AppHelpers.ManifestDataHolder.GetString2(58269)
                                     AppHelpers.ComMethodInvoker.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291856) <> 0, AppHelpers.EnumLookup.GetInt(291860) <> 0)
-                                    Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291864) - 1) {}
                                     valueArgs(AppHelpers.EnumLookup.GetInt(291868)) = columnIndex
@@ -117,12 +117,12 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = valueCopyBack
                                     Dim valueCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(valueRow, Nothing, valueMember, valueArgs, Nothing, Nothing, valueCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(291884)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291888))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291888))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim newValueMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                                     Dim newValueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291892) - 1) {}
                                     Dim newValueIndex As Integer = AppHelpers.EnumLookup.GetInt(291896)
-                                    Dim sourceRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim sourceRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim sourceMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim sourceArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291900) - 1) {}
                                     sourceArgs(AppHelpers.EnumLookup.GetInt(291904)) = columnIndex
@@ -132,13 +132,13 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = sourceCopyBack
                                     Dim sourceCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(sourceRow, Nothing, sourceMember, sourceArgs, Nothing, Nothing, sourceCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(291920)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291924))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291924))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(291928) - 1) {}, Nothing, Nothing, Nothing)))
                                     newValueArgs(newValueIndex) = AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58269))
                                     AppHelpers.ComMethodInvoker.SetMember(valueCell, Nothing, newValueMember, newValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291932) <> 0, AppHelpers.EnumLookup.GetInt(291936) <> 0)
                                 Else
-                                    Dim formatRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim formatRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim formatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291940) - 1) {}
                                     formatArgs(AppHelpers.EnumLookup.GetInt(291944)) = columnIndex
@@ -148,13 +148,13 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = formatCopyBack
                                     Dim formatCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(formatRow, Nothing, formatMember, formatArgs, Nothing, Nothing, formatCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(291960)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291964))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291964))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim numberFormatMember As String = AppHelpers.ManifestDataHolder.GetString2(58794)
                                     Dim numberFormatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291968) - 1) {}
                                     numberFormatArgs(AppHelpers.EnumLookup.GetInt(291972)) = AppHelpers.ManifestDataHolder.GetString2(58274)
                                     AppHelpers.ComMethodInvoker.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291976) <> 0, AppHelpers.EnumLookup.GetInt(291980) <> 0)
-                                    Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291984) - 1) {}
                                     valueArgs(AppHelpers.EnumLookup.GetInt(291988)) = columnIndex
@@ -164,12 +164,12 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = valueCopyBack
                                     Dim valueCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(valueRow, Nothing, valueMember, valueArgs, Nothing, Nothing, valueCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(292004)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(292008))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(292008))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     Dim newValueMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                                     Dim newValueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(292012) - 1) {}
                                     Dim newValueIndex As Integer = AppHelpers.EnumLookup.GetInt(292016)
-                                    Dim sourceRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.SingletonHolder049.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim sourceRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim sourceMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim sourceArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(292020) - 1) {}
                                     sourceArgs(AppHelpers.EnumLookup.GetInt(292024)) = columnIndex
@@ -179,7 +179,7 @@ Partial Public Class frm_FixedAssetsExcel
                                     copyBack = sourceCopyBack
                                     Dim sourceCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(sourceRow, Nothing, sourceMember, sourceArgs, Nothing, Nothing, sourceCopyBack)
                                     If copyBack(AppHelpers.EnumLookup.GetInt(292040)) Then
-                                        columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(292044))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                        columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(292044))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     End If
                                     amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(292048) - 1) {}, Nothing, Nothing, Nothing)))
                                     newValueArgs(newValueIndex) = AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58274))
@@ -207,13 +207,13 @@ Partial Public Class frm_FixedAssetsExcel
     ''' </summary>
     Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         If AppHelpers.NullChecker.IsEqual(e.command, AppHelpers.EnumLookup.GetInt(292076), AppHelpers.EnumLookup.GetInt(292080) <> 0) Then
-            If Not AppHelpers.SharedInstanceType057.IsChecked(AiCheckBox) Then
+            If Not AppHelpers.CheckBoxStateReader.IsChecked(AiCheckBox) Then
                 Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(292084)
                 Do
                     ' The clearing stops at the first row whose key column is blank, so that row
                     ' and everything below it keep their values. If no blank row is found, the
                     ' upper bound caps the scan.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), "", AppHelpers.EnumLookup.GetInt(292088) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), "", AppHelpers.EnumLookup.GetInt(292088) <> 0) = 0 Then
                         Exit Do
                     End If
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(44536), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), "")
@@ -245,16 +245,16 @@ Partial Public Class frm_FixedAssetsExcel
                     ' parsed Double rather than the text that was typed. Both ColumnCount branches
                     ' perform the same conversion, and no number format is chosen here.
                     Dim finalValue As OWC11.ByRef = e.finalValue
-                    amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.EditValueCopier.GetValue(e.finalValue)))
                     AppHelpers.ByRefSetter.SetValue(finalValue, AppHelpers.DoubleBoxer.Box(amount))
                 Else
                     Dim finalValue As OWC11.ByRef = e.finalValue
-                    amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder324.GetValue(e.finalValue)))
+                    amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.EditValueCopier.GetValue(e.finalValue)))
                     AppHelpers.ByRefSetter.SetValue(finalValue, AppHelpers.DoubleBoxer.Box(amount))
                 End If
                 ' Recalculation happens before the label refresh, so the refresh runs against
                 ' recalculated cells.
-                AppHelpers.SharedInstanceType062.Recalculate(ExcelObj)
+                AppHelpers.SpreadsheetRefresher.Recalculate(ExcelObj)
                 RefreshLabelValues(AppHelpers.EnumLookup.GetInt(292116))
             End If
         Catch ex As Exception
@@ -276,11 +276,11 @@ Partial Public Class frm_FixedAssetsExcel
                 ' The mask reads the comparison result as an unsigned 32-bit value. -1 becomes
                 ' 4294967295 and 1 stays 1, so a text that sorts before "" counts as the largest
                 ' result, not the smallest.
-                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292160) And AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292164) And (CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292168) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(292172)) And &HFFFFFFFFL) Then
+                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292160) And AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292164) And (CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292168) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(292172)) And &HFFFFFFFFL) Then
                     ' The cell is rewritten with the ParseAmount result of its own current value.
                     ' This happens only past a fixed column and row, and only when the comparison
                     ' above passes.
-                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ParseAmount(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder103.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ParseAmount(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))
                 End If
             End If
             ' One key in either of two columns writes the protection flag regardless of its
@@ -306,8 +306,8 @@ Partial Public Class frm_FixedAssetsExcel
             Do
                 ' Both sides are normalized before the comparison. Entries that differ only in
                 ' what NormalizeCode and Normalize strip out therefore count as duplicates.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(NormalizeCode(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.SelectedName)), AppHelpers.EnumLookup.GetInt(292204) <> 0) = 0 Then
-                    If AppHelpers.RangeEquality.AreEqual(AppHelpers.SingletonHolder211.GetText(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(292208) <> 0) Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(NormalizeCode(AppHelpers.StringConverter.ToText(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.SelectedName)), AppHelpers.EnumLookup.GetInt(292204) <> 0) = 0 Then
+                    If AppHelpers.RangeEquality.AreEqual(AppHelpers.RangeContentReader.GetText(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(292208) <> 0) Then
                         Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(58822), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(292212), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(292216), MessageBoxIcon))
                     End If
                     ' A particular already present in the key column is never entered twice,
@@ -321,7 +321,7 @@ Partial Public Class frm_FixedAssetsExcel
             Loop While rowIndex <= AppHelpers.EnumLookup.GetInt(292224)
             ' The protection flag is changed before the active cell is written, and only when it
             ' is currently set.
-            If AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292228) <> 0)
             End If
             ' SelectedName is cleared after the write, so the next import starts empty.
@@ -348,7 +348,7 @@ Partial Public Class frm_FixedAssetsExcel
             Dim referenceStyle As Integer = AppHelpers.EnumLookup.GetInt(292232)
             Dim external As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
             Dim relativeTo As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-            address = AppHelpers.SingletonHolder216.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
+            address = AppHelpers.RangeAddressReader.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo)
             position = AppHelpers.EnumLookup.GetInt(292236)
             Dim lastPosition As Integer = AppHelpers.CountChecker.Length(address) - AppHelpers.EnumLookup.GetInt(292240)
             ' The For loop replaces the start value set above. The scan ends at the first accepted
@@ -411,7 +411,7 @@ Partial Public Class frm_FixedAssetsExcel
                 ' Excel_AI checks three columns plus one row. ExcelObj below checks six columns
                 ' plus one row, and AxSpreadsheet1 checks four columns with no row.
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292276) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292280) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292284) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292288) Then
-                    If Not AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292292) <> 0)
                     End If
                     AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292296))
@@ -422,7 +422,7 @@ Partial Public Class frm_FixedAssetsExcel
             End If
             If AppHelpers.ControlValidity.IsValid(ExcelObj) Then
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292304) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292308) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292312) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292316) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292320) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292324) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292328) Then
-                    If Not AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292332) <> 0)
                     End If
                     AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292336))
@@ -433,7 +433,7 @@ Partial Public Class frm_FixedAssetsExcel
             End If
             If AppHelpers.ControlValidity.IsValid(AxSpreadsheet1) Then
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292344) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292348) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292352) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292356) Then
-                    If Not AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292360) <> 0)
                     End If
                     AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292364))
@@ -461,10 +461,10 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub OnSaveRequested(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The flag change comes before Save, so the saved workbook carries the changed protection
         ' state.
-        If AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292372) <> 0)
         End If
-        AppHelpers.SingletonHolder1462.Save(ExcelObj)
+        AppHelpers.SpreadsheetActionRunner.Save(ExcelObj)
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
@@ -479,17 +479,17 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' The protection flag is written only when it is currently set, before any cell in the
             ' row is changed.
-            If AppHelpers.SingletonHolder265.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                 AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292380) <> 0)
             End If
             Dim loopIndex As Integer
             Dim cellIndex As Integer = AppHelpers.EnumLookup.GetInt(292384)
             loopIndex = AppHelpers.EnumLookup.GetInt(292388)
             Do
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292392) <> 0) <> 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292392) <> 0) <> 0 Then
                     ' A cell holding the marker string is emptied; any other non-blank cell gets a
                     ' number format and its value rewritten as formatted text.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder211.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(6934), AppHelpers.EnumLookup.GetInt(292396) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(6934), AppHelpers.EnumLookup.GetInt(292396) <> 0) = 0 Then
                         ' Clearing a cell does not advance cellIndex. The next pass finds the same
                         ' cell empty and only then steps on, so each cleared cell uses up one
                         ' extra pass of loopIndex. For example, two cleared cells leave two fewer
@@ -500,16 +500,16 @@ Partial Public Class frm_FixedAssetsExcel
                         ' The format choice by ColumnCount matches ProcessSpreadsheetRows: the two
                         ' listed values share one format, and all other values use the second.
                         If ColumnCount = AppHelpers.EnumLookup.GetInt(292400) Or ColumnCount = AppHelpers.EnumLookup.GetInt(292404) Then
-                            AppHelpers.SingletonHolder054.SetNumberFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(58269))
+                            AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(58269))
                             Dim targetCell As OWC11.Range = AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                             Dim targetIndex As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-                            amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
+                            amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
                             AppHelpers.RangeWriter.SetCellValue(targetCell, targetIndex, AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58269)))
                         Else
-                            AppHelpers.SingletonHolder054.SetNumberFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                            AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ManifestDataHolder.GetString2(58274))
                             Dim targetCell As OWC11.Range = AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                             Dim targetIndex As Object = AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-                            amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder103.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
+                            amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.Convert(cellIndex)), AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))
                             AppHelpers.RangeWriter.SetCellValue(targetCell, targetIndex, AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58274)))
                         End If
                         cellIndex += AppHelpers.EnumLookup.GetInt(292408)
@@ -538,11 +538,11 @@ Partial Public Class frm_FixedAssetsExcel
             Dim amount As Double
             If ColumnCount = AppHelpers.EnumLookup.GetInt(292424) Or ColumnCount = AppHelpers.EnumLookup.GetInt(292428) Then
                 Dim finalValue As OWC11.ByRef = e.finalValue
-                amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder324.GetValue(e.finalValue)))
+                amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.EditValueCopier.GetValue(e.finalValue)))
                 AppHelpers.ByRefSetter.SetValue(finalValue, AppHelpers.DoubleBoxer.Box(amount))
             Else
                 Dim finalValue As OWC11.ByRef = e.finalValue
-                amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.SingletonHolder324.GetValue(e.finalValue)))
+                amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.EditValueCopier.GetValue(e.finalValue)))
                 AppHelpers.ByRefSetter.SetValue(finalValue, AppHelpers.DoubleBoxer.Box(amount))
             End If
         Catch ex As Exception

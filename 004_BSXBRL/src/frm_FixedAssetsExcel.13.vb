@@ -91,15 +91,15 @@ Partial Public Class frm_FixedAssetsExcel
             client.GetDataSet(App.AppSettings.ReportSubtitle, strquery, App.AppSettings.LastMessage, SummaryData, App.ManifestDataHolder.GetString2(58431))
             ' Both branches resolve the same directory. Only the Else branch first sets a flag on
             ' that path.
-            If Not App.SingletonHolder3882.Check(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328))) Then
+            If Not App.PathExistenceChecker.Check(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328))) Then
                 Dim dirInfo As DirectoryInfo = App.DirectoryLocator.GetDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)))
             Else
-                App.SingletonHolder1074.SetFlag(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(292640) <> 0)
+                App.DirectoryDeleter.SetFlag(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(292640) <> 0)
                 Dim dirInfo As DirectoryInfo = App.DirectoryLocator.GetDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)))
             End If
             ' This write happens only after both queries succeed. An exception anywhere above ends
             ' the handler without a file being written.
-            App.SingletonHolder0522.WriteData(SummaryData, App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(419235)))
+            App.DataXmlWriter.WriteData(SummaryData, App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(419235)))
         Catch ex As Exception
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -109,16 +109,16 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' The flag is cleared only if set, so the writes below reach the cells. It is left
             ' cleared after the copy.
-            If App.SingletonHolder265.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292644) <> 0)
             End If
             For i As Integer = App.ManifestKeyHolder.GetInt(292648) To App.ManifestKeyHolder.GetInt(292660) Step App.ManifestKeyHolder.GetInt(292656)
                 ' A row is copied only when its cell in the tested column is not empty, because
                 ' CompareString against "" returns non-zero. The second value copied comes from a
                 ' different column than the one tested.
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292652) <> 0) <> 0 Then
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44536), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
-                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44542), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292652) <> 0) <> 0 Then
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44536), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43682), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                    App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(44542), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
                 End If
             Next
             RefreshLabelValues(App.ManifestKeyHolder.GetInt(292664))
@@ -137,23 +137,23 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' Checking only shows and places the group. Unchecking acts only when the extra sheet
             ' holds data.
-            If App.SharedInstanceType057.IsChecked(chk_AI) Then
+            If App.CheckBoxStateReader.IsChecked(chk_AI) Then
                 App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292672) <> 0)
                 App.LocationSetter.SetLocation(grp_AI, New Point(App.ManifestKeyHolder.GetInt(292676), App.ManifestKeyHolder.GetInt(292680)))
                 App.ExcelCleanup.Apply(ExcelObj)
                 App.ControlRefresher2.Refresh(grp_AI)
-            ElseIf Not App.SharedInstanceType057.IsChecked(chk_AI) Then
+            ElseIf Not App.CheckBoxStateReader.IsChecked(chk_AI) Then
                 For i As Integer = App.ManifestKeyHolder.GetInt(292684) To App.ManifestKeyHolder.GetInt(292764) Step App.ManifestKeyHolder.GetInt(292760)
                     ' A row with any of the three columns non-empty triggers the prompt. The first
                     ' such row ends the scan, so the user is asked at most once per uncheck.
-                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292688) <> 0) <> App.ManifestKeyHolder.GetInt(292692) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292696) <> 0) <> App.ManifestKeyHolder.GetInt(292700) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder211.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292704) <> 0) <> App.ManifestKeyHolder.GetInt(292708) Then
+                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292688) <> 0) <> App.ManifestKeyHolder.GetInt(292692) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(3179), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292696) <> 0) <> App.ManifestKeyHolder.GetInt(292700) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43634), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(292704) <> 0) <> App.ManifestKeyHolder.GetInt(292708) Then
                         ' Only the confirming answer clears data. Both sheets have their flag
                         ' cleared first, so the blanking writes below reach the cells.
                         If CInt(App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(58885), App.ManifestDataHolder.GetString2(58988), CType(App.ManifestKeyHolder.GetInt(292712), MessageBoxButtons), CType(App.ManifestKeyHolder.GetInt(292716), MessageBoxIcon))) = App.ManifestKeyHolder.GetInt(292720) Then
-                            If App.SingletonHolder265.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI))) Then
+                            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI))) Then
                                 App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(292724) <> 0)
                             End If
-                            If App.SingletonHolder265.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
                                 App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292728) <> 0)
                             End If
                             ' The extra sheet is blanked in four columns over its own row range.
@@ -172,7 +172,7 @@ Partial Public Class frm_FixedAssetsExcel
                         End If
                         ' This runs after the prompt whether or not the user confirmed. When no
                         ' row holds data, the check box is left as the user set it.
-                        App.SharedInstance49.SetChecked(chk_AI, App.ManifestKeyHolder.GetInt(292756) <> 0)
+                        App.CheckBoxStateSetter.SetChecked(chk_AI, App.ManifestKeyHolder.GetInt(292756) <> 0)
                         Exit For
                     End If
                 Next
@@ -187,8 +187,8 @@ Partial Public Class frm_FixedAssetsExcel
         App.ExcelCleanup.Apply(grp_AI)
         App.ControlRefresher2.Refresh(ExcelObj)
         ' The check box state is changed only when this one cell on the extra sheet is empty.
-        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292772) <> 0) = 0 Then
-            App.SingletonHolder108.SetCheckState(chk_AI, CType(App.ManifestKeyHolder.GetInt(292776), CheckState))
+        If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292772) <> 0) = 0 Then
+            App.CheckStateSetter.SetCheckState(chk_AI, CType(App.ManifestKeyHolder.GetInt(292776), CheckState))
         End If
     End Sub
 
@@ -211,15 +211,15 @@ Partial Public Class frm_FixedAssetsExcel
 
     Private Sub CopyCellsToAi(sender As Object, e As EventArgs) Handles btn_OK.Click
         ' Nothing is copied while the group is hidden.
-        If App.SharedInstanceType180.IsVisible(grp_AI) Then
+        If App.ControlStateChecker.IsVisible(grp_AI) Then
             For i As Integer = App.ManifestKeyHolder.GetInt(292800) To App.ManifestKeyHolder.GetInt(292812) Step App.ManifestKeyHolder.GetInt(292808)
                 ' Copying stops at the first row whose first column is empty, so rows after a gap
                 ' never reach the extra sheet.
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292804) <> 0) = 0 Then
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292804) <> 0) = 0 Then
                     Exit For
                 End If
-                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
-                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.SingletonHolder103.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), App.IndexFormatter.ToText(i)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
             Next
         End If
     End Sub

@@ -25,15 +25,15 @@ Partial Public Class frm_FixedAssetsExcel
 
             ' Each value written here is a constant multiplied by Total, so Total must be set
             ' before this runs. With Total at zero, every one of these values becomes zero.
-            CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286292), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286304) * Total)
-            CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286320), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286332) * Total)
+            CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286292), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286304) * Total)
+            CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286320), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286332) * Total)
 
             For index = EnumLookup.GetInt(286348) To EnumLookup.GetInt(286380) Step EnumLookup.GetInt(286376)
-                CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(ExcelObj.ActiveSheet), index, System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286360) * Total)
+                CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(ExcelObj.ActiveSheet), index, System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286360) * Total)
             Next index
 
             For index = EnumLookup.GetInt(286384) To EnumLookup.GetInt(286416) Step EnumLookup.GetInt(286412)
-                CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet), index, System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286396) * Total)
+                CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet), index, System.Reflection.Missing.Value), ManifestDataHolder.GetString2(43724), CallType.Let, EnumLookup.GetConstant(286396) * Total)
             Next index
 
             ' This releases the COM reference to this range. It is not formatting.
@@ -50,10 +50,10 @@ Partial Public Class frm_FixedAssetsExcel
                 FontApplier.Invoke(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(44539) & index).Font, ManifestDataHolder.GetString2(43797))
             Next index
 
-            CallByName(CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286444), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            CallByName(CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286468), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            CallByName(CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286492), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
-            CallByName(CallByName(ComInvoker.Invoke(SingletonHolder049.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286516), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
+            CallByName(CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286444), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
+            CallByName(CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286468), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
+            CallByName(CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286492), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
+            CallByName(CallByName(ComInvoker.Invoke(WorksheetRangeReader.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286516), System.Reflection.Missing.Value), ManifestDataHolder.GetString2(69239), CallType.Get), ManifestDataHolder.GetString2(69248), CallType.Let, ManifestDataHolder.GetString2(43797))
 
             ' This is reached only if no earlier step in the outer Try throws.
             AxSpreadsheet1.Location = New System.Drawing.Point(EnumLookup.GetInt(286540), EnumLookup.GetInt(286544))
@@ -80,13 +80,13 @@ Partial Public Class frm_FixedAssetsExcel
 
         ' The sheet flag is set only on sheets for which the check returns True. Other sheets keep
         ' their current setting.
-        If SingletonHolder265.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet)) Then
+        If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286584) <> 0)
         End If
-        If SingletonHolder265.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet)) Then
+        If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), EnumLookup.GetInt(286588) <> 0)
         End If
-        If SingletonHolder265.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet)) Then
+        If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286592) <> 0)
         End If
 

@@ -128,7 +128,7 @@ Partial Public Class frm_FixedAssetsExcel
             End If
         Catch Ex As Exception
             ' An exception ends the whole loop. Statements already executed stay in place.
-            SingletonHolder0702.SetError(Ex, Err_No)
+            ProjectErrorSetter.SetError(Ex, Err_No)
             ErrorHandler.Recover()
         End Try
     End Sub

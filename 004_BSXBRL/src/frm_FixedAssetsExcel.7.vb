@@ -345,7 +345,7 @@ Partial Public Class frm_FixedAssetsExcel
 
     Private Function LoadLookupList(ByVal strCondition As String) As ArrayList
 
-        ReportServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & ManifestDataHolder.GetString2(45517), AppPaths2.wzx(), ManifestKeyHolder.GetInt(288296))
+        ReportServer.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.UserName & ManifestDataHolder.GetString2(45517), AppPaths2.StartupPath(), ManifestKeyHolder.GetInt(288296))
 
         Dim lookupList As ArrayList = Nothing
         Dim firstQuery As String = ""

@@ -103,38 +103,38 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub OnValidateClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         For rowIndex As Integer = ManifestKeyHolder.GetInt(301664) To ManifestKeyHolder.GetInt(301680) Step ManifestKeyHolder.GetInt(301676)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301668) Then
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301668) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44524), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44527), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3176), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44530), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44533), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
                 ' Changing the For variable inside the body shifts the next iteration. A row in
@@ -160,14 +160,14 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub ProcessCellValues()
         For rowIndex As Integer = ManifestKeyHolder.GetInt(301688) To ManifestKeyHolder.GetInt(301700) Step ManifestKeyHolder.GetInt(301696)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301692) Then
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301692) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 Else
                     ' This method has no Try, so an exception from these conversions goes to the
                     ' caller. The text has one substring removed, is normalised by
                     ' NormalizeCellText, and is then converted to an integer.
-                    Dim codeValue As Integer = CodeConverter.ToInt(NormalizeCellText(StringReplacer.Replace(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(44521), "")))
+                    Dim codeValue As Integer = CodeConverter.ToInt(NormalizeCellText(StringReplacer.Replace(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(44521), "")))
                 End If
             End If
         Next
@@ -180,8 +180,8 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub MarkEmptyCells()
         For rowIndex As Integer = ManifestKeyHolder.GetInt(301708) To ManifestKeyHolder.GetInt(301724) Step ManifestKeyHolder.GetInt(301720)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301712) Then
-                If Not IsValidNumericList(StringConverter.ToText(SingletonHolder103.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(301712) Then
+                If Not IsValidNumericList(StringConverter.ToText(RangeValueReader.ReadValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)))) Then
                     MarkInvalidCell(CType(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(rowIndex)), ValueUnwrapper.GetObject(Missing.Value)), Microsoft.Office.Interop.Excel.Range))
                 End If
                 ' As in OnValidateClick, this extra step applies only to rows that passed the
@@ -300,7 +300,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub OnMouseMoveShowInfo(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ExcelObj.MouseMove
 
-        LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), SharedInstance53.GetX(e).ToString()))
+        LabelTextSetter.SetText(Label131, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(67122), MousePositionReader.GetX(e).ToString()))
 
     End Sub
 
@@ -310,7 +310,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub OnFormShown2(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         WindowStateSetter.SetWindowState(Me, CType(ManifestKeyHolder.GetInt(302048), FormWindowState))
-        InstanceHolder134.Apply(ExcelObj, ManifestKeyHolder.GetInt(302052) <> 0)
+        SheetProtectionSetter.Apply(ExcelObj, ManifestKeyHolder.GetInt(302052) <> 0)
         ComponentTagSetter.SetTag(GroupBox1, ManifestDataHolder.GetString2(58699))
         ComponentTagSetter.SetTag(GroupBox2, ManifestDataHolder.GetString2(58699))
 
@@ -332,7 +332,7 @@ Partial Public Class frm_FixedAssetsExcel2
 
 
         ' The sender is passed on unchanged to CopyAiSheetData.
-        If SharedInstanceType057.IsChecked(AiCheckBox) Then
+        If CheckBoxStateReader.IsChecked(AiCheckBox) Then
             CopyAiSheetData(ValueUnwrapper.GetObject(sender), e)
         End If
 
@@ -416,13 +416,13 @@ Partial Public Class frm_FixedAssetsExcel2
         ' Unlike the validation loops, this loop never advances r inside the body, so it can
         ' include rows that those loops step over.
         For r As Integer = ManifestKeyHolder.GetInt(302188) To ManifestKeyHolder.GetInt(302220) Step ManifestKeyHolder.GetInt(302216)
-            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(302192) Then
+            If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(302192) Then
                 ' The cell text is converted with a fixed VbStrConv mode and passed through
                 ' FILTER_Part before being parsed.
-                Dim x1 As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
+                Dim x1 As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
                 ' Depending on the comparison of x1 with an empty string, either a fixed integer
                 ' or x1 itself is converted to Double.
-                Dim s1 As Double = SingletonHolder0272.ToDouble(ValueUnwrapper.GetObject(ConditionalText.Choose(App.StringComparer.CompareString(x1, "", ManifestKeyHolder.GetInt(302204) <> 0) = ManifestKeyHolder.GetInt(302208), ManifestKeyHolder.GetInt(302212), x1)))
+                Dim s1 As Double = DoubleValueConverter.ToDouble(ValueUnwrapper.GetObject(ConditionalText.Choose(App.StringComparer.CompareString(x1, "", ManifestKeyHolder.GetInt(302204) <> 0) = ManifestKeyHolder.GetInt(302208), ManifestKeyHolder.GetInt(302212), x1)))
                 mytotal += s1
 
             End If

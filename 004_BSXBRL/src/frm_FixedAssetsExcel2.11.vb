@@ -8,7 +8,7 @@ Partial Public Class frm_FixedAssetsExcel2
         ' VB's And and Or always evaluate both sides, so each comparison here calls GetActiveCell
         ' again. The assistant panel is shown only when the active row matches and the checkbox is
         ' ticked.
-        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302244) And SharedInstanceType057.IsChecked(AiCheckBox) Then
+        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302244) And CheckBoxStateReader.IsChecked(AiCheckBox) Then
             VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(302248) <> 0)
             LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(302252), ManifestKeyHolder.GetInt(302256)))
             ExcelCleanup.Cleanup(ExcelObj)
@@ -19,7 +19,7 @@ Partial Public Class frm_FixedAssetsExcel2
         ' protection is not enabled, but the message and the log entry follow on every such
         ' selection.
         If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302260) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302264) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302268) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302272) Or CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302276) Then
-            If Not SingletonHolder265.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302280) <> 0)
             End If
             MessageDisplay.Show(ManifestKeyHolder.GetInt(302284))
@@ -45,7 +45,7 @@ Partial Public Class frm_FixedAssetsExcel2
         Try
             ' Protection is switched only while it is enabled, and only before any cell is
             ' written. Nothing in this method switches it back, on success or on failure.
-            If SingletonHolder265.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302328) <> 0)
             End If
             Dim row As Integer = ManifestKeyHolder.GetInt(302332)
@@ -57,7 +57,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 If row <> ManifestKeyHolder.GetInt(302336) Then
                     Dim column As Integer = ManifestKeyHolder.GetInt(302340)
                     Do
-                        Dim headerItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302344), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                        Dim headerItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302344), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim headerMember As String = ManifestDataHolder.GetString2(49567)
                         Dim args As Object() = New Object(ManifestKeyHolder.GetInt(302348) - 1) {}
                         args(ManifestKeyHolder.GetInt(302352)) = column
@@ -69,10 +69,10 @@ Partial Public Class frm_FixedAssetsExcel2
                             ' is reloaded from args. The column loop then carries on from whatever
                             ' value the call left there, and the same reload follows every cell
                             ' lookup below.
-                            column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302372))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                            column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302372))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                         End If
                         Dim headerEmpty As Boolean = NullChecker.AreEqual(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(302376) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(302380) <> 0)
-                        Dim rowItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                        Dim rowItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim rowMember As String = ManifestDataHolder.GetString2(49567)
                         args = New Object(ManifestKeyHolder.GetInt(302384) - 1) {}
                         args(ManifestKeyHolder.GetInt(302388)) = column
@@ -80,12 +80,12 @@ Partial Public Class frm_FixedAssetsExcel2
                         copyBack(ManifestKeyHolder.GetInt(302396)) = ManifestKeyHolder.GetInt(302400) <> 0
                         Dim rowCell As Object = MemberInvoker2.InvokeSheetMember(rowItem, Nothing, rowMember, args, Nothing, Nothing, copyBack)
                         If copyBack(ManifestKeyHolder.GetInt(302404)) Then
-                            column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302408))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                            column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302408))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                         End If
                         ' Cells with empty text are left as they are. Only cells with text are
                         ' either cleared or reformatted.
                         If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(rowCell, Nothing, ManifestDataHolder.GetString2(58785), New Object(ManifestKeyHolder.GetInt(302412) - 1) {}, Nothing, Nothing, Nothing))), "", ManifestKeyHolder.GetInt(302416) <> 0) <> 0 Then
-                            Dim checkItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                            Dim checkItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                             Dim checkMember As String = ManifestDataHolder.GetString2(49567)
                             args = New Object(ManifestKeyHolder.GetInt(302420) - 1) {}
                             args(ManifestKeyHolder.GetInt(302424)) = column
@@ -93,13 +93,13 @@ Partial Public Class frm_FixedAssetsExcel2
                             copyBack(ManifestKeyHolder.GetInt(302432)) = ManifestKeyHolder.GetInt(302436) <> 0
                             Dim checkCell As Object = MemberInvoker2.InvokeSheetMember(checkItem, Nothing, checkMember, args, Nothing, Nothing, copyBack)
                             If copyBack(ManifestKeyHolder.GetInt(302440)) Then
-                                column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302444))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302444))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                             End If
                             ' A cell whose text equals this string is emptied instead of
                             ' reformatted. Every other cell with text gets a number format and an
                             ' adjusted amount.
                             If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(checkCell, Nothing, ManifestDataHolder.GetString2(58785), New Object(ManifestKeyHolder.GetInt(302448) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(6934), ManifestKeyHolder.GetInt(302452) <> 0) = 0 Then
-                                Dim clearItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                Dim clearItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                 Dim clearMember As String = ManifestDataHolder.GetString2(49567)
                                 args = New Object(ManifestKeyHolder.GetInt(302456) - 1) {}
                                 args(ManifestKeyHolder.GetInt(302460)) = column
@@ -107,7 +107,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 copyBack(ManifestKeyHolder.GetInt(302468)) = ManifestKeyHolder.GetInt(302472) <> 0
                                 Dim clearCell As Object = MemberInvoker2.InvokeSheetMember(clearItem, Nothing, clearMember, args, Nothing, Nothing, copyBack)
                                 If copyBack(ManifestKeyHolder.GetInt(302476)) Then
-                                    column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302480))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                    column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302480))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                 End If
                                 Dim clearProperty As String = ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(ManifestKeyHolder.GetInt(302484) - 1) {}
@@ -119,7 +119,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 ' both branches do the same lookup, format, read and write steps,
                                 ' so a change to one branch needs the same change in the other.
                                 If ExportMode = ManifestKeyHolder.GetInt(302500) Or ExportMode = ManifestKeyHolder.GetInt(302504) Then
-                                    Dim formatItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim formatItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302508) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302512)) = column
@@ -127,13 +127,13 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302520)) = ManifestKeyHolder.GetInt(302524) <> 0
                                     Dim formatCell As Object = MemberInvoker2.InvokeSheetMember(formatItem, Nothing, formatMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302528)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302532))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302532))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     Dim formatProperty As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(302536) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(302540)) = ManifestDataHolder.GetString2(58269)
                                     ComMethodInvoker.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302544) <> 0, ManifestKeyHolder.GetInt(302548) <> 0)
-                                    Dim valueItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim valueItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302552) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302556)) = column
@@ -141,12 +141,12 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302564)) = ManifestKeyHolder.GetInt(302568) <> 0
                                     Dim valueCell As Object = MemberInvoker2.InvokeSheetMember(valueItem, Nothing, valueMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302572)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302576))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302576))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     Dim valueProperty As String = ManifestDataHolder.GetString2(33016)
                                     Dim valueArgs As Object() = New Object(ManifestKeyHolder.GetInt(302580) - 1) {}
                                     Dim valueIndex As Integer = ManifestKeyHolder.GetInt(302584)
-                                    Dim sourceItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim sourceItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim sourceMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302588) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302592)) = column
@@ -154,7 +154,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302600)) = ManifestKeyHolder.GetInt(302604) <> 0
                                     Dim sourceCell As Object = MemberInvoker2.InvokeSheetMember(sourceItem, Nothing, sourceMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302608)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302612))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302612))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     ' The cell being rewritten is also the source. Its current
                                     ' value is read, adjusted and written back, so each run of
@@ -167,7 +167,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     valueArgs(valueIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58269))
                                     ComMethodInvoker.SetMember(valueCell, Nothing, valueProperty, valueArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302620) <> 0, ManifestKeyHolder.GetInt(302624) <> 0)
                                 Else
-                                    Dim formatItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim formatItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302628) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302632)) = column
@@ -175,13 +175,13 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302640)) = ManifestKeyHolder.GetInt(302644) <> 0
                                     Dim formatCell As Object = MemberInvoker2.InvokeSheetMember(formatItem, Nothing, formatMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302648)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302652))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302652))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     Dim formatProperty As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(302656) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(302660)) = ManifestDataHolder.GetString2(58274)
                                     ComMethodInvoker.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302664) <> 0, ManifestKeyHolder.GetInt(302668) <> 0)
-                                    Dim valueItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim valueItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302672) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302676)) = column
@@ -189,12 +189,12 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302684)) = ManifestKeyHolder.GetInt(302688) <> 0
                                     Dim valueCell As Object = MemberInvoker2.InvokeSheetMember(valueItem, Nothing, valueMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302692)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302696))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302696))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     Dim valueProperty As String = ManifestDataHolder.GetString2(33016)
                                     Dim valueArgs As Object() = New Object(ManifestKeyHolder.GetInt(302700) - 1) {}
                                     Dim valueIndex As Integer = ManifestKeyHolder.GetInt(302704)
-                                    Dim sourceItem As Object = ComInvoker.GetItem(SingletonHolder049.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
+                                    Dim sourceItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim sourceMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302708) - 1) {}
                                     args(ManifestKeyHolder.GetInt(302712)) = column
@@ -202,7 +202,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     copyBack(ManifestKeyHolder.GetInt(302720)) = ManifestKeyHolder.GetInt(302724) <> 0
                                     Dim sourceCell As Object = MemberInvoker2.InvokeSheetMember(sourceItem, Nothing, sourceMember, args, Nothing, Nothing, copyBack)
                                     If copyBack(ManifestKeyHolder.GetInt(302728)) Then
-                                        column = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302732))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
+                                        column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302732))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                                     End If
                                     amount = ComputeAdjustedValue(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(302736) - 1) {}, Nothing, Nothing, Nothing)))
                                     ' This is the format string set on the cell just above, so
@@ -232,12 +232,12 @@ Partial Public Class frm_FixedAssetsExcel2
             ' With the checkbox clear, cells in one column are emptied row by row. This stops at
             ' the first row whose cell in the other column is empty, or at the upper bound,
             ' whichever comes first.
-            If Not SharedInstanceType057.IsChecked(AiCheckBox) Then
+            If Not CheckBoxStateReader.IsChecked(AiCheckBox) Then
                 Dim index As Integer = ManifestKeyHolder.GetInt(302772)
                 Do
                     ' The range address is built from a fixed prefix and the running index, and
                     ' the cell text is cleaned and normalised before the empty test.
-                    If App.StringComparer.CompareString(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(index)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), "", ManifestKeyHolder.GetInt(302776) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(StringConverter2.AsString(TextConverter.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(index)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), "", ManifestKeyHolder.GetInt(302776) <> 0) = 0 Then
                         Exit Do
                     End If
                     ' This writes into a range built from a different prefix than the one tested
@@ -269,14 +269,14 @@ Partial Public Class frm_FixedAssetsExcel2
                 ' typed text.
                 If ExportMode = ManifestKeyHolder.GetInt(302800) Or ExportMode = ManifestKeyHolder.GetInt(302804) Then
                     Dim finalValue As OWC11.[ByRef] = e.finalValue
-                    adjusted = ComputeAdjustedValue(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                    adjusted = ComputeAdjustedValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                     ByRefSetter.SetValue(finalValue, DoubleBoxer.Box(adjusted))
                 Else
                     Dim finalValue As OWC11.[ByRef] = e.finalValue
-                    adjusted = ComputeAdjustedValue(StringConverter.ToText(SingletonHolder324.GetValue(e.finalValue)))
+                    adjusted = ComputeAdjustedValue(StringConverter.ToText(EditValueCopier.GetValue(e.finalValue)))
                     ByRefSetter.SetValue(finalValue, DoubleBoxer.Box(adjusted))
                 End If
-                SharedInstanceType062.Update(ExcelObj)
+                SpreadsheetRefresher.Update(ExcelObj)
                 UpdateLabelTexts(ManifestKeyHolder.GetInt(302808))
             End If
             ' As in the selection handler, the column test becomes 1 or 0 and is compared with a
@@ -289,7 +289,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 Dim referenceStyle As Integer = ManifestKeyHolder.GetInt(302824)
                 Dim missing3 As Object = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
                 Dim missing4 As Object = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
-                Dim address As String = SingletonHolder216.GetAddress(activeCell, missing1, missing2, CType(referenceStyle, OWC11.XlReferenceStyle), missing3, missing4)
+                Dim address As String = RangeAddressReader.GetAddress(activeCell, missing1, missing2, CType(referenceStyle, OWC11.XlReferenceStyle), missing3, missing4)
                 Dim currentCell As OWC11.Range = ActiveRangeGetter.GetActiveCell(ExcelObj)
                 missing4 = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
                 missing3 = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
@@ -297,7 +297,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 missing2 = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
                 missing1 = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
                 ' The address text is cut at a fixed offset.
-                Dim cellAddress As String = StringSlicer.Substring(SingletonHolder216.GetAddress(currentCell, missing4, missing3, CType(currentStyle, OWC11.XlReferenceStyle), missing2, missing1), ManifestKeyHolder.GetInt(302832))
+                Dim cellAddress As String = StringSlicer.Substring(RangeAddressReader.GetAddress(currentCell, missing4, missing3, CType(currentStyle, OWC11.XlReferenceStyle), missing2, missing1), ManifestKeyHolder.GetInt(302832))
                 ' The text after the first occurrence of a separator string, moved on by a fixed
                 ' amount, is parsed as the row number of the edited cell.
                 rowNumber = CodeConverter.ToInt(StringSlicer.Substring(cellAddress, CharIndexFinder.IndexOf(cellAddress, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(302836)))
@@ -307,7 +307,7 @@ Partial Public Class frm_FixedAssetsExcel2
                     ' The key is read from the edited row in the column given by the prefix, and
                     ' it is read again for each comparison. The entry is blanked unless one of the
                     ' three comparisons against allowed keys gives the expected result.
-                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62287)), ManifestKeyHolder.GetInt(302844) <> 0) = ManifestKeyHolder.GetInt(302848) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62378)), ManifestKeyHolder.GetInt(302852) <> 0) = ManifestKeyHolder.GetInt(302856) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62449)), ManifestKeyHolder.GetInt(302860) <> 0) = ManifestKeyHolder.GetInt(302864)) Then
+                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62287)), ManifestKeyHolder.GetInt(302844) <> 0) = ManifestKeyHolder.GetInt(302848) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62378)), ManifestKeyHolder.GetInt(302852) <> 0) = ManifestKeyHolder.GetInt(302856) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(62449)), ManifestKeyHolder.GetInt(302860) <> 0) = ManifestKeyHolder.GetInt(302864)) Then
                         ' Setting e.finalValue to an empty string makes the edit commit an empty
                         ' value instead of what was typed.
                         ByRefSetter.SetValue(e.finalValue, "")
@@ -315,7 +315,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(ReportType), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(13402)), ManifestKeyHolder.GetInt(302868) <> 0) = 0 Then
                     ' This report type accepts two keys instead of three. The same per-comparison
                     ' read of the key cell applies.
-                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44563)), ManifestKeyHolder.GetInt(302872) <> 0) = ManifestKeyHolder.GetInt(302876) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(SingletonHolder211.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44668)), ManifestKeyHolder.GetInt(302880) <> 0) = ManifestKeyHolder.GetInt(302884)) Then
+                    If Not (App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44563)), ManifestKeyHolder.GetInt(302872) <> 0) = ManifestKeyHolder.GetInt(302876) Or App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(rowNumber)), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(44668)), ManifestKeyHolder.GetInt(302880) <> 0) = ManifestKeyHolder.GetInt(302884)) Then
                         ByRefSetter.SetValue(e.finalValue, "")
                     End If
                 End If
@@ -343,8 +343,8 @@ Partial Public Class frm_FixedAssetsExcel2
                     ' Only cells inside the row band, right of the column bound and not empty are
                     ' rewritten. The value is adjusted from what the cell already holds, so
                     ' pressing such a key again adjusts the stored result once more.
-                    If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302928) And CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302932) And CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302936) And App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(302940) <> 0) <> ManifestKeyHolder.GetInt(302944) Then
-                        RangeWriter.SetCellValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ComputeAdjustedValue(StringConverter.ToText(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
+                    If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302928) And CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302932) And CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302936) And App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(302940) <> 0) <> ManifestKeyHolder.GetInt(302944) Then
+                        RangeWriter.SetCellValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ComputeAdjustedValue(StringConverter.ToText(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
                     End If
                 End If
                 ' This key on either of two rows sets the protection flag without first checking

@@ -156,16 +156,16 @@ Partial Public Class frm_FixedAssetsExcel2
         Try
             ' The flag on ExcelObj is changed before the copy loop writes to it, and only when it
             ' reads as set.
-            If SingletonHolder265.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303884) <> 0)
             End If
             ' Rows whose Excel_AI cell in the tested column is empty are skipped, so ExcelObj
             ' keeps its values on those rows. Each copied row fills two columns: one from the
             ' tested column and one from a second source column.
             For rows As Integer = ManifestKeyHolder.GetInt(303888) To ManifestKeyHolder.GetInt(303900) Step ManifestKeyHolder.GetInt(303896)
-                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(303892) <> 0) <> 0 Then
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(303892) <> 0) <> 0 Then
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
                 End If
             Next
             UpdateLabelTexts(ManifestKeyHolder.GetInt(303904))
@@ -186,25 +186,25 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub HandleAiCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AiCheckBox.CheckedChanged
         Try
-            If SharedInstanceType057.GetChecked(AiCheckBox) Then
+            If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(303912) <> 0)
                 LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(303916), ManifestKeyHolder.GetInt(303920)))
                 ExcelCleanup.Apply(ExcelObj)
                 ControlRefresher2.Refresh(AiGroupBox)
-            ElseIf Not SharedInstanceType057.GetChecked(AiCheckBox) Then
+            ElseIf Not CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 For rows As Integer = ManifestKeyHolder.GetInt(303924) To ManifestKeyHolder.GetInt(304004) Step ManifestKeyHolder.GetInt(304000)
                     ' A row counts when any of the three Excel_AI columns tested here passes its
                     ' comparison. The first such row ends the scan through Exit For below, so only
                     ' one message box is shown.
-                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303928) <> 0) <> ManifestKeyHolder.GetInt(303932) Or App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303936) <> 0) <> ManifestKeyHolder.GetInt(303940) Or App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder211.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303944) <> 0) <> ManifestKeyHolder.GetInt(303948) Then
+                    If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303928) <> 0) <> ManifestKeyHolder.GetInt(303932) Or App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303936) <> 0) <> ManifestKeyHolder.GetInt(303940) Or App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)))))), "", ManifestKeyHolder.GetInt(303944) <> 0) <> ManifestKeyHolder.GetInt(303948) Then
                         ' Both sheets are cleared only when the answer equals the configured
                         ' result. Any other answer leaves the data untouched, but the check state
                         ' below is still set.
                         If MessageBoxPresenter.Show(ManifestDataHolder.GetString2(58885), ManifestDataHolder.GetString2(58988), CType(ManifestKeyHolder.GetInt(303952), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(303956), MessageBoxIcon)) = ManifestKeyHolder.GetInt(303960) Then
                             ' Each sheet's flag is changed only when it reads as set, and before
                             ' any cell on that sheet is written.
-                            If SingletonHolder265.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(303964) <> 0)
-                            If SingletonHolder265.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303968) <> 0)
+                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(303964) <> 0)
+                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303968) <> 0)
                             For rows1 As Integer = ManifestKeyHolder.GetInt(303972) To ManifestKeyHolder.GetInt(303980) Step ManifestKeyHolder.GetInt(303976)
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows1)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rows1)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
@@ -220,7 +220,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(rows2)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
                             Next
                         End If
-                        SharedInstance49.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(303996) <> 0)
+                        CheckBoxStateSetter.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(303996) <> 0)
                         Exit For
                     End If
                 Next
@@ -239,8 +239,8 @@ Partial Public Class frm_FixedAssetsExcel2
         ControlRefresher2.Refresh(ExcelObj)
         ' The check state is set only when this single fixed cell of Excel_AI is empty. A value
         ' there leaves the state the user had.
-        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(59013), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304012) <> 0) = 0 Then
-            SingletonHolder108.SetCheckState(AiCheckBox, CType(ManifestKeyHolder.GetInt(304016), CheckState))
+        If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(59013), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304012) <> 0) = 0 Then
+            CheckStateSetter.SetCheckState(AiCheckBox, CType(ManifestKeyHolder.GetInt(304016), CheckState))
         End If
     End Sub
 
@@ -266,15 +266,15 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub CopyRowFormats(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        If SharedInstanceType180.IsVisible(AiGroupBox) Then
+        If ControlStateChecker.IsVisible(AiGroupBox) Then
             For I As Integer = ManifestKeyHolder.GetInt(304040) To ManifestKeyHolder.GetInt(304052) Step ManifestKeyHolder.GetInt(304048)
                 ' Copying stops at the first row whose key cell is empty, so rows after a gap are
                 ' never copied.
-                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304044) <> 0) = 0 Then
+                If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304044) <> 0) = 0 Then
                     Exit For
                 End If
-                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
-                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
+                RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(I)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
             Next
         End If
 
@@ -293,7 +293,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 ' The whole used range of Excel_AI is cleared, not only the rows the copy loops
                 ' cover.
                 RangeWriter.SetCellValue(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(Excel_AI)), ValueUnwrapper.GetObject(Missing.Value), "")
-                SharedInstance49.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(304056) <> 0)
+                CheckBoxStateSetter.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(304056) <> 0)
                 FormatExcelSheets()
                 FillMainSheet()
                 WriteHeaders(ManifestKeyHolder.GetInt(304060))
@@ -302,7 +302,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 ' The copy runs last, on the freshly filled sheet, and only if the box reads
                 ' checked after being set above. A swallowed exception can leave the sheets partly
                 ' rebuilt.
-                If SharedInstanceType057.GetChecked(AiCheckBox) Then
+                If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                     CopyAiSheetData(ValueUnwrapper.GetObject(sender), e)
                 End If
             Catch ex As Exception
@@ -319,7 +319,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub ApplyCategoryToRows(ByVal sender As Object, ByVal e As System.EventArgs)
         For rows As Integer = ManifestKeyHolder.GetInt(304072) To ManifestKeyHolder.GetInt(304084) Step ManifestKeyHolder.GetInt(304080)
-            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(SingletonHolder103.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304076) <> 0) = 0 Then
+            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(304076) <> 0) = 0 Then
                 Exit For
             End If
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(rows)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), StringConverter2.AsString(ComboSelection.GetSelected(cmb_type)))
@@ -340,7 +340,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ShadeCells()
             ' As in HandleReload, the copy runs only after the main sheet, headers, labels and
             ' shading are in place.
-            If SharedInstanceType057.GetChecked(AiCheckBox) Then
+            If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 CopyAiSheetData(ValueUnwrapper.GetObject(sender), e)
             End If
         Catch ex As Exception

@@ -214,7 +214,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 ' Columns are reached by index through the COM collection, and the member is
                 ' called late-bound by name. A wrong name or argument count fails only at run
                 ' time.
-                Dim column As Object = ComInvoker.GetItem(SingletonHolder049.GetColumns(SheetAccessor.GetWorksheet(Excel_AI)), columnIndex, System.Reflection.Missing.Value)
+                Dim column As Object = ComInvoker.GetItem(WorksheetRangeReader.GetColumns(SheetAccessor.GetWorksheet(Excel_AI)), columnIndex, System.Reflection.Missing.Value)
                 Dim memberName As String = ManifestDataHolder.GetString2(43724)
                 Dim arguments As Object() = New Object(ManifestKeyHolder.GetInt(295692) - 1) {}
                 arguments(ManifestKeyHolder.GetInt(295696)) = ManifestKeyHolder.GetInt(295700)
@@ -228,7 +228,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' are all applied to the same header range, looked up again for each setting.
             Dim headerInterior As OWC11.Interior = InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752)))
             Dim styleValue As Object = ManifestDataHolder.GetString2(43757)
-            SharedInstance44.SetColor(headerInterior, styleValue)
+            InteriorStyleSetter.SetColor(headerInterior, styleValue)
             Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752)))
             styleValue = ManifestDataHolder.GetString2(43772)
             FontApplier.Apply(headerFont, styleValue)
@@ -323,7 +323,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' end text, so the styled block can differ in size between the two sheets.
             Dim headerInterior As OWC11.Interior = InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696)))
             Dim styleValue As Object = ManifestDataHolder.GetString2(43757)
-            SharedInstance44.SetColor(headerInterior, styleValue)
+            InteriorStyleSetter.SetColor(headerInterior, styleValue)
             Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696)))
             styleValue = ManifestDataHolder.GetString2(43772)
             FontApplier.Apply(headerFont, styleValue)

@@ -51,14 +51,14 @@ Partial Public Class frm_FixedAssetsExcel2
 
             ' Width values are set late-bound by property name, so a wrong name only fails here at
             ' run time. The outer Catch reports that failure, and no later formatting step runs.
-            CallByName(SingletonHolder049.GetItems(ExcelObj.ActiveSheet)(GetInt(296064)), GetString2(43724), CallType.Let, GetConstant(296076) * ScaleFactor)
-            CallByName(SingletonHolder049.GetItems(ExcelObj.ActiveSheet)(GetInt(296092)), GetString2(43724), CallType.Let, GetConstant(296104) * ScaleFactor)
+            CallByName(WorksheetRangeReader.GetItems(ExcelObj.ActiveSheet)(GetInt(296064)), GetString2(43724), CallType.Let, GetConstant(296076) * ScaleFactor)
+            CallByName(WorksheetRangeReader.GetItems(ExcelObj.ActiveSheet)(GetInt(296092)), GetString2(43724), CallType.Let, GetConstant(296104) * ScaleFactor)
             For index = GetInt(296120) To GetInt(296152) Step GetInt(296148)
-                CallByName(SingletonHolder049.GetItems(ExcelObj.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296132) * ScaleFactor)
+                CallByName(WorksheetRangeReader.GetItems(ExcelObj.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296132) * ScaleFactor)
             Next
 
             For index = GetInt(296156) To GetInt(296188) Step GetInt(296184)
-                CallByName(SingletonHolder049.GetItems(AxSpreadsheet1.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296168) * ScaleFactor)
+                CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296168) * ScaleFactor)
             Next
 
             ComReleaser.Release(ExcelObj.ActiveSheet.Range(GetString2(43747)))
@@ -80,10 +80,10 @@ Partial Public Class frm_FixedAssetsExcel2
                 FontApplier.Apply(ExcelObj.ActiveSheet.Range(GetString2(44551) & index).Font, GetString2(43797))
             Next
 
-            CallByName(CallByName(SingletonHolder049.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296216)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
-            CallByName(CallByName(SingletonHolder049.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296240)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
-            CallByName(CallByName(SingletonHolder049.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296264)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
-            CallByName(CallByName(SingletonHolder049.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296288)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
+            CallByName(CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296216)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
+            CallByName(CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296240)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
+            CallByName(CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296264)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
+            CallByName(CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(GetInt(296288)), GetString2(69239), CallType.Get), GetString2(69248), CallType.Let, GetString2(43797))
 
             AxSpreadsheet1.Location = New System.Drawing.Point(GetInt(296312), GetInt(296316))
         Catch ex As Exception
@@ -112,13 +112,13 @@ Partial Public Class frm_FixedAssetsExcel2
         ApplicationExiter.Run()
         ' The flag is only set on sheets whose options report as set, so sheets without them are
         ' left alone.
-        If SingletonHolder265.IsSet(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet)) Then
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet), GetInt(296356) <> 0)
         End If
-        If SingletonHolder265.IsSet(ComObjectAccess.GetOptions(Excel_AI.ActiveSheet)) Then
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(Excel_AI.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.GetOptions(Excel_AI.ActiveSheet), GetInt(296360) <> 0)
         End If
-        If SingletonHolder265.IsSet(ComObjectAccess.GetOptions(AxSpreadsheet1.ActiveSheet)) Then
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(AxSpreadsheet1.ActiveSheet)) Then
             Handler.SetSheetFlag(ComObjectAccess.GetOptions(AxSpreadsheet1.ActiveSheet), GetInt(296364) <> 0)
         End If
 

@@ -6,7 +6,7 @@ Partial Public Class frm_FixedAssetsExcel2
 
     Private Sub SaveAssetRows(ByVal remoteObject As RemoteClass.RemoteServer)
         Dim companyType As Integer = ManifestKeyHolder.GetInt(300896)
-        If SingletonHolder1412.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(300900) Then
+        If ComboSelectedIndexReader.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(300900) Then
             companyType = CodeConverter.ToNumber(AppSettings.Current)
         Else
             companyType = CodeConverter.ToNumber(AppSettings.Original)
@@ -25,15 +25,15 @@ Partial Public Class frm_FixedAssetsExcel2
                 notesDataSet = DataSetFactory.Create()
                 remoteObject.GetDataSet(AppSettings.Connection, query, AppSettings.ConnectionStatus, notesDataSet, ReportType)
 
-                rowNumber = NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300912)), StringConverter.ToText(StringJoiner2.Join(ManifestDataHolder.GetString2(55172), SingletonHolder319.GetItem(ResultList, rowIndex))))(ManifestKeyHolder.GetInt(300916)), ManifestDataHolder.GetString2(55183))))
+                rowNumber = NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300912)), StringConverter.ToText(StringJoiner2.Join(ManifestDataHolder.GetString2(55172), IndexedItemReader.GetItem(ResultList, rowIndex))))(ManifestKeyHolder.GetInt(300916)), ManifestDataHolder.GetString2(55183))))
 
                 If rowNumber > ManifestKeyHolder.GetConstant(300920) Then
                     alphaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300928)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300932)), ManifestKeyHolder.GetInt(300936)))
                     betaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300940)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300944)), ManifestKeyHolder.GetInt(300948)))
 
-                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300952)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), SingletonHolder319.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType))).Length > ManifestKeyHolder.GetInt(300956) Then
+                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300952)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType))).Length > ManifestKeyHolder.GetInt(300956) Then
                         Try
-                            Dim sourceRow As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300960)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), SingletonHolder319.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType)))(ManifestKeyHolder.GetInt(300964))
+                            Dim sourceRow As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300960)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType)))(ManifestKeyHolder.GetInt(300964))
 
                             If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300968)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(55200), DoubleFormatter.ToText(rowNumber), ManifestDataHolder.GetString2(55229), IndexFormatter.ToText(companyType))).Length > ManifestKeyHolder.GetInt(300972) Then
                                 Dim queryParts(ManifestKeyHolder.GetInt(300976) - 1) As String
@@ -164,7 +164,7 @@ Partial Public Class frm_FixedAssetsExcel2
         RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(57809), ManifestDataHolder.GetString2(74516)), Missing.Value, "")
         Dim sheetRow As Integer = ManifestKeyHolder.GetInt(301460)
         Dim companyType As Integer = ManifestKeyHolder.GetInt(301464)
-        If SingletonHolder1412.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(301468) Then
+        If ComboSelectedIndexReader.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(301468) Then
             companyType = CodeConverter.ToNumber(AppSettings.Current)
         Else
             companyType = CodeConverter.ToNumber(AppSettings.Original)
@@ -197,7 +197,7 @@ Partial Public Class frm_FixedAssetsExcel2
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(sheetRow)), Missing.Value), Missing.Value, ComputeAdjustedValue(KeyConverter.ToKey(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(47385)))))
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(sheetRow)), Missing.Value), Missing.Value, ComputeAdjustedValue(KeyConverter.ToKey(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(47457)))))
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(sheetRow)), Missing.Value), Missing.Value, ComputeAdjustedValue(KeyConverter.ToKey(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(47531)))))
-                    SharedInstance49.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(301484) <> 0)
+                    CheckBoxStateSetter.SetChecked(AiCheckBox, ManifestKeyHolder.GetInt(301484) <> 0)
                 End If
             Catch ex As Exception
             End Try
@@ -206,7 +206,7 @@ Partial Public Class frm_FixedAssetsExcel2
     End Sub
 
     Private Sub LoadLookups()
-        If SingletonHolder1412.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(301496) Then
+        If ComboSelectedIndexReader.GetValue(WebCombo1) = ManifestKeyHolder.GetInt(301496) Then
             Try
                 _sourceDataSet = DataSetFactory.Create()
                 Dim pathParts(ManifestKeyHolder.GetInt(301500) - 1) As String
@@ -275,11 +275,11 @@ Partial Public Class frm_FixedAssetsExcel2
             End If
 
             If ExportMode = ManifestKeyHolder.GetInt(301580) Or ExportMode = ManifestKeyHolder.GetInt(301584) Then
-                SingletonHolder054.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                SingletonHolder054.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
             Else
-                SingletonHolder054.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                SingletonHolder054.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
             End If
 
             If _activeDataSet IsNot Nothing Then

@@ -178,13 +178,13 @@ Partial Public Class frm_GenerateXml2012_14
         ElseIf e.Control And CInt(e.KeyCode) = AppHelpers.EnumLookup.GetInt(591916) Then
             ' With no selected node there is no Tag to show.
             If tgv_Taxonomy.CurrentNode IsNot Nothing Then
-                AppHelpers.SingletonHolder1003.ShowText(CStr(tgv_Taxonomy.CurrentNode.Tag(AppHelpers.EnumLookup.GetInt(591928))))
+                AppHelpers.TextActionHelper.ShowText(CStr(tgv_Taxonomy.CurrentNode.Tag(AppHelpers.EnumLookup.GetInt(591928))))
             End If
         End If
     End Sub
 
     Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        txt_Srn1.BackColor = AppHelpers.SingletonHolder276.GetValue()
+        txt_Srn1.BackColor = AppHelpers.BlankColorProvider.GetValue()
         YearOfOperationCheckBox.Visible = AppHelpers.EnumLookup.GetInt(591932) <> 0
         Me.WindowState = CType(AppHelpers.EnumLookup.GetInt(591936), FormWindowState)
         AppHelpers.GridRefresher.Apply(Me)
@@ -280,7 +280,7 @@ Partial Public Class frm_GenerateXml2012_14
                 Else
                     CallByName(r.Tag, AppHelpers.ManifestDataHolder.GetString2(32923), CallType.Method, row(AppHelpers.ManifestDataHolder.GetString2(218176)))
                 End If
-                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(r), AppHelpers.SingletonHolder2922.CreateDefault())
+                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(r), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 Try
                     ' A missing or unreadable column leaves only this cell unset and does not drop
                     ' the whole root.
@@ -340,7 +340,7 @@ Partial Public Class frm_GenerateXml2012_14
             IIf(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(infoRow(AppHelpers.ManifestDataHolder.GetString2(88006)))) <> "", AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(infoRow(AppHelpers.ManifestDataHolder.GetString2(88006)))), "") &
             IIf(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(infoRow(AppHelpers.ManifestDataHolder.GetString2(102106)))) <> "", AppHelpers.ManifestDataHolder.GetString2(81877) & AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(infoRow(AppHelpers.ManifestDataHolder.GetString2(102106)))), ""))
         ' Read from the combo's selection at the time of the call.
-        ReportPeriodType = CStr(IIf(AppHelpers.SingletonHolder1412.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(592288), AppHelpers.ManifestDataHolder.GetString2(218516), AppHelpers.ManifestDataHolder.GetString2(583043)))
+        ReportPeriodType = CStr(IIf(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(592288), AppHelpers.ManifestDataHolder.GetString2(218516), AppHelpers.ManifestDataHolder.GetString2(583043)))
         ' There are only two results: the field's own value when it equals the first string,
         ' otherwise the second string, which also covers an empty field.
         NatureOfReport = CStr(IIf(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(infoRow(AppHelpers.ManifestDataHolder.GetString2(116192)))) = AppHelpers.ManifestDataHolder.GetString2(107292), AppHelpers.ManifestDataHolder.GetString2(107292), AppHelpers.ManifestDataHolder.GetString2(107313)))

@@ -23,7 +23,7 @@ Partial Public Class frm_GenerateXml2012_14
 
             Dim companyCommercialName As String = ""
 
-            If SingletonHolder1412.GetSelectedIndex(WebCombo1) = 0 Then
+            If ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = 0 Then
 
                 companyCommercialName = ManifestDataHolder.GetString2(43489)
             Else
@@ -334,12 +334,12 @@ Partial Public Class frm_GenerateXml2012_14
             ' A checked picker contributes its date formatted with a fixed pattern. An unchecked
             ' one contributes an empty text, and the tag is written either way, so the entry count
             ' stays the same.
-            If SharedInstance59.IsChecked(dte_CStart) Then
+            If DatePickerCheckedReader.IsChecked(dte_CStart) Then
                 _currentRows = ListFactory.CreateStyle()
                 ' The tag goes in the first slot of the entry, so each picker's Tag has to be set
                 ' to its element code before this runs.
                 Dim dteCStart As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CStart)))
-                Dim dteCStartstr As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_CStart), ManifestDataHolder.GetString2(618963)))
+                Dim dteCStartstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -351,10 +351,10 @@ Partial Public Class frm_GenerateXml2012_14
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             End If
 
-            If SharedInstance59.IsChecked(dte_CEnd) Then
+            If DatePickerCheckedReader.IsChecked(dte_CEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCEnd As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CEnd)))
-                Dim dteCEndStr As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_CEnd), ManifestDataHolder.GetString2(618963)))
+                Dim dteCEndStr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CEnd), ManifestDataHolder.GetString2(618963)))
                 Dim val4 As Integer = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -365,10 +365,10 @@ Partial Public Class frm_GenerateXml2012_14
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             End If
 
-            If SharedInstance59.IsChecked(dte_CMeetng) Then
+            If DatePickerCheckedReader.IsChecked(dte_CMeetng) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCMeetng As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CMeetng)))
-                Dim dteCMeetngstr As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_CMeetng), ManifestDataHolder.GetString2(618963)))
+                Dim dteCMeetngstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CMeetng), ManifestDataHolder.GetString2(618963)))
                 Dim val5 As Integer = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -402,9 +402,9 @@ Partial Public Class frm_GenerateXml2012_14
             _currentRows = ListFactory.CreateStyle()
             ' Index 0 and one configured index each set ReportPeriodType. Any other index leaves
             ' the field's previous value unchanged.
-            If SingletonHolder1412.GetSelectedIndex(WebCombo1) = 0 Then
+            If ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = 0 Then
                 ReportPeriodType = ManifestDataHolder.GetString2(218516)
-            ElseIf SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(592868) Then
+            ElseIf ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(592868) Then
                 ReportPeriodType = ManifestDataHolder.GetString2(583043)
                 headingText = ""
             End If
@@ -436,10 +436,10 @@ Partial Public Class frm_GenerateXml2012_14
 
             ' The three P date entries carry the number format setting in their third slot, while
             ' every other entry carries the date format.
-            If SharedInstance59.IsChecked(dte_PStart) Then
+            If DatePickerCheckedReader.IsChecked(dte_PStart) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCPbeg As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PStart)))
-                Dim dteCPbeg1 As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_PStart), ManifestDataHolder.GetString2(618963)))
+                Dim dteCPbeg1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -450,10 +450,10 @@ Partial Public Class frm_GenerateXml2012_14
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             End If
 
-            If SharedInstance59.IsChecked(dte_PEnd) Then
+            If DatePickerCheckedReader.IsChecked(dte_PEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCPENd As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PEnd)))
-                Dim dteCPENd1 As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_PEnd), ManifestDataHolder.GetString2(618963)))
+                Dim dteCPENd1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PEnd), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -464,10 +464,10 @@ Partial Public Class frm_GenerateXml2012_14
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             End If
 
-            If SharedInstance59.IsChecked(dte_PMeetng) Then
+            If DatePickerCheckedReader.IsChecked(dte_PMeetng) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dte_PMeetngDate As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PMeetng)))
-                Dim dte_PMeetng1 As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_PMeetng), ManifestDataHolder.GetString2(618963)))
+                Dim dte_PMeetng1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PMeetng), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -497,10 +497,10 @@ Partial Public Class frm_GenerateXml2012_14
 
             ' The closure end entry is added before the closure start entry. Swapping these blocks
             ' changes entry positions 20 and 21.
-            If SharedInstance59.IsChecked(dte_CClosureEnd) Then
+            If DatePickerCheckedReader.IsChecked(dte_CClosureEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim closureEndTag As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CClosureEnd)))
-                Dim closureEndText As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_CClosureEnd), ManifestDataHolder.GetString2(618963)))
+                Dim closureEndText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CClosureEnd), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -511,10 +511,10 @@ Partial Public Class frm_GenerateXml2012_14
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             End If
 
-            If SharedInstance59.IsChecked(dte_CClosureStart) Then
+            If DatePickerCheckedReader.IsChecked(dte_CClosureStart) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim closureStartTag As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CClosureStart)))
-                Dim closureStartText As Integer = ListIndexer.Add(_currentRows, SingletonHolder3762.Format(DateConverter.GetValue(dte_CClosureStart), ManifestDataHolder.GetString2(618963)))
+                Dim closureStartText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CClosureStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else

@@ -142,14 +142,14 @@ Partial Public Class frm_GenerateXml2012_14
         'txt_Prec
         '
         Me.txt_Prec.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583236), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        AppHelpers.SingletonHolder0972.Apply(Me.txt_Prec, AppHelpers.ColorProvider.GetValue())
+        AppHelpers.ControlBackColorSetter.Apply(Me.txt_Prec, AppHelpers.ColorProvider.GetValue())
         Me.txt_Prec.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_Prec.ConnectToListView = AppHelpers.EnumLookup.GetInt(583240) <> 0
         Me.txt_Prec.CustomInputTypeString = Nothing
         Me.txt_Prec.EnterColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_Prec.EnterFocusColor = AppHelpers.FocusColorProvider.GetValue()
         Me.txt_Prec.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
-        AppHelpers.SharedInstanceType014.Apply(Me.txt_Prec, AppHelpers.ForeColorProvider.GetValue())
+        AppHelpers.ForeColorSetter.Apply(Me.txt_Prec, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_Prec.HelpString = ""
         Me.txt_Prec.InputType = CType(AppHelpers.EnumLookup.GetInt(583244), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Prec.IsValidated = AppHelpers.EnumLookup.GetInt(583248) <> 0
@@ -173,7 +173,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Prec.ShowMessage = AppHelpers.EnumLookup.GetInt(583300) <> 0
         AppHelpers.SizeSetter.Apply(Me.txt_Prec, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583304), AppHelpers.EnumLookup.GetInt(583308)))
         AppHelpers.TabIndexSetter.Apply(Me.txt_Prec, AppHelpers.EnumLookup.GetInt(583312))
-        AppHelpers.SingletonHolder384.Apply(Me.txt_Prec, CType(AppHelpers.EnumLookup.GetInt(583316), System.Windows.Forms.HorizontalAlignment))
+        AppHelpers.TextBoxAlignSetter.Apply(Me.txt_Prec, CType(AppHelpers.EnumLookup.GetInt(583316), System.Windows.Forms.HorizontalAlignment))
         AppHelpers.VisibilitySetter.Apply(Me.txt_Prec, AppHelpers.EnumLookup.GetInt(583320) <> 0)
         '
         'YearOfOperationCheckBox
@@ -212,15 +212,15 @@ Partial Public Class frm_GenerateXml2012_14
         'txt_Srn1
         '
         Me.txt_Srn1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583408), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        AppHelpers.SingletonHolder0972.Apply(Me.txt_Srn1, AppHelpers.ColorProvider.GetValue())
+        AppHelpers.ControlBackColorSetter.Apply(Me.txt_Srn1, AppHelpers.ColorProvider.GetValue())
         Me.txt_Srn1.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_Srn1.ConnectToListView = AppHelpers.EnumLookup.GetInt(583412) <> 0
         Me.txt_Srn1.CustomInputTypeString = Nothing
-        AppHelpers.SingletonHolder0912.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583416) <> 0)
+        AppHelpers.EnabledStateSetter.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583416) <> 0)
         Me.txt_Srn1.EnterColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_Srn1.EnterFocusColor = AppHelpers.FocusColorProvider.GetValue()
         Me.txt_Srn1.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
-        AppHelpers.SharedInstanceType014.Apply(Me.txt_Srn1, AppHelpers.ForeColorProvider.GetValue())
+        AppHelpers.ForeColorSetter.Apply(Me.txt_Srn1, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_Srn1.HelpString = ""
         Me.txt_Srn1.InputType = CType(AppHelpers.EnumLookup.GetInt(583420), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_Srn1.IsValidated = AppHelpers.EnumLookup.GetInt(583424) <> 0
@@ -232,7 +232,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Srn1.MandatoryColor = AppHelpers.MandatoryColorProvider.GetValue()
         Me.txt_Srn1.MandatoryField = AppHelpers.EnumLookup.GetInt(583436) <> 0
         Me.txt_Srn1.Max = AppHelpers.EnumLookup.GetConstant(583440)
-        AppHelpers.SharedInstance09.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583448))
+        AppHelpers.MaxLengthSetter.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583448))
         Me.txt_Srn1.Min = AppHelpers.EnumLookup.GetConstant(583452)
         AppHelpers.TextSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(612023))
         Me.txt_Srn1.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583460) <> 0
@@ -286,7 +286,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PMeetng, CType(AppHelpers.EnumLookup.GetInt(583572), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PMeetng, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583576), AppHelpers.EnumLookup.GetInt(583580)))
         AppHelpers.TextSetter.Apply(Me.dte_PMeetng, AppHelpers.ManifestDataHolder.GetString2(612566))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583584) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583584) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PMeetng, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583588), AppHelpers.EnumLookup.GetInt(583592)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583596))
         AppHelpers.PickerTextSetter.Apply(Me.dte_PMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612589)))
@@ -306,7 +306,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PEnd, CType(AppHelpers.EnumLookup.GetInt(583628), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583632), AppHelpers.EnumLookup.GetInt(583636)))
         AppHelpers.TextSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(612641))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583640) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583640) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583644), AppHelpers.EnumLookup.GetInt(583648)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583652))
         AppHelpers.PickerTextSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
@@ -326,7 +326,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PStart, CType(AppHelpers.EnumLookup.GetInt(583684), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583688), AppHelpers.EnumLookup.GetInt(583692)))
         AppHelpers.TextSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(612708))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583696) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583696) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583700), AppHelpers.EnumLookup.GetInt(583704)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583708))
         AppHelpers.PickerTextSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(626045))
@@ -359,7 +359,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_OEnd, CType(AppHelpers.EnumLookup.GetInt(583764), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_OEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583768), AppHelpers.EnumLookup.GetInt(583772)))
         AppHelpers.TextSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(612803))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583776) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583776) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_OEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583780), AppHelpers.EnumLookup.GetInt(583784)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583788))
         AppHelpers.PickerTextSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(632754))
@@ -379,7 +379,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_OStart, CType(AppHelpers.EnumLookup.GetInt(583820), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_OStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583824), AppHelpers.EnumLookup.GetInt(583828)))
         AppHelpers.TextSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(612845))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583832) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583832) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_OStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583836), AppHelpers.EnumLookup.GetInt(583840)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583844))
         AppHelpers.PickerTextSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(632763))
@@ -409,14 +409,14 @@ Partial Public Class frm_GenerateXml2012_14
         'txt_period
         '
         Me.txt_period.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(583872), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        AppHelpers.SingletonHolder0972.Apply(Me.txt_period, AppHelpers.ColorProvider.GetValue())
+        AppHelpers.ControlBackColorSetter.Apply(Me.txt_period, AppHelpers.ColorProvider.GetValue())
         Me.txt_period.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.txt_period.ConnectToListView = AppHelpers.EnumLookup.GetInt(583876) <> 0
         Me.txt_period.CustomInputTypeString = Nothing
         Me.txt_period.EnterColor = AppHelpers.ColorProvider.GetValue()
         Me.txt_period.EnterFocusColor = AppHelpers.FocusColorProvider.GetValue()
         Me.txt_period.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
-        AppHelpers.SharedInstanceType014.Apply(Me.txt_period, AppHelpers.ForeColorProvider.GetValue())
+        AppHelpers.ForeColorSetter.Apply(Me.txt_period, AppHelpers.ForeColorProvider.GetValue())
         Me.txt_period.HelpString = ""
         Me.txt_period.InputType = CType(AppHelpers.EnumLookup.GetInt(583880), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.txt_period.IsValidated = AppHelpers.EnumLookup.GetInt(583884) <> 0
@@ -428,7 +428,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_period.MandatoryColor = AppHelpers.MandatoryColorProvider.GetValue()
         Me.txt_period.MandatoryField = AppHelpers.EnumLookup.GetInt(583896) <> 0
         Me.txt_period.Max = AppHelpers.EnumLookup.GetConstant(583900)
-        AppHelpers.SharedInstance09.Apply(Me.txt_period, AppHelpers.EnumLookup.GetInt(583908))
+        AppHelpers.MaxLengthSetter.Apply(Me.txt_period, AppHelpers.EnumLookup.GetInt(583908))
         Me.txt_period.Min = AppHelpers.EnumLookup.GetConstant(583912)
         AppHelpers.TextSetter.Apply(Me.txt_period, AppHelpers.ManifestDataHolder.GetString2(612895))
         Me.txt_period.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583920) <> 0
@@ -467,7 +467,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CClosureEnd, CType(AppHelpers.EnumLookup.GetInt(584008), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CClosureEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584012), AppHelpers.EnumLookup.GetInt(584016)))
         AppHelpers.TextSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ManifestDataHolder.GetString2(612945))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584020) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584020) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CClosureEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584024), AppHelpers.EnumLookup.GetInt(584028)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584032))
         AppHelpers.PickerTextSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612976)))
@@ -487,7 +487,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CClosureStart, CType(AppHelpers.EnumLookup.GetInt(584064), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CClosureStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584068), AppHelpers.EnumLookup.GetInt(584072)))
         AppHelpers.TextSetter.Apply(Me.dte_CClosureStart, AppHelpers.ManifestDataHolder.GetString2(613015))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584076) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584076) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CClosureStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584080), AppHelpers.EnumLookup.GetInt(584084)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584088))
         AppHelpers.PickerTextSetter.Apply(Me.dte_CClosureStart, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613050)))
@@ -507,7 +507,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CEnd, CType(AppHelpers.EnumLookup.GetInt(584120), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584124), AppHelpers.EnumLookup.GetInt(584128)))
         AppHelpers.TextSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(613093))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584132) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584132) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584136), AppHelpers.EnumLookup.GetInt(584140)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584144))
         AppHelpers.PickerTextSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
@@ -546,7 +546,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CStart, CType(AppHelpers.EnumLookup.GetInt(584240), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584244), AppHelpers.EnumLookup.GetInt(584248)))
         AppHelpers.TextSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(613220))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584252) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584252) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584256), AppHelpers.EnumLookup.GetInt(584260)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584264))
         AppHelpers.PickerTextSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(626045))
@@ -557,28 +557,28 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CMeetng, CType(AppHelpers.EnumLookup.GetInt(584272), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CMeetng, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584276), AppHelpers.EnumLookup.GetInt(584280)))
         AppHelpers.TextSetter.Apply(Me.dte_CMeetng, AppHelpers.ManifestDataHolder.GetString2(613270))
-        AppHelpers.SingletonHolder1663.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584284) <> 0)
+        AppHelpers.DatePickerEnabler.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584284) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CMeetng, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584288), AppHelpers.EnumLookup.GetInt(584292)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584296))
         AppHelpers.PickerTextSetter.Apply(Me.dte_CMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613293)))
         '
         'tgv_Taxonomy
         '
-        AppHelpers.SingletonHolder2314.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584300) <> 0)
+        AppHelpers.AllowAddRowsSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584300) <> 0)
         AppHelpers.AutoSizeSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584304) <> 0)
         AppHelpers.ColumnHeadersSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584308) <> 0)
-        AppHelpers.SingletonHolder3072.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584312) <> 0)
+        AppHelpers.RowDeletionAllower.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584312) <> 0)
         AppHelpers.CellBorderStyleSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584316), System.Windows.Forms.DataGridViewCellBorderStyle))
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).ChangeEscape = AppHelpers.EnumLookup.GetInt(584320) <> 0
         AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle1, CType(AppHelpers.EnumLookup.GetInt(584324), System.Windows.Forms.DataGridViewContentAlignment))
-        AppHelpers.SingletonHolder170.Apply(DataGridViewCellStyle1, AppHelpers.BorderLabelHelper.GetValue())
-        AppHelpers.SharedInstance57.Apply(DataGridViewCellStyle1, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584328), CType(AppHelpers.EnumLookup.GetInt(584332), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584336), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584340))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle1, AppHelpers.SingletonHolder440.GetValue())
-        AppHelpers.SingletonHolder116.Apply(DataGridViewCellStyle1, AppHelpers.SingletonHolder332.GetValue())
-        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle1, AppHelpers.SingletonHolder224.GetValue())
+        AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle1, AppHelpers.BorderLabelHelper.GetValue())
+        AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle1, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584328), CType(AppHelpers.EnumLookup.GetInt(584332), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584336), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584340))))
+        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle1, AppHelpers.GridForeColorProvider.GetValue())
+        AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle1, AppHelpers.GridSelectionColorProvider.GetValue())
+        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle1, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle1, CType(AppHelpers.EnumLookup.GetInt(584344), System.Windows.Forms.DataGridViewTriState))
-        AppHelpers.SingletonHolder278.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle1)
-        AppHelpers.SharedInstance56.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584348))
+        AppHelpers.DefaultCellStyleSetter.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle1)
+        AppHelpers.GridTabIndexSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584348))
         Dim gridColumns As System.Windows.Forms.DataGridViewColumnCollection = AppHelpers.ColumnsAccessor.GetItems(Me.tgv_Taxonomy)
         Dim columnArray As System.Windows.Forms.DataGridViewColumn() = New System.Windows.Forms.DataGridViewColumn(AppHelpers.EnumLookup.GetInt(584352) - 1) {}
         columnArray(AppHelpers.EnumLookup.GetInt(584356)) = Me.Clm_name
@@ -592,28 +592,28 @@ Partial Public Class frm_GenerateXml2012_14
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).DataColumnsTable = Nothing
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).DataConnection = Nothing
         AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle2, CType(AppHelpers.EnumLookup.GetInt(584380), System.Windows.Forms.DataGridViewContentAlignment))
-        AppHelpers.SingletonHolder170.Apply(DataGridViewCellStyle2, AppHelpers.SharedInstanceType016.GetValue())
-        AppHelpers.SharedInstance57.Apply(DataGridViewCellStyle2, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584384), CType(AppHelpers.EnumLookup.GetInt(584388), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584392), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584396))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle2, AppHelpers.SingletonHolder3402.GetValue())
-        AppHelpers.SingletonHolder116.Apply(DataGridViewCellStyle2, AppHelpers.SingletonHolder332.GetValue())
-        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle2, AppHelpers.SingletonHolder224.GetValue())
+        AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle2, AppHelpers.GridStyleColorProvider.GetValue())
+        AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle2, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584384), CType(AppHelpers.EnumLookup.GetInt(584388), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584392), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584396))))
+        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle2, AppHelpers.EmptyColorProvider.GetValue())
+        AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle2, AppHelpers.GridSelectionColorProvider.GetValue())
+        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle2, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle2, CType(AppHelpers.EnumLookup.GetInt(584400), System.Windows.Forms.DataGridViewTriState))
         AppHelpers.GridRowStyleSetter.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle2)
         AppHelpers.DockSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584404), System.Windows.Forms.DockStyle))
         AppHelpers.EditModeSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584408), System.Windows.Forms.DataGridViewEditMode))
         Me.tgv_Taxonomy.ImageList = Nothing
         AppHelpers.LocationSetter.SetLocation(Me.tgv_Taxonomy, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584412), AppHelpers.EnumLookup.GetInt(584416)))
-        AppHelpers.SingletonHolder1012.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584420) <> 0)
+        AppHelpers.MultiSelectSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584420) <> 0)
         AppHelpers.TextSetter.Apply(Me.tgv_Taxonomy, AppHelpers.ManifestDataHolder.GetString2(32787))
         AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle3, CType(AppHelpers.EnumLookup.GetInt(584424), System.Windows.Forms.DataGridViewContentAlignment))
-        AppHelpers.SingletonHolder170.Apply(DataGridViewCellStyle3, AppHelpers.BorderLabelHelper.GetValue())
-        AppHelpers.SharedInstance57.Apply(DataGridViewCellStyle3, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584428), CType(AppHelpers.EnumLookup.GetInt(584432), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584436), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584440))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle3, AppHelpers.SingletonHolder440.GetValue())
-        AppHelpers.SingletonHolder116.Apply(DataGridViewCellStyle3, AppHelpers.SingletonHolder332.GetValue())
-        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle3, AppHelpers.SingletonHolder224.GetValue())
+        AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle3, AppHelpers.BorderLabelHelper.GetValue())
+        AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle3, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584428), CType(AppHelpers.EnumLookup.GetInt(584432), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584436), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584440))))
+        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle3, AppHelpers.GridForeColorProvider.GetValue())
+        AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle3, AppHelpers.GridSelectionColorProvider.GetValue())
+        AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle3, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle3, CType(AppHelpers.EnumLookup.GetInt(584444), System.Windows.Forms.DataGridViewTriState))
         AppHelpers.GridSelectionStyleSetter.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle3)
-        AppHelpers.SingletonHolder0993.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584448) <> 0)
+        AppHelpers.RowHeadersSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584448) <> 0)
         AppHelpers.GridSelectionModeSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584452), System.Windows.Forms.DataGridViewSelectionMode))
         AppHelpers.SizeSetter.Apply(Me.tgv_Taxonomy, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584456), AppHelpers.EnumLookup.GetInt(584460)))
         AppHelpers.TabIndexSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584464))
@@ -712,7 +712,7 @@ Partial Public Class frm_GenerateXml2012_14
         'GoToLinkedCellToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.GoToLinkedCellToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357725))
-        AppHelpers.SingletonHolder1482.Apply(Me.GoToLinkedCellToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293059))
+        AppHelpers.MenuItemTextSetter.Apply(Me.GoToLinkedCellToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293059))
         AppHelpers.ItemSizeSetter.Apply(Me.GoToLinkedCellToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584588), AppHelpers.EnumLookup.GetInt(584592)))
         AppHelpers.ItemTagSetter.Apply(Me.GoToLinkedCellToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293064))
         '
@@ -721,19 +721,19 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ItemNameSetter.Apply(Me.LinkScheduleToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357408))
         AppHelpers.ItemSizeSetter.Apply(Me.LinkScheduleToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584596), AppHelpers.EnumLookup.GetInt(584600)))
         AppHelpers.ItemTagSetter.Apply(Me.LinkScheduleToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357467))
-        AppHelpers.SharedInstance71.Apply(Me.LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(584604) <> 0)
+        AppHelpers.MenuItemStateSetter.Apply(Me.LinkScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(584604) <> 0)
         '
         'RemoveScheduleToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.RemoveScheduleToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357494))
         AppHelpers.ItemSizeSetter.Apply(Me.RemoveScheduleToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584608), AppHelpers.EnumLookup.GetInt(584612)))
         AppHelpers.ItemTagSetter.Apply(Me.RemoveScheduleToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293591))
-        AppHelpers.SharedInstance71.Apply(Me.RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(584616) <> 0)
+        AppHelpers.MenuItemStateSetter.Apply(Me.RemoveScheduleToolStripMenuItem, AppHelpers.EnumLookup.GetInt(584616) <> 0)
         '
         'AddNoteNoToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.AddNoteNoToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357557))
-        AppHelpers.SingletonHolder1482.Apply(Me.AddNoteNoToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293156))
+        AppHelpers.MenuItemTextSetter.Apply(Me.AddNoteNoToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293156))
         AppHelpers.ItemSizeSetter.Apply(Me.AddNoteNoToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584620), AppHelpers.EnumLookup.GetInt(584624)))
         AppHelpers.ItemTagSetter.Apply(Me.AddNoteNoToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357610))
         '
@@ -746,7 +746,7 @@ Partial Public Class frm_GenerateXml2012_14
         'ChangeSignToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.ChangeSignToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292871))
-        AppHelpers.SingletonHolder1482.Apply(Me.ChangeSignToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358084))
+        AppHelpers.MenuItemTextSetter.Apply(Me.ChangeSignToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358084))
         AppHelpers.ItemSizeSetter.Apply(Me.ChangeSignToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584636), AppHelpers.EnumLookup.GetInt(584640)))
         AppHelpers.ItemTagSetter.Apply(Me.ChangeSignToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292939))
         '
@@ -781,7 +781,7 @@ Partial Public Class frm_GenerateXml2012_14
         'PropertiesToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.PropertiesToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292383))
-        AppHelpers.SingletonHolder1482.Apply(Me.PropertiesToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(265971))
+        AppHelpers.MenuItemTextSetter.Apply(Me.PropertiesToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(265971))
         AppHelpers.ItemSizeSetter.Apply(Me.PropertiesToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584688), AppHelpers.EnumLookup.GetInt(584692)))
         AppHelpers.ItemTagSetter.Apply(Me.PropertiesToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292438))
         '
@@ -794,28 +794,28 @@ Partial Public Class frm_GenerateXml2012_14
         'GoToNoteToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.GoToNoteToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358195))
-        AppHelpers.SingletonHolder1482.Apply(Me.GoToNoteToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292265))
+        AppHelpers.MenuItemTextSetter.Apply(Me.GoToNoteToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292265))
         AppHelpers.ItemSizeSetter.Apply(Me.GoToNoteToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584704), AppHelpers.EnumLookup.GetInt(584708)))
         AppHelpers.ItemTagSetter.Apply(Me.GoToNoteToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358246))
         '
         'GoToParentToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.GoToParentToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(293507))
-        AppHelpers.SingletonHolder1482.Apply(Me.GoToParentToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292265))
+        AppHelpers.MenuItemTextSetter.Apply(Me.GoToParentToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292265))
         AppHelpers.ItemSizeSetter.Apply(Me.GoToParentToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584712), AppHelpers.EnumLookup.GetInt(584716)))
         AppHelpers.ItemTagSetter.Apply(Me.GoToParentToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(292270))
         '
         'ViewDetailsToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.ViewDetailsToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358267))
-        AppHelpers.SingletonHolder1482.Apply(Me.ViewDetailsToolStripMenuItem, "")
+        AppHelpers.MenuItemTextSetter.Apply(Me.ViewDetailsToolStripMenuItem, "")
         AppHelpers.ItemSizeSetter.Apply(Me.ViewDetailsToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584720), AppHelpers.EnumLookup.GetInt(584724)))
         AppHelpers.ItemTagSetter.Apply(Me.ViewDetailsToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(358324))
         '
         'RemoveTaggingToolStripMenuItem
         '
         AppHelpers.ItemNameSetter.Apply(Me.RemoveTaggingToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357318))
-        AppHelpers.SingletonHolder1482.Apply(Me.RemoveTaggingToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(122209))
+        AppHelpers.MenuItemTextSetter.Apply(Me.RemoveTaggingToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(122209))
         AppHelpers.ItemSizeSetter.Apply(Me.RemoveTaggingToolStripMenuItem, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584728), AppHelpers.EnumLookup.GetInt(584732)))
         AppHelpers.ItemTagSetter.Apply(Me.RemoveTaggingToolStripMenuItem, AppHelpers.ManifestDataHolder.GetString2(357379))
         '
@@ -946,14 +946,14 @@ Partial Public Class frm_GenerateXml2012_14
         'WebTextBox1
         '
         Me.WebTextBox1.AutoFormat = CType(AppHelpers.EnumLookup.GetInt(585104), Microsoft.Web.WebUtil.WebTextBox.AUTOFORMAT_SETTINGS)
-        AppHelpers.SingletonHolder0972.Apply(Me.WebTextBox1, AppHelpers.ColorProvider.GetValue())
+        AppHelpers.ControlBackColorSetter.Apply(Me.WebTextBox1, AppHelpers.ColorProvider.GetValue())
         Me.WebTextBox1.Backcolor1 = AppHelpers.ColorProvider.GetValue()
         Me.WebTextBox1.ConnectToListView = AppHelpers.EnumLookup.GetInt(585108) <> 0
         Me.WebTextBox1.CustomInputTypeString = Nothing
         Me.WebTextBox1.EnterColor = AppHelpers.ColorProvider.GetValue()
         Me.WebTextBox1.EnterFocusColor = AppHelpers.FocusColorProvider.GetValue()
         Me.WebTextBox1.EnterForeColor = AppHelpers.ForeColorProvider.GetValue()
-        AppHelpers.SharedInstanceType014.Apply(Me.WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
+        AppHelpers.ForeColorSetter.Apply(Me.WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
         Me.WebTextBox1.HelpString = ""
         Me.WebTextBox1.InputType = CType(AppHelpers.EnumLookup.GetInt(585112), Microsoft.Web.WebUtil.WebTextBox.INPUTTYPES_SETTINGS)
         Me.WebTextBox1.IsValidated = AppHelpers.EnumLookup.GetInt(585116) <> 0
@@ -977,7 +977,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.WebTextBox1.ShowMessage = AppHelpers.EnumLookup.GetInt(585168) <> 0
         AppHelpers.SizeSetter.Apply(Me.WebTextBox1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(585172), AppHelpers.EnumLookup.GetInt(585176)))
         AppHelpers.TabIndexSetter.Apply(Me.WebTextBox1, AppHelpers.EnumLookup.GetInt(585180))
-        AppHelpers.SingletonHolder438.Apply(Me.WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
+        AppHelpers.ControlTextWriter.Apply(Me.WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
         '
         'SplitContainer1
         '

@@ -283,7 +283,7 @@ Partial Public Class frm_GenerateXml2012_14
 
                 NodeStyler.ApplyStyle(tn, New ArrayList)
                 CallByName(NodeAccessor.GetCells(tn), ManifestDataHolder.GetString2(32923), CallType.Method, lDR_Row(DataDictionaryName.DisplayName))
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(tn), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tn), NodeStyleColorProvider.CreateDefault())
 
                 ' The code cell is optional. A missing Code value leaves the cell empty instead of
                 ' skipping the row.

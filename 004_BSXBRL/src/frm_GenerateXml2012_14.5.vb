@@ -36,7 +36,7 @@ Partial Public Class frm_GenerateXml2012_14
           ' so its descendants are dropped too. VB's And and Or do not short-circuit, so every
           ' operand runs, including every column read, even when the result is already decided.
           ' And binds tighter than Or, which splits the test into two And-groups joined by Or.
-          If App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isLoading, 1, 0) = App.ManifestKeyHolder.GetInt(586028) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(586032) <> 0) = App.ManifestKeyHolder.GetInt(586036) And App.ListContainsChecker.IsExcluded(_columnIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.BoolPairOperator.Combine(CObj(App.SingletonHolder1412.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(586040)), App.SingletonHolder208.CompareValues(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(586044) <> 0)))) Then Continue For
+          If App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isLoading, 1, 0) = App.ManifestKeyHolder.GetInt(586028) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(586032) <> 0) = App.ManifestKeyHolder.GetInt(586036) And App.ListContainsChecker.IsExcluded(_columnIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.BoolPairOperator.Combine(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(586040)), App.ValueEqualityChecker.CompareValues(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(586044) <> 0)))) Then Continue For
           ' The new node is found by counting back from the end, which assumes Add appends at the
           ' end and that nothing else adds to grnode in between.
           grnode.Nodes.Add("")
@@ -95,7 +95,7 @@ Partial Public Class frm_GenerateXml2012_14
               copyBack(App.ManifestKeyHolder.GetInt(586212)) = App.ManifestKeyHolder.GetInt(586216) <> 0
               App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(nodex), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(586220) <> 0)
               If copyBack(App.ManifestKeyHolder.GetInt(586224)) Then
-                linkValue = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(586228))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                linkValue = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(586228))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
               End If
               args = New Object(App.ManifestKeyHolder.GetInt(586232) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586236)) = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128439))))
@@ -152,7 +152,7 @@ Partial Public Class frm_GenerateXml2012_14
               copyBack(App.ManifestKeyHolder.GetInt(586416)) = App.ManifestKeyHolder.GetInt(586420) <> 0
               App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(nodex), Nothing, App.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(586424) <> 0)
               If copyBack(App.ManifestKeyHolder.GetInt(586428)) Then
-                linkValue = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(586432))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                linkValue = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(args(App.ManifestKeyHolder.GetInt(586432))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
               End If
               args = New Object(App.ManifestKeyHolder.GetInt(586436) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586440)) = App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128439))
@@ -229,9 +229,9 @@ Partial Public Class frm_GenerateXml2012_14
             ' test is turned into 1 or 0 and compared with its own manifest value. The combined
             ' result chooses which value is added under the node.
             If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(586668) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(586672) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(586676) Then
-              App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nodex), App.SingletonHolder2922.CreateDefault())
+              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.NodeStyleColorProvider.CreateDefault())
             Else
-              App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nodex), App.ForeColorProvider.GetColor())
+              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.ForeColorProvider.GetColor())
             End If
             Try
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586680)), "")
@@ -314,7 +314,7 @@ Partial Public Class frm_GenerateXml2012_14
           ' third node added get level 3, whatever their depth.
           AddTaxonomyNodes(drr, nodex, dt_taxonomylist, "", _rowCounter)
           If nodex.HasChildren Then
-            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(nodex), App.SingletonHolder2922.CreateDefault())
+            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.NodeStyleColorProvider.CreateDefault())
             args = New Object(App.ManifestKeyHolder.GetInt(586904) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586908)) = CObj(App.ManifestKeyHolder.GetInt(586912))
             ' Only the first node with a given key is registered. A later node with the same key

@@ -77,7 +77,7 @@ Partial Public Class frm_GenerateXml2012_14
                         ' This runs after each axis, so with several axes it is applied to tn's
                         ' children once per axis.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(tn), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try. No element rows are added for this row, and _isLoading
@@ -178,7 +178,7 @@ Partial Public Class frm_GenerateXml2012_14
                                 copyBack(AppHelpers.EnumLookup.GetInt(587236)) = AppHelpers.EnumLookup.GetInt(587240) <> 0
                                 AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(childNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(587244) <> 0)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(587248)) Then
-                                    nodePath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(587252))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    nodePath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(587252))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 ' The same by-reference pattern is applied to two more memberRow
@@ -268,7 +268,7 @@ Partial Public Class frm_GenerateXml2012_14
                                 copyBack(AppHelpers.EnumLookup.GetInt(587488)) = AppHelpers.EnumLookup.GetInt(587492) <> 0
                                 AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(childNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(587496) <> 0)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(587500)) Then
-                                    nodePath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(587504))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    nodePath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(587504))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(587508) - 1) {}
@@ -319,7 +319,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' the field is read and normalised three times. All three must give
                             ' the expected result for the call below to run.
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(587628)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(587632)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(587636)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(childNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isHidden As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587640))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -342,7 +342,7 @@ Partial Public Class frm_GenerateXml2012_14
                             If AppHelpers.HashLookup.GetValue(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 AppHelpers.HashAdder.AddEntry(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
                             Else
-                                AppHelpers.SingletonHolder2572.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(587668)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                                AppHelpers.TextAppender.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(587668)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                             End If
 
                             ' The cell is cleared before the lookup. A missing row or an exception
@@ -440,7 +440,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' recorded.
                             BuildTaxonomyTree(childNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))), ts, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
                             If childNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(childNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -460,7 +460,7 @@ Partial Public Class frm_GenerateXml2012_14
                 Try
                     ' This reads _isLoading, which a dimension branch can leave set, as well as
                     ' NatureOfReport and the selection in WebCombo1.
-                    Dim isVisible As Boolean = AppHelpers.BoolConverter2.Combine(AppHelpers.BoolConverter.FromObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isLoading, 1, 0) = AppHelpers.EnumLookup.GetInt(587924))) Or ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(587928) <> 0) = AppHelpers.EnumLookup.GetInt(587932)) And AppHelpers.ListContainsChecker.IsExcluded(_columnIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))), AppHelpers.BoolPairOperator.Evaluate(AppHelpers.SingletonHolder1412.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(587936), AppHelpers.SingletonHolder208.Matches(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(587940) <> 0)))
+                    Dim isVisible As Boolean = AppHelpers.BoolConverter2.Combine(AppHelpers.BoolConverter.FromObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isLoading, 1, 0) = AppHelpers.EnumLookup.GetInt(587924))) Or ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(587928) <> 0) = AppHelpers.EnumLookup.GetInt(587932)) And AppHelpers.ListContainsChecker.IsExcluded(_columnIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))), AppHelpers.BoolPairOperator.Evaluate(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(587936), AppHelpers.ValueEqualityChecker.Matches(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(587940) <> 0)))
 
                     tn.Nodes.Add("")
                     ' Fetched back by position from the end of tn.Nodes, as for dimension members.
@@ -540,7 +540,7 @@ Partial Public Class frm_GenerateXml2012_14
                             copyBack(AppHelpers.EnumLookup.GetInt(588116)) = AppHelpers.EnumLookup.GetInt(588120) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(newNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(588124) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(588128)) Then
-                                fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(588132))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(588132))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             ' With a saved label row, these fields go by value from sourceRow, so
@@ -606,7 +606,7 @@ Partial Public Class frm_GenerateXml2012_14
                             copyBack(AppHelpers.EnumLookup.GetInt(588308)) = AppHelpers.EnumLookup.GetInt(588312) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(newNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(588316) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(588320)) Then
-                                fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(588324))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(588324))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(588328) - 1) {}
@@ -665,7 +665,7 @@ Partial Public Class frm_GenerateXml2012_14
                         If AppHelpers.HashLookup.GetValue(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             AppHelpers.HashAdder.AddEntry(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(newNode))
                         Else
-                            AppHelpers.SingletonHolder2572.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), nodeText), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(588476)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                            AppHelpers.TextAppender.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), nodeText), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(588476)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -744,9 +744,9 @@ Partial Public Class frm_GenerateXml2012_14
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(newNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(newNode), AppHelpers.ForeColorProvider.GetColor())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.ForeColorProvider.GetColor())
                         End If
 
                         ' Accumulates onto the cell's existing content, as for dimension members.
@@ -803,7 +803,7 @@ Partial Public Class frm_GenerateXml2012_14
                     LoadTaxonomyTree(sourceRow, newNode, ts, "", _rowCounter)
                     ' Checked after the recursion, so it sees the children that call added.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(newNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

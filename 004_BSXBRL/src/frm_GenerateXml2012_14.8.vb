@@ -104,7 +104,7 @@ Partial Public Class frm_GenerateXml2012_14
                         If copyBack(AppHelpers.ManifestKeyHolder.GetInt(589952)) Then
                             ' When the callee writes back, nodePath takes the returned value
                             ' converted to String.
-                            nodePath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.ManifestKeyHolder.GetInt(589956))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodePath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.ManifestKeyHolder.GetInt(589956))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(AppHelpers.ManifestKeyHolder.GetInt(589960) - 1) {}
@@ -185,7 +185,7 @@ Partial Public Class frm_GenerateXml2012_14
                         copyBack(AppHelpers.ManifestKeyHolder.GetInt(590192)) = AppHelpers.ManifestKeyHolder.GetInt(590196) <> 0
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(node), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.ManifestKeyHolder.GetInt(590200) <> 0)
                         If copyBack(AppHelpers.ManifestKeyHolder.GetInt(590204)) Then
-                            nodePath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.ManifestKeyHolder.GetInt(590208))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodePath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.ManifestKeyHolder.GetInt(590208))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(AppHelpers.ManifestKeyHolder.GetInt(590212) - 1) {}
@@ -227,7 +227,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' or 0, compared to its own configured value. VB And evaluates all three
                     ' tests, and only when all match is a default child added to the node.
                     If If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590332) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590336) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590340) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(node), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                     Dim cellMatches As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590344))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
 
@@ -249,7 +249,7 @@ Partial Public Class frm_GenerateXml2012_14
                     If AppHelpers.HashLookup.GetValue(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                         AppHelpers.HashAdder.AddEntry(_nodePathsByKey, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(node))
                     Else
-                        AppHelpers.SingletonHolder2572.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Parent.Cells, AppHelpers.ManifestKeyHolder.GetInt(590372)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                        AppHelpers.TextAppender.Append(_labelBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Parent.Cells, AppHelpers.ManifestKeyHolder.GetInt(590372)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                     End If
 
                     Dim labelRow As DataRow
@@ -358,7 +358,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' Checked after the recursive call, so it sees the children just added as
                     ' well as any default child added earlier for this node.
                     If node.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(node), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     ' Failures inside the recursive call are caught at the child's own level.

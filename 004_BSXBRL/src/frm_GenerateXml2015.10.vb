@@ -17,7 +17,7 @@ Partial Public Class frm_GenerateXml2015
             For Each CurrentNode As AdvancedDataGridView.TreeGridNode In StartNode.Nodes
                 BuildTaxonomyNodes(CurrentNode, k, taxonomyTable, label_Roles, tableCounter, parentContextCounter, parentName, parentdimName)
                 If CurrentNode.HasChildren Then
-                    AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(CurrentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(CurrentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf AppHelpers.RowSelector2.Select(taxonomyTable, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.IndexFormatter.ToText(k))).Length = AppHelpers.EnumLookup.GetInt(579272) Then
@@ -26,7 +26,7 @@ Partial Public Class frm_GenerateXml2015
             ' the recursion moves along the key chain without adding a tree level.
             BuildTaxonomyNodes(StartNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(taxonomyTable, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.IndexFormatter.ToText(k)))(AppHelpers.EnumLookup.GetInt(579276)), AppHelpers.ManifestDataHolder.GetString2(26016))), taxonomyTable, label_Roles, tableCounter, parentContextCounter, parentName, parentdimName)
             If StartNode.HasChildren Then
-                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(StartNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(StartNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 Exit Sub
             End If
         Else
@@ -100,7 +100,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(AppHelpers.EnumLookup.GetInt(579380)) = AppHelpers.EnumLookup.GetInt(579384) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579388) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(579392)) Then
-                                label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579396))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579396))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(label_Roles)), AppHelpers.ManifestDataHolder.GetString2(368621), AppHelpers.EnumLookup.GetInt(579400) <> 0) = 0 Then
                             args = New Object(AppHelpers.EnumLookup.GetInt(579404) - 1) {}
@@ -117,7 +117,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(AppHelpers.EnumLookup.GetInt(579444)) = AppHelpers.EnumLookup.GetInt(579448) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579452) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(579456)) Then
-                                label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579460))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579460))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -137,7 +137,7 @@ Partial Public Class frm_GenerateXml2015
                         copyBack(AppHelpers.EnumLookup.GetInt(579500)) = AppHelpers.EnumLookup.GetInt(579504) <> 0
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579508) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(579512)) Then
-                            clsTableRole = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579516))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            clsTableRole = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579516))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         ' The next two calls can write changed values back into this row's
@@ -169,7 +169,7 @@ Partial Public Class frm_GenerateXml2015
                         copyBack(AppHelpers.EnumLookup.GetInt(579596)) = AppHelpers.EnumLookup.GetInt(579600) <> 0
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579604) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(579608)) Then
-                            label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579612))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579612))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(AppHelpers.EnumLookup.GetInt(579616) - 1) {}
@@ -197,7 +197,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(AppHelpers.EnumLookup.GetInt(579664)) = AppHelpers.EnumLookup.GetInt(579668) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579672) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(579676)) Then
-                                label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579680))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579680))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(label_Roles)), AppHelpers.ManifestDataHolder.GetString2(368621), AppHelpers.EnumLookup.GetInt(579684) <> 0) = 0 Then
                             args = New Object(AppHelpers.EnumLookup.GetInt(579688) - 1) {}
@@ -214,7 +214,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(AppHelpers.EnumLookup.GetInt(579728)) = AppHelpers.EnumLookup.GetInt(579732) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579736) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(579740)) Then
-                                label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579744))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579744))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -232,7 +232,7 @@ Partial Public Class frm_GenerateXml2015
                         copyBack(AppHelpers.EnumLookup.GetInt(579792)) = AppHelpers.EnumLookup.GetInt(579796) <> 0
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579800) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(579804)) Then
-                            clsTableRole = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579808))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            clsTableRole = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579808))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(AppHelpers.EnumLookup.GetInt(579812) - 1) {}
@@ -261,7 +261,7 @@ Partial Public Class frm_GenerateXml2015
                         copyBack(AppHelpers.EnumLookup.GetInt(579888)) = AppHelpers.EnumLookup.GetInt(579892) <> 0
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(currentNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(579896) <> 0)
                         If copyBack(AppHelpers.EnumLookup.GetInt(579900)) Then
-                            label_Roles = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579904))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            label_Roles = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(579904))), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object(AppHelpers.EnumLookup.GetInt(579908) - 1) {}
@@ -279,7 +279,7 @@ Partial Public Class frm_GenerateXml2015
                     ' number. With And, all three tests on the column always run. This happens
                     ' before the node's children are added at the recursive call.
                     If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(579932)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(579936)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(579940)) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(currentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasSuffix As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(579944))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -392,7 +392,7 @@ Partial Public Class frm_GenerateXml2015
                     BuildTaxonomyNodes(currentNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(26016))), taxonomyTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), tableCounter, _rowCounter, parentName, parentdimName)
 
                     If currentNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(currentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -292,7 +292,7 @@ Partial Public Class frm_GenerateXml2015
     Private Function LoadReportSettings() As String
         ' The connection must be initialised before GetDataTableNew is called.
         _remoteServer.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath, App.AppPaths2.o_sdir, App.AppSettings.Decompressdimentaion)
-        Dim bs_dt As DataTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(App.AppSettings.Connection, DStableNames.Table17, App.AppSettings.ConnectionStatus), App.AppPaths2.r)
+        Dim bs_dt As DataTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(App.AppSettings.Connection, DStableNames.Table17, App.AppSettings.ConnectionStatus), App.AppPaths2.StartupPath)
         ' The decompressed table must contain at least one row.
         Dim VIEW_Option_Table18 As DataRow = bs_dt.Rows(0)
 

@@ -475,7 +475,7 @@ Partial Public Class frm_GenerateXml2015
                             ' the DefaultDateFormat lookup runs. Otherwise the Else part
                             ' checks DefaultDateFormat and DefaultNumberFormat separately and
                             ' can add up to two rows for one data row.
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581740) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581740) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 ' The first step looks in table 19827 for the row's 19889
                                 ' value. Only when that succeeds, and the matched row's 19943
                                 ' flag equals 19952, is presence in table 12130 required. If
@@ -554,7 +554,7 @@ Partial Public Class frm_GenerateXml2015
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(20197)), ManifestKeyHolder.GetInt(581844) <> 0) = 0 Then
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581848) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581848) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If matchRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(matchRows(ManifestKeyHolder.GetInt(581856)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581860) <> 0) = 0 Then
                                     ' For the 20197 category, the second step looks up table
@@ -619,7 +619,7 @@ Partial Public Class frm_GenerateXml2015
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(13180)), ManifestKeyHolder.GetInt(581964) <> 0) = 0 Then
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581968) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581968) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If matchRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(matchRows(ManifestKeyHolder.GetInt(581976)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581980) <> 0) = 0 Then
                                     ' For the 13180 category, the second step requires a row
@@ -675,7 +675,7 @@ Partial Public Class frm_GenerateXml2015
                         End If
                     ElseIf RowSelector2.Select(dt_taxonomy, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), StringConverter2.AsString(StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))))))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(582072) Then
                         If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(19789)), ManifestKeyHolder.GetInt(582076) <> 0) = 0 Then
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582080) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582080) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 ' The checked-box or constant path requires only the
                                 ' DefaultDateFormat entry in table 12130.
                                 If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
@@ -717,7 +717,7 @@ Partial Public Class frm_GenerateXml2015
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(20197)), ManifestKeyHolder.GetInt(582160) <> 0) = 0 Then
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582164) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582164) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 ' When the box is checked, the 20197 category looks up table
                                 ' 19827 on 20520. The other path uses 20266 for
                                 ' DefaultDateFormat and 13509 for DefaultNumberFormat.
@@ -754,7 +754,7 @@ Partial Public Class frm_GenerateXml2015
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(13180)), ManifestKeyHolder.GetInt(582244) <> 0) = 0 Then
-                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582248) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                            If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582248) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 ' The 13180 category always looks up table 13055 on 20380,
                                 ' both for the checked-box path and for the separate
                                 ' DefaultDateFormat and DefaultNumberFormat checks.
@@ -820,7 +820,7 @@ Partial Public Class frm_GenerateXml2015
                 ' A node is checked only if its 21113 value appears in dt_taxonomy on 359951
                 ' above the bound. Nodes without a taxonomy entry are never reported.
                 If RowSelector2.Select(dt_taxonomy, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359951), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(582352) Then
-                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582356) Or SharedInstanceType057.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
+                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582356) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                         ' A node counts as present if either table 12130 or table 19827 has
                         ' its 21113 value for the format. An error is added only when both
                         ' lookups come back empty.

@@ -147,13 +147,13 @@ Partial Public Class frm_GenerateXml2015
     Private Sub ToggleSrnInput(sender As Object, e As EventArgs) Handles SrnCheckBox.CheckedChanged
         If SrnCheckBox.Checked Then
             txt_Srn1.Enabled = True
-            SingletonHolder0972.SetColor(txt_Srn1, ColorProvider.GetColor())
+            ControlBackColorSetter.SetColor(txt_Srn1, ColorProvider.GetColor())
         Else
 
             ' Unchecking clears the SRN text, so a disabled box never keeps an old value.
             txt_Srn1.Text = ""
             txt_Srn1.Enabled = False
-            SingletonHolder0972.SetColor(txt_Srn1, SingletonHolder276.GetColor())
+            ControlBackColorSetter.SetColor(txt_Srn1, BlankColorProvider.GetColor())
 
         End If
     End Sub
@@ -172,7 +172,7 @@ Partial Public Class frm_GenerateXml2015
 
     Private Sub ClearWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
         WebTextBox1.Text = ""
-        SharedInstanceType014.SetColor(WebTextBox1, ForeColorProvider.GetColor())
+        ForeColorSetter.SetColor(WebTextBox1, ForeColorProvider.GetColor())
     End Sub
 
     ''' <summary>
@@ -203,7 +203,7 @@ Partial Public Class frm_GenerateXml2015
             End If
             If IsDirectChild Then
                 tgv_Taxonomy.CurrentCell = node.Cells.Item(4)
-                SingletonHolder057.SetScrollRow(tgv_Taxonomy, Math.Max(0, SharedInstance05.GetRowIndex(node.Cells.Item(ManifestKeyHolder.GetInt(583056))) - ManifestKeyHolder.GetInt(583060)))
+                GridScrollPositioner.SetScrollRow(tgv_Taxonomy, Math.Max(0, CellIndexReader.GetRowIndex(node.Cells.Item(ManifestKeyHolder.GetInt(583056))) - ManifestKeyHolder.GetInt(583060)))
             End If
         End If
     End Sub
@@ -241,7 +241,7 @@ Partial Public Class frm_GenerateXml2015
 
     Private Sub SetDefaultWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
         WebTextBox1.Text = ManifestDataHolder.GetString2(217678)
-        SharedInstanceType014.SetColor(WebTextBox1, SingletonHolder276.GetColor())
+        ForeColorSetter.SetColor(WebTextBox1, BlankColorProvider.GetColor())
     End Sub
 
     Private Sub OnBackgroundWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
@@ -279,7 +279,7 @@ Partial Public Class frm_GenerateXml2015
     Private Sub LoadFormData()
 
         'Loads the information into the form as needed
-        SingletonHolder0972.SetColor(txt_Srn1, SingletonHolder276.GetColor())
+        ControlBackColorSetter.SetColor(txt_Srn1, BlankColorProvider.GetColor())
 
         YearOfOperationCheckBox.Checked = 0
 

@@ -139,7 +139,7 @@ Partial Public Class frm_GenerateXml2015
 
             ' Second pass: codes that appear only among the notes rows. The view is reduced to one
             ' column, so each code is visited once here no matter how many note rows it has.
-            Dim notesTable As DataTable = App.SingletonHolder178.ToTable(App.SingletonHolder3032.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827))), App.ManifestKeyHolder.GetInt(572688) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
+            Dim notesTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827))), App.ManifestKeyHolder.GetInt(572688) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
             For Each noteRow As DataRow In App.RowCollectionProvider.GetRows(notesTable)
                 If Not App.ListContainsChecker.IsExcluded(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(noteRow, App.ManifestDataHolder.GetString2(135666)))))) Then
                     ' Looked up with the raw code, while the duplicate check above used the
@@ -186,7 +186,7 @@ Partial Public Class frm_GenerateXml2015
 
             ' Third pass: codes that appear only among the amount rows and were not already
             ' handled by the taxonomy or notes passes.
-            Dim amountsTable As DataTable = App.SingletonHolder178.ToTable(App.SingletonHolder3032.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130))), App.ManifestKeyHolder.GetInt(572820) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
+            Dim amountsTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130))), App.ManifestKeyHolder.GetInt(572820) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
             For Each amountTableRow As DataRow In App.RowCollectionProvider.GetRows(amountsTable)
                 If Not App.ListContainsChecker.IsExcluded(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666)))))) Then
                     Dim amountNode As AdvancedDataGridView.TreeGridNode = FindTaxonomyNode(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666))), "", "")

@@ -208,7 +208,7 @@ Partial Public Class frm_GenerateXml2015
                 ' Catch drops this row without a message.
                 CallByName(NodeAccessor.GetCells(rootNode), ManifestDataHolder.GetString2(32923), CallType.Method, it_al(ManifestDataHolder.GetString2(26016)))
 
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(rootNode), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(rootNode), NodeStyleColorProvider.CreateDefault())
                 ' A failure setting cell 2 is swallowed so the row still gets its children and
                 ' index entry.
                 Try
@@ -305,7 +305,7 @@ Partial Public Class frm_GenerateXml2015
                 NodeStyler.ApplyStyle(nod_child_all, ListFactory.CreateStyle())
                 CallByName(NodeAccessor.GetCells(nod_child_all), ManifestDataHolder.GetString2(32923), CallType.Method, it_al(ManifestDataHolder.GetString2(26016)))
 
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(nod_child_all), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nod_child_all), NodeStyleColorProvider.CreateDefault())
                 Try
                     nod_child_all.Cells(2).Value = it_al(ManifestDataHolder.GetString2(21130))
                 Catch ex As Exception

@@ -83,7 +83,7 @@ Partial Public Class frm_GenerateXml2015
                         ' Styling is applied after the children exist, because HasChildren is
                         ' false before BuildTaxonomyNodes has added anything.
                         If elemRootNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(elemRootNode), App.SingletonHolder2922.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(elemRootNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here means rows chosen into ars_morph are skipped for a grouping
@@ -189,7 +189,7 @@ Partial Public Class frm_GenerateXml2015
                                 copyBack(App.ManifestKeyHolder.GetInt(575896)) = App.ManifestKeyHolder.GetInt(575900) <> 0
                                 App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(lineNode), Nothing, App.ManifestDataHolder.GetString2(218048), lateArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(575904) <> 0)
                                 If copyBack(App.ManifestKeyHolder.GetInt(575908)) Then
-                                    definitionPath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(575912))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    definitionPath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(575912))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 ' This field and the next are set on the cells in a form that can
@@ -277,7 +277,7 @@ Partial Public Class frm_GenerateXml2015
                                 copyBack(App.ManifestKeyHolder.GetInt(576148)) = App.ManifestKeyHolder.GetInt(576152) <> 0
                                 App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(lineNode), Nothing, App.ManifestDataHolder.GetString2(218048), lateArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(576156) <> 0)
                                 If copyBack(App.ManifestKeyHolder.GetInt(576160)) Then
-                                    definitionPath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576164))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    definitionPath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576164))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576168) - 1) {}
@@ -329,7 +329,7 @@ Partial Public Class frm_GenerateXml2015
                             ' the And here does not short-circuit. The node gets the default style
                             ' only when each test equals its expected flag.
                             If (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(576288)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(576292)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(576296)) Then
-                                App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(lineNode), App.SingletonHolder2922.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isTotalLine As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576300))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(368631)))
@@ -361,7 +361,7 @@ Partial Public Class frm_GenerateXml2015
                                 ' the line name, a separator, a cell of the parent node, and a
                                 ' closing text. The parent cell is the part that tells which
                                 ' branch the repeat sits under.
-                                App.SingletonHolder2572.Append(_xmlBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(21130))), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Parent.Cells, App.ManifestKeyHolder.GetInt(576328)))), App.ManifestDataHolder.GetString2(58765)))
+                                App.TextAppender.Append(_xmlBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(21130))), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Parent.Cells, App.ManifestKeyHolder.GetInt(576328)))), App.ManifestDataHolder.GetString2(58765)))
                             End If
 
                             Try
@@ -456,7 +456,7 @@ Partial Public Class frm_GenerateXml2015
                             ' As at the other call sites, styling is applied only after the
                             ' children have been added.
                             If lineNode.HasChildren Then
-                                App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(lineNode), App.SingletonHolder2922.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -475,7 +475,7 @@ Partial Public Class frm_GenerateXml2015
                 ' siblings. The node added below is not removed when a later step throws, so a
                 ' failed row can leave a half-filled node in the tree.
                 Try
-                    Dim block_ConditionSatisfied As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj((App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = App.ManifestKeyHolder.GetInt(576584)) Or (App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(576588) <> 0) = App.ManifestKeyHolder.GetInt(576592) And App.ListContainsChecker.IsExcluded(_columnList, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)))))), App.BoolPairOperator.Apply(CObj(App.SingletonHolder1412.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(576596)), App.SingletonHolder208.Compare(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(576600) <> 0))))
+                    Dim block_ConditionSatisfied As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj((App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = App.ManifestKeyHolder.GetInt(576584)) Or (App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(576588) <> 0) = App.ManifestKeyHolder.GetInt(576592) And App.ListContainsChecker.IsExcluded(_columnList, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)))))), App.BoolPairOperator.Apply(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(576596)), App.ValueEqualityChecker.Compare(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(576600) <> 0))))
 
                     ' Nodes.Add appends the node, and the next line fetches it back by its
                     ' position from the end of the collection. Anything that inserted a node in
@@ -558,7 +558,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(App.ManifestKeyHolder.GetInt(576776)) = App.ManifestKeyHolder.GetInt(576780) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(childElemNode), Nothing, App.ManifestDataHolder.GetString2(218048), lateArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(576784) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(576788)) Then
-                                definitionPath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576792))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                definitionPath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576792))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576796) - 1) {}
@@ -622,7 +622,7 @@ Partial Public Class frm_GenerateXml2015
                             copyBack(App.ManifestKeyHolder.GetInt(576968)) = App.ManifestKeyHolder.GetInt(576972) <> 0
                             App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(childElemNode), Nothing, App.ManifestDataHolder.GetString2(218048), lateArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(576976) <> 0)
                             If copyBack(App.ManifestKeyHolder.GetInt(576980)) Then
-                                definitionPath = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576984))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                definitionPath = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(lateArgs(App.ManifestKeyHolder.GetInt(576984))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576988) - 1) {}
@@ -681,7 +681,7 @@ Partial Public Class frm_GenerateXml2015
                         If App.HashLookup.GetValue(_conceptIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             App.HashAdder.AddEntry(_conceptIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childElemNode))
                         Else
-                            App.SingletonHolder2572.Append(_xmlBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), definitionName), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Parent.Cells, App.ManifestKeyHolder.GetInt(577136)))), App.ManifestDataHolder.GetString2(58765)))
+                            App.TextAppender.Append(_xmlBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), definitionName), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Parent.Cells, App.ManifestKeyHolder.GetInt(577136)))), App.ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -766,11 +766,11 @@ Partial Public Class frm_GenerateXml2015
 
                             ' The default style is applied after both balance lookups, whether
                             ' they found rows or not.
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(childElemNode), App.SingletonHolder2922.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                         Else
                             ' Nodes that fail the test keep empty balance cells from the clearing
                             ' above and get this colour instead.
-                            App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(childElemNode), App.ForeColorProvider.GetColor())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.ForeColorProvider.GetColor())
                         End If
 
                         ' The two amount passes differ only in the AppSettings value appended to
@@ -834,7 +834,7 @@ Partial Public Class frm_GenerateXml2015
                     ' Styling is applied after the recursive call, since only then can the node
                     ' have children.
                     If childElemNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(childElemNode), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

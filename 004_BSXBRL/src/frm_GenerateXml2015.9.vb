@@ -92,7 +92,7 @@ Partial Public Class frm_GenerateXml2015
                     ' An empty default child is added only when the mapping contains all three
                     ' words: balance, credit and debit.
                     If StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "balance") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "credit") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "debit") = True Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                     ' Keeps the first index path recorded for a tag.
                     If _itemIndexes(childNode.Tag) Is Nothing Then
@@ -140,7 +140,7 @@ Partial Public Class frm_GenerateXml2015
                     ' The expander entry is added only after recursion has shown that children
                     ' exist.
                     If childNode.HasChildren = True Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -87,7 +87,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {True}
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(n), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, True)
                         If copyBack(0) Then
-                            name = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(0)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            name = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(0)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object() {AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(128439))}
@@ -145,7 +145,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {True}
                         AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(n), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, True)
                         If copyBack(0) Then
-                            name = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(0)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            name = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(0)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object() {AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(128439))}
@@ -182,7 +182,7 @@ Partial Public Class frm_GenerateXml2017
                     ' result is turned into 1 or 0 and compared with its own expected value.
                     ' Only when all three agree is a CreateDefault child added.
                     If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(551228)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(551232)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(551236)) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(n), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasKey As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551240))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -199,7 +199,7 @@ Partial Public Class frm_GenerateXml2017
                     If AppHelpers.HashLookup.GetValue(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                         AppHelpers.HashAdder.AddEntry(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(n))
                     Else
-                        AppHelpers.SingletonHolder2572.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Parent.Cells, AppHelpers.EnumLookup.GetInt(551268)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                        AppHelpers.TextAppender.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Parent.Cells, AppHelpers.EnumLookup.GetInt(551268)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                     End If
 
                     ' The cell is cleared first, so a missing match or a swallowed error
@@ -274,7 +274,7 @@ Partial Public Class frm_GenerateXml2017
                     ' with children also gets one more child from CreateDefault, in addition
                     ' to any added by the earlier three-way test.
                     If n.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(n), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -19,7 +19,7 @@ Partial Public Class frm_GenerateXml2017
                 If node.HasChildren Then
                     ' The expand call runs after the child's subtree is built, so a child is
                     ' expanded only if it ended up with children.
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf RowSelector2.Select(dt_source, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(i_node_index))).Length = ManifestKeyHolder.GetInt(551508) Then
@@ -28,7 +28,7 @@ Partial Public Class frm_GenerateXml2017
             ' from that key's rows.
             BuildTreeNodes(n_child_node, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(dt_source, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(i_node_index)))(ManifestKeyHolder.GetInt(551512)), ManifestDataHolder.GetString2(26016))), dt_source, macro_type, i_disclosure_type, i_start_number, sibling_text, relation)
             If n_child_node.HasChildren Then
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(n_child_node), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(n_child_node), NodeStyleColorProvider.CreateDefault())
                 ' Returns early only when the redirected build added children. Otherwise control
                 ' falls out of the If and the Sub ends.
                 Return
@@ -90,7 +90,7 @@ Partial Public Class frm_GenerateXml2017
                             copyBack = New Boolean() {ManifestKeyHolder.GetInt(551620) <> 0}
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551624) <> 0)
                             If copyBack(0) Then
-                                macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(macro_type)), ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(551636) <> 0) = 0 Then
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), New Object() {ManifestDataHolder.GetString2(218228)}, Nothing, Nothing, Nothing, ManifestKeyHolder.GetInt(551648) <> 0)
@@ -104,7 +104,7 @@ Partial Public Class frm_GenerateXml2017
                             ' the changed value.
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551688) <> 0)
                             If copyBack(0) Then
-                                macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         End If
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(218048), New Object() {NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(dr_special_item, ManifestDataHolder.GetString2(19812))))}, Nothing, Nothing, Nothing, ManifestKeyHolder.GetInt(551708) <> 0)
@@ -113,7 +113,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {ManifestKeyHolder.GetInt(551740) <> 0}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551744) <> 0)
                         If copyBack(0) Then
-                            str_full_path = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            str_full_path = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
                         source_row = r_map
                         args = New Object() {RowFieldReader.GetColumnValue(source_row, ManifestDataHolder.GetString2(128439))}
@@ -133,7 +133,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {ManifestKeyHolder.GetInt(551836) <> 0}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551840) <> 0)
                         If copyBack(0) Then
-                            macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), New Object() {NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(dr_special_item, ManifestDataHolder.GetString2(148082))))}, Nothing, Nothing, Nothing, ManifestKeyHolder.GetInt(551860) <> 0)
                         ' A non-empty value on the special item replaces the cell text. If the
@@ -152,7 +152,7 @@ Partial Public Class frm_GenerateXml2017
                             copyBack = New Boolean() {ManifestKeyHolder.GetInt(551904) <> 0}
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551908) <> 0)
                             If copyBack(0) Then
-                                macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(macro_type)), ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(551920) <> 0) = 0 Then
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), New Object() {ManifestDataHolder.GetString2(218228)}, Nothing, Nothing, Nothing, ManifestKeyHolder.GetInt(551932) <> 0)
@@ -163,7 +163,7 @@ Partial Public Class frm_GenerateXml2017
                             copyBack = New Boolean() {ManifestKeyHolder.GetInt(551968) <> 0}
                             MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(551972) <> 0)
                             If copyBack(0) Then
-                                macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                         End If
                         ' Without a special item, fixed numeric values take the place of the
@@ -174,7 +174,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {ManifestKeyHolder.GetInt(552032) <> 0}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(552036) <> 0)
                         If copyBack(0) Then
-                            str_full_path = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            str_full_path = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
                         source_row = r_map
                         args = New Object() {RowFieldReader.GetColumnValue(source_row, ManifestDataHolder.GetString2(128439))}
@@ -194,7 +194,7 @@ Partial Public Class frm_GenerateXml2017
                         copyBack = New Boolean() {ManifestKeyHolder.GetInt(552128) <> 0}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(552132) <> 0)
                         If copyBack(0) Then
-                            macro_type = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                            macro_type = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                         End If
                         MemberInvoker.CallMember(NodeAccessor.GetCells(added_node), Nothing, ManifestDataHolder.GetString2(32923), New Object() {ManifestKeyHolder.GetInt(552152)}, Nothing, Nothing, Nothing, ManifestKeyHolder.GetInt(552156) <> 0)
                         ' Same five-substring cleanup as the special-item path, applied to the
@@ -207,7 +207,7 @@ Partial Public Class frm_GenerateXml2017
                     ' Each Contains test becomes 1 or 0 and is compared to its own configured
                     ' value. The node is expanded only when all three tests match.
                     If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(552168)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(552172)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(552176)) Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(added_node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(added_node), NodeStyleColorProvider.CreateDefault())
                     End If
                     Dim has_link As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552180))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
                     ' Only the first node seen for a key records its index path. Later nodes with
@@ -287,7 +287,7 @@ Partial Public Class frm_GenerateXml2017
                     If added_node.HasChildren Then
                         ' Expansion happens only after the subtree exists, so nodes left without
                         ' children stay collapsed.
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(added_node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(added_node), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

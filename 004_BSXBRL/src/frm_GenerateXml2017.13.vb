@@ -498,7 +498,7 @@ Partial Public Class frm_GenerateXml2017
                             ' onto the single-period path, and no closing-period error is
                             ' produced for it. The checkbox is read through App.FormRegistry,
                             ' not through Me.
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554032) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554032) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 ' An error here needs two conditions in sequence. First, the
                                 ' row is found in table 19827 for AppSettings.Original with
                                 ' its flag field equal to the manifest string. Second, it then
@@ -579,7 +579,7 @@ Partial Public Class frm_GenerateXml2017
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(12557)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(20197)), App.ManifestKeyHolder.GetInt(554136) <> 0) = 0 Then
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554140) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554140) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 yearRows2 = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(19858), App.SessionState.ToStr(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19889))))), App.ManifestDataHolder.GetString2(19918), App.AppSettings.Original))
                                 If yearRows2.Length <> 0 AndAlso App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(yearRows2(App.ManifestKeyHolder.GetInt(554148)), App.ManifestDataHolder.GetString2(19943)))))), App.ManifestDataHolder.GetString2(19952), App.ManifestKeyHolder.GetInt(554152) <> 0) = 0 Then
                                     ' This step filters on field 13509 through ToText. The
@@ -637,7 +637,7 @@ Partial Public Class frm_GenerateXml2017
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(12557)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(13180)), App.ManifestKeyHolder.GetInt(554256) <> 0) = 0 Then
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554260) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554260) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 yearRows3 = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(19858), App.SessionState.ToStr(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19889))))), App.ManifestDataHolder.GetString2(19918), App.AppSettings.Original))
                                 If yearRows3.Length <> 0 AndAlso App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(yearRows3(App.ManifestKeyHolder.GetInt(554268)), App.ManifestDataHolder.GetString2(19943)))))), App.ManifestDataHolder.GetString2(19952), App.ManifestKeyHolder.GetInt(554272) <> 0) = 0 Then
                                     ' The first step still reads table 19827; only this second
@@ -691,7 +691,7 @@ Partial Public Class frm_GenerateXml2017
                         End If
                     ElseIf App.RowSelector2.Select(dt_taxonomy, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.StringConverter2.AsString(App.StringConverter2.AsString(App.SessionState.ToStr(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19982))))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(554364) Then
                         If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(12557)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(19789)), App.ManifestKeyHolder.GetInt(554368) <> 0) = 0 Then
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554372) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554372) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 ' This is the same lookup as the AppSettings.Original check in
                                 ' the Else arm. The number field or the checkbox only decides
                                 ' whether the AppSettings.Current check also runs.
@@ -735,7 +735,7 @@ Partial Public Class frm_GenerateXml2017
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(12557)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(20197)), App.ManifestKeyHolder.GetInt(554452) <> 0) = 0 Then
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554456) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554456) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 ' Each lookup for this kind names its filter field separately:
                                 ' 20520 here, 20266 for AppSettings.Original and 13509 for
                                 ' AppSettings.Current below.
@@ -772,7 +772,7 @@ Partial Public Class frm_GenerateXml2017
                                 End If
                             End If
                         ElseIf App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(12557)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(13180)), App.ManifestKeyHolder.GetInt(554536) <> 0) = 0 Then
-                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554540) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                            If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(detailRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554540) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                                 ' This is the same lookup as the AppSettings.Original check in
                                 ' the Else arm, so ticking YearOfOperationCheck removes only
                                 ' the AppSettings.Current check for these rows.
@@ -847,7 +847,7 @@ Partial Public Class frm_GenerateXml2017
                 ' A type row is checked only when dt_taxonomy has more rows matching its 21113
                 ' value than the ManifestKeyHolder threshold; otherwise it adds nothing.
                 If App.RowSelector2.Select(dt_taxonomy, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(359951), App.SessionState.ToStr(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(typeRow, App.ManifestDataHolder.GetString2(21113))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(554644) Then
-                    If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(typeRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554648) Or App.SharedInstanceType057.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
+                    If App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(typeRow, App.ManifestDataHolder.GetString2(19812))))) = App.ManifestKeyHolder.GetConstant(554648) Or App.CheckBoxStateReader.IsChecked(App.FormRegistry.GenerateXml2017Form.YearOfOperationCheck) Then
                         ' With an empty entryKind, the row counts as present if either table
                         ' 13055 (field 618905) or table 12130 (field 618936) holds its 21130
                         ' value for the period. The error is added only when both lookups come

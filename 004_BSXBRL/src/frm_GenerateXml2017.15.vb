@@ -92,8 +92,8 @@ Partial Public Class frm_GenerateXml2017
                 firstCommand = AppHelpers.CommandFactory.Create()
                 secondCommand = AppHelpers.CommandFactory.Create()
                 AppHelpers.CommandTextSetter.SetText(firstCommand, AppHelpers.ManifestDataHolder.GetString2(619305))
-                Dim firstParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555148))))
-                Dim secondParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555152))))
+                Dim firstParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555148))))
+                Dim secondParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555152))))
                 ' The connection is re-initialised before every execute. The two commands in one
                 ' group go to different connections: this one is built from the connection string
                 ' and company id, the second from connectionValue.
@@ -106,16 +106,16 @@ Partial Public Class frm_GenerateXml2017
                 End If
                 ' The first command runs for every group. The second command runs only when this
                 ' group field is non-empty.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555172))))), "", AppHelpers.EnumLookup.GetInt(555176) <> 0) = 0 Then
-                    Dim foundNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555180))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555184))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555188))))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555172))))), "", AppHelpers.EnumLookup.GetInt(555176) <> 0) = 0 Then
+                    Dim foundNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555180))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555184))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555188))))
                 Else
                     AppHelpers.CommandTextSetter.SetText(secondCommand, AppHelpers.ManifestDataHolder.GetString2(469474))
-                    Dim thirdParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555192))))
-                    Dim fourthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555196))))
-                    Dim fifthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555200))))
+                    Dim thirdParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555192))))
+                    Dim fourthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555196))))
+                    Dim fifthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555200))))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(connectionValue), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(555204))
                     If AppHelpers.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(secondCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(secondCommand)), AppHelpers.EnumLookup.GetInt(555208), AppHelpers.EnumLookup.GetInt(555212) <> 0) Then
-                        Dim updatedNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555216))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555220))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555224))))
+                        Dim updatedNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555216))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555220))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555224))))
                     End If
                 End If
             Next
@@ -234,10 +234,10 @@ Partial Public Class frm_GenerateXml2017
                         ' order wins. secondTotal is summed. Both are multiplied by a factor built
                         ' from IndentLevel, which Button3_Click set from the rounding level. The
                         ' add and less values are not scaled.
-                        AppHelpers.DecimalSetter.Assign(firstTotal, ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.SingletonHolder100.Scale(AppHelpers.EnumLookup.GetConstant(555476), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                        AppHelpers.DecimalSetter.Assign(firstTotal, ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.PowerCalculator.Scale(AppHelpers.EnumLookup.GetConstant(555476), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                     End If
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621183))) Then
-                        AppHelpers.DecimalSetter.Assign(secondTotal, AppHelpers.DecimalAccessor.ToDouble(secondTotal) + ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.SingletonHolder100.Scale(AppHelpers.EnumLookup.GetConstant(555484), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                        AppHelpers.DecimalSetter.Assign(secondTotal, AppHelpers.DecimalAccessor.ToDouble(secondTotal) + ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.PowerCalculator.Scale(AppHelpers.EnumLookup.GetConstant(555484), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                     End If
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621262))) Then
                         AppHelpers.DecimalSetter.Assign(addValue, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(index), AppHelpers.ManifestDataHolder.GetString2(21383))))))
@@ -249,7 +249,7 @@ Partial Public Class frm_GenerateXml2017
                         ' row. Example: add 500, less 200, then add 100, less 40 gives net 300 +
                         ' 60 = 360. A second add row with no less row between simply replaces the
                         ' first.
-                        netTotal = AppHelpers.SingletonHolder279.Add(netTotal, AppHelpers.SharedInstanceType197.Subtract(addValue, lessValue))
+                        netTotal = AppHelpers.ValueAdder.Add(netTotal, AppHelpers.ValueSubtractor.Subtract(addValue, lessValue))
                     End If
                 Next
                 ' Net is checked against both totals. If either comparison is past its threshold,
@@ -270,17 +270,17 @@ Partial Public Class frm_GenerateXml2017
                 If rows.Length >= AppHelpers.EnumLookup.GetInt(555508) Then
                     For rowIndex As Integer = AppHelpers.EnumLookup.GetInt(555516) To rows.Length - AppHelpers.EnumLookup.GetInt(555512) Step AppHelpers.EnumLookup.GetInt(555536)
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621134))) Then
-                            AppHelpers.DecimalSetter.Assign(firstTotal, ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.SingletonHolder100.Scale(AppHelpers.EnumLookup.GetConstant(555520), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                            AppHelpers.DecimalSetter.Assign(firstTotal, ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.PowerCalculator.Scale(AppHelpers.EnumLookup.GetConstant(555520), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621183))) Then
-                            AppHelpers.DecimalSetter.Assign(secondTotal, AppHelpers.DecimalAccessor.ToDouble(secondTotal) + ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.SingletonHolder100.Scale(AppHelpers.EnumLookup.GetConstant(555528), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                            AppHelpers.DecimalSetter.Assign(secondTotal, AppHelpers.DecimalAccessor.ToDouble(secondTotal) + ParseRoundedAmount(AppHelpers.DoubleBoxer.Box(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))) * AppHelpers.PowerCalculator.Scale(AppHelpers.EnumLookup.GetConstant(555528), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621262))) Then
                             AppHelpers.DecimalSetter.Assign(addValue, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621361))) Then
                             AppHelpers.DecimalSetter.Assign(lessValue, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(21383))))))
-                            netTotal = AppHelpers.SingletonHolder279.Add(netTotal, AppHelpers.SharedInstanceType197.Subtract(addValue, lessValue))
+                            netTotal = AppHelpers.ValueAdder.Add(netTotal, AppHelpers.ValueSubtractor.Subtract(addValue, lessValue))
                         End If
                     Next
                     If AppHelpers.DecimalCompare.Compare(netTotal, secondTotal) > AppHelpers.EnumLookup.GetInt(555540) Or AppHelpers.DecimalCompare.Compare(netTotal, firstTotal) > AppHelpers.EnumLookup.GetInt(555544) Then
@@ -297,26 +297,26 @@ Partial Public Class frm_GenerateXml2017
     End Sub
 
     Private Sub SrnCheckChanged(sender As Object, e As EventArgs) Handles chk_srn.CheckedChanged
-        If AppHelpers.SharedInstanceType057.IsChecked(chk_srn) Then
-            AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(555556) <> 0)
-            AppHelpers.SingletonHolder0972.SetBackColor(txt_Srn1, AppHelpers.ColorProvider.GetEnabledColor())
+        If AppHelpers.CheckBoxStateReader.IsChecked(chk_srn) Then
+            AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(555556) <> 0)
+            AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.ColorProvider.GetEnabledColor())
         Else
             ' Unchecking also clears the text, so an old value is not kept while the box is
             ' disabled.
-            AppHelpers.SingletonHolder438.SetText(txt_Srn1, "")
-            AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(555560) <> 0)
-            AppHelpers.SingletonHolder0972.SetBackColor(txt_Srn1, AppHelpers.SingletonHolder276.GetDefaultColor())
+            AppHelpers.ControlTextWriter.SetText(txt_Srn1, "")
+            AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(555560) <> 0)
+            AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.BlankColorProvider.GetDefaultColor())
         End If
     End Sub
 
     Private Sub YrOfOpCheckChanged(sender As Object, e As EventArgs) Handles YearOfOperationCheck.CheckedChanged
         ' Both group boxes follow the check box together.
-        If AppHelpers.SharedInstanceType057.IsChecked(YearOfOperationCheck) Then
-            AppHelpers.SingletonHolder0912.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(555564) <> 0)
-            AppHelpers.SingletonHolder0912.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(555568) <> 0)
+        If AppHelpers.CheckBoxStateReader.IsChecked(YearOfOperationCheck) Then
+            AppHelpers.EnabledStateSetter.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(555564) <> 0)
+            AppHelpers.EnabledStateSetter.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(555568) <> 0)
         Else
-            AppHelpers.SingletonHolder0912.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(555572) <> 0)
-            AppHelpers.SingletonHolder0912.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(555576) <> 0)
+            AppHelpers.EnabledStateSetter.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(555572) <> 0)
+            AppHelpers.EnabledStateSetter.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(555576) <> 0)
         End If
     End Sub
 
@@ -325,8 +325,8 @@ Partial Public Class frm_GenerateXml2017
     ''' fixed prompt text and the default colour.
     ''' </summary>
     Private Sub ClearWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Enter
-        AppHelpers.SingletonHolder438.SetText(WebTextBox1, "")
-        AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
+        AppHelpers.ControlTextWriter.SetText(WebTextBox1, "")
+        AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetColor())
     End Sub
 
     ''' <summary>
@@ -340,7 +340,7 @@ Partial Public Class frm_GenerateXml2017
         separators(AppHelpers.EnumLookup.GetInt(555584)) = ChrW(AppHelpers.EnumLookup.GetInt(555588))
         Dim parts As Array = AppHelpers.StringSplitter2.Split(pathText, separators)
         Dim currentNode As TreeGridNode = Nothing
-        For partIndex As Integer = AppHelpers.SingletonHolder398.GetLength(parts) - AppHelpers.EnumLookup.GetInt(555592) To AppHelpers.EnumLookup.GetInt(555604) Step AppHelpers.EnumLookup.GetInt(555600)
+        For partIndex As Integer = AppHelpers.ArrayLengthReader.GetLength(parts) - AppHelpers.EnumLookup.GetInt(555592) To AppHelpers.EnumLookup.GetInt(555604) Step AppHelpers.EnumLookup.GetInt(555600)
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetValue(parts, partIndex)))), "", AppHelpers.EnumLookup.GetInt(555596) <> 0) <> 0 Then
                 ' The first non-empty part indexes the top-level nodes. Each later part indexes
                 ' the children of the current node, which is expanded first.
@@ -367,7 +367,7 @@ Partial Public Class frm_GenerateXml2017
                 AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555620)))
                 ' The grid is scrolled so the selected row shows a fixed number of rows below the
                 ' top instead of at the very top.
-                AppHelpers.SingletonHolder057.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.SharedInstance05.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555624))) - AppHelpers.EnumLookup.GetInt(555628)))
+                AppHelpers.GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.CellIndexReader.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555624))) - AppHelpers.EnumLookup.GetInt(555628)))
             End If
         End If
     End Sub
@@ -378,7 +378,7 @@ Partial Public Class frm_GenerateXml2017
         If tgv_Taxonomy.Nodes.Count > AppHelpers.EnumLookup.GetInt(555632) Then
             Dim selectForm As New Frm_NewSelectNodeNew()
             selectForm.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.CharToString.ToText(AppHelpers.CharConverter.ToChar(CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)))), dt_taxonomy)
-            AppHelpers.SingletonHolder4283.SetLocation(selectForm, New Point(AppHelpers.PointX.Compute(AppHelpers.SingletonHolder2864.GetLocation(GroupBox1))))
+            AppHelpers.ControlLocationSetter.SetLocation(selectForm, New Point(AppHelpers.PointX.Compute(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
             Dim dialogResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(selectForm)
             Dim focused As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
             If AppHelpers.AppSettings.IsAutoSave Then
@@ -401,8 +401,8 @@ Partial Public Class frm_GenerateXml2017
     End Sub
 
     Private Sub ResetWebTextBox(sender As Object, e As EventArgs) Handles WebTextBox1.Leave
-        AppHelpers.SingletonHolder438.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
-        AppHelpers.SharedInstanceType014.SetForeColor(WebTextBox1, AppHelpers.SingletonHolder276.GetDefaultColor())
+        AppHelpers.ControlTextWriter.SetText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
+        AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.BlankColorProvider.GetDefaultColor())
     End Sub
 
     Private Sub HandleWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
@@ -423,7 +423,7 @@ Partial Public Class frm_GenerateXml2017
     ''' on the UI thread: asynchronously when called from another thread, synchronously otherwise.
     ''' </summary>
     Private Sub StartProcessing(sender As Object, e As EventArgs) Handles Timer1.Tick
-        AppHelpers.SingletonHolder3842.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(555648) <> 0)
+        AppHelpers.TimerEnabler.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(555648) <> 0)
         If AppHelpers.InvokeChecker.IsInvokeRequired(Me) Then
             Dim asyncResult As IAsyncResult = AppHelpers.AsyncInvoker.BeginInvoke(Me, New DoProcess(AddressOf RunProcess))
             Return
@@ -436,7 +436,7 @@ Partial Public Class frm_GenerateXml2017
     ''' tables exist before dates are initialised and date controls restored.
     ''' </summary>
     Private Sub RunProcess()
-        AppHelpers.SingletonHolder0972.SetBackColor(txt_Srn1, AppHelpers.SingletonHolder276.GetDefaultColor())
+        AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.BlankColorProvider.GetDefaultColor())
         AppHelpers.VisibilitySetter.SetVisible(YearOfOperationCheck, AppHelpers.EnumLookup.GetInt(555652) <> 0)
         AppHelpers.WindowStateSetter.SetWindowState(Me, CType(AppHelpers.EnumLookup.GetInt(555656), FormWindowState))
         AppHelpers.GridRefresher.Refresh(Me)
@@ -462,7 +462,7 @@ Partial Public Class frm_GenerateXml2017
         ' The tree is emptied right before the fill worker starts, so the worker always builds
         ' from an empty tree.
         tgv_Taxonomy.Nodes.Clear()
-        AppHelpers.SingletonHolder012.RunWorkerAsync(bkw_FillTree)
+        AppHelpers.WorkerRunner.RunWorkerAsync(bkw_FillTree)
     End Sub
 
 End Class

@@ -112,7 +112,7 @@ Partial Public Class frm_GenerateXml2017
                         ' This runs once per group, after that group's members are built. With
                         ' several groups, tn is styled again each time it has children.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(tn), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaving here skips both the generic child loop below and the second
@@ -219,7 +219,7 @@ Partial Public Class frm_GenerateXml2017
                                 ' fullPath.
                                 AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(itemNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(548140) <> 0)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(548144)) Then
-                                    fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(args(AppHelpers.EnumLookup.GetInt(548148)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(args(AppHelpers.EnumLookup.GetInt(548148)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 copyRow = itemRow
@@ -305,7 +305,7 @@ Partial Public Class frm_GenerateXml2017
                                 copyBack(AppHelpers.EnumLookup.GetInt(548384)) = AppHelpers.EnumLookup.GetInt(548388) <> 0
                                 AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(itemNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(548392) <> 0)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(548396)) Then
-                                    fullPath = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(args(AppHelpers.EnumLookup.GetInt(548400)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    fullPath = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(args(AppHelpers.EnumLookup.GetInt(548400)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 copyRow = itemRow
@@ -357,7 +357,7 @@ Partial Public Class frm_GenerateXml2017
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(548524)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(548528)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(548532)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(itemNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isFlagged As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548536))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -381,7 +381,7 @@ Partial Public Class frm_GenerateXml2017
                             If AppHelpers.HashLookup.GetValue(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 AppHelpers.HashAdder.AddEntry(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(itemNode))
                             Else
-                                AppHelpers.SingletonHolder2572.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(548564)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                                AppHelpers.TextAppender.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(21130))), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(548564)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                             End If
 
                             ' The cell is cleared before the lookup so that a missing row, or an
@@ -480,7 +480,7 @@ Partial Public Class frm_GenerateXml2017
                             ' Style is applied only if the recursion added children, so leaf items
                             ' keep the style set when they were created.
                             If itemNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(itemNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -508,7 +508,7 @@ Partial Public Class frm_GenerateXml2017
                 Try
                     Dim isrembind As Boolean = AppHelpers.BoolConverter2.Either(AppHelpers.BoolConverter.ToObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isSaving, 1, 0) = AppHelpers.EnumLookup.GetInt(548820))) Or
                                                                                                         ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(548824) <> 0) = AppHelpers.EnumLookup.GetInt(548828)) And AppHelpers.ListContainsChecker.IsExcluded(ColumnIndexList, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))),
-                                                                               AppHelpers.BoolPairOperator.Both(AppHelpers.SingletonHolder1412.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(548832), AppHelpers.SingletonHolder208.Matches(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(548836) <> 0)))
+                                                                               AppHelpers.BoolPairOperator.Both(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(548832), AppHelpers.ValueEqualityChecker.Matches(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(548836) <> 0)))
 
                     ' The node starts with an empty value. Its label cell is written after the
                     ' kind check below may trim str.
@@ -598,7 +598,7 @@ Partial Public Class frm_GenerateXml2017
                             copyBack(AppHelpers.EnumLookup.GetInt(549012)) = AppHelpers.EnumLookup.GetInt(549016) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(childNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(549020) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(549024)) Then
-                                fulldesc = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(args(AppHelpers.EnumLookup.GetInt(549028)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                fulldesc = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(args(AppHelpers.EnumLookup.GetInt(549028)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             ' In this branch the row's values are passed without write-back, so
@@ -662,7 +662,7 @@ Partial Public Class frm_GenerateXml2017
                             copyBack(AppHelpers.EnumLookup.GetInt(549204)) = AppHelpers.EnumLookup.GetInt(549208) <> 0
                             AppHelpers.MemberInvoker.CallMember(AppHelpers.NodeAccessor.GetCells(childNode), Nothing, AppHelpers.ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, AppHelpers.EnumLookup.GetInt(549212) <> 0)
                             If copyBack(AppHelpers.EnumLookup.GetInt(549216)) Then
-                                fulldesc = DirectCast(AppHelpers.SharedInstanceType175.ChangeType(args(AppHelpers.EnumLookup.GetInt(549220)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                fulldesc = DirectCast(AppHelpers.ValueTypeChanger.ChangeType(args(AppHelpers.EnumLookup.GetInt(549220)), AppHelpers.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             copyRow = childRow
@@ -721,7 +721,7 @@ Partial Public Class frm_GenerateXml2017
                         If AppHelpers.HashLookup.GetValue(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             AppHelpers.HashAdder.AddEntry(CodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
                         Else
-                            AppHelpers.SingletonHolder2572.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), str), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(549372)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
+                            AppHelpers.TextAppender.Append(OutputBuilder, AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)), AppHelpers.ManifestDataHolder.GetString2(43338)), str), AppHelpers.ManifestDataHolder.GetString2(43338)), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(549372)))), AppHelpers.ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -800,9 +800,9 @@ Partial Public Class frm_GenerateXml2017
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(childNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(childNode), AppHelpers.ForeColorProvider.GetForeColor())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.ForeColorProvider.GetForeColor())
                         End If
 
                         ' This is the same summation for generic rows, starting from the cell's
@@ -865,7 +865,7 @@ Partial Public Class frm_GenerateXml2017
                     ' stack overflow is not caught by the surrounding Try blocks.
                     AddTaxonomyNodes2(childRow, childNode, tbal, "", _rowCounter)
                     If childNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(childNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

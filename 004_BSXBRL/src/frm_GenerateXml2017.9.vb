@@ -39,7 +39,7 @@ Partial Public Class frm_GenerateXml2017
                         ' This runs only after every child role of this row has been built, so it
                         ' sees the nodes that the recursion added.
                         If p_gridNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(p_gridNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(p_gridNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If
@@ -204,7 +204,7 @@ Partial Public Class frm_GenerateXml2017
                         ' configured values. And evaluates all three tests, not just until the
                         ' first one fails.
                         If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(550336)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(550340)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(550344)) Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(trNode2), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(trNode2), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim isMatch As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550348))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -223,7 +223,7 @@ Partial Public Class frm_GenerateXml2017
                             ' parent's cell value, and the stored path is kept.
                             HashAdder.AddEntry(CodeIndexPaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(trNode2))
                         Else
-                            SingletonHolder2572.Append(OutputBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Parent.Cells, ManifestKeyHolder.GetInt(550376)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(OutputBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Parent.Cells, ManifestKeyHolder.GetInt(550376)))), ManifestDataHolder.GetString2(58765)))
                         End If
 
                         Try
@@ -301,7 +301,7 @@ Partial Public Class frm_GenerateXml2017
                         ' This runs after the recursion returns, so the nodes added for this row's
                         ' children are already in place.
                         If trNode2.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(trNode2), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(trNode2), NodeStyleColorProvider.CreateDefault())
                         End If
                     Catch ex As Exception
                     End Try
@@ -320,7 +320,7 @@ Partial Public Class frm_GenerateXml2017
                             BuildTreeNodes(p_gridNode, childRoleOrder, p_table, SessionState.Clean(MethodInvoker.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(550648)}, Nothing)), ManifestKeyHolder.GetInt(550652), p_intLevel, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(p_gridNode.Cells, ManifestKeyHolder.GetInt(550656)))), p_lineItem_linkrole)
                         Next
                         If p_gridNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(p_gridNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(p_gridNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

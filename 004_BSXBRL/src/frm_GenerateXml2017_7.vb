@@ -146,7 +146,7 @@ Partial Public Class frm_GenerateXml2017
             Next
 
             '//Items found only in the mapping table
-            Dim mappedCodes As DataTable = AppHelpers.SingletonHolder178.ToTable(AppHelpers.SingletonHolder3032.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))), AppHelpers.EnumLookup.GetInt(544552) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
+            Dim mappedCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))), AppHelpers.EnumLookup.GetInt(544552) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
             ' This second pass covers distinct codes from the mapping table. It fills only the
             ' descriptions and no amounts, so the flag written below reflects descriptions alone.
             For Each codeRow As DataRow In AppHelpers.RowCollectionProvider.GetRows(mappedCodes)
@@ -199,7 +199,7 @@ Partial Public Class frm_GenerateXml2017
             Next
 
             '//Items found only in the value table
-            Dim valueCodes As DataTable = AppHelpers.SingletonHolder178.ToTable(AppHelpers.SingletonHolder3032.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))), AppHelpers.EnumLookup.GetInt(544684) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
+            Dim valueCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))), AppHelpers.EnumLookup.GetInt(544684) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
             ' This third pass covers distinct codes from the value table. It fills only the
             ' amounts, and valueHasValue counts value rows and descriptions found by the mapping pass.
             For Each valueCodeRow As DataRow In AppHelpers.RowCollectionProvider.GetRows(valueCodes)

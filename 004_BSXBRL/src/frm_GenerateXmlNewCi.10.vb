@@ -55,7 +55,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         Next
                         ' Runs only when the parent already has child nodes.
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(parentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     '************** End Child Finding Important*****************
@@ -150,7 +150,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The three tests are joined with And, which does not short-circuit, so
                         ' all three Contains calls always run.
                         If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(564564)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(564568)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(564572)) Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(node_other), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim isKeyMatched As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564576))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -165,7 +165,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         If AppHelpers.HashLookup.GetValue(PathByCode, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, "Id"))) Is Nothing Then
                             AppHelpers.HashAdder.AddEntry(PathByCode, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")), tgv_Taxonomy.FullIndexPath(node_other))
                         Else
-                            AppHelpers.SingletonHolder2572.Append(PathBuilder, AppHelpers.RowFieldReader.GetColumnValue(row, "Id") & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.RowFieldReader.GetColumnValue(row, "tag") & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Parent.Cells, AppHelpers.EnumLookup.GetInt(564604))) & AppHelpers.ManifestDataHolder.GetString2(58765))
+                            AppHelpers.TextAppender.Append(PathBuilder, AppHelpers.RowFieldReader.GetColumnValue(row, "Id") & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.RowFieldReader.GetColumnValue(row, "tag") & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Parent.Cells, AppHelpers.EnumLookup.GetInt(564604))) & AppHelpers.ManifestDataHolder.GetString2(58765))
                         End If
 
                         ' Each lookup has its own Try, so a failed original lookup does not
@@ -236,7 +236,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         BuildTaxonomyNodes(node_other, CInt(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")), dtTaxonomyetail, Parent_Id, _rowSequence, Taxo_Root_Path, UniqueID_Parent)
                         ' Runs only after the recursion has added this node's children.
                         If node_other.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(node_other), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Catch ex As Exception
                     End Try
@@ -262,7 +262,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             AddTaxonomyNodes(parentNode, childId, dtTaxonomyetail, AppHelpers.SessionState.Clean(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(564876))), AppHelpers.EnumLookup.GetInt(564880), l_cnt, CStr(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(564884)))), UniqueID_Parent)
                         Next
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.SharedInstanceType242.GetNodeChildren(parentNode), AppHelpers.SingletonHolder2922.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

@@ -72,7 +72,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         copyBack = New Boolean() {True}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(oChildNode), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, True)
                         If copyBack(0) Then
-                            fullpath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(0)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            fullpath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(0)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object() {RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(128439))}
@@ -133,7 +133,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         copyBack = New Boolean() {True}
                         MemberInvoker.CallMember(NodeAccessor.GetCells(oChildNode), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, True)
                         If copyBack(0) Then
-                            fullpath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(args(0)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            fullpath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(0)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         args = New Object() {RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(128439))}
@@ -169,7 +169,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Uses And, not AndAlso, so all three Contains tests always run. The default
                     ' child is added only when each result equals its expected constant.
                     If If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = EnumLookup.GetInt(565456) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = EnumLookup.GetInt(565460) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = EnumLookup.GetInt(565464) Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(oChildNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(oChildNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasKeyword As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565468))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -186,7 +186,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                         HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(oChildNode))
                     Else
-                        SingletonHolder2572.Append(PathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Parent.Cells, EnumLookup.GetInt(565496)))), ManifestDataHolder.GetString2(58765)))
+                        TextAppender.Append(PathBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Parent.Cells, EnumLookup.GetInt(565496)))), ManifestDataHolder.GetString2(58765)))
                     End If
 
                     ' The cell is cleared before the lookup, so a missing row or a swallowed error
@@ -260,7 +260,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Runs after the children are built, so it only applies to nodes that actually
                     ' received children.
                     If oChildNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(oChildNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(oChildNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -87,7 +87,7 @@ Partial Public Class frm_GenerateXmlNewCi
             Dim sql1 As OleDbCommand = AppHelpers.CommandFactory.Create()
             Dim sql2 As OleDbCommand = AppHelpers.CommandFactory.Create()
             For Each list As ArrayList In SectionList
-                Dim _status As Boolean = AppHelpers.NullChecker.IsMatch(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569384)), AppHelpers.ManifestDataHolder.GetString2(627284), AppHelpers.EnumLookup.GetInt(569388) <> 0)
+                Dim _status As Boolean = AppHelpers.NullChecker.IsMatch(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569384)), AppHelpers.ManifestDataHolder.GetString2(627284), AppHelpers.EnumLookup.GetInt(569388) <> 0)
                 ' Each section gets a fresh pair of commands. AddWithValue appends, so reusing one
                 ' command would pile up parameters from earlier sections.
                 sql1 = AppHelpers.CommandFactory.Create()
@@ -96,8 +96,8 @@ Partial Public Class frm_GenerateXmlNewCi
                 AppHelpers.CommandTextSetter.SetText(sql1, AppHelpers.ManifestDataHolder.GetString2(619305))
                 ' OleDb binds parameters by position, not name. These two must stay in the same
                 ' order as the placeholders in the command text.
-                Dim par_str1 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569392))))
-                Dim par_str2 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569396))))
+                Dim par_str1 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569392))))
+                Dim par_str2 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569396))))
                 ' The connection is re-pointed to the company database for every section, because
                 ' sql2 below switches it to sq. sql1 must run after this call.
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSetting(), AppHelpers.EnumLookup.GetInt(569400))
@@ -107,20 +107,20 @@ Partial Public Class frm_GenerateXmlNewCi
                     Dim msg3 As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
                 ' When this item is empty, no second statement runs for the section.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569416))))), "", AppHelpers.EnumLookup.GetInt(569420) <> 0) = 0 Then
-                    Dim CiNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569424))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569428))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569432))))
+                If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569416))))), "", AppHelpers.EnumLookup.GetInt(569420) <> 0) = 0 Then
+                    Dim CiNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569424))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569428))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569432))))
                 Else
                     AppHelpers.CommandTextSetter.SetText(sql2, AppHelpers.ManifestDataHolder.GetString2(469474))
                     ' These three positional parameters must match the placeholder order in the
                     ' text of sql2.
-                    Dim par_str3 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569436))))
-                    Dim par_str4 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569440))))
-                    Dim par_str5 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569444))))
+                    Dim par_str3 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569436))))
+                    Dim par_str4 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569440))))
+                    Dim par_str5 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569444))))
                     ' This switches the shared connection to sq. The next section's first
                     ' statement switches it back.
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(sq), AppHelpers.AppPaths2.GetSetting(), AppHelpers.EnumLookup.GetInt(569448))
                     If AppHelpers.ResultChecker.Check(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(sql2), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql2)), AppHelpers.EnumLookup.GetInt(569452), AppHelpers.EnumLookup.GetInt(569456) <> 0) Then
-                        Dim node As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569460))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569464))), AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder319.GetItem(list, AppHelpers.EnumLookup.GetInt(569468))))
+                        Dim node As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569460))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569464))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569468))))
                     End If
                 End If
             Next
@@ -250,7 +250,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' order wins. The value is scaled by a fixed base raised to IndentLevel.
                         ' For example, with base b and IndentLevel 3, an amount v becomes v times
                         ' b cubed.
-                        AppHelpers.DecimalSetter.Assign(TotAssets_Amt, ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.SingletonHolder100.Power(AppHelpers.EnumLookup.GetConstant(569720), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                        AppHelpers.DecimalSetter.Assign(TotAssets_Amt, ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.PowerCalculator.Power(AppHelpers.EnumLookup.GetConstant(569720), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                     End If
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(i), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(628351))) Then
                         Dim prevAmount As Double = AppHelpers.DecimalAccessor.ToDouble(TotEquAndLiab_Amt)
@@ -259,7 +259,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' Unlike TotAssets_Amt, this total is summed over every matching row. The
                         ' running sum passes through Double on each step, so it carries Double
                         ' precision, not Decimal.
-                        AppHelpers.DecimalSetter.Assign(TotEquAndLiab_Amt, prevAmount + ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.SingletonHolder100.Power(AppHelpers.EnumLookup.GetConstant(569728), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                        AppHelpers.DecimalSetter.Assign(TotEquAndLiab_Amt, prevAmount + ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.PowerCalculator.Power(AppHelpers.EnumLookup.GetConstant(569728), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                     End If
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(i), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621262))) Then
                         ' TotVal_Con1 is only stored here; it is used when a later row matches the
@@ -272,7 +272,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         AppHelpers.DecimalSetter.Assign(TotVal_Con2, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(i), AppHelpers.ManifestDataHolder.GetString2(21383))))))
                         ' The difference accumulates across all pairs in the period. For example,
                         ' pairs (100, 97) and then (50, 50) leave TotDiff_Con at 3.
-                        TotDiff_Con = AppHelpers.SingletonHolder279.Add(TotDiff_Con, AppHelpers.SharedInstanceType197.Subtract(TotVal_Con1, TotVal_Con2))
+                        TotDiff_Con = AppHelpers.ValueAdder.Add(TotDiff_Con, AppHelpers.ValueSubtractor.Subtract(TotVal_Con1, TotVal_Con2))
                     End If
                 Next
                 ' If the accumulated difference trips the comparison against either scaled total,
@@ -296,20 +296,20 @@ Partial Public Class frm_GenerateXmlNewCi
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(628316))) Then
                             Dim asgh As Double
                             asgh = AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(21383)))))
-                            AppHelpers.DecimalSetter.Assign(TotAssets_Amt, ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.SingletonHolder100.Power(AppHelpers.EnumLookup.GetConstant(569764), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                            AppHelpers.DecimalSetter.Assign(TotAssets_Amt, ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.PowerCalculator.Power(AppHelpers.EnumLookup.GetConstant(569764), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(628351))) Then
                             Dim prevAmount As Double = AppHelpers.DecimalAccessor.ToDouble(TotEquAndLiab_Amt)
                             Dim asgh As Double
                             asgh = AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(21383)))))
-                            AppHelpers.DecimalSetter.Assign(TotEquAndLiab_Amt, prevAmount + ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.SingletonHolder100.Power(AppHelpers.EnumLookup.GetConstant(569772), AppHelpers.SharedInstanceType172.ToDouble(AppHelpers.AppSettings.IndentLevel)))
+                            AppHelpers.DecimalSetter.Assign(TotEquAndLiab_Amt, prevAmount + ParseScaledValue(AppHelpers.DoubleBoxer.Box(asgh)) * AppHelpers.PowerCalculator.Power(AppHelpers.EnumLookup.GetConstant(569772), AppHelpers.DoubleCaster.ToDouble(AppHelpers.AppSettings.IndentLevel)))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621262))) Then
                             AppHelpers.DecimalSetter.Assign(TotVal_Con1, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(21383))))))
                         End If
                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(135666))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(621361))) Then
                             AppHelpers.DecimalSetter.Assign(TotVal_Con2, AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drr(j), AppHelpers.ManifestDataHolder.GetString2(21383))))))
-                            TotDiff_Con = AppHelpers.SingletonHolder279.Add(TotDiff_Con, AppHelpers.SharedInstanceType197.Subtract(TotVal_Con1, TotVal_Con2))
+                            TotDiff_Con = AppHelpers.ValueAdder.Add(TotDiff_Con, AppHelpers.ValueSubtractor.Subtract(TotVal_Con1, TotVal_Con2))
                         End If
                     Next
                     If AppHelpers.DecimalCompare.Compare(TotDiff_Con, TotEquAndLiab_Amt) > AppHelpers.EnumLookup.GetInt(569784) Or AppHelpers.DecimalCompare.Compare(TotDiff_Con, TotAssets_Amt) > AppHelpers.EnumLookup.GetInt(569788) Then
@@ -328,33 +328,33 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub HandleSrnToggle(ByVal sender As Object, ByVal e As EventArgs) Handles chk_srn.CheckedChanged
-        If AppHelpers.SharedInstanceType057.IsChecked(chk_srn) Then
-            Call AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569800) <> 0)
+        If AppHelpers.CheckBoxStateReader.IsChecked(chk_srn) Then
+            Call AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569800) <> 0)
             ' Unchecking also empties the box, so a stale number is not kept once the field is
             ' disabled.
-            Call AppHelpers.SingletonHolder0972.SetText(txt_Srn1, AppHelpers.ColorProvider.GetValue())
+            Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.ColorProvider.GetValue())
         Else
-            Call AppHelpers.SingletonHolder438.WriteText(txt_Srn1, "")
-            Call AppHelpers.SingletonHolder0912.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569804) <> 0)
-            Call AppHelpers.SingletonHolder0972.SetText(txt_Srn1, AppHelpers.SingletonHolder276.GetValue())
+            Call AppHelpers.ControlTextWriter.WriteText(txt_Srn1, "")
+            Call AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569804) <> 0)
+            Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
         End If
     End Sub
 
     Private Sub HandleYrOfOpToggle(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chk_YrOfOp.CheckedChanged
 
-        If AppHelpers.SharedInstanceType057.IsChecked(Chk_YrOfOp) Then
+        If AppHelpers.CheckBoxStateReader.IsChecked(Chk_YrOfOp) Then
             ' Both group boxes follow the checkbox together.
-            Call AppHelpers.SingletonHolder0912.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(569808) <> 0)
-            Call AppHelpers.SingletonHolder0912.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(569812) <> 0)
+            Call AppHelpers.EnabledStateSetter.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(569808) <> 0)
+            Call AppHelpers.EnabledStateSetter.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(569812) <> 0)
         Else
-            Call AppHelpers.SingletonHolder0912.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(569816) <> 0)
-            Call AppHelpers.SingletonHolder0912.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(569820) <> 0)
+            Call AppHelpers.EnabledStateSetter.SetEnabled(GroupBox3, AppHelpers.EnumLookup.GetInt(569816) <> 0)
+            Call AppHelpers.EnabledStateSetter.SetEnabled(GroupBox4, AppHelpers.EnumLookup.GetInt(569820) <> 0)
         End If
     End Sub
 
     Private Sub ClearTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Click
-        Call AppHelpers.SingletonHolder438.WriteText(WebTextBox1, "")
-        Call AppHelpers.SharedInstanceType014.SetFocus(WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
+        Call AppHelpers.ControlTextWriter.WriteText(WebTextBox1, "")
+        Call AppHelpers.ForeColorSetter.SetFocus(WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
     End Sub
 
     ''' <summary>
@@ -368,7 +368,7 @@ Partial Public Class frm_GenerateXmlNewCi
         separators(AppHelpers.EnumLookup.GetInt(569828)) = ChrW(AppHelpers.EnumLookup.GetInt(569832))
         Dim _Val As Array = AppHelpers.StringSplitter2.Split(Cell_Arrays, separators)
         Dim bm_node As TreeGridNode = Nothing
-        For i As Integer = AppHelpers.SingletonHolder398.Length(_Val) - AppHelpers.EnumLookup.GetInt(569836) To AppHelpers.EnumLookup.GetInt(569848) Step AppHelpers.EnumLookup.GetInt(569844)
+        For i As Integer = AppHelpers.ArrayLengthReader.Length(_Val) - AppHelpers.EnumLookup.GetInt(569836) To AppHelpers.EnumLookup.GetInt(569848) Step AppHelpers.EnumLookup.GetInt(569844)
             ' Empty entries are skipped, so a leading or trailing separator does no harm.
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i)))), "", AppHelpers.EnumLookup.GetInt(569840) <> 0) <> 0 Then
                 If Not bm_node Is Nothing Then
@@ -392,7 +392,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 Call AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569864)))
                 ' Scrolls so that the column a fixed offset before the selected cell is the first
                 ' one displayed.
-                Call AppHelpers.SingletonHolder057.SetFirstDisplayedColumn(tgv_Taxonomy, AppHelpers.SharedInstance05.GetColumnIndex(AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569868))) - AppHelpers.EnumLookup.GetInt(569872))
+                Call AppHelpers.GridScrollPositioner.SetFirstDisplayedColumn(tgv_Taxonomy, AppHelpers.CellIndexReader.GetColumnIndex(AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569868))) - AppHelpers.EnumLookup.GetInt(569872))
             End If
         End If
     End Sub
@@ -403,7 +403,7 @@ Partial Public Class frm_GenerateXmlNewCi
             ' The key code is converted straight to a character. Pressing A seeds the search with
             ' "A" whether or not Shift is held.
             frm.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.CharToString.Convert(AppHelpers.CharConverter.ToChar(CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)))), dt_taxonomy)
-            Call AppHelpers.SingletonHolder4283.SetLocation(frm, New Point(AppHelpers.PointX.GetX(AppHelpers.SingletonHolder2864.GetLocation(GroupBox1))))
+            Call AppHelpers.ControlLocationSetter.SetLocation(frm, New Point(AppHelpers.PointX.GetX(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
             Dim rsel_rf As DialogResult = AppHelpers.DialogRunner.ShowDialog(frm)
             Dim icntr As Boolean = AppHelpers.ComboValueReader2.GetFocused(tgv_Taxonomy)
             If AppHelpers.AppSettings.IsAutoSave Then
@@ -425,8 +425,8 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub ResetTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Leave
-        Call AppHelpers.SingletonHolder438.WriteText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
-        Call AppHelpers.SharedInstanceType014.SetFocus(WebTextBox1, AppHelpers.SingletonHolder276.GetValue())
+        Call AppHelpers.ControlTextWriter.WriteText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
+        Call AppHelpers.ForeColorSetter.SetFocus(WebTextBox1, AppHelpers.BlankColorProvider.GetValue())
     End Sub
 
     Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
@@ -442,7 +442,7 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub StartBackgroundFill(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Call AppHelpers.SingletonHolder3842.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(569892) <> 0)
+        Call AppHelpers.TimerEnabler.SetEnabled(Timer1, AppHelpers.EnumLookup.GetInt(569892) <> 0)
         If AppHelpers.InvokeChecker.IsInvokeRequired(Me) Then
             ' Either way RunFillTree runs on the UI thread. BeginInvoke returns without waiting,
             ' while Invoke runs it before returning.
@@ -453,7 +453,7 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub RunFillTree()
-        Call AppHelpers.SingletonHolder0972.SetText(txt_Srn1, AppHelpers.SingletonHolder276.GetValue())
+        Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
         Call AppHelpers.VisibilitySetter.SetVisible(Chk_YrOfOp, AppHelpers.EnumLookup.GetInt(569896) <> 0)
         Call AppHelpers.WindowStateSetter.SetWindowState(Me, CType(AppHelpers.EnumLookup.GetInt(569900), FormWindowState))
         Call AppHelpers.GridRefresher.Refresh(Me)
@@ -488,7 +488,7 @@ Partial Public Class frm_GenerateXmlNewCi
         Call AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(82547), AppHelpers.EnumLookup.GetInt(569952), AppHelpers.EnumLookup.GetInt(569956))
         tgv_Taxonomy.Nodes.Clear()
         ' This runs whether or not the steps above failed.
-        Call AppHelpers.SingletonHolder012.CancelWorker(bkw_FillTree)
+        Call AppHelpers.WorkerRunner.CancelWorker(bkw_FillTree)
     End Sub
 
 End Class

@@ -152,10 +152,10 @@ Partial Public Class frm_GenerateXmlNewCi
             Next
 
 
-            Dim dd As System.Data.DataView = SingletonHolder3032.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)))
+            Dim dd As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)))
             ' SelectDistinct yields one row per distinct key, so each node is handled at most
             ' once in this pass, even when many rows share its key.
-            Dim child_Null As DataTable = SingletonHolder178.SelectDistinct(dd, ManifestKeyHolder.GetInt(558596) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
+            Dim child_Null As DataTable = ViewTableBuilder.SelectDistinct(dd, ManifestKeyHolder.GetInt(558596) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
             For Each dr As DataRow In RowCollectionProvider.GetRows(child_Null)
                 If ListContainsChecker.IsExcluded(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then
                     Continue For
@@ -207,11 +207,11 @@ Partial Public Class frm_GenerateXmlNewCi
                 End If
             Next
 
-            Dim dvChild As System.Data.DataView = SingletonHolder3032.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)))
+            Dim dvChild As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)))
             Dim dt As DataTable
             ' This works like the second pass, but over the table used for dimensions and
             ' elements. It fills only those cells, not the cells from the guarded lookups.
-            dt = SingletonHolder178.SelectDistinct(dvChild, ManifestKeyHolder.GetInt(558728) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
+            dt = ViewTableBuilder.SelectDistinct(dvChild, ManifestKeyHolder.GetInt(558728) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
 
             For Each dr As DataRow In RowCollectionProvider.GetRows(dt)
                 If ListContainsChecker.IsExcluded(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then

@@ -128,7 +128,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' converted to String before it is stored.
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(559916) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(559920)) Then
-                                elementName = DirectCast(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(559924)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                elementName = DirectCast(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(559924)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             args = New Object(ManifestKeyHolder.GetInt(559928) - 1) {}
                             args(ManifestKeyHolder.GetInt(559932)) = SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128439)))
@@ -188,7 +188,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             copyBack(ManifestKeyHolder.GetInt(560112)) = ManifestKeyHolder.GetInt(560116) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(560120) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(560124)) Then
-                                elementName = DirectCast(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(560128)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                elementName = DirectCast(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(560128)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             args = New Object(ManifestKeyHolder.GetInt(560132) - 1) {}
                             sourceRow = row
@@ -282,9 +282,9 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' into 0 or 1 to compare with its key value. The outcome only
                             ' decides which item is added under node.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(560376)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(560380)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(560384)) Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                             Else
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.Create())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.Create())
                             End If
                             ' The date, number and currency lookups each have their own Try,
                             ' so one failing does not stop the others. Each clears its cell
@@ -503,7 +503,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' added under node up to this point. removeIfEmpty only applies to nodes
                     ' that end up with no children.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         args = New Object(ManifestKeyHolder.GetInt(560980) - 1) {}
                         args(ManifestKeyHolder.GetInt(560984)) = ManifestKeyHolder.GetInt(560988)
                         ' An entry is added only when the key is absent. When two nodes share

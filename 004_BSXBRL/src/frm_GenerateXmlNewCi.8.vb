@@ -42,7 +42,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' short-circuit, so every operand is evaluated, and if any of these lookups
                     ' throws, the catch below skips the row. A skipped row gets no node and no
                     ' taxonomy row, and its descendants are never visited.
-                    If BoolConverter2.ToBoolean(BoolConverter.Merge(BoolConverter.Merge(CObj(StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = ManifestKeyHolder.GetInt(561136) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(561140) <> 0) = ManifestKeyHolder.GetInt(561144) And ListContainsChecker.IsExcluded(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), BoolPairOperator.Apply(CObj(SingletonHolder1412.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(561148)), SingletonHolder208.CompareValue(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(127754), ManifestKeyHolder.GetInt(561152) <> 0))), CObj(App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(306243)), ManifestKeyHolder.GetInt(561156) <> 0) = ManifestKeyHolder.GetInt(561160)))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.Merge(BoolConverter.Merge(CObj(StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = ManifestKeyHolder.GetInt(561136) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(561140) <> 0) = ManifestKeyHolder.GetInt(561144) And ListContainsChecker.IsExcluded(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), BoolPairOperator.Apply(CObj(ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(561148)), ValueEqualityChecker.CompareValue(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(127754), ManifestKeyHolder.GetInt(561152) <> 0))), CObj(App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(306243)), ManifestKeyHolder.GetInt(561156) <> 0) = ManifestKeyHolder.GetInt(561160)))) Then
                         Continue For
                     End If
 
@@ -141,7 +141,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' the local. Any replacement is converted to String.
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(561336) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(561340)) Then
-                                balanceType = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(561344))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                balanceType = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(561344))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             memberArgs = New Object(ManifestKeyHolder.GetInt(561348) - 1) {}
@@ -210,7 +210,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             copyBack(ManifestKeyHolder.GetInt(561532)) = ManifestKeyHolder.GetInt(561536) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(561540) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(561544)) Then
-                                balanceType = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(561548))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                balanceType = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(561548))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             copyRow = childRow
@@ -313,9 +313,9 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' to the node's children. And does not short-circuit, so all three tests
                         ' run every time.
                         If If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(561784) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(561788) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(561792) Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.GetColor())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetColor())
                         End If
 
                         ' Each period has its own Try, so a failed first-period lookup does not
@@ -424,7 +424,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' This is tested after the recursion, so it reflects only the children that
                     ' survived it.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562024) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562028)) = ManifestKeyHolder.GetInt(562032)
                         ' An entry is added only when the lookup yields Nothing. The first node

@@ -76,7 +76,7 @@ Partial Class frm_LedgerMaster
         Me.WebGradientPanel1.Controls.Add(Me.SplitContainer1)
         Me.WebGradientPanel1.CornerType = CType(ManifestKeyHolder.GetInt(161572), WebControlCS.RegionControl.CornerType)
         Me.WebGradientPanel1.Dock = CType(ManifestKeyHolder.GetInt(161576), System.Windows.Forms.DockStyle)
-        Me.WebGradientPanel1.Gradient.End = SingletonHolder320.GetColor()
+        Me.WebGradientPanel1.Gradient.End = GradientEndColorProvider.GetColor()
         Me.WebGradientPanel1.Gradient.Start = BlueMediumPalette.GetColor()
         Me.WebGradientPanel1.GradientMode = CType(ManifestKeyHolder.GetInt(161580), System.Drawing.Drawing2D.LinearGradientMode)
         Me.WebGradientPanel1.Location = New System.Drawing.Point(ManifestKeyHolder.GetInt(161584), ManifestKeyHolder.GetInt(161588))

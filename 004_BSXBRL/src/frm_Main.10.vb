@@ -271,10 +271,10 @@ Partial Public Class frm_Main
                 ' its OnTick.
                 tagState = New TagClickState(tagState)
                 tagState._owner = Me
-                tagState._timer = SingletonHolder2914.Create()
+                tagState._timer = TimerFactory.Create()
                 TimerIntervalHelper.SetInterval(tagState._timer, ManifestKeyHolder.GetInt(186104))
                 TimerTickBinder.Bind(tagState._timer, New EventHandler(AddressOf tagState.OnTick))
-                SharedInstance22.Start(tagState._timer)
+                TimerStarter.Start(tagState._timer)
 
             End Try
         End If
@@ -417,14 +417,14 @@ Partial Public Class frm_Main
                             ' NotesTaggingForm must exist and have had SendOption before
                             ' TaxonomyLeftForm reads its ModelDataSet and before either pane is
                             ' shown in its DockPanel1.
-                            SingletonHolder1833.Apply(FormRegistry.NotesTaggingForm)
+                            FormActivator.Apply(FormRegistry.NotesTaggingForm)
                             FormRegistry.TaxonomyLeftForm = New frm_TaxonomyLeft
                             FormRegistry.MainWordForm = New frm_MainWord
                             FormRegistry.MainWordForm.SendOption()
-                            SingletonHolder3132.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186188), WebDock.DockState))
-                            SingletonHolder027.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                            DockStateSetter.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186188), WebDock.DockState))
+                            DockContentShower.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
                             FormRegistry.TaxonomyLeftForm.SendOption(FormRegistry.NotesTaggingForm.ModelDataSet)
-                            SingletonHolder027.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                            DockContentShower.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
                         Catch ex As Exception
 
                             ErrorLogger.LogException(ex)
@@ -471,15 +471,15 @@ Partial Public Class frm_Main
                                     FormRegistry.NotesTaggingForm = New frm_NotesTagging
                                     WindowStateSetter.SetState(FormRegistry.NotesTaggingForm, CType(ManifestKeyHolder.GetInt(186256), FormWindowState))
                                     FormRegistry.NotesTaggingForm.SendOption()
-                                    SingletonHolder1833.Apply(FormRegistry.NotesTaggingForm)
+                                    FormActivator.Apply(FormRegistry.NotesTaggingForm)
                                     FormRegistry.TaxonomyLeftForm = New frm_TaxonomyLeft
                                     FormRegistry.MainWordForm = New frm_MainWord
                                     FormRegistry.TaxonomyLeftForm.SendOption(FormRegistry.NotesTaggingForm.ModelDataSet)
 
-                                    SingletonHolder3132.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186260), WebDock.DockState))
+                                    DockStateSetter.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186260), WebDock.DockState))
                                     FormRegistry.MainWordForm.SendOption()
-                                    SingletonHolder027.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
-                                    SingletonHolder027.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
 
                                 Catch ex As Exception
 
@@ -493,15 +493,15 @@ Partial Public Class frm_Main
                                     FormRegistry.NotesTaggingForm = New frm_NotesTagging
                                     WindowStateSetter.SetState(FormRegistry.NotesTaggingForm, CType(ManifestKeyHolder.GetInt(186272), FormWindowState))
                                     FormRegistry.NotesTaggingForm.SendOption()
-                                    SingletonHolder1833.Apply(FormRegistry.NotesTaggingForm)
+                                    FormActivator.Apply(FormRegistry.NotesTaggingForm)
                                     FormRegistry.TaxonomyLeftForm = New frm_TaxonomyLeft
                                     FormRegistry.MainWordForm = New frm_MainWord
                                     FormRegistry.TaxonomyLeftForm.SendOption(FormRegistry.NotesTaggingForm.ModelDataSet)
 
-                                    SingletonHolder3132.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186276), WebDock.DockState))
+                                    DockStateSetter.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186276), WebDock.DockState))
                                     FormRegistry.MainWordForm.SendOption()
-                                    SingletonHolder027.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
-                                    SingletonHolder027.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
                                 Catch ex As Exception
 
                                     ErrorLogger.LogException(ex)
@@ -542,15 +542,15 @@ Partial Public Class frm_Main
                                     FormRegistry.NotesTaggingForm = New frm_NotesTagging
                                     WindowStateSetter.SetState(FormRegistry.NotesTaggingForm, CType(ManifestKeyHolder.GetInt(186336), FormWindowState))
                                     FormRegistry.NotesTaggingForm.SendOption()
-                                    SingletonHolder1833.Apply(FormRegistry.NotesTaggingForm)
+                                    FormActivator.Apply(FormRegistry.NotesTaggingForm)
                                     FormRegistry.TaxonomyLeftForm = New frm_TaxonomyLeft
                                     FormRegistry.MainWordForm = New frm_MainWord
                                     FormRegistry.TaxonomyLeftForm.SendOption(FormRegistry.NotesTaggingForm.ModelDataSet)
 
-                                    SingletonHolder3132.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186340), WebDock.DockState))
+                                    DockStateSetter.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186340), WebDock.DockState))
                                     FormRegistry.MainWordForm.SendOption()
-                                    SingletonHolder027.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
-                                    SingletonHolder027.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
                                 Catch ex As Exception
 
                                     ErrorLogger.LogException(ex)
@@ -563,15 +563,15 @@ Partial Public Class frm_Main
                                     FormRegistry.NotesTaggingForm = New frm_NotesTagging
                                     WindowStateSetter.SetState(FormRegistry.NotesTaggingForm, CType(ManifestKeyHolder.GetInt(186352), FormWindowState))
                                     FormRegistry.NotesTaggingForm.SendOption()
-                                    SingletonHolder1833.Apply(FormRegistry.NotesTaggingForm)
+                                    FormActivator.Apply(FormRegistry.NotesTaggingForm)
                                     FormRegistry.TaxonomyLeftForm = New frm_TaxonomyLeft
                                     FormRegistry.MainWordForm = New frm_MainWord
                                     FormRegistry.TaxonomyLeftForm.SendOption(FormRegistry.NotesTaggingForm.ModelDataSet)
 
-                                    SingletonHolder3132.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186356), WebDock.DockState))
+                                    DockStateSetter.Apply(FormRegistry.MainWordForm, CType(ManifestKeyHolder.GetInt(186356), WebDock.DockState))
                                     FormRegistry.MainWordForm.SendOption()
-                                    SingletonHolder027.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
-                                    SingletonHolder027.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.TaxonomyLeftForm, FormRegistry.NotesTaggingForm.DockPanel1)
+                                    DockContentShower.Show(FormRegistry.MainWordForm, FormRegistry.NotesTaggingForm.DockPanel1)
                                 Catch ex As Exception
 
                                     ErrorLogger.LogException(ex)
@@ -633,10 +633,10 @@ Partial Public Class frm_Main
                 ' stops a second click from adding another.
                 Dim notesState As New TagNotesClickState()
                 notesState._owner = Me
-                notesState._timer = SingletonHolder2914.Create()
+                notesState._timer = TimerFactory.Create()
                 TimerIntervalHelper.SetInterval(notesState._timer, ManifestKeyHolder.GetInt(186388))
                 TimerTickBinder.Bind(notesState._timer, New EventHandler(AddressOf notesState.OnTick))
-                SharedInstance22.Start(notesState._timer)
+                TimerStarter.Start(notesState._timer)
             End Try
 
         End If

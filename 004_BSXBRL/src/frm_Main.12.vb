@@ -8,8 +8,8 @@ Partial Public Class frm_Main
 
         Try
 
-            If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269)) Then
-                SingletonHolder1074.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269), ManifestKeyHolder.GetInt(187004) <> 0)
+            If PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269)) Then
+                DirectoryDeleter.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269), ManifestKeyHolder.GetInt(187004) <> 0)
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269))
             Else
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324269))
@@ -27,40 +27,40 @@ Partial Public Class frm_Main
                 SessionState.ShowError(ManifestDataHolder.GetString2(324323))
                 SessionState.GetProxySettings(AppPaths2.GetPath(), hostName, port_number, username, passward)
 
-                Dim proxyLan As BrasatiaDownload.Ext.Protocols.ProxyLAN = SingletonHolder351.GetProxyLan()
+                Dim proxyLan As BrasatiaDownload.Ext.Protocols.ProxyLAN = ProxyLanFactory.GetProxyLan()
                 If CountChecker.GetLength(hostName) > ManifestKeyHolder.GetInt(187012) And port_number > ManifestKeyHolder.GetInt(187016) Then
 
                     SessionState.ShowError(ManifestDataHolder.GetString2(324368) & TextConverter.Normalize(hostName) & ManifestDataHolder.GetString2(324385) & port_number.ToString() & ManifestDataHolder.GetString2(324404) & username & ManifestDataHolder.GetString2(324421) & "****")
-                    SingletonHolder135.SaveProxy(proxyLan, hostName, port_number, username, passward)
+                    ProxySettingsSaver.SaveProxy(proxyLan, hostName, port_number, username, passward)
                 Else
-                    SingletonHolder243.ClearProxy(proxyLan)
+                    ProxySettingsClearer.ClearProxy(proxyLan)
                 End If
             Catch ex As Exception
             End Try
 
-            SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187056) <> 0)
+            CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187056) <> 0)
             Try
 
-                Dim sourceData As ResourceLocation = SingletonHolder4452.CreateLocation()
+                Dim sourceData As ResourceLocation = ResourceLocationFactory.CreateLocation()
                 ResourceLocationHelper.SetUrl(sourceData, filenames)
-                Dim dlManager As Downloader = SingletonHolder3373.GetDownloader(InstanceHolder215.GetDownloadFolder(), sourceData, Nothing, pathname, ManifestKeyHolder.GetInt(187060), ManifestKeyHolder.GetInt(187064) <> 0)
+                Dim dlManager As Downloader = DownloaderFactory.GetDownloader(DownloadFolderProvider.GetDownloadFolder(), sourceData, Nothing, pathname, ManifestKeyHolder.GetInt(187060), ManifestKeyHolder.GetInt(187064) <> 0)
                 MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187068))
 
                 Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
                 Do
                     MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187072))
-                    If CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187076) Or
-                        CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187080) Then
+                    If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187076) Or
+                        CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187080) Then
                         Exit Do
                     End If
-                    remoteInfo = InstanceHolder107.GetRemoteInfo(dlManager)
+                    remoteInfo = RemoteInfoReader.GetRemoteInfo(dlManager)
                 Loop While remoteInfo Is Nothing
 
                 Do
                     Try
                         ApplicationExiter.DoEvents()
-                        If CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187084) Or
-                            CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187088) Then
+                        If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187084) Or
+                            CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187088) Then
                             Exit Do
                         End If
                     Catch
@@ -68,15 +68,15 @@ Partial Public Class frm_Main
                 Loop
 
                 SessionState.ShowError(ManifestDataHolder.GetString2(324438))
-                If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485)) Then
-                    SingletonHolder1074.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485), ManifestKeyHolder.GetInt(187092) <> 0)
+                If PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485)) Then
+                    DirectoryDeleter.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485), ManifestKeyHolder.GetInt(187092) <> 0)
                     Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485))
                 Else
                     Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324485))
                 End If
 
                 Try
-                    SingletonHolder275.Copy(pathname, AppPaths2.GetPath() & ManifestDataHolder.GetString2(324510) & TextConverter.Normalize(_companyCode) & ManifestDataHolder.GetString2(3010), ManifestKeyHolder.GetInt(187096) <> 0)
+                    FileCopier.Copy(pathname, AppPaths2.GetPath() & ManifestDataHolder.GetString2(324510) & TextConverter.Normalize(_companyCode) & ManifestDataHolder.GetString2(3010), ManifestKeyHolder.GetInt(187096) <> 0)
                     FileDeleter.Delete(pathname)
                 Catch ex As Exception
                     SessionState.ShowError(TextConverter.Normalize(ExceptionFormatter.FormatMessage(ex)))
@@ -84,8 +84,8 @@ Partial Public Class frm_Main
                 End Try
 
                 Try
-                    SingletonHolder275.Copy(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547), AppPaths2.GetPath() & ManifestDataHolder.GetString2(277795), ManifestKeyHolder.GetInt(187100) <> 0)
-                    SingletonHolder275.Copy(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547), AppPaths2.GetPath() & ManifestDataHolder.GetString2(277748), ManifestKeyHolder.GetInt(187104) <> 0)
+                    FileCopier.Copy(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547), AppPaths2.GetPath() & ManifestDataHolder.GetString2(277795), ManifestKeyHolder.GetInt(187100) <> 0)
+                    FileCopier.Copy(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547), AppPaths2.GetPath() & ManifestDataHolder.GetString2(277748), ManifestKeyHolder.GetInt(187104) <> 0)
                 Catch ex As Exception
                 End Try
 
@@ -100,8 +100,8 @@ Partial Public Class frm_Main
 
         Dim localFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(277795)
         Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547)
-        Dim updateXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
-        Dim localXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
+        Dim updateXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
+        Dim localXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
 
         Try
             XmlLoader.Load(updateXmlDocument, updateFilePath)
@@ -136,8 +136,8 @@ Partial Public Class frm_Main
     Private Function HasNewerRevision() As Boolean
         Dim localFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(277895)
         Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(324646)
-        Dim updateXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
-        Dim localXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
+        Dim updateXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
+        Dim localXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
 
         Try
             XmlLoader.Load(updateXmlDocument, updateFilePath)
@@ -151,8 +151,8 @@ Partial Public Class frm_Main
             Return ManifestKeyHolder.GetInt(187144) <> 0
         End Try
 
-        Dim updateFYear As Integer = InstanceHolder157.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(187148))))
-        Dim updateTYear As Integer = InstanceHolder157.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(187152))))
+        Dim updateFYear As Integer = IntValueCaster.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(187148))))
+        Dim updateTYear As Integer = IntValueCaster.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(187152))))
 
         Dim localFYearNodes As System.Xml.XmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(283862))
         Dim localFYear As Integer = AppSettings.LiveUpdateVersion
@@ -174,8 +174,8 @@ Partial Public Class frm_Main
         Dim webclient As System.Net.WebClient = Nothing
 
         Try
-            If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703)) Then
-                SingletonHolder1074.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703), ManifestKeyHolder.GetInt(187172) <> 0)
+            If PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703)) Then
+                DirectoryDeleter.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703), ManifestKeyHolder.GetInt(187172) <> 0)
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703))
             Else
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324703))
@@ -187,23 +187,23 @@ Partial Public Class frm_Main
         Try
             Dim lc_pathname As String = ManifestDataHolder.GetString2(324799)
             Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(324646)
-            webclient = SingletonHolder018.CreateWebClient()
+            webclient = WebClientFactory.CreateWebClient()
             Dim username As String = ""
             Dim passward As String = ""
             SessionState.GetProxySettings(AppPaths2.GetPath(), hostName, port_number, username, passward)
 
             If CountChecker.GetLength(hostName) > ManifestKeyHolder.GetInt(187176) And port_number > ManifestKeyHolder.GetInt(187180) Then
-                Dim proxy1 As System.Net.WebProxy = SingletonHolder2622.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
+                Dim proxy1 As System.Net.WebProxy = WebProxyFactory.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
                 If username <> "" And passward <> "" Then
-                    Dim nwc As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(username, passward)
-                    SingletonHolder1432.SetCredentials(proxy1, nwc)
+                    Dim nwc As System.Net.NetworkCredential = CredentialFactory.CreateCredential(username, passward)
+                    ProxyCredentialsSetter.SetCredentials(proxy1, nwc)
                 Else
-                    SingletonHolder1432.SetCredentials(proxy1, SingletonHolder105.GetDefaultCredentials())
+                    ProxyCredentialsSetter.SetCredentials(proxy1, DefaultCredentialsProvider.GetDefaultCredentials())
                 End If
-                SingletonHolder3073.SetProxy(webclient, proxy1)
+                WebClientProxySetter.SetProxy(webclient, proxy1)
             End If
 
-            SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187200) <> 0)
+            CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187200) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
             SessionState.ShowError(ManifestDataHolder.GetString2(324906) & ExceptionFormatter.FormatMessage(ex))
@@ -216,8 +216,8 @@ Partial Public Class frm_Main
         Dim hostName As String = ""
         Dim port_number As Integer = ManifestKeyHolder.GetInt(187204)
 
-        If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975)) Then
-            SingletonHolder1074.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975), ManifestKeyHolder.GetInt(187208) <> 0)
+        If PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975)) Then
+            DirectoryDeleter.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975), ManifestKeyHolder.GetInt(187208) <> 0)
             Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975))
         Else
             Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(324975))
@@ -227,23 +227,23 @@ Partial Public Class frm_Main
         Try
             Dim lc_pathname As String = ManifestDataHolder.GetString2(324994)
             Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(324547)
-            webclient = SingletonHolder018.CreateWebClient()
+            webclient = WebClientFactory.CreateWebClient()
             Dim username As String = ""
             Dim passward As String = ""
             SessionState.GetProxySettings(AppPaths2.GetPath(), hostName, port_number, username, passward)
 
             If CountChecker.GetLength(hostName) > ManifestKeyHolder.GetInt(187212) And port_number > ManifestKeyHolder.GetInt(187216) Then
-                Dim proxy1 As System.Net.WebProxy = SingletonHolder2622.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
+                Dim proxy1 As System.Net.WebProxy = WebProxyFactory.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
                 If username <> "" And passward <> "" Then
-                    Dim nwc As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(username, passward)
-                    SingletonHolder1432.SetCredentials(proxy1, nwc)
+                    Dim nwc As System.Net.NetworkCredential = CredentialFactory.CreateCredential(username, passward)
+                    ProxyCredentialsSetter.SetCredentials(proxy1, nwc)
                 Else
-                    SingletonHolder1432.SetCredentials(proxy1, SingletonHolder105.GetDefaultCredentials())
+                    ProxyCredentialsSetter.SetCredentials(proxy1, DefaultCredentialsProvider.GetDefaultCredentials())
                 End If
-                SingletonHolder3073.SetProxy(webclient, proxy1)
+                WebClientProxySetter.SetProxy(webclient, proxy1)
             End If
 
-            SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187236) <> 0)
+            CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187236) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
         Finally
@@ -258,8 +258,8 @@ Partial Public Class frm_Main
         Dim webclient As System.Net.WebClient = Nothing
 
         Try
-            If SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103)) Then
-                SingletonHolder1074.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103), ManifestKeyHolder.GetInt(187244) <> 0)
+            If PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103)) Then
+                DirectoryDeleter.Delete(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103), ManifestKeyHolder.GetInt(187244) <> 0)
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103))
             Else
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103))
@@ -270,23 +270,23 @@ Partial Public Class frm_Main
         Try
             Dim lc_pathname As String = ManifestDataHolder.GetString2(325116)
             Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(325239)
-            webclient = SingletonHolder018.CreateWebClient()
+            webclient = WebClientFactory.CreateWebClient()
             Dim username As String = ""
             Dim passward As String = ""
             SessionState.GetProxySettings(AppPaths2.GetPath(), hostName, port_number, username, passward)
 
             If CountChecker.GetLength(hostName) > ManifestKeyHolder.GetInt(187248) And port_number > ManifestKeyHolder.GetInt(187252) Then
-                Dim proxy1 As System.Net.WebProxy = SingletonHolder2622.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
+                Dim proxy1 As System.Net.WebProxy = WebProxyFactory.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
                 If username <> "" And passward <> "" Then
-                    Dim nwc As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(username, passward)
-                    SingletonHolder1432.SetCredentials(proxy1, nwc)
+                    Dim nwc As System.Net.NetworkCredential = CredentialFactory.CreateCredential(username, passward)
+                    ProxyCredentialsSetter.SetCredentials(proxy1, nwc)
                 Else
-                    SingletonHolder1432.SetCredentials(proxy1, SingletonHolder105.GetDefaultCredentials())
+                    ProxyCredentialsSetter.SetCredentials(proxy1, DefaultCredentialsProvider.GetDefaultCredentials())
                 End If
-                SingletonHolder3073.SetProxy(webclient, proxy1)
+                WebClientProxySetter.SetProxy(webclient, proxy1)
             End If
 
-            SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187272) <> 0)
+            CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187272) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
         Finally
@@ -298,8 +298,8 @@ Partial Public Class frm_Main
 
         Dim localFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(325298)
         Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(325239)
-        Dim updateXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
-        Dim localXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
+        Dim updateXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
+        Dim localXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
         Dim updateXmlNodeList As System.Xml.XmlNodeList
         Dim updateVersionInDouble As Double
         Dim localVersionInDouble As Double
@@ -307,7 +307,7 @@ Partial Public Class frm_Main
         Try
             XmlLoader.Load(updateXmlDocument, updateFilePath)
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325345))
-            updateVersionInDouble = SingletonHolder189.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187276))))
+            updateVersionInDouble = DoubleNumberConverter.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187276))))
 
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325376))
             _companyName2 = Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187280)))
@@ -323,7 +323,7 @@ Partial Public Class frm_Main
 
         Try
             XmlLoader.Load(localXmlDocument, localFilePath)
-            localVersionInDouble = SingletonHolder189.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325345)), ManifestKeyHolder.GetInt(187296))))
+            localVersionInDouble = DoubleNumberConverter.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325345)), ManifestKeyHolder.GetInt(187296))))
         Catch ex As Exception
             Return ManifestKeyHolder.GetInt(187300) <> 0
         End Try
@@ -341,7 +341,7 @@ Partial Public Class frm_Main
 
     Private Sub LoadCompanyXml()
         Dim localFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(325298)
-        Dim localXmlDocument As System.Xml.XmlDocument = SingletonHolder274.CreateDocument()
+        Dim localXmlDocument As System.Xml.XmlDocument = XmlDocumentFactory.CreateDocument()
         Try
             XmlLoader.Load(localXmlDocument, localFilePath)
             Dim localXmlNodeList As System.Xml.XmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325376))
@@ -362,7 +362,7 @@ Partial Public Class frm_Main
         Dim webclient As System.Net.WebClient
 
         Try
-            If Not SingletonHolder3882.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103)) Then
+            If Not PathExistenceChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103)) Then
                 Dim createdDirectory As System.IO.DirectoryInfo = DirectoryLocator.Create(AppPaths2.GetPath() & ManifestDataHolder.GetString2(325103))
             End If
         Catch ex As Exception
@@ -371,23 +371,23 @@ Partial Public Class frm_Main
         Try
             Dim lc_pathname As String = ManifestDataHolder.GetString2(325507)
             Dim updateFilePath As String = AppPaths2.GetPath() & ManifestDataHolder.GetString2(325618)
-            webclient = SingletonHolder018.CreateWebClient()
+            webclient = WebClientFactory.CreateWebClient()
             Dim username As String = ""
             Dim passward As String = ""
             SessionState.GetProxySettings(AppPaths2.GetPath(), hostName, port_number, username, passward)
 
             If CountChecker.GetLength(hostName) > ManifestKeyHolder.GetInt(187340) And port_number > ManifestKeyHolder.GetInt(187344) Then
-                Dim proxy1 As System.Net.WebProxy = SingletonHolder2622.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
+                Dim proxy1 As System.Net.WebProxy = WebProxyFactory.CreateProxy(ManifestDataHolder.GetString2(158636) & hostName & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
                 If username <> "" And passward <> "" Then
-                    Dim nwc As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(username, passward)
-                    SingletonHolder1432.SetCredentials(proxy1, nwc)
+                    Dim nwc As System.Net.NetworkCredential = CredentialFactory.CreateCredential(username, passward)
+                    ProxyCredentialsSetter.SetCredentials(proxy1, nwc)
                 Else
-                    SingletonHolder1432.SetCredentials(proxy1, SingletonHolder105.GetDefaultCredentials())
+                    ProxyCredentialsSetter.SetCredentials(proxy1, DefaultCredentialsProvider.GetDefaultCredentials())
                 End If
-                SingletonHolder3073.SetProxy(webclient, proxy1)
+                WebClientProxySetter.SetProxy(webclient, proxy1)
             End If
 
-            SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187364) <> 0)
+            CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187364) <> 0)
             FileDownloader.Download(webclient, lc_pathname, updateFilePath)
         Catch ex As Exception
             SessionState.ShowError(ManifestDataHolder.GetString2(325665) & ExceptionFormatter.FormatMessage(ex))
@@ -395,9 +395,9 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub OnUpdateTimerTick(sender As Object, e As EventArgs) Handles tmr_update.Tick
-        SingletonHolder3842.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187368) <> 0)
-        SingletonHolder012.RunAsync(bkw_SelectYear)
-        SingletonHolder012.RunAsync(bkw_update)
+        TimerEnabler.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187368) <> 0)
+        WorkerRunner.RunAsync(bkw_SelectYear)
+        WorkerRunner.RunAsync(bkw_update)
     End Sub
 
     Private Sub RunBackgroundWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bkw_update.DoWork
@@ -410,15 +410,15 @@ Partial Public Class frm_Main
         If AppSettings.IsExpanded Then
             AppSettings.IsExpanded = ManifestKeyHolder.GetInt(187372) <> 0
             ApplicationExiter.DoEvents()
-            If CInt(SingletonHolder382.Show(ManifestDataHolder.GetString2(325722), ManifestDataHolder.GetString2(325815), CType(ManifestKeyHolder.GetInt(187376), MessageBoxButtons))) = ManifestKeyHolder.GetInt(187380) Then
-                SingletonHolder012.RunAsync(bkw_RunUpdate)
+            If CInt(ConfirmDialogShower.Show(ManifestDataHolder.GetString2(325722), ManifestDataHolder.GetString2(325815), CType(ManifestKeyHolder.GetInt(187376), MessageBoxButtons))) = ManifestKeyHolder.GetInt(187380) Then
+                WorkerRunner.RunAsync(bkw_RunUpdate)
             Else
                 TimerIntervalHelper.SetInterval(tmr_update, ManifestKeyHolder.GetInt(187384))
-                SingletonHolder3842.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187388) <> 0)
+                TimerEnabler.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187388) <> 0)
             End If
         Else
             TimerIntervalHelper.SetInterval(tmr_update, ManifestKeyHolder.GetInt(187392))
-            SingletonHolder3842.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187396) <> 0)
+            TimerEnabler.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187396) <> 0)
         End If
         ApplicationExiter.DoEvents()
     End Sub
@@ -432,7 +432,7 @@ Partial Public Class frm_Main
                     ApplicationExiter.DoEvents()
                     SessionState.ShowError(ManifestDataHolder.GetString2(325933))
 
-                    Dim openForms As System.Windows.Forms.Form() = SingletonHolder375.GetForms(Me)
+                    Dim openForms As System.Windows.Forms.Form() = MdiChildrenReader.GetForms(Me)
                     For Each openForm As System.Windows.Forms.Form In openForms
                         Try
                             If TaggingGuard.IsClosable(openForm) Then
@@ -484,13 +484,13 @@ Partial Public Class frm_Main
             FormShower.Show(FormRegistry.CompanyMasterForm)
         Else
             'open form
-            If CInt(SingletonHolder297.GetWindowState(FormRegistry.CompanyMasterForm)) = ManifestKeyHolder.GetInt(187452) Then
+            If CInt(WindowStateReader.GetWindowState(FormRegistry.CompanyMasterForm)) = ManifestKeyHolder.GetInt(187452) Then
                 WindowStateSetter.SetWindowState(FormRegistry.CompanyMasterForm, CType(ManifestKeyHolder.GetInt(187456), FormWindowState))
             End If
             ControlRefresher2.Activate(FormRegistry.CompanyMasterForm)
         End If
 
-        SharedInstanceType035.Arrange(FormRegistry.CompanyMasterForm)
+        FormRaiser.Arrange(FormRegistry.CompanyMasterForm)
     End Sub
 
     Private Sub OpenCompanyMaster(sender As Object, e As EventArgs) Handles AddCompanyToolStripMenuItem.Click
@@ -503,13 +503,13 @@ Partial Public Class frm_Main
             FormShower.Show(FormRegistry.CompanyMasterForm)
         Else
             'open form
-            If CInt(SingletonHolder297.GetWindowState(FormRegistry.CompanyMasterForm)) = ManifestKeyHolder.GetInt(187464) Then
+            If CInt(WindowStateReader.GetWindowState(FormRegistry.CompanyMasterForm)) = ManifestKeyHolder.GetInt(187464) Then
                 WindowStateSetter.SetWindowState(FormRegistry.CompanyMasterForm, CType(ManifestKeyHolder.GetInt(187468), FormWindowState))
             End If
             ControlRefresher2.Activate(FormRegistry.CompanyMasterForm)
         End If
 
-        SharedInstanceType035.Arrange(FormRegistry.CompanyMasterForm)
+        FormRaiser.Arrange(FormRegistry.CompanyMasterForm)
     End Sub
 
     Public Sub downlodeClient(FiLNme As String, Optional dwnpath As String = "")
@@ -538,7 +538,7 @@ Partial Public Class frm_Main
         Catch ex As Exception
         End Try
 
-        _webClient = SingletonHolder018.CreateWebClient()
+        _webClient = WebClientFactory.CreateWebClient()
 
         hostname = ""
         port_number = ManifestKeyHolder.GetInt(187476)
@@ -547,46 +547,46 @@ Partial Public Class frm_Main
         SessionState.GetProxySettings(AppPaths2.GetPath(), hostname, port_number, username, passward)
 
         If CountChecker.GetLength(hostname) > ManifestKeyHolder.GetInt(187480) And port_number > ManifestKeyHolder.GetInt(187484) Then
-            Dim proxy1 As System.Net.WebProxy = SingletonHolder2622.CreateProxy(ManifestDataHolder.GetString2(158636) & hostname & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
+            Dim proxy1 As System.Net.WebProxy = WebProxyFactory.CreateProxy(ManifestDataHolder.GetString2(158636) & hostname & ManifestDataHolder.GetString2(80676) & IndexFormatter.ToText(port_number))
             If username <> "" And passward <> "" Then
-                Dim nwc As System.Net.NetworkCredential = SharedInstanceType177.CreateCredential(username, passward)
-                SingletonHolder1432.SetCredentials(proxy1, nwc)
+                Dim nwc As System.Net.NetworkCredential = CredentialFactory.CreateCredential(username, passward)
+                ProxyCredentialsSetter.SetCredentials(proxy1, nwc)
             Else
-                SingletonHolder1432.SetCredentials(proxy1, SingletonHolder105.GetDefaultCredentials())
+                ProxyCredentialsSetter.SetCredentials(proxy1, DefaultCredentialsProvider.GetDefaultCredentials())
             End If
-            SingletonHolder3073.SetProxy(_webClient, proxy1)
+            WebClientProxySetter.SetProxy(_webClient, proxy1)
         End If
 
-        SingletonHolder429.SetFlag(ManifestKeyHolder.GetInt(187504) <> 0)
+        CrossThreadCheckSetter.SetFlag(ManifestKeyHolder.GetInt(187504) <> 0)
 
         Try
 
-            Dim sourceData As ResourceLocation = SingletonHolder4452.CreateLocation()
+            Dim sourceData As ResourceLocation = ResourceLocationFactory.CreateLocation()
             ResourceLocationHelper.SetUrl(sourceData, downlodefilePath_f)
-            Dim dlManager As Downloader = SingletonHolder3373.GetDownloader(InstanceHolder215.GetDownloadFolder(), sourceData, Nothing, Load_file_path_f, ManifestKeyHolder.GetInt(187508), ManifestKeyHolder.GetInt(187512) <> 0)
+            Dim dlManager As Downloader = DownloaderFactory.GetDownloader(DownloadFolderProvider.GetDownloadFolder(), sourceData, Nothing, Load_file_path_f, ManifestKeyHolder.GetInt(187508), ManifestKeyHolder.GetInt(187512) <> 0)
 
             Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
             Do
                 MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187516))
-                If CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187520) Or
-                    CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187524) Then
+                If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187520) Or
+                    CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187524) Then
                     Exit Do
                 End If
-                remoteInfo = InstanceHolder107.GetRemoteInfo(dlManager)
+                remoteInfo = RemoteInfoReader.GetRemoteInfo(dlManager)
             Loop While remoteInfo Is Nothing
 
-            SessionState.SetProgressRange(ManifestKeyHolder.GetInt(187528), CInt(RemoteFileInfoHelper.GetSize(InstanceHolder107.GetRemoteInfo(dlManager)) / ManifestKeyHolder.GetConstant(187532)))
+            SessionState.SetProgressRange(ManifestKeyHolder.GetInt(187528), CInt(RemoteFileInfoHelper.GetSize(RemoteInfoReader.GetRemoteInfo(dlManager)) / ManifestKeyHolder.GetConstant(187532)))
 
             Do
                 Try
-                    SessionState.ToStr(_releaseVersion & ManifestDataHolder.GetString2(326162) & CInt(SingletonHolder2293.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187556)).ToString() & ManifestDataHolder.GetString2(326169) & CInt(RemoteFileInfoHelper.GetSize(InstanceHolder107.GetRemoteInfo(dlManager)) / ManifestKeyHolder.GetConstant(187572)).ToString() & ManifestDataHolder.GetString2(326178), CInt(SingletonHolder2293.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187584)))
+                    SessionState.ToStr(_releaseVersion & ManifestDataHolder.GetString2(326162) & CInt(DownloadProgressReader.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187556)).ToString() & ManifestDataHolder.GetString2(326169) & CInt(RemoteFileInfoHelper.GetSize(RemoteInfoReader.GetRemoteInfo(dlManager)) / ManifestKeyHolder.GetConstant(187572)).ToString() & ManifestDataHolder.GetString2(326178), CInt(DownloadProgressReader.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187584)))
                     ApplicationExiter.DoEvents()
-                    If CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187592) Or
-                        CInt(SingletonHolder3572.GetState(dlManager)) = ManifestKeyHolder.GetInt(187596) Then
+                    If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187592) Or
+                        CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187596) Then
                         Exit Do
                     End If
                 Catch
-                    SessionState.ToStr(_releaseVersion, CInt(SingletonHolder2293.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187600)))
+                    SessionState.ToStr(_releaseVersion, CInt(DownloadProgressReader.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187600)))
                 End Try
             Loop
 
@@ -601,7 +601,7 @@ Partial Public Class frm_Main
 
     Private Sub ReadDownloadChunk(result As System.IAsyncResult)
         Try
-            Dim read As Integer = SingletonHolder1192.EndRead(_downloadStream, result)
+            Dim read As Integer = AsyncReadCompleter.EndRead(_downloadStream, result)
 
             If read < ManifestKeyHolder.GetInt(187612) Then
                 FileCloser.Close(_downloadStream)
@@ -614,8 +614,8 @@ Partial Public Class frm_Main
             FileWriter.Write(_fileStream, _buffer, ManifestKeyHolder.GetInt(187620), read)
             Dim LstAyr As Object() = New Object() {_downloadProgress}
 
-            Dim pm As Object = SingletonHolder2833.BeginInvoke(Me, New ProgressDelegate(AddressOf ReportProgress), LstAyr)
-            Dim readBytes As System.IAsyncResult = SingletonHolder405.BeginRead(_downloadStream, _buffer, ManifestKeyHolder.GetInt(187632), ManifestKeyHolder.GetInt(187636), New System.AsyncCallback(AddressOf ReadDownloadChunk), Nothing)
+            Dim pm As Object = ControlBeginInvoker.BeginInvoke(Me, New ProgressDelegate(AddressOf ReportProgress), LstAyr)
+            Dim readBytes As System.IAsyncResult = AsyncReadStarter.BeginRead(_downloadStream, _buffer, ManifestKeyHolder.GetInt(187632), ManifestKeyHolder.GetInt(187636), New System.AsyncCallback(AddressOf ReadDownloadChunk), Nothing)
 
         Catch ex As Exception
         End Try

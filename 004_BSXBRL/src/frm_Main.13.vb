@@ -30,7 +30,7 @@ Partial Public Class frm_Main
     Public Sub FileValidationUtilityToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FileValidationUtilityToolStripMenuItem.Click
         Try
             Try
-                SingletonHolder2382.SetDirectory(AppPaths2.StartupPath())
+                CurrentDirectorySetter.SetDirectory(AppPaths2.StartupPath())
             Catch ex As Exception
             End Try
 
@@ -58,12 +58,12 @@ Partial Public Class frm_Main
 
                 If FileChecker.Exists(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _companyName2, ManifestDataHolder.GetString2(325461))) AndAlso Not AppSettings.IsLocked Then
 
-                    If SingletonHolder3892.GetProcesses(_companyName2).Length = 0 Then
+                    If RunningProcessFinder.GetProcesses(_companyName2).Length = 0 Then
 
 
-                        Dim pinfo As ProcessStartInfo = SharedInstanceType153.CreateStartInfo(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _companyName2, ManifestDataHolder.GetString2(325461)))
-                        SingletonHolder0322.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187724), ProcessWindowStyle))
-                        Dim p As Process = SingletonHolder081.Start(pinfo)
+                        Dim pinfo As ProcessStartInfo = StartInfoFactory.CreateStartInfo(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _companyName2, ManifestDataHolder.GetString2(325461)))
+                        WindowStyleSetter.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187724), ProcessWindowStyle))
+                        Dim p As Process = ProcessLauncher.Start(pinfo)
 
 
                     End If
@@ -71,10 +71,10 @@ Partial Public Class frm_Main
                 AppSettings.IsLocked = ManifestKeyHolder.GetInt(187728) <> 0
 
             ElseIf App.StringComparer.CompareString(AppSettings.DefaultDateFormat, ManifestDataHolder.GetString2(42025), ManifestKeyHolder.GetInt(187732) <> 0) = 0 Then
-                If SingletonHolder3892.GetProcesses(ManifestDataHolder.GetString2(326690)).Length = 0 Then
-                    Dim pinfo As ProcessStartInfo = SharedInstanceType153.CreateStartInfo(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(326707)))
-                    SingletonHolder0322.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187736), ProcessWindowStyle))
-                    Dim p As Process = SingletonHolder081.Start(pinfo)
+                If RunningProcessFinder.GetProcesses(ManifestDataHolder.GetString2(326690)).Length = 0 Then
+                    Dim pinfo As ProcessStartInfo = StartInfoFactory.CreateStartInfo(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(326707)))
+                    WindowStyleSetter.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187736), ProcessWindowStyle))
+                    Dim p As Process = ProcessLauncher.Start(pinfo)
                 End If
             End If
         Catch ex As Exception
@@ -90,18 +90,18 @@ Partial Public Class frm_Main
             Do While Not _downloadComplete
                 ApplicationExiter.DoEvents()
             Loop
-            Dim updateZip As Ionic.Zip.ZipFile = SingletonHolder239.ReadZip(FilterBuilder3.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _reportingPeriod))
-            SingletonHolder4412.ExtractAll(updateZip, AppPaths2.StartupPath(), CType(ManifestKeyHolder.GetInt(187752), Ionic.Zip.ExtractExistingFileAction))
+            Dim updateZip As Ionic.Zip.ZipFile = ZipFileOpener.ReadZip(FilterBuilder3.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _reportingPeriod))
+            ZipExtractor.ExtractAll(updateZip, AppPaths2.StartupPath(), CType(ManifestKeyHolder.GetInt(187752), Ionic.Zip.ExtractExistingFileAction))
             ZipReleaser.Release(updateZip)
-            If SingletonHolder3892.GetProcesses(_companyName2).Length = 0 Then
-                Dim pinfo As ProcessStartInfo = SharedInstanceType153.CreateStartInfo(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _companyName2, ManifestDataHolder.GetString2(325461)))
-                SingletonHolder0322.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187756), ProcessWindowStyle))
-                Dim p As Process = SingletonHolder081.Start(pinfo)
+            If RunningProcessFinder.GetProcesses(_companyName2).Length = 0 Then
+                Dim pinfo As ProcessStartInfo = StartInfoFactory.CreateStartInfo(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _companyName2, ManifestDataHolder.GetString2(325461)))
+                WindowStyleSetter.SetWindowStyle(pinfo, CType(ManifestKeyHolder.GetInt(187756), ProcessWindowStyle))
+                Dim p As Process = ProcessLauncher.Start(pinfo)
             End If
             SessionState.Reset()
             Try
                 If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(325298))) Then
-                    SingletonHolder275.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(325239)), FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(325298)), ManifestKeyHolder.GetInt(187760) <> 0)
+                    FileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(325239)), FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(325298)), ManifestKeyHolder.GetInt(187760) <> 0)
                 End If
             Catch ex As Exception
             End Try
@@ -159,7 +159,7 @@ Partial Public Class frm_Main
                         nameParts(ManifestKeyHolder.GetInt(187800)) = AppSettings.LastFolderPath
                         nameParts(ManifestKeyHolder.GetInt(187804)) = ManifestDataHolder.GetString2(3019)
                         currentDate = DateTimeProvider.Today()
-                        nameParts(ManifestKeyHolder.GetInt(187808)) = SingletonHolder3762.Format(currentDate, ManifestDataHolder.GetString2(327119))
+                        nameParts(ManifestKeyHolder.GetInt(187808)) = DateTextFormatter.Format(currentDate, ManifestDataHolder.GetString2(327119))
                         nameParts(ManifestKeyHolder.GetInt(187812)) = ManifestDataHolder.GetString2(59025)
                         nameParts(ManifestKeyHolder.GetInt(187816)) = SessionState.ToStr(StringConverter2.AsString(AppSettings.ServerName), ManifestDataHolder.GetString2(327136))
                         nameParts(ManifestKeyHolder.GetInt(187820)) = IndexFormatter.ToText(AppSettings.SessionTimeout)
@@ -172,7 +172,7 @@ Partial Public Class frm_Main
                         nameParts(ManifestKeyHolder.GetInt(187840)) = AppSettings.LastFolderPath
                         nameParts(ManifestKeyHolder.GetInt(187844)) = ManifestDataHolder.GetString2(3019)
                         currentDate = DateTimeProvider.Today()
-                        nameParts(ManifestKeyHolder.GetInt(187848)) = SingletonHolder3762.Format(currentDate, ManifestDataHolder.GetString2(327119))
+                        nameParts(ManifestKeyHolder.GetInt(187848)) = DateTextFormatter.Format(currentDate, ManifestDataHolder.GetString2(327119))
                         nameParts(ManifestKeyHolder.GetInt(187852)) = ManifestDataHolder.GetString2(327149)
                         nameParts(ManifestKeyHolder.GetInt(187856)) = AppSettings.DefaultDateFormat
                         nameParts(ManifestKeyHolder.GetInt(187860)) = ManifestDataHolder.GetString2(59025)
@@ -188,7 +188,7 @@ Partial Public Class frm_Main
 
                 Else
                     Dim backupFolder As String = FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(277948))
-                    If Not SingletonHolder3882.DirectoryExists(backupFolder) Then
+                    If Not PathExistenceChecker.DirectoryExists(backupFolder) Then
                         Dim createdFolder As DirectoryInfo = DirectoryLocator.Create(backupFolder)
                     End If
                     If App.StringComparer.CompareString(procesfolder, "", ManifestKeyHolder.GetInt(187876) <> 0) = 0 Then
@@ -196,7 +196,7 @@ Partial Public Class frm_Main
                         nameParts(ManifestKeyHolder.GetInt(187884)) = AppPaths2.StartupPath()
                         nameParts(ManifestKeyHolder.GetInt(187888)) = ManifestDataHolder.GetString2(290399)
                         currentDate = DateTimeProvider.Today()
-                        nameParts(ManifestKeyHolder.GetInt(187892)) = SingletonHolder3762.Format(currentDate, ManifestDataHolder.GetString2(327119))
+                        nameParts(ManifestKeyHolder.GetInt(187892)) = DateTextFormatter.Format(currentDate, ManifestDataHolder.GetString2(327119))
                         nameParts(ManifestKeyHolder.GetInt(187896)) = ManifestDataHolder.GetString2(59025)
                         nameParts(ManifestKeyHolder.GetInt(187900)) = SessionState.ToStr(StringConverter2.AsString(AppSettings.ServerName), ManifestDataHolder.GetString2(327136))
                         nameParts(ManifestKeyHolder.GetInt(187904)) = IndexFormatter.ToText(AppSettings.SessionTimeout)
@@ -209,7 +209,7 @@ Partial Public Class frm_Main
                         nameParts(ManifestKeyHolder.GetInt(187924)) = AppPaths2.StartupPath()
                         nameParts(ManifestKeyHolder.GetInt(187928)) = ManifestDataHolder.GetString2(290399)
                         currentDate = DateTimeProvider.Today()
-                        nameParts(ManifestKeyHolder.GetInt(187932)) = SingletonHolder3762.Format(currentDate, ManifestDataHolder.GetString2(327119))
+                        nameParts(ManifestKeyHolder.GetInt(187932)) = DateTextFormatter.Format(currentDate, ManifestDataHolder.GetString2(327119))
                         nameParts(ManifestKeyHolder.GetInt(187936)) = ManifestDataHolder.GetString2(327149)
                         nameParts(ManifestKeyHolder.GetInt(187940)) = AppSettings.DefaultDateFormat
                         nameParts(ManifestKeyHolder.GetInt(187944)) = ManifestDataHolder.GetString2(59025)
@@ -227,20 +227,20 @@ Partial Public Class frm_Main
                 Dim backupTarget As Object = ExctFileName
 
                 Dim headerPath As String
-                Dim commonDataPath As String = SharedInstanceType244.GetFolderPath(CType(ManifestKeyHolder.GetInt(187960), Environment.SpecialFolder))
+                Dim commonDataPath As String = SpecialFolderResolver.GetFolderPath(CType(ManifestKeyHolder.GetInt(187960), Environment.SpecialFolder))
                 currentDate = DateTimeProvider.Today()
-                headerPath = SingletonHolder3762.Format(currentDate, ManifestDataHolder.GetString2(327180))
+                headerPath = DateTextFormatter.Format(currentDate, ManifestDataHolder.GetString2(327180))
                 headerPath = FilterBuilder.BuildFilter(commonDataPath, headerPath)
 
                 SessionState.ShowError(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(327199), headerPath, ManifestDataHolder.GetString2(327248)))
 
                 Try
-                    If Not SingletonHolder3882.DirectoryExists(headerPath) Then
+                    If Not PathExistenceChecker.DirectoryExists(headerPath) Then
 
                         Dim headerDir As DirectoryInfo = DirectoryLocator.Create(headerPath)
                         Dim headerSubDir As DirectoryInfo = DirectoryLocator.Create(FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(277948)))
                     Else
-                        SingletonHolder1074.DeleteDirectory(headerPath, ManifestKeyHolder.GetInt(187964) <> 0)
+                        DirectoryDeleter.DeleteDirectory(headerPath, ManifestKeyHolder.GetInt(187964) <> 0)
                         Dim headerDir As DirectoryInfo = DirectoryLocator.Create(headerPath)
                         Dim headerSubDir As DirectoryInfo = DirectoryLocator.Create(FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(277948)))
                     End If
@@ -269,7 +269,7 @@ Partial Public Class frm_Main
                         connectionParts(ManifestKeyHolder.GetInt(188020)) = IndexFormatter.ToText(AppSettings.SessionTimeout)
                         connectionParts(ManifestKeyHolder.GetInt(188024)) = ManifestDataHolder.GetString2(45517)
                         Dim myConnection As OleDbConnection = OleDbConnectionFactory.Create(ArrayJoiner.JoinValues(connectionParts))
-                        Dim filledRows As Integer = SingletonHolder4153.Fill(InstanceHolder077.CreateAdapter(ManifestDataHolder.GetString2(327332), myConnection), mydata)
+                        Dim filledRows As Integer = AdapterFiller.Fill(OleDbAdapterFactory.CreateAdapter(ManifestDataHolder.GetString2(327332), myConnection), mydata)
 
                         For Each itemRow As DataRow In RowCollectionProvider.GetRows(mydata)
                             Dim sourceParts As String() = New String(ManifestKeyHolder.GetInt(188028) - 1) {}
@@ -287,7 +287,7 @@ Partial Public Class frm_Main
                                 copyParts(ManifestKeyHolder.GetInt(188072)) = ManifestDataHolder.GetString2(148745)
                                 copyParts(ManifestKeyHolder.GetInt(188076)) = IndexFormatter.ToText(AppSettings.SessionTimeout)
                                 copyParts(ManifestKeyHolder.GetInt(188080)) = ManifestDataHolder.GetString2(59025)
-                                SingletonHolder1303.CopyFile(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ArrayJoiner.JoinValues(copyParts), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), ManifestDataHolder.GetString2(45517))), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder2.Build(headerPath, ManifestDataHolder.GetString2(327417), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(59025)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(327428), TextConverter.Normalize(strYrId), ManifestDataHolder.GetString2(43345)))))
+                                BackupFileCopier.CopyFile(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ArrayJoiner.JoinValues(copyParts), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), ManifestDataHolder.GetString2(45517))), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder2.Build(headerPath, ManifestDataHolder.GetString2(327417), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(59025)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(327428), TextConverter.Normalize(strYrId), ManifestDataHolder.GetString2(43345)))))
                             End If
                         Next
 
@@ -306,25 +306,25 @@ Partial Public Class frm_Main
                         targetParts(ManifestKeyHolder.GetInt(188128)) = ManifestDataHolder.GetString2(327428)
                         targetParts(ManifestKeyHolder.GetInt(188132)) = TextConverter.Normalize(strYrId)
                         targetParts(ManifestKeyHolder.GetInt(188136)) = ManifestDataHolder.GetString2(43345)
-                        SingletonHolder1303.CopyFile(BackupFilePath, ArrayJoiner.JoinValues(targetParts))
+                        BackupFileCopier.CopyFile(BackupFilePath, ArrayJoiner.JoinValues(targetParts))
                     End If
 
-                    SingletonHolder1303.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(108621), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(45517)), FilterBuilder2.Build(headerPath, ManifestDataHolder.GetString2(98329), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(45517)))
+                    BackupFileCopier.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(108621), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(45517)), FilterBuilder2.Build(headerPath, ManifestDataHolder.GetString2(98329), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(45517)))
                     If FileChecker.Exists(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288018))) Then
-                        SingletonHolder1303.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288018)), FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(327439)))
+                        BackupFileCopier.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288018)), FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(327439)))
                     End If
                     If FileChecker.Exists(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288076))) Then
-                        SingletonHolder1303.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288076)), FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(327468)))
+                        BackupFileCopier.CopyFile(FilterBuilder2.Build(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(287993), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(288076)), FilterBuilder.BuildFilter(headerPath, ManifestDataHolder.GetString2(327468)))
                     End If
 
                     ExportReport(headerPath)
 
-                    If SingletonHolder3882.DirectoryExists(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(277948))) Then
+                    If PathExistenceChecker.DirectoryExists(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(277948))) Then
 
                         SessionState.ZipFolder(headerPath, FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)))
 
                         SessionState.ShowError(ManifestDataHolder.GetString2(327538))
-                        SingletonHolder1303.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)), StringConverter.ToText(backupTarget))
+                        BackupFileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)), StringConverter.ToText(backupTarget))
 
                         SessionState.ShowError(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(327589), backupTarget), ManifestDataHolder.GetString2(327652))))
                         FileDeleter.Delete(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)))
@@ -337,7 +337,7 @@ Partial Public Class frm_Main
                         SessionState.ZipFolder(headerPath, FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)))
 
                         SessionState.ShowError(ManifestDataHolder.GetString2(327740))
-                        SingletonHolder1303.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)), StringConverter.ToText(backupTarget))
+                        BackupFileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)), StringConverter.ToText(backupTarget))
 
                         SessionState.ShowError(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(327589), backupTarget), ManifestDataHolder.GetString2(327652))))
                         FileDeleter.Delete(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(327501)))
@@ -345,7 +345,7 @@ Partial Public Class frm_Main
                     End If
 
                     Try
-                        SingletonHolder1074.DeleteDirectory(headerPath, ManifestKeyHolder.GetInt(188140) <> 0)
+                        DirectoryDeleter.DeleteDirectory(headerPath, ManifestKeyHolder.GetInt(188140) <> 0)
                     Catch ex As Exception
                     End Try
 
@@ -381,13 +381,13 @@ Partial Public Class frm_Main
             _remoteServer.GetDataSet(AppSettings.ReportSubtitle, strSqlexct, AppSettings.LastMessage, mydata, ManifestDataHolder.GetString2(115760))
 
             If RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188160)))) > ManifestKeyHolder.GetInt(188164) Then
-                Dim myDBFileNameW As StreamWriter = SingletonHolder004.CreateWriter(FilterBuilder.BuildFilter(pasExtfname, ManifestDataHolder.GetString2(327958)), ManifestKeyHolder.GetInt(188168) <> 0)
+                Dim myDBFileNameW As StreamWriter = StreamWriterFactory.CreateWriter(FilterBuilder.BuildFilter(pasExtfname, ManifestDataHolder.GetString2(327958)), ManifestKeyHolder.GetInt(188168) <> 0)
                 Dim DirectoryNames As String = StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188172))), ManifestKeyHolder.GetInt(188176)), ManifestDataHolder.GetString2(75992)), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188180))), ManifestKeyHolder.GetInt(188184)), ManifestDataHolder.GetString2(122374))), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188188))), ManifestKeyHolder.GetInt(188192)), ManifestDataHolder.GetString2(115968))), ManifestDataHolder.GetString2(285665)))
 
                 SessionState.ShowError(DirectoryNames)
-                SingletonHolder328.WriteLine(myDBFileNameW, FilterBuilder.BuildFilter(DirectoryNames, ManifestDataHolder.GetString2(58765)))
-                SharedInstanceType066.Flush(myDBFileNameW)
-                SingletonHolder220.Close(myDBFileNameW)
+                TextWriterHelper.WriteLine(myDBFileNameW, FilterBuilder.BuildFilter(DirectoryNames, ManifestDataHolder.GetString2(58765)))
+                WriterCloser.Flush(myDBFileNameW)
+                WriterFlusher.Close(myDBFileNameW)
 
             End If
 
@@ -401,7 +401,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323141)
 
-            Dim Paramstring2112 As Double = SingletonHolder4162.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188196)), ManifestDataHolder.GetString2(328020))(ManifestKeyHolder.GetInt(188200)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188196)), ManifestDataHolder.GetString2(328020))(ManifestKeyHolder.GetInt(188200)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -418,7 +418,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323208)
 
-            Dim Paramstring2112 As Double = SingletonHolder4162.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188204)), ManifestDataHolder.GetString2(328101))(ManifestKeyHolder.GetInt(188208)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188204)), ManifestDataHolder.GetString2(328101))(ManifestKeyHolder.GetInt(188208)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -435,7 +435,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323269)
 
-            Dim Paramstring2112 As Double = SingletonHolder4162.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188212)), ManifestDataHolder.GetString2(328176))(ManifestKeyHolder.GetInt(188216)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188212)), ManifestDataHolder.GetString2(328176))(ManifestKeyHolder.GetInt(188216)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -450,7 +450,7 @@ Partial Public Class frm_Main
 
         Try
             Dim Rbisyltt As String = TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(328227))
-            Dim Paramstring2112 As Double = SingletonHolder4162.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188220)), ManifestDataHolder.GetString2(328276))(ManifestKeyHolder.GetInt(188224)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188220)), ManifestDataHolder.GetString2(328276))(ManifestKeyHolder.GetInt(188224)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)
@@ -465,7 +465,7 @@ Partial Public Class frm_Main
     Private Sub OpenFillTupleFromFifthRow(sender As Object, e As EventArgs)
         Try
             Dim Rbisyltt As String = TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(328339))
-            Dim Paramstring2112 As Double = SingletonHolder4162.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188228)), ManifestDataHolder.GetString2(328414))(ManifestKeyHolder.GetInt(188232)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188228)), ManifestDataHolder.GetString2(328414))(ManifestKeyHolder.GetInt(188232)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)
@@ -502,9 +502,9 @@ Partial Public Class frm_Main
 
             If XBRL.ProductType = ManifestKeyHolder.GetInt(188244) Then
                 If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(328503))) Then
-                    Dim pi As ProcessStartInfo = SharedInstanceType153.CreateStartInfo(FilterBuilder.BuildFilter(SharedInstance72.GetDirectory(SingletonHolder3532.GetExecutablePath()), ManifestDataHolder.GetString2(328503)))
-                    SingletonHolder0322.SetWindowStyle(pi, CType(ManifestKeyHolder.GetInt(188248), ProcessWindowStyle))
-                    Dim p As Process = SingletonHolder081.Start(pi)
+                    Dim pi As ProcessStartInfo = StartInfoFactory.CreateStartInfo(FilterBuilder.BuildFilter(DirectoryNameReader.GetDirectory(ApplicationPathReader.GetExecutablePath()), ManifestDataHolder.GetString2(328503)))
+                    WindowStyleSetter.SetWindowStyle(pi, CType(ManifestKeyHolder.GetInt(188248), ProcessWindowStyle))
+                    Dim p As Process = ProcessLauncher.Start(pi)
 
 
                 End If
@@ -515,10 +515,10 @@ Partial Public Class frm_Main
 
             Dim pasAccountsxbrl As String = FilterBuilder3.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(328542), IndexBoxer.FormatValue(AppSettings.Precision))
 
-            Dim myProcess() As Process = SingletonHolder3892.GetProcesses(ManifestDataHolder.GetString2(328593))
+            Dim myProcess() As Process = RunningProcessFinder.GetProcesses(ManifestDataHolder.GetString2(328593))
             Dim xm As Integer = ManifestKeyHolder.GetInt(188252)
             Do While (xm < myProcess.Length)
-                SingletonHolder1083.Kill(myProcess(xm))
+                ProcessKiller.Kill(myProcess(xm))
                 xm = xm + ManifestKeyHolder.GetInt(188256)
             Loop
 

@@ -308,8 +308,8 @@ Partial Public Class frm_Main
     ''' sets the interval and Enabled again, so the gap between runs is set there.
     ''' </summary>
     Private Sub StartRefreshTimer(sender As Object, e As EventArgs) Handles tmr_Refresh.Tick
-        App.SingletonHolder3842.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189132) <> 0)
-        App.SingletonHolder012.Start(bkw_Refresh)
+        App.TimerEnabler.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189132) <> 0)
+        App.WorkerRunner.Start(bkw_Refresh)
     End Sub
 
     ''' <summary>
@@ -322,9 +322,9 @@ Partial Public Class frm_Main
             Dim service As New BSXBRL.WebHelpService.WebHelpService
             App.AppSettings.Precision = service.GetVersion(App.ManifestKeyHolder.GetInt(189136), App.ManifestDataHolder.GetString2(328987), App.ManifestDataHolder.GetString2(329014))
             Dim updaterPath As String = App.AppPaths2.GetAppPath() & App.ManifestDataHolder.GetString2(329041)
-            Dim processes As Process() = App.SingletonHolder3892.GetProcesses(App.ManifestDataHolder.GetString2(329090))
+            Dim processes As Process() = App.RunningProcessFinder.GetProcesses(App.ManifestDataHolder.GetString2(329090))
             For Each runningProcess As Process In processes
-                App.SingletonHolder1083.Kill(runningProcess)
+                App.ProcessKiller.Kill(runningProcess)
             Next
 
             ' Shell's third argument decides whether this thread waits for the updater to exit.
@@ -340,7 +340,7 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Sub RefreshWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_Refresh.RunWorkerCompleted
         App.TimerIntervalHelper.SetInterval(tmr_Refresh, App.ManifestKeyHolder.GetInt(189160))
-        App.SingletonHolder3842.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189164) <> 0)
+        App.TimerEnabler.SetEnabled(tmr_Refresh, App.ManifestKeyHolder.GetInt(189164) <> 0)
     End Sub
 
     ''' <summary>
@@ -397,9 +397,9 @@ Partial Public Class frm_Main
         App.SheetFlagSetter.SetActive(_hintPopup, App.ManifestKeyHolder.GetInt(189184) <> 0)
         App.ToolTipTextSetter.SetTitle(_hintPopup, title)
         App.ToolTipIconSetter.SetIcon(_hintPopup, icon)
-        App.SingletonHolder0433.SetBalloon(_hintPopup, App.ManifestKeyHolder.GetInt(189188) <> 0)
-        App.SingletonHolder0073.SetShowAlways(_hintPopup, App.ManifestKeyHolder.GetInt(189192) <> 0)
-        App.SingletonHolder3643.ShowTip(_hintPopup, text, control, App.XCoordinateReader.GetX(App.PointFactory.GetCursorPosition()) + xOffset, App.YCoordinateReader.GetY(App.PointFactory.GetCursorPosition()) - yOffset, App.ManifestKeyHolder.GetInt(189196))
+        App.ToolTipBalloonSetter.SetBalloon(_hintPopup, App.ManifestKeyHolder.GetInt(189188) <> 0)
+        App.ShowAlwaysSetter.SetShowAlways(_hintPopup, App.ManifestKeyHolder.GetInt(189192) <> 0)
+        App.ToolTipPresenter.ShowTip(_hintPopup, text, control, App.XCoordinateReader.GetX(App.PointFactory.GetCursorPosition()) + xOffset, App.YCoordinateReader.GetY(App.PointFactory.GetCursorPosition()) - yOffset, App.ManifestKeyHolder.GetInt(189196))
     End Sub
 
     Private Sub OpenExcelWorkbook(sender As Object, e As EventArgs) Handles btn_Excel.Click
@@ -407,7 +407,7 @@ Partial Public Class frm_Main
             ' Excel is created from its CLSID. If that fails, for example when Excel is not
             ' registered, the click does nothing. It is made visible only after the workbook is
             ' added.
-            Dim jy As Excel.Application = CType(App.SingletonHolder157.CreateInstance(App.SingletonHolder373.GetTypeFromClsid(New Guid(App.ManifestDataHolder.GetString2(44382)))), Excel.Application)
+            Dim jy As Excel.Application = CType(App.TypeInstanceFactory.CreateInstance(App.ComTypeResolver.GetTypeFromClsid(New Guid(App.ManifestDataHolder.GetString2(44382)))), Excel.Application)
             Dim kk As Excel.Workbook = jy.Workbooks.Add(App.ManifestKeyHolder.GetInt(189200))
             jy.Visible = App.ManifestKeyHolder.GetInt(189204) <> 0
         Catch ex As Exception
@@ -416,7 +416,7 @@ Partial Public Class frm_Main
 
     Private Sub OpenNewWordDocument(sender As Object, e As EventArgs) Handles btn_Word.Click
         Try
-            Dim jy As Word.Application = CType(App.SingletonHolder157.CreateInstance(App.SingletonHolder373.GetTypeFromClsid(New Guid(App.ManifestDataHolder.GetString2(155185)))), Word.Application)
+            Dim jy As Word.Application = CType(App.TypeInstanceFactory.CreateInstance(App.ComTypeResolver.GetTypeFromClsid(New Guid(App.ManifestDataHolder.GetString2(155185)))), Word.Application)
             ' The first two arguments use Missing.Value so Word applies its own template defaults.
             ' The document type comes from the manifest.
             Dim kk As Word.Document = jy.Documents.Add(System.Reflection.Missing.Value, System.Reflection.Missing.Value, CType(App.ManifestKeyHolder.GetInt(189208), Word.WdNewDocumentType), App.ManifestKeyHolder.GetInt(189212) <> 0)
@@ -477,9 +477,9 @@ Partial Public Class frm_Main
     ''' second run.
     ''' </summary>
     Private Sub StartPatchUpdate(sender As Object, e As EventArgs) Handles Tmr_PatchUpdate.Tick, DownloadPatchToolStripMenuItem.Click
-        App.SingletonHolder3842.SetEnabled(Tmr_PatchUpdate, App.ManifestKeyHolder.GetInt(189292) <> 0)
-        If Not App.SingletonHolder3773.IsBusy(bkw_PatchUpdate) Then
-            App.SingletonHolder012.Start(bkw_PatchUpdate)
+        App.TimerEnabler.SetEnabled(Tmr_PatchUpdate, App.ManifestKeyHolder.GetInt(189292) <> 0)
+        If Not App.WorkerBusyChecker.IsBusy(bkw_PatchUpdate) Then
+            App.WorkerRunner.Start(bkw_PatchUpdate)
         End If
     End Sub
 
@@ -529,10 +529,10 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Shared Function ParseMatchesToInt(text As String) As Integer
         Dim digits As String = String.Empty
-        Dim matches As System.Text.RegularExpressions.MatchCollection = App.SingletonHolder2774.Matches(text, App.ManifestDataHolder.GetString2(329481))
-        If App.SharedInstance08.Count(matches) > App.ManifestKeyHolder.GetInt(189308) Then
+        Dim matches As System.Text.RegularExpressions.MatchCollection = App.RegexMatchFinder.Matches(text, App.ManifestDataHolder.GetString2(329481))
+        If App.MatchCounter.Count(matches) > App.ManifestKeyHolder.GetInt(189308) Then
             For Each found As System.Text.RegularExpressions.Match In matches
-                digits = digits & App.InstanceHolder147.GetValue(found)
+                digits = digits & App.MatchValueReader.GetValue(found)
             Next
             ParseMatchesToInt = App.Converter.ToInt(digits)
         Else
@@ -566,7 +566,7 @@ Partial Public Class frm_Main
                             ' the index held in the manifest.
                             Dim tableId As Integer = CInt(App.IntegerConverter.ToWholeNumber(App.NumberConverter.Format(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(rows(App.ManifestKeyHolder.GetInt(189344)), App.ManifestDataHolder.GetString2(96981))))))
                             Dim yearCount As Integer = CInt(App.IntegerConverter.ToWholeNumber(App.NumberConverter.Format(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(rows(App.ManifestKeyHolder.GetInt(189348)), App.ManifestDataHolder.GetString2(19812))))))
-                            Dim syncMode As String = App.SingletonHolder392.ToText(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(rows(App.ManifestKeyHolder.GetInt(189352)), App.ManifestDataHolder.GetString2(158391))))
+                            Dim syncMode As String = App.TextTrimmer.ToText(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(rows(App.ManifestKeyHolder.GetInt(189352)), App.ManifestDataHolder.GetString2(158391))))
                             Dim reoForm As New ReoGridForm
                             App.AppSettings.HelpText = App.ManifestDataHolder.GetString2(1138)
                             If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetItem(App.RowCollectionProvider.GetRows(table), rowIndex), App.ManifestDataHolder.GetString2(329593)))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(329645)), App.ManifestKeyHolder.GetInt(189356) <> 0) = 0 Then
@@ -581,8 +581,8 @@ Partial Public Class frm_Main
                                 ' synced and saved on its own. The other mode syncs and saves only
                                 ' the current selection.
                                 If App.StringComparer.CompareString(syncMode, App.ManifestDataHolder.GetString2(312059), App.ManifestKeyHolder.GetInt(189364) <> 0) = 0 Then
-                                    If App.SingletonHolder2123.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) > App.ManifestKeyHolder.GetInt(189368) Then
-                                        For itemIndex As Integer = App.ManifestKeyHolder.GetInt(189376) To App.SingletonHolder2123.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) - App.ManifestKeyHolder.GetInt(189372)
+                                    If App.ItemCountReader.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) > App.ManifestKeyHolder.GetInt(189368) Then
+                                        For itemIndex As Integer = App.ManifestKeyHolder.GetInt(189376) To App.ItemCountReader.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) - App.ManifestKeyHolder.GetInt(189372)
                                             App.ComboRefresher.SetSelectedIndex(reoForm.ComboBox2, itemIndex)
                                             ' The handler is called directly with Nothing
                                             ' arguments, so it must not rely on sender or e. Sync
@@ -602,7 +602,7 @@ Partial Public Class frm_Main
                                 End If
                                 ' Uses And, not AndAlso, so both sides are always evaluated. Both
                                 ' are plain reads, so this has no side effect.
-                                If Not (App.SingletonHolder1412.GetSelectedIndex(reoForm.cmb_Year) = App.ManifestKeyHolder.GetInt(189388) And yearCount > App.ManifestKeyHolder.GetInt(189392)) Then
+                                If Not (App.ComboSelectedIndexReader.GetSelectedIndex(reoForm.cmb_Year) = App.ManifestKeyHolder.GetInt(189388) And yearCount > App.ManifestKeyHolder.GetInt(189392)) Then
                                     Exit Do
                                 End If
                                 App.ComboRefresher.SetSelectedIndex(reoForm.cmb_Year, App.ManifestKeyHolder.GetInt(189396))

@@ -37,23 +37,23 @@ Partial Public Class frm_Main
                 If ListCounter.Count(rows) > ManifestKeyHolder.GetInt(189472) Then
                     For index As Integer = ManifestKeyHolder.GetInt(189480) To ListCounter.Count(rows) - ManifestKeyHolder.GetInt(189476) Step ManifestKeyHolder.GetInt(189588)
                         If _skipEmptyRows Then
-                            Dim emptyRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim emptyRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim emptyArgs As Object() = New Object(ManifestKeyHolder.GetInt(189484) - 1) {}
                             emptyArgs(ManifestKeyHolder.GetInt(189488)) = ManifestDataHolder.GetString2(21113)
                             If Not Checks.Matches(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(emptyRow, emptyArgs, Nothing))), ManifestDataHolder.GetString2(329952)) Then
                                 Continue For
                             End If
                         End If
-                        Dim lookupRow As Object = SingletonHolder319.GetItem(rows, index)
+                        Dim lookupRow As Object = IndexedItemReader.GetItem(rows, index)
                         Dim lookupArgs As Object() = New Object(ManifestKeyHolder.GetInt(189492) - 1) {}
                         lookupArgs(ManifestKeyHolder.GetInt(189496)) = ManifestDataHolder.GetString2(21113)
                         If HashLookup.GetValue(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(lookupRow, lookupArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId)) Is Nothing Then
-                            Dim addRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim addRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim addArgs As Object() = New Object(ManifestKeyHolder.GetInt(189500) - 1) {}
                             addArgs(ManifestKeyHolder.GetInt(189504)) = ManifestDataHolder.GetString2(21113)
                             HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(addRow, addArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
                             Dim idParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
-                            Dim idRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim idRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim idArgs As Object() = New Object(ManifestKeyHolder.GetInt(189508) - 1) {}
                             idArgs(ManifestKeyHolder.GetInt(189512)) = ManifestDataHolder.GetString2(21113)
                             ParameterSetter.SetValue(idParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(idRow, idArgs, Nothing)))
@@ -78,10 +78,10 @@ Partial Public Class frm_Main
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(329971)), noteKey)
                             Dim commandText As String = ManifestDataHolder.GetString2(329996)
                             Dim result As Object = ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, commandText, AppSettings.LastMessage, SessionState.GetParameterList(_command)))
-                            Dim succeeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189560) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189564)) And &HFFFFFFFFL), SingletonHolder208.CompareObjects(result, ManifestKeyHolder.GetInt(189568), ManifestKeyHolder.GetInt(189572) <> 0)))
+                            Dim succeeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189560) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189564)) And &HFFFFFFFFL), ValueEqualityChecker.CompareObjects(result, ManifestKeyHolder.GetInt(189568), ManifestKeyHolder.GetInt(189572) <> 0)))
                             If App.StringComparer.CompareString(htmlText, "", ManifestKeyHolder.GetInt(189576) <> 0) <> 0 Then
                                 Dim normalizedHtml As String = TextConverter.Normalize(htmlText)
-                                Dim htmlRow As Object = SingletonHolder319.GetItem(rows, index)
+                                Dim htmlRow As Object = IndexedItemReader.GetItem(rows, index)
                                 Dim htmlArgs As Object() = New Object(ManifestKeyHolder.GetInt(189580) - 1) {}
                                 htmlArgs(ManifestKeyHolder.GetInt(189584)) = ManifestDataHolder.GetString2(21113)
                                 Dim rowKey As String = KeyConverter.ToKey(App.MethodInvoker.InvokeGet(htmlRow, htmlArgs, Nothing))
@@ -92,22 +92,22 @@ Partial Public Class frm_Main
                 End If
             ElseIf ListCounter.Count(rows) > ManifestKeyHolder.GetInt(189592) Then
                 For index As Integer = ManifestKeyHolder.GetInt(189600) To ListCounter.Count(rows) - ManifestKeyHolder.GetInt(189596) Step ManifestKeyHolder.GetInt(189852)
-                    Dim dateRow As Object = SingletonHolder319.GetItem(rows, index)
+                    Dim dateRow As Object = IndexedItemReader.GetItem(rows, index)
                     Dim dateArgs As Object() = New Object(ManifestKeyHolder.GetInt(189604) - 1) {}
                     dateArgs(ManifestKeyHolder.GetInt(189608)) = ManifestDataHolder.GetString2(21130)
                     If IsDateText(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(dateRow, dateArgs, Nothing))) Then
                         If App.StringComparer.CompareString(contextId, AppSettings.DefaultNumberFormat, ManifestKeyHolder.GetInt(189612) <> 0) = ManifestKeyHolder.GetInt(189616) Or
                             App.StringComparer.CompareString(contextId, AppSettings.DefaultCurrencyFormat, ManifestKeyHolder.GetInt(189620) <> 0) = ManifestKeyHolder.GetInt(189624) Then
-                            Dim lookupRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim lookupRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim lookupArgs As Object() = New Object(ManifestKeyHolder.GetInt(189628) - 1) {}
                             lookupArgs(ManifestKeyHolder.GetInt(189632)) = ManifestDataHolder.GetString2(21113)
                             If HashLookup.GetValue(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(lookupRow, lookupArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId)) Is Nothing Then
-                                Dim addRow As Object = SingletonHolder319.GetItem(rows, index)
+                                Dim addRow As Object = IndexedItemReader.GetItem(rows, index)
                                 Dim addArgs As Object() = New Object(ManifestKeyHolder.GetInt(189636) - 1) {}
                                 addArgs(ManifestKeyHolder.GetInt(189640)) = ManifestDataHolder.GetString2(21113)
                                 HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(addRow, addArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
                                 Dim idParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
-                                Dim idRow As Object = SingletonHolder319.GetItem(rows, index)
+                                Dim idRow As Object = IndexedItemReader.GetItem(rows, index)
                                 Dim idArgs As Object() = New Object(ManifestKeyHolder.GetInt(189644) - 1) {}
                                 idArgs(ManifestKeyHolder.GetInt(189648)) = ManifestDataHolder.GetString2(21113)
                                 ParameterSetter.SetValue(idParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(idRow, idArgs, Nothing)))
@@ -132,16 +132,16 @@ Partial Public Class frm_Main
                                 ParameterSetter.SetValue(contextParameter, DoubleBoxer.ToText(NumberConverter.Format(contextId) + ManifestKeyHolder.GetConstant(189696)))
                                 ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(329971)), noteKey)
                                 Dim unitParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
-                                Dim unitRow As Object = SingletonHolder319.GetItem(rows, index)
+                                Dim unitRow As Object = IndexedItemReader.GetItem(rows, index)
                                 Dim unitArgs As Object() = New Object(ManifestKeyHolder.GetInt(189704) - 1) {}
                                 unitArgs(ManifestKeyHolder.GetInt(189708)) = ManifestDataHolder.GetString2(81672)
                                 ParameterSetter.SetValue(unitParameter, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(unitRow, unitArgs, Nothing))))
                                 Dim commandText As String = ManifestDataHolder.GetString2(330245)
                                 Dim result As Object = ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, commandText, AppSettings.LastMessage, SessionState.GetParameterList(_command)))
-                                Dim succeeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189712) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189716)) And &HFFFFFFFFL), SingletonHolder208.CompareObjects(result, ManifestKeyHolder.GetInt(189720), ManifestKeyHolder.GetInt(189724) <> 0)))
+                                Dim succeeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189712) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189716)) And &HFFFFFFFFL), ValueEqualityChecker.CompareObjects(result, ManifestKeyHolder.GetInt(189720), ManifestKeyHolder.GetInt(189724) <> 0)))
                                 If App.StringComparer.CompareString(htmlText, "", ManifestKeyHolder.GetInt(189728) <> 0) <> 0 Then
                                     Dim normalizedHtml As String = TextConverter.Normalize(htmlText)
-                                    Dim htmlRow As Object = SingletonHolder319.GetItem(rows, index)
+                                    Dim htmlRow As Object = IndexedItemReader.GetItem(rows, index)
                                     Dim htmlArgs As Object() = New Object(ManifestKeyHolder.GetInt(189732) - 1) {}
                                     htmlArgs(ManifestKeyHolder.GetInt(189736)) = ManifestDataHolder.GetString2(21113)
                                     Dim rowKey As String = KeyConverter.ToKey(App.MethodInvoker.InvokeGet(htmlRow, htmlArgs, Nothing))
@@ -150,16 +150,16 @@ Partial Public Class frm_Main
                             End If
                         End If
                     Else
-                        Dim otherLookupRow As Object = SingletonHolder319.GetItem(rows, index)
+                        Dim otherLookupRow As Object = IndexedItemReader.GetItem(rows, index)
                         Dim otherLookupArgs As Object() = New Object(ManifestKeyHolder.GetInt(189748) - 1) {}
                         otherLookupArgs(ManifestKeyHolder.GetInt(189752)) = ManifestDataHolder.GetString2(21113)
                         If HashLookup.GetValue(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherLookupRow, otherLookupArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId)) Is Nothing Then
-                            Dim otherAddRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim otherAddRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim otherAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(189756) - 1) {}
                             otherAddArgs(ManifestKeyHolder.GetInt(189760)) = ManifestDataHolder.GetString2(21113)
                             HashAdder.AddEntry(_seenKeys, FilterBuilder3.BuildFilter(StringConverter2.AsString(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherAddRow, otherAddArgs, Nothing)))), ManifestDataHolder.GetString2(59025), contextId), "")
                             Dim otherIdParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(37901))
-                            Dim otherIdRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim otherIdRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim otherIdArgs As Object() = New Object(ManifestKeyHolder.GetInt(189764) - 1) {}
                             otherIdArgs(ManifestKeyHolder.GetInt(189768)) = ManifestDataHolder.GetString2(21113)
                             ParameterSetter.SetValue(otherIdParameter, ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(otherIdRow, otherIdArgs, Nothing)))
@@ -183,16 +183,16 @@ Partial Public Class frm_Main
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(140543)), contextId)
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(329971)), noteKey)
                             Dim otherUnitParameter As OleDbParameter = CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command), ManifestDataHolder.GetString2(330230))
-                            Dim otherUnitRow As Object = SingletonHolder319.GetItem(rows, index)
+                            Dim otherUnitRow As Object = IndexedItemReader.GetItem(rows, index)
                             Dim otherUnitArgs As Object() = New Object(ManifestKeyHolder.GetInt(189816) - 1) {}
                             otherUnitArgs(ManifestKeyHolder.GetInt(189820)) = ManifestDataHolder.GetString2(81672)
                             ParameterSetter.SetValue(otherUnitParameter, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(otherUnitRow, otherUnitArgs, Nothing))))
                             Dim otherCommandText As String = ManifestDataHolder.GetString2(330245)
                             Dim otherResult As Object = ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, otherCommandText, AppSettings.LastMessage, SessionState.GetParameterList(_command)))
-                            Dim otherSucceeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189824) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189828)) And &HFFFFFFFFL), SingletonHolder208.CompareObjects(otherResult, ManifestKeyHolder.GetInt(189832), ManifestKeyHolder.GetInt(189836) <> 0)))
+                            Dim otherSucceeded As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(CUInt(CLng(App.StringComparer.CompareString(AppSettings.LastMessage, "", ManifestKeyHolder.GetInt(189824) <> 0)) And &HFFFFFFFFL) > CUInt(CLng(ManifestKeyHolder.GetInt(189828)) And &HFFFFFFFFL), ValueEqualityChecker.CompareObjects(otherResult, ManifestKeyHolder.GetInt(189832), ManifestKeyHolder.GetInt(189836) <> 0)))
                             If App.StringComparer.CompareString(htmlText, "", ManifestKeyHolder.GetInt(189840) <> 0) <> 0 Then
                                 Dim otherNormalizedHtml As String = TextConverter.Normalize(htmlText)
-                                Dim otherHtmlRow As Object = SingletonHolder319.GetItem(rows, index)
+                                Dim otherHtmlRow As Object = IndexedItemReader.GetItem(rows, index)
                                 Dim otherHtmlArgs As Object() = New Object(ManifestKeyHolder.GetInt(189844) - 1) {}
                                 otherHtmlArgs(ManifestKeyHolder.GetInt(189848)) = ManifestDataHolder.GetString2(21113)
                                 Dim otherRowKey As String = KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherHtmlRow, otherHtmlArgs, Nothing))

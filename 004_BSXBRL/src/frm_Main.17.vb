@@ -55,7 +55,7 @@ Partial Public Class frm_Main
                     ' When set, a row is skipped before any key is built if its label column has a
                     ' lookup value. Nothing is written for it and nothing is added to _seenKeys.
                     If _skipEmptyRows Then
-                        Dim oRowSkip As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                        Dim oRowSkip As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                         Dim skipArgs(App.ManifestKeyHolder.GetInt(189896) - 1) As Object
                         skipArgs(App.ManifestKeyHolder.GetInt(189900)) = App.ManifestDataHolder.GetString2(81672)
                         If HasLookupValue(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(oRowSkip, skipArgs, Nothing))) Then Continue For
@@ -71,11 +71,11 @@ Partial Public Class frm_Main
                     ' strNumb_D keeps the previous row's value (empty on the first row), and that
                     ' value is sent with the insert.
                     For index_temp_CYYYY As Integer = App.ManifestKeyHolder.GetInt(189908) To App.ListCounter.Count(oAl_temp_CYYYY) - App.ManifestKeyHolder.GetInt(189904) Step App.ManifestKeyHolder.GetInt(189988)
-                        Dim oRowLabel As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                        Dim oRowLabel As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                         Dim labelArgs(App.ManifestKeyHolder.GetInt(189912) - 1) As Object
                         labelArgs(App.ManifestKeyHolder.GetInt(189916)) = App.ManifestDataHolder.GetString2(81672)
                         strNumb_D = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(oRowLabel, labelArgs, Nothing))
-                        Dim oRowName As Object = App.SingletonHolder319.GetItem(oAl_temp_CYYYY, index_temp_CYYYY)
+                        Dim oRowName As Object = App.IndexedItemReader.GetItem(oAl_temp_CYYYY, index_temp_CYYYY)
                         Dim nameArgs(App.ManifestKeyHolder.GetInt(189920) - 1) As Object
                         nameArgs(App.ManifestKeyHolder.GetInt(189924)) = App.ManifestDataHolder.GetString2(21113)
                         strDIFFERENT = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(oRowName, nameArgs, Nothing))
@@ -109,7 +109,7 @@ Partial Public Class frm_Main
                             Dim strJoined As String = App.StringReplacer.Replace(strDIFFERENT, App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
                             Dim trimChars(App.ManifestKeyHolder.GetInt(189972) - 1) As Char
                             trimChars(App.ManifestKeyHolder.GetInt(189976)) = ChrW(App.ManifestKeyHolder.GetInt(189980))
-                            strDIFFERENT = App.SingletonHolder013.TrimChars(strJoined, trimChars)
+                            strDIFFERENT = App.CharTrimmer.TrimChars(strJoined, trimChars)
                         End If
                         ' When the caller's list has this exact count, only the first distinct row
                         ' contributes and the loop stops.
@@ -122,7 +122,7 @@ Partial Public Class frm_Main
                             strNumb_F = App.FilterBuilder3.BuildFilter(strNumb_F, strDIFFERENT, App.ManifestDataHolder.GetString2(12799))
                         End If
                     Next
-                    Dim oRowCode As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                    Dim oRowCode As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                     Dim codeArgs(App.ManifestKeyHolder.GetInt(189992) - 1) As Object
                     codeArgs(App.ManifestKeyHolder.GetInt(189996)) = App.ManifestDataHolder.GetString2(21130)
                     strValue = App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(oRowCode, codeArgs, Nothing))
@@ -136,7 +136,7 @@ Partial Public Class frm_Main
                         If App.StringComparer.CompareString(strNDRPT_ID, App.AppSettings.DefaultNumberFormat, App.ManifestKeyHolder.GetInt(190000) <> 0) = App.ManifestKeyHolder.GetInt(190004) Or App.StringComparer.CompareString(strNDRPT_ID, App.AppSettings.DefaultCurrencyFormat, App.ManifestKeyHolder.GetInt(190008) <> 0) = App.ManifestKeyHolder.GetInt(190012) Then
                             Dim oSeen As Hashtable = _seenKeys
                             Dim strCheckPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                            Dim oRowCheck As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                            Dim oRowCheck As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim checkArgs(App.ManifestKeyHolder.GetInt(190016) - 1) As Object
                             checkArgs(App.ManifestKeyHolder.GetInt(190020)) = App.ManifestDataHolder.GetString2(21113)
                             ' The key is the prefix plus the row's name column, normalized, then a
@@ -145,7 +145,7 @@ Partial Public Class frm_Main
                             If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.MethodInvoker.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
                                 Dim oSeenAdd As Hashtable = _seenKeys
                                 Dim strAddPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                                Dim oRowAdd As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                                Dim oRowAdd As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim addArgs(App.ManifestKeyHolder.GetInt(190024) - 1) As Object
                                 addArgs(App.ManifestKeyHolder.GetInt(190028)) = App.ManifestDataHolder.GetString2(21113)
                                 ' This key must be built exactly as in the lookup above, or
@@ -157,7 +157,7 @@ Partial Public Class frm_Main
                                 ' key, put through two late-bound member calls on that text.
                                 Dim oParamId As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
                                 Dim strIdPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                                Dim oRowId As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                                Dim oRowId As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim idArgs(App.ManifestKeyHolder.GetInt(190032) - 1) As Object
                                 idArgs(App.ManifestKeyHolder.GetInt(190036)) = App.ManifestDataHolder.GetString2(21113)
                                 Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.MethodInvoker.InvokeGet(oRowId, idArgs, Nothing))
@@ -212,7 +212,7 @@ Partial Public Class frm_Main
                                 Dim iDepth As Integer = App.Converter.ToInteger(strNDRPT_ID) + App.ManifestKeyHolder.GetInt(190100)
                                 App.ParameterSetter.SetValue(oParamDepth, App.IndexBoxer.ToText(iDepth))
                                 Dim oParamEng As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
-                                Dim oRowEng As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                                Dim oRowEng As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim engArgs(App.ManifestKeyHolder.GetInt(190104) - 1) As Object
                                 engArgs(App.ManifestKeyHolder.GetInt(190108)) = App.ManifestDataHolder.GetString2(28060)
                                 App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(oRowEng, engArgs, Nothing)))
@@ -221,13 +221,13 @@ Partial Public Class frm_Main
                                 ' report subtitle and message settings, together with the
                                 ' command's state.
                                 oResult = App.ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, strQueryId, App.AppSettings.LastMessage, App.SessionState.GetCommand(_command2)))
-                                Dim ibo_IsRun11 As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.StringComparer.CompareString(App.AppSettings.LastMessage, "", App.ManifestKeyHolder.GetInt(190112) <> 0) <> App.ManifestKeyHolder.GetInt(190116), App.SingletonHolder208.Compare(oResult, App.ManifestKeyHolder.GetInt(190120), App.ManifestKeyHolder.GetInt(190124) <> 0)))
+                                Dim ibo_IsRun11 As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.StringComparer.CompareString(App.AppSettings.LastMessage, "", App.ManifestKeyHolder.GetInt(190112) <> 0) <> App.ManifestKeyHolder.GetInt(190116), App.ValueEqualityChecker.Compare(oResult, App.ManifestKeyHolder.GetInt(190120), App.ManifestKeyHolder.GetInt(190124) <> 0)))
                                 ' Fact text is stored only when a fact ID was passed. It is built
                                 ' from the same prefix-plus-name text and the same member calls as
                                 ' the ID parameter.
                                 If App.StringComparer.CompareString(xsd_FACT_ID, "", App.ManifestKeyHolder.GetInt(190128) <> 0) <> 0 Then
                                     Dim strHtmlPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                                    Dim oRowHtml As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                                    Dim oRowHtml As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                     Dim htmlArgs(App.ManifestKeyHolder.GetInt(190132) - 1) As Object
                                     htmlArgs(App.ManifestKeyHolder.GetInt(190136)) = App.ManifestDataHolder.GetString2(21113)
                                     Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.MethodInvoker.InvokeGet(oRowHtml, htmlArgs, Nothing))
@@ -251,7 +251,7 @@ Partial Public Class frm_Main
                         ' building or parameters usually has to be made in both branches.
                         Dim oSeen As Hashtable = _seenKeys
                         Dim strCheckPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                        Dim oRowCheck As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                        Dim oRowCheck As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                         Dim checkArgs(App.ManifestKeyHolder.GetInt(190160) - 1) As Object
                         checkArgs(App.ManifestKeyHolder.GetInt(190164)) = App.ManifestDataHolder.GetString2(21113)
                         ' This lookup key must stay identical to the one added on the next lines
@@ -260,7 +260,7 @@ Partial Public Class frm_Main
                         If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.MethodInvoker.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
                             Dim oSeenAdd As Hashtable = _seenKeys
                             Dim strAddPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                            Dim oRowAdd As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                            Dim oRowAdd As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim addArgs(App.ManifestKeyHolder.GetInt(190168) - 1) As Object
                             addArgs(App.ManifestKeyHolder.GetInt(190172)) = App.ManifestDataHolder.GetString2(21113)
                             ' Here too the key is recorded before the insert runs, so a failed
@@ -268,7 +268,7 @@ Partial Public Class frm_Main
                             App.HashAdder.AddEntry(oSeenAdd, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strAddPrefix, App.MethodInvoker.InvokeGet(oRowAdd, addArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID), "")
                             Dim oParamId As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
                             Dim strIdPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                            Dim oRowId As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                            Dim oRowId As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim idArgs(App.ManifestKeyHolder.GetInt(190176) - 1) As Object
                             idArgs(App.ManifestKeyHolder.GetInt(190180)) = App.ManifestDataHolder.GetString2(21113)
                             Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.MethodInvoker.InvokeGet(oRowId, idArgs, Nothing))
@@ -309,16 +309,16 @@ Partial Public Class frm_Main
                             ' instead.
                             App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(140543)), strNDRPT_ID)
                             Dim oParamEng As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
-                            Dim oRowEng As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                            Dim oRowEng As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim engArgs(App.ManifestKeyHolder.GetInt(190244) - 1) As Object
                             engArgs(App.ManifestKeyHolder.GetInt(190248)) = App.ManifestDataHolder.GetString2(28060)
                             App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(oRowEng, engArgs, Nothing)))
                             Dim strInsertId As String = App.ManifestDataHolder.GetString2(330765)
                             Dim oInsertResult As Object = App.ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, strInsertId, App.AppSettings.LastMessage, App.SessionState.GetCommand(_command2)))
-                            Dim ibo_IsRun11 As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.StringComparer.CompareString(App.AppSettings.LastMessage, "", App.ManifestKeyHolder.GetInt(190252) <> 0) <> App.ManifestKeyHolder.GetInt(190256), App.SingletonHolder208.Compare(oInsertResult, App.ManifestKeyHolder.GetInt(190260), App.ManifestKeyHolder.GetInt(190264) <> 0)))
+                            Dim ibo_IsRun11 As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.StringComparer.CompareString(App.AppSettings.LastMessage, "", App.ManifestKeyHolder.GetInt(190252) <> 0) <> App.ManifestKeyHolder.GetInt(190256), App.ValueEqualityChecker.Compare(oInsertResult, App.ManifestKeyHolder.GetInt(190260), App.ManifestKeyHolder.GetInt(190264) <> 0)))
                             If App.StringComparer.CompareString(xsd_FACT_ID, "", App.ManifestKeyHolder.GetInt(190268) <> 0) <> 0 Then
                                 Dim strHtmlPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
-                                Dim oRowHtml As Object = App.SingletonHolder319.GetItem(oAl_AY_DT, i)
+                                Dim oRowHtml As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim htmlArgs(App.ManifestKeyHolder.GetInt(190272) - 1) As Object
                                 htmlArgs(App.ManifestKeyHolder.GetInt(190276)) = App.ManifestDataHolder.GetString2(21113)
                                 Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.MethodInvoker.InvokeGet(oRowHtml, htmlArgs, Nothing))

@@ -47,7 +47,7 @@ Partial Public Class frm_Main
   Dim _licenseThread As System.Threading.Thread = New System.Threading.Thread(AddressOf ShowStartupPopup)
   Dim _remoteServer As New RemoteClass.RemoteServer()
   Dim _serverUrl As String = AppHelpers.ManifestDataHolder.GetString2(349589)
-  Dim _downloadPath As String = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.wzx(), AppHelpers.ManifestDataHolder.GetString2(3019))
+  Dim _downloadPath As String = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.StartupPath(), AppHelpers.ManifestDataHolder.GetString2(3019))
   ''' <summary>
   ''' VB array bounds are inclusive, so the "- 1" makes the length equal the looked-up value; a
   ''' value of 0 gives an empty array.

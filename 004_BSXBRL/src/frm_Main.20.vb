@@ -132,7 +132,7 @@ Partial Public Class frm_Main
                                         addedParts(AppHelpers.EnumLookup.GetInt(191888)) = ASDimVal
                                         AppHelpers.HashAdder.AddEntry(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.ArrayJoiner.JoinValues(addedParts)))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex), "")
 
-                                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(191892) <> 0) <> AppHelpers.EnumLookup.GetInt(191896), AppHelpers.SingletonHolder208.AreEqual(result, AppHelpers.EnumLookup.GetInt(191900), AppHelpers.EnumLookup.GetInt(191904) <> 0))) Then
+                                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(191892) <> 0) <> AppHelpers.EnumLookup.GetInt(191896), AppHelpers.ValueEqualityChecker.AreEqual(result, AppHelpers.EnumLookup.GetInt(191900), AppHelpers.EnumLookup.GetInt(191904) <> 0))) Then
                                             _lastError = AppHelpers.FilterBuilder3.BuildFilter(_lastError, ASDimVal, AppHelpers.ManifestDataHolder.GetString2(4563))
                                             Dim msgParts(AppHelpers.EnumLookup.GetInt(191908) - 1) As String
                                             msgParts(AppHelpers.EnumLookup.GetInt(191912)) = AppHelpers.ManifestDataHolder.GetString2(339365)
@@ -211,7 +211,7 @@ Partial Public Class frm_Main
                                     addedParts(AppHelpers.EnumLookup.GetInt(192064)) = ASDimVal
                                     AppHelpers.HashAdder.AddEntry(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.ArrayJoiner.JoinValues(addedParts)))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex), "")
 
-                                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(192068) <> 0) <> AppHelpers.EnumLookup.GetInt(192072), AppHelpers.SingletonHolder208.AreEqual(queryResult, AppHelpers.EnumLookup.GetInt(192076), AppHelpers.EnumLookup.GetInt(192080) <> 0))) Then
+                                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(192068) <> 0) <> AppHelpers.EnumLookup.GetInt(192072), AppHelpers.ValueEqualityChecker.AreEqual(queryResult, AppHelpers.EnumLookup.GetInt(192076), AppHelpers.EnumLookup.GetInt(192080) <> 0))) Then
                                         _lastError = AppHelpers.FilterBuilder3.BuildFilter(_lastError, ASDimVal, AppHelpers.ManifestDataHolder.GetString2(4563))
                                         Dim msgParts(AppHelpers.EnumLookup.GetInt(192084) - 1) As String
                                         msgParts(AppHelpers.EnumLookup.GetInt(192088)) = AppHelpers.ManifestDataHolder.GetString2(339365)
@@ -304,7 +304,7 @@ Partial Public Class frm_Main
 
                             AppHelpers.HashAdder.AddEntry(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(segmentName))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex), "")
 
-                            If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(192228) <> 0) <> AppHelpers.EnumLookup.GetInt(192232), AppHelpers.SingletonHolder208.AreEqual(totalResult, AppHelpers.EnumLookup.GetInt(192236), AppHelpers.EnumLookup.GetInt(192240) <> 0))) Then
+                            If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.OrValues(AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ConnectionStatus, "", AppHelpers.EnumLookup.GetInt(192228) <> 0) <> AppHelpers.EnumLookup.GetInt(192232), AppHelpers.ValueEqualityChecker.AreEqual(totalResult, AppHelpers.EnumLookup.GetInt(192236), AppHelpers.EnumLookup.GetInt(192240) <> 0))) Then
                                 _lastError = AppHelpers.FilterBuilder3.BuildFilter(_lastError, ASDimVal, AppHelpers.ManifestDataHolder.GetString2(4563))
                                 Dim msgParts(AppHelpers.EnumLookup.GetInt(192244) - 1) As String
                                 msgParts(AppHelpers.EnumLookup.GetInt(192248)) = AppHelpers.ManifestDataHolder.GetString2(339365)
@@ -467,7 +467,7 @@ Partial Public Class frm_Main
                     Dim str2(AppHelpers.EnumLookup.GetInt(192504) - 1) As String
                     str2(AppHelpers.EnumLookup.GetInt(192508)) = AppHelpers.ManifestDataHolder.GetString2(340125)
                     Dim nameIndex As Integer = AppHelpers.EnumLookup.GetInt(192512)
-                    Dim record As Object = AppHelpers.SingletonHolder319.GetItem(i6, idx)
+                    Dim record As Object = AppHelpers.IndexedItemReader.GetItem(i6, idx)
                     Dim columnArgs(AppHelpers.EnumLookup.GetInt(192516) - 1) As Object
                     columnArgs(AppHelpers.EnumLookup.GetInt(192520)) = AppHelpers.ManifestDataHolder.GetString2(81672)
                     str2(nameIndex) = AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(record, columnArgs, Nothing))
@@ -476,7 +476,7 @@ Partial Public Class frm_Main
                     str2(AppHelpers.EnumLookup.GetInt(192532)) = AppHelpers.ManifestDataHolder.GetString2(12688)
 
                     If AppHelpers.RowSelector2.Select(dtSections, AppHelpers.ArrayJoiner.JoinValues(str2)).Length > AppHelpers.EnumLookup.GetInt(192536) Then
-                        Dim key1 As Integer = AppHelpers.ListIndexer.AddItem(j6, AppHelpers.SingletonHolder319.GetItem(i6, idx))
+                        Dim key1 As Integer = AppHelpers.ListIndexer.AddItem(j6, AppHelpers.IndexedItemReader.GetItem(i6, idx))
                     End If
                 Next
 

@@ -97,13 +97,13 @@ RetryPeriods:
     ''' </summary>
     Private Function ReadXmlField(ByVal uth As String, ByVal ds As ArrayList) As String
         Dim str As String
-        Dim sec0 As String() = SingletonHolder1262.ReadLines(uth)
+        Dim sec0 As String() = FileLinesReader.ReadLines(uth)
 ' sec0 is declared above this label, so text removed in the Catch carries over to every reload.
 ' Only the lines in memory change, never the file.
 RetryLoad:
         Try
-            Dim xmlDoc As XmlDocument = SingletonHolder274.CreateDocument()
-            SingletonHolder3862.LoadDocument(xmlDoc, SingletonHolder3902.JoinLines(AppPaths.GetSeparator(), sec0))
+            Dim xmlDoc As XmlDocument = XmlDocumentFactory.CreateDocument()
+            XmlTextLoader.LoadDocument(xmlDoc, LineJoiner.JoinLines(AppPaths.GetSeparator(), sec0))
 
             Dim nodeList1 As XmlNodeList = XmlQuery.SelectNodes(xmlDoc, ManifestDataHolder.GetString2(340497))
             ' When the first query finds no nodes, the second one is tried.
@@ -167,12 +167,12 @@ RetryLoad:
             ' When this file exists, the result is the file's text read again rather than the
             ' joined lines, so removals made in the Catch are not in it.
             If FileChecker.Exists(AppPaths2.GetPath() & ManifestDataHolder.GetString2(341153)) Then
-                str = SingletonHolder120.ReadText(uth)
+                str = FileTextReader.ReadText(uth)
                 Return str
             End If
             ' Otherwise the result is the joined lines, including any removals made in the
             ' Catch.
-            str = SingletonHolder3902.JoinLines(AppPaths.GetSeparator(), sec0)
+            str = LineJoiner.JoinLines(AppPaths.GetSeparator(), sec0)
         Catch ex As Exception
             ' Only exceptions whose message contains this text are handled here. The last
             ' parts of the message are read as a line and a column, text at that spot is
@@ -253,7 +253,7 @@ RetryLoad:
                             ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330742)), ptys)
                             Dim query As String = ManifestDataHolder.GetString2(330765)
                             Dim result As Object = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, SessionState.GetCommandParameters(_command2))
-                            Dim saved As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(AppSettings.ConnectionStatus <> "", SingletonHolder208.CompareValues(result, ManifestKeyHolder.GetInt(194788), ManifestKeyHolder.GetInt(194792) <> 0)))
+                            Dim saved As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(AppSettings.ConnectionStatus <> "", ValueEqualityChecker.CompareValues(result, ManifestKeyHolder.GetInt(194788), ManifestKeyHolder.GetInt(194792) <> 0)))
                         End If
                     Next
                 End If

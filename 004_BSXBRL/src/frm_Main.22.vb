@@ -112,7 +112,7 @@ Partial Public Class frm_Main
                     CopyBack = LoadCopyBack
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345329), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195064) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195068)) Then
-                        Srcpth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195072))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        Srcpth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195072))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
 
@@ -147,7 +147,7 @@ Partial Public Class frm_Main
                     ' handling after it is the same.
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345350), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195180) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195184)) Then
-                        DocPth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195188))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        DocPth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195188))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
                 End If
@@ -286,7 +286,7 @@ Partial Public Class frm_Main
                     CopyBack = LoadCopyBack
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345329), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195388) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195392)) Then
-                        Srcpth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195396))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        Srcpth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195396))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
 
@@ -317,7 +317,7 @@ Partial Public Class frm_Main
                     CopyBack = LoadCopyBack
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345350), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195512) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195516)) Then
-                        DocPth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195520))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        DocPth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195520))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
                 End If
@@ -403,7 +403,7 @@ Partial Public Class frm_Main
                     CopyBack = LoadCopyBack
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345329), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195672) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195676)) Then
-                        Srcpth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195680))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        Srcpth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195680))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
 
@@ -434,7 +434,7 @@ Partial Public Class frm_Main
                     CopyBack = LoadCopyBack
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345350), LoadArgs, Nothing, Nothing, LoadCopyBack, App.ManifestKeyHolder.GetInt(195796) <> 0)
                     If CopyBack(App.ManifestKeyHolder.GetInt(195800)) Then
-                        DocPth = CStr(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195804))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                        DocPth = CStr(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(CallArgs(App.ManifestKeyHolder.GetInt(195804))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)))
                     End If
                     App.SessionState.Finish()
                 End If

@@ -25,16 +25,16 @@ Partial Public Class frm_Main
                 Dim script As StringBuilder
                 ' The folder derived from the base path is kept only if it holds the expected
                 ' entry. Otherwise the user is asked to pick one.
-                If Not SingletonHolder3882.Exists(FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345618))) Then
-                    Dim ofd As FolderBrowserDialog = SingletonHolder283.CreateFolderDialog()
-                    SharedInstanceType021.SetDescription(ofd, ManifestDataHolder.GetString2(345639))
-                    SingletonHolder175.SetOption(ofd, ManifestKeyHolder.GetInt(195828) <> 0)
+                If Not PathExistenceChecker.Exists(FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345618))) Then
+                    Dim ofd As FolderBrowserDialog = FolderDialogFactory.CreateFolderDialog()
+                    DialogDescriptionSetter.SetDescription(ofd, ManifestDataHolder.GetString2(345639))
+                    NewFolderButtonSetter.SetOption(ofd, ManifestKeyHolder.GetInt(195828) <> 0)
                     ' Any dialog result other than the one from the manifest ends the wizard with
                     ' nothing written.
                     If CInt(DialogRunner2.Run(ofd)) <> ManifestKeyHolder.GetInt(195832) Then
                         Exit While
                     End If
-                    server = SingletonHolder337.GetSelectedPath(ofd)
+                    server = FolderPathReader.GetSelectedPath(ofd)
                 Else
                     ' When the derived location holds the entry, the folder used from here on is
                     ' that entry, not the location itself.
@@ -46,11 +46,11 @@ Partial Public Class frm_Main
                     If Not FileChecker.Exists(FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345702))) Then
                         Try
                             Dim logPath As String = FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345741))
-                            Dim stamp As DateTime = SingletonHolder3242.GetNow()
+                            Dim stamp As DateTime = CurrentTimeProvider.GetNow()
                             ' The stamp is written before the copy, so a copy that fails still
                             ' leaves the stamp file behind.
-                            SingletonHolder174.WriteText(logPath, SingletonHolder3762.FormatDate(stamp, ManifestDataHolder.GetString2(345762)))
-                            SingletonHolder275.CopyFile(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345779)), FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345818)), ManifestKeyHolder.GetInt(195840) <> 0)
+                            FileTextAppender.WriteText(logPath, DateTextFormatter.FormatDate(stamp, ManifestDataHolder.GetString2(345762)))
+                            FileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345779)), FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345818)), ManifestKeyHolder.GetInt(195840) <> 0)
                         Catch ex As Exception
                             ' A failure while stamping or copying restarts the loop from the top
                             ' before the saved file is written. The next pass therefore takes the
@@ -62,20 +62,20 @@ Partial Public Class frm_Main
                 End If
 
                 script = ReportBuilderFactory.Create()
-                SingletonHolder436.Append(script, ManifestDataHolder.GetString2(345847))
+                TextBuilderAppender.Append(script, ManifestDataHolder.GetString2(345847))
                 ' The folder goes through SessionState.Quote before it is placed between the fixed
                 ' head and tail of the script.
-                SingletonHolder436.Append(script, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(345864), SessionState.Quote(server), ManifestDataHolder.GetString2(345881)))
-                SingletonHolder436.Append(script, ManifestDataHolder.GetString2(345904))
+                TextBuilderAppender.Append(script, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(345864), SessionState.Quote(server), ManifestDataHolder.GetString2(345881)))
+                TextBuilderAppender.Append(script, ManifestDataHolder.GetString2(345904))
                 ' This is the same file tested at the top of the loop. Once it is written, later
                 ' passes and runs take the read branch instead of asking for a folder.
-                Dim WriteBinary As StreamWriter = SharedInstanceType026.CreateText(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345575)))
-                SingletonHolder328.Write(WriteBinary, ReportSerializer.Serialize(script))
-                SharedInstanceType066.Flush(WriteBinary)
-                SingletonHolder220.Close(WriteBinary)
+                Dim WriteBinary As StreamWriter = TextFileCreator.CreateText(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345575)))
+                TextWriterHelper.Write(WriteBinary, ReportSerializer.Serialize(script))
+                WriterCloser.Flush(WriteBinary)
+                WriterFlusher.Close(WriteBinary)
             Else
 
-                Dim xmlKey As XmlDocument = SingletonHolder274.CreateDocument()
+                Dim xmlKey As XmlDocument = XmlDocumentFactory.CreateDocument()
                 Dim Result As XmlNodeList
                 Try
                     ' A missing or unreadable file, or too few matching nodes, leaves server at
@@ -153,7 +153,7 @@ Partial Public Class frm_Main
         ' After the dialog closes, PyTimer is set only when Encoding differs from the value
         ' compared here.
         If App.StringComparer.CompareString(AppSettings.Encoding, ManifestDataHolder.GetString2(75928), ManifestKeyHolder.GetInt(195868) <> 0) <> 0 Then
-            SingletonHolder3842.SetEnabled(PyTimer, ManifestKeyHolder.GetInt(195872) <> 0)
+            TimerEnabler.SetEnabled(PyTimer, ManifestKeyHolder.GetInt(195872) <> 0)
         End If
 
     End Sub
@@ -167,7 +167,7 @@ Partial Public Class frm_Main
     ''' The timer state is set before the long-running LoadMainData call.
     ''' </summary>
     Private Sub StartTimerClick(ByVal e As System.Object, ByVal f As System.EventArgs) Handles tmr_Start.Tick
-        SingletonHolder3842.SetEnabled(tmr_Start, ManifestKeyHolder.GetInt(195876) <> 0)
+        TimerEnabler.SetEnabled(tmr_Start, ManifestKeyHolder.GetInt(195876) <> 0)
         LoadMainData()
     End Sub
 
@@ -194,10 +194,10 @@ Partial Public Class frm_Main
 
             ' These four calls run even after a failed update, since a failure only shows a
             ' message.
-            SharedInstance71.SetEnabled(Me.PeriodMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195904) <> 0)
-            SharedInstance71.SetEnabled(Me.FooterMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195908) <> 0)
-            SharedInstance71.SetEnabled(Me.UnitMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195912) <> 0)
-            SharedInstance71.SetEnabled(Me.UnitSelectorToolStripMenuItem, ManifestKeyHolder.GetInt(195916) <> 0)
+            MenuItemStateSetter.SetEnabled(Me.PeriodMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195904) <> 0)
+            MenuItemStateSetter.SetEnabled(Me.FooterMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195908) <> 0)
+            MenuItemStateSetter.SetEnabled(Me.UnitMasterToolStripMenuItem, ManifestKeyHolder.GetInt(195912) <> 0)
+            MenuItemStateSetter.SetEnabled(Me.UnitSelectorToolStripMenuItem, ManifestKeyHolder.GetInt(195916) <> 0)
 
         Catch ex As Exception
         End Try
@@ -331,11 +331,11 @@ Partial Public Class frm_Main
                             ItemTagSetter.SetTag(ImportXmlToolStripMenuItem, ManifestDataHolder.GetString2(302925))
                             FlowDiagram21.LoadXmlMenu()
                             ' Menu option for all previous years
-                            SharedInstance71.SetEnabled(AllYearsToolStripMenuItem, ManifestKeyHolder.GetInt(196312) <> 0)
+                            MenuItemStateSetter.SetEnabled(AllYearsToolStripMenuItem, ManifestKeyHolder.GetInt(196312) <> 0)
                             ' Menu option for previous year
-                            SharedInstance71.SetEnabled(PrevoiusYearToolStripMenuItem, ManifestKeyHolder.GetInt(196316) <> 0)
+                            MenuItemStateSetter.SetEnabled(PrevoiusYearToolStripMenuItem, ManifestKeyHolder.GetInt(196316) <> 0)
                             ' Menu item for importing data from previous year to current year
-                            SharedInstance71.SetEnabled(ImportDataFromPreviousYearToolStripMenuItem, ManifestKeyHolder.GetInt(196320) <> 0)
+                            MenuItemStateSetter.SetEnabled(ImportDataFromPreviousYearToolStripMenuItem, ManifestKeyHolder.GetInt(196320) <> 0)
 
                             ' ext joins DefaultNumberFormat and DefaultDateFormat with the same
                             ' fixed piece the title puts between them.
@@ -345,11 +345,11 @@ Partial Public Class frm_Main
                             VisibilitySetter.SetVisible(FlowDiagram21, ManifestKeyHolder.GetInt(196324) <> 0)
                             VisibilitySetter.SetVisible(FlowDiagram1, ManifestKeyHolder.GetInt(196328) <> 0)
                             ItemTagSetter.SetTag(ImportXmlToolStripMenuItem, ManifestDataHolder.GetString2(346267))
-                            SharedInstance71.SetEnabled(AllYearsToolStripMenuItem, ManifestKeyHolder.GetInt(196332) <> 0)
+                            MenuItemStateSetter.SetEnabled(AllYearsToolStripMenuItem, ManifestKeyHolder.GetInt(196332) <> 0)
                             ' Menu option for previous year
-                            SharedInstance71.SetEnabled(PrevoiusYearToolStripMenuItem, ManifestKeyHolder.GetInt(196336) <> 0)
+                            MenuItemStateSetter.SetEnabled(PrevoiusYearToolStripMenuItem, ManifestKeyHolder.GetInt(196336) <> 0)
                             ' Menu item for importing data from previous year to current year
-                            SharedInstance71.SetEnabled(ImportDataFromPreviousYearToolStripMenuItem, ManifestKeyHolder.GetInt(196340) <> 0)
+                            MenuItemStateSetter.SetEnabled(ImportDataFromPreviousYearToolStripMenuItem, ManifestKeyHolder.GetInt(196340) <> 0)
                         End If
                     Catch ex As Exception
                         ' This inner catch reports a menu failure on its own, so the title set
@@ -420,13 +420,13 @@ Partial Public Class frm_Main
             SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(346650), ExceptionFormatter.FormatMessage(ex)))
         End Try
 
-        SharedInstance71.SetEnabled(ImportXmlToolStripMenuItem, ManifestKeyHolder.GetInt(196384) <> 0)
+        MenuItemStateSetter.SetEnabled(ImportXmlToolStripMenuItem, ManifestKeyHolder.GetInt(196384) <> 0)
 
         Try
             ' A failure loading extensions is swallowed, so the window still opens without their
             ' menu items.
-            Extensions = SingletonHolder391.GetExtensions()
-            SingletonHolder445.AddMenuItems(Extensions, DirectoryProvider.GetDirectory())
+            Extensions = DownloadExtensionsReader.GetExtensions()
+            MenuItemsRegistrar.AddMenuItems(Extensions, DirectoryProvider.GetDirectory())
         Catch ex As Exception
         End Try
 
@@ -472,9 +472,9 @@ Partial Public Class frm_Main
                     Dim per As New frm_Period
                     per.SendOption(Whethr_dt)
                     FormStartPositionSetter.SetPosition(per, CType(ManifestKeyHolder.GetInt(196436), FormStartPosition))
-                    InstanceHolder214.SetFlag(per, ManifestKeyHolder.GetInt(196440) <> 0)
+                    TopMostSetter.SetFlag(per, ManifestKeyHolder.GetInt(196440) <> 0)
                     FormShower.ShowForm(per)
-                    SharedInstanceType035.InitializeForm(per)
+                    FormRaiser.InitializeForm(per)
                     Dim fact As Boolean = ComboValueReader2.Read(per)
                 Else
                     ' Encoding comes from the row at the manifest index, and only above the
@@ -527,7 +527,7 @@ Partial Public Class frm_Main
         If App.StringComparer.CompareString(AppSettings.DefaultDateFormat, ManifestDataHolder.GetString2(42025), ManifestKeyHolder.GetInt(196512) <> 0) = 0 Then
             LoadDataSets()
             BuildTuplesMenu()
-            SingletonHolder012.RunWorker(bkw_FillTree)
+            WorkerRunner.RunWorker(bkw_FillTree)
         Else
             XBRL.IsBranch = ManifestKeyHolder.GetInt(196516) <> 0
             AppSettings.InputFile = FilterBuilder.BuildFilter(AppSettings.UserName, ManifestDataHolder.GetString2(45517))
@@ -543,17 +543,17 @@ Partial Public Class frm_Main
         ' only when the normalized server name differs from the normalized current directory.
         If Not RemoteClass.XBRL.IsDemo Then
             If CInt(XBRL.Type) = ManifestKeyHolder.GetInt(196520) Then
-                If App.StringComparer.CompareString(TextNormalizer.Normalize(XBRL.ServerName), TextNormalizer.Normalize(SharedInstanceType067.GetCurrentDirectory()), ManifestKeyHolder.GetInt(196524) <> 0) <> 0 Then
-                    SingletonHolder3842.SetEnabled(Me.tmr_update, ManifestKeyHolder.GetInt(196528) <> 0)
+                If App.StringComparer.CompareString(TextNormalizer.Normalize(XBRL.ServerName), TextNormalizer.Normalize(MachineInfoProvider.GetCurrentDirectory()), ManifestKeyHolder.GetInt(196524) <> 0) <> 0 Then
+                    TimerEnabler.SetEnabled(Me.tmr_update, ManifestKeyHolder.GetInt(196528) <> 0)
                 End If
             Else
-                SingletonHolder3842.SetEnabled(Me.Tmr_PatchUpdate, ManifestKeyHolder.GetInt(196532) <> 0)
-                SingletonHolder3842.SetEnabled(Me.tmr_update, ManifestKeyHolder.GetInt(196536) <> 0)
+                TimerEnabler.SetEnabled(Me.Tmr_PatchUpdate, ManifestKeyHolder.GetInt(196532) <> 0)
+                TimerEnabler.SetEnabled(Me.tmr_update, ManifestKeyHolder.GetInt(196536) <> 0)
             End If
         End If
 
         If XBRL.IsActivatedForAllYears Then
-            SingletonHolder3842.SetEnabled(Me.tmr_Registration, ManifestKeyHolder.GetInt(196540) <> 0)
+            TimerEnabler.SetEnabled(Me.tmr_Registration, ManifestKeyHolder.GetInt(196540) <> 0)
         End If
 
         ' Both sides go through NumberConverter.Format, so this is a numeric comparison, not a
@@ -565,9 +565,9 @@ Partial Public Class frm_Main
         ' The decrypted XML goes into a local document only. Both catches discard any failure to
         ' read or parse it.
         Try
-            Dim XmlAsset As XmlDocument = SingletonHolder274.CreateDocument()
+            Dim XmlAsset As XmlDocument = XmlDocumentFactory.CreateDocument()
             Try
-                SingletonHolder3862.LoadXml(XmlAsset, DecryptFile(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(312591)), ManifestDataHolder.GetString2(312628)))
+                XmlTextLoader.LoadXml(XmlAsset, DecryptFile(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(312591)), ManifestDataHolder.GetString2(312628)))
             Catch ex As Exception
             End Try
         Catch ex As Exception
@@ -575,7 +575,7 @@ Partial Public Class frm_Main
 
         ' These steps follow the data load so that SetAppTitle sees the settings filled in above.
         StartLicenseThread2()
-        SingletonHolder3842.SetEnabled(Me.tmr_Refresh, ManifestKeyHolder.GetInt(196544) <> 0)
+        TimerEnabler.SetEnabled(Me.tmr_Refresh, ManifestKeyHolder.GetInt(196544) <> 0)
         SessionState.ClearCommonTable(Nothing)
         SetAppTitle()
 
@@ -586,7 +586,7 @@ Partial Public Class frm_Main
                 If App.StringComparer.CompareString(AppSettings.Encoding, ManifestDataHolder.GetString2(21578), ManifestKeyHolder.GetInt(196548) <> 0) = 0 Then
                     Dim frm_New As New frm_PopNewCI
                     FormStartPositionSetter.SetPosition(frm_New, CType(ManifestKeyHolder.GetInt(196552), FormStartPosition))
-                    InstanceHolder214.SetFlag(frm_New, ManifestKeyHolder.GetInt(196556) <> 0)
+                    TopMostSetter.SetFlag(frm_New, ManifestKeyHolder.GetInt(196556) <> 0)
                     Dim res As DialogResult
                     res = DialogRunner.Run(frm_New)
                 Else
@@ -595,7 +595,7 @@ Partial Public Class frm_Main
             End If
             ' If the end-date check throws, PyTimer is not set and the error is shown instead.
             SessionState.CheckAppEndingDate()
-            SingletonHolder3842.SetEnabled(Me.PyTimer, ManifestKeyHolder.GetInt(196560) <> 0)
+            TimerEnabler.SetEnabled(Me.PyTimer, ManifestKeyHolder.GetInt(196560) <> 0)
         Catch ex As Exception
             SessionState.ShowError(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(348412), ExceptionFormatter.FormatMessage(ex)))
         End Try
@@ -626,12 +626,12 @@ Partial Public Class frm_Main
             Dim FilePath As String = FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(161847))
 
             If FileChecker.Exists(FilePath) Then
-                Dim xmlMerger As XmlDocument = SingletonHolder274.CreateDocument()
+                Dim xmlMerger As XmlDocument = XmlDocumentFactory.CreateDocument()
                 XmlLoader.Load(xmlMerger, FilePath)
 
                 Try
-                    IsMerger = SingletonHolder2693.ToBoolean(SharedInstance67.GetText(SingletonHolder3482.SelectNode(xmlMerger, ManifestDataHolder.GetString2(348443))))
-                    MergerName = SharedInstance67.GetText(SingletonHolder3482.SelectNode(xmlMerger, ManifestDataHolder.GetString2(348478)))
+                    IsMerger = BooleanCaster.ToBoolean(XmlInnerTextReader.GetText(SingleNodeSelector.SelectNode(xmlMerger, ManifestDataHolder.GetString2(348443))))
+                    MergerName = XmlInnerTextReader.GetText(SingleNodeSelector.SelectNode(xmlMerger, ManifestDataHolder.GetString2(348478)))
                 Catch ex As Exception
                 End Try
             End If
@@ -641,7 +641,7 @@ Partial Public Class frm_Main
                 ' The popup gets its file path and name before it is shown modally.
                 PopUpMerger.Sendoption(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(162004)), MergerName)
                 FormStartPositionSetter.SetPosition(PopUpMerger, CType(ManifestKeyHolder.GetInt(196568), FormStartPosition))
-                InstanceHolder214.SetFlag(PopUpMerger, ManifestKeyHolder.GetInt(196572) <> 0)
+                TopMostSetter.SetFlag(PopUpMerger, ManifestKeyHolder.GetInt(196572) <> 0)
                 Dim res As DialogResult = DialogRunner.Run(PopUpMerger)
             End If
         Catch ex As Exception
@@ -694,9 +694,9 @@ Partial Public Class frm_Main
 
         Try
             Dim Procedure As Process = ProcessFactory.Create()
-            SingletonHolder325.SetFileName(SharedInstanceType063.GetStartInfo(Procedure), ManifestDataHolder.GetString2(348513))
-            SingletonHolder217.SetWorkingDirectory(SharedInstanceType063.GetStartInfo(Procedure), FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(278006)))
-            Dim started As Boolean = SingletonHolder379.Start(Procedure)
+            StartInfoFileNameSetter.SetFileName(ProcessStartInfoReader.GetStartInfo(Procedure), ManifestDataHolder.GetString2(348513))
+            WorkingDirectorySetter.SetWorkingDirectory(ProcessStartInfoReader.GetStartInfo(Procedure), FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(278006)))
+            Dim started As Boolean = ProcessStartInvoker.Start(Procedure)
         Catch ex As Exception
         End Try
 

@@ -21,22 +21,22 @@ Partial Public Class frm_Main
             AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(309339), AppHelpers.EnumLookup.GetInt(184816), AppHelpers.EnumLookup.GetInt(184820))
             ' Both branches set visibility on the same six items. When a menu is added to one
             ' list, add it to the other as well.
-            AppHelpers.SharedInstance71.SetVisible(ExTables, AppHelpers.EnumLookup.GetInt(184824) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DetailsOfDirectorsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184828) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DetailsOfShareCapitalToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(184832) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(FixedAssetsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184836) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(ToolStripMenuItem3, AppHelpers.EnumLookup.GetInt(184840) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DirectorsReportToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184844) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(ExTables, AppHelpers.EnumLookup.GetInt(184824) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DetailsOfDirectorsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184828) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DetailsOfShareCapitalToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(184832) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(FixedAssetsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184836) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(ToolStripMenuItem3, AppHelpers.EnumLookup.GetInt(184840) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DirectorsReportToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184844) <> 0)
             ' FillExplicitTables runs only in this branch, and it runs before TableMenu is cleared
             ' below.
             FillExplicitTables()
         Else
-            AppHelpers.SharedInstance71.SetVisible(ExTables, AppHelpers.EnumLookup.GetInt(184848) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DetailsOfDirectorsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184852) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DetailsOfShareCapitalToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(184856) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(FixedAssetsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184860) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(DirectorsReportToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184864) <> 0)
-            AppHelpers.SharedInstance71.SetVisible(ToolStripMenuItem3, AppHelpers.EnumLookup.GetInt(184868) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(ExTables, AppHelpers.EnumLookup.GetInt(184848) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DetailsOfDirectorsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184852) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DetailsOfShareCapitalToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(184856) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(FixedAssetsToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184860) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(DirectorsReportToolStripMenuItem, AppHelpers.EnumLookup.GetInt(184864) <> 0)
+            AppHelpers.MenuItemStateSetter.SetVisible(ToolStripMenuItem3, AppHelpers.EnumLookup.GetInt(184868) <> 0)
         End If
         ' TableMenu is emptied before it is refilled, so repeated calls do not stack duplicate
         ' entries.
@@ -115,7 +115,7 @@ Partial Public Class frm_Main
                 AppHelpers.DataRowImporter.Import(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184916))), crRow)
             Next
             ' The view uses the same filter string as the role selection above, plus a sort key.
-            Dim view As DataView = AppHelpers.SharedInstanceType024.CreateView(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184920)), AppHelpers.ManifestDataHolder.GetString2(311312), AppHelpers.ManifestDataHolder.GetString2(149393), AppHelpers.EnumLookup.GetInt(184924))
+            Dim view As DataView = AppHelpers.DataViewFactory.CreateView(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184920)), AppHelpers.ManifestDataHolder.GetString2(311312), AppHelpers.ManifestDataHolder.GetString2(149393), AppHelpers.EnumLookup.GetInt(184924))
             Dim distinctFlag As Integer = AppHelpers.EnumLookup.GetInt(184928)
             ' The array's upper bound comes from a lookup. It must leave room for the two indices
             ' written on the next lines, or the assignments will throw.
@@ -124,7 +124,7 @@ Partial Public Class frm_Main
             columnNames(AppHelpers.EnumLookup.GetInt(184940)) = AppHelpers.ManifestDataHolder.GetString2(145066)
             ' The distinct flag and the two column names produce one row per distinct pair of role
             ' id and entity type, so a role appears once for each entity type it has.
-            Dim dtr As DataTable = AppHelpers.SingletonHolder178.ToTable(view, distinctFlag <> 0, columnNames)
+            Dim dtr As DataTable = AppHelpers.ViewTableBuilder.ToTable(view, distinctFlag <> 0, columnNames)
 
             AppHelpers.SessionState.ShowError(AppHelpers.ManifestDataHolder.GetString2(311448))
             Dim rows() As DataRow = AppHelpers.RowSelector2.Select(dtr, "")
@@ -177,7 +177,7 @@ Partial Public Class frm_Main
                     ' The lookup is by the prefixed name first. The first role of an entity type
                     ' stamps that name on its parent, and later roles of the same type find it
                     ' here.
-                    roleParentLevel1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(311043), AddTo))
+                    roleParentLevel1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(311043), AddTo))
                     If roleParentLevel1 Is Nothing Then
                         roleParentLevel1 = AppHelpers.MenuItemFindUtil.Find(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AddTo)
                         AppHelpers.ItemNameSetter.SetName(roleParentLevel1, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(311043), AddTo))
@@ -197,24 +197,24 @@ Partial Public Class frm_Main
 
                 ' FindByName can return Nothing when no entry has this name, and item1 is passed
                 ' on regardless.
-                Dim item1 As Object = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311505))
+                Dim item1 As Object = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311505))
                 ' Each Fill*TbleMenu is called twice, once for the ExTables child and once for the
                 ' TableMenu child, each with its own flag.
                 FlowDiagram21.FillDirTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185000) <> 0)
 
-                item1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311584))
+                item1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311584))
                 FlowDiagram21.FillDirTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185004) <> 0)
 
-                item1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311657))
+                item1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311657))
                 FlowDiagram21.FillAudTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185008) <> 0)
 
-                item1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311734))
+                item1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311734))
                 FlowDiagram21.FillAudTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185012) <> 0)
 
-                item1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311805))
+                item1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(ExTables), AppHelpers.ManifestDataHolder.GetString2(311805))
                 FlowDiagram21.FillSCTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185016) <> 0)
 
-                item1 = AppHelpers.SingletonHolder1082.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311880))
+                item1 = AppHelpers.NamedItemFinder.FindByName(AppHelpers.DropDownItemsAccessor.GetItems(TableMenu), AppHelpers.ManifestDataHolder.GetString2(311880))
                 FlowDiagram21.FillSCTbleMenu(item1, AppHelpers.EnumLookup.GetInt(185020) <> 0)
             Else
                 FlowDiagram1.FillTbleMenu(TableMenu)
@@ -254,16 +254,16 @@ Partial Public Class frm_Main
                 ' AppSettings.Current is below the fixed constant.
                 If AppHelpers.NumberConverter.Format(AppHelpers.AppSettings.Current) < AppHelpers.EnumLookup.GetConstant(185040) Then
                     Dim menuitem As ToolStripItem = AppHelpers.MenuItemAdder.AddItem(AppHelpers.DropDownItemsAccessor.GetItems(e), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)), op)), Nothing, New EventHandler(AddressOf ExTable_Click))
-                    AppHelpers.ItemNameSetter.SetName(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992)), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))))
+                    AppHelpers.ItemNameSetter.SetName(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992)), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))))
                     ' The Tag set here is what Table_Click reads to decide how a click is handled.
-                    AppHelpers.SingletonHolder4214.SetTag(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.EnumLookup.GetInt(185048))
+                    AppHelpers.DropDownTagSetter.SetTag(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.EnumLookup.GetInt(185048))
                 Else
                     Continue For
                 End If
             Else
                 Dim menuitem As ToolStripItem = AppHelpers.MenuItemAdder.AddItem(AppHelpers.DropDownItemsAccessor.GetItems(e), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)), op)), Nothing, New EventHandler(AddressOf ExTable_Click))
-                AppHelpers.ItemNameSetter.SetName(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992)), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))))
-                AppHelpers.SingletonHolder4214.SetTag(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.EnumLookup.GetInt(185052))
+                AppHelpers.ItemNameSetter.SetName(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992)), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))))
+                AppHelpers.DropDownTagSetter.SetTag(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.EnumLookup.GetInt(185052))
             End If
             Try
                 ' An entry is highlighted when the data table holds at least one row for this
@@ -271,10 +271,10 @@ Partial Public Class frm_Main
                 ' tag matches either fixed value.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(75885)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75898), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185056) Then
                     AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185060) <> 0) <> AppHelpers.EnumLookup.GetInt(185064) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185068) <> 0) <> AppHelpers.EnumLookup.GetInt(185072) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SingletonHolder2865.GetOwner(e), AppHelpers.ColorPalette.Highlight())
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185060) <> 0) <> AppHelpers.EnumLookup.GetInt(185064) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185068) <> 0) <> AppHelpers.EnumLookup.GetInt(185072) Then
+                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(e), AppHelpers.ColorPalette.Highlight())
                     End If
-                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
             Catch ex As Exception
             End Try
@@ -292,19 +292,19 @@ Partial Public Class frm_Main
         Dim o() As DataRow = AppHelpers.RowSelector.SelectRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), f, AppHelpers.ManifestDataHolder.GetString2(312310)), AppHelpers.ManifestDataHolder.GetString2(247760))
         For Each row As DataRow In o
             Dim menuitem As ToolStripItem = AppHelpers.MenuItemAdder.AddItem(AppHelpers.DropDownItemsAccessor.GetItems(e), AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))), Nothing, New EventHandler(AddressOf Table_Click))
-            AppHelpers.ItemNameSetter.SetName(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992))))
+            AppHelpers.ItemNameSetter.SetName(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992))))
             ' The Tag carries the row's type field, and Table_Click uses it to send some tables to
             ' ExTable_Click.
-            AppHelpers.SingletonHolder4214.SetTag(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(158391)))
+            AppHelpers.DropDownTagSetter.SetTag(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(158391)))
             Try
                 ' This reads the table tagged in FillTablemenu. If that table has not been added,
                 ' the lookup fails, the empty Catch swallows it and nothing is coloured.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(75915)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185092) Then
                     AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185096) <> 0) <> AppHelpers.EnumLookup.GetInt(185100) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185104) <> 0) <> AppHelpers.EnumLookup.GetInt(185108) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SingletonHolder2865.GetOwner(e), AppHelpers.ColorPalette.Highlight())
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185096) <> 0) <> AppHelpers.EnumLookup.GetInt(185100) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185104) <> 0) <> AppHelpers.EnumLookup.GetInt(185108) Then
+                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(e), AppHelpers.ColorPalette.Highlight())
                     End If
-                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SharedInstance17.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
             Catch ex As Exception
             End Try
@@ -332,7 +332,7 @@ Partial Public Class frm_Main
                     Else
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185128) And AppHelpers.SingletonHolder2373.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185128) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     AllItems = AllItems + AppHelpers.EnumLookup.GetInt(185132)
                 ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) > AppHelpers.EnumLookup.GetInt(185136) Then
                     ' A highlighted child anywhere below t makes t highlighted and counted.
@@ -370,7 +370,7 @@ Partial Public Class frm_Main
                     Else
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185188) And AppHelpers.SingletonHolder2373.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185188) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     Return AppHelpers.EnumLookup.GetInt(185192) <> 0
                 End If
                 If SetMenuColr1(nme, hasData, t) Then
@@ -388,7 +388,7 @@ Partial Public Class frm_Main
                     Else
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185224) And AppHelpers.SingletonHolder2373.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185224) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     Return AppHelpers.EnumLookup.GetInt(185228) <> 0
                 End If
                 If SetMenuColr1(nme, hasData, t) Then
@@ -410,8 +410,8 @@ Partial Public Class frm_Main
                     If hasData Then
                         AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185252) <> 0) <> AppHelpers.EnumLookup.GetInt(185256) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185260) <> 0) <> AppHelpers.EnumLookup.GetInt(185264) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SingletonHolder2865.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185252) <> 0) <> AppHelpers.EnumLookup.GetInt(185256) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185260) <> 0) <> AppHelpers.EnumLookup.GetInt(185264) Then
+                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         ' Exit Sub on the first match with data leaves all later groups untouched.
                         Exit Sub
@@ -425,8 +425,8 @@ Partial Public Class frm_Main
                             AppHelpers.MenuItemAddUtil.SetBackColor(bm, AppHelpers.ColorPalette.Highlight())
                             AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                             AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                            If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185276) <> 0) <> AppHelpers.EnumLookup.GetInt(185280) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185284) <> 0) <> AppHelpers.EnumLookup.GetInt(185288) Then
-                                AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SingletonHolder2865.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                            If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185276) <> 0) <> AppHelpers.EnumLookup.GetInt(185280) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185284) <> 0) <> AppHelpers.EnumLookup.GetInt(185288) Then
+                                AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
                             End If
                             Exit Sub
                         Else
@@ -437,7 +437,7 @@ Partial Public Class frm_Main
                 ' A group is highlighted when any of its children is still highlighted after the
                 ' scan. This routine only ever sets a group to the highlight colour and never
                 ' resets it.
-                If AppHelpers.SingletonHolder2373.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
+                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
                     dsp = AppHelpers.EnumLookup.GetInt(185292) <> 0
                 End If
             Next
@@ -454,15 +454,15 @@ Partial Public Class frm_Main
                     If hasData Then
                         AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185304) <> 0) <> AppHelpers.EnumLookup.GetInt(185308) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.SingletonHolder2865.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185312) <> 0) <> AppHelpers.EnumLookup.GetInt(185316) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.SingletonHolder2865.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185304) <> 0) <> AppHelpers.EnumLookup.GetInt(185308) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185312) <> 0) <> AppHelpers.EnumLookup.GetInt(185316) Then
+                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         Exit Sub
                     Else
                         AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorProvider.Normal())
                     End If
                 End If
-                If AppHelpers.SingletonHolder2373.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
+                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
                     dsp = AppHelpers.EnumLookup.GetInt(185320) <> 0
                 End If
             Next
@@ -479,7 +479,7 @@ Partial Public Class frm_Main
     Public Sub Table_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TableMenu.Click
         Try
             Dim MenuItem As ToolStripItem = sender
-            If AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ReadValue(AppHelpers.KeyConverter.ToKey(AppHelpers.SingletonHolder2724.GetTag(MenuItem))), AppHelpers.ManifestDataHolder.GetString2(12224), AppHelpers.EnumLookup.GetInt(185324) <> 0) = 0 Then
+            If AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ReadValue(AppHelpers.KeyConverter.ToKey(AppHelpers.MenuItemTagReader.GetTag(MenuItem))), AppHelpers.ManifestDataHolder.GetString2(12224), AppHelpers.EnumLookup.GetInt(185324) <> 0) = 0 Then
                 Try
                     ExTable_Click(sender, e)
                 Catch ex As Exception
@@ -507,7 +507,7 @@ Partial Public Class frm_Main
     ''' </summary>
     Public Sub CheckDock()
         If DockManager Is Nothing Then
-            DockManager = AppHelpers.SharedInstanceType184.CreateDockPanel()
+            DockManager = AppHelpers.DockPanelFactory.CreateDockPanel()
             AppHelpers.AnchorSetter.SetAnchor(DockManager, AppHelpers.EnumLookup.GetInt(185336))
             ' The width follows this form's width, and the height is this form's height less the
             ' fixed offset. After creation, only the anchor keeps it in step with resizes.

@@ -175,14 +175,14 @@ Imports App
 
         Private Sub OnWebTextEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebTextBox1.Enter
             WebTextBox1.Text = ""
-            WebTextBox1.ForeColor = ForeColorProvider.abbz()
+            WebTextBox1.ForeColor = ForeColorProvider.GetForeColor()
         End Sub
 
         Private Sub OnWebTextLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebTextBox1.Leave
             ' Leaving the box always restores the placeholder, so typed text does not survive
             ' losing focus.
             WebTextBox1.Text = ManifestDataHolder.GetString2(217678)
-            WebTextBox1.ForeColor = SingletonHolder276.xgh()
+            WebTextBox1.ForeColor = BlankColorProvider.GetColor()
         End Sub
 
         Private Sub OnNodeCollapsed(ByVal sender As Object, ByVal e As CollapsedEventArgs) Handles AccountTree.NodeCollapsed
@@ -373,7 +373,7 @@ Imports App
 
         Public Sub Refreshdata(Optional ByVal con As OleDbConnection = Nothing)
             Try
-                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.wzx(), EnumLookup.GetInt(309148))
+                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.StartupPath(), EnumLookup.GetInt(309148))
 
                 ' The rows are cleared before the fetch. If GetDataSet fails, the table stays
                 ' empty and only the message is shown.
@@ -387,7 +387,7 @@ Imports App
 
         Private Sub ExpandAllNodesWithWait(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExpandNodeToolStripMenuItem.Click
             AppSettings.WaitForm = New frm_wait
-            InstanceHolder214.zrt(AppSettings.WaitForm, EnumLookup.GetInt(309152) <> 0)
+            TopMostSetter.SetTopMost(AppSettings.WaitForm, EnumLookup.GetInt(309152) <> 0)
             AppSettings.WaitForm.Show()
             ' Lets the wait form paint before the blocking expansion starts.
             Application.DoEvents()
@@ -398,12 +398,12 @@ Imports App
                 AppSettings.WaitForm.Close()
             End Try
             Application.DoEvents()
-            SingletonHolder213.wzz()
+            MemoryReleaser.Release()
         End Sub
 
         Private Sub OpenPropertiesForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PropertiesToolStripMenuItem1.Click, PropertiesToolStripMenuItem.Click
             FormRegistry.PropertyForm = New Frm_Property
-            InstanceHolder214.zrt(FormRegistry.PropertyForm, EnumLookup.GetInt(309156) <> 0)
+            TopMostSetter.SetTopMost(FormRegistry.PropertyForm, EnumLookup.GetInt(309156) <> 0)
             FormRegistry.PropertyForm.SendOption(NodeAccessor.GetCells(AccountTree.CurrentNode)(EnumLookup.GetInt(309168)), ManifestDataHolder.GetString2(425023))
             FormRegistry.OpacityForm = New Frm_Opacity
             FormRegistry.OpacityForm.Show()

@@ -13,7 +13,7 @@ Public Class frm_PlanAlias
         dsplan = ds
     End Sub
     Private Sub KeyData_Load()
-        Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.wzx(), EnumLookup.GetInt(310520))
+        Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.StartupPath(), EnumLookup.GetInt(310520))
         Dim Addata As DataTable = Objschema.GetDataTableNew1(AppSettings.Connection, ManifestDataHolder.GetString2(382542), AppSettings.ConnectionStatus)
         Addata.TableName = ManifestDataHolder.GetString2(12130)
         If dsplan.Tables.Contains(ManifestDataHolder.GetString2(12130)) Then
@@ -32,7 +32,7 @@ Public Class frm_PlanAlias
                 I = I + EnumLookup.GetInt(310532)
                 ' The first column is a running number, not a stored value, so it shifts whenever
                 ' rows are added or removed.
-                lis = New ListViewItem(IndexBoxer.aaez(I))
+                lis = New ListViewItem(IndexBoxer.ToText(I))
                 lis.SubItems.Add(SessionState.Clean(Rw(ManifestDataHolder.GetString2(218258))))
                 lis.SubItems.Add(SessionState.Clean(Rw(ManifestDataHolder.GetString2(21383))))
                 lis.SubItems.Add(SessionState.Clean(Rw(ManifestDataHolder.GetString2(135666))))
@@ -57,7 +57,7 @@ Public Class frm_PlanAlias
             Dim bl As Boolean = txt_Name.Focus()
             Exit Sub
         End If
-        Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.wzx(), EnumLookup.GetInt(310544))
+        Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.StartupPath(), EnumLookup.GetInt(310544))
         Dim Sqlcmd As New OleDbCommand
         Dim Sql0 As String
         Dim Des As OleDbParameter
@@ -66,17 +66,17 @@ Public Class frm_PlanAlias
         If isAdd Then
             ' The duplicate check looks only at the cached table, so it sees only rows loaded by
             ' the last GetData.
-            If dsplan.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(382739) & SessionState.ToStr(StringConverter2.AsString(txt_Name.Text)) & ManifestDataHolder.GetString2(430558) & IndexBoxer.aaez(idAdd)).Length > EnumLookup.GetInt(310548) Then
+            If dsplan.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(382739) & SessionState.ToStr(StringConverter2.AsString(txt_Name.Text)) & ManifestDataHolder.GetString2(430558) & IndexBoxer.ToText(idAdd)).Length > EnumLookup.GetInt(310548) Then
                 Dim dres As DialogResult = MessageBox.Show(ManifestDataHolder.GetString2(430679))
                 Dim bl As Boolean = txt_Name.Focus()
                 Exit Sub
             End If
-            Sql0 = ManifestDataHolder.GetString2(430794) & IndexBoxer.aaez(idAdd)
+            Sql0 = ManifestDataHolder.GetString2(430794) & IndexBoxer.ToText(idAdd)
             Des = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(218258), StringConverter2.AsString(txt_Name.Text))
             Typ = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
             ' Success here is either an affected count above the threshold or an empty
             ' ConnectionStatus, so an empty status alone is enough to reload and reset.
-            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Sql0, AppSettings.ConnectionStatus, SessionState.gvu(Sqlcmd))) > EnumLookup.GetConstant(310552) Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
+            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Sql0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310552) Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
                 GetData()
                 ShowData()
                 txt_Name.Text = ""
@@ -97,15 +97,15 @@ Public Class frm_PlanAlias
             ' The next code starts from the count of listed rows plus an offset and is raised past
             ' any code already in the cached table; for example, 7 listed rows start from 7 plus that offset.
             Dim Cnt As Integer = Lst_Plans.Items.Count + EnumLookup.GetInt(310580)
-            Do While CodeInUse(ManifestDataHolder.GetString2(12799) & IndexBoxer.aaez(Cnt) & ManifestDataHolder.GetString2(431257))
+            Do While CodeInUse(ManifestDataHolder.GetString2(12799) & IndexBoxer.ToText(Cnt) & ManifestDataHolder.GetString2(431257))
                 Cnt = Cnt + 1
             Loop
-            Cod = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(135666), ManifestDataHolder.GetString2(12799) & IndexBoxer.aaez(Cnt) & ManifestDataHolder.GetString2(431257))
+            Cod = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(135666), ManifestDataHolder.GetString2(12799) & IndexBoxer.ToText(Cnt) & ManifestDataHolder.GetString2(431257))
             Typ = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(351251), ManifestDataHolder.GetString2(385892))
             Dim Rdd0 As OleDbParameter = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
             ' This branch reloads only on the affected count and leaves isAdd and idAdd unchanged,
             ' unlike the other branch.
-            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Stag0, AppSettings.ConnectionStatus, SessionState.gvu(Sqlcmd))) > EnumLookup.GetConstant(310584) Then
+            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Stag0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310584) Then
                 GetData()
                 ShowData()
                 txt_Name.Text = ""
@@ -139,7 +139,7 @@ Public Class frm_PlanAlias
             ' A dataset is built here only when Sendoption was not called. Load never reloads the
             ' table, so if it is missing, ShowData shows the error and the list stays empty.
             If dsplan Is Nothing Then
-                Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.wzx(), EnumLookup.GetInt(310596))
+                Objschema.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.StartupPath(), EnumLookup.GetInt(310596))
                 dsplan = Objschema.GetGenerateDataSet(AppSettings.Connection, AppSettings.ConnectionStatus)
             End If
             ShowData()

@@ -14,12 +14,12 @@ Partial Public Class frm_Reconcillation
     ''' year list is filled before the two loads run.
     ''' </summary>
     Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
-        AppHelpers.SingletonHolder0912.TextboxNumericOnly(GroupBox1, AppHelpers.EnumLookup.GetInt(154912) <> 0)
-        AppHelpers.SingletonHolder0912.TextboxNumericOnly(GroupBox2, AppHelpers.EnumLookup.GetInt(154916) <> 0)
-        AppHelpers.SingletonHolder0912.TextboxNumericOnly(GroupBox3, AppHelpers.EnumLookup.GetInt(154920) <> 0)
+        AppHelpers.EnabledStateSetter.TextboxNumericOnly(GroupBox1, AppHelpers.EnumLookup.GetInt(154912) <> 0)
+        AppHelpers.EnabledStateSetter.TextboxNumericOnly(GroupBox2, AppHelpers.EnumLookup.GetInt(154916) <> 0)
+        AppHelpers.EnabledStateSetter.TextboxNumericOnly(GroupBox3, AppHelpers.EnumLookup.GetInt(154920) <> 0)
         ' The string passed here is also what the Save handler compares the year against. If the
         ' two stop matching, the "no year chosen" check can no longer recognise that entry.
-        AppHelpers.SingletonHolder2884.FillCombobox(cmb_Year, AppHelpers.ManifestDataHolder.GetString2(223249))
+        AppHelpers.ComboTextAssigner.FillCombobox(cmb_Year, AppHelpers.ManifestDataHolder.GetString2(223249))
         ' LoadPreviousData runs here and again after every save, so it must cope with being called
         ' on a form that is already populated.
         LoadReconciliationData()
@@ -59,7 +59,7 @@ Partial Public Class frm_Reconcillation
         ' example, with index 2 selected, ItemData(2) drives both this filter and that parameter.
         ' If more rows match than the looked-up threshold, SaveReconciliation runs; otherwise
         ' UpdateReconciliation runs.
-        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_offeringData), AppHelpers.ManifestDataHolder.GetString2(223501)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(223528), AppHelpers.DoubleFormatter.FormatValue(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(cmb_Type.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Type))))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(154940) Then
+        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_offeringData), AppHelpers.ManifestDataHolder.GetString2(223501)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(223528), AppHelpers.DoubleFormatter.FormatValue(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_Type.ItemData, AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(154940) Then
             SaveReconciliation()
         Else
             UpdateReconciliation()
@@ -160,7 +160,7 @@ Partial Public Class frm_Reconcillation
 
             ' Uses the same ItemData entry as the filter in HandleSaveClick. This keeps the row
             ' that was looked up and the row that gets written tied to one type.
-            Dim paramAccountId As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(227570), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(cmb_Type.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Type)))))
+            Dim paramAccountId As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(227570), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_Type.ItemData, AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type)))))
 
 
             ' Success needs both conditions to hold: the value returned by ExecuteNonQueryNew must
@@ -211,7 +211,7 @@ Partial Public Class frm_Reconcillation
 
             ' Added before the amounts so that it fills the first placeholder of the update
             ' statement.
-            Dim paramAccountId As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(227570), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.SingletonHolder319.GetItem(cmb_Type.ItemData, AppHelpers.SingletonHolder1412.GetSelectedIndex(cmb_Type)))))
+            Dim paramAccountId As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(227570), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_Type.ItemData, AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type)))))
             Dim paramIncNumPublicOffering As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(226270), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.ReadText(txt_IncNumPublicOffering))))
             Dim paramIncNumBonusShares As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(226313), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.ReadText(txt_IncNumBonusShares))))
             Dim paramIncNumRights As OleDbParameter = AppHelpers.ParameterFactory2.PrepareParameter(AppHelpers.CommandAccessor.GetCommand(command), AppHelpers.ManifestDataHolder.GetString2(226350), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.ReadText(txt_IncNumRights))))
@@ -284,38 +284,38 @@ Partial Public Class frm_Reconcillation
 
         ' The order here follows the parameter order in SaveReconciliation, which makes a missing
         ' box easier to spot when the lists are compared.
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumPublicOffering, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumBonusShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumRights, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumPlacement, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumAllotment, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumCash, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumAmalgamation, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumOtherShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumSecurities, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncNumTotal, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValPublicOffering, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValBonusShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValRights, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValPlacement, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValAllotment, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValCash, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValAmalgamation, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValOtherShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValSecurities, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_IncValTotal, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecNumRedeemed, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecNumBoughtBack, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecNumOtherShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecNumTotal, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecValRedeemed, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecValBoughtBack, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecValOtherShares, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_DecValTotal, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_NumOpening, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_NumEnding, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_ValOpening, AppHelpers.ColorProvider.GetColor())
-        AppHelpers.SingletonHolder0972.SetNumControl(txt_ValEnding, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumPublicOffering, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumBonusShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumRights, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumPlacement, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumAllotment, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumCash, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumAmalgamation, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumOtherShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumSecurities, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncNumTotal, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValPublicOffering, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValBonusShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValRights, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValPlacement, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValAllotment, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValCash, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValAmalgamation, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValOtherShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValSecurities, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_IncValTotal, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecNumRedeemed, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecNumBoughtBack, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecNumOtherShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecNumTotal, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecValRedeemed, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecValBoughtBack, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecValOtherShares, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_DecValTotal, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_NumOpening, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_NumEnding, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_ValOpening, AppHelpers.ColorProvider.GetColor())
+        AppHelpers.ControlBackColorSetter.SetNumControl(txt_ValEnding, AppHelpers.ColorProvider.GetColor())
 
     End Sub
 End Class

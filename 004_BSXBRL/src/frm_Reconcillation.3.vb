@@ -6,36 +6,36 @@ Partial Public Class frm_Reconcillation
     ''' and the two differences are left untouched.
     ''' </summary>
     Private Sub ResetTextBoxes()
-        App.SingletonHolder438.SetText(txt_IncNumPublicOffering, "")
-        App.SingletonHolder438.SetText(txt_IncNumBonusShares, "")
-        App.SingletonHolder438.SetText(txt_IncNumRights, "")
-        App.SingletonHolder438.SetText(txt_IncNumPlacement, "")
-        App.SingletonHolder438.SetText(txt_IncNumAllotment, "")
-        App.SingletonHolder438.SetText(txt_IncNumCash, "")
-        App.SingletonHolder438.SetText(txt_IncNumAmalgamation, "")
-        App.SingletonHolder438.SetText(txt_IncNumOtherShares, "")
-        App.SingletonHolder438.SetText(txt_IncNumSecurities, "")
-        App.SingletonHolder438.SetText(txt_IncNumTotal, "")
-        App.SingletonHolder438.SetText(txt_IncValPublicOffering, "")
-        App.SingletonHolder438.SetText(txt_IncValBonusShares, "")
-        App.SingletonHolder438.SetText(txt_IncValRights, "")
-        App.SingletonHolder438.SetText(txt_IncValPlacement, "")
-        App.SingletonHolder438.SetText(txt_IncValAllotment, "")
-        App.SingletonHolder438.SetText(txt_IncValCash, "")
-        App.SingletonHolder438.SetText(txt_IncValAmalgamation, "")
-        App.SingletonHolder438.SetText(txt_IncValOtherShares, "")
-        App.SingletonHolder438.SetText(txt_IncValSecurities, "")
-        App.SingletonHolder438.SetText(txt_IncValTotal, "")
-        App.SingletonHolder438.SetText(txt_DecNumRedeemed, "")
-        App.SingletonHolder438.SetText(txt_DecNumBoughtBack, "")
-        App.SingletonHolder438.SetText(txt_DecNumOtherShares, "")
-        App.SingletonHolder438.SetText(txt_DecNumTotal, "")
-        App.SingletonHolder438.SetText(txt_DecValRedeemed, "")
-        App.SingletonHolder438.SetText(txt_DecValBoughtBack, "")
-        App.SingletonHolder438.SetText(txt_DecValOtherShares, "")
-        App.SingletonHolder438.SetText(txt_DecValTotal, "")
-        App.SingletonHolder438.SetText(txt_NumEnding, "")
-        App.SingletonHolder438.SetText(txt_ValEnding, "")
+        App.ControlTextWriter.SetText(txt_IncNumPublicOffering, "")
+        App.ControlTextWriter.SetText(txt_IncNumBonusShares, "")
+        App.ControlTextWriter.SetText(txt_IncNumRights, "")
+        App.ControlTextWriter.SetText(txt_IncNumPlacement, "")
+        App.ControlTextWriter.SetText(txt_IncNumAllotment, "")
+        App.ControlTextWriter.SetText(txt_IncNumCash, "")
+        App.ControlTextWriter.SetText(txt_IncNumAmalgamation, "")
+        App.ControlTextWriter.SetText(txt_IncNumOtherShares, "")
+        App.ControlTextWriter.SetText(txt_IncNumSecurities, "")
+        App.ControlTextWriter.SetText(txt_IncNumTotal, "")
+        App.ControlTextWriter.SetText(txt_IncValPublicOffering, "")
+        App.ControlTextWriter.SetText(txt_IncValBonusShares, "")
+        App.ControlTextWriter.SetText(txt_IncValRights, "")
+        App.ControlTextWriter.SetText(txt_IncValPlacement, "")
+        App.ControlTextWriter.SetText(txt_IncValAllotment, "")
+        App.ControlTextWriter.SetText(txt_IncValCash, "")
+        App.ControlTextWriter.SetText(txt_IncValAmalgamation, "")
+        App.ControlTextWriter.SetText(txt_IncValOtherShares, "")
+        App.ControlTextWriter.SetText(txt_IncValSecurities, "")
+        App.ControlTextWriter.SetText(txt_IncValTotal, "")
+        App.ControlTextWriter.SetText(txt_DecNumRedeemed, "")
+        App.ControlTextWriter.SetText(txt_DecNumBoughtBack, "")
+        App.ControlTextWriter.SetText(txt_DecNumOtherShares, "")
+        App.ControlTextWriter.SetText(txt_DecNumTotal, "")
+        App.ControlTextWriter.SetText(txt_DecValRedeemed, "")
+        App.ControlTextWriter.SetText(txt_DecValBoughtBack, "")
+        App.ControlTextWriter.SetText(txt_DecValOtherShares, "")
+        App.ControlTextWriter.SetText(txt_DecValTotal, "")
+        App.ControlTextWriter.SetText(txt_NumEnding, "")
+        App.ControlTextWriter.SetText(txt_ValEnding, "")
     End Sub
 
     Private Sub LoadReconciliationData()
@@ -100,9 +100,9 @@ Partial Public Class frm_Reconcillation
         ' This branch only toggles the three groups and reloads nothing. The totals and
         ' differences after the If still run.
         If App.CountChecker.Check(App.StringConverter2.AsString(App.ComboSelection.GetText(cmb_Type))) = App.ManifestKeyHolder.GetInt(155060) Or App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Type), App.ManifestDataHolder.GetString2(223249), App.ManifestKeyHolder.GetInt(155064) <> 0) = App.ManifestKeyHolder.GetInt(155068) Then
-            App.SingletonHolder0912.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155072) <> 0)
-            App.SingletonHolder0912.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155076) <> 0)
-            App.SingletonHolder0912.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155080) <> 0)
+            App.EnabledStateSetter.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155072) <> 0)
+            App.EnabledStateSetter.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155076) <> 0)
+            App.EnabledStateSetter.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155080) <> 0)
         Else
             ' Everything up to the offering fields shares one Try. A failure anywhere logs, calls
             ' Recover, shows the message and ends the refresh; boxes already written keep their
@@ -112,44 +112,44 @@ Partial Public Class frm_Reconcillation
                 ' Rights gets the other colour, and their enabled flags swap the same way. A type
                 ' matching neither keeps the colours and states from the previous choice.
                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.ComboSelection.GetText(cmb_Type)), App.ManifestDataHolder.GetString2(230601)) Then
-                    App.SingletonHolder0972.Apply(txt_DecNumRedeemed, App.SingletonHolder276.GetDefault())
-                    App.SingletonHolder0972.Apply(txt_DecValRedeemed, App.SingletonHolder276.GetDefault())
+                    App.ControlBackColorSetter.Apply(txt_DecNumRedeemed, App.BlankColorProvider.GetDefault())
+                    App.ControlBackColorSetter.Apply(txt_DecValRedeemed, App.BlankColorProvider.GetDefault())
 
-                    App.SingletonHolder0972.Apply(txt_IncNumRights, App.ColorProvider.GetColor())
-                    App.SingletonHolder0972.Apply(txt_IncValRights, App.ColorProvider.GetColor())
+                    App.ControlBackColorSetter.Apply(txt_IncNumRights, App.ColorProvider.GetColor())
+                    App.ControlBackColorSetter.Apply(txt_IncValRights, App.ColorProvider.GetColor())
 
-                    App.SingletonHolder0912.SetEnabled(txt_DecNumRedeemed, App.ManifestKeyHolder.GetInt(155084) <> 0)
-                    App.SingletonHolder0912.SetEnabled(txt_DecValRedeemed, App.ManifestKeyHolder.GetInt(155088) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_DecNumRedeemed, App.ManifestKeyHolder.GetInt(155084) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_DecValRedeemed, App.ManifestKeyHolder.GetInt(155088) <> 0)
 
-                    App.SingletonHolder0912.SetEnabled(txt_IncNumRights, App.ManifestKeyHolder.GetInt(155092) <> 0)
-                    App.SingletonHolder0912.SetEnabled(txt_IncValRights, App.ManifestKeyHolder.GetInt(155096) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_IncNumRights, App.ManifestKeyHolder.GetInt(155092) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_IncValRights, App.ManifestKeyHolder.GetInt(155096) <> 0)
 
                 ElseIf App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.ComboSelection.GetText(cmb_Type)), App.ManifestDataHolder.GetString2(230614)) Then
 
-                    App.SingletonHolder0972.Apply(txt_DecNumRedeemed, App.ColorProvider.GetColor())
-                    App.SingletonHolder0972.Apply(txt_DecValRedeemed, App.ColorProvider.GetColor())
+                    App.ControlBackColorSetter.Apply(txt_DecNumRedeemed, App.ColorProvider.GetColor())
+                    App.ControlBackColorSetter.Apply(txt_DecValRedeemed, App.ColorProvider.GetColor())
 
-                    App.SingletonHolder0972.Apply(txt_IncNumRights, App.SingletonHolder276.GetDefault())
-                    App.SingletonHolder0972.Apply(txt_IncValRights, App.SingletonHolder276.GetDefault())
+                    App.ControlBackColorSetter.Apply(txt_IncNumRights, App.BlankColorProvider.GetDefault())
+                    App.ControlBackColorSetter.Apply(txt_IncValRights, App.BlankColorProvider.GetDefault())
 
-                    App.SingletonHolder0912.SetEnabled(txt_DecNumRedeemed, App.ManifestKeyHolder.GetInt(155100) <> 0)
-                    App.SingletonHolder0912.SetEnabled(txt_DecValRedeemed, App.ManifestKeyHolder.GetInt(155104) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_DecNumRedeemed, App.ManifestKeyHolder.GetInt(155100) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_DecValRedeemed, App.ManifestKeyHolder.GetInt(155104) <> 0)
 
-                    App.SingletonHolder0912.SetEnabled(txt_IncNumRights, App.ManifestKeyHolder.GetInt(155108) <> 0)
-                    App.SingletonHolder0912.SetEnabled(txt_IncValRights, App.ManifestKeyHolder.GetInt(155112) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_IncNumRights, App.ManifestKeyHolder.GetInt(155108) <> 0)
+                    App.EnabledStateSetter.SetEnabled(txt_IncValRights, App.ManifestKeyHolder.GetInt(155112) <> 0)
 
                 End If
 
-                App.SingletonHolder0912.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155116) <> 0)
-                App.SingletonHolder0912.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155120) <> 0)
-                App.SingletonHolder0912.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155124) <> 0)
+                App.EnabledStateSetter.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155116) <> 0)
+                App.EnabledStateSetter.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155120) <> 0)
+                App.EnabledStateSetter.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155124) <> 0)
 
                 AddNumericValidators()
                 ' Label26 and strHeader read the same column from the reconciliation row for the
                 ' selected type item, with row indices from separate constants. strHeader then
                 ' narrows both the opening and closing row filters below.
-                App.LabelTextSetter.SetText(Label26, App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.SingletonHolder319.GetItem(cmb_Type.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155128)), App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230630)))
-                Dim strHeader As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.SingletonHolder319.GetItem(cmb_Type.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155132)), App.ManifestDataHolder.GetString2(230567)))
+                App.LabelTextSetter.SetText(Label26, App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155128)), App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230630)))
+                Dim strHeader As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155132)), App.ManifestDataHolder.GetString2(230567)))
                 Dim objDataSet As DataSet = App.DataSetFactory.CreateDataSet()
                 ' These start from stored constants and each loop adds every matching row to them.
                 ' For example, two rows of 4,000 and 6,000 shares give an opening of 10,000 plus
@@ -167,7 +167,7 @@ Partial Public Class frm_Reconcillation
 
                 ' GEYear comes from the objDataSet row for the selected type item and keys both
                 ' the opening and closing filters.
-                Dim GEYear As Integer = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230741), App.SingletonHolder319.GetItem(cmb_Type.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155172)), App.ManifestDataHolder.GetString2(230546)))
+                Dim GEYear As Integer = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230741), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155172)), App.ManifestDataHolder.GetString2(230546)))
 
                 If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(25800), App.ManifestKeyHolder.GetInt(155176) <> 0) = 0 Then
                     ' Opening rows are filtered on DefaultNumberFormat as text. That is the same
@@ -179,15 +179,15 @@ Partial Public Class frm_Reconcillation
                         ValOpening += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230874)))))
                     Next
 
-                    App.SingletonHolder438.SetText(txt_NumOpening, App.DoubleFormatter.Format(NumOpening))
-                    App.SingletonHolder438.SetText(txt_ValOpening, App.DoubleFormatter.Format(ValOpening))
+                    App.ControlTextWriter.SetText(txt_NumOpening, App.DoubleFormatter.Format(NumOpening))
+                    App.ControlTextWriter.SetText(txt_ValOpening, App.DoubleFormatter.Format(ValOpening))
                 Else
                     ' For any other year the opening is blanked and its read-only flag set from a
                     ' stored constant. The offering row below may then refill it.
-                    App.SingletonHolder438.SetText(txt_NumOpening, "")
-                    App.SingletonHolder438.SetText(txt_ValOpening, "")
-                    App.SingletonHolder4022.SetReadOnly(txt_NumOpening, App.ManifestKeyHolder.GetInt(155220) <> 0)
-                    App.SingletonHolder4022.SetReadOnly(txt_ValOpening, App.ManifestKeyHolder.GetInt(155224) <> 0)
+                    App.ControlTextWriter.SetText(txt_NumOpening, "")
+                    App.ControlTextWriter.SetText(txt_ValOpening, "")
+                    App.TextBoxReadOnlySetter.SetReadOnly(txt_NumOpening, App.ManifestKeyHolder.GetInt(155220) <> 0)
+                    App.TextBoxReadOnlySetter.SetReadOnly(txt_ValOpening, App.ManifestKeyHolder.GetInt(155224) <> 0)
                 End If
 
                 ' Closing rows are filtered on _selectedRow. It is 0 until OnYearSelected sets it,
@@ -196,60 +196,60 @@ Partial Public Class frm_Reconcillation
                     NumClosing += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230833)))))
                     ValClosing += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230874)))))
                 Next
-                App.SingletonHolder438.SetText(txt_numofcurrshare, App.DoubleFormatter.Format(NumClosing))
-                App.SingletonHolder438.SetText(txt_valueofsharecurryaer, App.DoubleFormatter.Format(ValClosing))
+                App.ControlTextWriter.SetText(txt_numofcurrshare, App.DoubleFormatter.Format(NumClosing))
+                App.ControlTextWriter.SetText(txt_valueofsharecurryaer, App.DoubleFormatter.Format(ValClosing))
 
                 ' When the offering data fails this count check nothing here is cleared, so the
                 ' increase, decrease and ending boxes keep whatever they showed before.
                 If App.DataSetCounter.Count(App.DataSetAccessor.Current(_offeringData)) > App.ManifestKeyHolder.GetInt(155268) Then
 
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SingletonHolder319.GetItem(cmb_Type.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(155272) Then
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(155272) Then
 
                         ' Every matching offering row overwrites these fields rather than adding
                         ' to them, so when one type has several rows the last one wins. The
                         ' opening and closing loops above sum instead.
-                        For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.SingletonHolder319.GetItem(cmb_Type.ItemData, App.SingletonHolder1412.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688)))
-                            App.SingletonHolder438.SetText(txt_IncNumPublicOffering, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230936)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumBonusShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230977)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumRights, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231012)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumPlacement, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231037)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumAllotment, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231068)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumCash, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231231)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumAmalgamation, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231252)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231289)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumSecurities, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231324)))))))
-                            App.SingletonHolder438.SetText(txt_IncNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231357)))))))
+                        For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688)))
+                            App.ControlTextWriter.SetText(txt_IncNumPublicOffering, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230936)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumBonusShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230977)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumRights, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231012)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumPlacement, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231037)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumAllotment, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231068)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumCash, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231231)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumAmalgamation, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231252)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231289)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumSecurities, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231324)))))))
+                            App.ControlTextWriter.SetText(txt_IncNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231357)))))))
 
-                            App.SingletonHolder438.SetText(txt_IncValPublicOffering, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231380)))))))
-                            App.SingletonHolder438.SetText(txt_IncValBonusShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231421)))))))
-                            App.SingletonHolder438.SetText(txt_IncValRights, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231456)))))))
-                            App.SingletonHolder438.SetText(txt_IncValPlacement, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231481)))))))
-                            App.SingletonHolder438.SetText(txt_IncValAllotment, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231512)))))))
-                            App.SingletonHolder438.SetText(txt_IncValCash, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231617)))))))
-                            App.SingletonHolder438.SetText(txt_IncValAmalgamation, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231638)))))))
-                            App.SingletonHolder438.SetText(txt_IncValOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231675)))))))
-                            App.SingletonHolder438.SetText(txt_IncValSecurities, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231710)))))))
-                            App.SingletonHolder438.SetText(txt_IncValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231743)))))))
+                            App.ControlTextWriter.SetText(txt_IncValPublicOffering, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231380)))))))
+                            App.ControlTextWriter.SetText(txt_IncValBonusShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231421)))))))
+                            App.ControlTextWriter.SetText(txt_IncValRights, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231456)))))))
+                            App.ControlTextWriter.SetText(txt_IncValPlacement, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231481)))))))
+                            App.ControlTextWriter.SetText(txt_IncValAllotment, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231512)))))))
+                            App.ControlTextWriter.SetText(txt_IncValCash, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231617)))))))
+                            App.ControlTextWriter.SetText(txt_IncValAmalgamation, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231638)))))))
+                            App.ControlTextWriter.SetText(txt_IncValOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231675)))))))
+                            App.ControlTextWriter.SetText(txt_IncValSecurities, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231710)))))))
+                            App.ControlTextWriter.SetText(txt_IncValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231743)))))))
 
-                            App.SingletonHolder438.SetText(txt_DecNumRedeemed, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231766)))))))
-                            App.SingletonHolder438.SetText(txt_DecNumBoughtBack, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231795)))))))
-                            App.SingletonHolder438.SetText(txt_DecNumOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231828)))))))
-                            App.SingletonHolder438.SetText(txt_DecNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231863)))))))
+                            App.ControlTextWriter.SetText(txt_DecNumRedeemed, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231766)))))))
+                            App.ControlTextWriter.SetText(txt_DecNumBoughtBack, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231795)))))))
+                            App.ControlTextWriter.SetText(txt_DecNumOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231828)))))))
+                            App.ControlTextWriter.SetText(txt_DecNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231863)))))))
 
-                            App.SingletonHolder438.SetText(txt_DecValRedeemed, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231886)))))))
-                            App.SingletonHolder438.SetText(txt_DecValBoughtBack, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231915)))))))
-                            App.SingletonHolder438.SetText(txt_DecValOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231948)))))))
-                            App.SingletonHolder438.SetText(txt_DecValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231983)))))))
+                            App.ControlTextWriter.SetText(txt_DecValRedeemed, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231886)))))))
+                            App.ControlTextWriter.SetText(txt_DecValBoughtBack, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231915)))))))
+                            App.ControlTextWriter.SetText(txt_DecValOtherShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231948)))))))
+                            App.ControlTextWriter.SetText(txt_DecValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231983)))))))
                             ' The stored opening from the offering row replaces the boxes only
                             ' outside the year handled above. For that year the opening summed
                             ' from objDataSet stays.
                             If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(25800), App.ManifestKeyHolder.GetInt(155280) <> 0) <> 0 Then
-                                App.SingletonHolder438.SetText(txt_NumOpening, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232006)))))))
-                                App.SingletonHolder438.SetText(txt_ValOpening, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232027)))))))
+                                App.ControlTextWriter.SetText(txt_NumOpening, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232006)))))))
+                                App.ControlTextWriter.SetText(txt_ValOpening, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232027)))))))
                             End If
 
-                            App.SingletonHolder438.SetText(txt_NumEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232048)))))))
-                            App.SingletonHolder438.SetText(txt_ValEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232067)))))))
+                            App.ControlTextWriter.SetText(txt_NumEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232048)))))))
+                            App.ControlTextWriter.SetText(txt_ValEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(232067)))))))
 
                         Next
                     Else
@@ -279,8 +279,8 @@ Partial Public Class frm_Reconcillation
             ' Each difference is current-year holdings minus ending balance. For example, 12,500
             ' held against an ending of 12,000 shows 500. Keep this in step with
             ' CalculateShareDifference and CalculateValueDifference, which do the same per field.
-            App.SingletonHolder438.SetText(txt_diffnumshare, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_numofcurrshare)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumEnding))))
-            App.SingletonHolder438.SetText(txt_diffofvalue, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_valueofsharecurryaer)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValEnding))))
+            App.ControlTextWriter.SetText(txt_diffnumshare, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_numofcurrshare)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumEnding))))
+            App.ControlTextWriter.SetText(txt_diffofvalue, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_valueofsharecurryaer)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValEnding))))
         Catch ex As Exception
             App.ErrorLogger.LogException(ex)
             App.ErrorHandler.Recover()
@@ -291,13 +291,13 @@ Partial Public Class frm_Reconcillation
         ' Opening plus increase total minus decrease total, e.g. 10,000 + 2,500 - 500 = 12,000.
         ' The totals are read as shown, so edited line fields count only after SumIncreaseShares
         ' and SumDecreaseShares have updated them.
-        App.SingletonHolder438.SetText(txt_NumEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumTotal))))
+        App.ControlTextWriter.SetText(txt_NumEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumTotal))))
     End Sub
 
     Private Sub SumIncreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_IncNumPublicOffering.TextChanged, txt_IncNumBonusShares.TextChanged, txt_IncNumRights.TextChanged, txt_IncNumPlacement.TextChanged, txt_IncNumAllotment.TextChanged, txt_IncNumCash.TextChanged, txt_IncNumAmalgamation.TextChanged, txt_IncNumOtherShares.TextChanged, txt_IncNumSecurities.TextChanged
         ' Sum of the nine increase lines. The total box itself is not an input, so a value typed
         ' into it is replaced.
-        App.SingletonHolder438.SetText(txt_IncNumTotal, App.DoubleFormatter.Format(
+        App.ControlTextWriter.SetText(txt_IncNumTotal, App.DoubleFormatter.Format(
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumPublicOffering)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumBonusShares)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncNumRights)) +
@@ -311,7 +311,7 @@ Partial Public Class frm_Reconcillation
 
     Private Sub SumDecreaseShares(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DecNumRedeemed.TextChanged, txt_DecNumBoughtBack.TextChanged, txt_DecNumOtherShares.TextChanged
         ' Sum of the three decrease lines, e.g. 200 redeemed + 300 bought back + 0 other = 500.
-        App.SingletonHolder438.SetText(txt_DecNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumRedeemed)) +
+        App.ControlTextWriter.SetText(txt_DecNumTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumRedeemed)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumBoughtBack)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecNumOtherShares))))
     End Sub
@@ -319,13 +319,13 @@ Partial Public Class frm_Reconcillation
     Private Sub CalculateEndingValue(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_ValOpening.TextChanged, txt_IncValTotal.TextChanged, txt_DecValTotal.TextChanged
         ' Same rule as CalculateEndingShares for values, e.g. 50,000 + 5,000 - 1,000 = 54,000. It
         ' reads the displayed totals and does not recompute them.
-        App.SingletonHolder438.SetText(txt_ValEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValTotal))))
+        App.ControlTextWriter.SetText(txt_ValEnding, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValOpening)) + App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValTotal)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValTotal))))
     End Sub
 
     Private Sub SumIncreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_IncValPublicOffering.TextChanged, txt_IncValBonusShares.TextChanged, txt_IncValRights.TextChanged, txt_IncValPlacement.TextChanged, txt_IncValAllotment.TextChanged, txt_IncValCash.TextChanged, txt_IncValAmalgamation.TextChanged, txt_IncValOtherShares.TextChanged, txt_IncValSecurities.TextChanged
         ' Sum of the nine increase value lines. Any value already in the total box is replaced,
         ' not added.
-        App.SingletonHolder438.SetText(txt_IncValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValPublicOffering)) +
+        App.ControlTextWriter.SetText(txt_IncValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValPublicOffering)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValBonusShares)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValRights)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_IncValPlacement)) +
@@ -339,7 +339,7 @@ Partial Public Class frm_Reconcillation
     Private Sub SumDecreaseValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DecValRedeemed.TextChanged, txt_DecValBoughtBack.TextChanged, txt_DecValOtherShares.TextChanged
         ' Sum of the three decrease value lines. Any value already in the total box is replaced,
         ' not added.
-        App.SingletonHolder438.SetText(txt_DecValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValRedeemed)) +
+        App.ControlTextWriter.SetText(txt_DecValTotal, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValRedeemed)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValBoughtBack)) +
                                     App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_DecValOtherShares))))
     End Sub
@@ -351,22 +351,22 @@ Partial Public Class frm_Reconcillation
     Private Sub CalculateShareDifference(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_numofcurrshare.TextChanged, txt_NumEnding.TextChanged
         ' Current-year holdings minus ending shares. A positive result means holdings exceed the
         ' reconciled ending.
-        App.SingletonHolder438.SetText(txt_diffnumshare, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_numofcurrshare)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumEnding))))
+        App.ControlTextWriter.SetText(txt_diffnumshare, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_numofcurrshare)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_NumEnding))))
     End Sub
 
     Private Sub CalculateValueDifference(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_valueofsharecurryaer.TextChanged, txt_ValEnding.TextChanged
         ' Current-year value minus ending value, e.g. 54,300 - 54,000 = 300.
-        App.SingletonHolder438.SetText(txt_diffofvalue, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_valueofsharecurryaer)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValEnding))))
+        App.ControlTextWriter.SetText(txt_diffofvalue, App.DoubleFormatter.Format(App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_valueofsharecurryaer)) - App.NumberConverter.Format(App.TextBoxReader.ReadText(txt_ValEnding))))
     End Sub
 
     Private Sub InitialiseForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ClearAll.Click
         ResetTextBoxes()
-        App.SingletonHolder0912.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155288) <> 0)
-        App.SingletonHolder0912.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155292) <> 0)
-        App.SingletonHolder0912.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155296) <> 0)
+        App.EnabledStateSetter.SetEnabled(GroupBox1, App.ManifestKeyHolder.GetInt(155288) <> 0)
+        App.EnabledStateSetter.SetEnabled(GroupBox2, App.ManifestKeyHolder.GetInt(155292) <> 0)
+        App.EnabledStateSetter.SetEnabled(GroupBox3, App.ManifestKeyHolder.GetInt(155296) <> 0)
         ' This is the same entry that OnYearSelected exits on and that RefreshReconciliation
         ' treats as no type chosen.
-        App.SingletonHolder2884.SelectText(cmb_Year, App.ManifestDataHolder.GetString2(223249))
+        App.ComboTextAssigner.SelectText(cmb_Year, App.ManifestDataHolder.GetString2(223249))
         ' Both data sets fetched here are read by every later year and type choice. They are not
         ' fetched again until the form initialises anew.
         LoadReconciliationData()

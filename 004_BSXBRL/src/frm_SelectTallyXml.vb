@@ -305,7 +305,7 @@ Public Class frm_SelectTallyXml
         Try
             Dim dadata As OdbcDataAdapter
             Dim dtSchema As DataTable = Nothing
-            dtSchema = SingletonHolder289.GetSchemaTable(DatabaseState.GetOdbcConnectionString(), ManifestDataHolder.GetString2(8348))
+            dtSchema = OdbcSchemaReader.GetSchemaTable(DatabaseState.GetOdbcConnectionString(), ManifestDataHolder.GetString2(8348))
             dadata = New OdbcDataAdapter(strquery, DatabaseState.GetOdbcConnectionString())
             DtElements = New DataTable
             Dim rowsFillA As Integer = dadata.Fill(DtElements)

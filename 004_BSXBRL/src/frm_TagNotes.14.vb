@@ -85,13 +85,13 @@ Partial Public Class frm_TagNotes
             ' any non-negative bound. All three comparisons are always evaluated because And does
             ' not short-circuit.
             If (CLng(rowIndex) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333108)) And &HFFFFFFFFL) And (CLng(startCol) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333112)) And &HFFFFFFFFL) And (CLng(endCol) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333116)) And &HFFFFFFFFL) Then
-                Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333120) - 1) {}, Nothing, Nothing, Nothing)
+                Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333120) - 1) {}, Nothing, Nothing, Nothing)
                 Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333124) - 1) {}
                 alignArgs(App.EnumLookup.GetInt(333128)) = App.EnumLookup.GetInt(333132) <> 0
                 App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333136) <> 0, App.EnumLookup.GetInt(333140) <> 0)
 
-                Dim sheetRow As Object = App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex)
+                Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
                 Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
                 Dim cellArgs As Object() = New Object(App.EnumLookup.GetInt(333144) - 1) {}
                 cellArgs(App.EnumLookup.GetInt(333148)) = startCol
@@ -103,10 +103,10 @@ Partial Public Class frm_TagNotes
                 ' The call may write new bounds back into cellArgs. The copy-back flags show which
                 ' slots changed, and only those slots are read back and converted to Integer.
                 If copyBack(App.EnumLookup.GetInt(333176)) Then
-                    startCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333180))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    startCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333180))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If copyBack(App.EnumLookup.GetInt(333184)) Then
-                    endCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333188))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    endCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333188))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
 
                 Dim font As Object = App.MemberInvoker2.InvokeSheetMember(range, Nothing, App.ManifestDataHolder.GetString2(297320), New Object(App.EnumLookup.GetInt(333192) - 1) {}, Nothing, Nothing, Nothing)
@@ -117,7 +117,7 @@ Partial Public Class frm_TagNotes
 
                 ' The row-level member is set a second time after the font change. Its value comes
                 ' from a separate lookup, so it can differ from the first setting.
-                Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333216) - 1) {}, Nothing, Nothing, Nothing)
+                Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333216) - 1) {}, Nothing, Nothing, Nothing)
                 Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333220) - 1) {}
                 alignArgs2(App.EnumLookup.GetInt(333224)) = App.EnumLookup.GetInt(333228) <> 0
@@ -141,13 +141,13 @@ Partial Public Class frm_TagNotes
             ' This is the same unsigned test as in WriteNoteCells, so a negative value also passes
             ' here.
             If (CLng(rowIndex) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333240)) And &HFFFFFFFFL) And (CLng(startCol) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333244)) And &HFFFFFFFFL) And (CLng(endCol) And &HFFFFFFFFL) > (CLng(App.EnumLookup.GetInt(333248)) And &HFFFFFFFFL) Then
-                Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333252) - 1) {}, Nothing, Nothing, Nothing)
+                Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333252) - 1) {}, Nothing, Nothing, Nothing)
                 Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333256) - 1) {}
                 alignArgs(App.EnumLookup.GetInt(333260)) = App.EnumLookup.GetInt(333264) <> 0
                 App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333268) <> 0, App.EnumLookup.GetInt(333272) <> 0)
 
-                Dim sheetRow As Object = App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex)
+                Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
                 Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
                 Dim cellArgs As Object() = New Object(App.EnumLookup.GetInt(333276) - 1) {}
                 cellArgs(App.EnumLookup.GetInt(333280)) = startCol
@@ -157,10 +157,10 @@ Partial Public Class frm_TagNotes
                 copyBack(App.EnumLookup.GetInt(333300)) = App.EnumLookup.GetInt(333304) <> 0
                 Dim range As Object = App.MemberInvoker2.InvokeSheetMember(sheetRow, Nothing, cellsMember, cellArgs, Nothing, Nothing, copyBack)
                 If copyBack(App.EnumLookup.GetInt(333308)) Then
-                    startCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333312))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    startCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333312))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
                 If copyBack(App.EnumLookup.GetInt(333316)) Then
-                    endCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333320))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                    endCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333320))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                 End If
 
                 ' This range is the one returned by the cells call, not the whole row. The colour
@@ -171,7 +171,7 @@ Partial Public Class frm_TagNotes
                 fontArgs(App.EnumLookup.GetInt(333332)) = App.ColorFactory4.FromRgb(App.EnumLookup.GetInt(333336), App.EnumLookup.GetInt(333340), App.EnumLookup.GetInt(333344))
                 App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333348) <> 0, App.EnumLookup.GetInt(333352) <> 0)
 
-                Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333356) - 1) {}, Nothing, Nothing, Nothing)
+                Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333356) - 1) {}, Nothing, Nothing, Nothing)
                 Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333360) - 1) {}
                 alignArgs2(App.EnumLookup.GetInt(333364)) = App.EnumLookup.GetInt(333368) <> 0
@@ -201,19 +201,19 @@ Partial Public Class frm_TagNotes
                     ' while rowIndex is above it and another while it is below, so each action
                     ' must move the count toward rowIndex or the loop never ends.
                     If rowIndex > App.SheetColumnCount.GetCount(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)) Then
-                        App.RowAction.Invoke(App.InstanceHolder151.GetValue(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
+                        App.RowAction.Invoke(App.RowActionTargetReader.GetValue(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
                     Else
                         If rowIndex >= App.SheetColumnCount.GetCount(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)) Then
                             Exit Do
                         End If
-                        App.RowAction.Invoke(App.SingletonHolder3813.GetValue(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
+                        App.RowAction.Invoke(App.SheetUsedRangeGetter.GetValue(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
                     End If
                 Loop
             Catch ex As Exception
             End Try
 
             ' This runs whether the count loop finished or threw.
-            Dim sheetRow As Object = App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex)
+            Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
             Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
             Dim cellArgs As Object() = New Object(App.EnumLookup.GetInt(333380) - 1) {}
             cellArgs(App.EnumLookup.GetInt(333384)) = startCol
@@ -223,16 +223,16 @@ Partial Public Class frm_TagNotes
             copyBack(App.EnumLookup.GetInt(333404)) = App.EnumLookup.GetInt(333408) <> 0
             Dim range As Object = App.MemberInvoker2.InvokeSheetMember(sheetRow, Nothing, cellsMember, cellArgs, Nothing, Nothing, copyBack)
             If copyBack(App.EnumLookup.GetInt(333412)) Then
-                startCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333416))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                startCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333416))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
             If copyBack(App.EnumLookup.GetInt(333420)) Then
-                endCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333424))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                endCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333424))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
             ' This no-argument member is called on the first range before any alignment or font
             ' change is applied.
             App.MemberInvoker.CallMember(range, Nothing, App.ManifestDataHolder.GetString2(297307), New Object(App.EnumLookup.GetInt(333428) - 1) {}, Nothing, Nothing, Nothing, App.EnumLookup.GetInt(333432) <> 0)
 
-            Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333436) - 1) {}, Nothing, Nothing, Nothing)
+            Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333436) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333440) - 1) {}
             alignArgs(App.EnumLookup.GetInt(333444)) = App.EnumLookup.GetInt(333448) <> 0
@@ -241,7 +241,7 @@ Partial Public Class frm_TagNotes
             ' The second range is built from startCol and endCol after the first range's
             ' copy-back. A change written back by the first call therefore carries into the range
             ' that gets the font and alignment.
-            Dim sheetRow2 As Object = App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex)
+            Dim sheetRow2 As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
             Dim cellsMember2 As String = App.ManifestDataHolder.GetString2(295701)
             cellArgs = New Object(App.EnumLookup.GetInt(333460) - 1) {}
             cellArgs(App.EnumLookup.GetInt(333464)) = startCol
@@ -251,10 +251,10 @@ Partial Public Class frm_TagNotes
             copyBack(App.EnumLookup.GetInt(333484)) = App.EnumLookup.GetInt(333488) <> 0
             Dim range2 As Object = App.MemberInvoker2.InvokeSheetMember(sheetRow2, Nothing, cellsMember2, cellArgs, Nothing, Nothing, copyBack)
             If copyBack(App.EnumLookup.GetInt(333492)) Then
-                startCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333496))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                startCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333496))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
             If copyBack(App.EnumLookup.GetInt(333500)) Then
-                endCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333504))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                endCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333504))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
 
             Dim font As Object = App.MemberInvoker2.InvokeSheetMember(range2, Nothing, App.ManifestDataHolder.GetString2(297320), New Object(App.EnumLookup.GetInt(333508) - 1) {}, Nothing, Nothing, Nothing)
@@ -263,7 +263,7 @@ Partial Public Class frm_TagNotes
             fontArgs(App.EnumLookup.GetInt(333516)) = App.EnumLookup.GetInt(333520)
             App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333524) <> 0, App.EnumLookup.GetInt(333528) <> 0)
 
-            Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333532) - 1) {}, Nothing, Nothing, Nothing)
+            Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333532) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333536) - 1) {}
             alignArgs2(App.EnumLookup.GetInt(333540)) = App.EnumLookup.GetInt(333544) <> 0
@@ -283,13 +283,13 @@ Partial Public Class frm_TagNotes
             Dim startCol As Integer = ParseNumberBeforeMarker(e)
             Dim endCol As Integer = ParseNumberBetweenMarkers(e)
 
-            Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333556) - 1) {}, Nothing, Nothing, Nothing)
+            Dim alignTarget As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333556) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333560) - 1) {}
             alignArgs(App.EnumLookup.GetInt(333564)) = App.EnumLookup.GetInt(333568) <> 0
             App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333572) <> 0, App.EnumLookup.GetInt(333576) <> 0)
 
-            Dim sheetRow As Object = App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex)
+            Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
             Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
             Dim cellArgs As Object() = New Object(App.EnumLookup.GetInt(333580) - 1) {}
             cellArgs(App.EnumLookup.GetInt(333584)) = startCol
@@ -301,10 +301,10 @@ Partial Public Class frm_TagNotes
             ' startCol and endCol are not used after this point here. The copy-back only matters
             ' if more steps that use the bounds are added below.
             If copyBack(App.EnumLookup.GetInt(333612)) Then
-                startCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333616))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                startCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333616))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
             If copyBack(App.EnumLookup.GetInt(333620)) Then
-                endCol = CInt(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333624))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                endCol = CInt(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(cellArgs(App.EnumLookup.GetInt(333624))), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
             End If
 
             Dim font As Object = App.MemberInvoker2.InvokeSheetMember(range, Nothing, App.ManifestDataHolder.GetString2(297320), New Object(App.EnumLookup.GetInt(333628) - 1) {}, Nothing, Nothing, Nothing)
@@ -313,7 +313,7 @@ Partial Public Class frm_TagNotes
             fontArgs(App.EnumLookup.GetInt(333636)) = App.EnumLookup.GetInt(333640)
             App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333644) <> 0, App.EnumLookup.GetInt(333648) <> 0)
 
-            Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SingletonHolder223.GetRow(App.SingletonHolder115.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333652) - 1) {}, Nothing, Nothing, Nothing)
+            Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333652) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333656) - 1) {}
             alignArgs2(App.EnumLookup.GetInt(333660)) = App.EnumLookup.GetInt(333664) <> 0

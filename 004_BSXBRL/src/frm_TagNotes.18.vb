@@ -38,21 +38,21 @@ Partial Public Class frm_TagNotes
 
                         cmd.CommandText = "update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' where RDFAbout='" & CStr(e.Tag(24))
                         cmd.CommandType = CommandType.Text
-                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                         If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                             Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                         End If
                         e.Cells(3).Value = Trim(SchNo)
                         cmd.CommandText = "Update Gaap set  Mergeas='" & SessionState.ToStr(Trim(SchNo) & "" & e.Cells(3).Value) & "' where DataKey= '" & CStr(dR("DataKey"))
                         cmd.CommandType = CommandType.Text
-                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                         If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                             Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                         End If
                         GetNode(CInt(dR("DataKey")), Nothing).Cells(3).Value = "Technical " & Trim(SchNo) & "" & e.Cells(3).Value & ""
 
                         TagData.Tables("Gaap").Rows.Clear()
-                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                         _remoteServer.GetDataSet(AppSettings.Connection, "Select Distinct * from Gaap", AppSettings.ConnectionStatus, TagData, "Gaap")
                     Catch ex As Exception
                     End Try
@@ -65,7 +65,7 @@ Partial Public Class frm_TagNotes
                 If ChkFlag = True Then
                     ChkFlag = False
                     Try
-                        AdapterFactory.vxh()
+                        AdapterFactory.ClearError()
                         Dim dR As DataRow
                         Dim cmd As New OleDbCommand("", Connection)
                         If MapStandardToTag(ReadNoteValue(CInt(e.Tag(24)))) = "" Then
@@ -76,7 +76,7 @@ Partial Public Class frm_TagNotes
 
                                     cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course' where RDFAbout='" & CStr(e.Tag(24))
                                     cmd.CommandType = CommandType.Text
-                                    _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                    _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                     If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                         Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                     End If
@@ -90,21 +90,21 @@ Partial Public Class frm_TagNotes
                                 dR = TagData.Tables("Gaap").Select("DataKey='" & GetNonEmptyCellText(e) & "'")(0)
                                 cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course',[FromRDFID]='" & CStr(dR("DataKey")) & "' where RDFAbout='" & CStr(e.Tag(24))
                                 cmd.CommandType = CommandType.Text
-                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
                                 e.Cells(3).Value = Trim(SchNo)
                                 cmd.CommandText = "" & CStr(e.Tag(24)) & "" & SessionState.ToStr(Trim(SchNo) & "" & e.Cells(3).Value) & "' where DataKey= '" & CStr(dR("DataKey"))
                                 cmd.CommandType = CommandType.Text
-                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
                                 GetNode(CInt(dR("DataKey")), Nothing).Cells(3).Value = "Technical " & Trim(SchNo) & "" & e.Cells(3).Value & ""
                                 cmd.CommandText = "" & CStr(e.Tag(24)) & "" & CStr(dR("DataKey")) & ""
                                 cmd.CommandType = CommandType.Text
-                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
@@ -114,7 +114,7 @@ Partial Public Class frm_TagNotes
                             dR = TagData.Tables("Gaap").Select("DataKey='" & MapStandardToTag(ReadNoteValue(CInt(e.Tag(24)))) & "'")(0)
                             cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course',[FromRDFID]='" & CStr(dR("DataKey")) & "' where RDFAbout='" & CStr(e.Tag(24))
                             cmd.CommandType = CommandType.Text
-                            _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                            _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                             If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
@@ -124,7 +124,7 @@ Partial Public Class frm_TagNotes
                             If Trim(UCase(CStr(e.Cells(6).Value))) <> Trim(UCase("")) Then
                                 cmd.CommandText = "" & CStr(e.Tag(24)) & "" & Trim(SchNo) & "" & e.Cells(3).Value & "' where DataKey= '" & CStr(dR("DataKey"))
                                 cmd.CommandType = CommandType.Text
-                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
@@ -133,14 +133,14 @@ Partial Public Class frm_TagNotes
 
                                 cmd.CommandText = "" & CStr(e.Tag(24)) & "" & CStr(dR("DataKey")) & ""
                                 cmd.CommandType = CommandType.Text
-                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                                _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                                 If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
                             End If
                         End If
                         TagData.Tables("Gaap").Rows.Clear()
-                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.wzx(), 0)
+                        _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
                         _remoteServer.GetDataSet(AppSettings.Connection, "Select Distinct * from Gaap", AppSettings.ConnectionStatus, TagData, "Gaap")
                     Catch ex As Exception
                     End Try

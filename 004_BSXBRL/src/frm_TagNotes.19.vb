@@ -31,7 +31,7 @@ Partial Class frm_TagNotes
     ''' </summary>
     Private Sub ExportSpreadsheet()
         Dim dialog As SaveFileDialog = AppHelpers.DialogFactory.CreateSaveDialog()
-        AppHelpers.SharedInstanceType015.SetTitle(dialog, AppHelpers.ManifestDataHolder.GetString2(454230))
+        AppHelpers.DialogTitleSetter.SetTitle(dialog, AppHelpers.ManifestDataHolder.GetString2(454230))
         AppHelpers.DialogFilter.SetFilter(dialog, AppHelpers.ManifestDataHolder.GetString2(454249))
         Dim fileName As String = ""
         Dim sheetEnumerator As IEnumerator = Nothing
@@ -43,7 +43,7 @@ Partial Class frm_TagNotes
                 Try
                     ' Protection on every sheet of the control is set before export, so the
                     ' exported file carries this state.
-                    sheetEnumerator = AppHelpers.SingletonHolder214.GetEnumerator(AppHelpers.SingletonHolder115.GetSheets(AxSpreadsheet1))
+                    sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336380) <> 0)
                     End While
@@ -56,7 +56,7 @@ Partial Class frm_TagNotes
                 End Try
                 ' A failed export is logged and recovered without rethrowing, so the user gets
                 ' no file and no exception.
-                AppHelpers.SingletonHolder2342.ExportSheet(AxSpreadsheet1, fileName, CType(AppHelpers.EnumLookup.GetInt(336384), OWC11.SheetExportActionEnum), CType(AppHelpers.EnumLookup.GetInt(336388), OWC11.SheetExportFormat))
+                AppHelpers.SheetExporter.ExportSheet(AxSpreadsheet1, fileName, CType(AppHelpers.EnumLookup.GetInt(336384), OWC11.SheetExportActionEnum), CType(AppHelpers.EnumLookup.GetInt(336388), OWC11.SheetExportFormat))
             Catch ex As Exception
                 AppHelpers.ErrorLogger.LogException(ex)
                 AppHelpers.ErrorHandler.Recover()
@@ -70,7 +70,7 @@ Partial Class frm_TagNotes
     ''' </summary>
     Private Sub ExportToExcel()
         Dim dialog As SaveFileDialog = AppHelpers.DialogFactory.CreateSaveDialog()
-        AppHelpers.SharedInstanceType015.SetTitle(dialog, AppHelpers.ManifestDataHolder.GetString2(454230))
+        AppHelpers.DialogTitleSetter.SetTitle(dialog, AppHelpers.ManifestDataHolder.GetString2(454230))
         AppHelpers.DialogFilter.SetFilter(dialog, AppHelpers.ManifestDataHolder.GetString2(454322))
         Dim fileName As String = ""
         Dim excelApp As Microsoft.Office.Interop.Excel.Application
@@ -96,12 +96,12 @@ Partial Class frm_TagNotes
             fileName = AppHelpers.FileNameReader.GetFileName(dialog)
             ' Excel is created from a CLSID outside the Try. A failure to start it reaches the
             ' caller instead of being logged here, and no file has been exported yet.
-            excelApp = CType(AppHelpers.SingletonHolder157.CreateInstance(AppHelpers.SingletonHolder373.GetTypeFromClsid(New Guid(AppHelpers.ManifestDataHolder.GetString2(44382)))), Microsoft.Office.Interop.Excel.Application)
+            excelApp = CType(AppHelpers.TypeInstanceFactory.CreateInstance(AppHelpers.ComTypeResolver.GetTypeFromClsid(New Guid(AppHelpers.ManifestDataHolder.GetString2(44382)))), Microsoft.Office.Interop.Excel.Application)
             Try
                 Try
                     ' Protection on every sheet is set before ExportSheet, so the written file
                     ' carries this state. The same loop appears in ExportSpreadsheet.
-                    sheetEnumerator = AppHelpers.SingletonHolder214.GetEnumerator(AppHelpers.SingletonHolder115.GetSheets(AxSpreadsheet1))
+                    sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
                         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336396) <> 0)
                     End While
@@ -112,7 +112,7 @@ Partial Class frm_TagNotes
                         AppHelpers.ComponentCleaner.DisposeUtil(TryCast(sheetEnumerator, IDisposable))
                     End If
                 End Try
-                AppHelpers.SingletonHolder2342.ExportSheet(AxSpreadsheet1, fileName, CType(AppHelpers.EnumLookup.GetInt(336400), OWC11.SheetExportActionEnum), CType(AppHelpers.EnumLookup.GetInt(336404), OWC11.SheetExportFormat))
+                AppHelpers.SheetExporter.ExportSheet(AxSpreadsheet1, fileName, CType(AppHelpers.EnumLookup.GetInt(336400), OWC11.SheetExportActionEnum), CType(AppHelpers.EnumLookup.GetInt(336404), OWC11.SheetExportFormat))
                 ' Excel reopens the file ExportSheet just wrote under the same name, so the
                 ' export must finish first. Every optional Open argument is passed as Missing
                 ' so Excel uses its own defaults.
@@ -156,10 +156,10 @@ Partial Class frm_TagNotes
                             ' Integer.
                             Dim cell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(sheet, Nothing, cellMember, cellArgs, Nothing, Nothing, cellFlags)
                             If copyBack(AppHelpers.EnumLookup.GetInt(336460)) Then
-                                rowIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336464))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                rowIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336464))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             If copyBack(AppHelpers.EnumLookup.GetInt(336468)) Then
-                                columnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336472))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336472))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                             End If
                             Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(454395)
                             Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336476) - 1) {}
@@ -214,10 +214,10 @@ Partial Class frm_TagNotes
                                 copyBack = targetFlags
                                 Dim targetCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(targetSheet, Nothing, targetMember, targetArgs, Nothing, Nothing, targetFlags)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336548)) Then
-                                    copyRowIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336552))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyRowIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336552))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336556)) Then
-                                    copyColumnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336560))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyColumnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336560))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 Dim setMember As String = AppHelpers.ManifestDataHolder.GetString2(6338)
                                 Dim setArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336564) - 1) {}
@@ -238,10 +238,10 @@ Partial Class frm_TagNotes
                                 copyBack = sourceFlags
                                 Dim sourceCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(sourceSheet, Nothing, sourceMember, sourceArgs, Nothing, Nothing, sourceFlags)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336604)) Then
-                                    copyRowIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336608))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyRowIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336608))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336612)) Then
-                                    copyColumnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336616))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyColumnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336616))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 ' The getter gets an empty argument array of the looked-up
                                 ' length. Its result becomes the single value passed to the
@@ -260,10 +260,10 @@ Partial Class frm_TagNotes
                                 copyBack = valueFlags
                                 Dim valueCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(valueSheet, Nothing, valueCellMember, valueCellArgs, Nothing, Nothing, valueFlags)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336664)) Then
-                                    copyRowIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336668))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyRowIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336668))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336672)) Then
-                                    copyColumnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336676))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    copyColumnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336676))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(454395)
                                 Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336680) - 1) {}
@@ -314,10 +314,10 @@ Partial Class frm_TagNotes
                                 copyBack = cellFlags
                                 Dim cell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(sheet, Nothing, cellMember, cellArgs, Nothing, Nothing, cellFlags)
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336752)) Then
-                                    valueRowIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336756))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    valueRowIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336756))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 If copyBack(AppHelpers.EnumLookup.GetInt(336760)) Then
-                                    valueColumnIndex = CInt(AppHelpers.SharedInstanceType175.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336764))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
+                                    valueColumnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(callArgs(AppHelpers.EnumLookup.GetInt(336764))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                 End If
                                 Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(454395)
                                 Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336768) - 1) {}
@@ -428,11 +428,11 @@ Partial Class frm_TagNotes
         ' The node is found from the row index of the cell event. Every event for a row
         ' reapplies the same five read-only settings.
         Dim node As AdvancedDataGridView.TreeGridNode = CalendarTree.GetNodeForRow(AppHelpers.GridRowGetter.GetRow(CalendarTree.Rows, AppHelpers.ColumnIndexGetter.GetRowIndex(e)))
-        AppHelpers.SingletonHolder2763.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336856)), AppHelpers.EnumLookup.GetInt(336860) <> 0)
-        AppHelpers.SingletonHolder2763.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336864)), AppHelpers.EnumLookup.GetInt(336868) <> 0)
-        AppHelpers.SingletonHolder2763.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336872)), AppHelpers.EnumLookup.GetInt(336876) <> 0)
-        AppHelpers.SingletonHolder2763.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336880)), AppHelpers.EnumLookup.GetInt(336884) <> 0)
-        AppHelpers.SingletonHolder2763.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336888)), AppHelpers.EnumLookup.GetInt(336892) <> 0)
+        AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336856)), AppHelpers.EnumLookup.GetInt(336860) <> 0)
+        AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336864)), AppHelpers.EnumLookup.GetInt(336868) <> 0)
+        AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336872)), AppHelpers.EnumLookup.GetInt(336876) <> 0)
+        AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336880)), AppHelpers.EnumLookup.GetInt(336884) <> 0)
+        AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336888)), AppHelpers.EnumLookup.GetInt(336892) <> 0)
     End Sub
 
     ''' <summary>
@@ -446,7 +446,7 @@ Partial Class frm_TagNotes
         AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(454740))
         ' The data directory is created before the process opens it, so a first run has a path
         ' to open.
-        AppHelpers.SingletonHolder3283.CreateDirectory(AppHelpers.AppPaths2.GetDataPath())
+        AppHelpers.DirectoryCreator.CreateDirectory(AppHelpers.AppPaths2.GetDataPath())
         Try
             ' A failure to open the folder is logged and recovered. The saved state and the
             ' created directory remain.

@@ -91,7 +91,7 @@ Partial Public Class frm_TagNotes
 
     Private Sub ShowPropertyDialog(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem1.Click
         App.FormRegistry.PropertyForm = New Frm_Property()
-        App.InstanceHolder214.SetFlag(App.FormRegistry.PropertyForm, False)
+        App.TopMostSetter.SetFlag(App.FormRegistry.PropertyForm, False)
         App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
         App.FormRegistry.OpacityForm = New Frm_Opacity
         ' FormType is shared by the class, so it must be set before the dialog is shown.
@@ -106,7 +106,7 @@ Partial Public Class frm_TagNotes
             AxSpreadsheet1.ActiveCell.Copy()
             App.FormRegistry.AddFootNoteForm = New frm_AddFootNote
             App.FormRegistry.AddFootNoteForm.TextBox1.Text = App.SessionState.Clean(Clipboard.GetText())
-            App.InstanceHolder214.SetFlag(App.FormRegistry.AddFootNoteForm, True)
+            App.TopMostSetter.SetFlag(App.FormRegistry.AddFootNoteForm, True)
             App.FormRegistry.OpacityForm = New Frm_Opacity
             Frm_Opacity.FormType = "FootNot"
             Dim rslt As DialogResult = App.FormRegistry.OpacityForm.ShowDialog()
@@ -171,7 +171,7 @@ Partial Public Class frm_TagNotes
             AxSpreadsheet1.ActiveCell.Copy()
             App.FormRegistry.AddFootNoteForm = New frm_AddFootNote
             App.FormRegistry.AddFootNoteForm.TextBox1.Text = App.SessionState.Clean(Clipboard.GetText())
-            App.InstanceHolder214.SetFlag(App.FormRegistry.AddFootNoteForm, True)
+            App.TopMostSetter.SetFlag(App.FormRegistry.AddFootNoteForm, True)
             App.FormRegistry.OpacityForm = New Frm_Opacity
             Frm_Opacity.FormType = "FootNot"
             Dim rslt As DialogResult = App.FormRegistry.OpacityForm.ShowDialog()

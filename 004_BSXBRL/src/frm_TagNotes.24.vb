@@ -144,7 +144,7 @@ Partial Public Class frm_TagNotes
 
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
             FormRegistry.AddFootNoteForm.TextBox1.Text = SessionState.Clean(CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339752)), DataTable).Rows(ManifestKeyHolder.GetInt(339756))(ManifestDataHolder.GetString2(131184)))
-            InstanceHolder214.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
+            TopMostSetter.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
             FormRegistry.OpacityForm = New Frm_Opacity()
             Frm_Opacity.FormType = ManifestDataHolder.GetString2(131184)
             ' Everything below uses footnte as it stands once ShowDialog returns; the dialog
@@ -187,7 +187,7 @@ Partial Public Class frm_TagNotes
         Try
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
             FormRegistry.AddFootNoteForm.TextBox1.Text = SessionState.Clean(CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339856)), DataTable).Rows(ManifestKeyHolder.GetInt(339860))(ManifestDataHolder.GetString2(131184)))
-            InstanceHolder214.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
+            TopMostSetter.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
             FormRegistry.OpacityForm = New Frm_Opacity()
             Frm_Opacity.FormType = ManifestDataHolder.GetString2(131184)
             Dim res As Windows.Forms.DialogResult = FormRegistry.OpacityForm.ShowDialog()

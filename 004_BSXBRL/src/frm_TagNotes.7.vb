@@ -28,7 +28,7 @@ Partial Public Class frm_TagNotes
         Dim rowValues As Object()
         Dim addressParts As String()
         ' Every step below, including the linked-total carry, runs only for this selection.
-        If SingletonHolder1412.GetSelectedIndex(Cmb_SelectYear) = 0 Then
+        If ComboSelectedIndexReader.GetSelectedIndex(Cmb_SelectYear) = 0 Then
             ' keyArgs is the index argument for the late-bound read of CurrentNode's cells. It is
             ' rebuilt before each read, so changing one read never changes another.
             keyArgs = New Object(ManifestKeyHolder.GetInt(325396) - 1) {}
@@ -55,7 +55,7 @@ Partial Public Class frm_TagNotes
                 RowAdder.AddRow(RowCollectionProvider.GetRows(PrevDtDel), rowValues)
             End If
 
-            textBoxTags = ColumnCollector.CopyTable(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325456)))
+            textBoxTags = ColumnCollector.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325456)))
             ' Each tag row is written on its own inside Try. A row whose value cannot be read or
             ' written is skipped without any message, and the rest are still written.
             For Each tagRow In RowCollectionProvider.GetRows(textBoxTags)
@@ -66,7 +66,7 @@ Partial Public Class frm_TagNotes
                 End Try
             Next
 
-            dropDownTags = ColumnCollector.CopyTable(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325460)))
+            dropDownTags = ColumnCollector.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325460)))
             ' Drop-down tags go through the same per-row handling as the text-box tags above.
             For Each dropDownRow In RowCollectionProvider.GetRows(dropDownTags)
                 Try
@@ -83,7 +83,7 @@ Partial Public Class frm_TagNotes
             Next
             ' The node's stored table is emptied here. The rows added below then replace its
             ' contents rather than adding to them.
-            DataTableClearer.Clear(RowCollectionProvider.GetRows(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325484))))
+            DataTableClearer.Clear(RowCollectionProvider.GetRows(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325484))))
 
             keyArgs = New Object(ManifestKeyHolder.GetInt(325488) - 1) {}
             keyArgs(ManifestKeyHolder.GetInt(325492)) = ManifestKeyHolder.GetInt(325496)
@@ -92,13 +92,13 @@ Partial Public Class frm_TagNotes
             Next
             ' This is a second stored table of the node, emptied for the same reason before it is
             ' refilled below.
-            DataTableClearer.Clear(RowCollectionProvider.GetRows(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325508))))
+            DataTableClearer.Clear(RowCollectionProvider.GetRows(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325508))))
 
             ' The sheet flag is set around the change to the active cell's colour and to the
             ' offset cell. It is set again at the end of the change, so the two calls must stay
             ' paired around it.
             Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325512) <> 0)
-            SingletonHolder268.SetColorIndex(InteriorGetter.GetInterior(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325516))
+            InteriorColorSetter.SetColorIndex(InteriorGetter.GetInterior(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325516))
             Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325520) <> 0)
             Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325524) <> 0)
             ' The target cell is the active cell moved by AfterRow rows and AfterColumn columns.
@@ -137,7 +137,7 @@ Partial Public Class frm_TagNotes
             ' and not after the sheet changes.
             rowValues(ManifestKeyHolder.GetInt(325624)) = ListAccess.GetItem(sheetValues, ManifestKeyHolder.GetInt(325628))
             rowValues(ManifestKeyHolder.GetInt(325632)) = ListAccess.GetItem(sheetValues, ManifestKeyHolder.GetInt(325636))
-            RowAdder.AddRow(RowCollectionProvider.GetRows(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325556))), rowValues)
+            RowAdder.AddRow(RowCollectionProvider.GetRows(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325556))), rowValues)
 
             ' This row matches the one above, but it goes to Prevdt instead of the node's own
             ' table.
@@ -166,7 +166,7 @@ Partial Public Class frm_TagNotes
             keyArgs(ManifestKeyHolder.GetInt(325744)) = ManifestKeyHolder.GetInt(325748)
             rowValues(ManifestKeyHolder.GetInt(325736)) = NumberConverter.Format(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(NodeAccessor.GetCells(CalendarTree.CurrentNode), Nothing, ManifestDataHolder.GetString2(446219), keyArgs, Nothing, Nothing, Nothing)))
             ' Missing.Value is the COM way to leave an optional argument out of the value read.
-            rowValues(ManifestKeyHolder.GetInt(325752)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
+            rowValues(ManifestKeyHolder.GetInt(325752)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
             addressParts = New String(ManifestKeyHolder.GetInt(325760) - 1) {}
             addressParts(ManifestKeyHolder.GetInt(325764)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325768)) = ManifestDataHolder.GetString2(4555)
@@ -176,7 +176,7 @@ Partial Public Class frm_TagNotes
             rowValues(ManifestKeyHolder.GetInt(325756)) = ArrayJoiner.JoinValues(addressParts)
             rowValues(ManifestKeyHolder.GetInt(325784)) = ListAccess.GetItem(sheetValues, ManifestKeyHolder.GetInt(325788))
             rowValues(ManifestKeyHolder.GetInt(325792)) = ListAccess.GetItem(sheetValues, ManifestKeyHolder.GetInt(325796))
-            RowAdder.AddRow(RowCollectionProvider.GetRows(SingletonHolder319.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325720))), rowValues)
+            RowAdder.AddRow(RowCollectionProvider.GetRows(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325720))), rowValues)
 
             ' This row matches the one above, but it goes to TagTable.
             rowValues = New Object(ManifestKeyHolder.GetInt(325800) - 1) {}
@@ -184,7 +184,7 @@ Partial Public Class frm_TagNotes
             keyArgs = New Object(ManifestKeyHolder.GetInt(325816) - 1) {}
             keyArgs(ManifestKeyHolder.GetInt(325820)) = ManifestKeyHolder.GetInt(325824)
             rowValues(ManifestKeyHolder.GetInt(325812)) = NumberConverter.Format(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(NodeAccessor.GetCells(CalendarTree.CurrentNode), Nothing, ManifestDataHolder.GetString2(446219), keyArgs, Nothing, Nothing, Nothing)))
-            rowValues(ManifestKeyHolder.GetInt(325828)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
+            rowValues(ManifestKeyHolder.GetInt(325828)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
             addressParts = New String(ManifestKeyHolder.GetInt(325836) - 1) {}
             addressParts(ManifestKeyHolder.GetInt(325840)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325844)) = ManifestDataHolder.GetString2(4555)
@@ -198,7 +198,7 @@ Partial Public Class frm_TagNotes
 
             ' The tree node's amount cells are written next. The first takes the active cell's
             ' value, the second the offset cell's value, and both pass through RoundAmountByLevel.
-            CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325876)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(SingletonHolder103.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), "")))))
+            CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325876)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), "")))))
             ' The offset cell is read here through a different member than the one used for the
             ' stored rows above.
             CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325880)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(6338), New Object(ManifestKeyHolder.GetInt(325884) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), "")))))

@@ -31,11 +31,11 @@ Partial Public Class frm_TagNotes
         Dim labelAmountRow As DataRow
         Try
             Dim isFirstColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(326448)
-            If isFirstColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _firstCellText, AppHelpers.EnumLookup.GetInt(326452) <> 0) <> AppHelpers.EnumLookup.GetInt(326456) Then
+            If isFirstColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _firstCellText, AppHelpers.EnumLookup.GetInt(326452) <> 0) <> AppHelpers.EnumLookup.GetInt(326456) Then
                 Dim server As RemoteClass.RemoteServer = _remoteServer
                 Dim connection As String = AppHelpers.AppSettings.Connection
                 Dim sqlStart As String = AppHelpers.ManifestDataHolder.GetString2(447647)
-                Dim cellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                Dim cellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                 Dim sqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(447724)
                 Dim keyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                 Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326460) - 1) {}
@@ -45,7 +45,7 @@ Partial Public Class frm_TagNotes
                 End If
             Else
                 Dim isSecondColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(326484)
-                If isSecondColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _secondCellText, AppHelpers.EnumLookup.GetInt(326488) <> 0) <> AppHelpers.EnumLookup.GetInt(326492) Then
+                If isSecondColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _secondCellText, AppHelpers.EnumLookup.GetInt(326488) <> 0) <> AppHelpers.EnumLookup.GetInt(326492) Then
                     Dim noteKey As String = LookupNoteValue(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326496)))))))
                     If AppHelpers.StringComparer.CompareString(noteKey, AppHelpers.ManifestDataHolder.GetString2(129496), AppHelpers.EnumLookup.GetInt(326500) <> 0) = 0 Then
                         Dim deleteServer As RemoteClass.RemoteServer = _remoteServer
@@ -76,7 +76,7 @@ Partial Public Class frm_TagNotes
                         End If
                     Else
                         If _roundingDigits = 0 Then
-                            noteTable = AppHelpers.ColumnCollector.Collect(AppHelpers.SingletonHolder319.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(326580)))
+                            noteTable = AppHelpers.ColumnCollector.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(326580)))
                             Try
                                 noteRows = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(noteTable))
                                 While AppHelpers.EnumeratorMoveNext.MoveNext(noteRows)
@@ -113,14 +113,14 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326624) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326628)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326636)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326644) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326648)) = AppHelpers.EnumLookup.GetInt(326652)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326640)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326656)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326660)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326664))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326660)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326664))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326668)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
@@ -141,7 +141,7 @@ Partial Public Class frm_TagNotes
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(326716)) = AppHelpers.EnumLookup.GetInt(326720)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326708)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326724)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732))))))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326736)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                                 If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326740) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326744) <> 0) = AppHelpers.EnumLookup.GetInt(326748)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
@@ -149,14 +149,14 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326752) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326756)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326764)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326772) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326776)) = AppHelpers.EnumLookup.GetInt(326780)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326768)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326784)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326788)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326792))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326788)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326792))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326796)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
@@ -322,9 +322,9 @@ Partial Public Class frm_TagNotes
                     End If
                 Else
                     Dim isLabelColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(327360)
-                    If isLabelColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _labelText, AppHelpers.EnumLookup.GetInt(327364) <> 0) <> AppHelpers.EnumLookup.GetInt(327368) Then
+                    If isLabelColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _labelText, AppHelpers.EnumLookup.GetInt(327364) <> 0) <> AppHelpers.EnumLookup.GetInt(327368) Then
                         If _roundingDigits = 0 Then
-                            labelTable = AppHelpers.ColumnCollector.Collect(AppHelpers.SingletonHolder319.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327372)))
+                            labelTable = AppHelpers.ColumnCollector.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327372)))
                             Try
                                 labelRows = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(labelTable))
                                 While AppHelpers.EnumeratorMoveNext.MoveNext(labelRows)
@@ -361,14 +361,14 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327416) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327420)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327428)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327436) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327440)) = AppHelpers.EnumLookup.GetInt(327444)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327432)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327448)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327452)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327456))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327452)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327456))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327460)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
@@ -389,7 +389,7 @@ Partial Public Class frm_TagNotes
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(327508)) = AppHelpers.EnumLookup.GetInt(327512)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327500)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327516)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524))))))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327528)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                                 If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327532) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327536) <> 0) = AppHelpers.EnumLookup.GetInt(327540)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
@@ -397,14 +397,14 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327544) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327548)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327556)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327564) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327568)) = AppHelpers.EnumLookup.GetInt(327572)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327560)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327576)) = AppHelpers.ManifestDataHolder.GetString2(286000)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327580)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder160.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327584))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327580)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327584))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327588)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
@@ -569,11 +569,11 @@ Partial Public Class frm_TagNotes
                         saveSelectedNode()
                     Else
                         Dim isFootNoteColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(328152)
-                        If isFootNoteColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _footNoteText, AppHelpers.EnumLookup.GetInt(328156) <> 0) <> AppHelpers.EnumLookup.GetInt(328160) Then
+                        If isFootNoteColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _footNoteText, AppHelpers.EnumLookup.GetInt(328156) <> 0) <> AppHelpers.EnumLookup.GetInt(328160) Then
                             Dim firstServer As RemoteClass.RemoteServer = _remoteServer
                             Dim firstConnection As String = AppHelpers.AppSettings.Connection
                             Dim firstSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448215)
-                            Dim firstCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                            Dim firstCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                             Dim firstSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim firstKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328164) - 1) {}
@@ -584,7 +584,7 @@ Partial Public Class frm_TagNotes
                             Dim secondServer As RemoteClass.RemoteServer = _remoteServer
                             Dim secondConnection As String = AppHelpers.AppSettings.Connection
                             Dim secondSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448386)
-                            Dim secondCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.SingletonHolder4132.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                            Dim secondCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
                             Dim secondSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim secondKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328188) - 1) {}

@@ -18,12 +18,12 @@ Partial Public Class frm_TagNotes
         ' this list, so it must hold an entry at every position they read.
         Dim Prd As List(Of String) = CollectSheetValues()
 
-        Dim dttemp As DataTable = AppHelpers.ColumnCollector.CopyTable(CType(AppHelpers.SingletonHolder319.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340072)), DataTable))
+        Dim dttemp As DataTable = AppHelpers.ColumnCollector.CopyTable(CType(AppHelpers.IndexedItemReader.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340072)), DataTable))
         ' The active cell's interior is changed between calls that set a sheet flag. The flag is
         ' set once more after the late-bound call on the concept cell, and that last call decides
         ' the state it is left in.
         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340076) <> 0)
-        AppHelpers.SingletonHolder268.ApplyValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340080))
+        AppHelpers.InteriorColorSetter.ApplyValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340080))
         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340084) <> 0)
         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340088) <> 0)
 
@@ -43,7 +43,7 @@ Partial Public Class frm_TagNotes
         ' active cell itself. For example, with the active cell at row 10, column 3, AfterRow 1
         ' and AfterColumn 2, the first two rows record row 11 and column 5, and the last two
         ' record row 10 and column 3.
-        Dim NewroweRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.SingletonHolder319.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340120)), DataTable))
+        Dim NewroweRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.IndexedItemReader.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340120)), DataTable))
         Dim NewroweValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340124) - 1) {}
         NewroweValues(AppHelpers.EnumLookup.GetInt(340128)) = AppHelpers.EnumLookup.GetInt(340132)
         Dim NewroweTagArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340140) - 1) {}
@@ -86,7 +86,7 @@ Partial Public Class frm_TagNotes
         NewrowPrevdValues(AppHelpers.EnumLookup.GetInt(340276)) = AppHelpers.ListAccess.GetItem(Prd, AppHelpers.EnumLookup.GetInt(340280))
         Dim NewrowPrevd As DataRow = AppHelpers.RowAdder.AddRow(NewrowPrevdRows, NewrowPrevdValues)
 
-        Dim NewrowdRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.SingletonHolder319.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340284)), DataTable))
+        Dim NewrowdRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.IndexedItemReader.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340284)), DataTable))
         Dim NewrowdValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340288) - 1) {}
         NewrowdValues(AppHelpers.EnumLookup.GetInt(340292)) = AppHelpers.EnumLookup.GetInt(340296)
         Dim NewrowdTagArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340304) - 1) {}
@@ -94,7 +94,7 @@ Partial Public Class frm_TagNotes
         NewrowdValues(AppHelpers.EnumLookup.GetInt(340300)) = AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.NodeAccessor.GetCells(e), Nothing, AppHelpers.ManifestDataHolder.GetString2(446219), NewrowdTagArgs, Nothing, Nothing, Nothing)))
         ' This reads the active cell's range value directly, so this row and the TagTable row
         ' ignore AfterRow and AfterColumn.
-        NewrowdValues(AppHelpers.EnumLookup.GetInt(340316)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
+        NewrowdValues(AppHelpers.EnumLookup.GetInt(340316)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewrowdAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340324) - 1) {}
         NewrowdAddress(AppHelpers.EnumLookup.GetInt(340328)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowdAddress(AppHelpers.EnumLookup.GetInt(340332)) = AppHelpers.ManifestDataHolder.GetString2(4555)
@@ -112,7 +112,7 @@ Partial Public Class frm_TagNotes
         Dim NewrowATagArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340380) - 1) {}
         NewrowATagArgs(AppHelpers.EnumLookup.GetInt(340384)) = AppHelpers.EnumLookup.GetInt(340388)
         NewrowAValues(AppHelpers.EnumLookup.GetInt(340376)) = AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.NodeAccessor.GetCells(e), Nothing, AppHelpers.ManifestDataHolder.GetString2(446219), NewrowATagArgs, Nothing, Nothing, Nothing)))
-        NewrowAValues(AppHelpers.EnumLookup.GetInt(340392)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.SingletonHolder103.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
+        NewrowAValues(AppHelpers.EnumLookup.GetInt(340392)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewrowAAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340400) - 1) {}
         NewrowAAddress(AppHelpers.EnumLookup.GetInt(340404)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowAAddress(AppHelpers.EnumLookup.GetInt(340408)) = AppHelpers.ManifestDataHolder.GetString2(4555)

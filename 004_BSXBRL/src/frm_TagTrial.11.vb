@@ -237,7 +237,7 @@ Partial Public Class frm_TagTrial
                             node.Cells(intCol).Value = ""
                             AuxTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(351968)), "", "", intYear)
                             For Each oldRow As DataRow In _tallyTable.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(EnumLookup.GetInt(351992))) & ManifestDataHolder.GetString2(12688))
-                                SharedInstanceType017.DeleteRow(oldRow)
+                                RowDeleter.DeleteRow(oldRow)
                             Next
                         End If
                     ElseIf lstCodes.Count > EnumLookup.GetInt(352004) Then
@@ -248,7 +248,7 @@ Partial Public Class frm_TagTrial
                             node.Cells(intCol).Value = dblTotal.ToString()
                             AuxTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(352036)), "", "", intYear)
                             For Each oldRow As DataRow In _tallyTable.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(EnumLookup.GetInt(352060))) & ManifestDataHolder.GetString2(12688))
-                                SharedInstanceType017.DeleteRow(oldRow)
+                                RowDeleter.DeleteRow(oldRow)
                             Next
                             TableRefresher.SaveTable(_tallyTable)
                             _tallyTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(352092)), "", "", dblTotal, intYear)
@@ -256,7 +256,7 @@ Partial Public Class frm_TagTrial
                             node.Cells(intCol).Value = ""
                             AuxTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(352132)), "", "", intYear)
                             For Each oldRow As DataRow In _tallyTable.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(EnumLookup.GetInt(352156))) & ManifestDataHolder.GetString2(12688))
-                                SharedInstanceType017.DeleteRow(oldRow)
+                                RowDeleter.DeleteRow(oldRow)
                             Next
                         End If
                     End If

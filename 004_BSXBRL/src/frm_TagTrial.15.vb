@@ -51,8 +51,8 @@ Partial Public Class frm_TagTrial
             ' VB's Or and And evaluate both operands, so GetNodeChildren and GetStyle run even
             ' when the first colour test already decides. Nodes that fail the colour or child test
             ' go to RefreshNodeMapping instead.
-            If (SingletonHolder2424.AreEqual(SingletonHolder4332.GetColor(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder2922.CreateDefault()) Or
-                SingletonHolder2373.AreEqual(SingletonHolder4332.GetColor(SingletonHolder128.GetStyle(tgv_Taxonomy.CurrentNode.Cells(EnumLookup.GetInt(354720)))), ForeColorProvider.GetColor())) And
+            If (DefaultColorMatcher.AreEqual(StyleColorReader.GetColor(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Or
+                ObjectEqualityChecker.AreEqual(StyleColorReader.GetColor(CellStyleGetter.GetStyle(tgv_Taxonomy.CurrentNode.Cells(EnumLookup.GetInt(354720)))), ForeColorProvider.GetColor())) And
                 If(tgv_Taxonomy.CurrentNode.HasChildren, 1, 0) = EnumLookup.GetInt(354724) Then
                 If ValidateNodeMove(tgv_Tally.CurrentNode, tgv_Taxonomy.CurrentNode) Then
                     ' Zero means the selection can be tagged directly. The other codes ask for
@@ -324,7 +324,7 @@ Partial Public Class frm_TagTrial
     ''' and ancestors shared by several nodes are coloured again each time.
     ''' </summary>
     Private Sub ExpandNodePath(ByVal Node As TreeGridNode)
-        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(Node), AlertStyle.GetColor())
+        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(Node), AlertStyle.GetColor())
         If Node.Parent IsNot Nothing Then
             ExpandNodePath(Node.Parent)
         End If
@@ -338,7 +338,7 @@ Partial Public Class frm_TagTrial
         _isLoading = EnumLookup.GetInt(355000) <> 0
 
         If FileIO.FileSystem.FileExists(AppPaths2.GetAppPath() & ManifestDataHolder.GetString2(460796)) Then
-            Dim objFileReader As System.IO.StreamReader = SingletonHolder271.OpenReader(AppPaths2.GetAppPath() & ManifestDataHolder.GetString2(460796))
+            Dim objFileReader As System.IO.StreamReader = TextFileOpener.OpenReader(AppPaths2.GetAppPath() & ManifestDataHolder.GetString2(460796))
             Try
             Dim inputLine As String = objFileReader.ReadLine()
             If NumberConverter.Format(inputLine) <> EnumLookup.GetConstant(355004) Then

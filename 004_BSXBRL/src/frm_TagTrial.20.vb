@@ -27,17 +27,17 @@ Partial Public Class frm_TagTrial
                         Dim hasChildNodes As Boolean = s.HasChildren
                     End If
                     ' The selection colour is changed only for nodes whose back colour equals the
-                    ' default from SingletonHolder2922.
-                    If s.DefaultCellStyle.BackColor = SingletonHolder2922.CreateDefault() Then
+                    ' default from NodeStyleColorProvider.
+                    If s.DefaultCellStyle.BackColor = NodeStyleColorProvider.CreateDefault() Then
                         If s.Tag(ManifestKeyHolder.GetInt(358212)) = ManifestDataHolder.GetString2(377012) Then
-                            s.DefaultCellStyle.SelectionBackColor = SingletonHolder2922.CreateDefault()
+                            s.DefaultCellStyle.SelectionBackColor = NodeStyleColorProvider.CreateDefault()
                         ElseIf MainDataSet.Tables("tbl_CurrentBusinessType").Select("pk_CurrentBusinessTypeID='" & SessionState.ToStr(s.Tag(ManifestKeyHolder.GetInt(358228))) & "'").Length > 0 Then
                             If s.Cells(ManifestKeyHolder.GetInt(358236)).Value = ManifestDataHolder.GetString2(463900) Or Checks.IsMatch(s.Parent.Tag(ManifestKeyHolder.GetInt(358252)).ToString(), ManifestDataHolder.GetString2(463949)) Then
                             Else
-                                s.DefaultCellStyle.SelectionBackColor = SingletonHolder2922.CreateDefault()
+                                s.DefaultCellStyle.SelectionBackColor = NodeStyleColorProvider.CreateDefault()
                             End If
                         ElseIf MainDataSet.Tables(ManifestDataHolder.GetString2(359358)).Select("Row_ID='" & SessionState.ToStr(s.Tag(ManifestKeyHolder.GetInt(358264))) & "'").Length > 0 Then
-                            s.DefaultCellStyle.SelectionBackColor = SingletonHolder2922.CreateDefault()
+                            s.DefaultCellStyle.SelectionBackColor = NodeStyleColorProvider.CreateDefault()
                         End If
                     End If
                 Catch myerror As Exception
@@ -353,9 +353,9 @@ Partial Public Class frm_TagTrial
                             End If
                         Else
                             If MainDataSet.Tables("tbl_savedentitymaster").Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(nd.Cells(ManifestKeyHolder.GetInt(358744)).Value) & ManifestDataHolder.GetString2(458980) & sy).Length > 0 Then
-                                SingletonHolder3282.ValText(nd, True)
+                                TreeNodeExpander.ValText(nd, True)
                             Else
-                                SingletonHolder3282.ValText(nd, False)
+                                TreeNodeExpander.ValText(nd, False)
                                 m = False
                             End If
                         End If
@@ -365,10 +365,10 @@ Partial Public Class frm_TagTrial
                 ' New-row placeholders are skipped above, so a node whose only child is the new
                 ' row counts as complete.
                 If m Then
-                    SingletonHolder3282.ValText(e, True)
+                    TreeNodeExpander.ValText(e, True)
                     mresult = True
                 Else
-                    SingletonHolder3282.ValText(e, False)
+                    TreeNodeExpander.ValText(e, False)
                     mresult = False
                 End If
             Else
@@ -380,9 +380,9 @@ Partial Public Class frm_TagTrial
                             End If
                         Else
                             If MainDataSet.Tables("tbl_savedentitymaster").Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(nd.Cells(ManifestKeyHolder.GetInt(358784)).Value) & ManifestDataHolder.GetString2(458980) & sy).Length > 0 Then
-                                SingletonHolder3282.ValText(nd, True)
+                                TreeNodeExpander.ValText(nd, True)
                             Else
-                                SingletonHolder3282.ValText(nd, False)
+                                TreeNodeExpander.ValText(nd, False)
                                 m = False
                             End If
                         End If
@@ -402,17 +402,17 @@ Partial Public Class frm_TagTrial
         Try
             If e IsNot Nothing Then
                 For Each nd As AdvancedDataGridView.TreeGridNode In e.Nodes
-                    SingletonHolder3282.ValText(nd, True)
+                    TreeNodeExpander.ValText(nd, True)
                     ClearCheckStates(nd)
                 Next
             Else
                 For Each s As AdvancedDataGridView.TreeGridNode In tgv_Tally.Nodes
-                    SingletonHolder3282.ValText(s, True)
+                    TreeNodeExpander.ValText(s, True)
                     ClearCheckStates(s)
                 Next
             End If
             ' Runs inside the recursion, after this call's subtree has been reset.
-            ComboRefresher.RefreshDesign(WebCombo1, SingletonHolder1412.GetWebComboHeader(WebCombo1))
+            ComboRefresher.RefreshDesign(WebCombo1, ComboSelectedIndexReader.GetWebComboHeader(WebCombo1))
         Catch myerror As Exception
             Dim ERR As Exception = myerror
         End Try

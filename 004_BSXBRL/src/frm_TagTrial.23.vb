@@ -88,20 +88,20 @@ Partial Public Class frm_TagTrial
         ' The children get the default colour when a matching row exists, and the provider's fore
         ' colour otherwise.
         If MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360050) & SessionState.ToStr(node.Cells(EnumLookup.GetInt(360076)).Value) & "'").Length > 0 Then
-            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
             Exit Sub
         End If
-        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.GetForeColor())
+        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetForeColor())
     End Sub
     Private Sub VerifyNodeTallyLinkCopy(ByVal sender As Object, ByVal e As EventArgs)
         Me._currentNodeKey = CStr(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(360092)))
         SaveTaxonomyRecord()
         Dim node As TreeGridNode = tgv_Taxonomy.CurrentNode
         If MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360050) & SessionState.ToStr(node.Cells(EnumLookup.GetInt(360096)).Value) & "'").Length > 0 Then
-            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
             Exit Sub
         End If
-        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), ForeColorProvider.GetForeColor())
+        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetForeColor())
     End Sub
     Private Sub MarkLinkScheduleNode(ByVal sender As Object, ByVal e As EventArgs) Handles LinkScheduleToolStripMenuItem.Click, LinkScheduleToolStripMenuItem1.Click
         LinkScheduleNode = tgv_Taxonomy.CurrentNode
@@ -351,7 +351,7 @@ Partial Public Class frm_TagTrial
         Try
             For NodeCount As Integer = StartNode To parentNode.Nodes.Count - 1
                 If StringMatcher.Contains(TextNormalizer.Normalize(CStr(parentNode.Nodes(NodeCount).Tag(0))), ManifestDataHolder.GetString2(129509)) Then
-                    If Not BoolConverter2.ToBoolean(BoolPairOperator.Combine(SingletonHolder208.CompareValue(parentNode.Nodes(NodeCount).Cells(colframes.ScheduleName).Value, ManifestDataHolder.GetString2(463900), EnumLookup.GetInt(360536) <> 0), SingletonHolder208.CompareValue(parentNode.Nodes(NodeCount).Parent.Cells(colframes.ScheduleName).Value, ManifestDataHolder.GetString2(466463), EnumLookup.GetInt(360544) <> 0))) Then
+                    If Not BoolConverter2.ToBoolean(BoolPairOperator.Combine(ValueEqualityChecker.CompareValue(parentNode.Nodes(NodeCount).Cells(colframes.ScheduleName).Value, ManifestDataHolder.GetString2(463900), EnumLookup.GetInt(360536) <> 0), ValueEqualityChecker.CompareValue(parentNode.Nodes(NodeCount).Parent.Cells(colframes.ScheduleName).Value, ManifestDataHolder.GetString2(466463), EnumLookup.GetInt(360544) <> 0))) Then
                         Dim row() As DataRow = MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(12669) & SessionState.ToStr(parentNode.Nodes(NodeCount).Tag(0)) & "'")
                         For Each tagRow As DataRow In row
                             Dim Tempnode As TreeGridNode = FindTaxonomyNodeByKey(CStr(tagRow.Item("val")))

@@ -15,7 +15,7 @@ Partial Public Class frm_TagTrial
                 ' parent.
                 PopulateNodes(child, parentOrdinate, sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
                 If child.HasChildren Then
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(child), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345792) Then
@@ -23,7 +23,7 @@ Partial Public Class frm_TagTrial
             ' added for that row itself.
             PopulateNodes(node, IntConverter.GetParentKey(sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate)(ManifestKeyHolder.GetInt(345796))(ManifestDataHolder.GetString2(26016))), sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
             If node.HasChildren Then
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345800) And mode = ManifestKeyHolder.GetInt(345804) Then
             ' In this mode the work goes to BuildTaxonomyTree, which gets the node's cell text as
@@ -101,7 +101,7 @@ Partial Public Class frm_TagTrial
                     ' The expander placeholder is added only when the row's column contains
                     ' neither marker.
                     If Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(129509)) And Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(158472)) Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(newNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     ' The Hashtable indexer returns Nothing for a missing key. Checking it first
@@ -133,7 +133,7 @@ Partial Public Class frm_TagTrial
                     ' from this node's Tag.
                     PopulateNodes(newNode, IntConverter.GetParentKey(row(ManifestDataHolder.GetString2(26016))), sourceTable, SessionState.Clean(newNode.Tag(ManifestKeyHolder.GetInt(346628))), mode, _nodeCounter, groupValue, sourceValue)
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(newNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

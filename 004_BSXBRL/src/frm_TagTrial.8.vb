@@ -136,7 +136,7 @@ Partial Public Class frm_TagTrial
                             If copyFlags(ManifestKeyHolder.GetInt(348384)) Then
                                 ' The code written back by the callee is converted to a string
                                 ' before it replaces str_Code.
-                                str_Code = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argsRef(ManifestKeyHolder.GetInt(348388))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                str_Code = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argsRef(ManifestKeyHolder.GetInt(348388))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             Dim descCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim descMember As String = ManifestDataHolder.GetString2(32923)
@@ -162,7 +162,7 @@ Partial Public Class frm_TagTrial
                             copyFlags = detailCopy
                             Dim detailResult As Object = MemberInvoker.CallMember(detailCells, Nothing, detailMember, detailArgs, Nothing, Nothing, detailCopy, ManifestKeyHolder.GetInt(348440) <> 0)
                             If copyFlags(ManifestKeyHolder.GetInt(348444)) Then
-                                str_Code = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(argsRef(ManifestKeyHolder.GetInt(348448))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                str_Code = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(argsRef(ManifestKeyHolder.GetInt(348448))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                             Dim descCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim descMember As String = ManifestDataHolder.GetString2(32923)
@@ -297,7 +297,7 @@ Partial Public Class frm_TagTrial
 
                     ''' avoid to add child empty node in parent node
                     If tgnNew.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(tgnNew), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tgnNew), NodeStyleColorProvider.CreateDefault())
                         Dim indexTable As Hashtable = _nodeIndexPaths
                         Dim indexCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(348708) - 1) {}

@@ -65,7 +65,7 @@ Partial Public Class frm_TagTrial
                         ' This check runs once per group. A parent that has children gets one
                         ' more default entry for each group processed.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here skips the ordinary child loop, so childRows goes unused
@@ -154,7 +154,7 @@ Partial Public Class frm_TagTrial
                                     ' elementId follows the copied-back argument, converted to
                                     ' String. Later reads of the element id use the value as
                                     ' it stands after the member call.
-                                    elementId = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349176))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    elementId = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349176))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 callArgs = New Object(ManifestKeyHolder.GetInt(349180) - 1) {}
@@ -232,7 +232,7 @@ Partial Public Class frm_TagTrial
                                 copyBack(ManifestKeyHolder.GetInt(349412)) = ManifestKeyHolder.GetInt(349416) <> 0
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(tagNode), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(349420) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(349424)) Then
-                                    elementId = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349428))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    elementId = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349428))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
 
                                 callArgs = New Object(ManifestKeyHolder.GetInt(349432) - 1) {}
@@ -276,7 +276,7 @@ Partial Public Class frm_TagTrial
                             ' stored flags, and And evaluates both sides. The node gets an
                             ' extra default child entry only when both comparisons match.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(349552)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(349556)) Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(tagNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349560) - 1) {}
@@ -296,7 +296,7 @@ Partial Public Class frm_TagTrial
                             If HashLookup.GetValue(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                                 HashAdder.AddEntry(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(tagNode))
                             Else
-                                SingletonHolder2572.Append(_keyBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Parent.Cells, ManifestKeyHolder.GetInt(349584)))), ManifestDataHolder.GetString2(58765)))
+                                TextAppender.Append(_keyBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Parent.Cells, ManifestKeyHolder.GetInt(349584)))), ManifestDataHolder.GetString2(58765)))
                             End If
 
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349588) - 1) {}
@@ -346,7 +346,7 @@ Partial Public Class frm_TagTrial
                             ' this tag row.
                             LoadTaxonomyNodes(tagNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), _nodeCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
                             If tagNode.HasChildren Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(tagNode), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -441,7 +441,7 @@ Partial Public Class frm_TagTrial
                             copyBack(ManifestKeyHolder.GetInt(349920)) = ManifestKeyHolder.GetInt(349924) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(childNode), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(349928) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(349932)) Then
-                                elementId = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349936))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                elementId = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(349936))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(349940) - 1) {}
@@ -499,7 +499,7 @@ Partial Public Class frm_TagTrial
                             copyBack(ManifestKeyHolder.GetInt(350112)) = ManifestKeyHolder.GetInt(350116) <> 0
                             MemberInvoker.CallMember(NodeAccessor.GetCells(childNode), Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(350120) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(350124)) Then
-                                elementId = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(350128))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                elementId = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(350128))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(350132) - 1) {}
@@ -547,7 +547,7 @@ Partial Public Class frm_TagTrial
                         If HashLookup.GetValue(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
                         Else
-                            SingletonHolder2572.Append(_keyBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), nodeText), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(350276)))), ManifestDataHolder.GetString2(58765)))
+                            TextAppender.Append(_keyBuilder, StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)), ManifestDataHolder.GetString2(43338)), nodeText), ManifestDataHolder.GetString2(43338)), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Parent.Cells, ManifestKeyHolder.GetInt(350276)))), ManifestDataHolder.GetString2(58765)))
                         End If
                     Catch ex As Exception
                     End Try
@@ -605,7 +605,7 @@ Partial Public Class frm_TagTrial
                                 End If
                             Catch ex As Exception
                             End Try
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350424) - 1) {}
@@ -652,7 +652,7 @@ Partial Public Class frm_TagTrial
                     If childNode.HasChildren Then
                         ' This runs after the recursion, so only a node that received children
                         ' from the deeper call gets the extra default entry.
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -85,7 +85,7 @@ Partial Public Class frm_cstmTagging
         If e.Button = MouseButtons.Left And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
             If cmb_Name.SelectedIndex >= 0 Then
                 If NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(NodeNo.AccountCode_CustumTagging) <> NodeAccessor.GetCells(tgv_Taxonomy.Nodes(0))(0) Then
-                    If isTotalValue(FormatString(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
+                    If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                         ChangeSignToolStripMenuItem.Visible = True
                     Else
                         ChangeSignToolStripMenuItem.Visible = False
@@ -214,7 +214,7 @@ Partial Public Class frm_cstmTagging
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(1), True)
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(4), True)
                 End If
-                If isTotalValue(FormatString(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
+                If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(0), True)
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(2), True)
                 Else
@@ -235,13 +235,13 @@ Partial Public Class frm_cstmTagging
         ElseIf e.KeyCode = Keys.F2 Then
             HandleTaggingCommand(True)
         ElseIf e.Control And e.KeyCode = Keys.G And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
-            If isTotalValue(FormatString(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
+            If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                 SaveCurrentNode()
             End If
         ElseIf e.Shift And e.KeyCode = Keys.Delete And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
             ' Cleared first so the text set next is the only content.
-            SingletonHolder0222.Clear()
-            SingletonHolder1003.SetText(CStr(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(EnumLookup.GetInt(262900))))
+            AlertBeeper.Clear()
+            TextActionHelper.SetText(CStr(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(EnumLookup.GetInt(262900))))
         End If
 
     End Sub
@@ -349,26 +349,26 @@ Partial Public Class frm_cstmTagging
             Dim rowIndex As Integer = GetRowIndex(reference)
             Try
                 Do
-                    If columnIndex > SingletonHolder4112.GetIndex(SingletonHolder3972.GetActiveSheet(Spreadsheet)) Then
-                        SingletonHolder4213.CopyFrom(SingletonHolder4092.GetRange(SingletonHolder3972.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), SingletonHolder4092.GetRange(SingletonHolder3972.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex + EnumLookup.GetInt(263168))))
+                    If columnIndex > SheetIndexReader.GetIndex(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) Then
+                        SheetSwitcher.CopyFrom(WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex + EnumLookup.GetInt(263168))))
                     Else
-                        If columnIndex >= SingletonHolder4112.GetIndex(SingletonHolder3972.GetActiveSheet(Spreadsheet)) Then
+                        If columnIndex >= SheetIndexReader.GetIndex(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) Then
                             Exit Do
                         End If
-                        SingletonHolder4213.CopyFrom(SingletonHolder4092.GetRange(SingletonHolder3972.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), SingletonHolder4092.GetRange(SingletonHolder3972.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex - EnumLookup.GetInt(263172))))
+                        SheetSwitcher.CopyFrom(WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex - EnumLookup.GetInt(263172))))
                     End If
                 Loop
             Catch ex As Exception
             End Try
             ' columnIndex is passed as the sheet argument, rowCount and rowIndex as the cell
             ' position. The cell is cleared, then filled, on that sheet.
-            SingletonHolder4052.Clear(SingletonHolder0922.GetCell(SingletonHolder4032.GetCells(SingletonHolder4172.GetSheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), columnIndex)), rowCount, rowIndex))
-            SingletonHolder4152.SetFillColor(SingletonHolder0922.GetCell(SingletonHolder4032.GetCells(SingletonHolder4172.GetSheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), columnIndex)), rowCount, rowIndex), ColorCodeProvider.GetColor())
+            SpreadsheetCellHelper.Clear(RowColumnCellReader.GetCell(SheetCellsAccessor.GetCells(IndexedSheetReader.GetSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), columnIndex)), rowCount, rowIndex))
+            CellFillSetter.SetFillColor(RowColumnCellReader.GetCell(SheetCellsAccessor.GetCells(IndexedSheetReader.GetSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), columnIndex)), rowCount, rowIndex), ColorCodeProvider.GetColor())
             ' Activates the sheet before selecting, because SelectCell and ScrollToRow below read
             ' the active sheet.
-            SingletonHolder3952.SetActiveSheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), SingletonHolder4172.GetSheet(SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetDocument(Spreadsheet)), columnIndex))
-            SingletonHolder3312.SelectCell(SingletonHolder3972.GetActiveSheet(Spreadsheet), SingletonHolder0922.GetCell(SingletonHolder4032.GetCells(SingletonHolder3972.GetActiveSheet(Spreadsheet)), rowCount, rowIndex))
-            SharedInstanceType245.ScrollToRow(SingletonHolder3972.GetActiveSheet(Spreadsheet), rowCount)
+            ActiveSheetSetter.SetActiveSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), IndexedSheetReader.GetSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), columnIndex))
+            SelectedCellSetter.SelectCell(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), RowColumnCellReader.GetCell(SheetCellsAccessor.GetCells(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)), rowCount, rowIndex))
+            SheetRowScroller.ScrollToRow(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), rowCount)
         Catch ex As Exception
         End Try
     End Sub

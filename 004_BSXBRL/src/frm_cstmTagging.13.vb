@@ -23,7 +23,7 @@ Partial Public Class frm_cstmTagging
                 ' Each existing child is expanded after its own recursive fill, when it has
                 ' children by then.
                 If childNode.HasChildren Then
-                    NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(childNode), SingletonHolder2922.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
                 End If
 
             Next
@@ -33,7 +33,7 @@ Partial Public Class frm_cstmTagging
             ' selected row at this level, read from the same column used as the child key at 347.
             PopulateNodes(parentNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.[Select](taxonomyTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(levelNumber)))(ManifestKeyHolder.GetInt(263812)), ManifestDataHolder.GetString2(26016))), taxonomyTable, nodeType, mode, parentId, groupName, roleName)
             If parentNode.HasChildren Then
-                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(parentNode), SingletonHolder2922.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
                 Exit Sub
             End If
 
@@ -109,7 +109,7 @@ Partial Public Class frm_cstmTagging
                                 ' nodeType is the method parameter, not a per-row local. A value
                                 ' written back here carries into the later steps for this row and
                                 ' into every following row of the loop.
-                                nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(263944)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(263944)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(nodeType)), ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(263948) <> 0) = 0 Then
                             callTarget = NodeAccessor.GetCells(newNode)
@@ -129,7 +129,7 @@ Partial Public Class frm_cstmTagging
                             copyBack(ManifestKeyHolder.GetInt(263992)) = ManifestKeyHolder.GetInt(263996) <> 0
                             MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264000) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(264004)) Then
-                                nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264008)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264008)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -152,7 +152,7 @@ Partial Public Class frm_cstmTagging
                         If copyBack(ManifestKeyHolder.GetInt(264060)) Then
                             ' conceptCode may change through copy-back, but the detail row was
                             ' already chosen with the earlier value.
-                            conceptCode = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264064)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            conceptCode = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264064)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callTarget = NodeAccessor.GetCells(newNode)
@@ -184,7 +184,7 @@ Partial Public Class frm_cstmTagging
                         copyBack(ManifestKeyHolder.GetInt(264144)) = ManifestKeyHolder.GetInt(264148) <> 0
                         MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264152) <> 0)
                         If copyBack(ManifestKeyHolder.GetInt(264156)) Then
-                            nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264160)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264160)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callTarget = NodeAccessor.GetCells(newNode)
@@ -211,7 +211,7 @@ Partial Public Class frm_cstmTagging
                             copyBack(ManifestKeyHolder.GetInt(264212)) = ManifestKeyHolder.GetInt(264216) <> 0
                             MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264220) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(264224)) Then
-                                nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264228)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264228)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(nodeType)), ManifestDataHolder.GetString2(368621), ManifestKeyHolder.GetInt(264232) <> 0) = 0 Then
                             callTarget = NodeAccessor.GetCells(newNode)
@@ -231,7 +231,7 @@ Partial Public Class frm_cstmTagging
                             copyBack(ManifestKeyHolder.GetInt(264276)) = ManifestKeyHolder.GetInt(264280) <> 0
                             MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264284) <> 0)
                             If copyBack(ManifestKeyHolder.GetInt(264288)) Then
-                                nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264292)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264292)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                             End If
                         End If
 
@@ -252,7 +252,7 @@ Partial Public Class frm_cstmTagging
                         copyBack(ManifestKeyHolder.GetInt(264340)) = ManifestKeyHolder.GetInt(264344) <> 0
                         MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264348) <> 0)
                         If copyBack(ManifestKeyHolder.GetInt(264352)) Then
-                            conceptCode = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264356)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            conceptCode = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264356)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callTarget = NodeAccessor.GetCells(newNode)
@@ -284,7 +284,7 @@ Partial Public Class frm_cstmTagging
                         copyBack(ManifestKeyHolder.GetInt(264436)) = ManifestKeyHolder.GetInt(264440) <> 0
                         MemberInvoker.CallMember(callTarget, Nothing, ManifestDataHolder.GetString2(32923), callArgs, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(264444) <> 0)
                         If copyBack(ManifestKeyHolder.GetInt(264448)) Then
-                            nodeType = DirectCast(SharedInstanceType175.ChangeType(callArgs(ManifestKeyHolder.GetInt(264452)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            nodeType = DirectCast(ValueTypeChanger.ChangeType(callArgs(ManifestKeyHolder.GetInt(264452)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
 
                         callTarget = NodeAccessor.GetCells(newNode)
@@ -303,7 +303,7 @@ Partial Public Class frm_cstmTagging
                     ' new node is expanded here only when each result, taken as 1 or 0, equals its
                     ' configured value.
                     If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(264480)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(264484)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(264488)) Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(newNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim isTagged As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264492))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -334,7 +334,7 @@ Partial Public Class frm_cstmTagging
                     indexArgs(ManifestKeyHolder.GetInt(264536)) = ManifestKeyHolder.GetInt(264540)
                     filterParts(partIndex) = SessionState.ToStr(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))
                     filterParts(ManifestKeyHolder.GetInt(264544)) = ManifestDataHolder.GetString2(387351)
-                    filterParts(ManifestKeyHolder.GetInt(264548)) = KeyConverter.ToKey(SingletonHolder319.GetItemData(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                    filterParts(ManifestKeyHolder.GetInt(264548)) = KeyConverter.ToKey(IndexedItemReader.GetItemData(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                     filterParts(ManifestKeyHolder.GetInt(264552)) = ManifestDataHolder.GetString2(21329)
                     filterParts(ManifestKeyHolder.GetInt(264556)) = AppSettings.Original
                     Dim amountRow As DataRow
@@ -358,7 +358,7 @@ Partial Public Class frm_cstmTagging
                     indexArgs(ManifestKeyHolder.GetInt(264592)) = ManifestKeyHolder.GetInt(264596)
                     filterParts(partIndex) = SessionState.ToStr(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))
                     filterParts(ManifestKeyHolder.GetInt(264600)) = ManifestDataHolder.GetString2(387351)
-                    filterParts(ManifestKeyHolder.GetInt(264604)) = KeyConverter.ToKey(SingletonHolder319.GetItemData(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                    filterParts(ManifestKeyHolder.GetInt(264604)) = KeyConverter.ToKey(IndexedItemReader.GetItemData(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                     filterParts(ManifestKeyHolder.GetInt(264608)) = ManifestDataHolder.GetString2(21329)
                     filterParts(ManifestKeyHolder.GetInt(264612)) = AppSettings.Current
                     ' This pass uses the same filter as the first one except for the
@@ -416,7 +416,7 @@ Partial Public Class frm_cstmTagging
                     ' Expansion comes after the recursive fill, so it only applies once children
                     ' exist.
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(newNode), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -117,7 +117,7 @@ Partial Public Class frm_cstmTagging
                         ' Later uses in this iteration see the rewritten value.
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(a_CurrentChild), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(265900) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(265904)) Then
-                            rnd = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(265908))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            rnd = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(265908))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(265912) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(265916)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(128439))
@@ -186,7 +186,7 @@ Partial Public Class frm_cstmTagging
                         copyBack(App.ManifestKeyHolder.GetInt(266144)) = App.ManifestKeyHolder.GetInt(266148) <> 0
                         App.MemberInvoker.CallMember(App.NodeAccessor.GetCells(a_CurrentChild), Nothing, App.ManifestDataHolder.GetString2(218048), callArgs, Nothing, Nothing, copyBack, App.ManifestKeyHolder.GetInt(266152) <> 0)
                         If copyBack(App.ManifestKeyHolder.GetInt(266156)) Then
-                            rnd = DirectCast(App.SharedInstanceType175.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(266160))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                            rnd = DirectCast(App.ValueTypeChanger.ChangeType(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(266160))), App.TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                         End If
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(266164) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(266168)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(128439))
@@ -298,12 +298,12 @@ Partial Public Class frm_cstmTagging
                     ' This check runs after the recursive call, so HasChildren reflects the
                     ' children just added one level down.
                     If a_CurrentChild.HasChildren Then
-                        App.NodeExpander.AddNode(App.SharedInstanceType242.GetNodeChildren(a_CurrentChild), App.SingletonHolder2922.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(a_CurrentChild), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' Only leaves reach here. The state is applied only when the flag was left
                         ' set for this row.
                         If dont_import_cal_details = True Then
-                            App.SingletonHolder3282.ApplyState(a_CurrentChild, App.ManifestKeyHolder.GetInt(266448) <> 0)
+                            App.TreeNodeExpander.ApplyState(a_CurrentChild, App.ManifestKeyHolder.GetInt(266448) <> 0)
                         End If
                     End If
                 Catch ex As Exception

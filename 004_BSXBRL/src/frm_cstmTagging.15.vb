@@ -146,7 +146,7 @@ Partial Public Class frm_cstmTagging
                                 ' amount filters.
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(267056) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(267060)) Then
-                                    linkCode = DirectCast(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(267064)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    linkCode = DirectCast(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(267064)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
                                 args = New Object(ManifestKeyHolder.GetInt(267068) - 1) {}
                                 args(ManifestKeyHolder.GetInt(267072)) = SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128439)))
@@ -202,7 +202,7 @@ Partial Public Class frm_cstmTagging
                                 copyBack(ManifestKeyHolder.GetInt(267240)) = ManifestKeyHolder.GetInt(267244) <> 0
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(node), Nothing, ManifestDataHolder.GetString2(218048), args, Nothing, Nothing, copyBack, ManifestKeyHolder.GetInt(267248) <> 0)
                                 If copyBack(ManifestKeyHolder.GetInt(267252)) Then
-                                    linkCode = DirectCast(SharedInstanceType175.ChangeType(args(ManifestKeyHolder.GetInt(267256)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                                    linkCode = DirectCast(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(267256)), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                                 End If
                                 args = New Object(ManifestKeyHolder.GetInt(267260) - 1) {}
                                 args(ManifestKeyHolder.GetInt(267264)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128439))
@@ -248,14 +248,14 @@ Partial Public Class frm_cstmTagging
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267384)), "")
                             ' Amounts are filled only when cmb_Name has a selection at or
                             ' above the threshold. Otherwise the cleared cells stay empty.
-                            If SingletonHolder1412.GetSelectedIndex(cmb_Name) >= ManifestKeyHolder.GetInt(267388) Then
+                            If ComboSelectedIndexReader.GetSelectedIndex(cmb_Name) >= ManifestKeyHolder.GetInt(267388) Then
                                 Dim filterParts As String() = New String(ManifestKeyHolder.GetInt(267392) - 1) {}
                                 filterParts(ManifestKeyHolder.GetInt(267396)) = ManifestDataHolder.GetString2(12716)
                                 Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(267404) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(267408)) = ManifestKeyHolder.GetInt(267412)
                                 filterParts(ManifestKeyHolder.GetInt(267400)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
                                 filterParts(ManifestKeyHolder.GetInt(267416)) = ManifestDataHolder.GetString2(387351)
-                                filterParts(ManifestKeyHolder.GetInt(267420)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                filterParts(ManifestKeyHolder.GetInt(267420)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(267424)) = ManifestDataHolder.GetString2(21329)
                                 filterParts(ManifestKeyHolder.GetInt(267428)) = AppSettings.Original
                                 ' The first query uses AppSettings.Original and the second
@@ -272,7 +272,7 @@ Partial Public Class frm_cstmTagging
                                 indexArgs(ManifestKeyHolder.GetInt(267464)) = ManifestKeyHolder.GetInt(267468)
                                 filterParts(ManifestKeyHolder.GetInt(267456)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
                                 filterParts(ManifestKeyHolder.GetInt(267472)) = ManifestDataHolder.GetString2(387351)
-                                filterParts(ManifestKeyHolder.GetInt(267476)) = KeyConverter.ToKey(SingletonHolder319.GetItem(cmb_Name.ItemData1, SingletonHolder1412.GetSelectedIndex(cmb_Name)))
+                                filterParts(ManifestKeyHolder.GetInt(267476)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(267480)) = ManifestDataHolder.GetString2(372121)
                                 filterParts(ManifestKeyHolder.GetInt(267484)) = AppSettings.Current
                                 Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))
@@ -323,7 +323,7 @@ Partial Public Class frm_cstmTagging
                         ' rows to this one.
                         AddTaxonomyNodes(row, node, sourceTable, "", RowSequence)
                         If node.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(node), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267584) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267588)) = ManifestKeyHolder.GetInt(267592)
                             ' Both indices keep the first entry for a key, and later nodes

@@ -62,7 +62,7 @@ Partial Public Class frm_cstmTagging
                         ' This check sits inside the row_ph loop. When there are several period
                         ' rows, it can add to the same nodeRow's children more than once.
                         If nodeRow.HasChildren Then
-                            NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(nodeRow), SingletonHolder2922.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nodeRow), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try, so the general row loop below never runs for this row.
@@ -149,7 +149,7 @@ Partial Public Class frm_cstmTagging
                                 If copyBack(0) Then
                                     ' A path returned through copy-back replaces strNodePath after
                                     ' conversion to String.
-                                    strNodePath = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                    strNodePath = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                                 End If
                                 rowRef = dt_child
                                 args = New Object() {GetColumnValue(rowRef, GetString2(128439))}
@@ -207,7 +207,7 @@ Partial Public Class frm_cstmTagging
                                 copyBack = New Boolean() {GetInt(268204) <> 0}
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(nrow), Nothing, GetString2(218048), args, Nothing, Nothing, copyBack, GetInt(268208) <> 0)
                                 If copyBack(0) Then
-                                    strNodePath = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                    strNodePath = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                                 End If
                                 rowRef = dt_child
                                 args = New Object() {GetColumnValue(rowRef, GetString2(128439))}
@@ -303,9 +303,9 @@ Partial Public Class frm_cstmTagging
                             ' A node that got children is given the default child. A restricted
                             ' node left without children is set expanded instead.
                             If nrow.HasChildren Then
-                                NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(nrow), SingletonHolder2922.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nrow), NodeStyleColorProvider.CreateDefault())
                             ElseIf isRestricted Then
-                                SingletonHolder3282.SetExpanded(nrow, GetInt(268508) <> 0)
+                                TreeNodeExpander.SetExpanded(nrow, GetInt(268508) <> 0)
                             End If
                         Next
                     Next
@@ -394,7 +394,7 @@ Partial Public Class frm_cstmTagging
                             copyBack = New Boolean() {GetInt(268740) <> 0}
                             MemberInvoker.CallMember(NodeAccessor.GetCells(nrow), Nothing, GetString2(218048), args, Nothing, Nothing, copyBack, GetInt(268744) <> 0)
                             If copyBack(0) Then
-                                strNodePath = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                strNodePath = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             ' These three values are passed without copy-back. A change made by
                             ' the callee is not written back to dt_child, unlike the matching
@@ -436,7 +436,7 @@ Partial Public Class frm_cstmTagging
                             copyBack = New Boolean() {GetInt(268932) <> 0}
                             MemberInvoker.CallMember(NodeAccessor.GetCells(nrow), Nothing, GetString2(218048), args, Nothing, Nothing, copyBack, GetInt(268936) <> 0)
                             If copyBack(0) Then
-                                strNodePath = CStr(SharedInstanceType175.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
+                                strNodePath = CStr(ValueTypeChanger.ChangeType(args(0), TypeResolver.ResolveType(GetType(String).TypeHandle)))
                             End If
                             rowRef = dt_child
                             args = New Object() {GetColumnValue(rowRef, GetString2(128439))}
@@ -553,9 +553,9 @@ Partial Public Class frm_cstmTagging
                     ' Same rule as in the statement branch: a node with children gets the default
                     ' child, and a restricted node with none is set expanded.
                     If nrow.HasChildren Then
-                        NodeExpander.AddNode(SharedInstanceType242.GetNodeChildren(nrow), SingletonHolder2922.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nrow), NodeStyleColorProvider.CreateDefault())
                     ElseIf isRestricted Then
-                        SingletonHolder3282.SetExpanded(nrow, GetInt(269324) <> 0)
+                        TreeNodeExpander.SetExpanded(nrow, GetInt(269324) <> 0)
                     End If
                 Catch ex As Exception
                 End Try

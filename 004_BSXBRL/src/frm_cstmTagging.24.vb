@@ -83,7 +83,7 @@ Partial Public Class frm_cstmTagging
                     ' the path is re-read from the value the load call wrote back into its first
                     ' argument.
                     If copyBack(ManifestKeyHolder.GetInt(273648)) Then
-                        localPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(273652))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                        localPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(273652))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                     End If
                     SessionState.HideWait()
                 ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275026), ManifestKeyHolder.GetInt(273656) <> 0) = ManifestKeyHolder.GetInt(273660) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275017), ManifestKeyHolder.GetInt(273664) <> 0) = ManifestKeyHolder.GetInt(273668) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(38302), ManifestKeyHolder.GetInt(273672) <> 0) = ManifestKeyHolder.GetInt(273676) Then
@@ -117,7 +117,7 @@ Partial Public Class frm_cstmTagging
                     copyBack = loadCopyBack
                     Dim loadResult As Object = MemberInvoker.CallMember(loadTarget, Nothing, loadMember, loadArgs, Nothing, Nothing, loadCopyBack, ManifestKeyHolder.GetInt(273760) <> 0)
                     If copyBack(ManifestKeyHolder.GetInt(273764)) Then
-                        docPath = DirectCast(SharedInstanceType175.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(273768))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
+                        docPath = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(callArgs(ManifestKeyHolder.GetInt(273768))), TypeResolver.ResolveType(GetType(String).TypeHandle)), String)
                     End If
                     SessionState.HideWait()
                 End If
@@ -162,39 +162,39 @@ Partial Public Class frm_cstmTagging
     ''' </summary>
     Private Sub OnProtectSheetClick(e As Object, f As EventArgs)
         SheetProtector.SetProtection(Spreadsheet, ManifestKeyHolder.GetInt(273788) <> 0)
-        If SingletonHolder327.IsProtected(SingletonHolder3972.GetActiveSheet(Spreadsheet)) = False Then
-            SharedInstanceType065.Protect(SingletonHolder3972.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273792), WorksheetProtectionPermissions))
+        If SheetProtectionChecker.IsProtected(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) = False Then
+            WorksheetProtector.Protect(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273792), WorksheetProtectionPermissions))
         End If
     End Sub
 
     Private Sub OnUnprotectSheetClick(e As Object, f As EventArgs)
         SheetProtector.SetProtection(Spreadsheet, ManifestKeyHolder.GetInt(273796) <> 0)
-        If SingletonHolder327.IsProtected(SingletonHolder3972.GetActiveSheet(Spreadsheet)) = False Then
-            SharedInstanceType065.Protect(SingletonHolder3972.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273800), WorksheetProtectionPermissions))
+        If SheetProtectionChecker.IsProtected(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) = False Then
+            WorksheetProtector.Protect(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273800), WorksheetProtectionPermissions))
         End If
     End Sub
 
     Private Sub OnSaveShortcut(e As Object, f As System.Windows.Forms.KeyEventArgs)
         ' And evaluates both operands, so the key code is read even when Ctrl is not held.
-        If SingletonHolder2642.IsControlPressed(f) And CInt(KeyCodeReader.GetKeyCode(f)) = ManifestKeyHolder.GetInt(273804) Then
-            InstanceHolder191.SetSuppress(f, ManifestKeyHolder.GetInt(273808) <> 0)
+        If ControlKeyChecker.IsControlPressed(f) And CInt(KeyCodeReader.GetKeyCode(f)) = ManifestKeyHolder.GetInt(273804) Then
+            KeyEventFlagSetter.SetSuppress(f, ManifestKeyHolder.GetInt(273808) <> 0)
         End If
-        If SingletonHolder2642.IsControlPressed(f) And CInt(KeyCodeReader.GetKeyCode(f)) = ManifestKeyHolder.GetInt(273812) Then
+        If ControlKeyChecker.IsControlPressed(f) And CInt(KeyCodeReader.GetKeyCode(f)) = ManifestKeyHolder.GetInt(273812) Then
             ' Every protected sheet is unprotected with the same password used by the protect
             ' handlers, so the saved workbook opens without sheet protection.
-            For Each sheet As Worksheet In SharedInstanceType127.GetWorksheets(SingletonHolder4212.GetWorkbook(Spreadsheet))
-                If SingletonHolder327.IsProtected(sheet) Then
-                    Dim unprotected As Boolean = SingletonHolder003.Unprotect(sheet, ManifestDataHolder.GetString2(272207))
+            For Each sheet As Worksheet In WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetWorkbook(Spreadsheet))
+                If SheetProtectionChecker.IsProtected(sheet) Then
+                    Dim unprotected As Boolean = SheetUnprotector.Unprotect(sheet, ManifestDataHolder.GetString2(272207))
                 End If
             Next
             ' The previous copy is deleted first, so the stream below is opened on a fresh file.
-            If FileChecker.Exists(SingletonHolder392.GetPath(FilterBuilder.BuildFilter(AppPaths2.GetBasePath(), ManifestDataHolder.GetString2(379460)))) Then
+            If FileChecker.Exists(TextTrimmer.GetPath(FilterBuilder.BuildFilter(AppPaths2.GetBasePath(), ManifestDataHolder.GetString2(379460)))) Then
                 FileDeleter.Delete(FilterBuilder.BuildFilter(AppPaths2.GetBasePath(), ManifestDataHolder.GetString2(379460)))
             End If
             ' The workbook is written as Xlsx to a fixed name under the base path and then opened
             ' with the associated program.
             Using savefs As FileStream = FileOpener.Open(FilterBuilder.BuildFilter(AppPaths2.GetBasePath(), ManifestDataHolder.GetString2(379460)), CType(ManifestKeyHolder.GetInt(273816), FileMode))
-                SingletonHolder2593.Save(Spreadsheet, savefs, DevExpress.Spreadsheet.DocumentFormat.Xlsx)
+                SpreadsheetSaver.Save(Spreadsheet, savefs, DevExpress.Spreadsheet.DocumentFormat.Xlsx)
                 Dim savedProcess As Process = ProcessStarter.Start(FilterBuilder.BuildFilter(AppPaths2.GetBasePath(), ManifestDataHolder.GetString2(379460)))
             End Using
         End If
@@ -202,8 +202,8 @@ Partial Public Class frm_cstmTagging
 
     Private Sub OnLockSheetClick(e As Object, f As EventArgs)
         SheetProtector.SetProtection(Spreadsheet, ManifestKeyHolder.GetInt(273820) <> 0)
-        If SingletonHolder327.IsProtected(SingletonHolder3972.GetActiveSheet(Spreadsheet)) = False Then
-            SharedInstanceType065.Protect(SingletonHolder3972.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273824), WorksheetProtectionPermissions))
+        If SheetProtectionChecker.IsProtected(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) = False Then
+            WorksheetProtector.Protect(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), ManifestDataHolder.GetString2(272207), CType(ManifestKeyHolder.GetInt(273824), WorksheetProtectionPermissions))
         End If
 
     End Sub
@@ -215,7 +215,7 @@ Partial Public Class frm_cstmTagging
                 ' items from being cleared.
                 Try
                     ' Each pending item is turned into a sheet name and its cell range is cleared.
-                    Dim sheetName As String = StringConverter2.AsString(SessionState.Clean(CObj(KeyConverter.ToKey(SingletonHolder319.GetItem(_pendingItems, i)))))
+                    Dim sheetName As String = StringConverter2.AsString(SessionState.Clean(CObj(KeyConverter.ToKey(IndexedItemReader.GetItem(_pendingItems, i)))))
                     ClearCellRange(sheetName, ManifestKeyHolder.GetConstant(273836))
                 Catch ex As Exception
                 End Try

@@ -200,7 +200,7 @@ Partial Public Class frm_cstmTagging
                 lbl.Text = ManifestDataHolder.GetString2(361337)
                 Return
             End If
-            If SingletonHolder2373.Matches(SingletonHolder4372.ToValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder276.GetValue()) Then
+            If ObjectEqualityChecker.Matches(StyleBackColorReader.ToValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue()) Then
                 Return
             End If
             If isDirect Then
@@ -212,7 +212,7 @@ Partial Public Class frm_cstmTagging
                 End If
                 Return
             End If
-            If SingletonHolder2424.Matches(SingletonHolder4332.ToValue(SharedInstanceType242.GetNodeChildren(tgv_Taxonomy.CurrentNode)), SingletonHolder2922.CreateDefault()) Then
+            If DefaultColorMatcher.Matches(StyleColorReader.ToValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                 Dim status As Integer = GetSaveStatus()
                 If status = 0 Then
                     WriteTagNode(tgv_Taxonomy.CurrentNode, exlnew.ActiveCell, "", "")

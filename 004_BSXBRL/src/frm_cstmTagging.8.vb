@@ -166,9 +166,9 @@ Partial Public Class frm_cstmTagging
                         ' Both branches refresh the taxonomy row, each from a different cell of
                         ' node2, depending on whether the taxonomy lookup returns non-empty text.
                         If App.StringComparer.CompareString(StringConverter2.AsString(LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(260972))))), "", ManifestKeyHolder.GetInt(260976) <> 0) <> 0 Then
-                            RefreshTaxonomyRow(SingletonHolder4162.Convert(NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(260988))))
+                            RefreshTaxonomyRow(ValueTextConverter.Convert(NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(260988))))
                         Else
-                            RefreshTaxonomyRow(SingletonHolder4162.Convert(NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(261000))))
+                            RefreshTaxonomyRow(ValueTextConverter.Convert(NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(261000))))
                         End If
                     End If
 

@@ -17,7 +17,7 @@ Partial Public Class frm_cstmTagging
         If firstTag <> "" Then
             ' The firstTag path adds one row whose address and label columns are set to empty,
             ' and it leaves the column that only the cell path fills unset.
-            Dim dr As DataRow = SingletonHolder4402.NewRow(dt_SaveData)
+            Dim dr As DataRow = DataRowFactory.NewRow(dt_SaveData)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), firstTag)
             ' The node cell is filled from the row, not straight from firstTag, so it shows
             ' the value the row actually stored.
@@ -28,7 +28,7 @@ Partial Public Class frm_cstmTagging
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(53881), AppSettings.DefaultDateFormat)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(219197), "")
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(218258), "")
-            SingletonHolder4362.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
+            DataRowAdder.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
             ' For nodes whose key text contains this marker, the parent's totals are updated
             ' before the taxonomy row is refreshed. The same check and order repeat in every
             ' mode.
@@ -37,15 +37,15 @@ Partial Public Class frm_cstmTagging
                 ' Which node column is passed to RefreshTaxonomyRow depends on whether the
                 ' lookup returns a non-empty result.
                 If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261048)))) <> "" Then
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261064))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261064))))
                 Else
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261076))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261076))))
                 End If
             Else
                 If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261088)))) <> "" Then
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261104))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261104))))
                 Else
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261116))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261116))))
                 End If
             End If
 
@@ -57,28 +57,28 @@ Partial Public Class frm_cstmTagging
         End If
 
         If secondTag <> "" Then
-            Dim dr As DataRow = SingletonHolder4402.NewRow(dt_SaveData)
+            Dim dr As DataRow = DataRowFactory.NewRow(dt_SaveData)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), secondTag)
             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261124)), RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(135666), NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261136)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(53881), AppSettings.DefaultNumberFormat)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(219197), "")
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(218258), "")
-            SingletonHolder4362.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
+            DataRowAdder.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
 
             If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261148)))), ManifestDataHolder.GetString2(158472)) Then
                 UpdateNodeTotals(node.Parent)
 
                 If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261160)))) <> "" Then
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261176))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261176))))
                 Else
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261188))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261188))))
                 End If
             Else
                 If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261200)))) <> "" Then
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261216))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261216))))
                 Else
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261228))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261228))))
                 End If
             End If
             HandleNodeChanged(node)
@@ -92,7 +92,7 @@ Partial Public Class frm_cstmTagging
             ' read once for both rows below. CollectLabels always returns two entries, so the
             ' indexed reads cannot go out of range.
             Dim labels As List(Of String) = CollectLabels()
-            Dim dr As DataRow = SingletonHolder4402.NewRow(dt_SaveData)
+            Dim dr As DataRow = DataRowFactory.NewRow(dt_SaveData)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), NumberConverter.Format(GetCellTag(cell)))
             ' The node value accumulates. The new row's value is added to what the node cell
             ' already holds, so tagging the same cell twice counts it twice.
@@ -105,11 +105,11 @@ Partial Public Class frm_cstmTagging
             ClearCellRange(StringConverter.ToText(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(219197))), ManifestKeyHolder.GetConstant(261252))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(218258), ListAccess.ItemAt(labels, ManifestKeyHolder.GetInt(261260)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(28060), ListAccess.ItemAt(labels, ManifestKeyHolder.GetInt(261264)))
-            SingletonHolder4362.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
+            DataRowAdder.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
 
             ' The second row holds the value from the column shifted by ColumnOffset, and it
             ' is saved with the matching offset address.
-            dr = SingletonHolder4402.NewRow(dt_SaveData)
+            dr = DataRowFactory.NewRow(dt_SaveData)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), NumberConverter.Format(ReadCellValue(cell)))
             ' As above, this adds to the node value that the first row has just updated.
             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261268)), NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261272))))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383))))
@@ -120,7 +120,7 @@ Partial Public Class frm_cstmTagging
 
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(218258), ListAccess.ItemAt(labels, ManifestKeyHolder.GetInt(261296)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(28060), ListAccess.ItemAt(labels, ManifestKeyHolder.GetInt(261300)))
-            SingletonHolder4362.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
+            DataRowAdder.AddRow(RowCollectionProvider.GetRows(dt_SaveData), dr)
 
             ' On the cell path each branch returns early, and HandleNodeChanged is not
             ' reached.
@@ -128,20 +128,20 @@ Partial Public Class frm_cstmTagging
                 UpdateNodeTotals(node.Parent)
 
                 If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261324)))) <> "" Then
-                    RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261340))))
+                    RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261340))))
                     Return
                 End If
 
-                RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261352))))
+                RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261352))))
                 Return
             End If
 
             If LookupTaxonomyField(StringConverter.ToText(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261364)))) <> "" Then
-                RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261380))))
+                RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261380))))
                 Return
             End If
 
-            RefreshTaxonomyRow(SingletonHolder4162.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261392))))
+            RefreshTaxonomyRow(ValueTextConverter.ConvertValue(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261392))))
         End If
 
     End Sub
@@ -155,9 +155,9 @@ Partial Public Class frm_cstmTagging
         Dim rtn As String = ""
         ' The sheet index comes from the active sheet, not from the cell's own worksheet.
         rtn = IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
-                IndexBoxer.FormatIndex(SingletonHolder3932.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261412)) & ManifestDataHolder.GetString2(4555) & _
-                IndexBoxer.FormatIndex(SingletonHolder3992.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261424)) & ManifestDataHolder.GetString2(285665) & _
-                IndexBoxer.FormatIndex(SingletonHolder4112.SheetIndexOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261436))
+                IndexBoxer.FormatIndex(CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261412)) & ManifestDataHolder.GetString2(4555) & _
+                IndexBoxer.FormatIndex(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261424)) & ManifestDataHolder.GetString2(285665) & _
+                IndexBoxer.FormatIndex(SheetIndexReader.SheetIndexOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261436))
 
         Return rtn
     End Function
@@ -168,7 +168,7 @@ Partial Public Class frm_cstmTagging
     Private Function GetCellTag(cell As Object) As String
         Dim rtn As String = ""
         rtn = DoubleFormatter.FormatValue(RoundValue(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace( _
-              SessionState.Clean(SharedInstanceType009.ValueOf(CType(cell, DevExpress.Spreadsheet.Cell))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
+              SessionState.Clean(CellDisplayTextReader.ValueOf(CType(cell, DevExpress.Spreadsheet.Cell))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
         Return rtn
     End Function
     ''' <summary>
@@ -179,9 +179,9 @@ Partial Public Class frm_cstmTagging
     Private Function BuildOffsetCellAddress(cell As Object) As String
         Dim rtn As String = ""
         rtn = IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
-                IndexBoxer.FormatIndex(SingletonHolder3932.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261456)) & ManifestDataHolder.GetString2(4555) & _
-                IndexBoxer.FormatIndex(SingletonHolder3992.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261468) + ColumnOffset) & ManifestDataHolder.GetString2(285665) & _
-                IndexBoxer.FormatIndex(SingletonHolder4112.SheetIndexOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261480))
+                IndexBoxer.FormatIndex(CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261456)) & ManifestDataHolder.GetString2(4555) & _
+                IndexBoxer.FormatIndex(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)) + ManifestKeyHolder.GetInt(261468) + ColumnOffset) & ManifestDataHolder.GetString2(285665) & _
+                IndexBoxer.FormatIndex(SheetIndexReader.SheetIndexOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261480))
         Return rtn
 
     End Function
@@ -195,7 +195,7 @@ Partial Public Class frm_cstmTagging
 
             Dim rtn As String = ""
             rtn = DoubleFormatter.FormatValue(RoundValue(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace( _
-                  StringConverter2.AsString(SessionState.Clean(SharedInstanceType009.ValueOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(SingletonHolder3992.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
+                  StringConverter2.AsString(SessionState.Clean(CellDisplayTextReader.ValueOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
             Return rtn
         Catch ex As Exception
             Return ""
@@ -211,7 +211,7 @@ Partial Public Class frm_cstmTagging
             Dim rtn As String = ""
 
             rtn = DoubleFormatter.FormatValue(RoundValue(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace( _
-                  StringConverter2.AsString(SessionState.Clean(SingletonHolder4312.DisplayTextOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(SingletonHolder3992.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
+                  StringConverter2.AsString(SessionState.Clean(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
             Return rtn
         Catch ex As Exception
             Return ""
@@ -222,7 +222,7 @@ Partial Public Class frm_cstmTagging
     ''' Reads the value at LabelCol on the cell's row. There is no Try, so errors propagate.
     ''' </summary>
     Private Function ReadLabelText(cell As Object) As String
-        Dim rtn As String = StringConverter2.AsString(SessionState.Clean(SharedInstanceType009.ValueOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), LabelCol))))
+        Dim rtn As String = StringConverter2.AsString(SessionState.Clean(CellDisplayTextReader.ValueOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), LabelCol))))
         Return rtn
     End Function
     ''' <summary>
@@ -231,42 +231,42 @@ Partial Public Class frm_cstmTagging
     ''' the second is empty.
     ''' </summary>
     Private Function CollectLabels() As List(Of String)
-        Dim rtn As List(Of String) = SingletonHolder390.CreateList()
+        Dim rtn As List(Of String) = StringListFactory.CreateList()
         Try
             Dim moto As Integer
             ' The column just left of LabelCol (by a fixed amount) is checked first. If its
             ' display text is long enough, it is used and the scan is skipped.
-            If CountChecker.LengthOf(StringConverter2.AsString(SessionState.Clean(SingletonHolder4312.DisplayTextOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)), LabelCol - ManifestKeyHolder.GetInt(261484)))))) >= ManifestKeyHolder.GetInt(261488) Then
-                SingletonHolder444.AddItem(rtn, StringConverter2.AsString(SingletonHolder4392.TextOf(SingletonHolder4312.DisplayTextOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)), LabelCol - ManifestKeyHolder.GetInt(261492))))))
+            If CountChecker.LengthOf(StringConverter2.AsString(SessionState.Clean(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)), LabelCol - ManifestKeyHolder.GetInt(261484)))))) >= ManifestKeyHolder.GetInt(261488) Then
+                StringListAdder.AddItem(rtn, StringConverter2.AsString(DisplayTextConverter.TextOf(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)), LabelCol - ManifestKeyHolder.GetInt(261492))))))
                 ' This address uses LabelCol itself as the column, with no offset added,
                 ' unlike the addresses from BuildCellAddress.
-                SingletonHolder444.AddItem(rtn, IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
-                IndexBoxer.FormatIndex(SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261512)) & ManifestDataHolder.GetString2(4555) & _
-                IndexBoxer.FormatIndex(LabelCol) & ManifestDataHolder.GetString2(285665) & IndexBoxer.FormatIndex(SingletonHolder4112.SheetIndexOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261532)))
+                StringListAdder.AddItem(rtn, IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
+                IndexBoxer.FormatIndex(CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261512)) & ManifestDataHolder.GetString2(4555) & _
+                IndexBoxer.FormatIndex(LabelCol) & ManifestDataHolder.GetString2(285665) & IndexBoxer.FormatIndex(SheetIndexReader.SheetIndexOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261532)))
                 Return rtn
             Else
                 ' Otherwise the columns are scanned up to a fixed distance left of the active
                 ' cell's column. If moto is below the start, the loop body never runs.
-                moto = SingletonHolder3992.ColumnIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)) - ManifestKeyHolder.GetInt(261536)
+                moto = CellColumnReader.ColumnIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)) - ManifestKeyHolder.GetInt(261536)
                 ' The loop variable named row holds a column index. It is passed as the column
                 ' to CellAt, and the row always comes from the active cell.
                 For row As Integer = ManifestKeyHolder.GetInt(261540) To moto Step ManifestKeyHolder.GetInt(261592)
-                    If CountChecker.LengthOf(StringConverter2.AsString(SessionState.Clean(SingletonHolder4312.DisplayTextOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)), row))))) >= ManifestKeyHolder.GetInt(261544) Then
-                        SingletonHolder444.AddItem(rtn, StringConverter2.AsString(SingletonHolder4392.TextOf(SingletonHolder4312.DisplayTextOf(SingletonHolder0922.CellAt(SingletonHolder4032.CellsOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)), SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)), row)))))
-                        SingletonHolder444.AddItem(rtn, IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
-                        IndexBoxer.FormatIndex(SingletonHolder3932.RowIndexOf(SingletonHolder441.ActiveCellOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261564)) & ManifestDataHolder.GetString2(4555) & _
-                        IndexBoxer.FormatIndex(row + ManifestKeyHolder.GetInt(261576)) & ManifestDataHolder.GetString2(285665) & IndexBoxer.FormatIndex(SingletonHolder4112.SheetIndexOf(SingletonHolder3972.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261588)))
+                    If CountChecker.LengthOf(StringConverter2.AsString(SessionState.Clean(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)), row))))) >= ManifestKeyHolder.GetInt(261544) Then
+                        StringListAdder.AddItem(rtn, StringConverter2.AsString(DisplayTextConverter.TextOf(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)), row)))))
+                        StringListAdder.AddItem(rtn, IndexBoxer.FormatIndex(_cellRefSeed) & ManifestDataHolder.GetString2(59025) & _
+                        IndexBoxer.FormatIndex(CellRowReader.RowIndexOf(SpreadsheetStateReader.ActiveCellOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261564)) & ManifestDataHolder.GetString2(4555) & _
+                        IndexBoxer.FormatIndex(row + ManifestKeyHolder.GetInt(261576)) & ManifestDataHolder.GetString2(285665) & IndexBoxer.FormatIndex(SheetIndexReader.SheetIndexOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)) + ManifestKeyHolder.GetInt(261588)))
                         ' The first column with enough text wins, so columns further right are
                         ' never checked.
                         Return rtn
                     End If
                 Next
-                SingletonHolder444.AddItem(rtn, "")
-                SingletonHolder444.AddItem(rtn, "")
+                StringListAdder.AddItem(rtn, "")
+                StringListAdder.AddItem(rtn, "")
             End If
         Catch ex As Exception
-            SingletonHolder444.AddItem(rtn, ManifestDataHolder.GetString2(362029))
-            SingletonHolder444.AddItem(rtn, "")
+            StringListAdder.AddItem(rtn, ManifestDataHolder.GetString2(362029))
+            StringListAdder.AddItem(rtn, "")
 
         End Try
         Return rtn

@@ -525,7 +525,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Function SaveAssetChanges(ByVal server As RemoteClass.RemoteServer) As Object
         Dim result As Object = Nothing
         Dim sheetType As Integer = AppHelpers.EnumLookup.GetInt(53972)
-        If AppHelpers.SingletonHolder1412.GetIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(53976) Then
+        If AppHelpers.ComboSelectedIndexReader.GetIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(53976) Then
             sheetType = AppHelpers.CodeConverter.ToInt(AppHelpers.AppSettings.Current)
         Else
             sheetType = AppHelpers.CodeConverter.ToInt(AppHelpers.AppSettings.Original)

@@ -60,10 +60,10 @@ Partial Public Class login
             ' The selection file is opened, written and closed within the branch. cmbObj is
             ' written before the setup block, and because both writes go to one stream the file
             ' keeps that order.
-            Dim oSW As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198344) <> 0)
-            SingletonHolder1164.WriteValue(oSW, cmbObj)
-            SingletonHolder220.WriteSetup(oSW)
-            SharedInstanceType066.CloseWriter(oSW)
+            Dim oSW As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198344) <> 0)
+            StreamValueWriter.WriteValue(oSW, cmbObj)
+            WriterFlusher.WriteSetup(oSW)
+            WriterCloser.CloseWriter(oSW)
 
             ' Execution continues past this call into the currency-format step and the Try block
             ' at the end of the method.
@@ -121,10 +121,10 @@ Partial Public Class login
             ' Here the menu is shown after the database update, unlike in the first branch.
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
 
-            Dim oSW2 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198400) <> 0)
-            SingletonHolder1164.WriteValue(oSW2, cmbObj)
-            SingletonHolder220.WriteSetup(oSW2)
-            SharedInstanceType066.CloseWriter(oSW2)
+            Dim oSW2 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198400) <> 0)
+            StreamValueWriter.WriteValue(oSW2, cmbObj)
+            WriterFlusher.WriteSetup(oSW2)
+            WriterCloser.CloseWriter(oSW2)
 
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(198404) Then
@@ -201,10 +201,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW2 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198696) <> 0)
-            SingletonHolder1164.WriteValue(oSW2, cmbObj)
-            SingletonHolder220.WriteSetup(oSW2)
-            SharedInstanceType066.CloseWriter(oSW2)
+            Dim oSW2 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198696) <> 0)
+            StreamValueWriter.WriteValue(oSW2, cmbObj)
+            WriterFlusher.WriteSetup(oSW2)
+            WriterCloser.CloseWriter(oSW2)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(198700) Then
             _validated = ManifestKeyHolder.GetInt(198704) <> 0
@@ -269,10 +269,10 @@ Partial Public Class login
                 End If
             End If
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW3 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198992) <> 0)
-            SingletonHolder1164.WriteValue(oSW3, cmbObj)
-            SingletonHolder220.WriteSetup(oSW3)
-            SharedInstanceType066.CloseWriter(oSW3)
+            Dim oSW3 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198992) <> 0)
+            StreamValueWriter.WriteValue(oSW3, cmbObj)
+            WriterFlusher.WriteSetup(oSW3)
+            WriterCloser.CloseWriter(oSW3)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(198996) Then
             _validated = ManifestKeyHolder.GetInt(199000) <> 0
@@ -359,10 +359,10 @@ Partial Public Class login
                 End If
             End If
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW4 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199316) <> 0)
-            SingletonHolder1164.WriteValue(oSW4, cmbObj)
-            SingletonHolder220.WriteSetup(oSW4)
-            SharedInstanceType066.CloseWriter(oSW4)
+            Dim oSW4 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199316) <> 0)
+            StreamValueWriter.WriteValue(oSW4, cmbObj)
+            WriterFlusher.WriteSetup(oSW4)
+            WriterCloser.CloseWriter(oSW4)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(199320) Then
             _validated = ManifestKeyHolder.GetInt(199324) <> 0
@@ -440,10 +440,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW5 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199640) <> 0)
-            SingletonHolder1164.WriteValue(oSW5, cmbObj)
-            SingletonHolder220.WriteSetup(oSW5)
-            SharedInstanceType066.CloseWriter(oSW5)
+            Dim oSW5 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199640) <> 0)
+            StreamValueWriter.WriteValue(oSW5, cmbObj)
+            WriterFlusher.WriteSetup(oSW5)
+            WriterCloser.CloseWriter(oSW5)
             FormCloser.CloseForm(Me)
 
         ElseIf cmbYr = ManifestKeyHolder.GetInt(199644) Then
@@ -521,10 +521,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW5 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199948) <> 0)
-            SingletonHolder1164.WriteValue(oSW5, cmbObj)
-            SingletonHolder220.WriteSetup(oSW5)
-            SharedInstanceType066.CloseWriter(oSW5)
+            Dim oSW5 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199948) <> 0)
+            StreamValueWriter.WriteValue(oSW5, cmbObj)
+            WriterFlusher.WriteSetup(oSW5)
+            WriterCloser.CloseWriter(oSW5)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(199952) Then
             _validated = ManifestKeyHolder.GetInt(199956) <> 0
@@ -596,10 +596,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW6 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200256) <> 0)
-            SingletonHolder1164.WriteValue(oSW6, cmbObj)
-            SingletonHolder220.WriteSetup(oSW6)
-            SharedInstanceType066.CloseWriter(oSW6)
+            Dim oSW6 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200256) <> 0)
+            StreamValueWriter.WriteValue(oSW6, cmbObj)
+            WriterFlusher.WriteSetup(oSW6)
+            WriterCloser.CloseWriter(oSW6)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(200260) Then
             _validated = ManifestKeyHolder.GetInt(200264) <> 0
@@ -671,10 +671,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200564) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200564) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
 
         ElseIf cmbYr = ManifestKeyHolder.GetInt(200568) Then
@@ -747,10 +747,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200872) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200872) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(200876) Then
             _validated = ManifestKeyHolder.GetInt(200880) <> 0
@@ -822,10 +822,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201180) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201180) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201184) Then
             _validated = ManifestKeyHolder.GetInt(201188) <> 0
@@ -897,10 +897,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201488) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201488) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201492) Then
             _validated = ManifestKeyHolder.GetInt(201496) <> 0
@@ -972,10 +972,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201796) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201796) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201800) Then
             _validated = ManifestKeyHolder.GetInt(201804) <> 0
@@ -1047,10 +1047,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202104) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202104) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(202108) Then
             _validated = ManifestKeyHolder.GetInt(202112) <> 0
@@ -1122,10 +1122,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202412) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202412) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(202416) Then
             ' This is the last year branch. A new year belongs after it and before the Else, with
@@ -1200,10 +1200,10 @@ Partial Public Class login
             End If
 
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
-            Dim oSW7 As StreamWriter = SingletonHolder004.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202720) <> 0)
-            SingletonHolder1164.WriteValue(oSW7, cmbObj)
-            SingletonHolder220.WriteSetup(oSW7)
-            SharedInstanceType066.CloseWriter(oSW7)
+            Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202720) <> 0)
+            StreamValueWriter.WriteValue(oSW7, cmbObj)
+            WriterFlusher.WriteSetup(oSW7)
+            WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         Else
             ' An unmatched cmbYr only shows this message and assigns nothing above. Execution

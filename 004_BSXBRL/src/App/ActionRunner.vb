@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Sub Invoke(target, args, names, optimisticSet, rValueBase)
             InvokeSet(target, args, names, optimisticSet, rValueBase)
         End Sub
-        Public Shared Sub vmh(target, args, names, optimisticSet, rValueBase)
-            InvokeSet(target, args, names, optimisticSet, rValueBase)
-        End Sub
     End Class
 End Namespace

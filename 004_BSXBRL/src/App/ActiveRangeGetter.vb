@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function GetActiveRange(app)
             Return app.ActiveCell
         End Function
-        Public Shared Function xcx(app)
-            Return app.ActiveCell
-        End Function
         Public Shared Function GetSelection(app)
             Return app.Selection
         End Function

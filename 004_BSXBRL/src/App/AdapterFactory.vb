@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Sub Initialize()
             Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError()
         End Sub
-        Public Shared Sub vxh()
+        Public Shared Sub ClearError()
             Initialize()
         End Sub
     End Class

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function Create() As Color
             Return Color.Red
         End Function
-        Public Shared Function vbn() As Color
-            Return Color.Red
-        End Function
     End Class
 End Namespace

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetAppPath() As String
             Return Application.StartupPath
         End Function
-        Public Shared Function wzx() As String
-            Return Application.StartupPath
-        End Function
         Public Shared Function StartupPath() As String
             Return Application.StartupPath
         End Function
@@ -163,9 +160,6 @@ Namespace Global.App
             Return Application.StartupPath
         End Function
         Public Shared Function GetDisplayPath() As String
-            Return Application.StartupPath
-        End Function
-        Public Shared Function r() As String
             Return Application.StartupPath
         End Function
         Public Shared Function Decrypt() As String

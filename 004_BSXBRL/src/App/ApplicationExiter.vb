@@ -18,8 +18,5 @@ Namespace Global.App
         Public Shared Sub Invoke()
             Application.DoEvents()
         End Sub
-        Public Shared Sub ylp()
-            Application.DoEvents()
-        End Sub
     End Class
 End Namespace

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function GetItem(items, index)
             Return items(index)
         End Function
-        Public Shared Function wad(items, index)
-            Return items(index)
-        End Function
         Public Shared Function GetValue(items, index)
             Return items(index)
         End Function

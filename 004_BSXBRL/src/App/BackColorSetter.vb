@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub SetBackColor(control, color)
             control.BackColor = color
         End Sub
-        Public Shared Sub aabt(control, color)
-            control.BackColor = color
-        End Sub
     End Class
 End Namespace

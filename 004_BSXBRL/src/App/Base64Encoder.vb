@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Function Encode(text) As String
             Return System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(CStr(text)))
         End Function
-        Public Shared Function vzx(text) As String
+        Public Shared Function EncodeText(text) As String
             Return Encode(text)
         End Function
     End Class

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function OrValues(a, b)
             Return a Or b
         End Function
-        Public Shared Function xnf(a, b)
-            Return a And b
-        End Function
         Public Shared Function AndObjects(a, b)
             Return a And b
         End Function

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function ToBool(o) As Boolean
             Return CBool(o)
         End Function
-        Public Shared Function aabz(o) As Boolean
-            Return CBool(o)
-        End Function
         Public Shared Function IsTrue(o) As Boolean
             Return CBool(o)
         End Function

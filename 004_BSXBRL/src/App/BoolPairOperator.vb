@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Function Apply(a, b)
             Return a And b
         End Function
-        Public Shared Function aakf(a, b)
-            Return a And b
-        End Function
         Public Shared Function Evaluate(a, b)
             Return a And b
         End Function

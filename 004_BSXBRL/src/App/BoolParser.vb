@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Parse(o) As Boolean
             Return ToBoolean(o)
         End Function
-        Public Shared Function uqb(o) As Boolean
-            Return ToBoolean(o)
-        End Function
         Public Shared Function IsSuccess(o) As Boolean
             Return ToBoolean(o)
         End Function

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub Assign(ByRef target, value)
             target = value
         End Sub
-        Public Shared Sub ynh(ByRef target, value)
-            target = value
-        End Sub
     End Class
 End Namespace

@@ -10,8 +10,5 @@ Namespace Global.App
         Public Shared Function ToCells(range As Object) As IEnumerable(Of unvell.ReoGrid.Cell)
             Return GetCells(range)
         End Function
-        Public Shared Function ylt(range As Object) As IEnumerable(Of unvell.ReoGrid.Cell)
-            Return GetCells(range)
-        End Function
     End Class
 End Namespace

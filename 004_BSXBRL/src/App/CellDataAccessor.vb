@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetDetails(cell)
             Return cell.Tag
         End Function
-        Public Shared Function ujj(cell)
-            Return cell.Tag
-        End Function
         Public Shared Function ReadCellData(cell)
             Return cell.Data
         End Function

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Read(e) As Integer
             Return e.Y
         End Function
-        Public Shared Function yzj(e) As Integer
-            Return e.ColumnIndex
-        End Function
         Public Shared Function GetColumnIndex(e) As Integer
             Return e.ColumnIndex
         End Function

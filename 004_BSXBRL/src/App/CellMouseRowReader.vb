@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Read(e) As Integer
             Return e.X
         End Function
-        Public Shared Function zkp(e) As Integer
-            Return e.RowIndex
-        End Function
         Public Shared Function GetRowIndex(e) As Integer
             Return e.RowIndex
         End Function

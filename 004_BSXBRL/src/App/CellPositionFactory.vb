@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function GetPosition(range)
             Return range.StartPos
         End Function
-        Public Shared Function zhh(range)
-            Return range.StartPos
-        End Function
     End Class
 End Namespace

@@ -15,8 +15,5 @@ Namespace Global.App
         Public Shared Sub SetCell(cell, value)
             cell.Value = value
         End Sub
-        Public Shared Sub zip(cell, value)
-            cell.Value = value
-        End Sub
     End Class
 End Namespace

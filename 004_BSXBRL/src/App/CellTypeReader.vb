@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetRowIndex(range) As Integer
             Return range.Row
         End Function
-        Public Shared Function wrq(range) As Integer
-            Return range.Row
-        End Function
         Public Shared Function GetColumn(range) As Integer
             Return range.Column
         End Function

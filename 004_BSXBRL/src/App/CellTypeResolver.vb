@@ -18,9 +18,6 @@ Namespace Global.App
         Public Shared Function GetCellType(range) As Integer
             Return range.Column
         End Function
-        Public Shared Function yvn(range) As Integer
-            Return range.Column
-        End Function
         Public Shared Function ResolveType(range) As Integer
             Return range.Column
         End Function

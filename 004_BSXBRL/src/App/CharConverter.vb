@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function ToChar(code) As Char
             Return ChrW(CInt(code))
         End Function
-        Public Shared Function yyr(code) As Char
-            Return ChrW(CInt(code))
-        End Function
     End Class
 End Namespace

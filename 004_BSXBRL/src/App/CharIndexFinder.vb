@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Find(text, part) As Integer
             Return InStr(CStr(text), CStr(part))
         End Function
-        Public Shared Function aaql(text, part) As Integer
-            Return InStr(CStr(text), CStr(part))
-        End Function
         Public Shared Function LastIndexOf(text, part) As Integer
             Return InStrRev(CStr(text), CStr(part))
         End Function

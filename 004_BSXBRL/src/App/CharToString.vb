@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function ToText(c) As String
             Return CStr(c)
         End Function
-        Public Shared Function abmp(c) As String
-            Return CStr(c)
-        End Function
     End Class
 End Namespace

@@ -21,9 +21,6 @@ Namespace Global.App
         Public Shared Function CompareObjects(a, b, textCompare)
             Return Compare(a, b, textCompare)
         End Function
-        Public Shared Function wwo(a, b, textCompare)
-            Return Compare(a, b, textCompare)
-        End Function
         Public Shared Function Equal(a, b, textCompare)
             Return Compare(a, b, textCompare)
         End Function

@@ -18,9 +18,6 @@ Namespace Global.App
         Public Shared Function ToYear(o) As Integer
             Return CInt(o)
         End Function
-        Public Shared Function abld(o) As Integer
-            Return CInt(o)
-        End Function
         Public Shared Function Convert(o) As Integer
             Return CInt(o)
         End Function

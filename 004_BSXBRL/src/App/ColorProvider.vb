@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function Normal() As Color
             Return SystemColors.Control
         End Function
-        Public Shared Function xbx() As Color
-            Return GetColor()
-        End Function
         Public Shared Function GetImage() As Image
             Return New Bitmap(16, 16)
         End Function

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function Convert(code) As Char
             Return ChrW(CInt(code))
         End Function
-        Public Shared Function ukl(code) As Char
-            Return ChrW(CInt(code))
-        End Function
         Public Shared Function ToColumnChar(code) As Char
             Return ChrW(CInt(code))
         End Function

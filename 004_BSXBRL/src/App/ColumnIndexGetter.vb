@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetIndex(e) As Integer
             Return e.RowIndex
         End Function
-        Public Shared Function aazh(e) As Integer
-            Return e.RowIndex
-        End Function
     End Class
 End Namespace

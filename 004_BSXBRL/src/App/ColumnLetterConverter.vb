@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function ToLetter(c) As String
             Return CStr(c)
         End Function
-        Public Shared Function vbb(c) As String
-            Return CStr(c)
-        End Function
     End Class
 End Namespace

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub RemoveTable(tables, name)
             tables.Remove(name)
         End Sub
-        Public Shared Sub wdj(tables, name)
-            tables.Remove(name)
-        End Sub
     End Class
 End Namespace

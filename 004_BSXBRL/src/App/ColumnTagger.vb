@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub Tag(data, name)
             SetName(data, name)
         End Sub
-        Public Shared Sub yhj(data, name)
-            SetName(data, name)
-        End Sub
         Public Shared Sub Apply(data, name)
             SetName(data, name)
         End Sub

@@ -18,8 +18,5 @@ Namespace Global.App
         Public Shared Sub InvokeCall(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
             SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
         End Sub
-        Public Shared Sub zrx(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-        End Sub
     End Class
 End Namespace

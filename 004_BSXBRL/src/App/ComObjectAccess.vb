@@ -21,9 +21,6 @@ Namespace Global.App
         Public Shared Function GetOwner(sheet)
             Return sheet
         End Function
-        Public Shared Function ute(sheet)
-            Return sheet
-        End Function
         Public Shared Function GetWindow(sheet)
             Return sheet
         End Function

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetItems(combo)
             Return combo.Items
         End Function
-        Public Shared Function aawb(combo)
-            Return combo.Items
-        End Function
     End Class
 End Namespace

@@ -18,9 +18,6 @@ Namespace Global.App
         Public Shared Sub LoadCombo(combo, index)
             combo.SelectedIndex = index
         End Sub
-        Public Shared Sub wqv(combo, index)
-            combo.SelectedIndex = index
-        End Sub
         Public Shared Sub RefreshDesign(combo, index)
             combo.SelectedIndex = index
         End Sub

@@ -18,9 +18,6 @@ Namespace Global.App
         Public Shared Function ReadText(s) As String
             Return UCase(CStr(s))
         End Function
-        Public Shared Function ylc(s) As String
-            Return UCase(CStr(s))
-        End Function
         Public Shared Function GetCountryList(s) As String
             Return UCase(CStr(s))
         End Function

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function ReadValue(control) As Boolean
             Return control.Focus()
         End Function
-        Public Shared Function vks(control) As Boolean
-            Return control.Focus()
-        End Function
         Public Shared Function isValid(control) As Boolean
             Return control.Focus()
         End Function

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetCommand(cmd)
             Return cmd.Parameters
         End Function
-        Public Shared Function abhd(cmd)
-            Return cmd.Parameters
-        End Function
     End Class
 End Namespace

@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Function Prepare(cmd) As String
             Return cmd.CommandText
         End Function
-        Public Shared Function acnp(cmd) As String
-            Return cmd.CommandText
-        End Function
         Public Shared Function Wrap(cmd) As String
             Return cmd.CommandText
         End Function

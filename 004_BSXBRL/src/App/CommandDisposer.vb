@@ -18,8 +18,5 @@ Namespace Global.App
         Public Shared Sub DisposeItem(o)
             o.Dispose()
         End Sub
-        Public Shared Sub acgw(o)
-            o.Dispose()
-        End Sub
     End Class
 End Namespace

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function CreateCommand() As Global.OleDbCommand
             Return New Global.OleDbCommand()
         End Function
-        Public Shared Function aald() As Global.OleDbCommand
-            Return New Global.OleDbCommand()
-        End Function
         Public Shared Function GetCommand() As Global.OleDbCommand
             Return New Global.OleDbCommand()
         End Function

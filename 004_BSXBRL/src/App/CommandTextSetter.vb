@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Sub SetValue(cmd, text)
             cmd.CommandText = text
         End Sub
-        Public Shared Sub acnj(cmd, text)
-            cmd.CommandText = text
-        End Sub
     End Class
 End Namespace

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Sub SetValue(cmd, seconds)
             cmd.CommandTimeout = seconds
         End Sub
-        Public Shared Sub wib(cmd, seconds)
-            cmd.CommandTimeout = seconds
-        End Sub
     End Class
 End Namespace

@@ -18,9 +18,6 @@ Namespace Global.App
         Public Shared Function NumConvInt(o) As Double
             Return Val(o)
         End Function
-        Public Shared Function ysx(o) As Double
-            Return Val(o)
-        End Function
         Public Shared Function ParseAmount(o) As Double
             Return Val(o)
         End Function

@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Sub SetType(cmd, type)
             cmd.CommandType = type
         End Sub
-        Public Shared Sub zdz(cmd, type)
-            cmd.CommandType = type
-        End Sub
     End Class
 End Namespace

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub Apply(control, value)
             control.Enabled = value
         End Sub
-        Public Shared Sub uxa(control, value)
-            control.Enabled = value
-        End Sub
         Public Shared Sub SetEnabled(control, value)
             control.Enabled = value
         End Sub

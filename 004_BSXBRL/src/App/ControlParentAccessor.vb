@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function [Get](control)
             Return control.Parent
         End Function
-        Public Shared Function aafj(control)
-            Return control.Parent
-        End Function
     End Class
 End Namespace

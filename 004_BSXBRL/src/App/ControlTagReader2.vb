@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetTag(control)
             Return control.Tag
         End Function
-        Public Shared Function uov(control)
-            Return control.Tag
-        End Function
     End Class
 End Namespace

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function Count(s) As Integer
             Return Len(CStr(s))
         End Function
-        Public Shared Function aapp(s) As Integer
-            Return Len(CStr(s))
-        End Function
         Public Shared Function Len(s) As Integer
             Return Strings.Len(CStr(s))
         End Function

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function GetItem(rows, index) As DataRow
             Return rows(index)
         End Function
-        Public Shared Function wug(rows, index) As DataRow
-            Return rows(index)
-        End Function
         Public Shared Function RowAt(rows, index) As DataRow
             Return rows(index)
         End Function

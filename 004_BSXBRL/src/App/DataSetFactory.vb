@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function CreateDataSet() As DataSet
             Return New DataSet()
         End Function
-        Public Shared Function aahz() As DataSet
-            Return New DataSet()
-        End Function
     End Class
 End Namespace

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Run(form) As DialogResult
             Return form.ShowDialog()
         End Function
-        Public Shared Function xwq(form) As DialogResult
-            Return form.ShowDialog()
-        End Function
         Public Shared Function ShowModal(form) As DialogResult
             Return form.ShowDialog()
         End Function

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetBookmarks(document)
             Return document.Bookmarks
         End Function
-        Public Shared Function uvk(document)
-            Return document.Bookmarks
-        End Function
     End Class
 End Namespace

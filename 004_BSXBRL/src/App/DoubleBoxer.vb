@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function ToValue(d) As String
             Return CStr(d)
         End Function
-        Public Shared Function abnb(d) As Object
-            Return d
-        End Function
         Public Shared Function FormatAmount(d) As String
             Return CStr(d)
         End Function

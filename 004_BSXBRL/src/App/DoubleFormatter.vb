@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Format(d) As String
             Return CStr(d)
         End Function
-        Public Shared Function uyw(d) As String
-            Return CStr(d)
-        End Function
         Public Shared Function FormatValue(d) As String
             Return CStr(d)
         End Function

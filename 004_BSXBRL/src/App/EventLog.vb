@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub Write(message)
             System.Diagnostics.Trace.WriteLine(message)
         End Sub
-        Public Shared Sub vmx(message)
-            System.Diagnostics.Trace.WriteLine(message)
-        End Sub
     End Class
 End Namespace

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Build(a, b, c, d)
             Return a & b & c & d
         End Function
-        Public Shared Function xrp(a, b, c, d)
-            Return a & b & c & d
-        End Function
         Public Shared Function BuildCondition(a, b, c, d)
             Return a & b & c & d
         End Function

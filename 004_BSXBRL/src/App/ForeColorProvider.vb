@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetForeColor() As Color
             Return GetColor()
         End Function
-        Public Shared Function abbz() As Color
-            Return GetColor()
-        End Function
         Public Shared Function GetDefault() As Color
             Return GetColor()
         End Function

@@ -21,12 +21,6 @@ Namespace Global.App
         Public Shared Sub Apply(form)
             form.Close()
         End Sub
-        Public Shared Sub vgl(form)
-            form.Close()
-        End Sub
-        Public Shared Sub vgk(form)
-            form.Close()
-        End Sub
         Public Shared Sub Hide(form)
             form.Hide()
         End Sub

@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Sub SetMdiParent(child, parent)
             child.MdiParent = parent
         End Sub
-        Public Shared Sub zsd(child, parent)
-            child.MdiParent = parent
-        End Sub
         Public Shared Sub Apply(child, parent)
             child.MdiParent = parent
         End Sub

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub SetStartPosition(form, position)
             form.StartPosition = position
         End Sub
-        Public Shared Sub acdn(form, position)
-            form.StartPosition = position
-        End Sub
     End Class
 End Namespace

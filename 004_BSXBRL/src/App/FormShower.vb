@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Sub ShowForm(form)
             form.Show()
         End Sub
-        Public Shared Sub abhq(form)
-            form.Show()
-        End Sub
         Public Shared Sub Invoke(form)
             form.Show()
         End Sub

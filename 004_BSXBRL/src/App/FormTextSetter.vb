@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub Apply(form, text)
             form.Text = text
         End Sub
-        Public Shared Sub xen(form, text)
-            form.Text = text
-        End Sub
     End Class
 End Namespace

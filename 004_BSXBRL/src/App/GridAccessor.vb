@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetSheet(grid)
             Return grid.CurrentWorksheet
         End Function
-        Public Shared Function ywv(grid)
-            Return grid.CurrentWorksheet
-        End Function
         Public Shared Function CurrentWorksheet(grid)
             Return grid.CurrentWorksheet
         End Function

@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class GridRefresher
-        Public Shared Sub uva(control)
-            control.Refresh()
-        End Sub
         Public Shared Sub Refresh(control)
             control.Refresh()
         End Sub

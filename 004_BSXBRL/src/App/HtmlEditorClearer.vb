@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Sub SetContent(editor, html)
             editor.BodyHtml = html
         End Sub
-        Public Shared Sub acob(editor, html)
-            editor.BodyHtml = html
-        End Sub
         Public Shared Sub SetText(editor, text)
             editor.Text = text
         End Sub

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function Box(i) As String
             Return CStr(i)
         End Function
-        Public Shared Function aaez(i) As String
-            Return CStr(i)
-        End Function
         Public Shared Function FormatIndex(i) As String
             Return CStr(i)
         End Function

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function ToWhole(d) As Double
             Return Int(CDbl(d))
         End Function
-        Public Shared Function abgf(d) As Double
-            Return Math.Round(CDbl(d))
-        End Function
         Public Shared Function ToWholeNumber(d) As Double
             Return Int(CDbl(d))
         End Function

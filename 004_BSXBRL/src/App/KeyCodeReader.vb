@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function GetKeyCode(e) As Integer
             Return If(TypeOf e Is KeyPressEventArgs, AscW(e.KeyChar), CInt(e.KeyCode))
         End Function
-        Public Shared Function aalj(e) As Integer
-            Return GetKeyCode(e)
-        End Function
         Public Shared Function GetKeyValue(e) As Integer
             Return GetKeyCode(e)
         End Function

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub Apply(control, text)
             control.Text = text
         End Sub
-        Public Shared Sub vzv(control, text)
-            control.Text = text
-        End Sub
     End Class
 End Namespace

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetCount(list) As Integer
             Return list.Count
         End Function
-        Public Shared Function vxz(list) As Integer
-            Return list.Count
-        End Function
     End Class
 End Namespace

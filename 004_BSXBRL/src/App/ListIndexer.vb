@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function IndexOf(list, item) As Integer
             Return list.IndexOf(item)
         End Function
-        Public Shared Function zrl(list, item)
-            Return list.Add(item)
-        End Function
     End Class
 End Namespace

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function ShowMessage(prompt, style, title) As MsgBoxResult
             Return MsgBox(prompt, CType(style, MsgBoxStyle), title)
         End Function
-        Public Shared Function win(prompt, style, title) As MsgBoxResult
-            Return MsgBox(prompt, CType(style, MsgBoxStyle), title)
-        End Function
     End Class
 End Namespace

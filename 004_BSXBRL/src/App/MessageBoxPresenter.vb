@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function ShowMessage(text, caption, buttons, icon) As DialogResult
             Return Show(text, caption, buttons, icon)
         End Function
-        Public Shared Function aamn(text, caption, buttons, icon) As DialogResult
-            Return Show(text, caption, buttons, icon)
-        End Function
         Public Shared Function ShowBox(text, caption, buttons, icon) As DialogResult
             Return Show(text, caption, buttons, icon)
         End Function

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Sub Wait(milliseconds)
             Show(milliseconds)
         End Sub
-        Public Shared Sub yyj(milliseconds)
-            Show(milliseconds)
-        End Sub
         Public Shared Sub Pause(milliseconds)
             Show(milliseconds)
         End Sub

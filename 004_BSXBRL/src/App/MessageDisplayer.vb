@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function Display(text) As DialogResult
             Return MessageBox.Show(CStr(text))
         End Function
-        Public Shared Function yel(text) As DialogResult
-            Return MessageBox.Show(CStr(text))
-        End Function
         Public Shared Function ShowWarning(text) As DialogResult
             Return MessageBox.Show(CStr(text), "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Function

@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class MessageService
-        Public Shared Function yrz(text, caption) As DialogResult
-            Return MessageBox.Show(CStr(text), CStr(caption))
-        End Function
         Public Shared Function Show(text, caption) As DialogResult
             Return MessageBox.Show(CStr(text), CStr(caption))
         End Function

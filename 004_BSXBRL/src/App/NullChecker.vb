@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function AreEqual(a, b, textCompare) As Boolean
             Return Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(a, b, CBool(textCompare))
         End Function
-        Public Shared Function xib(a, b, textCompare) As Boolean
-            Return AreEqual(a, b, textCompare)
-        End Function
         Public Shared Function IsLike(a, b, textCompare) As Boolean
             Return Microsoft.VisualBasic.CompilerServices.LikeOperator.LikeString(CStr(a), CStr(b), If(CBool(textCompare), CompareMethod.Text, CompareMethod.Binary))
         End Function

@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Function RoundupDecimalValues(value, style) As String
             Return Strings.Format(value, CStr(style))
         End Function
-        Public Shared Function vat(value, style) As String
-            Return Strings.Format(value, CStr(style))
-        End Function
     End Class
 End Namespace

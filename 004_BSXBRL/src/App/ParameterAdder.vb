@@ -4,7 +4,7 @@ Namespace Global.App
             If type Is Nothing Then Return params.Add(param)
             Return params.Add(CStr(param), CType(type, Global.OleDbType))
         End Function
-        Public Shared Function ujr(params, param) As Global.OleDbParameter
+        Public Shared Function AddParameter(params, param) As Global.OleDbParameter
             Return params.Add(param)
         End Function
     End Class

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub SetDirection(parameter, direction)
             parameter.Direction = direction
         End Sub
-        Public Shared Sub zij(parameter, direction)
-            parameter.Direction = direction
-        End Sub
     End Class
 End Namespace

@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Function Create(name, value) As Global.OleDbParameter
             Return New Global.OleDbParameter(CStr(name), value)
         End Function
-        Public Shared Function ztp(name, value) As Global.OleDbParameter
+        Public Shared Function CreateParameter(name, value) As Global.OleDbParameter
             Return Create(name, value)
         End Function
         Public Shared Function AddTyped(params, name, type) As Global.OleDbParameter

@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Function PrepareParameter(params, name, value)
             Return params.AddWithValue(name, value)
         End Function
-        Public Shared Function aajz(params, name, value)
-            Return params.AddWithValue(name, value)
-        End Function
     End Class
 End Namespace

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub SetType(parameter, type)
             parameter.OleDbType = type
         End Sub
-        Public Shared Sub ymb(parameter, type)
-            parameter.OleDbType = type
-        End Sub
     End Class
 End Namespace

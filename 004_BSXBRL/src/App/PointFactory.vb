@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Function GetMousePosition() As Point
             Return Cursor.Position
         End Function
-        Public Shared Function xzz() As Point
-            Return Cursor.Position
-        End Function
     End Class
 End Namespace

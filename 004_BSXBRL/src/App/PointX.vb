@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Function GetX(point) As Point
             Return point
         End Function
-        Public Shared Function vnf(point) As Point
-            Return point
-        End Function
     End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class RangeSelector
-        Public Shared Sub ujd(sheet, range)
+        Public Shared Sub SelectRange(sheet, range)
             sheet.SelectionRange = range
         End Sub
     End Class

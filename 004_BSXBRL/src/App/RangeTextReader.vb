@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetName(bookmark) As String
             Return bookmark.Name
         End Function
-        Public Shared Function vgp(bookmark) As String
-            Return bookmark.Name
-        End Function
     End Class
 End Namespace

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function CreateRegex(pattern) As System.Text.RegularExpressions.Regex
             Return New System.Text.RegularExpressions.Regex(CStr(pattern))
         End Function
-        Public Shared Function yst(pattern) As System.Text.RegularExpressions.Regex
-            Return CreateRegex(pattern)
-        End Function
         Public Shared Function GetPattern(pattern) As System.Text.RegularExpressions.Regex
             Return CreateRegex(pattern)
         End Function

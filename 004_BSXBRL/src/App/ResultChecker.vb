@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function Check(a, b, textCompare) As Boolean
             Return IsEqual(a, b, textCompare)
         End Function
-        Public Shared Function vyf(a, b, textCompare) As Boolean
-            Return IsEqual(a, b, textCompare)
-        End Function
         Public Shared Function CheckResult(a, b, textCompare) As Boolean
             Return IsEqual(a, b, textCompare)
         End Function

@@ -15,8 +15,5 @@ Namespace Global.App
         Public Shared Function CountOf(items) As Integer
             Return items.Count
         End Function
-        Public Shared Function wyb(items) As Integer
-            Return items.Count
-        End Function
     End Class
 End Namespace

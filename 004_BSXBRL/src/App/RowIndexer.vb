@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function GetIndex(cell) As Integer
             Return cell.RowIndex
         End Function
-        Public Shared Function vcp(cell) As Integer
-            Return cell.ColumnIndex
-        End Function
         Public Shared Function ToIndex(o) As Integer
             Return CInt(o)
         End Function

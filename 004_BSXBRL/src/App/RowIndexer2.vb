@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetRow(cell) As Integer
             Return cell.Row
         End Function
-        Public Shared Function vkz(cell) As Integer
-            Return cell.Row
-        End Function
     End Class
 End Namespace

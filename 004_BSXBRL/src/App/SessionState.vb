@@ -191,9 +191,6 @@ Module SessionState
     Public Function Createparamarray(ByVal cmd As Object) As Byte()
         Return SerializeParameters(cmd)
     End Function
-    Public Function gvu(ByVal cmd As Object) As Byte()
-        Return SerializeParameters(cmd)
-    End Function
     Public Function GetSQL(ByVal cmd As Object) As Byte()
         Return SerializeParameters(cmd)
     End Function
@@ -273,9 +270,6 @@ Module SessionState
     Public Function GetLocalPath(ByVal encoded As Object) As String
         Return Decode(encoded)
     End Function
-    Public Function addo(ByVal encoded As Object) As String
-        Return Decode(encoded)
-    End Function
     Public Function RemoveXMLListand(ByVal encoded As Object) As String
         Return Decode(encoded)
     End Function
@@ -337,9 +331,6 @@ Module SessionState
         StartProgress(value, maximum)
     End Sub
     Public Sub BeginStatus(ByVal value As Object, ByVal maximum As Object)
-        StartProgress(value, maximum)
-    End Sub
-    Public Sub gwb(ByVal value As Object, ByVal maximum As Object)
         StartProgress(value, maximum)
     End Sub
     Public Sub UpdateProgress(ByVal value As Object, ByVal maximum As Object)
@@ -412,9 +403,6 @@ Module SessionState
         EndProgress()
     End Sub
     Public Sub EndStatus()
-        EndProgress()
-    End Sub
-    Public Sub gwc()
         EndProgress()
     End Sub
     Public Sub HideWait()

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetSheet(worksheet As Object) As Object
             Return worksheet.Cells
         End Function
-        Public Shared Function vlj(worksheet As Object) As Object
-            Return worksheet.Cells
-        End Function
     End Class
 End Namespace

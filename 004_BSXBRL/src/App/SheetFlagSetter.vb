@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub SetFlag(toolTip As Object, active As Boolean)
             toolTip.Active = active
         End Sub
-        Public Shared Sub acgp(toolTip As Object, active As Boolean)
-            toolTip.Active = active
-        End Sub
         Public Shared Sub SetActive(toolTip As Object, active As Boolean)
             toolTip.Active = active
         End Sub

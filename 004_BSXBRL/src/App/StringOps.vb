@@ -4,9 +4,6 @@ Namespace Global.App
         Public Shared Function IsMatch(pattern As Object, value As Object) As Boolean
             Return System.Text.RegularExpressions.Regex.IsMatch(CStr(value), pattern.ToString())
         End Function
-        Public Shared Function vsd(pattern As Object, value As Object) As Boolean
-            Return System.Text.RegularExpressions.Regex.IsMatch(CStr(value), pattern.ToString())
-        End Function
         Public Shared Function Match(pattern As Object, value As Object) As Boolean
             Return System.Text.RegularExpressions.Regex.IsMatch(CStr(value), pattern.ToString())
         End Function

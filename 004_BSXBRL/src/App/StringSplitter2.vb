@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function Split(text As Object, separators As Char()) As String()
             Return CStr(text).Split(separators)
         End Function
-        Public Shared Function abnn(text As Object, separators As Char()) As String()
-            Return CStr(text).Split(separators)
-        End Function
         Public Shared Function SplitText(text As Object, separators As Char()) As String()
             Return CStr(text).Split(separators)
         End Function

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetTableAt(tables, index) As DataTable
             Return tables(index)
         End Function
-        Public Shared Function zgx(tables, index) As DataTable
-            Return tables(index)
-        End Function
         Public Shared Function Fetch(tables, index) As DataTable
             Return tables(index)
         End Function

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub AddTable(tables, table)
             tables.Add(table)
         End Sub
-        Public Shared Sub abvj(tables, table)
-            tables.Add(table)
-        End Sub
     End Class
 End Namespace

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub AcceptChanges(data)
             data.AcceptChanges()
         End Sub
-        Public Shared Sub ybv(data)
-            data.Clear()
-        End Sub
         Public Shared Sub Accept(data)
             data.AcceptChanges()
         End Sub

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function HasTable(tables, name) As Boolean
             Return tables.Contains(name)
         End Function
-        Public Shared Function xwd(tables, name) As Boolean
-            Return tables.Contains(name)
-        End Function
     End Class
 End Namespace

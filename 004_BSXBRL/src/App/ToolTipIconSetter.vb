@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub SetIcon(tip, icon)
             tip.ToolTipIcon = icon
         End Sub
-        Public Shared Sub aagb(tip, icon)
-            tip.ToolTipIcon = icon
-        End Sub
     End Class
 End Namespace

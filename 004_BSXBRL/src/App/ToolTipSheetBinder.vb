@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Sub Bind(tip, control, text)
             tip.SetToolTip(control, CStr(text))
         End Sub
-        Public Shared Sub ybl(tip, control, text)
-            tip.SetToolTip(control, CStr(text))
-        End Sub
     End Class
 End Namespace

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub SetTitle(tip, text)
             tip.ToolTipTitle = text
         End Sub
-        Public Shared Sub wmr(tip, text)
-            tip.ToolTipTitle = text
-        End Sub
     End Class
 End Namespace

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Sub SetFlag(tip, value)
             tip.IsBalloon = value
         End Sub
-        Public Shared Sub wcz(tip, value)
-            tip.IsBalloon = value
-        End Sub
     End Class
 End Namespace

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub SetCurrentCell(grid, cell)
             grid.CurrentCell = cell
         End Sub
-        Public Shared Sub vrp(grid, cell)
-            grid.CurrentCell = cell
-        End Sub
         Public Shared Sub SetCurrent(grid, cell)
             grid.CurrentCell = cell
         End Sub

@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Sub SetEnabled(control, value)
             control.Enabled = value
         End Sub
-        Public Shared Sub viy(control, value)
-            control.Visible = value
-        End Sub
     End Class
 End Namespace

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub Apply(form, state)
             form.WindowState = state
         End Sub
-        Public Shared Sub zhl(form, state)
-            form.WindowState = state
-        End Sub
         Public Shared Sub SetMainState(form, state)
             form.WindowState = state
         End Sub

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetX(point) As Integer
             Return point.X
         End Function
-        Public Shared Function wbn(point) As Integer
-            Return point.X
-        End Function
     End Class
 End Namespace

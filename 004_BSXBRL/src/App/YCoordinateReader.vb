@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetY(point) As Integer
             Return point.Y
         End Function
-        Public Shared Function xjd(point) As Integer
-            Return point.Y
-        End Function
     End Class
 End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.App
+    Public NotInheritable Class AlertBeeper
+        Public Shared Sub Run()
+            Interaction.Beep()
+        End Sub
+        Public Shared Sub Clear()
+            Interaction.Beep()
+        End Sub
+        Public Shared Sub ShowAlert()
+            Interaction.Beep()
+        End Sub
+    End Class
+End Namespace

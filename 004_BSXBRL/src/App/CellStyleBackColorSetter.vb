@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class CellStyleBackColorSetter
+        Public Shared Sub SetBackColor(style As Object, color As Object)
+            style.BackColor = color
+        End Sub
+    End Class
+End Namespace

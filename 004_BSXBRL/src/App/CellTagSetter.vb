@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class CellTagSetter
+        Public Shared Sub SetTag(cell As Object, value As Object)
+            cell.Tag = value
+        End Sub
+        Public Shared Sub ApplyStyle(cell As Object, value As Object)
+            cell.Tag = value
+        End Sub
+        Public Shared Sub SetStyle(cell As Object, value As Object)
+            cell.Tag = value
+        End Sub
+        Public Shared Sub Apply(cell As Object, value As Object)
+            cell.Tag = value
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ClickedItemReader
+        Public Shared Function GetOwner(e As Object) As Object
+            Return e.ClickedItem
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ComboItemReplacer
+        Public Shared Sub SetComboValue(items, index, value)
+            items(index) = value
+        End Sub
+    End Class
+End Namespace

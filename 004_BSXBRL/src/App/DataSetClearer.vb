@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class DataSetClearer
+        Public Shared Sub Clear(dataSet As Object)
+            dataSet.Clear()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class DefaultCellStyleReader
+        Public Shared Function GetNodeChildren(node As Object) As Object
+            Return node.DefaultCellStyle
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class DoubleCaster
+        Public Shared Function ToDouble(value As Object) As Double
+            Return CDbl(value)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class FolderDialogFactory
+        Public Shared Function CreateFolderDialog() As FolderBrowserDialog
+            Return New FolderBrowserDialog()
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class FormDisplayer
+        Public Shared Sub Apply(form As Object)
+            form.Show()
+        End Sub
+    End Class
+End Namespace

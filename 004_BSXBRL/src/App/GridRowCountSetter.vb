@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class GridRowCountSetter
+        Public Shared Sub DeleteRows(grid As Object, rowCount As Object)
+            grid.CurrentWorksheet.RowCount = rowCount
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,11 @@
+' The table behind this holder is not part of the source; every lookup returns an empty value.
+Namespace Global.App
+    Public NotInheritable Class HighlightColorProvider
+        Public Shared Function GetHighlightColor() As Color
+            Return Color.Empty
+        End Function
+        Public Shared Function GetColor() As Color
+            Return Color.Empty
+        End Function
+    End Class
+End Namespace

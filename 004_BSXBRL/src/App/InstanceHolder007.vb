@@ -1,8 +1,0 @@
-Namespace Global.App
-    ''' <summary>Hands back an instance from a table that is not part of the source: the empty value (Nothing).</summary>
-    Public NotInheritable Class InstanceHolder007
-        Public Shared Function GetInstance() As Object
-            Return Nothing
-        End Function
-    End Class
-End Namespace

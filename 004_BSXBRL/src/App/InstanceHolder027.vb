@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder027
-        Public Shared Function ReadToEnd(reader) As String
-            Return reader.ReadToEnd()
-        End Function
-    End Class
-End Namespace

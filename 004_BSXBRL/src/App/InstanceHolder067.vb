@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder067
-        Public Shared Function GetElementsByTagName(element, tag)
-            Return element.GetElementsByTagName(tag)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder103
-        Public Shared Sub SetSecurityProtocol(protocol)
-            Net.ServicePointManager.SecurityProtocol = CType(protocol, Net.SecurityProtocolType)
-        End Sub
-    End Class
-End Namespace

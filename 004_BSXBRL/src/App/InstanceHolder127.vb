@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder127
-        Public Shared Sub CopyRange(document, bookmark)
-            document.Copy(bookmark.Range)
-        End Sub
-    End Class
-End Namespace

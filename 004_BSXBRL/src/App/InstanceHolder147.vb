@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder147
-        Public Shared Function GetValue(match) As String
-            Return match.Value
-        End Function
-    End Class
-End Namespace

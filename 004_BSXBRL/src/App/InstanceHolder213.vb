@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class InstanceHolder213
-        Public Shared Sub SetValueMember(combo, member)
-            combo.ValueMember = member
-        End Sub
-    End Class
-End Namespace

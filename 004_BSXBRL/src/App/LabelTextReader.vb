@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class LabelTextReader
+        Public Shared Function GetText(label As Object) As String
+            Return label.Text
+        End Function
+        Public Shared Function GetControl(label As Object) As String
+            Return label.Text
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class RangePaster
+        Public Shared Sub Paste(range)
+            range.Paste()
+        End Sub
+    End Class
+End Namespace

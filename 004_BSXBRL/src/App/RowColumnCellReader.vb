@@ -1,0 +1,10 @@
+Namespace Global.App
+    Public NotInheritable Class RowColumnCellReader
+        Public Shared Function GetCell(cells As Object, row As Object, column As Object) As Object
+            Return cells(row, column)
+        End Function
+        Public Shared Function CellAt(cells As Object, row As Object, column As Object) As Object
+            Return cells(row, column)
+        End Function
+    End Class
+End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance08
-        Public Shared Function Count(items As Object) As Integer
-            Return items.Count
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance18
-        Public Shared Function ToLong(value As Object) As Long
-            Return CLng(value)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance32
-        Public Shared Function AreEqual(left As Object, right As Object) As Boolean
-            Return Object.Equals(left, right)
-        End Function
-    End Class
-End Namespace

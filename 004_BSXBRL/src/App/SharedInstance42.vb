@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance42
-        Public Shared Function LoadDocument(editor As Object, path As Object) As Boolean
-            Return editor.LoadDocument(path)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance55
-        Public Shared Function GetSelectedItems(listView As Object) As Object
-            Return listView.SelectedItems
-        End Function
-    End Class
-End Namespace

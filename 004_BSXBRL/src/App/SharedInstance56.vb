@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance56
-        Public Shared Sub Apply(grid As Object, index As Object)
-            grid.TabIndex = index
-        End Sub
-    End Class
-End Namespace

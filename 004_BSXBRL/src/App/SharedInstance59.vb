@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance59
-        Public Shared Function IsChecked(picker As Object) As Boolean
-            Return picker.Checked
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance67
-        Public Shared Function GetText(node As Object) As String
-            Return node.InnerText
-        End Function
-    End Class
-End Namespace

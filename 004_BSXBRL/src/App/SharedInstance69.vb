@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance69
-        Public Shared Function GetName(control As Object) As String
-            Return control.Name
-        End Function
-    End Class
-End Namespace

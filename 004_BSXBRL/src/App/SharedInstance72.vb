@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstance72
-        Public Shared Function GetDirectory(path As Object) As String
-            Return IO.Path.GetDirectoryName(CStr(path))
-        End Function
-    End Class
-End Namespace

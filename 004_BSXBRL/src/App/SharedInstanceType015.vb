@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType015
-        Public Shared Sub SetTitle(dialog As Object, title As Object)
-            dialog.Title = title
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType021
-        Public Shared Sub SetDescription(dialog As FolderBrowserDialog, text As Object)
-            dialog.Description = CStr(text)
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType037
-        Public Shared Function GetItemType(node As Object) As Object
-            Return node.ItemType
-        End Function
-    End Class
-End Namespace

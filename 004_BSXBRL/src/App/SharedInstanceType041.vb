@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType041
-        Public Shared Function ReadContent(cell As Object) As Object
-            Return cell.Data
-        End Function
-    End Class
-End Namespace

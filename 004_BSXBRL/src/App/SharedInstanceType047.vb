@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType047
-        Public Shared Sub SetValue(range As Object, value As Object)
-            range.Data = value
-        End Sub
-    End Class
-End Namespace

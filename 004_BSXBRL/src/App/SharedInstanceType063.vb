@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType063
-        Public Shared Function GetStartInfo(process As Object) As ProcessStartInfo
-            Return process.StartInfo
-        End Function
-    End Class
-End Namespace

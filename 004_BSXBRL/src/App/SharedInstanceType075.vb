@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType075
-        Public Shared Sub SetAllBorders(border As Object, style As Object)
-            border.All = style
-        End Sub
-    End Class
-End Namespace

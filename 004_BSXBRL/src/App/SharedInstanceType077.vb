@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType077
-        Public Shared Function GetBorder(range As Object) As Object
-            Return range.Border
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType083
-        Public Shared Sub DeleteRows(grid As Object, rowCount As Object)
-            grid.CurrentWorksheet.RowCount = rowCount
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType089
-        Public Shared Function ToInt(value As Object) As Integer
-            Return CInt(value)
-        End Function
-    End Class
-End Namespace

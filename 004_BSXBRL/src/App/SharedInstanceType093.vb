@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType093
-        Public Shared Function FindIndex(text As Object, part As Object) As Integer
-            Return CStr(text).IndexOf(CStr(part))
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType097
-        Public Shared Sub SetHorizontalAlign(style As Object, alignment As Object)
-            style.HAlign = alignment
-        End Sub
-    End Class
-End Namespace

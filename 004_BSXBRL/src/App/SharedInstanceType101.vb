@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType101
-        Public Shared Function ToText(value As Object) As String
-            Return CStr(value)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType105
-        Public Shared Sub SetVisible(header As Object, visible As Boolean)
-            header.IsVisible = visible
-        End Sub
-    End Class
-End Namespace

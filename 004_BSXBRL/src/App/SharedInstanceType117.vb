@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType117
-        Public Shared Function GetPosition(range As Object) As Object
-            Return range.Position
-        End Function
-    End Class
-End Namespace

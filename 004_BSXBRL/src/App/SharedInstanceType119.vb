@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType119
-        Public Shared Function Combine(left As Object, right As Object) As Object
-            Return left + right
-        End Function
-    End Class
-End Namespace

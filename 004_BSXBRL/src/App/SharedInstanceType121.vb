@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType121
-        Public Shared Sub ActivateControl(control As Object)
-            control.Select()
-        End Sub
-    End Class
-End Namespace

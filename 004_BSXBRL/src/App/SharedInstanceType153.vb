@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType153
-        Public Shared Function CreateStartInfo(fileName As Object) As ProcessStartInfo
-            Return New ProcessStartInfo(CStr(fileName))
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType171
-        Public Shared Sub DrawBackground(e As DrawItemEventArgs)
-            e.DrawBackground()
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType173
-        Public Shared Sub SetCollapsed(splitContainer As Object, collapsed As Boolean)
-            splitContainer.Panel1Collapsed = collapsed
-        End Sub
-    End Class
-End Namespace

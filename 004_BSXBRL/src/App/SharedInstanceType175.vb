@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType175
-        Public Shared Function ChangeType(value As Object, targetType As Type) As Object
-            Return Microsoft.VisualBasic.CompilerServices.Conversions.ChangeType(value, targetType)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType177
-        Public Shared Function CreateCredential(userName As Object, password As Object) As Net.NetworkCredential
-            Return New Net.NetworkCredential(CStr(userName), CStr(password))
-        End Function
-    End Class
-End Namespace

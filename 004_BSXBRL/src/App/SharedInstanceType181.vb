@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType181
-        Public Shared Sub DeleteSubKeyTree(key As Microsoft.Win32.RegistryKey, name As Object)
-            key.DeleteSubKeyTree(CStr(name))
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType197
-        Public Shared Function Subtract(left As Object, right As Object) As Object
-            Return left - right
-        End Function
-    End Class
-End Namespace

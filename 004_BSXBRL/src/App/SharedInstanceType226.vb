@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType226
-        Public Shared Sub HideForm(form As Object)
-            form.Hide()
-        End Sub
-    End Class
-End Namespace

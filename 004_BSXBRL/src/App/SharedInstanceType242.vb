@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType242
-        Public Shared Function GetNodeChildren(node As Object) As Object
-            Return node.DefaultCellStyle
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType244
-        Public Shared Function GetFolderPath(folder As Environment.SpecialFolder) As String
-            Return Environment.GetFolderPath(folder)
-        End Function
-    End Class
-End Namespace

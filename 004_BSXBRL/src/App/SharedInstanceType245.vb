@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SharedInstanceType245
-        Public Shared Sub ScrollToRow(workbook As Object, row As Object)
-            workbook.Worksheets.ActiveWorksheet.ScrollTo(row, 0)
-        End Sub
-    End Class
-End Namespace

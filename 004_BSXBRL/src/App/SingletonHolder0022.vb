@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0022
-        Public Shared Function Load(taxonomy As Object, path As Object, nodeCount As Object) As Boolean
-            Return taxonomy.Load(path, nodeCount)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder003
-        Public Shared Function Unprotect(sheet As Object, password As Object) As Boolean
-            Return sheet.Unprotect(password)
-        End Function
-    End Class
-End Namespace

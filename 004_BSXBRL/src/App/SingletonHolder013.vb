@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder013
-        Public Shared Function TrimChars(text As Object, chars As Char()) As String
-            Return CStr(text).Trim(chars)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder018
-        Public Shared Function CreateWebClient() As Net.WebClient
-            Return New Net.WebClient()
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder027
-        Public Shared Sub Show(content As Object, dockPanel As Object)
-            content.Show(dockPanel)
-        End Sub
-    End Class
-End Namespace

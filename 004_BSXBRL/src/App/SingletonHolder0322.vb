@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0322
-        Public Shared Sub SetWindowStyle(info As ProcessStartInfo, style As ProcessWindowStyle)
-            info.WindowStyle = style
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0412
-        Public Shared Function DoDragDrop(control As Object, data As Object, effects As DragDropEffects) As DragDropEffects
-            Return control.DoDragDrop(data, effects)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder043
-        Public Shared Function GetStart(range As Object) As Object
-            Return range.StartPos
-        End Function
-    End Class
-End Namespace

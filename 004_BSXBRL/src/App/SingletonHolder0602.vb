@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0602
-        Public Shared Sub Apply(range As Object, locked As Boolean)
-            range.Locked = locked
-        End Sub
-    End Class
-End Namespace

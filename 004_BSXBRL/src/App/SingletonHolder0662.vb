@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0662
-        Public Shared Sub ImportRow(table As DataTable, row As DataRow)
-            table.ImportRow(row)
-        End Sub
-    End Class
-End Namespace

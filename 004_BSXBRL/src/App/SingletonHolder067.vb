@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder067
-        Public Shared Sub SetDialogText(dialog As Object, title As Object)
-            dialog.Title = title
-        End Sub
-    End Class
-End Namespace

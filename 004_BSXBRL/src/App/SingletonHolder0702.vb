@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0702
-        Public Shared Sub SetError(ex As Exception, lineNumber As Object)
-            Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex, CInt(lineNumber))
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0722
-        Public Shared Function GetChildNodes(node As Object) As Object
-            Return node.ChildNodes
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder083
-        Public Shared Function GetNodes(taxonomy As Object) As Object
-            Return taxonomy.Nodes
-        End Function
-    End Class
-End Namespace

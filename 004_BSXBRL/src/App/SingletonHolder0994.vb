@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder0994
-        Public Shared Function HitTest(grid As Object, x As Object, y As Object) As Object
-            Return grid.HitTest(x, y)
-        End Function
-    End Class
-End Namespace

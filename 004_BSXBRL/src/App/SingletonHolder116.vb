@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder116
-        Public Shared Sub Apply(style As Object, color As Object)
-            style.SelectionBackColor = color
-        End Sub
-    End Class
-End Namespace

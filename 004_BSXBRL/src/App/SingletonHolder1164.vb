@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1164
-        Public Shared Sub WriteValue(writer As Object, value As Object)
-            writer.Write(value)
-        End Sub
-    End Class
-End Namespace

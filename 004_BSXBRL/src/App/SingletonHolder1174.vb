@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1174
-        Public Shared Function IndexOf(list As Object, value As Object) As Integer
-            Return list.IndexOf(value)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1283
-        Public Shared Function GetElementsByTagName(document As Object, tagName As Object) As Object
-            Return document.GetElementsByTagName(tagName)
-        End Function
-    End Class
-End Namespace

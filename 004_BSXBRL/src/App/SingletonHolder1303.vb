@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1303
-        Public Shared Sub CopyFile(source As Object, destination As Object)
-            IO.File.Copy(CStr(source), CStr(destination))
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder133
-        Public Shared Function GetStartPos(range As Object) As Object
-            Return range.StartPos
-        End Function
-    End Class
-End Namespace

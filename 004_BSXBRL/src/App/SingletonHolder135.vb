@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder135
-        Public Shared Sub SaveProxy(proxy As Object, host As Object, port As Object, userName As Object, password As Object)
-            proxy.Save(host, port, userName, password)
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1383
-        Public Shared Sub Write(stream As Object, buffer As Object, offset As Object, count As Object)
-            stream.Write(buffer, offset, count)
-        End Sub
-    End Class
-End Namespace

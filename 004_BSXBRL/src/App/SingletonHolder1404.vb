@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1404
-        Public Shared Function GetButtons(e As Object) As Object
-            Return e.Button
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1482
-        Public Shared Sub Apply(item As Object, text As Object)
-            item.Text = text
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1663
-        Public Shared Sub Apply(control As Object, enabled As Boolean)
-            control.Enabled = enabled
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder174
-        Public Shared Sub WriteText(path As Object, text As Object)
-            IO.File.AppendAllText(CStr(path), CStr(text))
-        End Sub
-    End Class
-End Namespace

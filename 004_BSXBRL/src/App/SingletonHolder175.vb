@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder175
-        Public Shared Sub SetOption(dialog As FolderBrowserDialog, value As Boolean)
-            dialog.ShowNewFolderButton = value
-        End Sub
-    End Class
-End Namespace

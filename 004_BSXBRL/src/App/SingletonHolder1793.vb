@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1793
-        Public Shared Function CreateThread(start As Threading.ThreadStart) As Threading.Thread
-            Return New Threading.Thread(start)
-        End Function
-    End Class
-End Namespace

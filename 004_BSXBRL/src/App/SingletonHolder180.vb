@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder180
-        Public Shared Function Add(left As Object, right As Object) As Object
-            Return left + right
-        End Function
-    End Class
-End Namespace

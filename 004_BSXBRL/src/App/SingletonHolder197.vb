@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder197
-        Public Shared Sub SetSort(view As Object, sort As Object)
-            view.Sort = sort
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder199
-        Public Shared Function CreateIntList() As List(Of Integer)
-            Return New List(Of Integer)()
-        End Function
-    End Class
-End Namespace

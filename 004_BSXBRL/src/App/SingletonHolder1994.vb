@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder1994
-        Public Shared Sub SetCancel(e As Object, cancel As Boolean)
-            e.Cancel = cancel
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2083
-        Public Shared Function GetValue(interior As Object) As Object
-            Return interior.Color
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2133
-        Public Shared Sub SetFlag(target As Object, value As Boolean)
-            target.Enabled = value
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder214
-        Public Shared Function GetEnumerator(items As Object) As Object
-            Return items.GetEnumerator()
-        End Function
-    End Class
-End Namespace

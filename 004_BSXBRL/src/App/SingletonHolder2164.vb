@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2164
-        Public Shared Function GetItem(items As Object, index As Object) As Object
-            Return items(index)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder217
-        Public Shared Sub SetWorkingDirectory(info As ProcessStartInfo, directory As Object)
-            info.WorkingDirectory = CStr(directory)
-        End Sub
-    End Class
-End Namespace

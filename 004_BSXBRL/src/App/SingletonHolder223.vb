@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder223
-        Public Shared Function GetRow(sheet As Object, index As Object) As Object
-            Return sheet.Rows(index)
-        End Function
-    End Class
-End Namespace

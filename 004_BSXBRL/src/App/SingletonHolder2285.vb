@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2285
-        Public Shared Function IsVisible(form As Object) As Boolean
-            Return form.Visible
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2293
-        Public Shared Function GetDownloadedLength(manager As Object) As Object
-            Return manager.DownloadedLength
-        End Function
-    End Class
-End Namespace

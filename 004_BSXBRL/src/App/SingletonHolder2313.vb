@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2313
-        Public Shared Function GetId(node As Object) As String
-            Return node.Id
-        End Function
-    End Class
-End Namespace

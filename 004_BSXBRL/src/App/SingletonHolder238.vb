@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder238
-        Public Shared Sub SetText(header As Object, text As Object)
-            header.Text = text
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2482
-        Public Shared Sub SetCellBody(worksheet As Object, address As Object, body As Object)
-            worksheet.SetCellBody(address, body)
-        End Sub
-    End Class
-End Namespace

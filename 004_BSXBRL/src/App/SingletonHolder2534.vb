@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2534
-        Public Shared Function IsLocked(cell As Object) As Boolean
-            Return cell.IsReadOnly
-        End Function
-    End Class
-End Namespace

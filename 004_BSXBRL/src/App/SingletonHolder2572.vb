@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2572
-        Public Shared Sub Append(builder As Object, text As Object)
-            builder.Append(text)
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2603
-        Public Shared Function GetRowIndex(grid As Object) As Integer
-            Return grid.CurrentCell.RowIndex
-        End Function
-    End Class
-End Namespace

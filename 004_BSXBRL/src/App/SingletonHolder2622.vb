@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2622
-        Public Shared Function CreateProxy(address As Object) As Net.WebProxy
-            Return New Net.WebProxy(CStr(address))
-        End Function
-    End Class
-End Namespace

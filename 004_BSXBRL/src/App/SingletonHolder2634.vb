@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2634
-        Public Shared Function CreateReader(stream As IO.Stream) As IO.StreamReader
-            Return New IO.StreamReader(stream)
-        End Function
-    End Class
-End Namespace

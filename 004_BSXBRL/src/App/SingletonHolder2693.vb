@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2693
-        Public Shared Function ToBoolean(value As Object) As Boolean
-            Return CBool(value)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2742
-        Public Shared Sub SetItem(table As Object, key As Object, value As Object)
-            table(key) = value
-        End Sub
-    End Class
-End Namespace

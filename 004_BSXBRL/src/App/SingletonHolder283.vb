@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder283
-        Public Shared Function CreateFolderDialog() As FolderBrowserDialog
-            Return New FolderBrowserDialog()
-        End Function
-    End Class
-End Namespace

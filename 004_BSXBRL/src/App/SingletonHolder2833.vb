@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2833
-        Public Shared Function BeginInvoke(control As Control, method As [Delegate], argument As Object) As IAsyncResult
-            Return control.BeginInvoke(method, New Object() {argument})
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2865
-        Public Shared Function GetOwner(e As Object) As Object
-            Return e.ClickedItem
-        End Function
-    End Class
-End Namespace

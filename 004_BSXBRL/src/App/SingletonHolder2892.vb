@@ -1,8 +1,0 @@
-' A new, empty list of the credit entry type declared elsewhere in this assembly.
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2892
-        Public Shared Function Create() As Object
-            Return Activator.CreateInstance(GetType(List(Of )).MakeGenericType(GetType(SingletonHolder2892).Assembly.GetTypes().First(Function(t) t.Name = "CrLedgerEntry")))
-        End Function
-    End Class
-End Namespace

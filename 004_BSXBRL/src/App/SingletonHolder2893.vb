@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2893
-        Public Shared Function GetCell(e As Object) As Object
-            Return e.Cell
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder292
-        Public Shared Sub SetFlag(listView As Object, value As Boolean)
-            listView.FullRowSelect = value
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder297
-        Public Shared Function GetWindowState(form As Object) As FormWindowState
-            Return form.WindowState
-        End Function
-    End Class
-End Namespace

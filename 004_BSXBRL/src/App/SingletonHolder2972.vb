@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder2972
-        Public Shared Function Resolve(container As Control, control As Control, forward As Boolean) As Control
-            Return container.GetNextControl(control, forward)
-        End Function
-    End Class
-End Namespace

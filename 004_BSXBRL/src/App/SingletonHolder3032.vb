@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3032
-        Public Shared Function CreateView(table As DataTable) As DataView
-            Return New DataView(table)
-        End Function
-    End Class
-End Namespace

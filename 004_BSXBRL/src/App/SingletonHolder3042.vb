@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3042
-        Public Shared Function GetFlag(textBox As Object) As Boolean
-            Return textBox.ReadOnly
-        End Function
-    End Class
-End Namespace

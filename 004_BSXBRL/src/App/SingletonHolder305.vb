@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder305
-        Public Shared Function CreateColumn(name As Object) As DataColumn
-            Return New DataColumn(CStr(name))
-        End Function
-    End Class
-End Namespace

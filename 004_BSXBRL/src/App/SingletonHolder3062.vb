@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3062
-        Public Shared Sub Add(list As Object, item As Object)
-            list.Add(item)
-        End Sub
-    End Class
-End Namespace

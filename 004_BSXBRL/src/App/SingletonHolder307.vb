@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder307
-        Public Shared Function GetValue(group As Object) As String
-            Return group.Value
-        End Function
-    End Class
-End Namespace

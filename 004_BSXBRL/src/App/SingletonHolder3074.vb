@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3074
-        Public Shared Function GetCell(cells As Object, position As Object) As Object
-            Return cells(position)
-        End Function
-    End Class
-End Namespace

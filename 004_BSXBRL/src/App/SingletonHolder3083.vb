@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3083
-        Public Shared Function GetSelection(spreadsheet As Object) As Object
-            Return spreadsheet.Selection
-        End Function
-    End Class
-End Namespace

@@ -1,8 +1,0 @@
-' A new, empty list of the debit entry type declared elsewhere in this assembly.
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3102
-        Public Shared Function Create() As Object
-            Return Activator.CreateInstance(GetType(List(Of )).MakeGenericType(GetType(SingletonHolder3102).Assembly.GetTypes().First(Function(t) t.Name = "DBLedgerEntry")))
-        End Function
-    End Class
-End Namespace

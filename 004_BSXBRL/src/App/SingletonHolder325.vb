@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder325
-        Public Shared Sub SetFileName(info As ProcessStartInfo, fileName As Object)
-            info.FileName = CStr(fileName)
-        End Sub
-    End Class
-End Namespace

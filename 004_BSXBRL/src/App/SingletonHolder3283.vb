@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3283
-        Public Shared Sub CreateDirectory(path As Object)
-            IO.Directory.CreateDirectory(CStr(path))
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3333
-        Public Shared Sub SetValue(key As Microsoft.Win32.RegistryKey, name As Object, value As Object)
-            key.SetValue(CStr(name), value)
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3393
-        Public Shared Function Parse(taxonomy As Object, nodeCount As Object) As Boolean
-            Return taxonomy.Parse(nodeCount)
-        End Function
-    End Class
-End Namespace

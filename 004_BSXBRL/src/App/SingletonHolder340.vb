@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder340
-        Public Shared Function IsValid(value As Object) As Boolean
-            Return IsNumeric(value)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3533
-        Public Shared Function GetFirstRow(range As Object) As Integer
-            Return range.Row
-        End Function
-    End Class
-End Namespace

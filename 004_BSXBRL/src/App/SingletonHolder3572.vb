@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3572
-        Public Shared Function GetState(manager As Object) As Object
-            Return manager.State
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder373
-        Public Shared Function GetTypeFromClsid(classId As Guid) As Type
-            Return Type.GetTypeFromCLSID(classId)
-        End Function
-    End Class
-End Namespace

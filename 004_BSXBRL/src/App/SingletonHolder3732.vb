@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3732
-        Public Shared Function GetKeyCode(e As Object) As Object
-            Return e.KeyCode
-        End Function
-    End Class
-End Namespace

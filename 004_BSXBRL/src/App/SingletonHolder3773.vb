@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3773
-        Public Shared Function IsBusy(worker As Object) As Boolean
-            Return worker.IsBusy
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder379
-        Public Shared Function Start(process As Process) As Boolean
-            Return process.Start()
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3813
-        Public Shared Function GetValue(worksheet As Object) As Object
-            Return worksheet.UsedRange
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3902
-        Public Shared Function JoinLines(separator As Object, lines As Object) As String
-            Return String.Join(CStr(separator), lines)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder3912
-        Public Shared Sub SetHeight(control As Object, height As Object)
-            control.Height = height
-        End Sub
-    End Class
-End Namespace

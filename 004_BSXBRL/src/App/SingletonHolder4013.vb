@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder4013
-        Public Shared Function GetRowCount(worksheet As Object, limit As Object) As Integer
-            Return Math.Min(CInt(worksheet.RowCount), CInt(limit))
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder4072
-        Public Shared Function IsVisible(column As Object) As Boolean
-            Return column.Visible
-        End Function
-    End Class
-End Namespace

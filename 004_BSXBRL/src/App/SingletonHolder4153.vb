@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder4153
-        Public Shared Function Fill(adapter As Object, data As Object) As Integer
-            Return adapter.Fill(data)
-        End Function
-    End Class
-End Namespace

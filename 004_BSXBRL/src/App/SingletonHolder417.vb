@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder417
-        Public Shared Sub Apply(worksheet As Object, columnCount As Object)
-            worksheet.ColumnCount = columnCount
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder4192
-        Public Shared Function AddParameter(parameters As Object, name As Object, type As Object, size As Object) As Object
-            Return parameters.Add(name, type, size)
-        End Function
-    End Class
-End Namespace

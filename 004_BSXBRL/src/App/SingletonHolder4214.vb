@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder4214
-        Public Shared Sub SetTag(item As Object, value As Object)
-            item.Tag = value
-        End Sub
-    End Class
-End Namespace

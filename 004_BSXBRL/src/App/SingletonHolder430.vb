@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SingletonHolder430
-        Public Shared Sub CopyRange(range As Object, destination As Object)
-            range.Copy(destination)
-        End Sub
-    End Class
-End Namespace

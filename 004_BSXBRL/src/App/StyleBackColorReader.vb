@@ -1,0 +1,16 @@
+Namespace Global.App
+    Public NotInheritable Class StyleBackColorReader
+        Public Shared Function GetValue(style As Object) As Object
+            Return style.BackColor
+        End Function
+        Public Shared Function Convert(style As Object) As Object
+            Return style.BackColor
+        End Function
+        Public Shared Function ToValue(style As Object) As Object
+            Return style.BackColor
+        End Function
+        Public Shared Function GetKind(style As Object) As Object
+            Return style.BackColor
+        End Function
+    End Class
+End Namespace

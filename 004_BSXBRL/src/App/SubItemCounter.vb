@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class SubItemCounter
+        Public Shared Function Count(items As Object) As Integer
+            Return items.Count
+        End Function
+    End Class
+End Namespace
