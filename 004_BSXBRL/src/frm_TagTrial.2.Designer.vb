@@ -1,4 +1,0 @@
-Partial Class frm_TagTrial
-    Inherits System.Windows.Forms.Form
-
-End Class
