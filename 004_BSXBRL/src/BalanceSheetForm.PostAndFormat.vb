@@ -78,7 +78,7 @@ Partial Public Class BalanceSheetForm
     ''' </summary>
     Private Sub SaveandPost(ByVal dt As DataTable, ByVal StatementType As String)
         _remoteServer.InitialiseConn(Connection, ConnectionString & SourcePath, SQLDB.DbName)
-        Dim CompanyId As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, "Delete from " & TableSummary & " Where Type='" & StatementType & "' And Prefix='" & Prefix & "'", ConnectionStatus))
+        Dim CompanyId As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(Connection, "Delete from " & TableSummary & " Where Type='" & StatementType & "' And Prefix='" & Prefix & "'", ConnectionStatus))
         Dim cmd As New OleDbCommand
         ' OleDb binds parameters by position, not by name. This Add order must match the
         ' placeholder order in the insert query.
@@ -93,7 +93,7 @@ Partial Public Class BalanceSheetForm
             cmd.Parameters(ColParent).Value = dr(ColParent)
             cmd.Parameters("Type").Value = dr(ColType)
             cmd.Parameters(ColValue).Value = dr(ColValue)
-            If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(Connection, query, ConnectionStatus, Cmd_Master(cmd))) = 0 Or CStr(ConnectionStatus) <> "" Then
+            If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(Connection, query, ConnectionStatus, Cmd_Master(cmd))) = 0 Or CStr(ConnectionStatus) <> "" Then
             End If
         Next
     End Sub

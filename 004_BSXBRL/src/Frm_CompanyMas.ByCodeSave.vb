@@ -176,7 +176,7 @@ Partial Public Class Frm_CompanyMas
                     ' The row count decides which command text stores the director login. Both
                     ' branches add login, password and name in the same order, so both command
                     ' texts must take them in that order.
-                    If AppHelpers.RowCounter.GetCount(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.EnumLookup.GetInt(99432)))) > AppHelpers.EnumLookup.GetInt(99436) Then
+                    If AppHelpers.RowCounter.GetCount(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.EnumLookup.GetInt(99432)))) > AppHelpers.EnumLookup.GetInt(99436) Then
 
                         ' This is the same command text that the final write sends to the utility
                         ' database.

@@ -26,9 +26,9 @@ Partial Public Class Frm_CompanyMas
             _remoteServer.GetDataSet(AppSettings.Connection, ManifestDataHolder.GetString2(108475), AppSettings.ConnectionStatus, AppSettings.CacheData, ManifestDataHolder.GetString2(99437))
             ' ImageUrl and IconName are only overwritten when the fetched table has enough rows;
             ' otherwise, or on any error, they keep their earlier values.
-            If RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), EnumLookup.GetInt(95324)))) > EnumLookup.GetInt(95328) Then
-                AppSettings.ImageUrl = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), EnumLookup.GetInt(95332))), EnumLookup.GetInt(95336)), ManifestDataHolder.GetString2(108536)))
-                AppSettings.IconName = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), EnumLookup.GetInt(95340))), EnumLookup.GetInt(95344)), ManifestDataHolder.GetString2(108551)))
+            If RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), EnumLookup.GetInt(95324)))) > EnumLookup.GetInt(95328) Then
+                AppSettings.ImageUrl = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), EnumLookup.GetInt(95332))), EnumLookup.GetInt(95336)), ManifestDataHolder.GetString2(108536)))
+                AppSettings.IconName = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), EnumLookup.GetInt(95340))), EnumLookup.GetInt(95344)), ManifestDataHolder.GetString2(108551)))
             End If
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ExceptionFormatter.FormatMessage(ex))
@@ -42,10 +42,10 @@ Partial Public Class Frm_CompanyMas
         _accessDatabasePath = ManifestDataHolder.GetString2(108566)
         ' The combo value is set before the refresh calls below.
         ComboItemReplacer.SetComboValue(ComboItemsProvider.GetItems(cmb_comptype), EnumLookup.GetInt(95352), ManifestDataHolder.GetString2(108591))
-        ComboRefresher.RefreshCombo(cmb_comptype, EnumLookup.GetInt(95356))
-        ComboRefresher.RefreshCombo(cmb_TypeOfBalanceSheet, EnumLookup.GetInt(95360))
-        ComboRefresher.RefreshCombo(cmb_TypeOfIncomeStatement, EnumLookup.GetInt(95364))
-        ComboRefresher.RefreshCombo(cmb_NatureOfReport, EnumLookup.GetInt(95368))
+        ComboRefresher.SetSelectedIndex(cmb_comptype, EnumLookup.GetInt(95356))
+        ComboRefresher.SetSelectedIndex(cmb_TypeOfBalanceSheet, EnumLookup.GetInt(95360))
+        ComboRefresher.SetSelectedIndex(cmb_TypeOfIncomeStatement, EnumLookup.GetInt(95364))
+        ComboRefresher.SetSelectedIndex(cmb_NatureOfReport, EnumLookup.GetInt(95368))
         LoadCountries()
         Call LoadLookupData()
         ' Both sides go through NumberConverter, so versions compare as numbers rather than as

@@ -48,7 +48,7 @@ Partial Public Class Frm_CompanyMas
             Dim idParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(companyCmd), ManifestDataHolder.GetString2(109059), newId)
             Dim nameParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(companyCmd), ManifestDataHolder.GetString2(100640), StringConverter2.AsString(TextBoxReader.Read(txt_displayname)))
             DataAccessHelper.InitialiseConn(AppSettings.Connection, connectionKey, AppPaths2.GetPath(), EnumLookup.GetInt(95456))
-            Dim rowCount As Integer = IntConverter.GetParentKey(DataAccessHelper.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetCommand(companyCmd), AppSettings.ConnectionStatus, SessionState.GetOptions(companyCmd)))
+            Dim rowCount As Integer = IntConverter.ToInteger(DataAccessHelper.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetCommand(companyCmd), AppSettings.ConnectionStatus, SessionState.GetOptions(companyCmd)))
 
             'Company database from the template
             DataAccessHelper.InitialiseConn(AppSettings.Connection, Nothing, AppPaths2.GetPath(), EnumLookup.GetInt(95460))
@@ -186,14 +186,14 @@ Partial Public Class Frm_CompanyMas
                 Dim pinCodeParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(100684), StringConverter2.AsString(TextBoxReader.Read(txt_PinCode)))
                 Dim companyTypeParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(100708), companyTypeFlag)
                 Dim nominalParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110884), NumberConverter.Format(StringConverter2.AsString(TextBoxReader.Read(txt_PrefNominal))))
-                Dim subsidiaryAvailParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110915), DoubleConverter.ParseInt(subsidiaryAvailFlag))
+                Dim subsidiaryAvailParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110915), DoubleConverter.ToDouble(subsidiaryAvailFlag))
                 If AppHelpers.StringComparer.CompareString(ComboSelection.GetSelection(cmb_country), ManifestDataHolder.GetString2(93647), EnumLookup.GetInt(95708) <> 0) = 0 Then
-                    Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetIndex(cmb_state)))))
+                    Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetIndex(cmb_state)))))
                 Else
                     Dim stateIdParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93658), EnumLookup.GetInt(95712))
                 End If
-                Dim currencyParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93706), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetIndex(cmb_country)))))
-                Dim listedParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110948), DoubleConverter.ParseInt(listedFlag))
+                Dim currencyParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(93706), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetIndex(cmb_country)))))
+                Dim listedParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110948), DoubleConverter.ToDouble(listedFlag))
                 Dim holdingParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(110977), holdingFlag)
                 Dim reservedParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111008), reservedFlag)
                 Dim subsidiaryParam As OleDbParameter = ParameterFactory2.Add(CommandAccessor.GetParameters(detailsCmd), ManifestDataHolder.GetString2(111035), subsidiaryFlag)

@@ -35,11 +35,11 @@ Partial Public Class Frm_CompanyMas
             Dim a As Integer = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_country), "")
             Dim b As Integer = ListIndexer.Add(cmb_country.ItemData, ManifestKeyHolder.GetInt(100400))
 
-            For kk = ManifestKeyHolder.GetInt(100412) To RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_country), ManifestKeyHolder.GetInt(100404)))) - ManifestKeyHolder.GetInt(100408) Step ManifestKeyHolder.GetInt(100424)
+            For kk = ManifestKeyHolder.GetInt(100412) To RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_country), ManifestKeyHolder.GetInt(100404)))) - ManifestKeyHolder.GetInt(100408) Step ManifestKeyHolder.GetInt(100424)
                 ' Name and code are added together for each row, so Items and ItemData stay
                 ' parallel.
-                Dim Cnnm As Integer = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_country), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_country), ManifestKeyHolder.GetInt(100416))), kk), ManifestDataHolder.GetString2(95659))))
-                Dim Cncd As Integer = ListIndexer.Add(cmb_country.ItemData, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_country), ManifestKeyHolder.GetInt(100420))), kk), ManifestDataHolder.GetString2(95682))))
+                Dim Cnnm As Integer = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_country), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_country), ManifestKeyHolder.GetInt(100416))), kk), ManifestDataHolder.GetString2(95659))))
+                Dim Cncd As Integer = ListIndexer.Add(cmb_country.ItemData, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_country), ManifestKeyHolder.GetInt(100420))), kk), ManifestDataHolder.GetString2(95682))))
             Next
 
             ComboRefresher.SetIndex(cmb_country, ManifestKeyHolder.GetInt(100428))
@@ -80,12 +80,12 @@ Partial Public Class Frm_CompanyMas
             Dim b As Integer = ListIndexer.Add(cmb_state.ItemData, ManifestKeyHolder.GetInt(100440))
             Dim c As Integer = ListIndexer.Add(cmb_state.ItemData2, ManifestKeyHolder.GetInt(100444))
 
-            For kk = ManifestKeyHolder.GetInt(100456) To RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_state), ManifestKeyHolder.GetInt(100448)))) - ManifestKeyHolder.GetInt(100452) Step ManifestKeyHolder.GetInt(100472)
+            For kk = ManifestKeyHolder.GetInt(100456) To RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_state), ManifestKeyHolder.GetInt(100448)))) - ManifestKeyHolder.GetInt(100452) Step ManifestKeyHolder.GetInt(100472)
                 ' For each row the name goes into Items and the two codes go into ItemData and
                 ' ItemData2 at the same position. SelectStateByName depends on this alignment.
-                Dim stnmincmb As Integer = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_state), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_state), ManifestKeyHolder.GetInt(100460))), kk), ManifestDataHolder.GetString2(95875))))
-                Dim Stcd As Integer = ListIndexer.Add(cmb_state.ItemData, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_state), ManifestKeyHolder.GetInt(100464))), kk), ManifestDataHolder.GetString2(95886))))
-                Dim Stcd2 As Integer = ListIndexer.Add(cmb_state.ItemData2, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(ds_state), ManifestKeyHolder.GetInt(100468))), kk), ManifestDataHolder.GetString2(115860))))
+                Dim stnmincmb As Integer = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_state), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_state), ManifestKeyHolder.GetInt(100460))), kk), ManifestDataHolder.GetString2(95875))))
+                Dim Stcd As Integer = ListIndexer.Add(cmb_state.ItemData, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_state), ManifestKeyHolder.GetInt(100464))), kk), ManifestDataHolder.GetString2(95886))))
+                Dim Stcd2 As Integer = ListIndexer.Add(cmb_state.ItemData2, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_state), ManifestKeyHolder.GetInt(100468))), kk), ManifestDataHolder.GetString2(115860))))
             Next
 
             ComboRefresher.SetIndex(cmb_state, ManifestKeyHolder.GetInt(100476))
@@ -132,50 +132,50 @@ Partial Public Class Frm_CompanyMas
             ' Fields are read directly from the loaded table with no row-count check. If the
             ' result is empty, the first read throws, the catch below runs, and every field from
             ' this line on keeps its previous value.
-            ControlTextWriter.SetText(txt_Name, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100496))), ManifestKeyHolder.GetInt(100500)), ManifestDataHolder.GetString2(115968))))
-            ControlTextWriter.SetText(txt_CIN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100504))), ManifestKeyHolder.GetInt(100508)), ManifestDataHolder.GetString2(3846))))
-            ControlTextWriter.SetText(txt_AddLine1, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100512))), ManifestKeyHolder.GetInt(100516)), ManifestDataHolder.GetString2(91640))))
-            ControlTextWriter.SetText(txt_AddLine2, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100520))), ManifestKeyHolder.GetInt(100524)), ManifestDataHolder.GetString2(91657))))
-            ControlTextWriter.SetText(txt_City, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100528))), ManifestKeyHolder.GetInt(100532)), ManifestDataHolder.GetString2(87969))))
-            ControlTextWriter.SetText(txt_District, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100536))), ManifestKeyHolder.GetInt(100540)), ManifestDataHolder.GetString2(87978))))
-            ControlTextWriter.SetText(txt_PrefNominal, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100544))), ManifestKeyHolder.GetInt(100548)), ManifestDataHolder.GetString2(115991))))
+            ControlTextWriter.SetText(txt_Name, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100496))), ManifestKeyHolder.GetInt(100500)), ManifestDataHolder.GetString2(115968))))
+            ControlTextWriter.SetText(txt_CIN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100504))), ManifestKeyHolder.GetInt(100508)), ManifestDataHolder.GetString2(3846))))
+            ControlTextWriter.SetText(txt_AddLine1, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100512))), ManifestKeyHolder.GetInt(100516)), ManifestDataHolder.GetString2(91640))))
+            ControlTextWriter.SetText(txt_AddLine2, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100520))), ManifestKeyHolder.GetInt(100524)), ManifestDataHolder.GetString2(91657))))
+            ControlTextWriter.SetText(txt_City, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100528))), ManifestKeyHolder.GetInt(100532)), ManifestDataHolder.GetString2(87969))))
+            ControlTextWriter.SetText(txt_District, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100536))), ManifestKeyHolder.GetInt(100540)), ManifestDataHolder.GetString2(87978))))
+            ControlTextWriter.SetText(txt_PrefNominal, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100544))), ManifestKeyHolder.GetInt(100548)), ManifestDataHolder.GetString2(115991))))
 
             ' Combos are set by text, so the stored value has to match an item's text for a
             ' selection to show.
-            ComboTextAssigner.SetText(cmb_country, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100552))), ManifestKeyHolder.GetInt(100556)), ManifestDataHolder.GetString2(88006))))
+            ComboTextAssigner.SetText(cmb_country, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100552))), ManifestKeyHolder.GetInt(100556)), ManifestDataHolder.GetString2(88006))))
 
-            ComboTextAssigner.SetText(cmb_state, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100560))), ManifestKeyHolder.GetInt(100564)), ManifestDataHolder.GetString2(87995))))
-            ControlTextWriter.SetText(txt_PinCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100568))), ManifestKeyHolder.GetInt(100572)), ManifestDataHolder.GetString2(102106))))
-            ControlTextWriter.SetText(txt_Login, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100576))), ManifestKeyHolder.GetInt(100580)), ManifestDataHolder.GetString2(116020))))
-            ControlTextWriter.SetText(txt_Password, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100584))), ManifestKeyHolder.GetInt(100588)), ManifestDataHolder.GetString2(116037))))
+            ComboTextAssigner.SetText(cmb_state, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100560))), ManifestKeyHolder.GetInt(100564)), ManifestDataHolder.GetString2(87995))))
+            ControlTextWriter.SetText(txt_PinCode, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100568))), ManifestKeyHolder.GetInt(100572)), ManifestDataHolder.GetString2(102106))))
+            ControlTextWriter.SetText(txt_Login, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100576))), ManifestKeyHolder.GetInt(100580)), ManifestDataHolder.GetString2(116020))))
+            ControlTextWriter.SetText(txt_Password, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100584))), ManifestKeyHolder.GetInt(100588)), ManifestDataHolder.GetString2(116037))))
             ' Confirm is filled from the same column as Password, so a record loaded here passes
             ' the Password/Confirm match in ValidateInputs until the user edits one of the two
             ' boxes.
-            ControlTextWriter.SetText(txt_Confirm, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100592))), ManifestKeyHolder.GetInt(100596)), ManifestDataHolder.GetString2(116037))))
-            ControlTextWriter.SetText(txt_CompanyPAN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100600))), ManifestKeyHolder.GetInt(100604)), ManifestDataHolder.GetString2(116062))))
+            ControlTextWriter.SetText(txt_Confirm, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100592))), ManifestKeyHolder.GetInt(100596)), ManifestDataHolder.GetString2(116037))))
+            ControlTextWriter.SetText(txt_CompanyPAN, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100600))), ManifestKeyHolder.GetInt(100604)), ManifestDataHolder.GetString2(116062))))
 
-            ComboTextAssigner.SetText(cmb_TypeOfBalanceSheet, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100608))), ManifestKeyHolder.GetInt(100612)), ManifestDataHolder.GetString2(116083))))
-            ComboTextAssigner.SetText(cmb_TypeOfIncomeStatement, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100616))), ManifestKeyHolder.GetInt(100620)), ManifestDataHolder.GetString2(116120))))
-            ComboTextAssigner.SetText(cmb_TypeOfCashFlow, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100624))), ManifestKeyHolder.GetInt(100628)), ManifestDataHolder.GetString2(116163))))
-            ComboTextAssigner.SetText(cmb_NatureOfReport, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100632))), ManifestKeyHolder.GetInt(100636)), ManifestDataHolder.GetString2(116192))))
+            ComboTextAssigner.SetText(cmb_TypeOfBalanceSheet, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100608))), ManifestKeyHolder.GetInt(100612)), ManifestDataHolder.GetString2(116083))))
+            ComboTextAssigner.SetText(cmb_TypeOfIncomeStatement, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100616))), ManifestKeyHolder.GetInt(100620)), ManifestDataHolder.GetString2(116120))))
+            ComboTextAssigner.SetText(cmb_TypeOfCashFlow, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100624))), ManifestKeyHolder.GetInt(100628)), ManifestDataHolder.GetString2(116163))))
+            ComboTextAssigner.SetText(cmb_NatureOfReport, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100632))), ManifestKeyHolder.GetInt(100636)), ManifestDataHolder.GetString2(116192))))
 
-            ControlTextWriter.SetText(txt_McaUserid, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100640))), ManifestKeyHolder.GetInt(100644)), ManifestDataHolder.GetString2(116221))))
-            ControlTextWriter.SetText(txt_mcapassword, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100648))), ManifestKeyHolder.GetInt(100652)), ManifestDataHolder.GetString2(116236))))
+            ControlTextWriter.SetText(txt_McaUserid, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100640))), ManifestKeyHolder.GetInt(100644)), ManifestDataHolder.GetString2(116221))))
+            ControlTextWriter.SetText(txt_mcapassword, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100648))), ManifestKeyHolder.GetInt(100652)), ManifestDataHolder.GetString2(116236))))
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100656))), ManifestKeyHolder.GetInt(100660)), ManifestDataHolder.GetString2(116251)), ManifestKeyHolder.GetInt(100664), ManifestKeyHolder.GetInt(100668) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100656))), ManifestKeyHolder.GetInt(100660)), ManifestDataHolder.GetString2(116251)), ManifestKeyHolder.GetInt(100664), ManifestKeyHolder.GetInt(100668) <> 0) Then
                 ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100672))
             Else
                 ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100676))
             End If
 
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100680))), ManifestKeyHolder.GetInt(100684)), ManifestDataHolder.GetString2(116268)), ManifestKeyHolder.GetInt(100688), ManifestKeyHolder.GetInt(100692) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100680))), ManifestKeyHolder.GetInt(100684)), ManifestDataHolder.GetString2(116268)), ManifestKeyHolder.GetInt(100688), ManifestKeyHolder.GetInt(100692) <> 0) Then
                 CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100696) <> 0)
             Else
                 CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100700) <> 0)
             End If
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100704))), ManifestKeyHolder.GetInt(100708)), ManifestDataHolder.GetString2(116299)), ManifestKeyHolder.GetInt(100712), ManifestKeyHolder.GetInt(100716) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100704))), ManifestKeyHolder.GetInt(100708)), ManifestDataHolder.GetString2(116299)), ManifestKeyHolder.GetInt(100712), ManifestKeyHolder.GetInt(100716) <> 0) Then
                 ' Only one radio button of each pair is set. The other is left to its group
                 ' behaviour.
                 SelectionSetter.SetChecked(rbtn_holdingno, ManifestKeyHolder.GetInt(100720) <> 0)
@@ -186,20 +186,20 @@ Partial Public Class Frm_CompanyMas
                 ' below.
                 OnHoldingYesChanged(Nothing, Nothing)
             End If
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100728))), ManifestKeyHolder.GetInt(100732)), ManifestDataHolder.GetString2(116328)), ManifestKeyHolder.GetInt(100736), ManifestKeyHolder.GetInt(100740) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100728))), ManifestKeyHolder.GetInt(100732)), ManifestDataHolder.GetString2(116328)), ManifestKeyHolder.GetInt(100736), ManifestKeyHolder.GetInt(100740) <> 0) Then
                 SelectionSetter.SetChecked(rbtn_RPno, ManifestKeyHolder.GetInt(100744) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_RPyes, ManifestKeyHolder.GetInt(100748) <> 0)
                 OnRpYesChanged(Nothing, Nothing)
             End If
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100752))), ManifestKeyHolder.GetInt(100756)), ManifestDataHolder.GetString2(116353)), ManifestKeyHolder.GetInt(100760), ManifestKeyHolder.GetInt(100764) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100752))), ManifestKeyHolder.GetInt(100756)), ManifestDataHolder.GetString2(116353)), ManifestKeyHolder.GetInt(100760), ManifestKeyHolder.GetInt(100764) <> 0) Then
                 SelectionSetter.SetChecked(rbtn_SCno, ManifestKeyHolder.GetInt(100768) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_SCyes, ManifestKeyHolder.GetInt(100772) <> 0)
                 OnScYesChanged(Nothing, Nothing)
             End If
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100776))), ManifestKeyHolder.GetInt(100780)), ManifestDataHolder.GetString2(116388)), ManifestKeyHolder.GetInt(100784), ManifestKeyHolder.GetInt(100788) <> 0) Then
+            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100776))), ManifestKeyHolder.GetInt(100780)), ManifestDataHolder.GetString2(116388)), ManifestKeyHolder.GetInt(100784), ManifestKeyHolder.GetInt(100788) <> 0) Then
                 ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108167))
             Else
                 ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108174))
@@ -207,7 +207,7 @@ Partial Public Class Frm_CompanyMas
 
             ' The stored value is cleaned and converted to text before it is compared, so a
             ' database null is compared as text and not as an object.
-            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(100792))), ManifestKeyHolder.GetInt(100796)), ManifestDataHolder.GetString2(116415))))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(100800) <> 0) = 0 Then
+            If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100792))), ManifestKeyHolder.GetInt(100796)), ManifestDataHolder.GetString2(116415))))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(100800) <> 0) = 0 Then
                 CheckBoxStateSetter.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100804) <> 0)
             Else
                 CheckBoxStateSetter.SetChecked(Chk_YrOfOp, ManifestKeyHolder.GetInt(100808) <> 0)
@@ -447,10 +447,10 @@ Partial Public Class Frm_CompanyMas
     ''' <summary>
     ''' Three late-bound member calls are chained. Each one gets an argument array with as many
     ''' empty slots as its key gives, because New Object(n - 1) creates n elements. The final result
-    ''' is converted by IntConverter.GetParentKey.
+    ''' is converted by IntConverter.ToInteger.
     ''' </summary>
     Private Function InvokeAndConvertToInt(ByVal target As Object) As Integer
-        Return IntConverter.GetParentKey(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(target, Nothing, ManifestDataHolder.GetString2(116883), New Object(ManifestKeyHolder.GetInt(100900) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(116883), New Object(ManifestKeyHolder.GetInt(100904) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(116896), New Object(ManifestKeyHolder.GetInt(100908) - 1) {}, Nothing, Nothing, Nothing))
+        Return IntConverter.ToInteger(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(target, Nothing, ManifestDataHolder.GetString2(116883), New Object(ManifestKeyHolder.GetInt(100900) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(116883), New Object(ManifestKeyHolder.GetInt(100904) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(116896), New Object(ManifestKeyHolder.GetInt(100908) - 1) {}, Nothing, Nothing, Nothing))
     End Function
 
 

@@ -73,7 +73,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' therefore run several times for one parent, including when an earlier
                     ' link row supplied the children.
                     If parentNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If
@@ -99,7 +99,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' This compares against a literal 0. A conditional row with no match in
                     ' that table is skipped before any node is created, so it gets no serial
                     ' and no tagging row.
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                         Continue For
                     End If
                 End If
@@ -119,7 +119,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The new node is taken by counting back from the end of the collection.
                     ' Nothing may be added to parentNode.Nodes between the Add and this read.
                     Dim newNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - AppHelpers.EnumLookup.GetInt(241624))
-                    AppHelpers.NodeStyler.ApplyStyle(newNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeStyler.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
 
                     ' The member calls below are late-bound, with a flag array that allows
                     ' write-back. When the flag for an argument is set after the call, the
@@ -139,8 +139,8 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The tree path of the new node is the key for the table queried next. The
                     ' node must already be attached to the tree before this call.
                     Dim fullPath As String = tgv_Taxonomy.FullPath(newNode, "")
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(fullPath)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(241660) Then
-                        Dim roleRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(fullPath)), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(241664))
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(fullPath)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(241660) Then
+                        Dim roleRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(fullPath)), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(241664))
                         If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(218176)))))), AppHelpers.ManifestDataHolder.GetString2(218199), AppHelpers.EnumLookup.GetInt(241668) <> 0) = 0 Then
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(241672) - 1) {}
@@ -348,13 +348,13 @@ Partial Public Class Frm_CstmTaggingWord
                             ' The cell is cleared first, so a missed lookup or a swallowed
                             ' exception leaves it empty rather than showing an earlier value.
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242160)), "")
-                            Dim costTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
+                            Dim costTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                             Dim costColumn As String = AppHelpers.ManifestDataHolder.GetString2(12716)
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242164) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242168)) = AppHelpers.EnumLookup.GetInt(242172)
                             If AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(242176) Then
-                                costTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
+                                costTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 costColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242180) - 1) {}
@@ -373,13 +373,13 @@ Partial Public Class Frm_CstmTaggingWord
                         ' lookup does not stop this one.
                         Try
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242224)), "")
-                            Dim liqTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
+                            Dim liqTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                             Dim liqColumn As String = AppHelpers.ManifestDataHolder.GetString2(12716)
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242228) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242232)) = AppHelpers.EnumLookup.GetInt(242236)
                             If AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(242240) Then
-                                liqTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
+                                liqTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 liqColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242244) - 1) {}
@@ -402,9 +402,9 @@ Partial Public Class Frm_CstmTaggingWord
                     Dim tagRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(_taggingTable)
                     Dim tagValues(AppHelpers.EnumLookup.GetInt(242292) - 1) As Object
                     tagValues(AppHelpers.EnumLookup.GetInt(242296)) = _rowCounter
-                    tagValues(AppHelpers.EnumLookup.GetInt(242300)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                    tagValues(AppHelpers.EnumLookup.GetInt(242300)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                     tagValues(AppHelpers.EnumLookup.GetInt(242304)) = parentSerial
-                    tagValues(AppHelpers.EnumLookup.GetInt(242308)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
+                    tagValues(AppHelpers.EnumLookup.GetInt(242308)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     tagValues(AppHelpers.EnumLookup.GetInt(242312)) = AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     tagValues(AppHelpers.EnumLookup.GetInt(242316)) = AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(128399))
                     tagValues(AppHelpers.EnumLookup.GetInt(242320)) = AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -430,21 +430,21 @@ Partial Public Class Frm_CstmTaggingWord
                     AppHelpers.CellSetter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242360)), AppHelpers.StringJoiner2.Join(AppHelpers.FilterBuilder.BuildFilter(serialPrefix, AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))))
                     ' The table is saved for each node before recursing. The rows of
                     ' completed nodes are persisted even if a deeper level later fails.
-                    AppHelpers.TableRefresher.SaveTable(_taggingTable)
+                    AppHelpers.TableRefresher.AcceptChanges(_taggingTable)
                     ' The child level is built from this row's parent key, under the same
                     ' linkId, with this node's serial as parentSerial. The recursion only ends
                     ' if the parent keys in elementTable contain no cycle.
-                    AddTaggingNodes(newNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))), elementTable, linkId, _rowCounter, serialPrefix, extraInfo)
+                    AddTaggingNodes(newNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(26016))), elementTable, linkId, _rowCounter, serialPrefix, extraInfo)
                     ' The children check must follow the recursive call, because only that
                     ' call adds this node's children.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     ElseIf removeIfEmpty Then
                         parentNode.Nodes.Remove(newNode)
                         If indexKey IsNot Nothing Then _indexByPath.Remove(indexKey)
                         If fieldKey IsNot Nothing Then _fieldMap.Remove(fieldKey)
                         tagRow.Delete()
-                        AppHelpers.TableRefresher.SaveTable(_taggingTable)
+                        AppHelpers.TableRefresher.AcceptChanges(_taggingTable)
                     End If
                 Catch ex As Exception
                 End Try
@@ -498,7 +498,7 @@ Partial Public Class Frm_CstmTaggingWord
                     PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(242488), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(242492)))), extraInfo)
                 Next
                 If parentNode.HasChildren Then
-                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         End If

@@ -338,7 +338,7 @@ Partial Public Class Frm_CstmTaggingWord
             Exit Sub
         End If
 
-        Dim nodeMatches As Boolean = ObjectEqualityChecker.Compare(StyleBackColorReader.Convert(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue())
+        Dim nodeMatches As Boolean = ObjectEqualityChecker.Compare(StyleBackColorReader.Convert(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue())
         Dim hasRows As Boolean = HasMatchingRows(CInt(Val(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239456)))))
 
         ' And binds tighter than Or, so this reads as nodeMatches Or (hasRows And kind test). The

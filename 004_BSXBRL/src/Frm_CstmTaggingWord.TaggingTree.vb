@@ -49,7 +49,7 @@ Partial Public Class Frm_CstmTaggingWord
                             ' This uses And rather than AndAlso, so every operand runs for
                             ' each row that reaches it, including the table query. The row is
                             ' skipped only when all four comparisons hold together.
-                            If If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(244920), 1, 0) = ManifestKeyHolder.GetInt(244924) And If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(244928), 1, 0) = ManifestKeyHolder.GetInt(244936) And App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(219576)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(244940) <> 0) <> ManifestKeyHolder.GetInt(244944) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(244948) Then
+                            If If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(244920), 1, 0) = ManifestKeyHolder.GetInt(244924) And If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(244928), 1, 0) = ManifestKeyHolder.GetInt(244936) And App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(219576)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(244940) <> 0) <> ManifestKeyHolder.GetInt(244944) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(244948) Then
                                 Continue For
                             End If
                         End If
@@ -87,7 +87,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The element name is written to the first cell before any late-bound
                     ' property is set, so the node has text even if a later step throws.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(244972)), elename1)
-                    NodeStyler.ApplyStyle(TargetCell, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(TargetCell, ListFactory.CreateStyle())
                     ' A late-bound call on the node's cells is made with one argument marked
                     ' for copy-back. If the callee changes that argument, the new value is
                     ' written into Cellrow's key column, so the call can alter the source row.
@@ -114,8 +114,8 @@ Partial Public Class Frm_CstmTaggingWord
                         ' The lookup runs twice with the same filter: once to test for a match
                         ' and once to take the first matching row. Both must use the same
                         ' filter, or the index may point past the end.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(COLNAME1), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(245016) Then
-                            Dim tgvnameRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(COLNAME1), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(245020))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(COLNAME1), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(245016) Then
+                            Dim tgvnameRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(COLNAME1), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(245020))
                             ' Two known values are replaced by fixed strings. Any other value
                             ' is passed through unchanged with copy-back, so that Cellrow
                             ' follows whatever the property holds.
@@ -327,7 +327,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 ' The saved row is looked up twice: once to count matches and
                                 ' once to take the first. Only the first match is used when
                                 ' several exist.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts)).Length > ManifestKeyHolder.GetInt(245572) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts)).Length > ManifestKeyHolder.GetInt(245572) Then
                                     filterParts = New String(ManifestKeyHolder.GetInt(245576) - 1) {}
                                     filterParts(ManifestKeyHolder.GetInt(245580)) = ManifestDataHolder.GetString2(12716)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245588) - 1) {}
@@ -337,7 +337,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     filterParts(ManifestKeyHolder.GetInt(245604)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245608)) = ManifestDataHolder.GetString2(218233)
                                     filterParts(ManifestKeyHolder.GetInt(245612)) = AppSettings.DefaultDateFormat
-                                    Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245616))
+                                    Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245616))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(245620)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(comparisonValue, ManifestDataHolder.GetString2(19943))))))
                                     lateTarget = NodeAccessor.GetCells(TargetCell)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245624) - 1) {}
@@ -371,7 +371,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 ' Only this part of the filter differs from the date block
                                 ' above.
                                 filterParts(ManifestKeyHolder.GetInt(245688)) = AppSettings.DefaultNumberFormat
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts)).Length > ManifestKeyHolder.GetInt(245692) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts)).Length > ManifestKeyHolder.GetInt(245692) Then
                                     filterParts = New String(ManifestKeyHolder.GetInt(245696) - 1) {}
                                     filterParts(ManifestKeyHolder.GetInt(245700)) = ManifestDataHolder.GetString2(12716)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245708) - 1) {}
@@ -381,7 +381,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     filterParts(ManifestKeyHolder.GetInt(245724)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245728)) = ManifestDataHolder.GetString2(218233)
                                     filterParts(ManifestKeyHolder.GetInt(245732)) = AppSettings.DefaultNumberFormat
-                                    Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245736))
+                                    Dim comparisonValue As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(245736))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(245740)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(comparisonValue, ManifestDataHolder.GetString2(19943))))))
                                     lateTarget = NodeAccessor.GetCells(TargetCell)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245744) - 1) {}
@@ -406,11 +406,11 @@ Partial Public Class Frm_CstmTaggingWord
                     ' of _taggingTable. RowAdder adds the values by position.
                     Dim newRowValues As Object() = New Object(ManifestKeyHolder.GetInt(245772) - 1) {}
                     newRowValues(ManifestKeyHolder.GetInt(245776)) = _rowCounter
-                    newRowValues(ManifestKeyHolder.GetInt(245780)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016))))
+                    newRowValues(ManifestKeyHolder.GetInt(245780)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(26016))))
                     ' parentIdx links this entry to its parent's entry. For the outermost rows
                     ' it is the caller's value, zero by default.
                     newRowValues(ManifestKeyHolder.GetInt(245784)) = parentIdx
-                    newRowValues(ManifestKeyHolder.GetInt(245788)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(128536))))
+                    newRowValues(ManifestKeyHolder.GetInt(245788)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(128536))))
                     newRowValues(ManifestKeyHolder.GetInt(245792)) = RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(21130))
                     ' The value stored here is read from the parent node's cells, not from
                     ' TargetCell.
@@ -431,7 +431,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' This cell is set again from the row's element name column, replacing any
                     ' shortened name written earlier, before the recursion runs.
                     CellSetter.SetCell(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(245844)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(21130))))
-                    TableRefresher.SaveTable(_taggingTable)
+                    TableRefresher.AcceptChanges(_taggingTable)
                     ' Recursion runs after this row's tagging-table entry is added and saved,
                     ' so descendants can refer to it through parentIdx. It passes an empty
                     ' selectKey, so only the outermost call is narrowed by selectKey.
@@ -442,7 +442,7 @@ Partial Public Class Frm_CstmTaggingWord
                     If TargetCell.HasChildren Then
                         ' A node made by the factory is added to the children of any node that
                         ' has children, after the recursion has filled them.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(TargetCell), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(TargetCell), NodeStyleColorProvider.CreateDefault())
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245848) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245852)) = ManifestKeyHolder.GetInt(245856)
                         If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then

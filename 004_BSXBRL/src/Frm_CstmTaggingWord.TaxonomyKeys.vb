@@ -30,7 +30,7 @@ Partial Public Class Frm_CstmTaggingWord
                 RemoveNodeBookmarks(tgv_Taxonomy.CurrentNode)
             End If
             Dim currentNode As AdvancedDataGridView.TreeGridNode
-            If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246420) Then
+            If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246420) Then
                 currentNode = tgv_Taxonomy.CurrentNode
                 SaveTagForNode(currentNode, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat))
             Else
@@ -46,11 +46,11 @@ Partial Public Class Frm_CstmTaggingWord
             End If
         ElseIf CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246440) Then
             Try
-                Dim isDefaultImage As Boolean = ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetDefault())
+                Dim isDefaultImage As Boolean = ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetValue(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetDefault())
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246444) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246448)) = ManifestKeyHolder.GetInt(246452)
-                Dim hasRows As Boolean = HasMatchingRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))))
+                Dim hasRows As Boolean = HasMatchingRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246456) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246460)) = ManifestKeyHolder.GetInt(246464)
@@ -109,10 +109,10 @@ Partial Public Class Frm_CstmTaggingWord
                                 notesNewForm.SendOption(editorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim newFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlNewForm)
                                 If AppSettings.IsConnected Then
-                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246608) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246608) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246612)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246616) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246616) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246620)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -148,7 +148,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 Dim devFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlDevForm)
                                 If AppSettings.IsConnected Then
                                     Dim noteHtml As String = ""
-                                    MessageDisplay.Send(ManifestKeyHolder.GetInt(246684))
+                                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(246684))
                                     ApplicationExiter.Process()
                                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ClipboardReader.GetText())), "", ManifestKeyHolder.GetInt(246688) <> 0) <> 0 Then
                                         HtmlEditorClearer.SetHtml(HtmlEditor1, "")
@@ -166,17 +166,17 @@ Partial Public Class Frm_CstmTaggingWord
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(246716) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(246720)) = ManifestKeyHolder.GetInt(246724)
                                         If (isTextNote Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), ManifestDataHolder.GetString2(213846))) And (If(StringMatcher.Contains(TextNormalizer.Normalize(devPath), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213865))), 1, 0) = ManifestKeyHolder.GetInt(246728)) Then
-                                            noteHtml = StringConverter2.AsString(SessionState.Clean(HtmlTextReader.GetText(HtmlEditor1)))
+                                            noteHtml = StringConverter2.AsString(SessionState.Clean(HtmlTextReader.GetHtml(HtmlEditor1)))
                                         Else
                                             noteHtml = StringConverter2.AsString(SessionState.Clean(HtmlSourceReader.GetSource(HtmlEditor1)))
                                         End If
                                     Else
                                         Return
                                     End If
-                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246732) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246732) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246736)), noteHtml)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246740) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246740) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246744)), noteHtml)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -210,10 +210,10 @@ Partial Public Class Frm_CstmTaggingWord
                                 notesForm.SendOption(noteEditorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim noteFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlForm)
                                 If AppSettings.IsConnected Then
-                                    If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246808) Then
+                                    If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246808) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246812)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
-                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246816) Then
+                                    ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246816) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246820)), AppSettings.Version)
                                         WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
@@ -291,7 +291,7 @@ Partial Public Class Frm_CstmTaggingWord
         If tgv_Taxonomy.CurrentNode Is Nothing Then
             Return
         End If
-        If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetImage()) Then
+        If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), DefaultStyle.GetTrue()) Then
             Dim dgv As DataGridView.HitTestInfo = GridHitTester.HitTest(tgv_Taxonomy, CellMouseRowReader.GetX(e), CellMouseColumnReader.GetY(e))
             If CurrentRowIndexReader.GetRowIndex(dgv) >= ManifestKeyHolder.GetInt(246912) Then
                 Dim rowView As DataRowView = CType(BoundItemReader.GetItem(GridRowGetter.GetRow(tgv_Taxonomy.Rows, CurrentRowIndexReader.GetRowIndex(dgv))), DataRowView)
@@ -301,7 +301,7 @@ Partial Public Class Frm_CstmTaggingWord
     End Sub
 
     Private Function HasExistingNote(ByVal Row As AdvancedDataGridView.TreeGridNode) As Boolean
-        Dim objDatatable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827))
+        Dim objDatatable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827))
         Dim strSQLStmt As String() = New String(ManifestKeyHolder.GetInt(246924) - 1) {}
         strSQLStmt(ManifestKeyHolder.GetInt(246928)) = ManifestDataHolder.GetString2(13509)
         Dim cells As Object = NodeAccessor.GetCells(Row)
@@ -322,9 +322,9 @@ Partial Public Class Frm_CstmTaggingWord
         For Each child As AdvancedDataGridView.TreeGridNode In e.Node.Nodes
             Try
                 If HasExistingNote(child) And child.HasChildren Then
-                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetNodeChildren(child), ColorPalette.GetImage())
+                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetDefaultCellStyle(child), ColorPalette.GetImage())
                 Else
-                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetNodeChildren(child), ColorProvider.GetImage())
+                    StyleAppearanceSetter.SetImage(DefaultCellStyleReader.GetDefaultCellStyle(child), ColorProvider.GetImage())
                 End If
             Catch ex As Exception
                 ErrorLogger.LogException(ex)
@@ -339,7 +339,7 @@ Partial Public Class Frm_CstmTaggingWord
             VisibilitySetter.SetVisible(ControlParentAccessor.GetParent(HtmlEditor1), ManifestKeyHolder.GetInt(246976) <> 0)
             VisibilitySetter.SetVisible(ContainerAccessor.GetContainer(HtmlEditor1), ManifestKeyHolder.GetInt(246980) <> 0)
             HtmlEditorClearer.SetHtml(HtmlEditor1, "")
-            If RowIndexer.GetIndex(TreeGridCellReader.GetValue(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246984) Then
+            If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246984) Then
                 HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246988))))))
             Else
                 HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246992))))))
@@ -355,7 +355,7 @@ Partial Public Class Frm_CstmTaggingWord
             Return
         End If
         If RangeEquality.Compare(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, ManifestKeyHolder.GetInt(246996))), CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Financial.Nodes(ManifestKeyHolder.GetInt(247000)).Cells, ManifestKeyHolder.GetInt(247004))), ManifestKeyHolder.GetInt(247008) <> 0) Then
-            If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetNodeChildren(tgv_Financial.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+            If ObjectEqualityChecker.AreEqual(StyleColorReader.GetValue(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Financial.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                 AlertBeeper.Run()
                 Return
             End If

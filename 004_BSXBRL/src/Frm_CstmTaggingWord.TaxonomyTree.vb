@@ -75,8 +75,8 @@ Partial Public Class Frm_CstmTaggingWord
     Public Sub RefreshData(Optional ByRef con As OleDbConnection = Nothing)
         Dim tblConcepts As DataTable = App.ConnectionFactory.NewTable()
         _remoteServer.GetDataTable(App.AppSettings.Connection, App.ManifestDataHolder.GetString2(218339), App.AppSettings.ConnectionStatus, tblConcepts, App.ManifestDataHolder.GetString2(19827))
-        App.ColumnRemover.Remove(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19827))
-        App.TableAdder.Add(App.DataSetAccessor.Current(_dataSet), tblConcepts)
+        App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
+        App.TableAdder.Add(App.DataSetAccessor.GetTables(_dataSet), tblConcepts)
         App.TableCleaner.Clean(_dataSet)
     End Sub
 
@@ -96,7 +96,7 @@ Partial Public Class Frm_CstmTaggingWord
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(81691), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(12530)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(36402), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(12530)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.SaveTable(_taggingTable)
+        App.TableRefresher.AcceptChanges(_taggingTable)
     End Sub
 
     Private Sub LoadTaxonomyNodes()
@@ -114,10 +114,10 @@ Partial Public Class Frm_CstmTaggingWord
         tgv_Taxonomy.Nodes.Clear()
         _fieldMap = App.HashtableFactory.Create()
         Dim message As String = App.ManifestDataHolder.GetString2(387778)
-        Dim rowIndex As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559))))
+        Dim rowIndex As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559))))
         App.SessionState.ShowError(App.FilterBuilder.BuildFilter(message, App.IndexBoxer.Box(rowIndex)))
 
-        dr = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(387813), _searchText, App.ManifestDataHolder.GetString2(12688)))
+        dr = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(387813), _searchText, App.ManifestDataHolder.GetString2(12688)))
 
         rowIndex = App.ManifestKeyHolder.GetInt(239836)
         Do While rowIndex < dr.Length
@@ -130,7 +130,7 @@ Partial Public Class Frm_CstmTaggingWord
                 App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
-                App.NodeStyler.ApplyStyle(nd_n, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(nd_n, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(239844) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(239848)) = App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))
@@ -161,7 +161,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                 nd_n.ImageIndex = App.ManifestKeyHolder.GetInt(239912)
                 ApplyNodeCellText(nd_n)
-                BuildTaggingTree(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), "", App.ManifestKeyHolder.GetInt(239916))
+                BuildTaggingTree(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559)), "", App.ManifestKeyHolder.GetInt(239916))
 
                 Dim childCount As Integer = nd_n.Nodes.Count
                 App.SessionState.ShowError(App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(387840), App.NodeKeyProvider.GetText(detachObj), App.ManifestDataHolder.GetString2(157575), App.IndexBoxer.Box(childCount)))
@@ -211,7 +211,7 @@ Partial Public Class Frm_CstmTaggingWord
         tgv_Taxonomy.Nodes.Clear()
         _fieldMap = App.HashtableFactory.Create()
 
-        dr = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
+        dr = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
 
         Dim rowIndex As Integer = App.ManifestKeyHolder.GetInt(239940)
         Do While rowIndex < dr.Length
@@ -224,7 +224,7 @@ Partial Public Class Frm_CstmTaggingWord
                 App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
-                App.NodeStyler.ApplyStyle(nd_n, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(nd_n, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(239948) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(239952)) = App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))
@@ -255,7 +255,7 @@ Partial Public Class Frm_CstmTaggingWord
 
                 nd_n.ImageIndex = App.ManifestKeyHolder.GetInt(240016)
 
-                Call BuildTaggingTree(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(240020))
+                Call BuildTaggingTree(drRow, nd_n, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(240020))
 
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)
@@ -334,7 +334,7 @@ Partial Public Class Frm_CstmTaggingWord
                 Dim Args As Object()
                 Dim CopyBack As Boolean()
 
-                App.NodeStyler.ApplyStyle(nd_node, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(nd_node, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(240124) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(240128)) = App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(26016))
@@ -404,7 +404,7 @@ Partial Public Class Frm_CstmTaggingWord
                     Query(App.ManifestKeyHolder.GetInt(240320)) = App.SessionState.ToStr(_currentTag)
                     Query(App.ManifestKeyHolder.GetInt(240324)) = App.ManifestDataHolder.GetString2(21329)
                     Query(App.ManifestKeyHolder.GetInt(240328)) = App.AppSettings.Original
-                    Dim Matches As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(240300)), App.ArrayJoiner.JoinValues(Query))
+                    Dim Matches As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(240300)), App.ArrayJoiner.JoinValues(Query))
                     Dim matchIndex As Integer
                     Dim dr As DataRow
                     matchIndex = App.ManifestKeyHolder.GetInt(240332)
@@ -414,7 +414,7 @@ Partial Public Class Frm_CstmTaggingWord
                         SetArgs(App.ManifestKeyHolder.GetInt(240340)) = App.ManifestKeyHolder.GetInt(240344)
                         Dim GetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(240352) - 1) {}
                         GetArgs(App.ManifestKeyHolder.GetInt(240356)) = App.ManifestKeyHolder.GetInt(240360)
-                        SetArgs(App.ManifestKeyHolder.GetInt(240348)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(21383))))
+                        SetArgs(App.ManifestKeyHolder.GetInt(240348)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(21383))))
                         App.ActionRunner.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240364) <> 0, App.ManifestKeyHolder.GetInt(240368) <> 0)
                         matchIndex += App.ManifestKeyHolder.GetInt(240372)
                     Loop
@@ -426,7 +426,7 @@ Partial Public Class Frm_CstmTaggingWord
                     Query(App.ManifestKeyHolder.GetInt(240396)) = App.SessionState.ToStr(_currentTag)
                     Query(App.ManifestKeyHolder.GetInt(240400)) = App.ManifestDataHolder.GetString2(21329)
                     Query(App.ManifestKeyHolder.GetInt(240404)) = App.AppSettings.Current
-                    Dim CurrentMatches As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(240376)), App.ArrayJoiner.JoinValues(Query))
+                    Dim CurrentMatches As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(240376)), App.ArrayJoiner.JoinValues(Query))
                     Dim currentIndex As Integer = App.ManifestKeyHolder.GetInt(240408)
                     Do While currentIndex < CurrentMatches.Length
                         Dim currentRow As DataRow = CurrentMatches(currentIndex)
@@ -434,13 +434,13 @@ Partial Public Class Frm_CstmTaggingWord
                         SetArgs(App.ManifestKeyHolder.GetInt(240416)) = App.ManifestKeyHolder.GetInt(240420)
                         Dim GetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(240428) - 1) {}
                         GetArgs(App.ManifestKeyHolder.GetInt(240432)) = App.ManifestKeyHolder.GetInt(240436)
-                        SetArgs(App.ManifestKeyHolder.GetInt(240424)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
+                        SetArgs(App.ManifestKeyHolder.GetInt(240424)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
                         App.ActionRunner.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240440) <> 0, App.ManifestKeyHolder.GetInt(240444) <> 0)
                         currentIndex += App.ManifestKeyHolder.GetInt(240448)
                     Loop
 
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nd_node), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nd_node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         App.ListIndexer.Add(_nodeList, nd_node)
                     End If

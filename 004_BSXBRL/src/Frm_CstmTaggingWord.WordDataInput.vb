@@ -35,11 +35,11 @@ Partial Public Class Frm_CstmTaggingWord
             ' This check looks at the table already in _dataSet, not at dtTagging. When that table
             ' has no CompId column, both the column removal and the cleaning are skipped, and dtTagging is
             ' still added below.
-            If AppHelpers.TableHasColumn.HasTable(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId") Then
-                AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(_dataSet), "CompId")
+            If AppHelpers.TableHasColumn.HasTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId") Then
+                AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId")
                 AppHelpers.TableCleaner.Clean(_dataSet)
             End If
-            AppHelpers.TableAdder.AddTable(AppHelpers.DataSetAccessor.Current(_dataSet), dtTagging)
+            AppHelpers.TableAdder.AddTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), dtTagging)
         Catch ex As Exception
             Dim d2 As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
@@ -232,7 +232,7 @@ Partial Public Class Frm_CstmTaggingWord
                 AppHelpers.FormRegistry.OpacityForm = New Frm_Opacity
                 ' This is the only branch that hands the dialog a table, the "AccordianTextBox"
                 ' table from the current ArchiveData set. Every other branch passes Nothing.
-                AppHelpers.FormRegistry.ShowControlForm.SetCtrl("TextBlock", "Word", AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ArchiveData), "AccordianTextBox"))
+                AppHelpers.FormRegistry.ShowControlForm.SetCtrl("TextBlock", "Word", AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ArchiveData), "AccordianTextBox"))
                 AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(246084), FormStartPosition))
                 Frm_Opacity.FormType = "Word"
                 Dim dlgResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(AppHelpers.FormRegistry.OpacityForm)

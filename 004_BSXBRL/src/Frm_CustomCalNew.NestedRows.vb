@@ -59,7 +59,7 @@ Partial Public Class Frm_CustomCalNew
                     node1.Tag.Add(rowInput(strLOOKUP_CALCULATION))
                     node1.Tag.Add(rowInput(strLOOKUP_DATA_TYPE))
                     If App.StringMatcher.Contains(App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(rowInput(strGROUP_INFORMATION)))), strAutomate) = False And App.StringMatcher.Contains(App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(rowInput(strGROUP_INFORMATION)))), strAutomate + " ") = False Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node1), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
                     End If
                     ' Only the first path stored for a key is kept; later nodes with the same key
                     ' leave it unchanged.
@@ -77,7 +77,7 @@ Partial Public Class Frm_CustomCalNew
                     ' The counter is incremented before the row is added and is shared across the
                     ' whole tree, so sequence numbers start at 1 and are unique.
                     _nodeSequence += intOne
-                    _taxonomyTable.Rows.Add(_nodeSequence, App.DoubleConverter.ParseInt(rowInput(strElement_id)), iLevel, App.DoubleConverter.ParseInt(rowInput(App.ManifestDataHolder.GetString2(128536))), rowInput(strELEMENT_NAME), rowInput(strFULLPATH), rowInput(App.ManifestDataHolder.GetString2(28060)), node1.Tag(intZero), sParentCode, "", sParentGroupID, App.NumberConverter.Format(App.SessionState.Clean(node1.Cells(intZero).Value)))
+                    _taxonomyTable.Rows.Add(_nodeSequence, App.DoubleConverter.ToDouble(rowInput(strElement_id)), iLevel, App.DoubleConverter.ToDouble(rowInput(App.ManifestDataHolder.GetString2(128536))), rowInput(strELEMENT_NAME), rowInput(strFULLPATH), rowInput(App.ManifestDataHolder.GetString2(28060)), node1.Tag(intZero), sParentCode, "", sParentGroupID, App.NumberConverter.Format(App.SessionState.Clean(node1.Cells(intZero).Value)))
                     ' Each added row is marked unchanged at once.
                     _taxonomyTable.AcceptChanges()
                     ' Depth-first recursion. The child call gets _nodeSequence as its iLevel, so
@@ -85,7 +85,7 @@ Partial Public Class Frm_CustomCalNew
                     ' element numbered 1 passes 1 to its children.
                     AddNestedTaxonomyRows(node1, CInt(rowInput(strElement_id)), ndtTaxonomy, _nodeSequence, sParentCode, sParentGroupID)
                     If node1.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node1), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -44,7 +44,7 @@ Partial Public Class Frm_CustomCalNew
                 Else
                     rw.Cells(EnumLookup.GetInt(439144)).Value = CBool(EnumLookup.GetInt(439148))
                 End If
-                NodeStyler.ApplyStyle(rw, ListFactory.CreateStyle())
+                NodeStyler.SetTag(rw, ListFactory.CreateStyle())
                 Dim rowCells As Object = NodeAccessor.GetCells(rw)
                 Dim memberName As String = ManifestDataHolder.GetString2(32923)
                 Dim callArgs As Object() = New Object(EnumLookup.GetInt(439152) - 1) {}
@@ -87,7 +87,7 @@ Partial Public Class Frm_CustomCalNew
                 Dim int_AddRow As Integer = CalendarGrid.Rows.Add()
                 Dim rw As DataGridViewRow = CalendarGrid.Rows(CalendarGrid.Rows.Count - EnumLookup.GetInt(439192))
                 rw.Cells(EnumLookup.GetInt(439196)).Value = tgv_taxonomy.CurrentNode.Cells(EnumLookup.GetInt(439200)).Value
-                NodeStyler.ApplyStyle(rw, ListFactory.CreateStyle())
+                NodeStyler.SetTag(rw, ListFactory.CreateStyle())
                 Dim rowCells As Object = NodeAccessor.GetCells(rw)
                 Dim memberName As String = ManifestDataHolder.GetString2(32923)
                 Dim callArgs As Object() = New Object(EnumLookup.GetInt(439204) - 1) {}

@@ -40,7 +40,7 @@ Partial Public Class Frm_CustomCalSchema
                         ' This takes the ID of one row selected by the parent reference. If the
                         ' selection has no row at that index or the conversion fails, the
                         ' exception is dropped and _rootLevel keeps the value it held before.
-                        _rootLevel = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector.SelectRows(taxonomyTable, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(425968)), ManifestDataHolder.GetString2(26016)))
+                        _rootLevel = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector.SelectRows(taxonomyTable, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(425968)), ManifestDataHolder.GetString2(26016)))
                     Catch rootEx As Exception
                     End Try
 
@@ -57,7 +57,7 @@ Partial Public Class Frm_CustomCalSchema
                         Next
 
                         For Each cloneItem As Object In _arrayList3
-                            Dim cloneId As Integer = IntConverter.GetParentKey(cloneItem)
+                            Dim cloneId As Integer = IntConverter.ToInteger(cloneItem)
                             callArgs = New Object(ManifestKeyHolder.GetInt(425984) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(425988)) = ManifestKeyHolder.GetInt(425992)
                             ' Every clone is built under the same parentNode with the parent's
@@ -68,7 +68,7 @@ Partial Public Class Frm_CustomCalSchema
 
                         ' Only a parent that actually received nodes gets the extra child entry.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Exit Try leaves the outer Try. The generic child loop below never runs for
@@ -90,7 +90,7 @@ Partial Public Class Frm_CustomCalSchema
                             ' The node just added is found by counting back from the end of Nodes,
                             ' so nothing may add to parentNode between these two lines.
                             Dim conceptNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(426028))
-                            NodeStyler.ApplyStyle(conceptNode, ListFactory.CreateStyle())
+                            NodeStyler.SetTag(conceptNode, ListFactory.CreateStyle())
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(426032) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(426036)) = RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))
@@ -169,7 +169,7 @@ Partial Public Class Frm_CustomCalSchema
                             ' Both text tests always run because And does not short-circuit. The
                             ' entry is added only when both results equal their expected flags.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426260)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426264)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(conceptNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(426268) - 1) {}
@@ -199,9 +199,9 @@ Partial Public Class Frm_CustomCalSchema
                             _rowCounter += ManifestKeyHolder.GetInt(426296)
                             Dim conceptValues As Object() = New Object(ManifestKeyHolder.GetInt(426300) - 1) {}
                             conceptValues(ManifestKeyHolder.GetInt(426304)) = _rowCounter
-                            conceptValues(ManifestKeyHolder.GetInt(426308)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016)))
+                            conceptValues(ManifestKeyHolder.GetInt(426308)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016)))
                             conceptValues(ManifestKeyHolder.GetInt(426312)) = level
-                            conceptValues(ManifestKeyHolder.GetInt(426316)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(128536)))
+                            conceptValues(ManifestKeyHolder.GetInt(426316)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(128536)))
                             conceptValues(ManifestKeyHolder.GetInt(426320)) = RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(21130))
                             conceptValues(ManifestKeyHolder.GetInt(426324)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(426328)))
                             conceptValues(ManifestKeyHolder.GetInt(426332)) = RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(28060))
@@ -215,14 +215,14 @@ Partial Public Class Frm_CustomCalSchema
                             conceptValues(ManifestKeyHolder.GetInt(426360)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))
                             conceptValues(ManifestKeyHolder.GetInt(426364)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(conceptNode.Cells, ManifestKeyHolder.GetInt(426368)))))
                             RowAdder.AddRow(RowCollectionProvider.GetRows(_schemaTable), conceptValues)
-                            TableRefresher.SaveTable(_schemaTable)
+                            TableRefresher.AcceptChanges(_schemaTable)
 
                             ' As in the generic branch, _rowCounter goes in the level position, so
                             ' rows built below this concept carry this concept's sequence number.
-                            BuildTaxonomyLevel(conceptNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))), taxonomyTable, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(roleRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyLevel(conceptNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))), taxonomyTable, IntConverter.ToInteger(RowFieldReader.GetColumnValue(roleRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
 
                             If conceptNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(conceptNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -261,7 +261,7 @@ Partial Public Class Frm_CustomCalSchema
                         nodeLabel = StringConverter2.AsString(StringSlicer.Substring(nodeLabel, IndexFinder.IndexOf(nodeLabel, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(426400)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426404)), nodeLabel)
-                    NodeStyler.ApplyStyle(childNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
 
                     callArgs = New Object(ManifestKeyHolder.GetInt(426408) - 1) {}
                     callArgs(ManifestKeyHolder.GetInt(426412)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
@@ -335,7 +335,7 @@ Partial Public Class Frm_CustomCalSchema
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426636)), nodeLabel)
                         If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426640)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426644)) Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(426648) - 1) {}
@@ -359,9 +359,9 @@ Partial Public Class Frm_CustomCalSchema
                     _rowCounter += ManifestKeyHolder.GetInt(426676)
                     Dim childValues As Object() = New Object(ManifestKeyHolder.GetInt(426680) - 1) {}
                     childValues(ManifestKeyHolder.GetInt(426684)) = _rowCounter
-                    childValues(ManifestKeyHolder.GetInt(426688)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))
+                    childValues(ManifestKeyHolder.GetInt(426688)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))
                     childValues(ManifestKeyHolder.GetInt(426692)) = level
-                    childValues(ManifestKeyHolder.GetInt(426696)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536)))
+                    childValues(ManifestKeyHolder.GetInt(426696)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536)))
                     childValues(ManifestKeyHolder.GetInt(426700)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))
                     childValues(ManifestKeyHolder.GetInt(426704)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(426708)))
                     childValues(ManifestKeyHolder.GetInt(426712)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
@@ -375,7 +375,7 @@ Partial Public Class Frm_CustomCalSchema
                     childValues(ManifestKeyHolder.GetInt(426740)) = ""
                     childValues(ManifestKeyHolder.GetInt(426744)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426748)))))
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_schemaTable), childValues)
-                    TableRefresher.SaveTable(_schemaTable)
+                    TableRefresher.AcceptChanges(_schemaTable)
 
                     ' The level argument here is the current _rowCounter, which is the sequence
                     ' number just given to this child's schema row. Every row added by the
@@ -386,7 +386,7 @@ Partial Public Class Frm_CustomCalSchema
                     _hideInactive = savedHideInactive
 
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch rowEx As Exception
                 End Try
@@ -410,11 +410,11 @@ Partial Public Class Frm_CustomCalSchema
         ' the concepts table.
         Dim conceptsTable As DataTable = DataSetCodec.DecompressDataTable(compressed, ManifestKeyHolder.GetInt(426760))
 
-        TableAdder.AddTable(DataSetAccessor.Current(_dataSet), ColumnCollector.Collect(conceptsTable))
+        TableAdder.AddTable(DataSetAccessor.GetTables(_dataSet), ColumnCollector.Collect(conceptsTable))
 
         ' The tag is applied after the table has been added, since it is looked up from the
         ' current data set.
-        ColumnTagger.Tag(TableAccess.GetTable(DataSetAccessor.Current(_dataSet), ManifestKeyHolder.GetInt(426764)), ManifestDataHolder.GetString2(307736))
+        ColumnTagger.Tag(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(426764)), ManifestDataHolder.GetString2(307736))
 
         TableCleaner.Clean(_dataSet)
     End Sub

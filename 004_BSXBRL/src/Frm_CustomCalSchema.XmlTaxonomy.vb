@@ -55,7 +55,7 @@ Partial Public Class Frm_CustomCalSchema
                         ' A row is skipped only when all seven outer tests and all four inner
                         ' tests hold. The first inner test counts the matching rows in another
                         ' table of _dataSet. A skipped row gets no node and no hashtable entries.
-                        If (If(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ROW_, AppHelpers.ManifestDataHolder.GetString2(26016))))))).Length < AppHelpers.EnumLookup.GetInt(427444), 1, 0) = AppHelpers.EnumLookup.GetInt(427448)) _
+                        If (If(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26326), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ROW_, AppHelpers.ManifestDataHolder.GetString2(26016))))))).Length < AppHelpers.EnumLookup.GetInt(427444), 1, 0) = AppHelpers.EnumLookup.GetInt(427448)) _
                         And (If(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ROW_, AppHelpers.ManifestDataHolder.GetString2(128456))))) = AppHelpers.EnumLookup.GetConstant(427452), 1, 0) = AppHelpers.EnumLookup.GetInt(427460)) _
                         And ((CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ROW_, AppHelpers.ManifestDataHolder.GetString2(219576)))))), AppHelpers.ManifestDataHolder.GetString2(19952), AppHelpers.EnumLookup.GetInt(427464) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(427468)) And &HFFFFFFFFL)) _
                         And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ROW_, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(213846))), 1, 0) = AppHelpers.EnumLookup.GetInt(427472)) Then
@@ -89,7 +89,7 @@ Partial Public Class Frm_CustomCalSchema
                     End If
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(item.Cells, AppHelpers.EnumLookup.GetInt(427492)), FullNamethai)
-                    AppHelpers.NodeStyler.ApplyStyle(item, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeStyler.SetTag(item, AppHelpers.ListFactory.CreateStyle())
 
                     ' This is a late-bound call with a by-reference argument. If the call changes
                     ' the argument, the new value is written back into the row's column, so the
@@ -112,8 +112,8 @@ Partial Public Class Frm_CustomCalSchema
 
                         ' When a matching row exists in the second table, the label comes from the
                         ' row's column. The lookup is run twice with the same filter.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(acc_item_code_)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427532) Then
-                            Dim tagRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(acc_item_code_)), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(427536))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(acc_item_code_)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427532) Then
+                            Dim tagRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(CObj(acc_item_code_)), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(427536))
 
                             args = New Object(AppHelpers.EnumLookup.GetInt(427540) - 1) {}
                             args(AppHelpers.EnumLookup.GetInt(427544)) = acc_item_code_
@@ -177,7 +177,7 @@ Partial Public Class Frm_CustomCalSchema
                     ' not recorded.
                     If item.HasChildren = True Then
                         ' A child is added under the node before the node's key is read.
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(item), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(item), AppHelpers.NodeStyleColorProvider.CreateDefault())
 
                         Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(427712) - 1) {}
                         keyArgs(AppHelpers.EnumLookup.GetInt(427716)) = AppHelpers.EnumLookup.GetInt(427720)
@@ -257,7 +257,7 @@ Partial Public Class Frm_CustomCalSchema
 
                     ' Top-level nodes are styled from FullPathSpecial. Deeper nodes use FullPath
                     ' instead.
-                    AppHelpers.NodeStyler.ApplyStyle(intt2, tgv_taxonomy.FullPathSpecial(intt2))
+                    AppHelpers.NodeStyler.SetTag(intt2, tgv_taxonomy.FullPathSpecial(intt2))
 
                     LoadChildNodes(intt2, oItem)
                 Catch ex As Exception
@@ -283,12 +283,12 @@ Partial Public Class Frm_CustomCalSchema
 
                 Dim intt2 As TreeGridNode = current_item.Nodes(current_item.Nodes.Count - AppHelpers.EnumLookup.GetInt(427828))
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427832)), AppHelpers.NodeInnerTextReader.GetNodeText(oItem))
-                AppHelpers.NodeStyler.ApplyStyle(intt2, tgv_taxonomy.FullPath(intt2, ""))
+                AppHelpers.NodeStyler.SetTag(intt2, tgv_taxonomy.FullPath(intt2, ""))
 
                 ' When a matching row exists in the table, an extra child is added under the node
                 ' before its XML children are loaded.
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.NodeAccessor.GetCells(intt2))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427836) Then
-                    AppHelpers.StyleAppearanceSetter.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(intt2), AppHelpers.EmptyArgsProvider.GetEmptyArgs())
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.NodeAccessor.GetCells(intt2))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427836) Then
+                    AppHelpers.StyleAppearanceSetter.SetColor(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(intt2), AppHelpers.EmptyArgsProvider.GetValue())
                 End If
 
                 ' The child's subtree is complete before the next sibling is added.

@@ -43,7 +43,7 @@ Partial Public Class Frm_Design
                     Try
                         ' Takes the key of the first selected row. If the selection is empty, the
                         ' index fails and the empty Catch leaves _fillDepth at its previous value.
-                        _fillDepth = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector.SelectRows(dsGet, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(EnumLookup.GetInt(446268)), ManifestDataHolder.GetString2(26016)))
+                        _fillDepth = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector.SelectRows(dsGet, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(EnumLookup.GetInt(446268)), ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
                     Dim dimensionRows As DataRow() = RowSelector.SelectRows(dsGet, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
@@ -56,7 +56,7 @@ Partial Public Class Frm_Design
                             ListIndexer.AddItem(_childRows, RowFieldReader.GetColumnValue(memberRow, ManifestDataHolder.GetString2(26016)))
                         Next
                         For Each childItem As Object In _childRows
-                            Dim childKey As Integer = IntConverter.GetParentKey(childItem)
+                            Dim childKey As Integer = IntConverter.ToInteger(childItem)
                             ' The parent's own cell value is read here and passed on. Every member
                             ' node therefore receives the same parent value, no matter which
                             ' dimension it came from.
@@ -68,7 +68,7 @@ Partial Public Class Frm_Design
                         ' Runs once per dimension row, after all of its members. It only runs when
                         ' parentnode actually gained children.
                         If parentnode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentnode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentnode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the generic child loop, so the rows in dr are never turned
@@ -82,7 +82,7 @@ Partial Public Class Frm_Design
                 If NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(148082)))) = EnumLookup.GetConstant(446304) Then
                     Dim groupRows As DataRow() = RowSelector.SelectRows(dsGet, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))
                     For Each groupRow As DataRow In groupRows
-                        Dim groupKey As Integer = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536)))
+                        Dim groupKey As Integer = IntConverter.ToInteger(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536)))
                         Dim itemRows As DataRow() = RowSelector.SelectRows(dsGet, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
                         For Each itemRow As DataRow In itemRows
                             ' The node is created with the element code already in one slot, so
@@ -93,7 +93,7 @@ Partial Public Class Frm_Design
                             ' The new node is fetched back from the end of the Nodes collection.
                             ' This relies on Add appending to the end.
                             Dim itemNode As AdvancedDataGridView.TreeGridNode = parentnode.Nodes(parentnode.Nodes.Count - EnumLookup.GetInt(446328))
-                            NodeStyler.ApplyStyle(itemNode, ListFactory.CreateStyle())
+                            NodeStyler.SetTag(itemNode, ListFactory.CreateStyle())
 
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             callArgs = New Object(EnumLookup.GetInt(446332) - 1) {}
@@ -114,11 +114,11 @@ Partial Public Class Frm_Design
                             ' is found, the defaults further down are used.
                             Dim nodePath As String = tgv_Taxonomy.FullPath(itemNode, "")
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446364)), RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(27604)))
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodePath), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(446368) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodePath), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(446368) Then
                                 ' The same query runs a second time and only its first row is
                                 ' used. When several info rows share one path, the rest are
                                 ' ignored.
-                                Dim infoRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodePath), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(446372))
+                                Dim infoRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodePath), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(446372))
                                 ' Two recognised values in itemRow map to fixed replacement
                                 ' strings. Any other value is passed through as it stands, with
                                 ' copy-back into itemRow.
@@ -341,10 +341,10 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446904) - 1) {}
                             indexArgs(EnumLookup.GetInt(446908)) = EnumLookup.GetInt(446912)
-                            Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                            Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                             For Each amountRow As DataRow In originalRows
                                 Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446920))
-                                total = DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446924)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
+                                total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446924)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
                                 CellWriter.SetValue(amountCell, DoubleBoxer.Box(total))
                             Next
                             nodeCells = NodeAccessor.GetCells(itemNode)
@@ -352,7 +352,7 @@ Partial Public Class Frm_Design
                             indexArgs(EnumLookup.GetInt(446936)) = EnumLookup.GetInt(446940)
                             ' Formatting only happens when at least one Original row exists. A
                             ' concept without amounts keeps whatever the cell held.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(446944) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(446944) Then
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446948)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446952))))))
                             End If
 
@@ -361,16 +361,16 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446956) - 1) {}
                             indexArgs(EnumLookup.GetInt(446960)) = EnumLookup.GetInt(446964)
-                            Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                            Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                             For Each amountRow As DataRow In currentRows
                                 Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446972))
-                                total = DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446976)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
+                                total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446976)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
                                 CellWriter.SetValue(amountCell, DoubleBoxer.Box(total))
                             Next
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446984) - 1) {}
                             indexArgs(EnumLookup.GetInt(446988)) = EnumLookup.GetInt(446992)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(446996) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(446996) Then
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(447000)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(447004))))))
                             End If
 
@@ -379,9 +379,9 @@ Partial Public Class Frm_Design
                             _rowCounter += EnumLookup.GetInt(447008)
                             Dim rowValues As Object() = New Object(EnumLookup.GetInt(447012) - 1) {}
                             rowValues(EnumLookup.GetInt(447016)) = _rowCounter
-                            rowValues(EnumLookup.GetInt(447020)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)))
+                            rowValues(EnumLookup.GetInt(447020)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016)))
                             rowValues(EnumLookup.GetInt(447024)) = Indentnation
-                            rowValues(EnumLookup.GetInt(447028)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128536)))
+                            rowValues(EnumLookup.GetInt(447028)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128536)))
                             rowValues(EnumLookup.GetInt(447032)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))
                             ' Records the parent node's cell value, so the working row can be tied
                             ' to the node it was placed under.
@@ -403,13 +403,13 @@ Partial Public Class Frm_Design
                             ' The working row is added and saved before the recursion. Rows from
                             ' nested levels therefore follow it in _dataTable with higher
                             ' counters.
-                            TableRefresher.SaveTable(_dataTable)
+                            TableRefresher.AcceptChanges(_dataTable)
                             ' Descends into the new item node with the item's key and its group's
                             ' key. _rowCounter is passed as well, so nested rows point back at
                             ' this one.
-                            PopulateNodes(itemNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                            PopulateNodes(itemNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.ToInteger(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(itemNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -444,7 +444,7 @@ Partial Public Class Frm_Design
                     ' FullPath at 361. Those later steps therefore see the code already in place.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447116)), taxonomyCode2)
                     Dim ischk As Boolean = StringMatcher.Contains(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447120)))), ManifestDataHolder.GetString2(12913))
-                    NodeStyler.ApplyStyle(childNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
 
                     nodeCells = NodeAccessor.GetCells(childNode)
                     callArgs = New Object(EnumLookup.GetInt(447124) - 1) {}
@@ -468,8 +468,8 @@ Partial Public Class Frm_Design
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447160)), TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(27604))))))
                         ' Looks up the saved info row by node path, as at 80. Without a match, the
                         ' fixed defaults in the Else at 454 apply.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(strTaxomy), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447164) Then
-                            Dim drTaxnomyInfo As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(strTaxomy), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447168))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(strTaxomy), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447164) Then
+                            Dim drTaxnomyInfo As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(strTaxomy), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447168))
                             If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(218176))))), ManifestDataHolder.GetString2(218199), EnumLookup.GetInt(447172) <> 0) = 0 Then
                                 nodeCells = NodeAccessor.GetCells(childNode)
                                 callArgs = New Object(EnumLookup.GetInt(447176) - 1) {}
@@ -683,7 +683,7 @@ Partial Public Class Frm_Design
                             filterParts(EnumLookup.GetInt(447724)) = SessionState.ToStr(_currentName)
                             filterParts(EnumLookup.GetInt(447728)) = ManifestDataHolder.GetString2(21329)
                             filterParts(EnumLookup.GetInt(447732)) = AppSettings.Original
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = EnumLookup.GetInt(447736) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = EnumLookup.GetInt(447736) Then
                                 ' The identical filter is rebuilt and run again to fetch the first
                                 ' row. Both selections must stay the same, or the count test and
                                 ' the row used can disagree.
@@ -694,7 +694,7 @@ Partial Public Class Frm_Design
                                 filterParts(EnumLookup.GetInt(447756)) = SessionState.ToStr(_currentName)
                                 filterParts(EnumLookup.GetInt(447760)) = ManifestDataHolder.GetString2(21329)
                                 filterParts(EnumLookup.GetInt(447764)) = AppSettings.Original
-                                Dim amountInfoRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))(EnumLookup.GetInt(447768))
+                                Dim amountInfoRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))(EnumLookup.GetInt(447768))
                                 ' A non-empty label on the amount row wins. Otherwise the trimmed
                                 ' code is used. Both are cleaned with the same five removals.
                                 If AppHelpers.StringComparer.CompareString(SessionState.Clean(RowFieldReader.GetColumnValue(amountInfoRow, ManifestDataHolder.GetString2(218258))), "", EnumLookup.GetInt(447772) <> 0) <> 0 Then
@@ -719,11 +719,11 @@ Partial Public Class Frm_Design
                                 indexArgs(EnumLookup.GetInt(447804)) = EnumLookup.GetInt(447808)
                                 ' Comment rows are found by the node's cell value. Only the first
                                 ' match is shown, and failures are swallowed by the inner Try.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447812) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447812) Then
                                     nodeCells = NodeAccessor.GetCells(childNode)
                                     indexArgs = New Object(EnumLookup.GetInt(447816) - 1) {}
                                     indexArgs(EnumLookup.GetInt(447820)) = EnumLookup.GetInt(447824)
-                                    Dim commentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447828))
+                                    Dim commentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447828))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447832)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(commentRow, ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -735,17 +735,17 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447836) - 1) {}
                         indexArgs(EnumLookup.GetInt(447840)) = EnumLookup.GetInt(447844)
-                        Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                        Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                         For Each amountRow As DataRow In originalRows
                             Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447852))
-                            total = DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447856)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
+                            total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447856)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
                             CellWriter.SetValue(amountCell, DoubleBoxer.Box(total))
                         Next
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447864) - 1) {}
                         indexArgs(EnumLookup.GetInt(447868)) = EnumLookup.GetInt(447872)
                         ' The cell is formatted only when Original rows exist, as at 284.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(447876) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(447876) Then
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447880)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447884))))))
                         End If
 
@@ -754,16 +754,16 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447888) - 1) {}
                         indexArgs(EnumLookup.GetInt(447892)) = EnumLookup.GetInt(447896)
-                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                         For Each amountRow As DataRow In currentRows
                             Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447904))
-                            total = DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447908)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
+                            total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447908)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
                             CellWriter.SetValue(amountCell, DoubleBoxer.Box(total))
                         Next
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447916) - 1) {}
                         indexArgs(EnumLookup.GetInt(447920)) = EnumLookup.GetInt(447924)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(447928) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(447928) Then
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447932)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447936))))))
                         End If
                     Catch ex As Exception
@@ -774,12 +774,12 @@ Partial Public Class Frm_Design
                     _rowCounter += EnumLookup.GetInt(447940)
                     Dim rowValues As Object() = New Object(EnumLookup.GetInt(447944) - 1) {}
                     rowValues(EnumLookup.GetInt(447948)) = _rowCounter
-                    rowValues(EnumLookup.GetInt(447952)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))
+                    rowValues(EnumLookup.GetInt(447952)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))
                     ' Indentnation holds the counter of the row under which this call was made,
                     ' and 0 when a caller passes none. Each working row therefore points at its
                     ' parent's row.
                     rowValues(EnumLookup.GetInt(447956)) = Indentnation
-                    rowValues(EnumLookup.GetInt(447960)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536)))
+                    rowValues(EnumLookup.GetInt(447960)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536)))
                     rowValues(EnumLookup.GetInt(447964)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))
                     rowValues(EnumLookup.GetInt(447968)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentnode.Cells, EnumLookup.GetInt(447972)))
                     rowValues(EnumLookup.GetInt(447976)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
@@ -796,14 +796,14 @@ Partial Public Class Frm_Design
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_dataTable), rowValues)
                     ' Saved before recursing, so the table already holds this row when rows for
                     ' the child's own children are added.
-                    TableRefresher.SaveTable(_dataTable)
+                    TableRefresher.AcceptChanges(_dataTable)
                     ' The child's rows receive this row's counter as Indentnation. An empty
                     ' strParent makes the nested call use the key-only filter at 22.
                     PopulateTreeNodes(childRow, childNode, dsGet, "", _rowCounter)
                     ' Only nodes that actually gained children during the recursion get the extra
                     ' entry added.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

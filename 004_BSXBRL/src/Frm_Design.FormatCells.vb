@@ -20,28 +20,28 @@ Partial Public Class Frm_Design
             indexArgs1(ManifestKeyHolder.GetInt(448024)) = ManifestKeyHolder.GetInt(448028)
             ' The cell value is unwrapped and parsed to an integer before the compare. A value
             ' that does not parse throws, and the row falls through to the Catch.
-            Dim isFirstCode As Boolean = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells1, indexArgs1, Nothing))) = ManifestKeyHolder.GetConstant(448032)
+            Dim isFirstCode As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells1, indexArgs1, Nothing))) = ManifestKeyHolder.GetConstant(448032)
             Dim nodeCells2 As Object = NodeAccessor.GetCells(e)
             Dim indexArgs2 As Object() = New Object(ManifestKeyHolder.GetInt(448040) - 1) {}
             indexArgs2(ManifestKeyHolder.GetInt(448044)) = ManifestKeyHolder.GetInt(448048)
             ' VB's Or is not short-circuit, so the second cell is read and parsed even when
             ' isFirstCode is already True. A bad value there still throws. Rows matching neither
             ' code take the Else branch and get a blank heading.
-            If isFirstCode Or DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells2, indexArgs2, Nothing))) = ManifestKeyHolder.GetConstant(448052) Then
+            If isFirstCode Or DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells2, indexArgs2, Nothing))) = ManifestKeyHolder.GetConstant(448052) Then
                 Dim nodeCells3 As Object = NodeAccessor.GetCells(e)
                 Dim indexArgs3 As Object() = New Object(ManifestKeyHolder.GetInt(448060) - 1) {}
                 indexArgs3(ManifestKeyHolder.GetInt(448064)) = ManifestKeyHolder.GetInt(448068)
                 ' Inside the coded branch, a third cell picks between the two heading styles. Both
                 ' arms set the same three things in the same order: colour, heading text and font.
                 ' A new style should set all three, or it keeps whatever the row had before.
-                If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells3, indexArgs3, Nothing))) = ManifestKeyHolder.GetConstant(448072) Then
-                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), ColorPalette.GetPrimary())
+                If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells3, indexArgs3, Nothing))) = ManifestKeyHolder.GetConstant(448072) Then
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(e), ColorPalette.GetPrimary())
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448080)), ManifestDataHolder.GetString2(544323))
                     StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448084))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448088), ManifestKeyHolder.GetInt(448092)))
                 Else
                     ' This arm shares the font family with the arm above. Only the colour, the
                     ' text, and the size and style keys differ.
-                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), BlackColorProvider.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(e), BlackColorProvider.GetColor())
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448096)), ManifestDataHolder.GetString2(544278))
                     StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448100))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448104), ManifestKeyHolder.GetInt(448108)))
                 End If
@@ -51,20 +51,20 @@ Partial Public Class Frm_Design
                 Dim indexArgs4 As Object() = New Object(ManifestKeyHolder.GetInt(448112) - 1) {}
                 indexArgs4(ManifestKeyHolder.GetInt(448116)) = ManifestKeyHolder.GetInt(448120)
                 ' The cell is read into a local before the And, so both reads always run.
-                Dim matchesFirst As Boolean = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells4, indexArgs4, Nothing))) = ManifestKeyHolder.GetConstant(448124)
+                Dim matchesFirst As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells4, indexArgs4, Nothing))) = ManifestKeyHolder.GetConstant(448124)
                 Dim nodeCells5 As Object = NodeAccessor.GetCells(e)
                 Dim indexArgs5 As Object() = New Object(ManifestKeyHolder.GetInt(448132) - 1) {}
                 indexArgs5(ManifestKeyHolder.GetInt(448136)) = ManifestKeyHolder.GetInt(448140)
                 ' VB's And is not short-circuit either, so both parses run even when matchesFirst
                 ' is False.
-                If matchesFirst And DoubleConverter.ParseInt(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells5, indexArgs5, Nothing))) = ManifestKeyHolder.GetConstant(448144) Then
+                If matchesFirst And DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells5, indexArgs5, Nothing))) = ManifestKeyHolder.GetConstant(448144) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448152)), ManifestDataHolder.GetString2(548055))
                     StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448156))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448160), ManifestKeyHolder.GetInt(448164)))
                 End If
             Else
                 ' Rows that are neither code get a blank heading. They keep the same font family
                 ' as the coded rows.
-                StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(e), ColorProvider.GetColor())
+                StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(e), ColorProvider.GetColor())
                 ' An empty string is written rather than Nothing, so the cell always holds a
                 ' String after this branch.
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448168)), "")
@@ -72,13 +72,13 @@ Partial Public Class Frm_Design
             End If
             ' Every row gets a fresh style on these four cells, whatever its type. A reused row
             ' does not carry over a style set the last time it was shown.
-            CellSetter.SetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448184)), ListFactory.CreateStyle())
-            CellSetter.SetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448188)), ListFactory.CreateStyle())
-            CellSetter.SetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448192)), ListFactory.CreateStyle())
-            CellSetter.SetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448196)), ListFactory.CreateStyle())
+            CellSetter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448184)), ListFactory.CreateStyle())
+            CellSetter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448188)), ListFactory.CreateStyle())
+            CellSetter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448192)), ListFactory.CreateStyle())
+            CellSetter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448196)), ListFactory.CreateStyle())
             ' The lookup goes through the current view of _dataSet each time a row is formatted.
             ' Changes to the table show up the next time the row is drawn.
-            Dim table As DataTable = TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(548112))
+            Dim table As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(548112))
             Dim keyColumn As String = ManifestDataHolder.GetString2(359714)
             Dim nodeCells6 As Object = NodeAccessor.GetCells(e)
             Dim indexArgs6 As Object() = New Object(ManifestKeyHolder.GetInt(448200) - 1) {}

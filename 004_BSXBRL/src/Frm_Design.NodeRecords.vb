@@ -24,8 +24,8 @@ Partial Public Class Frm_Design
 
     Private Sub UpdateNodeRecord(ByVal node As TreeGridNode, ByVal firstValue As String, ByVal secondValue As String, ByVal nodeKey As String)
         Try
-            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456324) Then
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(556518), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
+            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456324) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(556518), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
                                                      AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(456328) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456332) <> 0) = ManifestKeyHolder.GetInt(456336) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456340) - 1) {}
@@ -48,7 +48,7 @@ Partial Public Class Frm_Design
                 secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim levelParameter As OleDbParameter
                 levelParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467101), CObj(ManifestKeyHolder.GetInt(456372)))
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456376) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456380) <> 0) = ManifestKeyHolder.GetInt(456384) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456376) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456380) <> 0) = ManifestKeyHolder.GetInt(456384) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456388) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456392)) = ManifestKeyHolder.GetInt(456396)
@@ -79,8 +79,8 @@ Partial Public Class Frm_Design
     Private Sub ReplaceNodeRecord(ByVal node As TreeGridNode, ByVal firstValue As String, ByVal secondValue As String, ByVal nodeKey As String)
         Try
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetConnectionKey(), ManifestKeyHolder.GetInt(456440))
-            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456444) Then
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(556631), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
+            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456444) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(556631), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
                                              AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(456448) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456452) <> 0) = ManifestKeyHolder.GetInt(456456) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456460) - 1) {}
@@ -103,7 +103,7 @@ Partial Public Class Frm_Design
                 secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim orderParameter As OleDbParameter
                 orderParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456492)))
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456496) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456500) <> 0) = ManifestKeyHolder.GetInt(456504) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456496) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456500) <> 0) = ManifestKeyHolder.GetInt(456504) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456508) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456512)) = ManifestKeyHolder.GetInt(456516)
@@ -124,8 +124,8 @@ Partial Public Class Frm_Design
     Private Sub RemoveNodeRecord(ByVal node As TreeGridNode, ByVal firstValue As String, ByVal secondValue As String, ByVal nodeKey As String)
         Try
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetConnectionKey(), ManifestKeyHolder.GetInt(456540))
-            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456544) Then
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(557000), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
+            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(464573)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456544) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(557000), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)),
                                              AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(456548) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456552) <> 0) = ManifestKeyHolder.GetInt(456556) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456560) - 1) {}
@@ -148,7 +148,7 @@ Partial Public Class Frm_Design
                 secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim orderParameter As OleDbParameter
                 orderParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456592)))
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456596) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456600) <> 0) = ManifestKeyHolder.GetInt(456604) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456596) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456600) <> 0) = ManifestKeyHolder.GetInt(456604) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456608) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456612)) = ManifestKeyHolder.GetInt(456616)
@@ -238,14 +238,14 @@ Partial Public Class Frm_Design
             cellArgs(ManifestKeyHolder.GetInt(456708)) = ManifestKeyHolder.GetInt(456712)
             Dim nodeKey As String
             nodeKey = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))
-            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456716) Then
+            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456716) Then
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(456720) - 1) {}
                 parts(ManifestKeyHolder.GetInt(456724)) = ManifestDataHolder.GetString2(557150)
                 parts(ManifestKeyHolder.GetInt(456728)) = IndexFormatter.ToText(value)
                 parts(ManifestKeyHolder.GetInt(456732)) = ManifestDataHolder.GetString2(548705)
                 parts(ManifestKeyHolder.GetInt(456736)) = SessionState.ToStr(nodeKey)
                 parts(ManifestKeyHolder.GetInt(456740)) = ManifestDataHolder.GetString2(12688)
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts),
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts),
                    AppSettings.LastMessage, Nothing)) <= ManifestKeyHolder.GetInt(456744) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456748) <> 0) <> ManifestKeyHolder.GetInt(456752) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456756), MsgBoxStyle), Nothing)
@@ -258,7 +258,7 @@ Partial Public Class Frm_Design
                 keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
                 Dim valueParameter As OleDbParameter
                 valueParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467118), CObj(value))
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456760) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456764) <> 0) <> ManifestKeyHolder.GetInt(456768) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456760) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456764) <> 0) <> ManifestKeyHolder.GetInt(456768) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456772), MsgBoxStyle), Nothing)
                 End If
@@ -277,14 +277,14 @@ Partial Public Class Frm_Design
             cellArgs(ManifestKeyHolder.GetInt(456784)) = ManifestKeyHolder.GetInt(456788)
             Dim nodeKey As String
             nodeKey = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))
-            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456792) Then
+            If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456792) Then
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(456796) - 1) {}
                 parts(ManifestKeyHolder.GetInt(456800)) = ManifestDataHolder.GetString2(557349)
                 parts(ManifestKeyHolder.GetInt(456804)) = IndexFormatter.ToText(value)
                 parts(ManifestKeyHolder.GetInt(456808)) = ManifestDataHolder.GetString2(548705)
                 parts(ManifestKeyHolder.GetInt(456812)) = SessionState.ToStr(nodeKey)
                 parts(ManifestKeyHolder.GetInt(456816)) = ManifestDataHolder.GetString2(12688)
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts),
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts),
                    AppSettings.LastMessage, Nothing)) <= ManifestKeyHolder.GetInt(456820) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456824) <> 0) <> ManifestKeyHolder.GetInt(456828) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456832), MsgBoxStyle), Nothing)
@@ -297,7 +297,7 @@ Partial Public Class Frm_Design
                 keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
                 Dim valueParameter As OleDbParameter
                 valueParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467101), CObj(value))
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456836) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456840) <> 0) <> ManifestKeyHolder.GetInt(456844) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456836) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456840) <> 0) <> ManifestKeyHolder.GetInt(456844) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456848), MsgBoxStyle), Nothing)
                 End If
@@ -327,10 +327,10 @@ Partial Public Class Frm_Design
                         Dim result As DialogResult = MessageDisplayer.Display(ManifestDataHolder.GetString2(454713))
                     Else
                         Dim expanded As Boolean = currentNode.Expand()
-                        currentNode = currentNode.Nodes(CInt(IntegerConverter.ToNumber(App.DoubleConverter.ParseInt(ArrayAccess.GetItem(parts, index)))))
+                        currentNode = currentNode.Nodes(CInt(IntegerConverter.ToNumber(App.DoubleConverter.ToDouble(ArrayAccess.GetItem(parts, index)))))
                     End If
                 Else
-                    currentNode = tgv_Taxonomy.Nodes(CInt(IntegerConverter.ToNumber(App.DoubleConverter.ParseInt(ArrayAccess.GetItem(parts, index)))))
+                    currentNode = tgv_Taxonomy.Nodes(CInt(IntegerConverter.ToNumber(App.DoubleConverter.ToDouble(ArrayAccess.GetItem(parts, index)))))
                 End If
             End If
         Next
@@ -354,7 +354,7 @@ Partial Public Class Frm_Design
             selectForm = New Frm_NewSelectNode2013()
             Dim result As DialogResult
             Dim keyChar As Char = App.CharConverter.ToChar(CInt(KeyCodeReader.GetKeyValue(e)))
-            selectForm.SendOption(_dataSet, CharToString.Convert(keyChar), TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ComboSelection.GetText(WebCombo1), _elementNodes)
+            selectForm.SendOption(_dataSet, CharToString.Convert(keyChar), TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ComboSelection.GetText(WebCombo1), _elementNodes)
             ControlLocationSetter.SetLocation(selectForm, New System.Drawing.Point(PointX.GetPoint(PanelLocator.GetScreenLocation(Panel1Accessor.GetPanel1(SplitContainer1)))))
             result = DialogRunner.ShowDialog(selectForm)
             selectForm.Dispose()

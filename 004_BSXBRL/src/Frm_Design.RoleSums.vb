@@ -58,7 +58,7 @@ Partial Public Class Frm_Design
                     ' node.Nodes. It depends on Nodes.Add having just appended the new node,
                     ' so no node may be inserted or removed between the two lines.
                     Dim nextNode As TreeGridNode = node.Nodes(node.Nodes.Count - App.ManifestKeyHolder.GetInt(444640))
-                    App.NodeStyler.ApplyStyle(nextNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(nextNode, App.ListFactory.CreateStyle())
 
                     ' A member is invoked by name on the node's cells, with copyBack marking
                     ' the argument as ByRef. If the callee changes the argument, the new value
@@ -84,8 +84,8 @@ Partial Public Class Frm_Design
 
                     ' The same filter is run twice: once to count the rows and once to take
                     ' one of them. Both filter expressions must be changed together.
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(link)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(444680) Then
-                        Dim nd1 As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(link)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(444684))
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(link)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(444680) Then
+                        Dim nd1 As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(link)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(444684))
 
                         ' The normalized column value is checked against two values. Each
                         ' match writes a fixed text. Any other value is passed through with
@@ -313,7 +313,7 @@ Partial Public Class Frm_Design
                         App.TextAppender.Append(_pathBuilder, App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.StringJoiner2.Join(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016)), App.ManifestDataHolder.GetString2(43338)), App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21130))), App.ManifestDataHolder.GetString2(43338)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Parent.Cells, App.ManifestKeyHolder.GetInt(445212)))), App.ManifestDataHolder.GetString2(58765)))
                     End If
 
-                    Dim rolesTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
+                    Dim rolesTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                     Dim roleFilter As String = App.ManifestDataHolder.GetString2(12716)
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445216) - 1) {}
@@ -331,11 +331,11 @@ Partial Public Class Frm_Design
                         ' add up: a cell at 100 with matching rows of 20 and 30 ends at 150.
                         ' Otherwise each pass overwrites the one before it, and only the last
                         ' row's sum remains.
-                        total = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445236))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21383))))
+                        total = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445236))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21383))))
                         App.CellWriter.SetValue(totalCell, App.DoubleBoxer.Box(total))
                     Next
 
-                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
+                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                     roleFilter = App.ManifestDataHolder.GetString2(12716)
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445244) - 1) {}
@@ -344,7 +344,7 @@ Partial Public Class Frm_Design
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445260)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445264))))))
                     End If
 
-                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
+                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                     roleFilter = App.ManifestDataHolder.GetString2(12716)
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445268) - 1) {}
@@ -353,11 +353,11 @@ Partial Public Class Frm_Design
                     For r2 As Integer = App.ManifestKeyHolder.GetInt(445280) To drow2.Length - 1 Step App.ManifestKeyHolder.GetInt(445292)
                         Dim drr2 As DataRow = drow2(r2)
                         Dim totalCell2 As DataGridViewCell = App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445284))
-                        total = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445288))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr2, App.ManifestDataHolder.GetString2(21383))))
+                        total = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445288))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr2, App.ManifestDataHolder.GetString2(21383))))
                         App.CellWriter.SetValue(totalCell2, App.DoubleBoxer.Box(total))
                     Next
 
-                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
+                    rolesTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                     roleFilter = App.ManifestDataHolder.GetString2(12716)
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445296) - 1) {}
@@ -377,11 +377,11 @@ Partial Public Class Frm_Design
                     ' order of _dataTable. Slots that are not set stay Nothing.
                     Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(445324) - 1) {}
                     rowValues(App.ManifestKeyHolder.GetInt(445328)) = _rowCounter
-                    rowValues(App.ManifestKeyHolder.GetInt(445332)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016))))
+                    rowValues(App.ManifestKeyHolder.GetInt(445332)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016))))
                     ' k is the counter of the row that started this level. It is 0 when the
                     ' caller does not pass it.
                     rowValues(App.ManifestKeyHolder.GetInt(445336)) = k
-                    rowValues(App.ManifestKeyHolder.GetInt(445340)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(128536))))
+                    rowValues(App.ManifestKeyHolder.GetInt(445340)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(128536))))
                     rowValues(App.ManifestKeyHolder.GetInt(445344)) = App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21130))
                     rowValues(App.ManifestKeyHolder.GetInt(445348)) = App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(128399))
                     rowValues(App.ManifestKeyHolder.GetInt(445352)) = App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(28060))
@@ -395,18 +395,18 @@ Partial Public Class Frm_Design
                     rowValues(App.ManifestKeyHolder.GetInt(445380)) = labelnm
                     rowValues(App.ManifestKeyHolder.GetInt(445384)) = App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445388))))))
                     Dim newRow As DataRow = App.RowAdder.AddRow(rows, rowValues)
-                    App.TableRefresher.SaveTable(_dataTable)
+                    App.TableRefresher.AcceptChanges(_dataTable)
 
                     ' This recursion loads the next level under the new node, keyed from this
                     ' row's id column. Data in which that key leads back to an ancestor never
                     ' ends the recursion. A stack overflow is not caught by the Try above, so
                     ' it ends the process.
-                    LoadNodes(nextNode, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016))), tbl, d, _rowCounter, role, labelnm)
+                    LoadNodes(nextNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(26016))), tbl, d, _rowCounter, role, labelnm)
 
                     ' This runs after the recursive load, so HasChildren reflects the nodes
                     ' just added under nextNode.
                     If nextNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nextNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nextNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception
@@ -452,7 +452,7 @@ Partial Public Class Frm_Design
                     ' This runs once for each outer row, after all of that row's ids have been
                     ' passed to PopulateNodes.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If

@@ -36,7 +36,7 @@ Partial Public Class Frm_Design
                 ' values stop at this level.
                 PopulateNodes(r, idN, dtR, idMaster, LivelloXBRL, EnumLookup.GetInt(443744), "", "")
                 If r.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(r), NodeStyleColorProvider.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(r), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
 
@@ -44,9 +44,9 @@ Partial Public Class Frm_Design
             ' The matching row does not get a node of its own. The recursion re-enters on the same
             ' node e with the key taken from the first match, so its children attach directly
             ' under e. The Select runs twice, once for the test and once here.
-            PopulateNodes(e, IntConverter.GetParentKey(dtR.Select(ManifestDataHolder.GetString2(26021) & IndexFormatter.ToText(idN))(EnumLookup.GetInt(443752))(ManifestDataHolder.GetString2(26016))), dtR, idMaster, LivelloXBRL, count, indexR, GoToiId)
+            PopulateNodes(e, IntConverter.ToInteger(dtR.Select(ManifestDataHolder.GetString2(26021) & IndexFormatter.ToText(idN))(EnumLookup.GetInt(443752))(ManifestDataHolder.GetString2(26016))), dtR, idMaster, LivelloXBRL, count, indexR, GoToiId)
             If e.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(e), NodeStyleColorProvider.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(e), NodeStyleColorProvider.CreateDefault())
             End If
             Exit Sub
         Else
@@ -66,7 +66,7 @@ Partial Public Class Frm_Design
                     Dim nr = e.Nodes.Add(r(ManifestDataHolder.GetString2(21130)))
                     ' Nodes.Add appends, so the last entry is the node just created.
                     Dim NewNode As TreeGridNode = e.Nodes(e.Nodes.Count - 1)
-                    NodeStyler.ApplyStyle(NewNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(NewNode, ListFactory.CreateStyle())
 
                     ' With copy-back enabled, LateCall writes any ByRef result into callArgs(0).
                     ' The If below then stores it back into the source. The same pattern repeats
@@ -228,7 +228,7 @@ Partial Public Class Frm_Design
                     ' The sum starts from whatever the cell already holds and adds each matching
                     ' row. With no match, the cell is left as it is.
                     For Each id As DataRow In _dataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(NewNode)(EnumLookup.GetInt(444440))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)
-                        NewNode.Cells(EnumLookup.GetInt(444448)).Value = AppHelpers.DoubleConverter.ParseInt(NewNode.Cells(EnumLookup.GetInt(444452)).Value) + AppHelpers.DoubleConverter.ParseInt(id(ManifestDataHolder.GetString2(21383)))
+                        NewNode.Cells(EnumLookup.GetInt(444448)).Value = AppHelpers.DoubleConverter.ToDouble(NewNode.Cells(EnumLookup.GetInt(444452)).Value) + AppHelpers.DoubleConverter.ToDouble(id(ManifestDataHolder.GetString2(21383)))
                     Next
                     ' The same filter runs a second time. Formatting is applied only if at least
                     ' one row matched.
@@ -238,7 +238,7 @@ Partial Public Class Frm_Design
 
                     ' Same accumulation as above, for the other period, into its own cell.
                     For Each lv As DataRow In _dataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(NewNode)(EnumLookup.GetInt(444492))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)
-                        NewNode.Cells(EnumLookup.GetInt(444500)).Value = AppHelpers.DoubleConverter.ParseInt(NewNode.Cells(EnumLookup.GetInt(444504)).Value) + AppHelpers.DoubleConverter.ParseInt(lv(ManifestDataHolder.GetString2(21383)))
+                        NewNode.Cells(EnumLookup.GetInt(444500)).Value = AppHelpers.DoubleConverter.ToDouble(NewNode.Cells(EnumLookup.GetInt(444504)).Value) + AppHelpers.DoubleConverter.ToDouble(lv(ManifestDataHolder.GetString2(21383)))
                     Next
                     If _dataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(NewNode)(EnumLookup.GetInt(444520))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current).Length > EnumLookup.GetInt(444524) Then
                         NewNode.Cells(EnumLookup.GetInt(444528)).Value = FormatDefaultValue(AppHelpers.StringConverter.ToText(NewNode.Cells(EnumLookup.GetInt(444532)).Value))
@@ -250,9 +250,9 @@ Partial Public Class Frm_Design
                     ' Column order must match the schema of _dataTable. Rows.Add fills the columns
                     ' by position.
                     Dim newRow As DataRow = _dataTable.Rows.Add(_rowCounter,
-                                                                AppHelpers.DoubleConverter.ParseInt(r(ManifestDataHolder.GetString2(26016))),
+                                                                AppHelpers.DoubleConverter.ToDouble(r(ManifestDataHolder.GetString2(26016))),
                                                                 count,
-                                                                AppHelpers.DoubleConverter.ParseInt(r(ManifestDataHolder.GetString2(128536))),
+                                                                AppHelpers.DoubleConverter.ToDouble(r(ManifestDataHolder.GetString2(128536))),
                                                                 r(ManifestDataHolder.GetString2(21130)),
                                                                 r(ManifestDataHolder.GetString2(128399)),
                                                                 r(ManifestDataHolder.GetString2(28060)),
@@ -262,15 +262,15 @@ Partial Public Class Frm_Design
                                                                 GoToiId,
                                                                 NumberConverter.Format(SessionState.Clean(NewNode.Cells(EnumLookup.GetInt(444604)).Value)))
                     ' Saved after every row, so rows added before a later failure are still kept.
-                    TableRefresher.SaveTable(_dataTable)
+                    TableRefresher.AcceptChanges(_dataTable)
 
                     ' Recurses into the new node with the key taken from its row and with idMaster
                     ' read from one of its cells. _rowCounter is passed as the children's count.
-                    PopulateNodes(NewNode, IntConverter.GetParentKey(r(ManifestDataHolder.GetString2(26016))), dtR, SessionState.Clean(NodeAccessor.GetCells(NewNode)(EnumLookup.GetInt(444616))), LivelloXBRL, _rowCounter, indexR, GoToiId)
+                    PopulateNodes(NewNode, IntConverter.ToInteger(r(ManifestDataHolder.GetString2(26016))), dtR, SessionState.Clean(NodeAccessor.GetCells(NewNode)(EnumLookup.GetInt(444616))), LivelloXBRL, _rowCounter, indexR, GoToiId)
                     If NewNode.HasChildren Then
                         ' Only nodes that actually got children are passed on, so leaf nodes are
                         ' skipped.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(NewNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(NewNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     System.Diagnostics.Trace.TraceError("PopulateNodes: a row under key " & idN.ToString() & " was not fully loaded. " & ex.ToString())

@@ -33,7 +33,7 @@ Partial Public Class Frm_Design
         _conceptNodes = App.HashtableFactory.Create()
         _elementNodes = App.HashtableFactory.Create()
         App.SessionState.ToStr(App.ManifestDataHolder.GetString2(82547), App.ManifestKeyHolder.GetInt(443516), App.ManifestKeyHolder.GetInt(443520))
-        Dim rootRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(368395))
+        Dim rootRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(368395))
         Dim index As Integer = App.ManifestKeyHolder.GetInt(443524)
         ' With no root rows the body never runs, and only the closing progress steps follow.
         Do While index < rootRows.Length
@@ -54,9 +54,9 @@ Partial Public Class Frm_Design
                 ' here must line up with the columns made by CreateTaxonomyTable.
                 Dim values As Object() = New Object(App.ManifestKeyHolder.GetInt(443536) - 1) {}
                 values(App.ManifestKeyHolder.GetInt(443540)) = _rowCounter
-                values(App.ManifestKeyHolder.GetInt(443544)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(AllData, App.ManifestDataHolder.GetString2(26016))))
+                values(App.ManifestKeyHolder.GetInt(443544)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(AllData, App.ManifestDataHolder.GetString2(26016))))
                 values(App.ManifestKeyHolder.GetInt(443548)) = App.ManifestKeyHolder.GetInt(443552)
-                values(App.ManifestKeyHolder.GetInt(443556)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(AllData, App.ManifestDataHolder.GetString2(128536))))
+                values(App.ManifestKeyHolder.GetInt(443556)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(AllData, App.ManifestDataHolder.GetString2(128536))))
                 values(App.ManifestKeyHolder.GetInt(443560)) = App.RowFieldReader.GetColumnValue(AllData, App.ManifestDataHolder.GetString2(21130))
                 values(App.ManifestKeyHolder.GetInt(443564)) = App.ManifestDataHolder.GetString2(4552)
                 values(App.ManifestKeyHolder.GetInt(443568)) = App.ManifestDataHolder.GetString2(4552)
@@ -68,7 +68,7 @@ Partial Public Class Frm_Design
                 ' The working-table row is added before the node is styled or filled. A later
                 ' failure in this row's Try leaves it in the table.
                 Dim AllDataDic As DataRow = App.RowAdder.AddRow(tableRows, values)
-                App.NodeStyler.ApplyStyle(sop, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(sop, App.ListFactory.CreateStyle())
 
                 Dim nameCells As Object = App.NodeAccessor.GetCells(sop)
                 Dim nameMember As String = App.ManifestDataHolder.GetString2(32923)
@@ -125,17 +125,17 @@ Partial Public Class Frm_Design
                 ' branches read the same table. Any text that matches neither value takes the last
                 ' branch.
                 If App.StringComparer.CompareString(App.ComboSelection.GetText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(443700) <> 0) = 0 Then
-                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(459146), App.ManifestKeyHolder.GetInt(443704))
+                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(459146), App.ManifestKeyHolder.GetInt(443704))
                 ElseIf App.StringComparer.CompareString(App.ComboSelection.GetText(WebCombo1), App.ManifestDataHolder.GetString2(218543), App.ManifestKeyHolder.GetInt(443708) <> 0) = 0 Then
-                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(459163), App.ManifestKeyHolder.GetInt(443712))
+                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(459163), App.ManifestKeyHolder.GetInt(443712))
                 Else
-                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(392415), App.ManifestKeyHolder.GetInt(443716))
+                    PopulateTreeNodes(AllData, sop, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(26277)), App.ManifestDataHolder.GetString2(392415), App.ManifestKeyHolder.GetInt(443716))
                 End If
 
                 ' The display file is written only when the builder's length, as text, differs
                 ' from the compared value. Without this check every root row would write a file,
                 ' empty or not.
-                If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetLength(_pathBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(443720) <> 0) <> 0 Then
+                If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_pathBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(443720) <> 0) <> 0 Then
                     Dim writer As System.IO.StreamWriter = App.StreamWriterFactory.CreateWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetDisplayPath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(443724) <> 0)
                     App.ReportWriter.WriteLine(writer, App.ReportSerializer.ToText(_pathBuilder))
                     App.WriterFlusher.CloseFile(writer)

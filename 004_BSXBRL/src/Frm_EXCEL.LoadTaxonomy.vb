@@ -21,16 +21,16 @@ Partial Public Class Frm_Excel
             For Each childNode As AdvancedDataGridView.TreeGridNode In node.Nodes
                 AddTaxonomyNodes(childNode, parentKey, table, parentText, depth, parentLevel, sheetName, filterKey)
                 If childNode.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childNode), App.NodeStyleColorProvider.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey))).Length = App.ManifestKeyHolder.GetInt(218372) Then
             ' When parentKey has this particular number of matching rows, no node is added for the
             ' matched row. The walk continues on the same grid node with that row's key, so that
             ' level is folded into its parent.
-            AddTaxonomyNodes(node, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey)))(App.ManifestKeyHolder.GetInt(218376)), App.ManifestDataHolder.GetString2(26016))), table, parentText, depth, parentLevel, sheetName, filterKey)
+            AddTaxonomyNodes(node, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey)))(App.ManifestKeyHolder.GetInt(218376)), App.ManifestDataHolder.GetString2(26016))), table, parentText, depth, parentLevel, sheetName, filterKey)
             If node.HasChildren Then
-                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
+                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
             End If
         Else
             ' Every recursive call passes depth on unchanged, so this depth test gives the same
@@ -56,7 +56,7 @@ Partial Public Class Frm_Excel
                     ' The node just added is read back counting from the end of the child list,
                     ' which relies on Add placing the new node last.
                     Dim newNode As AdvancedDataGridView.TreeGridNode = node.Nodes(node.Nodes.Count - App.ManifestKeyHolder.GetInt(218412))
-                    App.NodeStyler.ApplyStyle(newNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(newNode, App.ListFactory.CreateStyle())
 
                     Dim nodeKey As String
                     Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(218416) - 1) {}
@@ -82,10 +82,10 @@ Partial Public Class Frm_Excel
                     ' A matching row in the export table supplies the codes and labels for this
                     ' node. Without one, the else branch fills the same cells from fixed values
                     ' instead.
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(218464) Then
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(218464) Then
                         ' Runs the same filter again and takes one match by position. If several
                         ' export rows share the key, only that one is used.
-                        taxRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(218468))
+                        taxRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(218468))
 
                         ' parentText is a by-value parameter shared by every row of this loop.
                         ' Each copy-back below replaces it, so a sibling row sees the text as the
@@ -268,7 +268,7 @@ Partial Public Class Frm_Excel
                     ' comparison, so the three constants set the expected pattern. And evaluates
                     ' all three tests.
                     If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(219044) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(219048) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(219052) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219060) - 1) {}
@@ -287,15 +287,15 @@ Partial Public Class Frm_Excel
                     ' cell's current value, so matches accumulate. For example, a cell at 0 with
                     ' matching amounts 100 and 250 ends at 350. With no match, the cell keeps what
                     ' it held.
-                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
-                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219100)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219104))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219100)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219104))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219112) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219116)) = App.ManifestKeyHolder.GetInt(219120)
                     ' Same running sum, with DefaultNumberFormat as the second filter value.
-                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
-                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219128)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219132))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219128)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219132))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     ' _rowCounter is a form field shared by every level of the recursion, so rows
@@ -309,9 +309,9 @@ Partial Public Class Frm_Excel
                     ' from the grid, and the sheet and filter it was built for.
                     Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(219144) - 1) {}
                     rowValues(App.ManifestKeyHolder.GetInt(219148)) = _rowCounter
-                    rowValues(App.ManifestKeyHolder.GetInt(219152)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
+                    rowValues(App.ManifestKeyHolder.GetInt(219152)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
                     rowValues(App.ManifestKeyHolder.GetInt(219156)) = parentLevel
-                    rowValues(App.ManifestKeyHolder.GetInt(219160)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
+                    rowValues(App.ManifestKeyHolder.GetInt(219160)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
                     rowValues(App.ManifestKeyHolder.GetInt(219164)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
                     rowValues(App.ManifestKeyHolder.GetInt(219168)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128399))
                     rowValues(App.ManifestKeyHolder.GetInt(219172)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(28060))
@@ -325,7 +325,7 @@ Partial Public Class Frm_Excel
                     rowValues(App.ManifestKeyHolder.GetInt(219212)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(27604))
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
                     rowStored = True
-                    App.TableRefresher.SaveTable(dt_taxonomy)
+                    App.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219216) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219220)) = App.ManifestKeyHolder.GetInt(219224)
@@ -333,9 +333,9 @@ Partial Public Class Frm_Excel
                     ' new node's cell text, and parentLevel is the current _rowCounter, so every
                     ' child row stored in dt_taxonomy points back at this node's row number.
                     ' depth, sheetName and filterKey go down unchanged.
-                    AddTaxonomyNodes(newNode, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), depth, _rowCounter, sheetName, filterKey)
+                    AddTaxonomyNodes(newNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), depth, _rowCounter, sheetName, filterKey)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     App.ErrorLogger.LogException(ex)

@@ -26,42 +26,42 @@ Partial Public Class Frm_Excel
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230664))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultDateFormat)
             ' The running total is kept as text and is parsed again on every row before the field
             ' is added.
-            value_amt = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_amt) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            value_amt = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_amt) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             Dim i As Integer = App.ListIndexer.Add(stanard, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666))))
         Next
 
         Dim dt_tmp1 As DataTable = dt_SaveData
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp1, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230712))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultNumberFormat)
-            value_der = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_der) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            value_der = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_der) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             Dim i As Integer = App.ListIndexer.Add(drarr_debit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666))))
         Next
 
         Dim dt_tmp2 As DataTable = dt_SaveData
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp2, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230760))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultCurrencyFormat)
-            value_cre = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_cre) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            value_cre = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_cre) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             Dim i As Integer = App.ListIndexer.Add(drarr_credit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666))))
         Next
 
-        Dim dt_tmp4 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
+        Dim dt_tmp4 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
         ' Export rows are added only when IsExcluded returns False for their key against stanard,
         ' the keys already summed from dt_SaveData.
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp4, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230808))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultDateFormat)
-            If Not App.ListContainsChecker.IsExcluded(stanard, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
-                value_amt = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_amt) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            If Not App.ListContainsChecker.Contains(stanard, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
+                value_amt = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_amt) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             End If
         Next
 
-        Dim dt_tmp5 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
+        Dim dt_tmp5 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp5, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230856))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultNumberFormat)
-            If Not App.ListContainsChecker.IsExcluded(drarr_debit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
-                value_der = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_der) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            If Not App.ListContainsChecker.Contains(drarr_debit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
+                value_der = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_der) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             End If
         Next
 
-        Dim dt_tmp6 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
+        Dim dt_tmp6 As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
         For Each dr_tmp As DataRow In App.RowSelector2.Select(dt_tmp6, App.ManifestDataHolder.GetString2(379299) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.ManifestKeyHolder.GetInt(230904))))) & App.ManifestDataHolder.GetString2(379328) & App.SessionState.ToStr(_activeSheetName) & App.ManifestDataHolder.GetString2(379385) & App.SessionState.ToStr(_periodCode) & App.ManifestDataHolder.GetString2(37681) & App.AppSettings.DefaultCurrencyFormat)
-            If Not App.ListContainsChecker.IsExcluded(drarr_credit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
-                value_cre = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_cre) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
+            If Not App.ListContainsChecker.Contains(drarr_credit, App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(135666)))) Then
+                value_cre = App.DoubleFormatter.ToText(App.NumberConverter.Format(value_cre) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(21383)))))
             End If
         Next
 
@@ -93,7 +93,7 @@ Partial Public Class Frm_Excel
         Dim dr_core_he As DataRow
 
         Dim iCount As Integer = App.ManifestKeyHolder.GetInt(230952)
-        Dim dt_ele As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28232))
+        Dim dt_ele As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28232))
         ' The element rows are looked up by the key in e's cell. With no match, the method changes
         ' nothing.
         Dim dr() As DataRow = App.RowSelector2.Select(dt_ele, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), New Object() {App.ManifestKeyHolder.GetInt(230964)}, Nothing))))
@@ -101,13 +101,13 @@ Partial Public Class Frm_Excel
         If dr.Length > App.ManifestKeyHolder.GetInt(230968) Then
 
             '取小科目
-            Dim dr_min_sub_item() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(28307) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(230984)), App.ManifestDataHolder.GetString2(27604)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(230996)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
+            Dim dr_min_sub_item() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(28307) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(230984)), App.ManifestDataHolder.GetString2(27604)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(230996)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
 
             ' A single row of each Select result is used, chosen by a fixed index. Other matches
             ' are ignored.
             If dr_min_sub_item.Length > App.ManifestKeyHolder.GetInt(231004) Then
                 '小科目主项还有小科目
-                Dim dr_min_sub_item1() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(28307) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_min_sub_item(App.ManifestKeyHolder.GetInt(231020)), App.ManifestDataHolder.GetString2(128399)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(231032)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
+                Dim dr_min_sub_item1() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(28307) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_min_sub_item(App.ManifestKeyHolder.GetInt(231020)), App.ManifestDataHolder.GetString2(128399)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(231032)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
 
                 If dr_min_sub_item1.Length > App.ManifestKeyHolder.GetInt(231040) Then
 
@@ -120,7 +120,7 @@ Partial Public Class Frm_Excel
                         ' The Select result is indexed directly. If no element row has this
                         ' number, the exception is raised here, outside the Try below, and reaches
                         ' the caller.
-                        dr_core_he = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28232)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.DoubleFormatter.ToText(discriminator)))(App.ManifestKeyHolder.GetInt(231060))
+                        dr_core_he = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28232)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.DoubleFormatter.ToText(discriminator)))(App.ManifestKeyHolder.GetInt(231060))
 
                         Dim node_min As AdvancedDataGridView.TreeGridNode
                         node_min = FindNodeByPath(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_core_he, App.ManifestDataHolder.GetString2(21113))))
@@ -128,7 +128,7 @@ Partial Public Class Frm_Excel
                         If Not node_min Is Nothing Then
 
                             '找出大科目下小科目
-                            Dim dr_min_sub_item2() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(360050) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231076)), App.ManifestDataHolder.GetString2(27604)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(231088)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
+                            Dim dr_min_sub_item2() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28284)), App.ManifestDataHolder.GetString2(360050) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_min_sub_item1(App.ManifestKeyHolder.GetInt(231076)), App.ManifestDataHolder.GetString2(27604)))) & App.ManifestDataHolder.GetString2(27805) & App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(231088)), App.ManifestDataHolder.GetString2(28060)))) & App.ManifestDataHolder.GetString2(12688))
 
                             ' This filters on tgv_Taxonomy.CurrentNode, not on e. In recursive
                             ' calls the source rows therefore still come from the node the grid
@@ -166,7 +166,7 @@ Partial Public Class Frm_Excel
                                         discriminator = App.ValueTextConverter.ToDouble(LookupValue(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(27604))), App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr_tmp, App.ManifestDataHolder.GetString2(28060))), "", ""))
 
                                         If discriminator <> App.ManifestKeyHolder.GetConstant(231132) Then
-                                            dr_core_he = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.DoubleFormatter.ToText(discriminator)))(App.ManifestKeyHolder.GetInt(231140))
+                                            dr_core_he = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.DoubleFormatter.ToText(discriminator)))(App.ManifestKeyHolder.GetInt(231140))
                                             Dim st1_tmp2 As String = App.StringReplacer.Replace(App.KeyConverter.ToKey(App.StringJoiner.Join(st1_tmp1, App.RowFieldReader.GetColumnValue(dr_core_he, App.ManifestDataHolder.GetString2(21113)))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
                                             ' The multiplier is rounded to a whole number before
                                             ' use. Example: sub-item values 200 and 80 with

@@ -44,7 +44,7 @@ Partial Public Class Frm_Excel
                         ' configured position, the indexing throws, the empty Catch swallows it,
                         ' and _sheetIndex keeps its earlier value, possibly one set for another
                         ' concept.
-                        _sheetIndex = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector.SelectRows(sourceTable, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(26021), App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(28330))), App.ManifestDataHolder.GetString2(373087))), App.ManifestDataHolder.GetString2(128608))(App.ManifestKeyHolder.GetInt(223424)), App.ManifestDataHolder.GetString2(26016)))
+                        _sheetIndex = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector.SelectRows(sourceTable, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(26021), App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(28330))), App.ManifestDataHolder.GetString2(373087))), App.ManifestDataHolder.GetString2(128608))(App.ManifestKeyHolder.GetInt(223424)), App.ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
                     ' Same filter shape as itemRows in the list path, built here from conceptRow
@@ -64,7 +64,7 @@ Partial Public Class Frm_Excel
                         ' For Each evaluates _changeHistory once, so if the call inside reassigns
                         ' the field, the loop still runs over the list built above.
                         For Each historyItem As Object In _changeHistory
-                            Dim parentKey As Integer = App.IntConverter.GetParentKey(historyItem)
+                            Dim parentKey As Integer = App.IntConverter.ToInteger(historyItem)
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(223440) - 1) {}
                             callArgs(App.ManifestKeyHolder.GetInt(223444)) = App.ManifestKeyHolder.GetInt(223448)
                             ' AddTaxonomyNodes receives the same parentNode. This path creates no
@@ -75,7 +75,7 @@ Partial Public Class Frm_Excel
                         ' ramRows this call repeats on that node. It is skipped while parentNode
                         ' has no children.
                         If parentNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(parentNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the general loop, so childRows selected above is never walked
@@ -87,7 +87,7 @@ Partial Public Class Frm_Excel
                     Dim listRows As DataRow() = App.RowSelector.SelectRows(sourceTable, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(26021), App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(28330))), App.ManifestDataHolder.GetString2(373087))), App.ManifestDataHolder.GetString2(128608))
                     For listIndex As Integer = App.ManifestKeyHolder.GetInt(223468) To listRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224248)
                         Dim listRow As DataRow = listRows(listIndex)
-                        Dim listSerial As Integer = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(128536)))
+                        Dim listSerial As Integer = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(128536)))
                         Dim itemRows As DataRow() = App.RowSelector.SelectRows(sourceTable, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(368745), App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(96981))), App.ManifestDataHolder.GetString2(12688))), App.ManifestDataHolder.GetString2(128608))
                         For itemIndex As Integer = App.ManifestKeyHolder.GetInt(223472) To itemRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224244)
                             Dim itemRow As DataRow = itemRows(itemIndex)
@@ -111,7 +111,7 @@ Partial Public Class Frm_Excel
                                 ' A row that passes the seven-term test but has no match in the
                                 ' GetString2(20559) export table is dropped entirely. It gets no
                                 ' node and no log row, and the counter does not move.
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                                     Continue For
                                 End If
                             End If
@@ -124,7 +124,7 @@ Partial Public Class Frm_Excel
                             ' Anything that inserts into parentNode.Nodes between the Add and this
                             ' line would change which node gets styled.
                             Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(223520))
-                            App.NodeStyler.ApplyStyle(node, App.ListFactory.CreateStyle())
+                            App.NodeStyler.SetTag(node, App.ListFactory.CreateStyle())
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(223524) - 1) {}
                             ' refRow is the same DataRow object as itemRow, not a copy. A
                             ' copy-back therefore writes into the row held by sourceTable, and
@@ -147,8 +147,8 @@ Partial Public Class Frm_Excel
                             ' The count check and the indexed fetch below run the same selection
                             ' twice. They must keep the same filter, or the index can fall outside
                             ' the second result.
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(223572) Then
-                                Dim styleRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(223576))
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(223572) Then
+                                Dim styleRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodeKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(223576))
                                 ' Two known values map to fixed arguments. Any other value is
                                 ' passed as the row's own column and may be written back to
                                 ' itemRow.
@@ -319,32 +319,32 @@ Partial Public Class Frm_Excel
                                 ' Original and current amounts come from the same
                                 ' GetString2(12130) table and the same node key. Only the
                                 ' AppSettings value paired with GetString2(21329) differs.
-                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
                                 For originalIndex As Integer = App.ManifestKeyHolder.GetInt(224116) To originalRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224128)
                                     Dim originalRow As DataRow = originalRows(originalIndex)
                                     ' Each pass writes the value read from the cell plus the row's
                                     ' GetString2(21383) amount. When the read and written cell are
                                     ' the same, this accumulates: amounts 120 and 30 on two rows
                                     ' give 150.
-                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224120)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224124))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(21383)))))
+                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224120)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224124))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(21383)))))
                                 Next
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224132) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224136)) = App.ManifestKeyHolder.GetInt(224140)
-                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
                                 For currentIndex As Integer = App.ManifestKeyHolder.GetInt(224144) To currentRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224156)
                                     Dim currentRow As DataRow = currentRows(currentIndex)
-                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224148)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224152))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
+                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224148)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224152))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
                                 Next
                             End If
                             _rowCounter += App.ManifestKeyHolder.GetInt(224160)
                             ' Slots not assigned below stay Nothing.
                             Dim taxonomyValues As Object() = New Object(App.ManifestKeyHolder.GetInt(224164) - 1) {}
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224168)) = _rowCounter
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(224172)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))))
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(224172)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))))
                             ' icnt is the caller's counter, so this row records the counter of the
                             ' row it was built under. The signature defaults it to 0.
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224176)) = icnt
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(224180)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(128536))))
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(224180)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(128536))))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224184)) = App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(21130))
                             ' Records the parent cell as it is now. A later change to that cell is
                             ' not reflected in this row.
@@ -367,16 +367,16 @@ Partial Public Class Frm_Excel
                             ' The add and save happen for every row and before the nodes beneath
                             ' it are built. A failure deeper down does not remove this row's
                             ' entry.
-                            App.TableRefresher.SaveTable(dt_taxonomy)
+                            App.TableRefresher.AcceptChanges(dt_taxonomy)
                             ' The list path descends through BuildTreeNodes. It passes the list
                             ' row's GetString2(128536) value and the counter just assigned.
-                            BuildTreeNodes(node, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))), sourceTable, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(128536))), _rowCounter, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))))
+                            BuildTreeNodes(node, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))), sourceTable, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(128536))), _rowCounter, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))))
                             ' Only a node that got children takes this step. A childless special
                             ' node is marked instead, and a childless ordinary node gets neither.
                             If node.HasChildren Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                             ElseIf isSpecial Then
-                                App.TreeNodeExpander.MarkNode(node, App.ManifestKeyHolder.GetInt(224240) <> 0)
+                                App.TreeNodeExpander.SetExpanded(node, App.ManifestKeyHolder.GetInt(224240) <> 0)
                             End If
                         Next
                     Next
@@ -416,7 +416,7 @@ Partial Public Class Frm_Excel
                         isSpecialRow = (App.ManifestKeyHolder.GetInt(224296) And &HFF) <> 0
                         ' A row dropped here gets no node and no dt_taxonomy row, and _rowCounter
                         ' does not move.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                             Continue For
                         End If
                     End If
@@ -438,7 +438,7 @@ Partial Public Class Frm_Excel
                         labelText = App.StringConverter2.AsString(App.StringSlicer.Substring(labelText, App.IndexFinder.IndexOf(labelText, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(224308)))
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224312)), labelText)
-                    App.NodeStyler.ApplyStyle(childNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(childNode, App.ListFactory.CreateStyle())
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(224316) - 1) {}
                     refRow = childRow
                     callArgs(App.ManifestKeyHolder.GetInt(224320)) = App.RowFieldReader.GetColumnValue(refRow, App.ManifestDataHolder.GetString2(26016))
@@ -460,8 +460,8 @@ Partial Public Class Frm_Excel
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224368)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(27604))))))
                         ' The same selection runs twice. Keep both filters identical so the count
                         ' check still guards the index used on the second result.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(childKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(224372) Then
-                            Dim styleRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(childKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(224376))
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(childKey), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(224372) Then
+                            Dim styleRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(childKey), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(224376))
                             If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(218176)))))), App.ManifestDataHolder.GetString2(218199), App.ManifestKeyHolder.GetInt(224380) <> 0) = 0 Then
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224384) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224388)) = App.ManifestDataHolder.GetString2(218210)
@@ -623,7 +623,7 @@ Partial Public Class Frm_Excel
                                     ' filterParts and pathFilterParts must hold the same six
                                     ' values. The count is checked on the first and the row is
                                     ' fetched by index from the second.
-                                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(224880) Then
+                                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(224880) Then
                                         Dim pathFilterParts As String() = New String(App.ManifestKeyHolder.GetInt(224884) - 1) {}
                                         pathFilterParts(App.ManifestKeyHolder.GetInt(224888)) = App.ManifestDataHolder.GetString2(12716)
                                         pathFilterParts(App.ManifestKeyHolder.GetInt(224892)) = App.SessionState.ToStr(labelText)
@@ -631,7 +631,7 @@ Partial Public Class Frm_Excel
                                         pathFilterParts(App.ManifestKeyHolder.GetInt(224900)) = App.SessionState.ToStr(_selectedPath)
                                         pathFilterParts(App.ManifestKeyHolder.GetInt(224904)) = App.ManifestDataHolder.GetString2(21329)
                                         pathFilterParts(App.ManifestKeyHolder.GetInt(224908)) = App.AppSettings.Original
-                                        pathRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(pathFilterParts))(App.ManifestKeyHolder.GetInt(224912))
+                                        pathRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(pathFilterParts))(App.ManifestKeyHolder.GetInt(224912))
                                         ' The path row's GetString2(218258) text is preferred. An
                                         ' empty value falls back to labelText.
                                         If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(pathRow, App.ManifestDataHolder.GetString2(218258)))), "", App.ManifestKeyHolder.GetInt(224916) <> 0) <> 0 Then
@@ -647,19 +647,19 @@ Partial Public Class Frm_Excel
                                 End If
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224932) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224936)) = App.ManifestKeyHolder.GetInt(224940)
-                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
                                 For originalIndex As Integer = App.ManifestKeyHolder.GetInt(224944) To originalRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224956)
                                     Dim originalRow As DataRow = originalRows(originalIndex)
                                     ' Same running sum as in the list path, read back from the
                                     ' cell and added to on every matching row.
-                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224948)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224952))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(21383)))))
+                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224948)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224952))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(21383)))))
                                 Next
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224960) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224964)) = App.ManifestKeyHolder.GetInt(224968)
-                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
                                 For currentIndex As Integer = App.ManifestKeyHolder.GetInt(224972) To currentRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224984)
                                     Dim currentRow As DataRow = currentRows(currentIndex)
-                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224976)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224980))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
+                                    App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224976)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224980))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
                                 Next
                             Catch ex As Exception
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224948)), "")
@@ -675,9 +675,9 @@ Partial Public Class Frm_Excel
                     _rowCounter += App.ManifestKeyHolder.GetInt(224988)
                     Dim taxonomyValues As Object() = New Object(App.ManifestKeyHolder.GetInt(224992) - 1) {}
                     taxonomyValues(App.ManifestKeyHolder.GetInt(224996)) = _rowCounter
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(225000)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(225000)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225004)) = icnt
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(225008)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128536))))
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(225008)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128536))))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225012)) = App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130))
                     ' Logs the parent's cell as it stands before this row's children are built.
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225016)) = App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(parentNode.Cells, App.ManifestKeyHolder.GetInt(225020)))
@@ -694,7 +694,7 @@ Partial Public Class Frm_Excel
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
                     ' Runs before the recursion, so this row's entry is already added and saved
                     ' when its children are logged.
-                    App.TableRefresher.SaveTable(dt_taxonomy)
+                    App.TableRefresher.AcceptChanges(dt_taxonomy)
                     ' Recursion always passes an empty thisramvaluetype, so deeper levels select
                     ' children by key alone. _rowCounter is passed as icnt, so the children log
                     ' this row's counter. HasChildren is tested after the call, so it sees the
@@ -703,9 +703,9 @@ Partial Public Class Frm_Excel
                     ' Same rule as in the list path: expand when children exist, otherwise mark
                     ' only special rows.
                     If childNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
                     ElseIf isSpecialRow Then
-                        App.TreeNodeExpander.MarkNode(childNode, App.ManifestKeyHolder.GetInt(225068) <> 0)
+                        App.TreeNodeExpander.SetExpanded(childNode, App.ManifestKeyHolder.GetInt(225068) <> 0)
                     End If
                 Catch ex As Exception
                 End Try

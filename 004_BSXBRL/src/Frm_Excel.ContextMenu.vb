@@ -29,7 +29,7 @@ Partial Public Class Frm_Excel
                         App.MenuItemStateSetter.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232292) <> 0)
                     End If
 
-                    If App.DefaultColorMatcher.Matches(App.StyleColorReader.ToValue(App.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.NodeStyleColorProvider.CreateDefault()) Then
+                    If App.DefaultColorMatcher.Matches(App.StyleColorReader.ToValue(App.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), App.NodeStyleColorProvider.CreateDefault()) Then
                         App.MenuItemStateSetter.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232296) <> 0)
                     Else
                         App.MenuItemStateSetter.SetVisible(ChangeSignToolStripMenuItem, App.ManifestKeyHolder.GetInt(232300) <> 0)
@@ -56,7 +56,7 @@ Partial Public Class Frm_Excel
                     App.BackupMenuSetter.SetVisible(CurrentYearToolStripMenuItem1, App.ManifestKeyHolder.GetInt(232336) <> 0)
                     App.BackupMenuSetter.SetVisible(PreviousYearToolStripMenuItem1, App.ManifestKeyHolder.GetInt(232340) <> 0)
 
-                    Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(364744))
+                    Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(364744))
                     Dim footnoteColumn As String = App.ManifestDataHolder.GetString2(129004)
                     Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                     Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232344) - 1) {}
@@ -136,7 +136,7 @@ Partial Public Class Frm_Excel
     Private Function HasNoteForCode(ByVal code As String) As Boolean
 
         Try
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(27712), App.SessionState.ToStr(code), App.ManifestDataHolder.GetString2(382197))).Length > App.ManifestKeyHolder.GetInt(232492) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(27712), App.SessionState.ToStr(code), App.ManifestDataHolder.GetString2(382197))).Length > App.ManifestKeyHolder.GetInt(232492) Then
                 Return App.ManifestKeyHolder.GetInt(232496) <> 0
             Else
 
@@ -155,14 +155,14 @@ Partial Public Class Frm_Excel
         Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232512) - 1) {}
         nodeArgs(App.ManifestKeyHolder.GetInt(232516)) = App.ManifestKeyHolder.GetInt(232520)
-        _maxLevel = App.IntConverter.GetParentKey(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
+        _maxLevel = App.IntConverter.ToInteger(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
     End Sub
 
     Private Sub OnCellSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232524) - 1) {}
         nodeArgs(App.ManifestKeyHolder.GetInt(232528)) = App.ManifestKeyHolder.GetInt(232532)
-        _maxLevel = App.IntConverter.GetParentKey(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
+        _maxLevel = App.IntConverter.ToInteger(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
     End Sub
     ''' <summary>
     ''' Clears a node's stored data. For each export row whose prefix column matches the node's
@@ -172,7 +172,7 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Sub ClearNodeData(dg As AdvancedDataGridView.TreeGridNode)
         Try
-            Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
+            Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130))
             Dim prefixColumn As String = App.ManifestDataHolder.GetString2(12716)
             Dim nodeCells As Object = App.NodeAccessor.GetCells(dg)
             Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232536) - 1) {}
@@ -247,7 +247,7 @@ Partial Public Class Frm_Excel
                 For Each dr1 As DataRow In App.RowSelector2.Select(saveTable, App.FilterBuilder3.BuildFilter(saveColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(saveCells, saveArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
                     App.RowDeleter.DeleteRow(dr1)
                 Next
-                App.TableRefresher.SaveTable(dt_SaveData)
+                App.TableRefresher.AcceptChanges(dt_SaveData)
 
             Next
 

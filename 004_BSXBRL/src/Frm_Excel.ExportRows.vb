@@ -22,7 +22,7 @@ Partial Public Class Frm_Excel
             ' ignored.
             If zsz <> "" Then
                 Dim jlx As DataRow()
-                jlx = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultDateFormat)
+                jlx = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultDateFormat)
                 For Each zb As DataRow In jlx
                     If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(218258)))) <> "" Then
                         If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(219197)))) <> "" Then
@@ -41,13 +41,13 @@ Partial Public Class Frm_Excel
                         r.Delete()
                     Next
                     ' Saving happens once per matched export row, not once after the loop.
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(225904)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, zsz, "", "")
             ElseIf dwz <> "" Then
                 Dim jlx As DataRow()
-                jlx = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultNumberFormat)
+                jlx = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultNumberFormat)
                 For Each zb As DataRow In jlx
                     If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(218258)))) <> "" Then
                         If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(219197)))) <> "" Then
@@ -60,13 +60,13 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(225960)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, "", dwz, "")
             ElseIf bbz <> "" Then
                 Dim jlx As DataRow()
-                jlx = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultCurrencyFormat)
+                jlx = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultCurrencyFormat)
                 For Each zb As DataRow In jlx
                     If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(218258)))) <> "" Then
                         If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(219197)))) <> "" Then
@@ -79,7 +79,7 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(226016)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, "", "", bbz)
@@ -87,7 +87,7 @@ Partial Public Class Frm_Excel
                 ' With no single format given, the filter has no format part, so rows of every
                 ' format for this key match.
                 Dim jlx As DataRow()
-                jlx = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(12688))
+                jlx = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(aaa) & ManifestDataHolder.GetString2(12688))
                 For Each zb As DataRow In jlx
                     If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(218258)))) <> "" Then
                         If StringConverter2.AsString(SessionState.Clean(zb(ManifestDataHolder.GetString2(219197)))) <> "" Then
@@ -106,7 +106,7 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 ' The three cleared cells are on kmjd here, whereas the single-format branches
                 ' clear a cell on cwyj.
@@ -138,9 +138,9 @@ Partial Public Class Frm_Excel
                     If kmjd IsNot Nothing Then
                         ' Each parent is expanded before one of its children is taken.
                         kmjd.Expand()
-                        kmjd = kmjd.Nodes(CInt(DoubleConverter.ParseInt(aa.GetValue(i))))
+                        kmjd = kmjd.Nodes(CInt(DoubleConverter.ToDouble(aa.GetValue(i))))
                     Else
-                        kmjd = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ParseInt(aa.GetValue(i))))
+                        kmjd = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ToDouble(aa.GetValue(i))))
                     End If
                 End If
             Next
@@ -165,7 +165,7 @@ Partial Public Class Frm_Excel
     End Sub
 
     Private Sub ShowNodeInfo(ByVal sdgwe As AdvancedDataGridView.TreeGridNode)
-        StyleAppearanceSetter.Apply(DefaultCellStyleReader.GetNodeChildren(sdgwe), EmptyArgsProvider.GetValue())
+        StyleAppearanceSetter.Apply(DefaultCellStyleReader.GetDefaultCellStyle(sdgwe), EmptyArgsProvider.GetValue())
     End Sub
 
     ''' <summary>

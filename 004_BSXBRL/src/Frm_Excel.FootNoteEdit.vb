@@ -19,13 +19,13 @@ Partial Public Class Frm_Excel
                 ' after it.
                 ToggleNodeFontFallback(node)
                 If IsNodeInTaxonomy(node) And node.HasChildren Then
-                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), ColorPalette.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(node), ColorPalette.GetColor())
                 Else
-                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), ColorProvider.GetColor())
+                    StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(node), ColorProvider.GetColor())
                 End If
 
                 ' A matching fact row in the Original set marks the node as modified.
-                Dim originalTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                Dim originalTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim originalFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim originalCells As Object = NodeAccessor.GetCells(node)
                 ' A VB array declaration takes the upper bound, so "n - 1" gives an array of n
@@ -37,7 +37,7 @@ Partial Public Class Frm_Excel
                 End If
 
                 ' The same test is repeated against the Current set. Either match marks the node.
-                Dim currentTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                Dim currentTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim currentFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim currentCells As Object = NodeAccessor.GetCells(node)
                 Dim currentArgs As Object() = New Object(ManifestKeyHolder.GetInt(228888) - 1) {}
@@ -48,7 +48,7 @@ Partial Public Class Frm_Excel
 
                 ' The third set is checked only when the column count equals the configured value.
                 If AppSettings.ColumnCount = ManifestKeyHolder.GetInt(228908) Then
-                    Dim totalTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                    Dim totalTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                     Dim totalFilter As String = ManifestDataHolder.GetString2(129004)
                     Dim totalCells As Object = NodeAccessor.GetCells(node)
                     Dim totalArgs As Object() = New Object(ManifestKeyHolder.GetInt(228912) - 1) {}
@@ -67,7 +67,7 @@ Partial Public Class Frm_Excel
                 ' A node whose code contains the marker gets the default color and skips every
                 ' check after this one.
                 If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(codeCells, codeArgs, Nothing))), ManifestDataHolder.GetString2(334142)) Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                     Continue For
                 End If
 
@@ -87,7 +87,7 @@ Partial Public Class Frm_Excel
                     ' the same table. A hit in either branch colors the node and skips the checks
                     ' that follow.
                     If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(228976))))), ManifestDataHolder.GetString2(377324)) Then
-                        Dim flagTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(377341))
+                        Dim flagTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(377341))
                         Dim flagParts As String() = New String(ManifestKeyHolder.GetInt(228980) - 1) {}
                         flagParts(ManifestKeyHolder.GetInt(228984)) = ManifestDataHolder.GetString2(377364)
                         flagParts(ManifestKeyHolder.GetInt(228988)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(228992))))))
@@ -97,11 +97,11 @@ Partial Public Class Frm_Excel
                         flagParts(ManifestKeyHolder.GetInt(229008)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(81691)))))
                         flagParts(ManifestKeyHolder.GetInt(229012)) = ManifestDataHolder.GetString2(12688)
                         If RowSelector2.Select(flagTable, ArrayJoiner.JoinValues(flagParts)).Length > ManifestKeyHolder.GetInt(229016) Then
-                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), BlankColorProvider.GetColor())
+                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(node), BlankColorProvider.GetColor())
                             Continue For
                         End If
                     Else
-                        Dim editTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(377341))
+                        Dim editTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(377341))
                         Dim editParts As String() = New String(ManifestKeyHolder.GetInt(229020) - 1) {}
                         editParts(ManifestKeyHolder.GetInt(229024)) = ManifestDataHolder.GetString2(377501)
                         editParts(ManifestKeyHolder.GetInt(229028)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(229032))))))
@@ -116,7 +116,7 @@ Partial Public Class Frm_Excel
                         editParts(ManifestKeyHolder.GetInt(229060)) = SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(377702)))))
                         editParts(ManifestKeyHolder.GetInt(229064)) = ManifestDataHolder.GetString2(12688)
                         If RowSelector2.Select(editTable, ArrayJoiner.JoinValues(editParts)).Length > ManifestKeyHolder.GetInt(229068) Then
-                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetNodeChildren(node), BlankColorProvider.GetColor())
+                            StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(node), BlankColorProvider.GetColor())
                             Continue For
                         End If
                     End If
@@ -124,14 +124,14 @@ Partial Public Class Frm_Excel
 
                 ' The label and code lookups run only while the node's child color still equals
                 ' the default. A node already colored by an earlier branch keeps its color.
-                If DefaultColorMatcher.AreEqual(StyleColorReader.ReadColor(DefaultCellStyleReader.GetNodeChildren(node)), NodeStyleColorProvider.CreateDefault()) Then
+                If DefaultColorMatcher.AreEqual(StyleColorReader.ReadColor(DefaultCellStyleReader.GetDefaultCellStyle(node)), NodeStyleColorProvider.CreateDefault()) Then
                     Dim codePrefix As String = ManifestDataHolder.GetString2(12799)
                     Dim labelCells As Object = NodeAccessor.GetCells(node)
                     Dim labelArgs As Object() = New Object(ManifestKeyHolder.GetInt(229072) - 1) {}
                     labelArgs(ManifestKeyHolder.GetInt(229076)) = ManifestKeyHolder.GetInt(229080)
                     Dim codeKey As String = FilterBuilder3.BuildFilter(codePrefix, NormalizeCode(StringConverter.ToText(App.MethodInvoker.InvokeGet(labelCells, labelArgs, Nothing))), ManifestDataHolder.GetString2(359735))
                     Dim ancestorLabel As String = FindAncestorLabel(node)
-                    Dim labelTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(82950))
+                    Dim labelTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(82950))
                     Dim labelParts As String() = New String(ManifestKeyHolder.GetInt(229084) - 1) {}
                     labelParts(ManifestKeyHolder.GetInt(229088)) = ManifestDataHolder.GetString2(360050)
                     labelParts(ManifestKeyHolder.GetInt(229092)) = SessionState.ToStr(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(229096)))))
@@ -140,7 +140,7 @@ Partial Public Class Frm_Excel
                     labelParts(ManifestKeyHolder.GetInt(229108)) = ManifestDataHolder.GetString2(12688)
                     ' Computed up front. It joins the code-table result in the test below.
                     Dim labelFound As Boolean = RowSelector2.Select(labelTable, ArrayJoiner.JoinValues(labelParts)).Length > ManifestKeyHolder.GetInt(229112)
-                    Dim codeTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(307736))
+                    Dim codeTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(307736))
                     Dim codeParts As String() = New String(ManifestKeyHolder.GetInt(229116) - 1) {}
                     codeParts(ManifestKeyHolder.GetInt(229120)) = ManifestDataHolder.GetString2(12669)
                     Dim codeKeyCells As Object = NodeAccessor.GetCells(node)
@@ -157,10 +157,10 @@ Partial Public Class Frm_Excel
                     If (labelFound Or RowSelector2.Select(codeTable, ArrayJoiner.JoinValues(codeParts)).Length > ManifestKeyHolder.GetInt(229152)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(229156))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(339580))), 1, 0) = ManifestKeyHolder.GetInt(229160)) Then
                         ' A matching node gets the default color. Every other node that reaches
                         ' this point gets the fore color at the end of this block.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         Continue For
                     End If
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetColor())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
                 End If
             Catch ex As Exception
             End Try
@@ -203,7 +203,7 @@ Partial Public Class Frm_Excel
         Dim sql As String = ArrayJoiner.JoinValues(sqlParts)
         ' Or does not short-circuit, so both tests always run. A row count above the configured
         ' threshold, or a status string that compares equal to empty, counts as success.
-        If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing)) > ManifestKeyHolder.GetInt(229216) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(229220) <> 0) = ManifestKeyHolder.GetInt(229224) Then
+        If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing)) > ManifestKeyHolder.GetInt(229216) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(229220) <> 0) = ManifestKeyHolder.GetInt(229224) Then
             ' On success the tables are reloaded before the node is synced, so the node reads the
             ' fresh rows.
             ReloadTaxonomy2()
@@ -277,13 +277,13 @@ Partial Public Class Frm_Excel
             _currentYearText = GetParentCellValue(tgv_Taxonomy.CurrentNode)
             _previousYearText = FindAncestorKey(tgv_Taxonomy.CurrentNode)
             Dim dt_fr As String = ""
-            Dim factTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+            Dim factTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
             Dim factFilter As String = ManifestDataHolder.GetString2(129004)
             Dim factCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim factArgs As Object() = New Object(ManifestKeyHolder.GetInt(229244) - 1) {}
             factArgs(ManifestKeyHolder.GetInt(229248)) = ManifestKeyHolder.GetInt(229252)
             If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > ManifestKeyHolder.GetInt(229256) Then
-                Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim rowFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim rowCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 Dim rowArgs As Object() = New Object(ManifestKeyHolder.GetInt(229260) - 1) {}
@@ -314,13 +314,13 @@ Partial Public Class Frm_Excel
             _currentYearText = GetParentCellValue(tgv_Taxonomy.CurrentNode)
             _previousYearText = FindAncestorKey(tgv_Taxonomy.CurrentNode)
             Dim dt_fr As String = ""
-            Dim factTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+            Dim factTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
             Dim factFilter As String = ManifestDataHolder.GetString2(129004)
             Dim factCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim factArgs As Object() = New Object(ManifestKeyHolder.GetInt(229284) - 1) {}
             factArgs(ManifestKeyHolder.GetInt(229288)) = ManifestKeyHolder.GetInt(229292)
             If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > ManifestKeyHolder.GetInt(229296) Then
-                Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim rowFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim rowCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 Dim rowArgs As Object() = New Object(ManifestKeyHolder.GetInt(229300) - 1) {}
@@ -351,11 +351,11 @@ Partial Public Class Frm_Excel
         Try
             Dim ds As DataTable = _remoteServer.GetDataTableNew1(AppSettings.Connection, ManifestDataHolder.GetString2(378053), AppSettings.ConnectionStatus)
             ColumnTagger.Tag(ds, ManifestDataHolder.GetString2(364744))
-            If TableHasColumn.Check(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744)) Then
-                ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+            If TableHasColumn.Check(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744)) Then
+                ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 TableCleaner.Clean(AppSettings.ExportData)
             End If
-            TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), ds)
+            TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), ds)
             TableCleaner.Clean(AppSettings.ExportData)
         Catch ex As Exception
         End Try

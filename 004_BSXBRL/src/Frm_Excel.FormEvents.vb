@@ -12,19 +12,19 @@ Partial Public Class Frm_Excel
 			' The same table is queried three times, on an element column, a schedule column and a
 			' sheet column, each time with this node's cell value. All three queries run before
 			' any branch is chosen.
-			Dim elementTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
+			Dim elementTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim elementColumn As String = AppHelpers.ManifestDataHolder.GetString2(219394)
 			Dim elementCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim elementArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217068) - 1) {}
 			elementArgs(AppHelpers.EnumLookup.GetInt(217072)) = AppHelpers.EnumLookup.GetInt(217076)
 			Dim elementRows As DataRow() = AppHelpers.RowSelector2.Select(elementTable, AppHelpers.FilterBuilder3.BuildFilter(elementColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(elementCells, elementArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
-			Dim scheduleTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
+			Dim scheduleTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim scheduleColumn As String = AppHelpers.ManifestDataHolder.GetString2(364979)
 			Dim scheduleCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim scheduleArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217080) - 1) {}
 			scheduleArgs(AppHelpers.EnumLookup.GetInt(217084)) = AppHelpers.EnumLookup.GetInt(217088)
 			Dim scheduleRows As DataRow() = AppHelpers.RowSelector2.Select(scheduleTable, AppHelpers.FilterBuilder3.BuildFilter(scheduleColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(scheduleCells, scheduleArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
-			Dim sheetTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
+			Dim sheetTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim sheetColumn As String = AppHelpers.ManifestDataHolder.GetString2(365004)
 			Dim sheetCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim sheetArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217092) - 1) {}
@@ -98,7 +98,7 @@ Partial Public Class Frm_Excel
 				_currentSheetLabel = ""
 				Return AppHelpers.EnumLookup.GetInt(217292) <> 0
 			End If
-			Dim scheduleTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
+			Dim scheduleTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim scheduleColumn As String = AppHelpers.ManifestDataHolder.GetString2(364979)
 			Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(current)
 			Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217264) - 1) {}
@@ -180,7 +180,7 @@ Partial Public Class Frm_Excel
 			' The sheet is looked up by a text key built from sheetIndex. A conversion failure
 			' returns the same fallback string as a failed navigation, so callers cannot tell the
 			' two apart.
-			result = ParseRoundedValue(AppHelpers.SessionState.Clean(AppHelpers.CellContentReader.GetValue(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetSheetView(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), "")
+			result = ParseRoundedValue(AppHelpers.SessionState.Clean(AppHelpers.CellContentReader.GetValue(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetCells(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), "")
 		Catch ex As Exception
 			result = AppHelpers.ManifestDataHolder.GetString2(367033)
 		End Try
@@ -211,7 +211,7 @@ Partial Public Class Frm_Excel
 			' This reads the display text, not the stored value, so number formatting is present.
 			' Two strings are removed first, then a third is replaced, and only then is the result
 			' parsed.
-			result = ParseRoundedValue(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.CellDisplayTextReader.GetDisplayText(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetSheetView(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(43345), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), "")
+			result = ParseRoundedValue(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.StringReplacer.Replace(AppHelpers.SessionState.Clean(AppHelpers.CellDisplayTextReader.GetDisplayText(AppHelpers.RowColumnCellReader.GetCell(AppHelpers.SheetCellsAccessor.GetCells(AppHelpers.NamedSheetCellsReader.GetCells(AppHelpers.WorksheetLookup.GetSheet(AppHelpers.SpreadsheetPartReader.GetWorkbook(Spreadsheet), AppHelpers.IndexFormatter.ToText(sheetIndex)))), rowIndex, columnIndex))), AppHelpers.ManifestDataHolder.GetString2(4555), ""), AppHelpers.ManifestDataHolder.GetString2(43345), ""), AppHelpers.ManifestDataHolder.GetString2(80682), AppHelpers.ManifestDataHolder.GetString2(6934)), "")
 		Catch ex As Exception
 			result = AppHelpers.ManifestDataHolder.GetString2(367033)
 		End Try
@@ -228,7 +228,7 @@ Partial Public Class Frm_Excel
 			' altRef is cellRef with the _docId-prefixed part swapped out, so a link saved under
 			' the other form of the reference still matches.
 			Dim altRef As String = AppHelpers.StringReplacer.Replace(cellRef, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.IndexBoxer.FormatIndex(_docId), AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.ManifestDataHolder.GetString2(363779))
-			Dim linkTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+			Dim linkTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
 			Dim filterParts As String() = New String(AppHelpers.EnumLookup.GetInt(217320) - 1) {}
 			filterParts(AppHelpers.EnumLookup.GetInt(217324)) = AppHelpers.ManifestDataHolder.GetString2(367068)
 			filterParts(AppHelpers.EnumLookup.GetInt(217328)) = AppHelpers.SessionState.ToStr(cellRef)
@@ -239,7 +239,7 @@ Partial Public Class Frm_Excel
 			' rows actually read come from the two single-reference queries below, the direct
 			' reference first.
 			If AppHelpers.RowSelector2.Select(linkTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(217344) Then
-				Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(367068), AppHelpers.SessionState.ToStr(cellRef), AppHelpers.ManifestDataHolder.GetString2(12688)))
+				Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(367068), AppHelpers.SessionState.ToStr(cellRef), AppHelpers.ManifestDataHolder.GetString2(12688)))
 				Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(217348)
 				' If the direct query returns too few rows for the index read, the alternate
 				' reference is tried. When neither has a row, the tree stays where it was, but
@@ -248,7 +248,7 @@ Partial Public Class Frm_Excel
 					code = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rows(rowIndex), AppHelpers.ManifestDataHolder.GetString2(135666)))))
 					SelectNodeByPath(AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_fullPathTable, code)), "", AppHelpers.EnumLookup.GetInt(217352) <> 0, AppHelpers.EnumLookup.GetInt(217356) <> 0)
 				Else
-					Dim altRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(367068), AppHelpers.SessionState.ToStr(altRef), AppHelpers.ManifestDataHolder.GetString2(12688)))
+					Dim altRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(367068), AppHelpers.SessionState.ToStr(altRef), AppHelpers.ManifestDataHolder.GetString2(12688)))
 					Dim altIndex As Integer = AppHelpers.EnumLookup.GetInt(217360)
 					If altIndex < altRows.Length Then
 						code = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(altRows(altIndex), AppHelpers.ManifestDataHolder.GetString2(135666)))))
@@ -264,7 +264,7 @@ Partial Public Class Frm_Excel
 	Private Sub ProcessSelectedColumns()
 		Dim code As String = ""
 		_pendingItems = AppHelpers.ListFactory.CreateStyle()
-		Dim linkTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+		Dim linkTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
 		Dim linkColumn As String = AppHelpers.ManifestDataHolder.GetString2(19858)
 		Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
 		Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217372) - 1) {}
@@ -272,7 +272,7 @@ Partial Public Class Frm_Excel
 		' Nothing happens, not even the focus change, unless the current tree node has at least
 		' one linked row.
 		If AppHelpers.RowSelector2.Select(linkTable, AppHelpers.FilterBuilder3.BuildFilter(linkColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(217384) Then
-			Dim rowTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+			Dim rowTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
 			Dim rowColumn As String = AppHelpers.ManifestDataHolder.GetString2(19858)
 			Dim currentCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
 			Dim currentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217388) - 1) {}
@@ -307,10 +307,10 @@ Partial Public Class Frm_Excel
 	''' that caller skips its Clear, leaving the nodes pending. Only the style step is guarded.
 	''' </summary>
 	Private Sub RefreshNodeState(node As TreeGridNode)
-		AppHelpers.StyleAppearanceSetter.ApplyColor(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.ColorProvider.GetColor())
+		AppHelpers.StyleAppearanceSetter.ApplyColor(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.ColorProvider.GetColor())
 		Try
 			If AppHelpers.NullChecker.IsEqual(AppHelpers.NodeAccessor.GetCells(node), AppHelpers.EnumLookup.GetInt(217428) <> 0, AppHelpers.EnumLookup.GetInt(217432) <> 0) Then
-				AppHelpers.NodeStyler.ApplyStyle(node, AppHelpers.EnumLookup.GetInt(217436) <> 0)
+				AppHelpers.NodeStyler.SetTag(node, AppHelpers.EnumLookup.GetInt(217436) <> 0)
 			End If
 		Catch ex As Exception
 		End Try
@@ -364,9 +364,9 @@ Partial Public Class Frm_Excel
 				If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21567), AppHelpers.EnumLookup.GetInt(217464) <> 0) = AppHelpers.EnumLookup.GetInt(217468) Or AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21578), AppHelpers.EnumLookup.GetInt(217472) <> 0) = AppHelpers.EnumLookup.GetInt(217476) Then
 					' DecimalPlaces is the filter value for this row lookup. ReportKind decides
 					' which of two tables is searched.
-					rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), AppHelpers.IndexBoxer.FormatIndex(AppHelpers.AppSettings.DecimalPlaces)))
+					rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), AppHelpers.IndexBoxer.FormatIndex(AppHelpers.AppSettings.DecimalPlaces)))
 				Else
-					rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(367164)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), AppHelpers.IndexBoxer.FormatIndex(AppHelpers.AppSettings.DecimalPlaces)))
+					rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(367164)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), AppHelpers.IndexBoxer.FormatIndex(AppHelpers.AppSettings.DecimalPlaces)))
 				End If
 				If rows.Length > AppHelpers.EnumLookup.GetInt(217480) Then
 					Dim path As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_fullPathTable, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(217484)), AppHelpers.ManifestDataHolder.GetString2(21113)))))
@@ -400,7 +400,7 @@ Partial Public Class Frm_Excel
 		Catch ex As Exception
 		End Try
 		Dispose(AppHelpers.EnumLookup.GetInt(217504) <> 0)
-		AppHelpers.MemoryReleaser.Shutdown()
+		AppHelpers.MemoryReleaser.Release()
 	End Sub
 
 	Private Sub LocateCurrentNode(sender As Object, e As EventArgs)
@@ -478,7 +478,7 @@ Partial Public Class Frm_Excel
 						' one is focused and raised.
 						If AppHelpers.FormRegistry.NewSelectNodeNew2017Form Is Nothing OrElse Not AppHelpers.TaggingGuard.IsShown(AppHelpers.FormRegistry.NewSelectNodeNew2017Form) Then
 							AppHelpers.FormRegistry.NewSelectNodeNew2017Form = New Frm_NewSelectNodeNew2017()
-							AppHelpers.FormRegistry.NewSelectNodeNew2017Form.SendOption(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables, AppHelpers.ClipboardReader.GetText(), AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables), AppHelpers.EnumLookup.GetInt(217608)), AppHelpers.EnumLookup.GetInt(217612) <> 0, AppHelpers.EnumLookup.GetInt(217616))
+							AppHelpers.FormRegistry.NewSelectNodeNew2017Form.SendOption(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables, AppHelpers.ClipboardReader.GetText(), AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables), AppHelpers.EnumLookup.GetInt(217608)), AppHelpers.EnumLookup.GetInt(217612) <> 0, AppHelpers.EnumLookup.GetInt(217616))
 							AppHelpers.FormShower.Show(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
 						Else
 							AppHelpers.ComboValueReader2.FocusControl(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
@@ -559,7 +559,7 @@ Partial Public Class Frm_Excel
 			' The prompt is shown before the row count is checked, so it appears even when no rows
 			' came back. In that case the answer is not used.
 			Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(367384), AppHelpers.ManifestDataHolder.GetString2(99458), AppHelpers.EnumLookup.GetInt(217724), AppHelpers.EnumLookup.GetInt(217728))
-			If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_sessionDataSet), AppHelpers.ManifestDataHolder.GetString2(19943)))) > AppHelpers.EnumLookup.GetInt(217732) Then
+			If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_sessionDataSet), AppHelpers.ManifestDataHolder.GetString2(19943)))) > AppHelpers.EnumLookup.GetInt(217732) Then
 				' Only two answers lead to saving. SaveNodes walks the tree from the root node and
 				' receives the answer, and SaveData runs after it.
 				If answer = AppHelpers.EnumLookup.GetInt(217736) Or answer = AppHelpers.EnumLookup.GetInt(217740) Then

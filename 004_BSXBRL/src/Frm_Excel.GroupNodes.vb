@@ -44,7 +44,7 @@ Partial Public Class Frm_Excel
                         And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158534))), 1, 0) = ManifestKeyHolder.GetInt(219264) _
                         And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158565))), 1, 0) = ManifestKeyHolder.GetInt(219268) Then
                         isMarked = (ManifestKeyHolder.GetInt(219272) And &HFF) <> 0
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                             ' Skipping here means no node, no dt_taxonomy row and no _rowCounter
                             ' step for this element or anything below it.
                             Continue For
@@ -62,7 +62,7 @@ Partial Public Class Frm_Excel
                         ' on Nodes.Add appending to the end.
                         Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(219284))
 
-                        NodeStyler.ApplyStyle(node, ListFactory.CreateStyle())
+                        NodeStyler.SetTag(node, ListFactory.CreateStyle())
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(219288) - 1) {}
                         copyRow = row
@@ -86,8 +86,8 @@ Partial Public Class Frm_Excel
 
                         ' The query is run twice, once to count and once to take the element. A
                         ' detail row is only used when the count passes this test.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(219336) Then
-                            Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(219340))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(219336) Then
+                            Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(219340))
 
                             ' Two specific values of this column get fixed replacement text. Any
                             ' other value is passed through from the row, and a changed value is
@@ -267,7 +267,7 @@ Partial Public Class Frm_Excel
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(219840) _
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(219844) Then
 
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim acnt As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219848))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -300,18 +300,18 @@ Partial Public Class Frm_Excel
                             ' Both queries use the same table and the same node key. They differ
                             ' only in the format argument, DefaultDateFormat here and
                             ' DefaultNumberFormat below, and each total goes to its own cell.
-                            Dim firstPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                            Dim firstPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                             For periodIndex As Integer = ManifestKeyHolder.GetInt(219896) To firstPeriodRows.Length - 1 Step ManifestKeyHolder.GetInt(219908)
                                 Dim periodRow As DataRow = firstPeriodRows(periodIndex)
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219900)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219904))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219900)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219904))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(219912) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(219916)) = ManifestKeyHolder.GetInt(219920)
-                            Dim secondPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                            Dim secondPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                             For periodIndex As Integer = ManifestKeyHolder.GetInt(219924) To secondPeriodRows.Length - 1 Step ManifestKeyHolder.GetInt(219936)
                                 Dim periodRow As DataRow = secondPeriodRows(periodIndex)
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219928)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219932))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219928)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219932))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
                             Next
                         End If
 
@@ -324,9 +324,9 @@ Partial Public Class Frm_Excel
                         ' Field order in rowValues follows dt_taxonomy's columns by position, so
                         ' adding a column to the table means changing these indexes too.
                         rowValues(ManifestKeyHolder.GetInt(219948)) = _rowCounter
-                        rowValues(ManifestKeyHolder.GetInt(219952)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
+                        rowValues(ManifestKeyHolder.GetInt(219952)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
                         rowValues(ManifestKeyHolder.GetInt(219956)) = parentRowId
-                        rowValues(ManifestKeyHolder.GetInt(219960)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
+                        rowValues(ManifestKeyHolder.GetInt(219960)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
                         rowValues(ManifestKeyHolder.GetInt(219964)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))
                         rowValues(ManifestKeyHolder.GetInt(219968)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128399))
                         rowValues(ManifestKeyHolder.GetInt(219972)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28060))
@@ -343,16 +343,16 @@ Partial Public Class Frm_Excel
                         ' Each node is added and saved on its own. A failure later in the loop
                         ' leaves earlier rows in dt_taxonomy.
                         RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                        TableRefresher.SaveTable(dt_taxonomy)
+                        TableRefresher.AcceptChanges(dt_taxonomy)
                         ' Depth-first recursion. The child level uses the same elementTable,
                         ' groupId, groupName and note, and the current _rowCounter as its parent
                         ' row id.
-                        BuildTreeNodes(node, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))), elementTable, groupId, _rowCounter, groupName, note)
+                        BuildTreeNodes(node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))), elementTable, groupId, _rowCounter, groupName, note)
 
                         ' This check runs after recursion, so it sees the children just built. A
                         ' marked leaf gets a node flag instead.
                         If node.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         ElseIf isMarked Then
                             TreeNodeExpander.SetNodeFlag(node, ManifestKeyHolder.GetInt(220016) <> 0)
                         End If
@@ -407,7 +407,7 @@ Partial Public Class Frm_Excel
                             ' here.
                             keyEnumerator = EnumeratorFactory3.GetEnumerator(_changeHistory)
                             While EnumeratorMoveNext.MoveNext(keyEnumerator)
-                                Dim memberKey As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(keyEnumerator))
+                                Dim memberKey As Integer = IntConverter.ToInteger(EnumeratorCurrent.GetCurrent(keyEnumerator))
                                 callArgs = New Object(ManifestKeyHolder.GetInt(220108) - 1) {}
                                 callArgs(ManifestKeyHolder.GetInt(220112)) = ManifestKeyHolder.GetInt(220116)
                                 ' Members attach to parentNode itself, not to a new group node.
@@ -424,7 +424,7 @@ Partial Public Class Frm_Excel
                         ' Runs once per group row, so a parent with several group rows can receive
                         ' this default entry more than once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

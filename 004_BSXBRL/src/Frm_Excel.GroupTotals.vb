@@ -22,9 +22,9 @@ Partial Public Class Frm_Excel
 
             ' Only the first matching note row is used. Its main and sub IDs choose the group row
             ' in the second phase.
-            If TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(e)).Length > 0 Then
+            If TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(e)).Length > 0 Then
 
-                Dim dr As DataRow = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(e))(0)
+                Dim dr As DataRow = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(e))(0)
                 Dim sKey As String = StringConverter.ToText(dr.Item(ManifestDataHolder.GetString2(21130)))
                 sID_main = StringConverter.ToText(dr.Item(ManifestDataHolder.GetString2(27604)))
                 Dim sValue As String = SessionState.Clean(dr.Item(ManifestDataHolder.GetString2(128399)))
@@ -40,8 +40,8 @@ Partial Public Class Frm_Excel
 
                 ' This only tests whether any link rows exist. The loop below narrows the same
                 ' name with sFilter.
-                If TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(359714) & SessionState.ToStr(sName_one) & ManifestDataHolder.GetString2(12688)).Length > 0 Then
-                    For Each drFollow As DataRow In TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(359714) & SessionState.ToStr(sName_one) & ManifestDataHolder.GetString2(360183) & SessionState.ToFilterText(sFilter) & ManifestDataHolder.GetString2(360228))
+                If TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(359714) & SessionState.ToStr(sName_one) & ManifestDataHolder.GetString2(12688)).Length > 0 Then
+                    For Each drFollow As DataRow In TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(359714) & SessionState.ToStr(sName_one) & ManifestDataHolder.GetString2(360183) & SessionState.ToFilterText(sFilter) & ManifestDataHolder.GetString2(360228))
                         sFollow_main = StringConverter.ToText(drFollow.Item(ManifestDataHolder.GetString2(157765)))
                         ' A path with no node in the tree is skipped entirely. That line is
                         ' neither written, cleared nor passed upward.
@@ -55,7 +55,7 @@ Partial Public Class Frm_Excel
                         If node_main IsNot Nothing Then
                             ' The link rows under sFollow_main are the children that make up this
                             ' line's amounts.
-                            For Each dr_tag3 As DataRow In TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360027) & SessionState.ToStr(sFollow_main) & ManifestDataHolder.GetString2(12688))
+                            For Each dr_tag3 As DataRow In TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360027) & SessionState.ToStr(sFollow_main) & ManifestDataHolder.GetString2(12688))
                                 Dim find_node_main3 As TreeGridNode = FindNodeByPath(StringConverter.ToText(dr_tag3.Item(ManifestDataHolder.GetString2(21113))))
                                 If find_node_main3 IsNot Nothing Then
                                     ' A conversion failure ends the work on this child only.
@@ -106,8 +106,8 @@ Partial Public Class Frm_Excel
                                 For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209764))) & ManifestDataHolder.GetString2(12688))
                                     RowDeleter.RemoveRow(del_dr)
                                 Next
-                                TableRefresher.SaveTable(dt_SaveData)
-                                ' These rows stay unsaved until the SaveTable call after the If
+                                TableRefresher.AcceptChanges(dt_SaveData)
+                                ' These rows stay unsaved until the AcceptChanges call after the If
                                 ' block.
                                 dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209796)), "", "", dPrice_main3, AppSettings.DefaultDateFormat)
                                 dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209836)), "", "", dPrice_PrePeriod_main3, AppSettings.DefaultNumberFormat)
@@ -128,7 +128,7 @@ Partial Public Class Frm_Excel
                             End If
                             ' This saves in both branches: the new rows above, or the deletions
                             ' when the cells were cleared.
-                            TableRefresher.SaveTable(dt_SaveData)
+                            TableRefresher.AcceptChanges(dt_SaveData)
                             ' A failure while passing the change upward ends only this line. The
                             ' other linked lines are still processed.
                             Try
@@ -160,8 +160,8 @@ Partial Public Class Frm_Excel
 
                 ' This is the second phase. It finds the group row for the IDs read from the note
                 ' row and sums every note in the same group.
-                If TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(360259) & SessionState.ToStr(sID_main) & ManifestDataHolder.GetString2(360137) & SessionState.ToStr(sID_sub) & ManifestDataHolder.GetString2(12688)).Length > 0 Then
-                    Dim cdr As DataRow = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(360259) & SessionState.ToStr(sID_main) & ManifestDataHolder.GetString2(360137) & SessionState.ToStr(sID_sub) & ManifestDataHolder.GetString2(12688))(0)
+                If TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(360259) & SessionState.ToStr(sID_main) & ManifestDataHolder.GetString2(360137) & SessionState.ToStr(sID_sub) & ManifestDataHolder.GetString2(12688)).Length > 0 Then
+                    Dim cdr As DataRow = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(360259) & SessionState.ToStr(sID_main) & ManifestDataHolder.GetString2(360137) & SessionState.ToStr(sID_sub) & ManifestDataHolder.GetString2(12688))(0)
                     Dim sCode As String = StringConverter.ToText(cdr.Item(ManifestDataHolder.GetString2(27604)))
                     sGroup_main = SessionState.Clean(cdr.Item(ManifestDataHolder.GetString2(128399)))
                     sGroup_sub = StringConverter.ToText(cdr.Item(ManifestDataHolder.GetString2(28060)))
@@ -175,7 +175,7 @@ Partial Public Class Frm_Excel
                     ' is counted once.
                     Dim alDone As New ArrayList
 
-                    For Each dr2 As DataRow In TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(26021) & sGroupKey)
+                    For Each dr2 As DataRow In TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(82950)).Select(ManifestDataHolder.GetString2(26021) & sGroupKey)
                         Dim dKey As Double = ValueTextConverter.ToDouble(LookupValue(StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(27604))), StringConverter.ToText(dr2.Item(ManifestDataHolder.GetString2(28060))), "", ""))
                         If Not alDone.Contains(dKey) Then
                             alDone.Add(dKey)
@@ -184,7 +184,7 @@ Partial Public Class Frm_Excel
                             If dKey <> ManifestKeyHolder.GetConstant(210196) Then
                                 ' If no note row matches dKey, indexing the first result throws,
                                 ' and the outer Catch ends the rest of the call.
-                                Dim drNote As DataRow = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(dKey))(0)
+                                Dim drNote As DataRow = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(46450) & DoubleFormatter.Format(dKey))(0)
                                 ' The IDs are overwritten here after the group row has been
                                 ' chosen. They are not read again in this call.
                                 sID_main = StringConverter.ToText(drNote.Item(ManifestDataHolder.GetString2(27604)))
@@ -219,7 +219,7 @@ Partial Public Class Frm_Excel
                     If TextNormalizer.Normalize(StringConverter2.AsString(sGroup_main)) <> TextNormalizer.Normalize(StringConverter2.AsString(sGroup_sub)) Then
                         ' Every note row for this group pair is a target, found in the tree by its
                         ' number and the text from LookupValueAt.
-                        For Each dr3 As DataRow In TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28307) & SessionState.ToStr(sGroup_main) & ManifestDataHolder.GetString2(360075) & sGroup_sub & ManifestDataHolder.GetString2(12688))
+                        For Each dr3 As DataRow In TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28307) & SessionState.ToStr(sGroup_main) & ManifestDataHolder.GetString2(360075) & sGroup_sub & ManifestDataHolder.GetString2(12688))
                             Dim dNum As Double = NumberConverter.Format(SessionState.Clean(dr3.Item(ManifestDataHolder.GetString2(26016))))
                             Dim sKeyText As String = StringConverter.ToText(LookupValueAt(CInt(dNum)))
                             Dim node_target As TreeGridNode = FindNodeByKey(CInt(dNum), sKeyText)
@@ -244,13 +244,13 @@ Partial Public Class Frm_Excel
                                     For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210452))) & ManifestDataHolder.GetString2(12688))
                                         RowDeleter.RemoveRow(del_dr)
                                     Next
-                                    TableRefresher.SaveTable(dt_SaveData)
+                                    TableRefresher.AcceptChanges(dt_SaveData)
                                     ' The stored values are read back from the cells through
-                                    ' DoubleConverter.ParseInt rather than taken from the Decimal
+                                    ' DoubleConverter.ToDouble rather than taken from the Decimal
                                     ' sums.
-                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210484)), "", "", DoubleConverter.ParseInt(node_target.Cells(ManifestKeyHolder.GetInt(210500)).Value), AppSettings.DefaultDateFormat)
-                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210528)), "", "", DoubleConverter.ParseInt(node_target.Cells(ManifestKeyHolder.GetInt(210544)).Value), AppSettings.DefaultNumberFormat)
-                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210572)), "", "", DoubleConverter.ParseInt(node_target.Cells(ManifestKeyHolder.GetInt(210588)).Value), AppSettings.DefaultCurrencyFormat)
+                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210484)), "", "", DoubleConverter.ToDouble(node_target.Cells(ManifestKeyHolder.GetInt(210500)).Value), AppSettings.DefaultDateFormat)
+                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210528)), "", "", DoubleConverter.ToDouble(node_target.Cells(ManifestKeyHolder.GetInt(210544)).Value), AppSettings.DefaultNumberFormat)
+                                    dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210572)), "", "", DoubleConverter.ToDouble(node_target.Cells(ManifestKeyHolder.GetInt(210588)).Value), AppSettings.DefaultCurrencyFormat)
                                 Else
                                     node_target.Cells(ManifestKeyHolder.GetInt(210596)).Value = ""
                                     node_target.Cells(ManifestKeyHolder.GetInt(210600)).Value = ""
@@ -264,7 +264,7 @@ Partial Public Class Frm_Excel
                                         RowDeleter.RemoveRow(del_dr)
                                     Next
                                 End If
-                                TableRefresher.SaveTable(dt_SaveData)
+                                TableRefresher.AcceptChanges(dt_SaveData)
                                 Try
                                     ' This passes the change upward for the group target the same
                                     ' way as for the linked lines, including the recursive call

@@ -8,7 +8,7 @@ Partial Public Class Frm_Excel
 #Region "Import Interface"
     Private Sub LoadNodeValue(ByRef node As TreeGridNode)
         Try
-            Dim templateTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
+            Dim templateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
             Dim filterPrefix As String = ManifestDataHolder.GetString2(219394)
             Dim nodeCells As Object = NodeAccessor.GetCells(node)
             ' The cell text is concatenated into the Select filter without escaping, so it
@@ -31,14 +31,14 @@ Partial Public Class Frm_Excel
         Try
             ' When the table does not have more rows than this threshold, the function returns
             ' False.
-            If TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Rows.Count > ManifestKeyHolder.GetInt(225104) Then
+            If TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Rows.Count > ManifestKeyHolder.GetInt(225104) Then
                 ' The Select result is indexed without a length check. When no row has this
                 ' code, the IndexOutOfRangeException lands in the catch below and the catch
                 ' value is returned.
-                If SessionState.Clean(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225108))(ManifestDataHolder.GetString2(157765))) = "" Then
+                If SessionState.Clean(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225108))(ManifestDataHolder.GetString2(157765))) = "" Then
                     Return ManifestKeyHolder.GetInt(225116) <> 0
                 End If
-                If TextNormalizer.Normalize(SessionState.Clean(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225120))(ManifestDataHolder.GetString2(157765)))).Contains(ManifestDataHolder.GetString2(219817)) Then
+                If TextNormalizer.Normalize(SessionState.Clean(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225120))(ManifestDataHolder.GetString2(157765)))).Contains(ManifestDataHolder.GetString2(219817)) Then
                     Return ManifestKeyHolder.GetInt(225124) <> 0
                 End If
                 Return ManifestKeyHolder.GetInt(225128) <> 0
@@ -52,7 +52,7 @@ Partial Public Class Frm_Excel
     Private Function IsExpandableSummary(code As Integer) As Boolean
         ' There is no Try here, so a code with no matching row throws to the caller.
         ' ApplyExpandMode then reports it through ShowError.
-        If TextNormalizer.Normalize(SessionState.Clean(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225136))(ManifestDataHolder.GetString2(157765)))).Contains(ManifestDataHolder.GetString2(219814)) Then
+        If TextNormalizer.Normalize(SessionState.Clean(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)).Select(ManifestDataHolder.GetString2(28053) & code.ToString())(ManifestKeyHolder.GetInt(225136))(ManifestDataHolder.GetString2(157765)))).Contains(ManifestDataHolder.GetString2(219814)) Then
             Return ManifestKeyHolder.GetInt(225140) <> 0
         Else
             Return ManifestKeyHolder.GetInt(225144) <> 0
@@ -70,7 +70,7 @@ Partial Public Class Frm_Excel
             ElseIf ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(225160) Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225164)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
-                    If IsExpandableSummary(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225176))))) Then
+                    If IsExpandableSummary(CInt(App.DoubleConverter.ToDouble(nodeCells(ManifestKeyHolder.GetInt(225176))))) Then
                         TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225180) <> 0)
                     Else
                         ' Collapse runs before the state is recorded, and its return value is
@@ -82,7 +82,7 @@ Partial Public Class Frm_Excel
             ElseIf ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = 0 Then
                 For Each node As TreeGridNode In tgv_Taxonomy.Nodes(ManifestKeyHolder.GetInt(225188)).Nodes
                     Dim nodeCells As Object = NodeAccessor.GetCells(node)
-                    If IsExpandableElement(CInt(App.DoubleConverter.ParseInt(nodeCells(ManifestKeyHolder.GetInt(225200))))) Then
+                    If IsExpandableElement(CInt(App.DoubleConverter.ToDouble(nodeCells(ManifestKeyHolder.GetInt(225200))))) Then
                         TreeNodeExpander.SetNodeState(node, ManifestKeyHolder.GetInt(225204) <> 0)
                     Else
                         Dim collapsed As Boolean = node.Collapse()
@@ -142,15 +142,15 @@ Partial Public Class Frm_Excel
                 ' linked elements.
                 RefreshTaxonomyNode(tgv_Taxonomy.CurrentNode)
                 If StringConverter2.AsString(SessionState.ToStr(tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(225248)).Value)) <> StringConverter2.FromString(ManifestDataHolder.GetString2(373499)) Then
-                    Dim elementTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
+                    Dim elementTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
                     Dim linkedRows As DataRow() = elementTable.Select(ManifestDataHolder.GetString2(28257) & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(225268)).Value) & ManifestDataHolder.GetString2(334207) & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(225280)).Value) & ManifestDataHolder.GetString2(12688))
                     For Each linkedRow As DataRow In linkedRows
-                        Dim refValue As Object = App.DoubleConverter.ParseInt(linkedRow(ManifestDataHolder.GetString2(96981)))
+                        Dim refValue As Object = App.DoubleConverter.ToDouble(linkedRow(ManifestDataHolder.GetString2(96981)))
                         Dim currentCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         ' This skips the linked row that points back at the current node, so
                         ' that node is not refreshed twice.
                         If Not (refValue = currentCells(ManifestKeyHolder.GetInt(225300))) Then
-                            Dim targetNode As TreeGridNode = FindNodeByKey(IntConverter.GetParentKey(linkedRow(ManifestDataHolder.GetString2(26016))), App.StringConverter.ToText(linkedRow(ManifestDataHolder.GetString2(21113))))
+                            Dim targetNode As TreeGridNode = FindNodeByKey(IntConverter.ToInteger(linkedRow(ManifestDataHolder.GetString2(26016))), App.StringConverter.ToText(linkedRow(ManifestDataHolder.GetString2(21113))))
                             ' FindNodeByKey can return Nothing when the linked element is not
                             ' in the tree; such rows are skipped.
                             If targetNode IsNot Nothing Then
@@ -203,7 +203,7 @@ Partial Public Class Frm_Excel
     Private Sub SaveNodeData(node As TreeGridNode, value As Object, Optional originalValue As String = "", Optional currentValue As String = "", Optional otherValue As String = "")
         Try
             If originalValue <> "" Then
-                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim taxonomyRows As DataRow() = taxonomyTable.Select(keyFilter & SessionState.ToStr(nodeCells(ManifestKeyHolder.GetInt(225324))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)
@@ -226,9 +226,9 @@ Partial Public Class Frm_Excel
                         RowDeleter.DeleteRow(savedRow)
                     Next
                     ' This save happens inside the loop. Deletions from rows handled before an
-                    ' exception have already been passed to SaveTable, even though the catch
+                    ' exception have already been passed to AcceptChanges, even though the catch
                     ' at the end reports the failure.
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 ' This cell is emptied even when no taxonomy row matched.
                 node.Cells(ManifestKeyHolder.GetInt(225400)).Value = ""
@@ -236,7 +236,7 @@ Partial Public Class Frm_Excel
                 Return
             End If
             If currentValue <> "" Then
-                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim taxonomyRows As DataRow() = taxonomyTable.Select(keyFilter & SessionState.ToStr(nodeCells(ManifestKeyHolder.GetInt(225416))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)
@@ -251,14 +251,14 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 node.Cells(ManifestKeyHolder.GetInt(225492)).Value = ""
                 SaveNodeRows(node, value, "", currentValue, "")
                 Return
             End If
             If otherValue <> "" Then
-                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim taxonomyRows As DataRow() = taxonomyTable.Select(keyFilter & SessionState.ToStr(nodeCells(ManifestKeyHolder.GetInt(225508))) & ManifestDataHolder.GetString2(21329) & AppSettings.ElapsedSeconds)
@@ -273,14 +273,14 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
                 node.Cells(ManifestKeyHolder.GetInt(225584)).Value = ""
                 SaveNodeRows(node, value, "", "", otherValue)
                 Return
             End If
             If CheckBoxStateReader.IsChecked(chk_AutoTag) Then
-                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim taxonomyRows As DataRow() = taxonomyTable.Select(keyFilter & SessionState.ToStr(nodeCells(ManifestKeyHolder.GetInt(225596))) & ManifestDataHolder.GetString2(19918) & AppSettings.Original)
@@ -295,10 +295,10 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
             Else
-                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                 Dim keyFilter As String = ManifestDataHolder.GetString2(12716)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim taxonomyRows As DataRow() = taxonomyTable.Select(keyFilter & SessionState.ToStr(nodeCells(ManifestKeyHolder.GetInt(225680))) & ManifestDataHolder.GetString2(12688))
@@ -318,7 +318,7 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.SaveTable(dt_SaveData)
+                    TableRefresher.AcceptChanges(dt_SaveData)
                 Next
             End If
             node.Cells(ManifestKeyHolder.GetInt(225828)).Value = ""

@@ -40,7 +40,7 @@ Partial Public Class Frm_Excel
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.ManifestKeyHolder.GetInt(212584)), ent.ElementName)
 
-                    AppHelpers.NodeStyler.ApplyStyle(tn, ent)
+                    AppHelpers.NodeStyler.SetTag(tn, ent)
                     LoadNodeCounts(tn)
                     AddGridNodes(tn, ent, flag)
 
@@ -117,7 +117,7 @@ Partial Public Class Frm_Excel
                 AppHelpers.LabelTextSetter.SetText(lbl_LineItm, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.ManifestKeyHolder.GetInt(212672)))))
                 ' The first column takes the tree width left over after the other columns; one
                 ' column's width counts only according to its visibility.
-                AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212676)), AppHelpers.IntConverter.GetParentKey(AppHelpers.WidthAdder.Add(AppHelpers.WidthAdder.Add(AppHelpers.ControlWidth.GetWidth(SecondaryTree) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212680))) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212684))), AppHelpers.ConditionalText.Choose(If(AppHelpers.ColumnVisibilityReader.IsVisible(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212688))), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(212692), AppHelpers.ManifestKeyHolder.GetInt(212696), AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212700))))), AppHelpers.ManifestKeyHolder.GetInt(212704))))
+                AppHelpers.ColumnWidthSetter.SetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212676)), AppHelpers.IntConverter.ToInteger(AppHelpers.WidthAdder.Add(AppHelpers.WidthAdder.Add(AppHelpers.ControlWidth.GetWidth(SecondaryTree) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212680))) - AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212684))), AppHelpers.ConditionalText.Choose(If(AppHelpers.ColumnVisibilityReader.IsVisible(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212688))), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(212692), AppHelpers.ManifestKeyHolder.GetInt(212696), AppHelpers.ColumnWidthReader.GetWidth(AppHelpers.GridColumnReader.GetItem(AppHelpers.ColumnsAccessor.GetColumns(SecondaryTree), AppHelpers.ManifestKeyHolder.GetInt(212700))))), AppHelpers.ManifestKeyHolder.GetInt(212704))))
                 ' The search box is emptied before SetSearchPlaceholder so the placeholder applies
                 ' to an empty box.
                 AppHelpers.ControlTextWriter.SetText(txt_MemberSearch, "")
@@ -131,7 +131,7 @@ Partial Public Class Frm_Excel
 
             ' For this kind of node the click only expands it and never collapses it, unlike the
             ' toggle at the end.
-            If AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleBackColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.BlankColorProvider.GetValue()) Then
+            If AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleBackColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.BlankColorProvider.GetValue()) Then
                 If tgv_Taxonomy.CurrentNode.HasChildren Then
                     If Not tgv_Taxonomy.CurrentNode.Expanded Then
                         tgv_Taxonomy.CurrentNode.Expand()
@@ -154,7 +154,7 @@ Partial Public Class Frm_Excel
                 Exit Sub
             End If
 
-            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Convert(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                 Dim selection As Integer = GetSelectionStatus()
                 ' A zero status writes without asking, and only this path calls ReorderNode.
                 If selection = 0 Then

@@ -16,7 +16,7 @@ Partial Public Class Frm_Excel
             ' are queried even when the parent set decides the result. Moving them into their
             ' own branches keeps behaviour only if building and running a filter has no side
             ' effects.
-            Dim parentTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
+            Dim parentTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
             Dim parentFilter As String = ManifestDataHolder.GetString2(219394)
             Dim parentCells As Object = NodeAccessor.GetCells(e)
             ' New Object(n - 1) {} allocates n slots, so a stored count of 2 gives indices 0
@@ -27,13 +27,13 @@ Partial Public Class Frm_Excel
             ' The cell value is read through a late-bound InvokeGet. A bad index or argument
             ' therefore fails at run time inside the Try, not at compile time.
             Dim parentRows As DataRow() = RowSelector2.Select(parentTable, FilterBuilder3.BuildFilter(parentFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))), ManifestDataHolder.GetString2(12688)))
-            Dim groupTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
+            Dim groupTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
             Dim groupFilter As String = ManifestDataHolder.GetString2(364979)
             Dim groupCells As Object = NodeAccessor.GetCells(e)
             Dim groupArgs As Object() = New Object(ManifestKeyHolder.GetInt(228048) - 1) {}
             groupArgs(ManifestKeyHolder.GetInt(228052)) = ManifestKeyHolder.GetInt(228056)
             Dim groupRows As DataRow() = RowSelector2.Select(groupTable, FilterBuilder3.BuildFilter(groupFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(groupCells, groupArgs, Nothing))), ManifestDataHolder.GetString2(12688)))
-            Dim detailTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
+            Dim detailTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12650))
             Dim detailFilter As String = ManifestDataHolder.GetString2(365004)
             Dim detailCells As Object = NodeAccessor.GetCells(e)
             Dim detailArgs As Object() = New Object(ManifestKeyHolder.GetInt(228060) - 1) {}

@@ -68,15 +68,15 @@ Partial Public Class Frm_Excel
                 ' In this branch the first sign test subtracts and the second adds, the
                 ' reverse of the general branch below. A row matching neither sign constant
                 ' contributes nothing.
-                Dim fixedRows As DataRow() = DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(12669) & SessionState.ToStr(ManifestDataHolder.GetString2(376691)) & ManifestDataHolder.GetString2(12688))
+                Dim fixedRows As DataRow() = DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(12669) & SessionState.ToStr(ManifestDataHolder.GetString2(376691)) & ManifestDataHolder.GetString2(12688))
                 For Each fixedRow As DataRow In fixedRows
                     ' Each period has its own Try, so a failure while summing the original
                     ' period still lets the current period be summed for the same row.
                     Try
                         If NumberConverter.Format(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227540) Then
-                            originalTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
+                            originalTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
                         ElseIf NumberConverter.Format(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227548) Then
-                            originalTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
+                            originalTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
                         End If
                     Catch ex As Exception
                         ' On failure the fixed constant is added instead of the row amount,
@@ -86,16 +86,16 @@ Partial Public Class Frm_Excel
 
                     Try
                         If NumberConverter.Format(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227572) Then
-                            currentTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
+                            currentTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
                         ElseIf NumberConverter.Format(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227580) Then
-                            currentTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
+                            currentTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(fixedRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
                         End If
                     Catch ex As Exception
                         currentTotal += ManifestKeyHolder.GetConstant(227588)
                     End Try
                 Next
             Else
-                Dim codeTable As DataTable = DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(307736))
+                Dim codeTable As DataTable = DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(307736))
                 Dim filterPrefix As String = ManifestDataHolder.GetString2(12669)
                 Dim nodeCells As Object = NodeAccessor.GetCells(node)
                 Dim codeArgs(ManifestKeyHolder.GetInt(227600) - 1) As Object
@@ -108,9 +108,9 @@ Partial Public Class Frm_Excel
                 For Each codeRow As DataRow In codeRows
                     Try
                         If NumberConverter.Format(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227616) Then
-                            originalTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
+                            originalTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
                         ElseIf NumberConverter.Format(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227624) Then
-                            originalTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
+                            originalTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)))
                         End If
                     Catch ex As Exception
                         originalTotal += ManifestKeyHolder.GetConstant(227640)
@@ -118,9 +118,9 @@ Partial Public Class Frm_Excel
 
                     Try
                         If NumberConverter.Format(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227648) Then
-                            currentTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
+                            currentTotal += NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
                         ElseIf NumberConverter.Format(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(376993)))) = ManifestKeyHolder.GetConstant(227656) Then
-                            currentTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.Current(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
+                            currentTotal -= NumberConverter.Format(SessionState.Clean(DataSetAccessor.GetTables(AppSettings.ExportData).Tables(ManifestDataHolder.GetString2(12130)).Compute(ManifestDataHolder.GetString2(360625), ManifestDataHolder.GetString2(12716) & SessionState.ToStr(SessionState.Clean(codeRow(ManifestDataHolder.GetString2(21113)))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)))
                         End If
                     Catch ex As Exception
                         currentTotal += ManifestKeyHolder.GetConstant(227664)
@@ -147,7 +147,7 @@ Partial Public Class Frm_Excel
                         If loopMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(loopFlagCells, loopFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227732) Or node.HasChildren Then
                             NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227736))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
+                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
                         End If
                         Dim nextPath As String = ManifestDataHolder.GetString2(377012)
                         ' The pass restarts with the node found at this fixed path, while
@@ -230,7 +230,7 @@ Partial Public Class Frm_Excel
             If nodeMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(nodeFlagCells, nodeFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227944) Or node.HasChildren Then
                 NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227948))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
             End If
 
             ToggleNodeFontFallback(parentNode)
@@ -245,7 +245,7 @@ Partial Public Class Frm_Excel
             If parentMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(parentFlagCells, parentFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227988) Or parentNode.HasChildren Then
                 NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227992))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), StyleColorReader.CreateFrom(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
+                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
             End If
             ' Returning here skips ToggleNodeFont and the colour check.
             Exit Sub

@@ -20,21 +20,21 @@ Partial Public Class Frm_Excel
                 Dim yemb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
                 Dim dzay_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
                 For Each miditem In App.RowCollectionProvider.GetRows(dt_SaveData)
-                    App.CommandTextSetter.SetText(Mycmd, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(367527), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.FormatValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))))
-                    Dim count As Integer = App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, Nothing))
+                    App.CommandTextSetter.SetText(Mycmd, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(367527), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.FormatValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))))
+                    Dim count As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, Nothing))
                     App.CommandTextSetter.SetText(Mycmd, "")
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(218258))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(219197))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(28060))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21383)))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21383)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362122))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362086))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(351251))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362101))))
                     App.CommandTextSetter.SetText(Mycmd, App.ManifestDataHolder.GetString2(362582))
-                    If Not (App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, App.SessionState.ToValue(Mycmd))) > App.ManifestKeyHolder.GetInt(217800) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(217804) <> 0) = App.ManifestKeyHolder.GetInt(217808)) Then
+                    If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, App.SessionState.ToValue(Mycmd))) > App.ManifestKeyHolder.GetInt(217800) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(217804) <> 0) = App.ManifestKeyHolder.GetInt(217808)) Then
                         Dim msgResult As MsgBoxResult = App.MessageBoxHelper.Show(App.AppSettings.LastMessage, CType(App.ManifestKeyHolder.GetInt(217812), MsgBoxStyle), Nothing)
                     End If
                 Next
@@ -60,7 +60,7 @@ Partial Public Class Frm_Excel
                 indexArgs(App.ManifestKeyHolder.GetInt(217820)) = App.ManifestKeyHolder.GetInt(217824)
                 filter = App.FilterBuilder2.Concat(filterStart, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing))), App.ManifestDataHolder.GetString2(19918), App.TextConverter.Normalize(App.AppSettings.DefaultNumberFormat))
                 Dim newRow As DataRow
-                For Each rowitem As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_sessionDataSet), App.ManifestDataHolder.GetString2(19943)), filter)
+                For Each rowitem As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_sessionDataSet), App.ManifestDataHolder.GetString2(19943)), filter)
                     If App.BoolConverter2.ToBoolean(App.BoolPairOperator.Combine(Justreflag = App.ManifestKeyHolder.GetInt(217832), App.ValueEqualityChecker.AreEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217836))), "", App.ManifestKeyHolder.GetInt(217840) <> 0))) Then
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217844)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(21383)))))
                         newRow = App.DataRowFactory.NewRow(dt_SaveData)
@@ -117,17 +117,17 @@ Partial Public Class Frm_Excel
             _fullPathTable = App.HashtableFactory.Create()
             _expandedNodes = App.HashtableFactory.Create()
             _isInitialized = App.ManifestKeyHolder.GetInt(217884) <> 0
-            If App.AppSettings.ExportData Is Nothing OrElse App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)))) = 0 Then
+            If App.AppSettings.ExportData Is Nothing OrElse App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)))) = 0 Then
                 Exit Sub
             End If
-            Dim topRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
+            Dim topRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
             For Each miditem As DataRow In topRows
                 Try
                     _logBuilder = App.ReportBuilderFactory.Create()
                     Dim addedNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
                     Dim Rowaddr As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(217892))
                     Dim id As TreeNode = App.TreeNodeFactory.Create()
-                    App.NodeStyler.ApplyStyle(Rowaddr, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(Rowaddr, App.ListFactory.CreateStyle())
                     Dim rowCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
                     Dim callArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217896) - 1) {}
@@ -140,7 +140,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(217920)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(217924)))))
                     End If
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(217928)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -159,11 +159,11 @@ Partial Public Class Frm_Excel
                         App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
                     End If
                     If App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(217960) <> 0) = 0 Then
-                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(217964))
+                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(217964))
                     ElseIf App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218543), App.ManifestKeyHolder.GetInt(217968) <> 0) = 0 Then
-                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(217972))
+                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(217972))
                     Else
-                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(217976))
+                        AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(217976))
                     End If
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(367808))
                     If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(217980) <> 0) <> 0 Then
@@ -182,7 +182,7 @@ Partial Public Class Frm_Excel
             Try
                 RefreshAllTables()
                 App.SessionState.ShowError(App.ManifestDataHolder.GetString2(367979))
-                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)))) = 0 Then
+                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)))) = 0 Then
                     Dim detailForm As New Frm_AutoFilDetaill()
                     App.FormStartPositionSetter.SetStartPosition(detailForm, CType(App.ManifestKeyHolder.GetInt(218000), FormStartPosition))
                     Dim frmResult As DialogResult = App.DialogRunner.ShowDialog(detailForm)
@@ -207,17 +207,17 @@ Partial Public Class Frm_Excel
             _fullPathTable = App.HashtableFactory.Create()
             _expandedNodes = App.HashtableFactory.Create()
             _isInitialized = App.ManifestKeyHolder.GetInt(218004) <> 0
-            If App.AppSettings.ExportData Is Nothing OrElse App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)))) = 0 Then
+            If App.AppSettings.ExportData Is Nothing OrElse App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)))) = 0 Then
                 Exit Sub
             End If
-            Dim topRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
+            Dim topRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
             For Each miditem As DataRow In topRows
                 Try
                     _logBuilder = App.ReportBuilderFactory.Create()
                     Dim addedNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
                     Dim Rowaddr As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(218012))
                     Dim id As TreeNode = App.TreeNodeFactory.Create()
-                    App.NodeStyler.ApplyStyle(Rowaddr, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(Rowaddr, App.ListFactory.CreateStyle())
                     Dim rowCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
                     Dim callArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(218016) - 1) {}
@@ -230,7 +230,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(218040)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(218044)))))
                     End If
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(218048)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -248,11 +248,11 @@ Partial Public Class Frm_Excel
                         App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
                     End If
                     If App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(218080) <> 0) = 0 Then
-                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(218084))
+                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(218084))
                     ElseIf App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218543), App.ManifestKeyHolder.GetInt(218088) <> 0) = 0 Then
-                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(218092))
+                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(218092))
                     Else
-                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(218096))
+                        BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(218096))
                     End If
                     If App.StringComparer.CompareString(App.SessionState.Clean(App.BuilderTextReader.GetText(_logBuilder)), App.ManifestDataHolder.GetString2(45514), App.ManifestKeyHolder.GetInt(218100) <> 0) <> 0 Then
                         Dim logWriter As IO.StreamWriter = App.StreamWriterFactory.OpenWriter(App.FilterBuilder.BuildFilter(App.AppPaths2.GetBasePath(), App.ManifestDataHolder.GetString2(367907)), App.ManifestKeyHolder.GetInt(218104) <> 0)
@@ -269,7 +269,7 @@ Partial Public Class Frm_Excel
             _isInitialized = App.ManifestKeyHolder.GetInt(218112) <> 0
             Dim expanded As Boolean = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(218116)).Expand()
             Try
-                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)))) = 0 Then
+                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)))) = 0 Then
                     Dim detailForm As New Frm_AutoFilDetaill()
                     App.FormStartPositionSetter.SetStartPosition(detailForm, CType(App.ManifestKeyHolder.GetInt(218120), FormStartPosition))
                     Dim frmResult As DialogResult = App.DialogRunner.ShowDialog(detailForm)

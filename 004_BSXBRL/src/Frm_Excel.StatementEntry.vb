@@ -27,9 +27,9 @@ Partial Public Class Frm_Excel
             row(ManifestDataHolder.GetString2(351251)) = _activeSheetName
             row(ManifestDataHolder.GetString2(362101)) = _periodCode
             dt_SaveData.Rows.Add(row)
-            ' Rows are added before SaveNodeTotals and SaveTable run, so both see the new entry.
+            ' Rows are added before SaveNodeTotals and AcceptChanges run, so both see the new entry.
             SaveNodeTotals(node, totalNode)
-            TableRefresher.SaveTable(dt_SaveData)
+            TableRefresher.AcceptChanges(dt_SaveData)
 
             ' The totals start from configured seeds, not a literal zero. They are summed over the
             ' matching SecondaryTree nodes after the save, so the parent total includes the node
@@ -66,7 +66,7 @@ Partial Public Class Frm_Excel
             row(ManifestDataHolder.GetString2(362101)) = _periodCode
             dt_SaveData.Rows.Add(row)
             SaveNodeTotals(node, totalNode)
-            TableRefresher.SaveTable(dt_SaveData)
+            TableRefresher.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231292)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231300)
@@ -97,7 +97,7 @@ Partial Public Class Frm_Excel
             row(ManifestDataHolder.GetString2(362101)) = _periodCode
             dt_SaveData.Rows.Add(row)
             SaveNodeTotals(node, totalNode)
-            TableRefresher.SaveTable(dt_SaveData)
+            TableRefresher.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231376)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231384)
@@ -126,7 +126,7 @@ Partial Public Class Frm_Excel
             ' The node cell accumulates: its cleaned current value plus the parsed cell value.
             ' Linking the same cell twice adds the amount twice. For example, 100 already shown
             ' plus a cell reading 40 gives 140.
-            node.Cells(ManifestKeyHolder.GetInt(231436)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231440)).Value)) + DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(21383)))
+            node.Cells(ManifestKeyHolder.GetInt(231436)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231440)).Value)) + DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(21383)))
             row(ManifestDataHolder.GetString2(135666)) = MemberInvoker2.InvokeSheetMember(CType(NodeAccessor.GetCells(node), ElementNode).FullPath & NodeAccessor.GetCells(totalNode)(ManifestKeyHolder.GetInt(231452)), Nothing, ManifestDataHolder.GetString2(76585), New Object() {ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799)}, Nothing, Nothing, Nothing)
             row(ManifestDataHolder.GetString2(53881)) = AppSettings.DefaultDateFormat
             row(ManifestDataHolder.GetString2(219197)) = BuildCellReference(cellRef)
@@ -146,7 +146,7 @@ Partial Public Class Frm_Excel
             ' This reads the cell to the left of the selection, and its reference comes from
             ' BuildOffsetCellReference1, so the value and the address stay paired.
             row(ManifestDataHolder.GetString2(21383)) = NumberConverter.Format(GetLeftCellText(cellRef, KeyConverter.ToKey(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(231492)))))
-            node.Cells(ManifestKeyHolder.GetInt(231496)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231500)).Value)) + DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(21383)))
+            node.Cells(ManifestKeyHolder.GetInt(231496)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231500)).Value)) + DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(21383)))
             row(ManifestDataHolder.GetString2(135666)) = MemberInvoker2.InvokeSheetMember(CType(NodeAccessor.GetCells(node), ElementNode).FullPath & NodeAccessor.GetCells(totalNode)(ManifestKeyHolder.GetInt(231512)), Nothing, ManifestDataHolder.GetString2(76585), New Object() {ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799)}, Nothing, Nothing, Nothing)
             row(ManifestDataHolder.GetString2(53881)) = AppSettings.DefaultNumberFormat
             row(ManifestDataHolder.GetString2(219197)) = BuildOffsetCellReference1(cellRef)
@@ -165,7 +165,7 @@ Partial Public Class Frm_Excel
             If AppSettings.ColumnCount = ManifestKeyHolder.GetInt(231544) Then
                 row = dt_SaveData.NewRow()
                 row(ManifestDataHolder.GetString2(21383)) = NumberConverter.Format(GetRightCellText(cellRef, KeyConverter.ToKey(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(231556)))))
-                node.Cells(ManifestKeyHolder.GetInt(231560)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231564)).Value)) + DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(21383)))
+                node.Cells(ManifestKeyHolder.GetInt(231560)).Value = NumberConverter.Format(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(231564)).Value)) + DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(21383)))
                 row(ManifestDataHolder.GetString2(135666)) = MemberInvoker2.InvokeSheetMember(CType(NodeAccessor.GetCells(node), ElementNode).FullPath & NodeAccessor.GetCells(totalNode)(ManifestKeyHolder.GetInt(231576)), Nothing, ManifestDataHolder.GetString2(76585), New Object() {ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799)}, Nothing, Nothing, Nothing)
                 row(ManifestDataHolder.GetString2(53881)) = AppSettings.DefaultCurrencyFormat
                 row(ManifestDataHolder.GetString2(219197)) = BuildOffsetCellReference2(cellRef)
@@ -181,7 +181,7 @@ Partial Public Class Frm_Excel
             End If
 
             SaveNodeTotals(node, totalNode)
-            TableRefresher.SaveTable(dt_SaveData)
+            TableRefresher.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231608)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231616)
@@ -224,7 +224,7 @@ Partial Public Class Frm_Excel
 
             ' Nodes of this kind only ever expand on activation. Activating an expanded one leaves
             ' it open instead of collapsing it.
-            If ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetKind(DefaultCellStyleReader.GetNodeChildren(Me.SecondaryTree.CurrentNode)), BlankColorProvider.GetValue()) Then
+            If ObjectEqualityChecker.AreEqual(StyleBackColorReader.GetValue(DefaultCellStyleReader.GetDefaultCellStyle(Me.SecondaryTree.CurrentNode)), BlankColorProvider.GetValue()) Then
                 If Me.SecondaryTree.CurrentNode.HasChildren = True Then
 
                     If Me.SecondaryTree.CurrentNode.Expanded = False Then
@@ -237,7 +237,7 @@ Partial Public Class Frm_Excel
 
                 Exit Sub
 
-            ElseIf DefaultColorMatcher.AreEqual(StyleColorReader.GetKind(DefaultCellStyleReader.GetNodeChildren(Me.SecondaryTree.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+            ElseIf DefaultColorMatcher.AreEqual(StyleColorReader.GetColor(DefaultCellStyleReader.GetDefaultCellStyle(Me.SecondaryTree.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
 
                 ' A zero status saves straight away. The other statuses either show the context
                 ' menu or ask for confirmation first.

@@ -16,17 +16,17 @@ Partial Public Class Frm_Excel
         ' When the node's cell matches this text, the report number comes straight from another
         ' cell of the node, and no table is searched.
         If StringContains.Matches(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(231724)))), ManifestDataHolder.GetString2(75870)) Then
-            intFlg = IntConverter.GetParentKey(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(ManifestKeyHolder.GetInt(231736)))
+            intFlg = IntConverter.ToInteger(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(ManifestKeyHolder.GetInt(231736)))
         Else
 
-            Dim dtTagSelect As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
+            Dim dtTagSelect As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
             Dim str As String
             str = ManifestDataHolder.GetString2(28053)
             ' The first matching tag row supplies the two values that build the second filter.
             ' Only that row is used, even when more rows match.
             Dim rows() As DataRow = RowSelector2.Select(dtTagSelect, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(str, NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(ManifestKeyHolder.GetInt(231748))), "")))
             If rows.Length > ManifestKeyHolder.GetInt(231752) Then
-                Dim dtKaiSub As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
+                Dim dtKaiSub As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
                 Dim tejoin() As String = {ManifestDataHolder.GetString2(28257), SessionState.ToStr(SessionState.Clean(RowFieldReader.GetColumnValue(rows(ManifestKeyHolder.GetInt(231768)), ManifestDataHolder.GetString2(351251)))), ManifestDataHolder.GetString2(27805), SessionState.ToStr(SessionState.Clean(RowFieldReader.GetColumnValue(rows(ManifestKeyHolder.GetInt(231780)), ManifestDataHolder.GetString2(28060)))), ManifestDataHolder.GetString2(12688)}
                 rows = RowSelector2.Select(dtKaiSub, ArrayJoiner.JoinValues(tejoin))
                 If rows.Length > ManifestKeyHolder.GetInt(231788) Then
@@ -59,11 +59,11 @@ Partial Public Class Frm_Excel
             _previousYearText = FindAncestorKey(tgv_Taxonomy.CurrentNode)
             Dim str As String = ""
             Dim dt As DataTable
-            dt = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+            dt = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
             ' Existing note text is loaded only when a row matches the node and period. Otherwise
             ' the dialog opens in edit mode with an empty string.
             If RowSelector2.Select(dt, FilterBuilder2.Build(ManifestDataHolder.GetString2(129004), SessionState.ToStr(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(ManifestKeyHolder.GetInt(231804))), ManifestDataHolder.GetString2(21329), AppSettings.ElapsedSeconds)).Length > ManifestKeyHolder.GetInt(231808) Then
-                Dim dtNote As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+                Dim dtNote As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 str = KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(dtNote, FilterBuilder2.Build(ManifestDataHolder.GetString2(129004), SessionState.ToStr(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(ManifestKeyHolder.GetInt(231820))), ManifestDataHolder.GetString2(21329), AppSettings.ElapsedSeconds))(ManifestKeyHolder.GetInt(231824)), ManifestDataHolder.GetString2(42269)))
             End If
 
@@ -162,7 +162,7 @@ Partial Public Class Frm_Excel
         Try
             Dim dtTagList As DataTable
             Dim strkey As String
-            dtTagList = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
+            dtTagList = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559))
             Dim tagRows() As DataRow = RowSelector2.Select(dtTagList, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(tbnm), ManifestDataHolder.GetString2(379483)))
             If tagRows.Length > ManifestKeyHolder.GetInt(231888) Then
                 ' The tree path is looked up by a column of the first tag row. Without a tag row
@@ -183,9 +183,9 @@ Partial Public Class Frm_Excel
                         If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ArrayAccess.GetItem(astr, li))), "", ManifestKeyHolder.GetInt(231912) <> 0) <> 0 Then
                             If tgv2 IsNot Nothing Then
                                 tgv2.Expand()
-                                tgv2 = tgv2.Nodes(CInt(DoubleConverter.ParseInt(ArrayAccess.GetItem(astr, li))))
+                                tgv2 = tgv2.Nodes(CInt(DoubleConverter.ToDouble(ArrayAccess.GetItem(astr, li))))
                             Else
-                                tgv2 = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ParseInt(ArrayAccess.GetItem(astr, li))))
+                                tgv2 = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ToDouble(ArrayAccess.GetItem(astr, li))))
                             End If
                         End If
                     Next
@@ -246,9 +246,9 @@ Partial Public Class Frm_Excel
                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ArrayAccess.GetItem(astr, li))), "", ManifestKeyHolder.GetInt(231972) <> 0) <> 0 Then
                         If tgv2 IsNot Nothing Then
                             tgv2.Expand()
-                            tgv2 = tgv2.Nodes(CInt(DoubleConverter.ParseInt(ArrayAccess.GetItem(astr, li))))
+                            tgv2 = tgv2.Nodes(CInt(DoubleConverter.ToDouble(ArrayAccess.GetItem(astr, li))))
                         Else
-                            tgv2 = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ParseInt(ArrayAccess.GetItem(astr, li))))
+                            tgv2 = tgv_Taxonomy.Nodes(CInt(DoubleConverter.ToDouble(ArrayAccess.GetItem(astr, li))))
                         End If
                     End If
                 Next
@@ -275,22 +275,22 @@ Partial Public Class Frm_Excel
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232028)), "")
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232032)), "")
                 Dim rows() As DataRow
-                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))
+                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))
 
                 ' Each matching row adds its amount to the cell. For example, rows of 100 and 250
                 ' for one period add 350 to the cleared cell.
                 For Each r As DataRow In rows
-                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232040)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232044)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
+                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232040)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232044)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
                 Next
                 ' The three searches share one filter and differ only in the period value appended
                 ' to it. Each search fills its own cell.
-                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))
+                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))
                 For Each r As DataRow In rows
-                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232056)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232060)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
+                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232056)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232060)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
                 Next
-                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))
+                rows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))
                 For Each r As DataRow In rows
-                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232072)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232076)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
+                    CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232072)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232076)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(r, ManifestDataHolder.GetString2(21383))))
                 Next
                 If App.StringComparer.CompareString(GetTaxonomyValue(StringConverter.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232092)))), "", ManifestKeyHolder.GetInt(232096) <> 0) <> 0 Then
                     RecalculateTaxonomyTotals(StringConverter.ToText(NodeAccessor.GetCells(om)(ManifestKeyHolder.GetInt(232108))))
@@ -311,7 +311,7 @@ Partial Public Class Frm_Excel
         Try
             ' dtList is an array taken before the loop, so replacing this table in ReloadTableData
             ' does not change which names are visited.
-            Dim dtList() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)), ManifestDataHolder.GetString2(381924))
+            Dim dtList() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)), ManifestDataHolder.GetString2(381924))
             If dtList.Count() > ManifestKeyHolder.GetInt(232124) Then
                 For Each row As DataRow In dtList
                     ' For each listed name, the tree is refreshed from the local tables first, and
@@ -332,16 +332,16 @@ Partial Public Class Frm_Excel
                 ' Single quotes in the name are doubled before it is placed in the SQL text. The
                 ' table is reloaded only when the command's result exceeds the key-holder
                 ' threshold.
-                If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(382008), Replace(SessionState.ToStr(tableName), "'", "''"), ManifestDataHolder.GetString2(12688)), AppSettings.ConnectionStatus, Nothing)) > ManifestKeyHolder.GetInt(232136) Then
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(382008), Replace(SessionState.ToStr(tableName), "'", "''"), ManifestDataHolder.GetString2(12688)), AppSettings.ConnectionStatus, Nothing)) > ManifestKeyHolder.GetInt(232136) Then
                     Dim dtFromHand As DataTable = _remoteServer.GetDataTableNew1(AppSettings.Connection, ManifestDataHolder.GetString2(382093), AppSettings.ConnectionStatus)
                     ColumnTagger.SetTableName(dtFromHand, ManifestDataHolder.GetString2(381899))
                     ' Any table already stored under this name is removed before the fetched table
                     ' is added under it.
-                    If TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)) Then
-                        ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(381899))
+                    If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)) Then
+                        ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899))
                         TableCleaner.Commit(AppSettings.ExportData)
                     End If
-                    TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtFromHand)
+                    TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtFromHand)
                 End If
             End If
         Catch ex As Exception
@@ -373,21 +373,21 @@ Partial Public Class Frm_Excel
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232188)), "")
 
                         tejoin = ArrayJoiner.JoinValues(New String() {ManifestDataHolder.GetString2(372547), SessionState.ToStr(Kibesu), ManifestDataHolder.GetString2(372586), SessionState.ToStr(tableName), ManifestDataHolder.GetString2(19918)})
-                        Dim tri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.LookupValue(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))))
-                        Dim cri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.LookupValue(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))))
-                        Dim fao As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.LookupValue(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))))
+                        Dim tri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))))
+                        Dim cri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))))
+                        Dim fao As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))))
 
 
                         ' A period whose amount equals the key-holder constant keeps the empty
                         ' cell set above and is not written as a number.
-                        If DoubleConverter.ParseInt(tri) <> ManifestKeyHolder.GetConstant(232216) Then
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232224)), DoubleConverter.ParseInt(tri))
+                        If DoubleConverter.ToDouble(tri) <> ManifestKeyHolder.GetConstant(232216) Then
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232224)), DoubleConverter.ToDouble(tri))
                         End If
-                        If DoubleConverter.ParseInt(cri) <> ManifestKeyHolder.GetConstant(232228) Then
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232236)), DoubleConverter.ParseInt(cri))
+                        If DoubleConverter.ToDouble(cri) <> ManifestKeyHolder.GetConstant(232228) Then
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232236)), DoubleConverter.ToDouble(cri))
                         End If
-                        If DoubleConverter.ParseInt(fao) <> ManifestKeyHolder.GetConstant(232240) Then
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232248)), DoubleConverter.ParseInt(fao))
+                        If DoubleConverter.ToDouble(fao) <> ManifestKeyHolder.GetConstant(232240) Then
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232248)), DoubleConverter.ToDouble(fao))
                         End If
                         ' The first matching sibling ends the search at this level. Later siblings
                         ' and the match's own children are not visited.

@@ -43,7 +43,7 @@ Partial Public Class Frm_Excel
                 End If
                 ' ChangeSign depends on a test of the node's children. The same test gates
                 ' keyboard deletion in ApplyExpansionState.
-                If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+                If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                     AppHelpers.MenuItemStateSetter.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216220) <> 0)
                 Else
                     AppHelpers.MenuItemStateSetter.SetState(ChangeSignToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216224) <> 0)
@@ -68,7 +68,7 @@ Partial Public Class Frm_Excel
                 AppHelpers.BackupMenuSetter.Apply(PreviousYearToolStripMenuItem1, AppHelpers.EnumLookup.GetInt(216264) <> 0)
                 ' The count decides whether RemoveFootNote is enabled: any row in this table
                 ' matching the node's cell is enough, whatever the row holds.
-                Dim dt As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744))
+                Dim dt As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744))
                 If AppHelpers.RowSelector2.Select(dt, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216276))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(216280) Then
                     AppHelpers.MenuItemStateSetter.SetState(RemoveFootNoteToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216284) <> 0)
                 Else
@@ -89,7 +89,7 @@ Partial Public Class Frm_Excel
                     AppHelpers.MenuItemStateSetter.SetState(GoToParentToolStripMenuItem, AppHelpers.EnumLookup.GetInt(216324) <> 0)
                 End If
 
-                Dim dt1 As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+                Dim dt1 As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
                 ' ViewDetails follows the same rule as RemoveFootNote, applied to a different
                 ' table.
                 If AppHelpers.RowSelector2.Select(dt1, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(216336))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(216340) Then
@@ -152,7 +152,7 @@ Partial Public Class Frm_Excel
                 ' The filter pairs a cell of the clicked node with this column's period. Only the
                 ' first matching row is read, so any further rows for the same value and period
                 ' are never shown.
-                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216496))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216496))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216500) Then
                     ' The balloon appears only when the cleaned hint text compares unequal to an
                     ' empty string.
@@ -162,7 +162,7 @@ Partial Public Class Frm_Excel
                 End If
             ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216528) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216532), 1, 0) = AppHelpers.EnumLookup.GetInt(216536) Then
                 Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
-                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216548))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216548))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216552) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216556)), AppHelpers.ManifestDataHolder.GetString2(42294)))), "", AppHelpers.EnumLookup.GetInt(216560) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216564)), AppHelpers.ManifestDataHolder.GetString2(42294)))), Me, CType(AppHelpers.EnumLookup.GetInt(216568), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364763), AppHelpers.EnumLookup.GetInt(216572), AppHelpers.EnumLookup.GetInt(216576))
@@ -170,7 +170,7 @@ Partial Public Class Frm_Excel
                 End If
             ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216580) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216584), 1, 0) = AppHelpers.EnumLookup.GetInt(216588) Then
                 Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
-                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216600))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.ElapsedSeconds))
+                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216600))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.ElapsedSeconds))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216604) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216608)), AppHelpers.ManifestDataHolder.GetString2(42294)))), "", AppHelpers.EnumLookup.GetInt(216612) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216616)), AppHelpers.ManifestDataHolder.GetString2(42294)))), Me, CType(AppHelpers.EnumLookup.GetInt(216620), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364763), AppHelpers.EnumLookup.GetInt(216624), AppHelpers.EnumLookup.GetInt(216628))
@@ -178,7 +178,7 @@ Partial Public Class Frm_Excel
                 End If
             ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216632) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216636), 1, 0) = AppHelpers.EnumLookup.GetInt(216640) Then
                 Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
-                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364782)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(364801), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216652))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364782)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(364801), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216652))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216656) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216660)), AppHelpers.ManifestDataHolder.GetString2(21130)))), "", AppHelpers.EnumLookup.GetInt(216664) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216668)), AppHelpers.ManifestDataHolder.GetString2(21130)))), Me, CType(AppHelpers.EnumLookup.GetInt(216672), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364848), AppHelpers.EnumLookup.GetInt(216676), AppHelpers.EnumLookup.GetInt(216680))
@@ -260,7 +260,7 @@ Partial Public Class Frm_Excel
                 ' The flags chosen here depend on the child test or exclusion, together with a
                 ' cell's text. In the else path with nothing selected, the current cell is moved
                 ' into the node before the grid setting is applied.
-                If (AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Or IsNodeExcluded(tgv_Taxonomy.CurrentNode)) And AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216776))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(364919)), AppHelpers.EnumLookup.GetInt(216780) <> 0) <> AppHelpers.EnumLookup.GetInt(216784) Then
+                If (AppHelpers.ObjectEqualityChecker.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Or IsNodeExcluded(tgv_Taxonomy.CurrentNode)) And AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216776))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(364919)), AppHelpers.EnumLookup.GetInt(216780) <> 0) <> AppHelpers.EnumLookup.GetInt(216784) Then
                     AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216788)), AppHelpers.EnumLookup.GetInt(216792) <> 0)
                     AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216796)), AppHelpers.EnumLookup.GetInt(216800) <> 0)
                 Else
@@ -286,7 +286,7 @@ Partial Public Class Frm_Excel
         ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216860) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216864) Then
             ' Deletion uses the same child test that enables ChangeSign in ShowContextMenu, so a
             ' node that fails it is never deleted from the keyboard.
-            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+            If AppHelpers.DefaultColorMatcher.Matches(AppHelpers.StyleColorReader.Transform(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                 DeleteCurrentNode()
             End If
         ElseIf AppHelpers.ShiftKeyChecker.IsShiftKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216868) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216872) Then
@@ -341,9 +341,9 @@ Partial Public Class Frm_Excel
     ''' </summary>
     Private Function ClassifyNode(node As AdvancedDataGridView.TreeGridNode) As Integer
         Dim result As Integer
-        Dim noteRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(219394), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217008))), AppHelpers.ManifestDataHolder.GetString2(12688)))
-        Dim tableRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(364979), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217020))), AppHelpers.ManifestDataHolder.GetString2(12688)))
-        Dim subNoteRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(365004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217032))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+        Dim noteRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(219394), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217008))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+        Dim tableRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(364979), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217020))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+        Dim subNoteRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(365004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(217032))), AppHelpers.ManifestDataHolder.GetString2(12688)))
         If noteRows.Length > AppHelpers.EnumLookup.GetInt(217036) Then
             result = AppHelpers.EnumLookup.GetInt(217040)
         ElseIf tableRows.Length > AppHelpers.EnumLookup.GetInt(217044) Then

@@ -21,7 +21,7 @@ Partial Public Class Frm_Excel
         ' The flag is set from a lookup for the duration of the fill and set again from another
         ' lookup once all categories are built.
         _isInitialized = App.ManifestKeyHolder.GetInt(218124) <> 0
-        Dim drs As DataRow() = App.RowSelector2.[Select](App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(368395))
+        Dim drs As DataRow() = App.RowSelector2.[Select](App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(368395))
         ' Start index and step both come from lookups; with an empty selection the loop body never
         ' runs.
         For intii As Integer = App.ManifestKeyHolder.GetInt(218128) To drs.Length - 1 Step App.ManifestKeyHolder.GetInt(218336)
@@ -45,9 +45,9 @@ Partial Public Class Frm_Excel
                 ' it, or the exception ends this category through the outer Catch.
                 Dim values As Object() = New Object(App.ManifestKeyHolder.GetInt(218140) - 1) {}
                 values(App.ManifestKeyHolder.GetInt(218144)) = _rowCounter
-                values(App.ManifestKeyHolder.GetInt(218148)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
+                values(App.ManifestKeyHolder.GetInt(218148)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
                 values(App.ManifestKeyHolder.GetInt(218152)) = App.ManifestKeyHolder.GetInt(218156)
-                values(App.ManifestKeyHolder.GetInt(218160)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
+                values(App.ManifestKeyHolder.GetInt(218160)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
                 values(App.ManifestKeyHolder.GetInt(218164)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
                 values(App.ManifestKeyHolder.GetInt(218168)) = App.ManifestDataHolder.GetString2(4552)
                 values(App.ManifestKeyHolder.GetInt(218172)) = App.ManifestDataHolder.GetString2(4552)
@@ -59,7 +59,7 @@ Partial Public Class Frm_Excel
                 values(App.ManifestKeyHolder.GetInt(218200)) = ""
                 ' The data row is added to dt_taxonomy before the tree node is styled and filled.
                 Dim newRow As DataRow = App.RowAdder.AddRow(rows, values)
-                App.NodeStyler.ApplyStyle(categoryNode, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(categoryNode, App.ListFactory.CreateStyle())
                 '科目
                 Dim cells As Object = App.NodeAccessor.GetCells(categoryNode)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -112,7 +112,7 @@ Partial Public Class Frm_Excel
                     End If
                 End If
                 '类目-Datatable
-                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(categoryNode), App.NodeStyleColorProvider.CreateDefault())
+                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(categoryNode), App.NodeStyleColorProvider.CreateDefault())
 
                 ' A failure writing the code cell is ignored so the icon and child items are still
                 ' set.
@@ -126,11 +126,11 @@ Partial Public Class Frm_Excel
                 ' The combo text picks the view; every branch passes the same table and differs
                 ' only in the last two arguments.
                 If App.StringComparer.CompareString(App.ComboSelection.GetText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(218308) <> 0) = 0 Then
-                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(218312))
+                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(218312))
                 ElseIf App.StringComparer.CompareString(App.ComboSelection.GetText(WebCombo1), App.ManifestDataHolder.GetString2(218543), App.ManifestKeyHolder.GetInt(218316) <> 0) = 0 Then
-                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(218320))
+                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219287), App.ManifestKeyHolder.GetInt(218320))
                 Else
-                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(218324))
+                    AddTaxonomyNodes2(row, categoryNode, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(218324))
                 End If
                 ' The log is written only when its cleaned text differs from the stored string;
                 ' the writer is flushed before it is closed.
@@ -178,7 +178,7 @@ Partial Public Class Frm_Excel
     ''' flag when the count exceeds a threshold and another otherwise.
     ''' </summary>
     Private Function HasChildRows(intLvl As Integer) As Boolean
-        If App.RowSelector2.[Select](App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(intLvl), App.ManifestDataHolder.GetString2(368432))).Length > App.ManifestKeyHolder.GetInt(218360) Then
+        If App.RowSelector2.[Select](App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(intLvl), App.ManifestDataHolder.GetString2(368432))).Length > App.ManifestKeyHolder.GetInt(218360) Then
             Return App.ManifestKeyHolder.GetInt(218364) <> 0
         End If
         Return App.ManifestKeyHolder.GetInt(218368) <> 0

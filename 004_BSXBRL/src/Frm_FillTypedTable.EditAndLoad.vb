@@ -157,9 +157,9 @@ Partial Public Class Frm_FillTypedTable
         ' The selected rows are indexed with no check for an empty result. A caption with no
         ' matching row throws here, and because this method has no Try, the exception ends
         ' LoadTableData's whole load in its catch.
-        If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(134641), SessionState.ToStr(TextConverter.Normalize(D_Caption)), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(112576)), ManifestDataHolder.GetString2(134674)))))), ManifestDataHolder.GetString2(134695), ManifestKeyHolder.GetInt(112580) <> 0) = 0 Then
+        If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(134641), SessionState.ToStr(TextConverter.Normalize(D_Caption)), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(112576)), ManifestDataHolder.GetString2(134674)))))), ManifestDataHolder.GetString2(134695), ManifestKeyHolder.GetInt(112580) <> 0) = 0 Then
             GetStatusCode = ManifestDataHolder.GetString2(3176)
-        ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(134641), SessionState.ToStr(TextConverter.Normalize(D_Caption)), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(112584)), ManifestDataHolder.GetString2(134674)))))), ManifestDataHolder.GetString2(134710), ManifestKeyHolder.GetInt(112588) <> 0) = 0 Then
+        ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(134641), SessionState.ToStr(TextConverter.Normalize(D_Caption)), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(112584)), ManifestDataHolder.GetString2(134674)))))), ManifestDataHolder.GetString2(134710), ManifestKeyHolder.GetInt(112588) <> 0) = 0 Then
             GetStatusCode = ManifestDataHolder.GetString2(3179)
         Else
             GetStatusCode = ""
@@ -384,10 +384,10 @@ Partial Public Class Frm_FillTypedTable
                 ' The outer loop walks the rows of the first loaded table. Each row selects its
                 ' matching rows from the second table through a filter built from one of its
                 ' columns.
-                tableRows = EnumeratorFactory4.GetEnumerator(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(tables), ManifestDataHolder.GetString2(135538))))
+                tableRows = EnumeratorFactory4.GetEnumerator(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(tables), ManifestDataHolder.GetString2(135538))))
                 While EnumeratorMoveNext.MoveNext(tableRows)
                     Dim tableRow As DataRow = DirectCast(EnumeratorCurrent.GetCurrent(tableRows), DataRow)
-                    Dim matchingRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(tables), ManifestDataHolder.GetString2(13055)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(135628), RowFieldReader.GetColumnValue(tableRow, ManifestDataHolder.GetString2(135649))), ManifestDataHolder.GetString2(12688))))
+                    Dim matchingRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(tables), ManifestDataHolder.GetString2(13055)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(135628), RowFieldReader.GetColumnValue(tableRow, ManifestDataHolder.GetString2(135649))), ManifestDataHolder.GetString2(12688))))
 
                     Dim index As Integer = ManifestKeyHolder.GetInt(113108)
                     While index < matchingRows.Length
@@ -401,18 +401,18 @@ Partial Public Class Frm_FillTypedTable
 
                         ' sheetName, cellType and prefix depend only on _currentIndex, so every
                         ' row in this load gets the same three values.
-                        sheetName = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113116)), ManifestDataHolder.GetString2(135764)))
-                        cellType = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113120)), ManifestDataHolder.GetString2(21216)))
-                        contextRef = KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(135783), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(135810)))(ManifestKeyHolder.GetInt(113124)), ManifestDataHolder.GetString2(135817)))
+                        sheetName = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113116)), ManifestDataHolder.GetString2(135764)))
+                        cellType = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113120)), ManifestDataHolder.GetString2(21216)))
+                        contextRef = KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(135783), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(135810)))(ManifestKeyHolder.GetInt(113124)), ManifestDataHolder.GetString2(135817)))
                         ' unitCode decides both the record key and which row texts are produced.
                         ' An empty code leaves the texts as described at the branch below.
                         unitCode = GetStatusCode(elementName)
-                        prefix = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113128)), ManifestDataHolder.GetString2(27604)))
+                        prefix = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113128)), ManifestDataHolder.GetString2(27604)))
                         elementId = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45514), StringReplacer2.Slice(elementPath, ManifestKeyHolder.GetInt(113132), IndexFinder.IndexOf(elementPath, ManifestDataHolder.GetString2(44174))))
                         cellValue = StringConverter.ToText(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21383)))
                         ' The row number is parsed and then rounded to an Integer. A non-numeric
                         ' value throws and ends the load.
-                        rowNumber = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(135836))))))
+                        rowNumber = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(135836))))))
                         ' trimmedPrefix drops characters from both ends of prefix. The same slice
                         ' is recomputed for the key below.
                         trimmedPrefix = StringReplacer2.Slice(prefix, ManifestKeyHolder.GetInt(113136), CountChecker.GetLength(prefix) - ManifestKeyHolder.GetInt(113140))

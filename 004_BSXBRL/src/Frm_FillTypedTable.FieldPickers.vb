@@ -23,7 +23,7 @@ Partial Public Class Frm_FillTypedTable
         Try
             ' Leaving here skips every read and write, returns Nothing, and still runs
             ' Finally.
-            If CellTypeReader.GetCellType(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(111396) Then
+            If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(111396) Then
                 Exit Function
             End If
             ' The sheet flag is adjusted before any cell is read or written, so every write
@@ -81,7 +81,7 @@ Partial Public Class Frm_FillTypedTable
                 If _isDirty Then
                     ' ShowControlForm is only configured here. The dialog actually run is
                     ' OpacityForm, and its FormType must be set before DialogRunner.Run.
-                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540)))
+                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540)))
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111424), FormStartPosition))
                     ' Only the first three picker branches set topmost. The later ones show
                     ' the form with whatever topmost state it was created with.
@@ -108,7 +108,7 @@ Partial Public Class Frm_FillTypedTable
                 If _isDirty Then
                     ' This picker reads from the ReportData table, where the first branch used
                     ' ArchiveData.
-                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131723), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
+                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131723), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111448), FormStartPosition))
                     TopMostSetter.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111452) <> 0)
                     Frm_Opacity.FormType = ManifestDataHolder.GetString2(131601)
@@ -122,7 +122,7 @@ Partial Public Class Frm_FillTypedTable
                     ' The companion cell's address comes from replacing one substring of
                     ' _sheetName with another. Its value is the related column of the
                     ' ReportData row selected by matching the pick against the key column.
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43489), ManifestDataHolder.GetString2(43513)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(131761), Value_frmCtrl, ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(111456)), ManifestDataHolder.GetString2(131780))))
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43489), ManifestDataHolder.GetString2(43513)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(131761), Value_frmCtrl, ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(111456)), ManifestDataHolder.GetString2(131780))))
                     Value_frmCtrl = ""
                 End If
                 GetValidationMessage = ""
@@ -130,7 +130,7 @@ Partial Public Class Frm_FillTypedTable
                 If _isDirty Then
                     ' This uses the same ReportData table as the branch above but passes a
                     ' different control key to the dialog.
-                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131888), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
+                    FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(131888), ManifestDataHolder.GetString2(131601), TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)))
                     FormStartPositionSetter.SetPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(111460), FormStartPosition))
                     TopMostSetter.SetTopMost(FormRegistry.ShowControlForm, ManifestKeyHolder.GetInt(111464) <> 0)
                     Frm_Opacity.FormType = ManifestDataHolder.GetString2(131601)
@@ -139,7 +139,7 @@ Partial Public Class Frm_FillTypedTable
                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), _sheetName, ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), Value_frmCtrl)
                     ' The two substrings are swapped compared with the branch above, so this
                     ' write targets a different companion cell than that branch does.
-                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(131917), Value_frmCtrl, ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(111468)), ManifestDataHolder.GetString2(131944))))
+                    RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ReportData), ManifestDataHolder.GetString2(131723)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(131917), Value_frmCtrl, ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(111468)), ManifestDataHolder.GetString2(131944))))
                     ' Here the format goes on the companion cell, whereas the branch above
                     ' formats the active cell.
                     NumberFormatSetter.SetFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), StringReplacer.Replace(_sheetName, ManifestDataHolder.GetString2(43513), ManifestDataHolder.GetString2(43489)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(131752))

@@ -52,9 +52,9 @@ Partial Public Class Frm_FillTypedTable
                         ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_clearCommand))
                         ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_clearCommand), ManifestDataHolder.GetString2(28440), _reportType)
                         _remoteServer.InitialiseConn(AppSettings.Connection, FilterBuilder3.BuildFilter(AppSettings.ConnectionString, AppSettings.CompanyId, ManifestDataHolder.GetString2(45517)), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(113860))
-                        Dim deletedRows As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_clearCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_clearCommand)))
+                        Dim deletedRows As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_clearCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_clearCommand)))
                         _insertCommand = CommandFactory.Create()
-                        For Each dataRow As DataRow In RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.Current(_dataSet2), EnumLookup.GetInt(113864)))
+                        For Each dataRow As DataRow In RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.GetTables(_dataSet2), EnumLookup.GetInt(113864)))
                             CommandTextSetter.SetText(_insertCommand, ManifestDataHolder.GetString2(130880))
                             ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
                             ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131084), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(139965)))))
@@ -68,7 +68,7 @@ Partial Public Class Frm_FillTypedTable
                         CommandTextSetter.SetText(_insertCommand, ManifestDataHolder.GetString2(140027))
                         For Each sourceRow As DataRow In RowCollectionProvider.GetRows(sourceTable)
                             If StringContains.Matches(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(59025), TextNormalizer.Normalize(StringConverter2.AsString(_reportType)))) Then
-                                Dim clearedRows As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(140433), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965))))), ManifestDataHolder.GetString2(21329)), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(53881)))), AppSettings.ConnectionStatus, Nothing))
+                                Dim clearedRows As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(140433), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965))))), ManifestDataHolder.GetString2(21329)), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(53881)))), AppSettings.ConnectionStatus, Nothing))
                                 ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(37901), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))
                                 ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140516), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42269)))))
@@ -119,11 +119,11 @@ Partial Public Class Frm_FillTypedTable
                         For column = EnumLookup.GetInt(113912) To AppSettings.ScrollOffsetY Step EnumLookup.GetInt(113948)
                             For rowOffset = EnumLookup.GetInt(113916) To _columnSpan Step EnumLookup.GetInt(113940)
                                 lookupKey = StringConverter.ToText(StringJoiner.Concat(FilterBuilder.BuildFilter(IndexBoxer.ToText(column - EnumLookup.GetInt(113920)), ManifestDataHolder.GetString2(126228)), RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(113924) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(113924) Then
                                     If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.ReadFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129031))) Then
-                                        cellValue = StringConverter.ToText(StringJoiner.Concat(ManifestDataHolder.GetString2(12688), RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113928)), ManifestDataHolder.GetString2(21383))))
+                                        cellValue = StringConverter.ToText(StringJoiner.Concat(ManifestDataHolder.GetString2(12688), RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113928)), ManifestDataHolder.GetString2(21383))))
                                     Else
-                                        cellValue = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113932)), ManifestDataHolder.GetString2(21383)))
+                                        cellValue = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet2), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(129004), SessionState.ToStr(lookupKey), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(113932)), ManifestDataHolder.GetString2(21383)))
                                     End If
                                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn), IndexBoxer.ToText(column)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), IndexBoxer.ToText(sequence))
                                     RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetter(baseColumn + rowOffset), IndexBoxer.ToText(column)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), TextConverter.Normalize(cellValue))
@@ -211,7 +211,7 @@ Partial Public Class Frm_FillTypedTable
             End If
             SessionState.BeginWait(EnumLookup.GetInt(114004), EnumLookup.GetInt(114008))
             ApplicationExiter.Invoke()
-            ComReleaser.Release(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             Try
                 For rowNumber As Integer = EnumLookup.GetInt(114012) To EnumLookup.GetInt(114044) Step EnumLookup.GetInt(114040)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(114016), EnumLookup.GetInt(114020))
@@ -248,19 +248,19 @@ Partial Public Class Frm_FillTypedTable
     Private Sub OnStartEdit(e As Object, f As AxOWC11.ISpreadsheetEventSink_StartEditEvent) Handles ExcelObj.StartEdit
         If _isExporting Then
             WriteSectionFormulas()
-            If CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114072) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114076) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114080) Or CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114084) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114088) Then
+            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114072) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114076) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114080) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114084) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114088) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114092) <> 0)
                 Exit Sub
             End If
         ElseIf _isAutoFilling Then
             WriteSectionFormulas()
-            If CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114096) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114100) Then
+            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114096) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114100) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114104) <> 0)
                 Exit Sub
             End If
         ElseIf _isLoading Then
             WriteRowFormulas()
-            If CellTypeResolver.ResolveType(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114108) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114112) Then
+            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114108) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114112) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114116) <> 0)
                 Exit Sub
             End If

@@ -364,8 +364,8 @@ Partial Public Class Frm_FillTypedTable
     Private Sub RefreshSheetLayout()
         Try
             ' The protection flag is set before any format or value write below.
-            If EnabledFlagReader.IsProtected(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(112368) <> 0)
+            If EnabledFlagReader.IsProtected(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(112368) <> 0)
             End If
 
             Dim icol, irow As Integer

@@ -113,7 +113,7 @@ Partial Public Class Frm_FillTypedTable
                             ElseIf UCase(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(bi + d) & "1").Value)).Contains("B56") _
                                     Or UCase(CStr(ExcelObj.ActiveSheet.Range(ColumnLetter(bi + d) & "1").Value)).Contains("B57") Then
                                 Dim k As Double = CDbl(ExcelObj.ActiveSheet.Range(ColumnLetter(bi + d) & i).Value)
-                                yu = NumberFormatter.RoundupDecimalValues(k, "2")
+                                yu = NumberFormatter.FormatValue(k, "2")
                                 If yu = "" Then
                                     yu = "0"
                                 End If

@@ -101,12 +101,12 @@ Partial Public Class Frm_InTangibleAsstets
                     ' pair, keyed by the same row id, and reload RemoteResult.
                     If _ShortDesc = ManifestDataHolder.GetString2(45917) Then
                         If CStr(row(ManifestDataHolder.GetString2(45964))).Contains(ManifestDataHolder.GetString2(45917)) Then
-                            sql = ManifestDataHolder.GetString2(45985) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016)))
+                            sql = ManifestDataHolder.GetString2(45985) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016)))
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
                             ServerProxy.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetProviderName(), EnumLookup.GetInt(27856))
-                            sql = ManifestDataHolder.GetString2(46066) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46066) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
@@ -116,12 +116,12 @@ Partial Public Class Frm_InTangibleAsstets
                             sql = ManifestDataHolder.GetString2(44984)
                             ServerProxy.GetDataSet(AppSettings.Connection, sql, AppSettings.ConnectionStatus, _addedData, ManifestDataHolder.GetString2(45037))
                         Else
-                            sql = ManifestDataHolder.GetString2(46176) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016)))
+                            sql = ManifestDataHolder.GetString2(46176) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016)))
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
                             ServerProxy.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetProviderName(), EnumLookup.GetInt(27920))
-                            sql = ManifestDataHolder.GetString2(46273) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46273) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
@@ -132,11 +132,11 @@ Partial Public Class Frm_InTangibleAsstets
                         End If
                     ElseIf _ShortDesc = ManifestDataHolder.GetString2(46394) Or _ShortDesc = "" Then
                         If Not CStr(row(ManifestDataHolder.GetString2(45964))).Contains(ManifestDataHolder.GetString2(45917)) Then
-                            sql = ManifestDataHolder.GetString2(45985) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016)))
+                            sql = ManifestDataHolder.GetString2(45985) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016)))
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
-                            sql = ManifestDataHolder.GetString2(46066) & DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
+                            sql = ManifestDataHolder.GetString2(46066) & DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016))) & ManifestDataHolder.GetString2(43338) & _value & ManifestDataHolder.GetString2(46171)
                             ServerProxy.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetProviderName(), EnumLookup.GetInt(28024))
                             If Not (ServerProxy.ExecuteNonQueryNew(AppSettings.Connection, sql, AppSettings.ConnectionStatus, Nothing) <> 1 Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "") Then
                                 MessageBox.Show(AppSettings.ConnectionStatus)

@@ -105,12 +105,12 @@ Partial Public Class Frm_InTangibleAsstets
             ' Excel quits.
             Dim copied As Object = CType(template.Sheets(EnumLookup.GetInt(27352)), Microsoft.Office.Interop.Excel.Worksheet).UsedRange.Copy(ValueUnwrapper.GetObject(Missing.Value))
             ' The sheet flag is changed only when the sheet object exists.
-            If EnabledFlagReader.HasValue(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
+            If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27356) <> 0)
             End If
-            ComReleaser.Release(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             RangePaster.Paste(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
-            ComReleaser.Release(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             AlertBeeper.Run()
             DirectCast(template, Microsoft.Office.Interop.Excel._Workbook).Close(ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
             template = Nothing
@@ -172,13 +172,13 @@ Partial Public Class Frm_InTangibleAsstets
         FormShower.Show(AppSettings.WaitForm)
         ' DoEvents lets the wait form paint before the long work below blocks the UI thread.
         ApplicationExiter.DoEvents()
-        If EnabledFlagReader.HasValue(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
             Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27472) <> 0)
         End If
-        If EnabledFlagReader.HasValue(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI))) Then
             Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(27476) <> 0)
         End If
-        If EnabledFlagReader.HasValue(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
             Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(27480) <> 0)
         End If
         ' When validation fails, the wait form is closed and nothing is saved or sent.
@@ -321,7 +321,7 @@ Partial Public Class Frm_InTangibleAsstets
         Dim result As Integer
         Try
             ' The key goes into the filter text as it is given.
-            result = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), EnumLookup.GetInt(27584)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), key, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(27588)), ManifestDataHolder.GetString2(26016)))
+            result = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), EnumLookup.GetInt(27584)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), key, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(27588)), ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             result = EnumLookup.GetInt(27592)
         End Try
@@ -334,7 +334,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Function LookupSecondKeyValue(ByVal key As String) As Integer
         Dim result As Integer
         Try
-            result = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetData), EnumLookup.GetInt(27596)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), key, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(27600)), ManifestDataHolder.GetString2(26016)))
+            result = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetData), EnumLookup.GetInt(27596)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), key, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(27600)), ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             result = EnumLookup.GetInt(27604)
         End Try
@@ -357,7 +357,7 @@ Partial Public Class Frm_InTangibleAsstets
         ' excluded id.
         Dim excludedId As Integer = LookupFirstKeyValue(ManifestDataHolder.GetString2(45365))
         Try
-            Dim table As DataTable = TableAccess.GetTable(DataSetAccessor.Current(LookupData), EnumLookup.GetInt(27608))
+            Dim table As DataTable = TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), EnumLookup.GetInt(27608))
             Dim filterParts(EnumLookup.GetInt(27612) - 1) As String
             filterParts(EnumLookup.GetInt(27616)) = ManifestDataHolder.GetString2(45430)
             filterParts(EnumLookup.GetInt(27620)) = IndexFormatter.ToText(_primaryEnd)

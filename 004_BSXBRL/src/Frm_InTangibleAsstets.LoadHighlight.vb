@@ -34,8 +34,8 @@ Partial Public Class Frm_InTangibleAsstets
                 _reportSet = DataSetFactory.Create()
             End Try
 
-            If RowCounter.Count(DataSetAccessor.Current(_reportSet)) > EnumLookup.GetInt(32268) Then
-                If RowCountHelper.Count(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.Current(_reportSet), EnumLookup.GetInt(32272)))) > EnumLookup.GetInt(32276) Then
+            If RowCounter.Count(DataSetAccessor.GetTables(_reportSet)) > EnumLookup.GetInt(32268) Then
+                If RowCountHelper.Count(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.GetTables(_reportSet), EnumLookup.GetInt(32272)))) > EnumLookup.GetInt(32276) Then
                     ' Each of the three outcomes sets visibility from its own lookup flag, with
                     ' nonzero meaning visible.
                     VisibilitySetter.SetVisible(Button2, EnumLookup.GetInt(32280) <> 0)
@@ -92,7 +92,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' The page index comes from one field of one row of the version set, rounded to an
             ' Integer. Any failure along this chain skips the sheet setup and all loading below
             ' and goes to the message box.
-            _pageIndex = CInt(IntegerConverter.Round(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.Current(versionSet), EnumLookup.GetInt(32304))), EnumLookup.GetInt(32308)), ManifestDataHolder.GetString2(58238))))))
+            _pageIndex = CInt(IntegerConverter.Round(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.GetTables(versionSet), EnumLookup.GetInt(32304))), EnumLookup.GetInt(32308)), ManifestDataHolder.GetString2(58238))))))
 
             ' CompareString returns 0 for equal strings, so this branch runs only when
             ' AppSettings.Original matches. LoadLookupData makes the same test to choose its
@@ -104,17 +104,17 @@ Partial Public Class Frm_InTangibleAsstets
                 If _pageIndex = EnumLookup.GetInt(32316) Or _pageIndex = EnumLookup.GetInt(32320) Then
                     ' ExcelObj and AxSpreadsheet1 receive the same value in every branch, so both
                     ' sheets stay in step.
-                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
 
                 Else
-                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                    NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
                 End If
             Else
-                NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                NumberFormatSetter.SetValue(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
             End If
 
@@ -142,15 +142,15 @@ Partial Public Class Frm_InTangibleAsstets
                 Try
                     ' The table is named before it is copied because the copy looks it up by that
                     ' same name. If naming or copying fails, the cell writes below still run.
-                    ColumnTagger.SetTableName(TableAccess.GetItem(DataSetAccessor.Current(ds1), EnumLookup.GetInt(32328)), ManifestDataHolder.GetString2(58431))
-                    TableAdder.Add(DataSetAccessor.Current(_assetDataSet2), ColumnCollector.Copy(TableLookup.GetTable(DataSetAccessor.Current(ds1), ManifestDataHolder.GetString2(58431))))
+                    ColumnTagger.SetTableName(TableAccess.GetItem(DataSetAccessor.GetTables(ds1), EnumLookup.GetInt(32328)), ManifestDataHolder.GetString2(58431))
+                    TableAdder.Add(DataSetAccessor.GetTables(_assetDataSet2), ColumnCollector.Copy(TableLookup.GetTable(DataSetAccessor.GetTables(ds1), ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                 End Try
 
                 ' lastRow is read outside the inner Try, so a missing table or row aborts all
                 ' twelve cell writes through the outer Catch. A failure while naming or copying
                 ' the table above does not stop them.
-                lastRow = DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.Current(ds1), EnumLookup.GetInt(32332))), EnumLookup.GetInt(32336))
+                lastRow = DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.GetTables(ds1), EnumLookup.GetInt(32332))), EnumLookup.GetInt(32336))
                 ' The twelve strings joined with a row number to build these addresses are the
                 ' same ones HighlightEmptyCells uses, in the same order. Adding or moving one
                 ' needs both lists changed together. These writes go to AxSpreadsheet1, while the

@@ -61,7 +61,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' Only rows whose label cell text passes this check are summed. A row without a
             ' label adds nothing, even if its amount cell has a value.
             If CountChecker.Check(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(R)), Missing.Value))))) > ManifestKeyHolder.GetInt(32984) Then
-                Dim lb As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
+                Dim lb As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
                 ' Empty cell text is replaced by a fixed value before conversion, so a blank
                 ' amount contributes that value instead of being converted from empty text.
                 Dim amount As Double = DoubleValueConverter.ToDouble(ConditionalText.Choose(App.StringComparer.CompareString(lb, "", ManifestKeyHolder.GetInt(32996) <> 0) = ManifestKeyHolder.GetInt(33000), CObj(ManifestKeyHolder.GetInt(33004)), lb))
@@ -118,9 +118,9 @@ Partial Public Class Frm_InTangibleAsstets
                     VisibilitySetter.SetVisible(Label38, ManifestKeyHolder.GetInt(33088) <> 0)
                     ControlRefresher2.BringToFront(Label38)
                     Dim target As System.Windows.Forms.Label = Label38
-                    Dim location As System.Drawing.Point = PointFactory.Create()
+                    Dim location As System.Drawing.Point = PointFactory.GetCursorPosition()
                     Dim x As Integer = XCoordinateReader.GetX(location)
-                    location = PointFactory.Create()
+                    location = PointFactory.GetCursorPosition()
                     LocationSetter.SetLocation(target, New System.Drawing.Point(x, YCoordinateReader.GetY(location)))
                 Catch ex As Exception
                 End Try
@@ -143,7 +143,7 @@ Partial Public Class Frm_InTangibleAsstets
             If Not EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
                 Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33140) <> 0)
             End If
-            MessageDisplay.Show(ManifestKeyHolder.GetInt(33144))
+            MessageDisplay.Sleep(ManifestKeyHolder.GetInt(33144))
             App.EventLog.Write(ManifestDataHolder.GetString2(58770))
         Else
             Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33148) <> 0)

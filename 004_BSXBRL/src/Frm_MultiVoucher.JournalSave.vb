@@ -24,9 +24,9 @@ Partial Public Class Frm_MultiVoucher
                 Dim Dra As DataColumn = dt.Columns.Add("Amount", Type.GetType(AppHelpers.ManifestDataHolder.GetString2(76066)))
                 Dim Drt As DataColumn = dt.Columns.Add("Date", Type.GetType("System.String"))
 
-                ' SaveTable is called while dt has only its columns; the rows are added to this
+                ' AcceptChanges is called while dt has only its columns; the rows are added to this
                 ' same dt inside the loop.
-                AppHelpers.TableRefresher.SaveTable(dt)
+                AppHelpers.TableRefresher.AcceptChanges(dt)
 
 
                 Dim smd As OleDbCommand = New OleDbCommand()

@@ -182,7 +182,7 @@ Partial Public Class Frm_MultiVoucher
         Do
 
 
-            Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ParseInt(indx), GetString2(150242))))
+            Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ToDouble(indx), GetString2(150242))))
             If CompareString(ControlNameReader.GetName(ctrl), GetString2(598933), GetInt(530932) <> 0) = 0 Then
                 ' The array length is fixed before the scan, so it must be at least the number of
                 ' matching controls in the range. One more match raises IndexOutOfRangeException.
@@ -204,7 +204,7 @@ Partial Public Class Frm_MultiVoucher
         Dim ControlCounter As Integer = GetInt(530896)
         Dim indx As Integer = GetInt(530900)
         Do
-            Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ParseInt(indx), GetString2(150242))))
+            Dim ctrl As Control = ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(600999), NumberFormatter.Format(DoubleConverter.ToDouble(indx), GetString2(150242))))
 
             If CompareString(ControlNameReader.GetName(ctrl), GetString2(598952), GetInt(530904) <> 0) = 0 Then
                 ctrls(ControlCounter) = ctrl
@@ -257,7 +257,7 @@ Partial Public Class Frm_MultiVoucher
                 _currentDebitEntry = New DBLedgerEntry()
                 ' Each line carries _recordId so it links to the header saved with the same ID.
                 _currentDebitEntry.VoucherID = _recordId
-                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                 ' Rows whose account box is empty add no entry, so blank rows between filled ones
                 ' are passed over.
                 If CompareString(StringConverter2.AsString(TextBoxReader.GetText(accountBox)), "", GetInt(530956) <> 0) <> 0 Then
@@ -265,18 +265,18 @@ Partial Public Class Frm_MultiVoucher
                     ledgerArgs(GetInt(530964)) = GetInt(530968)
                     ' LedgerID and Flag_N1 are read from the same Tag object with different index
                     ' arguments.
-                    _currentDebitEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
+                    _currentDebitEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
                     Dim flagArgs(GetInt(530972) - 1) As Object
                     flagArgs(GetInt(530976)) = GetInt(530980)
-                    _currentDebitEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
+                    _currentDebitEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     ' Flag_C2 is parsed from the last characters of the Tag string.
                     _currentDebitEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(530984))))
-                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     If Not ControlStateChecker.IsFilled(amountBox) Then
                         ' The debit side reads the amount from the first box of the row and falls
                         ' back to the second only when the first is not filled. The credit loop
                         ' uses the same two boxes in the opposite order.
-                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _currentDebitEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
                     DebitEntryAdder.Add(_debitEntries, _currentDebitEntry)
@@ -294,18 +294,18 @@ Partial Public Class Frm_MultiVoucher
                 Dim number As Integer = ReadControlNumber(ctrl)
                 _creditLedgerEntry = New CrLedgerEntry()
                 _creditLedgerEntry.VoucherID = _recordId
-                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                Dim accountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601020), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                 If CompareString(StringConverter2.AsString(TextBoxReader.GetText(accountBox)), "", GetInt(530996) <> 0) <> 0 Then
                     Dim ledgerArgs(GetInt(531000) - 1) As Object
                     ledgerArgs(GetInt(531004)) = GetInt(531008)
-                    _creditLedgerEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
+                    _creditLedgerEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
                     Dim flagArgs(GetInt(531012) - 1) As Object
                     flagArgs(GetInt(531016)) = GetInt(531020)
-                    _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
+                    _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     _creditLedgerEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(531024))))
-                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                    Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     If Not ControlStateChecker.IsFilled(amountBox) Then
-                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ParseInt(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
+                        amountBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     End If
                     _creditLedgerEntry.amount = NumberConverter.Format(TextBoxReader.GetText(amountBox))
                     CreditEntryAdder.Add(_creditEntries, _creditLedgerEntry)
@@ -339,7 +339,7 @@ Partial Public Class Frm_MultiVoucher
                     ' When the first item of the bound list reads the marker value and one
                     ' particular key was pressed, a tooltip is shown and focus stays in the box
                     ' without opening an editor.
-                    If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531060) <> 0) = GetInt(531064) And (openfile = GetInt(531068) Or openfile = GetInt(531072)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.Combine(ItemSelector.Select(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531076))), GetInt(531080)))), GetString2(77933), GetInt(531084) <> 0) = GetInt(531088) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531092) Then
+                    If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531060) <> 0) = GetInt(531064) And (openfile = GetInt(531068) Or openfile = GetInt(531072)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531076))), GetInt(531080)))), GetString2(77933), GetInt(531084) <> 0) = GetInt(531088) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531092) Then
                         AppSettings.HelpTooltip.ShowToolTip(tb, GetString2(146469), GetString2(602100), GetInt(531096), CType(GetInt(531100), ToolTipIcon))
                         ComboValueReader2.Focus(tb)
                         Exit Sub
@@ -364,7 +364,7 @@ Partial Public Class Frm_MultiVoucher
             Else
                 If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531140) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531144)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(tb)), "", GetInt(531148) <> 0) = GetInt(531152) Then
                     Try
-                        If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531156) <> 0) = GetInt(531160) And (openfile = GetInt(531164) Or openfile = GetInt(531168)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.Combine(ItemSelector.Select(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531172))), GetInt(531176)))), GetString2(45514), GetInt(531180) <> 0) = GetInt(531184) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531188) Then
+                        If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531156) <> 0) = GetInt(531160) And (openfile = GetInt(531164) Or openfile = GetInt(531168)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531172))), GetInt(531176)))), GetString2(45514), GetInt(531180) <> 0) = GetInt(531184) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531188) Then
                             AppSettings.HelpTooltip.ShowToolTip(tb, GetString2(146469), GetString2(602100), GetInt(531192), CType(GetInt(531196), ToolTipIcon))
                             ComboValueReader2.Focus(tb)
                             Exit Sub
@@ -401,7 +401,7 @@ Partial Public Class Frm_MultiVoucher
             Dim box As Microsoft.Web.WebUtil.WebTextBox = CType(sender, Microsoft.Web.WebUtil.WebTextBox)
             If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531244) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531248)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531252) <> 0) <> GetInt(531256) Then
                 Try
-                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531260) <> 0) = GetInt(531264) And (openfile = GetInt(531268) Or openfile = GetInt(531272)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.Combine(ItemSelector.Select(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531276))), GetInt(531280)))), GetString2(77933), GetInt(531284) <> 0) = GetInt(531288) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531292) Then
+                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531260) <> 0) = GetInt(531264) And (openfile = GetInt(531268) Or openfile = GetInt(531272)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531276))), GetInt(531280)))), GetString2(77933), GetInt(531284) <> 0) = GetInt(531288) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531292) Then
                         AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531296), CType(GetInt(531300), ToolTipIcon))
                         ComboValueReader2.Focus(box)
                         Exit Sub
@@ -425,7 +425,7 @@ Partial Public Class Frm_MultiVoucher
                 End Try
             Else
                 If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531340) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531344)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531348) <> 0) = GetInt(531352) Then
-                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.Combine(ItemSelector.Select(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
+                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
                         AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531392), CType(GetInt(531396), ToolTipIcon))
                         ComboValueReader2.Focus(box)
                         Exit Sub

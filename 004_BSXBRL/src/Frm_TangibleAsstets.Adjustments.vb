@@ -23,7 +23,7 @@ Partial Public Class Frm_TangibleAsstets
             ' branches split the rows into complementary sets. Keep the two keys equal when
             ' changing either.
             If AppHelpers.StringComparer.CompareString(condition, AppHelpers.ManifestDataHolder.GetString2(46543), AppHelpers.EnumLookup.GetInt(40504) <> 0) = 0 Then
-                Dim dt_ConceptCHilds As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_acquisitionData), AppHelpers.EnumLookup.GetInt(40508))
+                Dim dt_ConceptCHilds As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_acquisitionData), AppHelpers.EnumLookup.GetInt(40508))
                 Dim whereconditons(AppHelpers.EnumLookup.GetInt(40512) - 1) As String
                 whereconditons(AppHelpers.EnumLookup.GetInt(40516)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 whereconditons(AppHelpers.EnumLookup.GetInt(40520)) = XBRLElement
@@ -41,16 +41,16 @@ Partial Public Class Frm_TangibleAsstets
                     ' The type column is normalised here but not in ApplyAdjustment, so a row can
                     ' match here and not match there.
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-                        ' Each id goes through ParseInt, so a null or non-numeric id column throws
+                        ' Each id goes through ToDouble, so a null or non-numeric id column throws
                         ' and lands in the catch below.
-                        Dim intindex As Integer = AppHelpers.ListIndexer.Add(arr_ChildNodes, CObj(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                        Dim intindex As Integer = AppHelpers.ListIndexer.Add(arr_ChildNodes, CObj(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                     End If
 
                 Next
             Else
                 ' Same filter layout as the branch above, but read from the table chosen by a
                 ' different lookup key.
-                Dim dt_ConceptCHilds As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_acquisitionData), AppHelpers.EnumLookup.GetInt(40544))
+                Dim dt_ConceptCHilds As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_acquisitionData), AppHelpers.EnumLookup.GetInt(40544))
                 Dim whereconditons(AppHelpers.EnumLookup.GetInt(40548) - 1) As String
                 whereconditons(AppHelpers.EnumLookup.GetInt(40552)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 whereconditons(AppHelpers.EnumLookup.GetInt(40556)) = XBRLElement
@@ -63,7 +63,7 @@ Partial Public Class Frm_TangibleAsstets
                     Dim drConceptCHild As DataRow = row_ConceptCHilds(intConceptCHild)
 
                     If Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-                        Dim intindex As Integer = AppHelpers.ListIndexer.Add(arr_ChildNodes, CObj(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                        Dim intindex As Integer = AppHelpers.ListIndexer.Add(arr_ChildNodes, CObj(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(drConceptCHild, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                     End If
 
                 Next
@@ -101,7 +101,7 @@ Partial Public Class Frm_TangibleAsstets
             ' When no concept is found, nothing is written and no tree sync happens.
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(strConcept), "", AppHelpers.EnumLookup.GetInt(40584) <> 0) <> 0 Then
 
-                Dim rowConcepts As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_acquisitionData), AppHelpers.EnumLookup.GetInt(40588)), AppHelpers.FilterBuilder2.BuildCondition(AppHelpers.ManifestDataHolder.GetString2(45226), strConcept, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(_codeColumn)))
+                Dim rowConcepts As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_acquisitionData), AppHelpers.EnumLookup.GetInt(40588)), AppHelpers.FilterBuilder2.BuildCondition(AppHelpers.ManifestDataHolder.GetString2(45226), strConcept, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(_codeColumn)))
 
                 ' With one matching row there is one write pair and one reload. With three rows
                 ' there are three pairs and three reloads, and _summaryDataSet ends up holding the
@@ -117,7 +117,7 @@ Partial Public Class Frm_TangibleAsstets
                         If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
                             ' The first statement uses only the row id. The second, built below,
                             ' adds the formatted local_str.
-                            strSQL = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            strSQL = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                             ' Success means the call result equals the expected value and
                             ' ConnectionStatus is empty. On failure the status is only shown, and
                             ' the second statement still runs.
@@ -129,7 +129,7 @@ Partial Public Class Frm_TangibleAsstets
                             _remoteServer3.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetCompanyNumber(), AppHelpers.EnumLookup.GetInt(40616))
                             Dim arr_SqlParts(AppHelpers.EnumLookup.GetInt(40620) - 1) As String
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40624)) = AppHelpers.ManifestDataHolder.GetString2(46273)
-                            arr_SqlParts(AppHelpers.EnumLookup.GetInt(40628)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            arr_SqlParts(AppHelpers.EnumLookup.GetInt(40628)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40632)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40636)) = AppHelpers.DoubleFormatter.Format(local_str)
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40640)) = AppHelpers.ManifestDataHolder.GetString2(46171)
@@ -149,13 +149,13 @@ Partial Public Class Frm_TangibleAsstets
                         ' reconnect comes after the SQL is built but still before the second
                         ' execute.
                         If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
-                            strSQL = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            strSQL = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                             If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.AreEqual(_remoteServer3.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSQL, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(40680), AppHelpers.EnumLookup.GetInt(40684) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(40688) <> 0) = AppHelpers.EnumLookup.GetInt(40692))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim arr_SqlParts(AppHelpers.EnumLookup.GetInt(40696) - 1) As String
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40700)) = AppHelpers.ManifestDataHolder.GetString2(46273)
-                            arr_SqlParts(AppHelpers.EnumLookup.GetInt(40704)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            arr_SqlParts(AppHelpers.EnumLookup.GetInt(40704)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rowConcept, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40708)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40712)) = AppHelpers.DoubleFormatter.Format(local_str)
                             arr_SqlParts(AppHelpers.EnumLookup.GetInt(40716)) = AppHelpers.ManifestDataHolder.GetString2(46171)

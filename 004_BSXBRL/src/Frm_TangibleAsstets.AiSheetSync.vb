@@ -326,7 +326,7 @@ Partial Public Class Frm_TangibleAsstets
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46964) <> 0)
                     End If
-                    MessageDisplay.Show(ManifestKeyHolder.GetInt(46968))
+                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(46968))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
                     Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46972) <> 0)
@@ -339,7 +339,7 @@ Partial Public Class Frm_TangibleAsstets
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47008) <> 0)
                     End If
-                    MessageDisplay.Show(ManifestKeyHolder.GetInt(47012))
+                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(47012))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
                     Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47016) <> 0)
@@ -352,7 +352,7 @@ Partial Public Class Frm_TangibleAsstets
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
                         Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47036) <> 0)
                     End If
-                    MessageDisplay.Show(ManifestKeyHolder.GetInt(47040))
+                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(47040))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
                     Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47044) <> 0)
@@ -551,7 +551,7 @@ Partial Public Class Frm_TangibleAsstets
         ' input file settings.
         _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(47176))
         Dim intres As Integer
-        intres = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(61627), IndexBoxer.Box(tangiblevalue), ManifestDataHolder.GetString2(12688)), AppSettings.LastMessage, Nothing))
+        intres = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(61627), IndexBoxer.Box(tangiblevalue), ManifestDataHolder.GetString2(12688)), AppSettings.LastMessage, Nothing))
         ' A non-empty LastMessage after the call is shown and skips the follow-up. ErrorText and
         ' the menu are updated only when it is empty.
         If StringConverter2.AsString(AppSettings.LastMessage) <> "" Then

@@ -120,8 +120,8 @@ Partial Public Class Frm_TangibleAsstets
             End Try
             ' There are three outcomes: enough tables and enough rows in the indexed table, enough
             ' tables but too few rows, or too few tables. Each sets Button2 from its own constant.
-            If AppHelpers.RowCounter.CountTables(AppHelpers.DataSetAccessor.Current(_exportData)) > AppHelpers.EnumLookup.GetInt(44268) Then
-                If AppHelpers.RowCounter.CountRows(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_exportData), AppHelpers.EnumLookup.GetInt(44272)))) > AppHelpers.EnumLookup.GetInt(44276) Then
+            If AppHelpers.RowCounter.CountTables(AppHelpers.DataSetAccessor.GetTables(_exportData)) > AppHelpers.EnumLookup.GetInt(44268) Then
+                If AppHelpers.RowCounter.CountRows(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_exportData), AppHelpers.EnumLookup.GetInt(44272)))) > AppHelpers.EnumLookup.GetInt(44276) Then
                     AppHelpers.VisibilitySetter.SetEnabled(Button2, AppHelpers.EnumLookup.GetInt(44280) <> 0)
                 Else
                     AppHelpers.VisibilitySetter.SetEnabled(Button2, AppHelpers.EnumLookup.GetInt(44284) <> 0)
@@ -169,20 +169,20 @@ Partial Public Class Frm_TangibleAsstets
             ' The year comes from one row of one table in the report-scheme result. An empty table
             ' throws and lands in the message-box handler, which skips the locking and the sheet
             ' fill.
-            _currentYear = CInt(AppHelpers.IntegerConverter.ToNumber(AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(dsrptscheme), AppHelpers.EnumLookup.GetInt(44304))), AppHelpers.EnumLookup.GetInt(44308)), AppHelpers.ManifestDataHolder.GetString2(58238))))))
+            _currentYear = CInt(AppHelpers.IntegerConverter.ToNumber(AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(dsrptscheme), AppHelpers.EnumLookup.GetInt(44304))), AppHelpers.EnumLookup.GetInt(44308)), AppHelpers.ManifestDataHolder.GetString2(58238))))))
             ' The lock choice depends on both the Original setting and the year. ExcelObj and
             ' AxSpreadsheet1 always get the same setting.
             If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.Original, AppHelpers.ManifestDataHolder.GetString2(42025), AppHelpers.EnumLookup.GetInt(44312) <> 0) = 0 Then
                 If _currentYear = AppHelpers.EnumLookup.GetInt(44316) Or _currentYear = AppHelpers.EnumLookup.GetInt(44320) Then
-                    AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58269))
-                    AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58269))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58269))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58269))
                 Else
-                    AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
-                    AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
                 End If
             Else
-                AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
-                AppHelpers.NumberFormatSetter.SetLocked(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
             End If
             ' Locking is applied before the data is loaded and written to the sheet.
             LoadDataTable()
@@ -210,15 +210,15 @@ Partial Public Class Frm_TangibleAsstets
                 ' Renaming and adding the table to _assetDataSet2 has its own handler, so a
                 ' failure there still lets the cell writes below run.
                 Try
-                    AppHelpers.ColumnTagger.SetTableName(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(exlds), AppHelpers.EnumLookup.GetInt(44328)), AppHelpers.ManifestDataHolder.GetString2(58431))
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(_assetDataSet2), AppHelpers.ColumnCollector.Copy(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(exlds), AppHelpers.ManifestDataHolder.GetString2(58431))))
+                    AppHelpers.ColumnTagger.SetTableName(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.EnumLookup.GetInt(44328)), AppHelpers.ManifestDataHolder.GetString2(58431))
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(_assetDataSet2), AppHelpers.ColumnCollector.Copy(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                     AppHelpers.ErrorLogger.LogException(ex)
                     AppHelpers.ErrorHandler.Recover()
                 End Try
                 ' The row at a fixed index of a fixed table feeds all twelve cells. A missing row
                 ' throws, and the outer handler then skips every write.
-                row = AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(exlds), AppHelpers.EnumLookup.GetInt(44332))), AppHelpers.EnumLookup.GetInt(44336))
+                row = AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.EnumLookup.GetInt(44332))), AppHelpers.EnumLookup.GetInt(44336))
                 ' Each write passes one field of that row through ComputeAdjustedValue into
                 ' AxSpreadsheet1 at a fixed column and row. A failure partway leaves earlier cells
                 ' written and the rest unwritten. The columns are the key column plus the eleven

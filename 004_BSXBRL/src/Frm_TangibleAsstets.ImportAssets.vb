@@ -21,13 +21,13 @@ Partial Public Class Frm_TangibleAsstets
         AppHelpers.ApplicationExiter.ProcessEvents()
         ' The flag is set only when the sheet object is assigned. A spreadsheet control with no
         ' worksheet is left as it is.
-        If AppHelpers.EnabledFlagReader.IsAssigned(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(39388) <> 0)
         End If
-        If AppHelpers.EnabledFlagReader.IsAssigned(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
+        If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(39392) <> 0)
         End If
-        If AppHelpers.EnabledFlagReader.IsAssigned(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+        If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
             AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(39396) <> 0)
         End If
         ' If the export fails, the wait form is closed and the rest of the load is skipped.
@@ -183,7 +183,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Function ReadMainValue(name As String) As Integer
         Dim result As Integer
         Try
-            result = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_acquisitionData), AppHelpers.EnumLookup.GetInt(39528)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), name, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(39532)), AppHelpers.ManifestDataHolder.GetString2(26016)))
+            result = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_acquisitionData), AppHelpers.EnumLookup.GetInt(39528)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), name, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(39532)), AppHelpers.ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             result = AppHelpers.EnumLookup.GetInt(39536)
         End Try
@@ -196,7 +196,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Function ReadSecondaryValue(name As String) As Integer
         Dim result As Integer
         Try
-            result = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(39540)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), name, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(39544)), AppHelpers.ManifestDataHolder.GetString2(26016)))
+            result = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(39540)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), name, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(39544)), AppHelpers.ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             result = AppHelpers.EnumLookup.GetInt(39548)
         End Try
@@ -217,7 +217,7 @@ Partial Public Class Frm_TangibleAsstets
         ' If the table or the selection fails, the filter built so far is kept and the loop simply
         ' stops.
         Try
-            Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_acquisitionData), AppHelpers.EnumLookup.GetInt(39552))
+            Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_acquisitionData), AppHelpers.EnumLookup.GetInt(39552))
             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(39556) - 1) {}
             parts(AppHelpers.EnumLookup.GetInt(39560)) = AppHelpers.ManifestDataHolder.GetString2(45430)
             parts(AppHelpers.EnumLookup.GetInt(39564)) = AppHelpers.IndexFormatter.ToText(_endRow)
@@ -279,7 +279,7 @@ Partial Public Class Frm_TangibleAsstets
             End If
             ' Only rows for the Original period are taken, in the order given by the fixed sort
             ' expression.
-            originalRows = AppHelpers.RowSelector.SelectRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetDataSet), AppHelpers.EnumLookup.GetInt(39628)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45712), AppHelpers.AppSettings.Original), AppHelpers.ManifestDataHolder.GetString2(45729))
+            originalRows = AppHelpers.RowSelector.SelectRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetDataSet), AppHelpers.EnumLookup.GetInt(39628)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45712), AppHelpers.AppSettings.Original), AppHelpers.ManifestDataHolder.GetString2(45729))
             originalIndex = AppHelpers.EnumLookup.GetInt(39632)
             Do While originalIndex < originalRows.Length
                 originalRow = originalRows(originalIndex)
@@ -299,7 +299,7 @@ Partial Public Class Frm_TangibleAsstets
             ' Current-period rows go through ApplyAdjustment only after every original-period row
             ' has gone through ProcessAssetTree. The current movements are therefore applied on
             ' top of the prior-period results.
-            currentRows = AppHelpers.RowSelector.SelectRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetDataSet), AppHelpers.EnumLookup.GetInt(39704)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45712), AppHelpers.AppSettings.Current), AppHelpers.ManifestDataHolder.GetString2(45729))
+            currentRows = AppHelpers.RowSelector.SelectRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetDataSet), AppHelpers.EnumLookup.GetInt(39704)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45712), AppHelpers.AppSettings.Current), AppHelpers.ManifestDataHolder.GetString2(45729))
             currentIndex = AppHelpers.EnumLookup.GetInt(39708)
             Do While currentIndex < currentRows.Length
                 currentRow = currentRows(currentIndex)

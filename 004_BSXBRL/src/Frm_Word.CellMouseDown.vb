@@ -31,14 +31,14 @@ Partial Public Class Frm_Word
             oCurrentNode = tgv_Taxonomy.CurrentNode
             ' The mode doubles as a column index. On the link path this value selects the cell
             ' handed to TreeNodeValueSetter.
-            Dim ntGrid As Integer = RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy))
+            Dim ntGrid As Integer = RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy))
             ' Each mode keeps the element's value in a different column, so the seed for
             ' Value_frmCtrl comes from the column that belongs to the mode.
-            If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376964) Then
+            If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376964) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(376968))))
-            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376972) Then
+            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376972) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(376976))))
-            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376980) Then
+            ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(376980) Then
                 ' CompareString returns an integer. It is compared with a configured value rather
                 ' than tested as a Boolean, and the third argument turns a configured flag into
                 ' the comparison option.
@@ -53,7 +53,7 @@ Partial Public Class Frm_Word
                     ' A shared application setting, so the new value stays in effect after the
                     ' handler returns.
                     AppSettings.ShowPrintDialog = ManifestKeyHolder.GetInt(377020) <> 0
-                    TreeNodeValueSetter.SetNodeValue(tgv_Taxonomy, CellCollectionAccessor.GetCell(oCurrentNode.Cells, ntGrid))
+                    TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(oCurrentNode.Cells, ntGrid))
                     ' Receives the cleaned text of a cell in the current row, not Value_frmCtrl,
                     ' which this path never assigns.
                     PopulateLinkList(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377024)))))))
@@ -90,9 +90,9 @@ Partial Public Class Frm_Word
                 rr1 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
                 ' The mode is read again from the grid here rather than taken from ntGrid.
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377040) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377040) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377044)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377048) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377048) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377052)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377056)), Value_frmCtrl)
@@ -108,14 +108,14 @@ Partial Public Class Frm_Word
                 FormRegistry.OpacityForm = New Frm_Opacity()
                 ' This type gets a lookup table from the current archive dataset. The control key
                 ' passed here is a different string from the marker that matched the row.
-                FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(388341), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ArchiveData), ManifestDataHolder.GetString2(388350)))
+                FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(388341), TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ArchiveData), ManifestDataHolder.GetString2(388350)))
                 FormStartPositionSetter.SetStartPosition(FormRegistry.ShowControlForm, CType(ManifestKeyHolder.GetInt(377064), FormStartPosition))
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr3 As System.Windows.Forms.DialogResult
                 rr3 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377068) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377068) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377072)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377076) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377076) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377080)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377084)), Value_frmCtrl)
@@ -130,9 +130,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim bc As System.Windows.Forms.DialogResult
                 bc = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377096) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377096) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377100)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377104) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377104) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377108)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377112)), Value_frmCtrl)
@@ -147,9 +147,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr9 As System.Windows.Forms.DialogResult
                 rr9 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377124) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377124) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377128)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377132) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377132) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377136)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377140)), Value_frmCtrl)
@@ -166,9 +166,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr10 As System.Windows.Forms.DialogResult
                 rr10 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377152) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377152) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377156)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377160) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377160) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377164)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377168)), Value_frmCtrl)
@@ -183,9 +183,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr11 As System.Windows.Forms.DialogResult
                 rr11 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377180) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377180) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377184)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377188) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377188) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377192)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377196)), Value_frmCtrl)
@@ -200,9 +200,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr18 As System.Windows.Forms.DialogResult
                 rr18 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377208) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377208) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377212)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377216) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377216) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377220)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377224)), Value_frmCtrl)
@@ -217,9 +217,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr20 As System.Windows.Forms.DialogResult
                 rr20 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377236) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377236) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377240)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377244) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377244) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377248)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377252)), Value_frmCtrl)
@@ -234,9 +234,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr5 As System.Windows.Forms.DialogResult
                 rr5 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377264) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377264) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377268)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377272) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377272) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377276)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377280)), Value_frmCtrl)
@@ -264,9 +264,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr13 As System.Windows.Forms.DialogResult
                 rr13 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377304) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377304) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377308)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377312) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377312) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377316)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377320)), Value_frmCtrl)
@@ -281,9 +281,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr12 As System.Windows.Forms.DialogResult
                 rr12 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377332) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377332) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377336)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377340) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377340) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377344)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377348)), Value_frmCtrl)
@@ -298,9 +298,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr14 As System.Windows.Forms.DialogResult
                 rr14 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377360) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377360) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377364)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377368) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377368) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377372)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377376)), Value_frmCtrl)
@@ -315,9 +315,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr15 As System.Windows.Forms.DialogResult
                 rr15 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377388) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377388) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377392)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377396) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377396) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377400)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377404)), Value_frmCtrl)
@@ -332,9 +332,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr17 As System.Windows.Forms.DialogResult
                 rr17 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377416) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377416) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377420)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377424) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377424) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377428)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377432)), Value_frmCtrl)
@@ -349,9 +349,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr19 As System.Windows.Forms.DialogResult
                 rr19 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377444) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377444) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377448)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377452) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377452) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377456)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377460)), Value_frmCtrl)
@@ -366,9 +366,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr21 As System.Windows.Forms.DialogResult
                 rr21 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377472) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377472) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377476)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377480) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377480) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377484)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377488)), Value_frmCtrl)
@@ -385,9 +385,9 @@ Partial Public Class Frm_Word
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
                 Dim rr22 As System.Windows.Forms.DialogResult
                 rr22 = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
-                If RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377500) Then
+                If RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377500) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377504)), Value_frmCtrl)
-                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetMode(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377508) Then
+                ElseIf RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(377508) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377512)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377516)), Value_frmCtrl)

@@ -53,7 +53,7 @@ Partial Public Class Frm_Word
                 ' Runs after the recursive call so the children passed on are already fully
                 ' populated.
                 If x.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(x), App.NodeStyleColorProvider.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(x), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         Else
@@ -62,7 +62,7 @@ Partial Public Class Frm_Word
             If currDetailTable.Select(colid.FieldName & "=" & icol).Length = 1 Then
                 PopulateNodes(e, currDetailTable.Select(colid.FieldName & "=" & icol)(0).Item(TypeColumnName), currDetailTable, rowid, searchCol, strnumofRowCount, strrowID, strcolname)
                 If e.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(e), App.NodeStyleColorProvider.CreateDefault())
+                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(e), App.NodeStyleColorProvider.CreateDefault())
                 End If
                 Exit Sub
             End If
@@ -79,15 +79,15 @@ Partial Public Class Frm_Word
                     Dim addedNode = e.Nodes.Add(dr.Item(colNo.FieldName))
                     ' Takes the last child, which relies on Add appending at the end.
                     Dim newNode = e.Nodes(e.Nodes.Count - 1)
-                    App.NodeStyler.ApplyStyle(newNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(newNode, App.ListFactory.CreateStyle())
 
                     CallByName(App.NodeAccessor.GetCells(newNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, dr.Item(TypeColumnName))
 
                     Dim cp = Me.tgv_Taxonomy.FullPath(newNode, "")
                     ' When a report part exists for this path, two of the values come from it;
                     ' otherwise fixed settings are used in their place.
-                    If App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)).Select(ReportPartID.FieldName & "=" & App.SessionState.ToStr(cp) & App.ManifestDataHolder.GetString2(12688)).Length > 0 Then
-                        Dim drp = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)).Select(ReportPartID.FieldName & "=" & App.SessionState.ToStr(cp) & App.ManifestDataHolder.GetString2(12688))(0)
+                    If App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)).Select(ReportPartID.FieldName & "=" & App.SessionState.ToStr(cp) & App.ManifestDataHolder.GetString2(12688)).Length > 0 Then
+                        Dim drp = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)).Select(ReportPartID.FieldName & "=" & App.SessionState.ToStr(cp) & App.ManifestDataHolder.GetString2(12688))(0)
                         If App.NumberConverter.Format(App.SessionState.Clean(dr.Item(DataMappingType))) = App.ManifestKeyHolder.GetConstant(370080) Then
                             CallByName(App.NodeAccessor.GetCells(newNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, rowid)
                         ElseIf App.TextNormalizer.Normalize(App.StringConverter2.AsString(rowid)) = App.ManifestDataHolder.GetString2(368621) Then
@@ -132,13 +132,13 @@ Partial Public Class Frm_Word
                         ' Each matching row overwrites ff rather than adding to it, so only the
                         ' last match counts. With no match the configured default stays. Example:
                         ' cell 100 and last row 40 give ff = 140.
-                        For Each prevRow As DataRow In App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370648))) & App.ManifestDataHolder.GetString2(21329) & App.AppSettings.DefaultDateFormat)
-                            ff = App.DoubleConverter.ParseInt(newNode.Cells(App.ManifestKeyHolder.GetInt(370656)).Value) + App.DoubleConverter.ParseInt(prevRow.Item(App.ManifestDataHolder.GetString2(21383)))
+                        For Each prevRow As DataRow In App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370648))) & App.ManifestDataHolder.GetString2(21329) & App.AppSettings.DefaultDateFormat)
+                            ff = App.DoubleConverter.ToDouble(newNode.Cells(App.ManifestKeyHolder.GetInt(370656)).Value) + App.DoubleConverter.ToDouble(prevRow.Item(App.ManifestDataHolder.GetString2(21383)))
                         Next
                         ' Works the same way as the loop above, but fills ht from the
                         ' current-period rows.
-                        For Each currRow As DataRow In App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370672))) & App.ManifestDataHolder.GetString2(21329) & App.AppSettings.DefaultNumberFormat)
-                            ht = App.DoubleConverter.ParseInt(newNode.Cells(App.ManifestKeyHolder.GetInt(370680)).Value) + App.DoubleConverter.ParseInt(currRow.Item(App.ManifestDataHolder.GetString2(21383)))
+                        For Each currRow As DataRow In App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370672))) & App.ManifestDataHolder.GetString2(21329) & App.AppSettings.DefaultNumberFormat)
+                            ht = App.DoubleConverter.ToDouble(newNode.Cells(App.ManifestKeyHolder.GetInt(370680)).Value) + App.DoubleConverter.ToDouble(currRow.Item(App.ManifestDataHolder.GetString2(21383)))
                         Next
                         CallByName(App.NodeAccessor.GetCells(newNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, ff)
                         CallByName(App.NodeAccessor.GetCells(newNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, ht)
@@ -157,8 +157,8 @@ Partial Public Class Frm_Word
                         App.CellWriter.SetValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370776)), "")
                         ' The row is taken only when there are more rows than the configured
                         ' count, so the index read next exists.
-                        If App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370788))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat).Length > App.ManifestKeyHolder.GetInt(370792) Then
-                            Dim prevNote As DataRow = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370804))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat)(App.ManifestKeyHolder.GetInt(370808))
+                        If App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370788))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat).Length > App.ManifestKeyHolder.GetInt(370792) Then
+                            Dim prevNote As DataRow = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370804))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat)(App.ManifestKeyHolder.GetInt(370808))
                             App.CellWriter.SetValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370812)), App.StringConverter2.AsString(App.SessionState.Clean(prevNote.Item(App.ManifestDataHolder.GetString2(19943)))))
                             App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370824)) = App.StringConverter2.AsString(App.SessionState.Clean(prevNote.Item(App.ManifestDataHolder.GetString2(218258))))
                         End If
@@ -168,8 +168,8 @@ Partial Public Class Frm_Word
                     Try
                         ' Same clearing rule as the previous-period note above.
                         App.CellWriter.SetValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370840)), "")
-                        If App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370852))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat).Length > App.ManifestKeyHolder.GetInt(370856) Then
-                            Dim currNote As DataRow = App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370868))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat)(App.ManifestKeyHolder.GetInt(370872))
+                        If App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370852))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat).Length > App.ManifestKeyHolder.GetInt(370856) Then
+                            Dim currNote As DataRow = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370868))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat)(App.ManifestKeyHolder.GetInt(370872))
                             App.CellWriter.SetValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370876)), App.StringConverter2.AsString(App.SessionState.Clean(currNote.Item(App.ManifestDataHolder.GetString2(19943)))))
                             App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370888)) = App.StringConverter2.AsString(App.SessionState.Clean(currNote.Item(App.ManifestDataHolder.GetString2(218258))))
                         End If
@@ -181,17 +181,17 @@ Partial Public Class Frm_Word
                     RowSequence += App.ManifestKeyHolder.GetInt(370904)
                     ' strnumofRowCount is the parent's RowSequence, which links each result row to
                     ' its parent; it is zero at the top call.
-                    ResultTable.Rows.Add(RowSequence, App.DoubleConverter.ParseInt(dr.Item(TypeColumnName)), strnumofRowCount, App.DoubleConverter.ParseInt(dr.Item(App.ManifestDataHolder.GetString2(128536))), dr.Item(colNo.FieldName), dr.Item(App.ManifestDataHolder.GetString2(128399)), dr.Item(App.ManifestDataHolder.GetString2(28060)), App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370952)), "", strrowID, strcolname, App.ManifestKeyHolder.GetInt(370972))
+                    ResultTable.Rows.Add(RowSequence, App.DoubleConverter.ToDouble(dr.Item(TypeColumnName)), strnumofRowCount, App.DoubleConverter.ToDouble(dr.Item(App.ManifestDataHolder.GetString2(128536))), dr.Item(colNo.FieldName), dr.Item(App.ManifestDataHolder.GetString2(128399)), dr.Item(App.ManifestDataHolder.GetString2(28060)), App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370952)), "", strrowID, strcolname, App.ManifestKeyHolder.GetInt(370972))
                     ' Holds the row id and the detail row's number joined by a separator.
                     App.CellSetter.SetCellValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370976)), strrowID & App.ManifestDataHolder.GetString2(59025) & dr.Item(colNo.FieldName))
                     ' Saved after every row, not once at the end of the walk.
-                    App.TableRefresher.SaveTable(ResultTable)
+                    App.TableRefresher.AcceptChanges(ResultTable)
 
                     ' Children are found by this row's type value, and the current RowSequence
                     ' becomes their parent number.
                     PopulateNodes(newNode, dr.Item(TypeColumnName), currDetailTable, App.SessionState.Clean(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370988))), searchCol, RowSequence, strrowID, strcolname)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -22,7 +22,7 @@ Partial Public Class Frm_Word
                     ' comments.
                     If App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.ManifestDataHolder.GetString2(129509)) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.ManifestDataHolder.GetString2(158501)) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(135311))) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(135176))) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(158534))) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(79519))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(158565))) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(128456))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(12221))) Or App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(388059))))).Contains(App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(98544))) Then
                         isChooseFN = True
-                        If App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(20559)).Select(App.ManifestDataHolder.GetString2(26326) & CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(26016))))).Length = 0 Then
+                        If App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(20559)).Select(App.ManifestDataHolder.GetString2(26326) & CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(26016))))).Length = 0 Then
                             ' Skipping here happens before a node exists, so the row gets no
                             ' lookup entry and no results row, and nothing below it is loaded.
                             Continue For
@@ -32,7 +32,7 @@ Partial Public Class Frm_Word
                     Dim RootNode = e.Nodes.Add(dr(App.ManifestDataHolder.GetString2(21130)))
                     ' The node just added is taken as the last one in the collection.
                     Dim mNode = e.Nodes(e.Nodes.Count - 1)
-                    App.NodeStyler.ApplyStyle(mNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(mNode, App.ListFactory.CreateStyle())
 
                     CallByName(App.NodeAccessor.GetCells(mNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, dr(App.ManifestDataHolder.GetString2(26016)))
 
@@ -40,8 +40,8 @@ Partial Public Class Frm_Word
                     ' Both branches make the same sequence of cell calls in the same order. Only
                     ' the two numeric values differ: values from the matching row here, fixed
                     ' defaults otherwise. Keep the order identical in both.
-                    If App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(218055)).Select(App.ManifestDataHolder.GetString2(218078) & App.SessionState.ToStr(FN) & App.ManifestDataHolder.GetString2(12688)).Length > 0 Then
-                        Dim drexf_emp As DataRow = App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(218055)).Select(App.ManifestDataHolder.GetString2(218078) & App.SessionState.ToStr(FN) & App.ManifestDataHolder.GetString2(12688))(0)
+                    If App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(218055)).Select(App.ManifestDataHolder.GetString2(218078) & App.SessionState.ToStr(FN) & App.ManifestDataHolder.GetString2(12688)).Length > 0 Then
+                        Dim drexf_emp As DataRow = App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(218055)).Select(App.ManifestDataHolder.GetString2(218078) & App.SessionState.ToStr(FN) & App.ManifestDataHolder.GetString2(12688))(0)
                         ' Two specific values are replaced by substitutes and anything else passes
                         ' through unchanged. The raw value is still passed again further down.
                         If App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(dr(App.ManifestDataHolder.GetString2(218176))))) = App.ManifestDataHolder.GetString2(218199) Then
@@ -96,8 +96,8 @@ Partial Public Class Frm_Word
                         Try
                             mNode.Cells(App.ManifestKeyHolder.GetInt(372608)).Value = ""
 
-                            If App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372620))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat).Length > 0 Then
-                                Dim drv_emp As DataRow = App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372636))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat)(0)
+                            If App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372620))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat).Length > 0 Then
+                                Dim drv_emp As DataRow = App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372636))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultDateFormat)(0)
                                 mNode.Cells(App.ManifestKeyHolder.GetInt(372644)).Value = CStr(App.SessionState.Clean(drv_emp(App.ManifestDataHolder.GetString2(19943))))
                                 App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372656)) = CStr(App.SessionState.Clean(drv_emp(App.ManifestDataHolder.GetString2(218258))))
                             End If
@@ -110,8 +110,8 @@ Partial Public Class Frm_Word
 
                             ' This uses the same table and filter as the block above. Only the
                             ' appended format setting differs.
-                            If App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372684))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat).Length > 0 Then
-                                Dim drvcmt As DataRow = App.DataSetAccessor.Current(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372700))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat)(0)
+                            If App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372684))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat).Length > 0 Then
+                                Dim drvcmt As DataRow = App.DataSetAccessor.GetTables(App.AppSettings.ExportData).Tables(App.ManifestDataHolder.GetString2(19827)).Select(App.ManifestDataHolder.GetString2(12716) & App.SessionState.ToStr(App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372700))) & App.ManifestDataHolder.GetString2(218233) & App.AppSettings.DefaultNumberFormat)(0)
                                 mNode.Cells(App.ManifestKeyHolder.GetInt(372708)).Value = CStr(App.SessionState.Clean(drvcmt(App.ManifestDataHolder.GetString2(19943))))
                                 App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372720)) = CStr(App.SessionState.Clean(drvcmt(App.ManifestDataHolder.GetString2(218258))))
                             End If
@@ -125,17 +125,17 @@ Partial Public Class Frm_Word
 
                     ' ChildIndex holds the parent's sequence number, or 0 at the top level, which
                     ' links each results row to its parent row.
-                    ResultTable.Rows.Add(RowSequence, App.DoubleConverter.ParseInt(dr(App.ManifestDataHolder.GetString2(26016))), ChildIndex, App.DoubleConverter.ParseInt(dr(App.ManifestDataHolder.GetString2(128536))), dr(App.ManifestDataHolder.GetString2(21130)), dr(App.ManifestDataHolder.GetString2(128399)), dr(App.ManifestDataHolder.GetString2(28060)), App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372784)), sheetId, "", strTabref, App.ManifestKeyHolder.GetInt(372804))
+                    ResultTable.Rows.Add(RowSequence, App.DoubleConverter.ToDouble(dr(App.ManifestDataHolder.GetString2(26016))), ChildIndex, App.DoubleConverter.ToDouble(dr(App.ManifestDataHolder.GetString2(128536))), dr(App.ManifestDataHolder.GetString2(21130)), dr(App.ManifestDataHolder.GetString2(128399)), dr(App.ManifestDataHolder.GetString2(28060)), App.NodeAccessor.GetCells(mNode)(App.ManifestKeyHolder.GetInt(372784)), sheetId, "", strTabref, App.ManifestKeyHolder.GetInt(372804))
                     App.CellSetter.Assign(mNode.Cells(App.ManifestKeyHolder.GetInt(372808)), sheetId & App.ManifestDataHolder.GetString2(59025) & dr(App.ManifestDataHolder.GetString2(21130)))
                     ' The table is saved after every row, so rows added before a later failure are
                     ' kept.
-                    App.TableRefresher.SaveTable(ResultTable)
+                    App.TableRefresher.AcceptChanges(ResultTable)
 
                     ' RowSequence now holds this row's number and is passed on as the children's
                     ' ChildIndex.
-                    LoadChildNodes(mNode, App.IntConverter.GetParentKey(dr(App.ManifestDataHolder.GetString2(26016))), drv, RowSequence, sheetId, strTabref)
+                    LoadChildNodes(mNode, App.IntConverter.ToInteger(dr(App.ManifestDataHolder.GetString2(26016))), drv, RowSequence, sheetId, strTabref)
                     If mNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(mNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(mNode), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' A conditionally shown node with no children is removed. Its lookup
                         ' entries and results row remain.

@@ -21,7 +21,7 @@ Partial Public Class Frm_Word
 
     Private Sub StartNodeDrag(e As Object, f As MouseEventArgs)
 
-        If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), AppHelpers.DefaultStyle.GetStyle()) Then
+        If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), AppHelpers.DefaultStyle.GetTrue()) Then
             Dim hti As DataGridView.HitTestInfo
             hti = AppHelpers.GridHitTester.HitTest(tgv_Taxonomy, AppHelpers.CellMouseRowReader.Read(f), AppHelpers.CellMouseColumnReader.Read(f))
             ' Clicks on rows below the threshold, such as headers, start no drag.
@@ -38,7 +38,7 @@ Partial Public Class Frm_Word
     End Sub
 
     Private Function NodeHasData(node As AdvancedDataGridView.TreeGridNode) As Boolean
-        Dim noteTable As System.Data.DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
+        Dim noteTable As System.Data.DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
         Dim filterPrefix As String = AppHelpers.ManifestDataHolder.GetString2(13509)
         Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 
@@ -61,9 +61,9 @@ Partial Public Class Frm_Word
                 ' And evaluates both sides, so NodeHasData queries the note table for every child,
                 ' even one with no children.
                 If NodeHasData(var) And var.HasChildren Then
-                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(var), AppHelpers.ColorPalette.GetColor())
+                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(var), AppHelpers.ColorPalette.GetColor())
                 Else
-                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(var), AppHelpers.ColorProvider.GetColor())
+                    AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(var), AppHelpers.ColorProvider.GetColor())
                 End If
             Catch ex As Exception
             End Try
@@ -79,11 +79,11 @@ Partial Public Class Frm_Word
             ' of showing the previous node's note.
             AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
 
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378292) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378292) Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378296)))))
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378300) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378300) Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378304)))))
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378308) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378308) Then
             Else
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378312)))))
             End If
@@ -98,7 +98,7 @@ Partial Public Class Frm_Word
         If AppHelpers.RangeEquality.AreEqual(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378316))), AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Financial.Nodes(AppHelpers.EnumLookup.GetInt(378320)).Cells, AppHelpers.EnumLookup.GetInt(378324))), AppHelpers.EnumLookup.GetInt(378328) <> 0) Then
 
             ' A node whose value equals the default gets an alert instead of a drag.
-            If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tgv_Financial.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
+            If AppHelpers.ObjectEqualityChecker.IsEqual(AppHelpers.StyleColorReader.GetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Financial.CurrentNode)), AppHelpers.NodeStyleColorProvider.CreateDefault()) Then
                 AppHelpers.AlertBeeper.ShowAlert()
             Else
                 Dim hti As DataGridView.HitTestInfo
@@ -177,12 +177,12 @@ Partial Public Class Frm_Word
             Dim bmardownTaxdiI As ArrayList = AppHelpers.ListFactory.CreateStyle()
 
             For n As Integer = AppHelpers.EnumLookup.GetInt(378380) To AppHelpers.ParagraphCounter.Count(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument)) - AppHelpers.EnumLookup.GetInt(378376) Step AppHelpers.EnumLookup.GetInt(378392)
-                If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetText(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
                     ' The filter is built as _currentRowIndex, a separator and the bookmark text.
                     ' SaveTaxonomyNode passes a key in the same format to BuildNodeKey, so both
                     ' places must change together or every bookmark stops matching its row and is
                     ' removed here.
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
                         Dim added As Integer = AppHelpers.ListIndexer.Add(bmardownTaxdiI, AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)) 'tag 
                     End If
                 End If
@@ -304,29 +304,29 @@ Partial Public Class Frm_Word
             ' RefreshNodeEditor. Each branch here uses the same AppSettings value that
             ' RefreshNodeEditor uses for that tag. The third tag value ends the handler and saves
             ' nothing.
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378440) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378440) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378444)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378456)) = AppHelpers.RangeTextReader.GetText(bokmark)
+                nodeCells(AppHelpers.EnumLookup.GetInt(378456)) = AppHelpers.RangeTextReader.GetName(bokmark)
                 ' The key matches the filter in SaveBookmarksToDocument, so bookmarks saved here
                 ' survive that cleanup.
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.ElapsedSeconds, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.ElapsedSeconds, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
                 ' SaveDocumentToDatabase does nothing unless _autoExpandEnabled is True, so a note
                 ' can reach the grid without the document being stored.
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378472) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378472) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378476)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378488)) = AppHelpers.RangeTextReader.GetText(bokmark)
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Current, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
+                nodeCells(AppHelpers.EnumLookup.GetInt(378488)) = AppHelpers.RangeTextReader.GetName(bokmark)
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Current, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378504) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378504) Then
                 Exit Sub
             Else
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378508)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378520)) = AppHelpers.RangeTextReader.GetText(bokmark)
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Original, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetText(bokmark)))
+                nodeCells(AppHelpers.EnumLookup.GetInt(378520)) = AppHelpers.RangeTextReader.GetName(bokmark)
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Original, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
             End If
         Catch ex As Exception
@@ -349,9 +349,9 @@ Partial Public Class Frm_Word
                     Dim exp As Boolean = lastnodeaa.Expand()
                     ' A segment that does not parse to a valid child index throws here. The caller
                     ' in OpenNodeSearch catches that.
-                    lastnodeaa = lastnodeaa.Nodes(CInt(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ArrayAccess.GetItem(arr, i))))
+                    lastnodeaa = lastnodeaa.Nodes(CInt(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ArrayAccess.GetItem(arr, i))))
                 Else
-                    lastnodeaa = tgv_Taxonomy.Nodes(CInt(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ArrayAccess.GetItem(arr, i))))
+                    lastnodeaa = tgv_Taxonomy.Nodes(CInt(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ArrayAccess.GetItem(arr, i))))
                 End If
             End If
         Next
@@ -372,11 +372,11 @@ Partial Public Class Frm_Word
             End If
         End If
 
-        Dim flag As Boolean = AppHelpers.ComboValueReader2.Refresh(tgv_Taxonomy)
+        Dim flag As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
     End Sub
 
     Private Sub OpenNodeDetails(node As AdvancedDataGridView.TreeGridNode)
-        AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.EmptyArgsProvider.GetValue())
+        AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.EmptyArgsProvider.GetValue())
     End Sub
 
 
@@ -398,7 +398,7 @@ Partial Public Class Frm_Word
 
 
             ' The dialog opens at the location of WordEditor.
-            Call AppHelpers.ControlLocationSetter.SetLocation(fnd, New Point(AppHelpers.PointX.ToInt(AppHelpers.ControlLocationReader.GetLocation(WordEditor))))
+            Call AppHelpers.ControlLocationSetter.SetLocation(fnd, New Point(AppHelpers.PointX.GetPoint(AppHelpers.ControlLocationReader.GetLocation(WordEditor))))
 
             Call AppHelpers.ControlTextWriter.SetText(fnd.txt_Search, "")
             Call AppHelpers.ControlTextWriter.SetText(WebTextBox1, "")
@@ -435,7 +435,7 @@ Partial Public Class Frm_Word
 #Region "Radio Button"
     Private Sub RefreshNodeEditor(sender As Object, e As EventArgs)
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
-            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378604) Then
+            If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378604) Then
 
                 Dim level As String = ""
 
@@ -459,7 +459,7 @@ Partial Public Class Frm_Word
                 AppHelpers.VisibilitySetter.SetVisible(btn_SaveData, AppHelpers.EnumLookup.GetInt(378628) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ControlParentAccessor.GetParent(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378632) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ContainerAccessor.GetContainer(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378636) <> 0)
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378640) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378640) Then
 
                 Dim level As String = ""
 
@@ -478,7 +478,7 @@ Partial Public Class Frm_Word
                 AppHelpers.VisibilitySetter.SetVisible(btn_SaveData, AppHelpers.EnumLookup.GetInt(378664) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ControlParentAccessor.GetParent(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378668) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(AppHelpers.ContainerAccessor.GetContainer(HtmlEditor1), AppHelpers.EnumLookup.GetInt(378672) <> 0)
-            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetTag(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378676) Then
+            ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378676) Then
             Else
                 Dim level As String = ""
 
@@ -513,7 +513,7 @@ Partial Public Class Frm_Word
 
     Private Sub OnSpreadsheetSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent) Handles ExcelSpreadsheet.SheetChange
         ' Any change to the sheet sets the flag on the worksheet range.
-        Call AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelSpreadsheet)), AppHelpers.EnumLookup.GetInt(378712) <> 0)
+        Call AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelSpreadsheet)), AppHelpers.EnumLookup.GetInt(378712) <> 0)
     End Sub
 
 #End Region

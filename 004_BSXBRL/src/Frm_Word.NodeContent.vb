@@ -74,11 +74,11 @@ Partial Public Class Frm_Word
         If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) <> App.ManifestKeyHolder.GetInt(368620) Then
             Dim node As TreeGridNode = tgv_Taxonomy.CurrentNode
             Dim columnIndex As Integer = App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy))
-            Dim hasChildren As Boolean = App.ObjectEqualityChecker.Evaluate(App.StyleBackColorReader.GetValue(App.DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), App.BlankColorProvider.GetValue())
+            Dim hasChildren As Boolean = App.ObjectEqualityChecker.Evaluate(App.StyleBackColorReader.GetValue(App.DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), App.BlankColorProvider.GetValue())
             Dim rowCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim rowArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368624) - 1) {}
             rowArgs(App.ManifestKeyHolder.GetInt(368628)) = App.ManifestKeyHolder.GetInt(368632)
-            Dim hasContent As Boolean = HasRequiredContent(CInt(App.IntegerConverter.Round(App.DoubleConverter.ParseInt(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing)))))
+            Dim hasContent As Boolean = HasRequiredContent(CInt(App.IntegerConverter.Round(App.DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing)))))
             Dim typeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim typeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368636) - 1) {}
             typeArgs(App.ManifestKeyHolder.GetInt(368640)) = App.ManifestKeyHolder.GetInt(368644)
@@ -102,9 +102,9 @@ Partial Public Class Frm_Word
                         Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368656) - 1) {}
                         formatArgs(App.ManifestKeyHolder.GetInt(368660)) = App.ManifestKeyHolder.GetInt(368664)
                         If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(formatCells, formatArgs, Nothing))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(132478))) Then
-                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                         Else
-                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                         End If
                         ' The clicked column chooses both the cell that receives the text and the
                         ' note type setting. The same three-way split is repeated in every branch,
@@ -169,9 +169,9 @@ Partial Public Class Frm_Word
                             Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368780) - 1) {}
                             formatArgs(App.ManifestKeyHolder.GetInt(368784)) = App.ManifestKeyHolder.GetInt(368788)
                             If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(formatCells, formatArgs, Nothing))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(132478))) Then
-                                text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                                text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                             Else
-                                text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                                text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                             End If
                         Else
                             ' An empty clipboard after cleaning ends the save here. Nothing is
@@ -252,9 +252,9 @@ Partial Public Class Frm_Word
                         Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(368948) - 1) {}
                         formatArgs(App.ManifestKeyHolder.GetInt(368952)) = App.ManifestKeyHolder.GetInt(368956)
                         If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(formatCells, formatArgs, Nothing))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(132478))) Then
-                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                         Else
-                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetText(HtmlEditor1)))
+                            text = App.StringConverter2.AsString(App.SessionState.Clean(App.HtmlTextReader.GetHtml(HtmlEditor1)))
                         End If
                         App.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, App.CellCollectionAccessor.GetCell(node.Cells, columnIndex))
                         If App.RowIndexer.GetColumnIndex(App.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(368960) Then
@@ -404,16 +404,16 @@ Partial Public Class Frm_Word
                 For Each row In App.RowCollectionProvider.GetRows(_rowSource)
                     ' The parameters are already attached when this templated statement runs.
                     ' Nothing is serialised for it, so it relies only on its text.
-                    App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(387256), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))))
-                    Dim deleted As Integer = App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(command), App.AppSettings.LastMessage, Nothing))
+                    App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(387256), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))))
+                    Dim deleted As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(command), App.AppSettings.LastMessage, Nothing))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666))))
                     App.ParameterSetter.SetValue(App.CommandParameterFactory.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37926)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(19943))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))
+                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))
                     App.CommandTextSetter.SetText(command, App.ManifestDataHolder.GetString2(469474))
                     ' The success test uses the row count returned or the state of LastMessage.
                     ' Only rows that pass have their matching entry removed.
-                    If App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(command), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(369204) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(369208) <> 0) = App.ManifestKeyHolder.GetInt(369212) Then
-                        noteType = CInt(App.IntegerConverter.Round(App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848)))))
+                    If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(command), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(369204) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(369208) <> 0) = App.ManifestKeyHolder.GetInt(369212) Then
+                        noteType = CInt(App.IntegerConverter.Round(App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848)))))
                         content = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(19943)))
                         Dim rowKey As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))
                         Dim separators As String() = New String(App.ManifestKeyHolder.GetInt(369216) - 1) {}
@@ -451,8 +451,8 @@ Partial Public Class Frm_Word
         _remoteServer.GetDataTable(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(218339), App.AppSettings.LastMessage, table, App.ManifestDataHolder.GetString2(19827))
         ' The existing entry under the same name is removed before the fresh table is added. The
         ' order keeps a single table under that name in the data set.
-        App.ColumnRemover.Remove(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827))
-        App.TableAdder.Add(App.DataSetAccessor.Current(App.AppSettings.ExportData), table)
+        App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827))
+        App.TableAdder.Add(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), table)
         ' Accepting changes marks the reloaded data as unchanged, so it is not treated as a
         ' pending edit.
         App.TableCleaner.Accept(App.AppSettings.ExportData)

@@ -8,7 +8,7 @@ Partial Public Class Frm_Word
     Private Function HasRequiredContent(ByVal index As Integer) As Boolean
         Try
             ' Only the row count matters here; row contents are never read.
-            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), index.ToString(), AppHelpers.ManifestDataHolder.GetString2(368432))).Length > AppHelpers.EnumLookup.GetInt(370996) Then
+            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(28053), index.ToString(), AppHelpers.ManifestDataHolder.GetString2(368432))).Length > AppHelpers.EnumLookup.GetInt(370996) Then
                 Return AppHelpers.EnumLookup.GetInt(371000) <> 0
             End If
             Return AppHelpers.EnumLookup.GetInt(371004) <> 0

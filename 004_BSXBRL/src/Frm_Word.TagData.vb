@@ -30,8 +30,8 @@ Partial Public Class Frm_Word
 
             ' When the fetch does not return enough tables, the tree is left untouched. The user
             ' gets a message and the options group is reset instead.
-            If App.TableCounter.GetCount(App.DataSetAccessor.Current(_dataSet)) > App.ManifestKeyHolder.GetInt(378756) Then
-                Dim rows = App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(378760)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.Clean(sheetCode), App.ManifestDataHolder.GetString2(12688)))
+            If App.TableCounter.GetCount(App.DataSetAccessor.GetTables(_dataSet)) > App.ManifestKeyHolder.GetInt(378756) Then
+                Dim rows = App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(378760)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.Clean(sheetCode), App.ManifestDataHolder.GetString2(12688)))
 
                 ' Each pass overwrites sheetTags, so the last matching row wins. With no matching
                 ' row, sheetTags stays empty.
@@ -64,7 +64,7 @@ Partial Public Class Frm_Word
                 Dim answer As DialogResult = App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(367384), App.ManifestDataHolder.GetString2(99458), CType(App.ManifestKeyHolder.GetInt(378772), MessageBoxButtons), CType(App.ManifestKeyHolder.GetInt(378776), MessageBoxIcon))
                 ' Only two answer values go on to update the tree. Any other answer, or an empty
                 ' tag table, leaves the tree and _rowSource alone.
-                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)))) > App.ManifestKeyHolder.GetInt(378780) AndAlso (CInt(answer) = App.ManifestKeyHolder.GetInt(378784) Or CInt(answer) = App.ManifestKeyHolder.GetInt(378788)) Then
+                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19943)))) > App.ManifestKeyHolder.GetInt(378780) AndAlso (CInt(answer) = App.ManifestKeyHolder.GetInt(378784) Or CInt(answer) = App.ManifestKeyHolder.GetInt(378788)) Then
                     ' Starts at one top-level node. UpdateChildNodes recurses, so every descendant
                     ' of that node is visited, but its sibling top-level nodes are not.
                     UpdateChildNodes(Me.tgv_Taxonomy.Nodes.Item(App.ManifestKeyHolder.GetInt(378792)), CInt(answer), sheetTags)
@@ -102,8 +102,8 @@ Partial Public Class Frm_Word
 
                 Dim drow As DataRow
                 ' Single-table layout. Rows are taken from the first-named table only.
-                If App.TableCounter.GetCount(App.DataSetAccessor.Current(_dataSet)) = App.ManifestKeyHolder.GetInt(378816) Then
-                    Dim drw As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)), filter)
+                If App.TableCounter.GetCount(App.DataSetAccessor.GetTables(_dataSet)) = App.ManifestKeyHolder.GetInt(378816) Then
+                    Dim drw As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19943)), filter)
                     ' Every matching row writes the same cell, so the last one wins in the tree.
                     ' Each one still adds its own _rowSource row, so several matches give several
                     ' rows for one node.
@@ -160,10 +160,10 @@ Partial Public Class Frm_Word
                 ' Multi-table layout. Rows from the second-named table are recorded as Original,
                 ' but only when KK matches. Rows from the first-named table are then recorded as
                 ' Current whatever KK is.
-                If App.TableCounter.GetCount(App.DataSetAccessor.Current(_dataSet)) = App.ManifestKeyHolder.GetInt(378932) Then
+                If App.TableCounter.GetCount(App.DataSetAccessor.GetTables(_dataSet)) = App.ManifestKeyHolder.GetInt(378932) Then
                     Dim drw As DataRow()
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(KK), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(98544)), App.ManifestKeyHolder.GetInt(378936) <> 0) = 0 Then
-                        drw = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(474732)), filter)
+                        drw = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(474732)), filter)
                         For Each dr As DataRow In drw
                             ' Same rule as above. The first answer fills only empty cells, and the
                             ' ElseIf answer writes unconditionally.
@@ -191,7 +191,7 @@ Partial Public Class Frm_Word
 
                     ' This runs after the KK-dependent block above. When both tables match, the
                     ' Current tag is written last and ends up in the cell.
-                    Dim drx As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)), filter)
+                    Dim drx As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19943)), filter)
                     For Each dr As DataRow In drx
                         If App.BoolConverter2.ToBoolean(App.BoolPairOperator.AndValues(XX = App.ManifestKeyHolder.GetInt(379000), App.ValueEqualityChecker.CompareEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379004))), "", App.ManifestKeyHolder.GetInt(379008) <> 0))) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Row.Cells, App.ManifestKeyHolder.GetInt(379012)), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
@@ -228,7 +228,7 @@ Partial Public Class Frm_Word
     ''' to a preset checked value.
     ''' </summary>
     Private Sub RefreshTagOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        App.ControlRefresher2.Reset(GroupBox2)
+        App.ControlRefresher2.Refresh(GroupBox2)
         Dim focused As Boolean = App.ComboValueReader2.FocusControl(GroupBox2)
         App.SelectionSetter.SetChecked(RadioOthersTags, App.ManifestKeyHolder.GetInt(379052) <> 0)
         App.SelectionSetter.SetChecked(RadioWhetherTags, App.ManifestKeyHolder.GetInt(379056) <> 0)
@@ -441,7 +441,7 @@ nn:
                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(6338), text)
                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
                 ' Saved only when a row was actually replaced.
-                App.TableRefresher.SaveTable(_convertedTable)
+                App.TableRefresher.AcceptChanges(_convertedTable)
             End If
             ' The list is styled only when the mandatory form exists and is not disposed. It is
             ' never opened from here.

@@ -68,7 +68,7 @@ Partial Public Class Frm_Word
         _elementLookup = App.HashtableFactory.Create()
         ' The top-level element rows come from the current export data set, selected with a filter
         ' string from the manifest.
-        Dim dtr As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
+        Dim dtr As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001))
         Dim awdd As Integer = App.ManifestKeyHolder.GetInt(369468)
         While awdd < dtr.Length
             Dim drhh As DataRow = dtr(awdd)
@@ -83,7 +83,7 @@ Partial Public Class Frm_Word
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 ' This is a late-bound call on the node's cells. If the callee marks argument slot
                 ' 0 as written back, the possibly changed value is copied into the row's same
@@ -133,7 +133,7 @@ Partial Public Class Frm_Word
                 tncnodemain.ImageIndex = App.ManifestKeyHolder.GetInt(369544)
                 ' Child rows are added under this root from the same table, with the manifest
                 ' string and number as extra inputs.
-                PopulateTreeNodes(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(369548))
+                PopulateTreeNodes(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(369548))
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)
                 App.ErrorHandler.Recover()
@@ -216,14 +216,14 @@ Partial Public Class Frm_Word
         Dim Col12 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(ResultTable), App.ManifestDataHolder.GetString2(36402), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Col13 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(ResultTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
         ' The table is handed to TableRefresher only after all of its columns exist.
-        App.TableRefresher.SaveTable(ResultTable)
+        App.TableRefresher.AcceptChanges(ResultTable)
         _rowSource = App.ConnectionFactory.CreateTable()
         ' _rowSource holds three columns. Its first column uses the same key as one of
         ' ResultTable's columns.
         Dim Cols1 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(135666), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Cols2 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(19943), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Cols4 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(45848), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.SaveTable(_rowSource)
+        App.TableRefresher.AcceptChanges(_rowSource)
     End Sub
 
 #Region "Financial Tree"
@@ -246,13 +246,13 @@ Partial Public Class Frm_Word
         Dim countMessage As String = App.ManifestDataHolder.GetString2(387778)
         ' The total row count and the selected row count are posted through SessionState.ShowError
         ' as progress text. The rows are selected a second time for the loop below.
-        Dim counter As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559))))
+        Dim counter As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559))))
         App.SessionState.ShowError(App.FilterBuilder.BuildFilter(countMessage, App.IndexBoxer.Box(counter)))
         Dim selectedMessage As String = App.ManifestDataHolder.GetString2(469748)
-        counter = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393)).Length
+        counter = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393)).Length
         App.SessionState.ShowError(App.FilterBuilder.BuildFilter(selectedMessage, App.IndexBoxer.Box(counter)))
         ' This selection also passes a sort string, so roots are added in that order.
-        Dim dtrd() As DataRow = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393))
+        Dim dtrd() As DataRow = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393))
 
         counter = App.ManifestKeyHolder.GetInt(369244)
         While counter < dtrd.Length
@@ -264,7 +264,7 @@ Partial Public Class Frm_Word
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim cells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -307,7 +307,7 @@ Partial Public Class Frm_Word
                 End Try
                 ' The children must be built before the count below is taken, since the message
                 ' reports how many children this root received.
-                BuildTreeLevel(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(369328))
+                BuildTreeLevel(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(387865), App.ManifestKeyHolder.GetInt(369328))
                 Dim messagePrefix As String = App.ManifestDataHolder.GetString2(387840)
                 Dim nodeText As String = App.NodeKeyProvider.GetText(nodenodename)
                 Dim messageSuffix As String = App.ManifestDataHolder.GetString2(157575)
@@ -363,12 +363,12 @@ Partial Public Class Frm_Word
         tgv_Taxonomy.Nodes.Clear()
         _elementLookup = App.HashtableFactory.Create()
         Dim countMessage As String = App.ManifestDataHolder.GetString2(387778)
-        Dim counter As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559))))
+        Dim counter As Integer = App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559))))
         App.SessionState.ShowError(App.FilterBuilder.BuildFilter(countMessage, App.IndexBoxer.Box(counter)))
         Dim selectedMessage As String = App.ManifestDataHolder.GetString2(469748)
-        counter = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393)).Length
+        counter = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393)).Length
         App.SessionState.ShowError(App.FilterBuilder.BuildFilter(selectedMessage, App.IndexBoxer.Box(counter)))
-        Dim dtrd() As DataRow = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393))
+        Dim dtrd() As DataRow = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(26001), App.ManifestDataHolder.GetString2(149393))
 
         ' Each root row gets its own handler, so one failing root does not stop the others.
         counter = App.ManifestKeyHolder.GetInt(369356)
@@ -381,7 +381,7 @@ Partial Public Class Frm_Word
                 App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim cells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -421,7 +421,7 @@ Partial Public Class Frm_Word
                 End Try
                 ' Child building goes through PopulateTreeNodes here. The progress message below
                 ' depends on it having finished.
-                PopulateTreeNodes(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(369432))
+                PopulateTreeNodes(drhh, tncnodemain, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219316), App.ManifestKeyHolder.GetInt(369432))
                 Dim messagePrefix As String = App.ManifestDataHolder.GetString2(387840)
                 Dim nodeText As String = App.NodeKeyProvider.GetText(nodenodename)
                 Dim messageSuffix As String = App.ManifestDataHolder.GetString2(157575)
@@ -505,7 +505,7 @@ Partial Public Class Frm_Word
                 ' The plain name from the row is used later to look up amounts, unless the
                 ' file-name step below shortens it.
                 Dim nodenodename As String = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(21130)))
-                App.NodeStyler.ApplyStyle(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim labelCells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim labelMember As String = App.ManifestDataHolder.GetString2(32923)
@@ -611,7 +611,7 @@ Partial Public Class Frm_Word
                 Try
                     ' The first pass is filtered on node name, current file name and
                     ' AppSettings.Original.
-                    Dim DALdpl As DataTable = App.TableAccess.Fetch(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestKeyHolder.GetInt(369828))
+                    Dim DALdpl As DataTable = App.TableAccess.Fetch(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestKeyHolder.GetInt(369828))
                     Dim filterValues As String() = New String(App.ManifestKeyHolder.GetInt(369832) - 1) {}
                     filterValues(App.ManifestKeyHolder.GetInt(369836)) = App.ManifestDataHolder.GetString2(12716)
                     filterValues(App.ManifestKeyHolder.GetInt(369840)) = App.SessionState.ToStr(nodenodename)
@@ -636,14 +636,14 @@ Partial Public Class Frm_Word
                         ' Each matching row is added to the cell's current value. If the cell
                         ' holds 0 and the rows carry 120 and 30, the cell ends at 150. Running
                         ' this twice would count the amounts twice.
-                        setValues(valuePos) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells, getArgs, Nothing))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach, App.ManifestDataHolder.GetString2(21383))))
+                        setValues(valuePos) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells, getArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach, App.ManifestDataHolder.GetString2(21383))))
                         App.ActionRunner.InvokeSet(targetCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(369892) <> 0, App.ManifestKeyHolder.GetInt(369896) <> 0)
                         rowPos = rowPos + App.ManifestKeyHolder.GetInt(369900)
                     End While
 
                     ' The second pass is the same, filtered on AppSettings.Current, and it writes
                     ' into the cell chosen by its own manifest index.
-                    Dim dALdpl2 As DataTable = App.TableAccess.Fetch(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestKeyHolder.GetInt(369904))
+                    Dim dALdpl2 As DataTable = App.TableAccess.Fetch(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestKeyHolder.GetInt(369904))
                     Dim filterValues2 As String() = New String(App.ManifestKeyHolder.GetInt(369908) - 1) {}
                     filterValues2(App.ManifestKeyHolder.GetInt(369912)) = App.ManifestDataHolder.GetString2(12716)
                     filterValues2(App.ManifestKeyHolder.GetInt(369916)) = App.SessionState.ToStr(nodenodename)
@@ -663,7 +663,7 @@ Partial Public Class Frm_Word
                         Dim sourceCells2 As Object = App.NodeAccessor.GetCells(tncnodemain)
                         Dim getArgs2 As Object() = New Object(App.ManifestKeyHolder.GetInt(369956) - 1) {}
                         getArgs2(App.ManifestKeyHolder.GetInt(369960)) = App.ManifestKeyHolder.GetInt(369964)
-                        setValues2(valuePos2) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells2, getArgs2, Nothing))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach2, App.ManifestDataHolder.GetString2(21383))))
+                        setValues2(valuePos2) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells2, getArgs2, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach2, App.ManifestDataHolder.GetString2(21383))))
                         App.ActionRunner.InvokeSet(targetCells2, setArgs2, Nothing, App.ManifestKeyHolder.GetInt(369968) <> 0, App.ManifestKeyHolder.GetInt(369972) <> 0)
                         rowPos2 = rowPos2 + App.ManifestKeyHolder.GetInt(369976)
                     End While
@@ -671,7 +671,7 @@ Partial Public Class Frm_Word
                     ' When the cleaned column does not contain the manifest text, a default child
                     ' node is added under the node. Otherwise the node is kept in NodeList.
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(tncnodemain), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(tncnodemain), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         Dim index As Integer = App.ListIndexer.AddItem(NodeList, tncnodemain)
                     End If

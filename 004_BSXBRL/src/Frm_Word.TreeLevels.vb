@@ -43,7 +43,7 @@ Partial Public Class Frm_Word
                     If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130)))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(306243))) And (If(Not (App.NumberConverter.Format(App.AppSettings.DefaultDateFormat) >= App.ManifestKeyHolder.GetConstant(374480)), 1, 0) = App.ManifestKeyHolder.GetInt(374488)) Then Continue For
                     ' A row listed in _changedNodes is skipped only while the footer text
                     ' comparison holds. Otherwise it is built like any other row.
-                    If (App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.AppSettings.FooterText), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(374492) <> 0) = App.ManifestKeyHolder.GetInt(374496)) And App.ListContainsChecker.IsExcluded(_changedNodes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130)))) Then Continue For
+                    If (App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.AppSettings.FooterText), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(374492) <> 0) = App.ManifestKeyHolder.GetInt(374496)) And App.ListContainsChecker.Contains(_changedNodes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130)))) Then Continue For
                     ' ImageHas decides two later steps: whether the numbering cells are filled,
                     ' and whether a node left without children is removed.
                     If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(135311))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(135176))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(158534))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(158565))) Or App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(388059)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(98544))) Then
@@ -52,7 +52,7 @@ Partial Public Class Frm_Word
                         ' And, not AndAlso, so every part is evaluated for each such row,
                         ' including the ExportData select, even after an earlier part is already
                         ' false.
-                        If (If(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))))).Length < App.ManifestKeyHolder.GetInt(374504), 1, 0) = App.ManifestKeyHolder.GetInt(374508)) And (If(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128456))))) = App.ManifestKeyHolder.GetConstant(374512), 1, 0) = App.ManifestKeyHolder.GetInt(374520)) And (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(219576)))))), App.ManifestDataHolder.GetString2(19952), App.ManifestKeyHolder.GetInt(374524) <> 0) <> App.ManifestKeyHolder.GetInt(374528)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(213846))), 1, 0) = App.ManifestKeyHolder.GetInt(374532)) Then
+                        If (If(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))))).Length < App.ManifestKeyHolder.GetInt(374504), 1, 0) = App.ManifestKeyHolder.GetInt(374508)) And (If(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128456))))) = App.ManifestKeyHolder.GetConstant(374512), 1, 0) = App.ManifestKeyHolder.GetInt(374520)) And (App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(219576)))))), App.ManifestDataHolder.GetString2(19952), App.ManifestKeyHolder.GetInt(374524) <> 0) <> App.ManifestKeyHolder.GetInt(374528)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(79519)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(213846))), 1, 0) = App.ManifestKeyHolder.GetInt(374532)) Then
                             Continue For 'Lọc tất cả những dòng (tiền tố) phía trên đoạn văn nhưng không có hình ảnh
                         End If
                     End If
@@ -87,7 +87,7 @@ Partial Public Class Frm_Word
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(374588)), NName)
 
-                    App.NodeStyler.ApplyStyle(LN, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(LN, App.ListFactory.CreateStyle())
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(374592) - 1) {}
                     sourceRow = childRow
                     callArgs(App.ManifestKeyHolder.GetInt(374596)) = App.RowFieldReader.GetColumnValue(sourceRow, App.ManifestDataHolder.GetString2(26016))
@@ -111,8 +111,8 @@ Partial Public Class Frm_Word
                         ' the same positions. The rest of the sequence is the same in both
                         ' branches, so the two branches must be kept in step. The query runs a
                         ' second time to pick MR by index.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(gmd), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(374632) Then
-                            Dim MR As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(gmd), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(374636))
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(gmd), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(374632) Then
+                            Dim MR As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(gmd), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(374636))
                             ' Two recognised values of this field are replaced by fixed strings.
                             ' Any other value is passed through from the row with copy-back. The
                             ' same three-way choice is repeated in the branch without MR.
@@ -281,7 +281,7 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375140)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375144) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375148)) = App.ManifestKeyHolder.GetInt(375152)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375156) Then
                                 ' Only the first matching row is used. Its value field goes into
                                 ' the cell, and a second indexed set on the cells stores its other
@@ -301,7 +301,7 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375196)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375200) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375204)) = App.ManifestKeyHolder.GetInt(375208)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375212) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375216)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375220)), App.ManifestDataHolder.GetString2(19943))))))
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(375224) - 1) {}
@@ -319,7 +319,7 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375252)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375256) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375260)) = App.ManifestKeyHolder.GetInt(375264)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultCurrencyFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultCurrencyFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375268) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375272)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375276)), App.ManifestDataHolder.GetString2(19943))))))
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(375280) - 1) {}
@@ -339,11 +339,11 @@ Partial Public Class Frm_Word
                     ' node's own sequence number together with parentSequence for the link upward.
                     Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(375312) - 1) {}
                     rowValues(App.ManifestKeyHolder.GetInt(375316)) = RowSequence
-                    ' The id field and the second numeric field are stored through ParseInt and
+                    ' The id field and the second numeric field are stored through ToDouble and
                     ' not as the raw column values.
-                    rowValues(App.ManifestKeyHolder.GetInt(375320)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))
+                    rowValues(App.ManifestKeyHolder.GetInt(375320)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))))
                     rowValues(App.ManifestKeyHolder.GetInt(375324)) = parentSequence
-                    rowValues(App.ManifestKeyHolder.GetInt(375328)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128536))))
+                    rowValues(App.ManifestKeyHolder.GetInt(375328)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(128536))))
                     rowValues(App.ManifestKeyHolder.GetInt(375332)) = App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(21130))
                     ' The parent link stores parentNode's cell value. For the top call this is
                     ' whatever the root node holds.
@@ -365,7 +365,7 @@ Partial Public Class Frm_Word
                     ' This node's row is added and saved before its children are built.
                     ' ResultTable therefore receives rows in depth-first pre-order, with every
                     ' parent row ahead of its descendants' rows.
-                    App.TableRefresher.SaveTable(ResultTable)
+                    App.TableRefresher.AcceptChanges(ResultTable)
                     ' Each child is recursed with an empty filter, so filterValue narrows only the
                     ' level it is passed to. Every deeper level uses the selection by parent value
                     ' alone. RowSequence is passed as the children's parentSequence, and it is the
@@ -377,7 +377,7 @@ Partial Public Class Frm_Word
                     ' is why dropping an empty image node has to happen here and not before the
                     ' recursion.
                     If LN.HasChildren Then 'Kiểm tra xem có con không
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(LN), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(LN), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375388) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375392)) = App.ManifestKeyHolder.GetInt(375396)
                         If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then

@@ -421,7 +421,7 @@ Partial Public Class Frm_WordRev
         Dim dcFYPY As DataColumn = _resultTable.Columns.Add(AppHelpers.ManifestDataHolder.GetString2(21383), System.Type.GetType(AppHelpers.ManifestDataHolder.GetString2(76066)))
         Dim dcLongDesc As DataColumn = _resultTable.Columns.Add(AppHelpers.ManifestDataHolder.GetString2(27604), System.Type.GetType(AppHelpers.ManifestDataHolder.GetString2(12530)))
 
-        AppHelpers.TableRefresher.SaveTable(_resultTable)
+        AppHelpers.TableRefresher.AcceptChanges(_resultTable)
 
     End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class Frm_WordRev
                         ' The parent index comes from the first row of the selection. A failed
                         ' lookup, such as an empty selection, is swallowed, and ParentIndex
                         ' keeps whatever value it held before.
-                        ParentIndex = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(472400)), ManifestDataHolder.GetString2(26016)))
+                        ParentIndex = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(472400)), ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
                     Dim groupRows As DataRow() = RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
@@ -58,7 +58,7 @@ Partial Public Class Frm_WordRev
                         ' groups, the parent node can receive the default entry more than
                         ' once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Input-data rows are fully handled by PopulateTree above. Returning here
@@ -71,7 +71,7 @@ Partial Public Class Frm_WordRev
                 If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(148082))))) = ManifestKeyHolder.GetConstant(472436) Then
                     Dim sectionRows As DataRow() = RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))
                     For Each sectionRow As DataRow In sectionRows
-                        Dim sectionKey As Integer = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536)))
+                        Dim sectionKey As Integer = IntConverter.ToInteger(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536)))
                         Dim itemRows As DataRow() = RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
                         For Each itemRow As DataRow In itemRows
                             Dim isOptional As Boolean = ManifestKeyHolder.GetInt(472452) <> 0
@@ -90,7 +90,7 @@ Partial Public Class Frm_WordRev
                                 ' An optional item with no rows in the data table is skipped
                                 ' before any node is created. So it never reaches the result
                                 ' table, the duplicate log or the indexes.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                                     Continue For
                                 End If
                             End If
@@ -102,7 +102,7 @@ Partial Public Class Frm_WordRev
                             ' This index picks the node just added, which relies on Add
                             ' putting the new node at the end of the collection.
                             Dim itemNode As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(472468))
-                            NodeStyler.ApplyStyle(itemNode, ListFactory.CreateStyle())
+                            NodeStyler.SetTag(itemNode, ListFactory.CreateStyle())
                             argValues = New Object(ManifestKeyHolder.GetInt(472472) - 1) {}
                             argValues(ManifestKeyHolder.GetInt(472476)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))
                             copyBack = New Boolean(ManifestKeyHolder.GetInt(472480) - 1) {}
@@ -123,8 +123,8 @@ Partial Public Class Frm_WordRev
                             ' saved row, the figures come from that row; without one, fixed
                             ' values are used. Only the first matching row is read; any
                             ' further matches are ignored.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(472504) Then
-                                Dim pathRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(472508))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(472504) Then
+                                Dim pathRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(472508))
                                 ' Two special values are replaced by fixed texts. Any other
                                 ' value is passed through unchanged and may come back changed
                                 ' through copy-back.
@@ -293,10 +293,10 @@ Partial Public Class Frm_WordRev
                                     ' DefaultDateFormat. The second lookup below is the same
                                     ' except that it uses DefaultNumberFormat. Only the first
                                     ' matching row is used.
-                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473020) Then
+                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473020) Then
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(473024) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(473028)) = ManifestKeyHolder.GetInt(473032)
-                                        Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473036))
+                                        Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473036))
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473040)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(19943))))))
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473044) - 1) {}
                                         setArgs(ManifestKeyHolder.GetInt(473048)) = ManifestKeyHolder.GetInt(473052)
@@ -311,10 +311,10 @@ Partial Public Class Frm_WordRev
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473068)), "")
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(473072) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(473076)) = ManifestKeyHolder.GetInt(473080)
-                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473084) Then
+                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473084) Then
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(473088) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(473092)) = ManifestKeyHolder.GetInt(473096)
-                                        Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473100))
+                                        Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473100))
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473104)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(19943))))))
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473108) - 1) {}
                                         setArgs(ManifestKeyHolder.GetInt(473112)) = ManifestKeyHolder.GetInt(473116)
@@ -330,9 +330,9 @@ Partial Public Class Frm_WordRev
                             RowCounter += ManifestKeyHolder.GetInt(473132)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(473136) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(473140)) = RowCounter
-                            rowValues(ManifestKeyHolder.GetInt(473144)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))))
+                            rowValues(ManifestKeyHolder.GetInt(473144)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))))
                             rowValues(ManifestKeyHolder.GetInt(473148)) = level
-                            rowValues(ManifestKeyHolder.GetInt(473152)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128536))))
+                            rowValues(ManifestKeyHolder.GetInt(473152)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(128536))))
                             rowValues(ManifestKeyHolder.GetInt(473156)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))
                             rowValues(ManifestKeyHolder.GetInt(473160)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(473164)))
                             rowValues(ManifestKeyHolder.GetInt(473168)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(28060))
@@ -349,19 +349,19 @@ Partial Public Class Frm_WordRev
                             CellSetter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473208)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))))
                             ' The result table is saved after every row, so rows logged before
                             ' a later failure are already kept.
-                            TableRefresher.SaveTable(_resultTable)
+                            TableRefresher.AcceptChanges(_resultTable)
                             ' This call comes before the HasChildren check below, which only
                             ' means something once this call has tried to add children. The
                             ' recursion uses the section row's key as the context and
                             ' RowCounter as the level. So the level grows with the number of
                             ' rows logged, not with the depth in the tree.
-                            PopulateTaxonomyNodes(itemNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), RowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                            PopulateTaxonomyNodes(itemNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.ToInteger(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), RowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                             ' Order matters here. An optional item is removed only after the
                             ' recursion has had its chance to add children, so an optional
                             ' item that turned out to have descendants stays in the tree. A
                             ' non-optional item stays even when it has no children.
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(itemNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
                             ElseIf isOptional Then
                                 parentNode.Nodes.Remove(itemNode)
                             End If
@@ -396,7 +396,7 @@ Partial Public Class Frm_WordRev
                         isOptional = ManifestKeyHolder.GetInt(473236) <> 0
                         ' As in section mode, an optional child with no data rows is skipped
                         ' before a node is created.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                             Continue For
                         End If
                     End If
@@ -416,7 +416,7 @@ Partial Public Class Frm_WordRev
                         title = StringConverter2.AsString(StringSlicer.Substring(title, IndexFinder.IndexOf(title, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(473248)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473252)), title)
-                    NodeStyler.ApplyStyle(childNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
                     argValues = New Object(ManifestKeyHolder.GetInt(473256) - 1) {}
                     argValues(ManifestKeyHolder.GetInt(473260)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(473264) - 1) {}
@@ -435,8 +435,8 @@ Partial Public Class Frm_WordRev
                         ' This works the same way as the section branch: the first saved row
                         ' for the path supplies the figures and labels, and without one, fixed
                         ' values are used.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(childPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(473296) Then
-                            Dim pathRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(childPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(473300))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(childPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(473296) Then
+                            Dim pathRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(childPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(473300))
                             If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(218176)))))), ManifestDataHolder.GetString2(218199), ManifestKeyHolder.GetInt(473304) <> 0) = 0 Then
                                 callArgs = New Object(ManifestKeyHolder.GetInt(473308) - 1) {}
                                 callArgs(ManifestKeyHolder.GetInt(473312)) = ManifestDataHolder.GetString2(218210)
@@ -584,10 +584,10 @@ Partial Public Class Frm_WordRev
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473796)), "")
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473800) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473804)) = ManifestKeyHolder.GetInt(473808)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473812) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473812) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(473816) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(473820)) = ManifestKeyHolder.GetInt(473824)
-                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473828))
+                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473828))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473832)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(19943))))))
                                 Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473836) - 1) {}
                                 setArgs(ManifestKeyHolder.GetInt(473840)) = ManifestKeyHolder.GetInt(473844)
@@ -601,10 +601,10 @@ Partial Public Class Frm_WordRev
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473860)), "")
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473864) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473868)) = ManifestKeyHolder.GetInt(473872)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473876) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473876) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(473880) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(473884)) = ManifestKeyHolder.GetInt(473888)
-                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473892))
+                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473892))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473896)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(19943))))))
                                 Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473900) - 1) {}
                                 setArgs(ManifestKeyHolder.GetInt(473904)) = ManifestKeyHolder.GetInt(473908)
@@ -620,9 +620,9 @@ Partial Public Class Frm_WordRev
                     RowCounter += ManifestKeyHolder.GetInt(473924)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(473928) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(473932)) = RowCounter
-                    rowValues(ManifestKeyHolder.GetInt(473936)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
+                    rowValues(ManifestKeyHolder.GetInt(473936)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
                     rowValues(ManifestKeyHolder.GetInt(473940)) = level
-                    rowValues(ManifestKeyHolder.GetInt(473944)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
+                    rowValues(ManifestKeyHolder.GetInt(473944)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
                     rowValues(ManifestKeyHolder.GetInt(473948)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))
                     rowValues(ManifestKeyHolder.GetInt(473952)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(473956)))
                     rowValues(ManifestKeyHolder.GetInt(473960)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
@@ -635,7 +635,7 @@ Partial Public Class Frm_WordRev
                     rowValues(ManifestKeyHolder.GetInt(473992)) = ManifestKeyHolder.GetInt(473996)
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_resultTable), rowValues)
                     CellSetter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(474000)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))
-                    TableRefresher.SaveTable(_resultTable)
+                    TableRefresher.AcceptChanges(_resultTable)
 
                     ' Recursion passes an empty contextId, so the child's own rows are
                     ' selected by the first filter form. RowCounter, not a depth count,
@@ -645,7 +645,7 @@ Partial Public Class Frm_WordRev
                     ' recursive call above. An optional child is removed only when nothing was
                     ' added beneath it, and non-optional leaves are always kept.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     ElseIf isOptional Then
                         ' Remove this node from the tree.
                         parentNode.Nodes.Remove(childNode)

@@ -22,16 +22,16 @@ Partial Public Class Frm_WordRev
                 PopulateTree(child, layer, data, labelText, addIndex, ManifestKeyHolder.GetInt(469568), "", "")
                 If child.HasChildren Then
                     ' Runs only after the recursive call has filled the child's subtree.
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469572) Then
             ' Recurses on the same node rather than a child, with the layer replaced by a
             ' value derived from the first row matching the current layer. Only the layer
             ' changes; all other arguments pass through unchanged.
-            PopulateTree(node, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer)))(ManifestKeyHolder.GetInt(469576)), ManifestDataHolder.GetString2(26016))), data, labelText, addIndex, parentRow, code, labelCode)
+            PopulateTree(node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer)))(ManifestKeyHolder.GetInt(469576)), ManifestDataHolder.GetString2(26016))), data, labelText, addIndex, parentRow, code, labelCode)
             If node.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469580) And addIndex = ManifestKeyHolder.GetInt(469584) Then
             ' Only reached when the layer's row count and addIndex both equal their keyed
@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
                     ' The new child is taken from the end of the collection, counted back from
                     ' Count. This relies on Add placing the new node last.
                     Dim child As TreeGridNode = node.Nodes(node.Nodes.Count - ManifestKeyHolder.GetInt(469604))
-                    NodeStyler.ApplyStyle(child, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(child, ListFactory.CreateStyle())
 
                     Dim fullPath As String
                     Dim sourceRow As DataRow
@@ -84,8 +84,8 @@ Partial Public Class Frm_WordRev
                     ' The same Select runs again on the next line to fetch the row. Any change
                     ' to the table or filter must be made in both places, or the test and the
                     ' fetched row can disagree.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(469640) Then
-                        Dim taxRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(469644))
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(469640) Then
+                        Dim taxRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(fullPath), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(469644))
 
                         ' The first test is on a formatted field of the data row, not on
                         ' labelText. Only when it fails is labelText compared against the two
@@ -272,23 +272,23 @@ Partial Public Class Frm_WordRev
                         ' The two lookups use the same table and filter column and differ only
                         ' in the last filter value: DefaultDateFormat here,
                         ' DefaultNumberFormat below.
-                        Dim previousRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        Dim previousRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each previousRow As DataRow In previousRows
                             ' Each pass replaces previousValue instead of adding to it, so
                             ' only the last matching row counts. For example, a cell of 100
                             ' with rows of 5 and then 7 gives 107, not 112. With no matching
                             ' rows, previousValue keeps its starting constant.
-                            previousValue = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470224))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(previousRow, ManifestDataHolder.GetString2(21383))))
+                            previousValue = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470224))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(previousRow, ManifestDataHolder.GetString2(21383))))
                         Next
 
                         args = New Object(ManifestKeyHolder.GetInt(470232) - 1) {}
                         args(ManifestKeyHolder.GetInt(470236)) = ManifestKeyHolder.GetInt(470240)
-                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                         For Each currentRow As DataRow In currentRows
                             ' Same overwrite rule as the loop above: currentValue ends as the
                             ' cell plus the last matching row only, or keeps its starting
                             ' constant when currentRows is empty.
-                            currentValue = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470248))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
+                            currentValue = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470248))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
                         Next
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(470256) - 1) {}
@@ -334,12 +334,12 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470344)), "")
                         args = New Object(ManifestKeyHolder.GetInt(470348) - 1) {}
                         args(ManifestKeyHolder.GetInt(470352)) = ManifestKeyHolder.GetInt(470356)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(470360) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(470360) Then
                             args = New Object(ManifestKeyHolder.GetInt(470364) - 1) {}
                             args(ManifestKeyHolder.GetInt(470368)) = ManifestKeyHolder.GetInt(470372)
                             ' Repeats the Select from the test above; keep the two filters
                             ' identical.
-                            Dim previousLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(470376))
+                            Dim previousLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(470376))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470380)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(previousLabelRow, ManifestDataHolder.GetString2(19943))))))
                             args = New Object(ManifestKeyHolder.GetInt(470384) - 1) {}
                             args(ManifestKeyHolder.GetInt(470388)) = ManifestKeyHolder.GetInt(470392)
@@ -355,12 +355,12 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470408)), "")
                         args = New Object(ManifestKeyHolder.GetInt(470412) - 1) {}
                         args(ManifestKeyHolder.GetInt(470416)) = ManifestKeyHolder.GetInt(470420)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(470424) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(470424) Then
                             args = New Object(ManifestKeyHolder.GetInt(470428) - 1) {}
                             args(ManifestKeyHolder.GetInt(470432)) = ManifestKeyHolder.GetInt(470436)
                             ' Repeats the Select from the test above; keep the two filters
                             ' identical.
-                            Dim currentLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(470440))
+                            Dim currentLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(470440))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470444)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentLabelRow, ManifestDataHolder.GetString2(19943))))))
                             args = New Object(ManifestKeyHolder.GetInt(470448) - 1) {}
                             args(ManifestKeyHolder.GetInt(470452)) = ManifestKeyHolder.GetInt(470456)
@@ -377,9 +377,9 @@ Partial Public Class Frm_WordRev
                     RowCounter += ManifestKeyHolder.GetInt(470472)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(470476) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(470480)) = RowCounter
-                    rowValues(ManifestKeyHolder.GetInt(470484)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
+                    rowValues(ManifestKeyHolder.GetInt(470484)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
                     rowValues(ManifestKeyHolder.GetInt(470488)) = parentRow
-                    rowValues(ManifestKeyHolder.GetInt(470492)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
+                    rowValues(ManifestKeyHolder.GetInt(470492)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
                     rowValues(ManifestKeyHolder.GetInt(470496)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))
                     rowValues(ManifestKeyHolder.GetInt(470500)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128399))
                     rowValues(ManifestKeyHolder.GetInt(470504)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28060))
@@ -403,11 +403,11 @@ Partial Public Class Frm_WordRev
                     CellSetter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470544)), StringJoiner2.Join(FilterBuilder.BuildFilter(code, ManifestDataHolder.GetString2(59025)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                     ' The result table is saved after every row, before recursing. Rows added
                     ' so far are already saved if a later row or subtree throws.
-                    TableRefresher.SaveTable(_resultTable)
+                    TableRefresher.AcceptChanges(_resultTable)
 
                     ' The child's layer comes from the same field that may have been rewritten
                     ' by copy-back earlier in this row.
-                    Dim childLayer As Integer = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
+                    Dim childLayer As Integer = IntConverter.ToInteger(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
                     args = New Object(ManifestKeyHolder.GetInt(470548) - 1) {}
                     args(ManifestKeyHolder.GetInt(470552)) = ManifestKeyHolder.GetInt(470556)
                     ' The recursion passes the child's own cell as labelText and this row's
@@ -415,7 +415,7 @@ Partial Public Class Frm_WordRev
                     PopulateTree(child, childLayer, data, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), addIndex, RowCounter, code, labelCode)
 
                     If child.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     WriteErrorLog(ex)
@@ -439,7 +439,7 @@ Partial Public Class Frm_WordRev
     ''' rows than a keyed count. index is formatted as text for the filter.
     ''' </summary>
     Private Function HasRecords(ByVal index As Integer) As Boolean
-        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(28053), IndexFormatter.ToText(index), ManifestDataHolder.GetString2(368432))).Length > ManifestKeyHolder.GetInt(470564) Then
+        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(28053), IndexFormatter.ToText(index), ManifestDataHolder.GetString2(368432))).Length > ManifestKeyHolder.GetInt(470564) Then
             Return ManifestKeyHolder.GetInt(470568) <> 0
         Else
             Return ManifestKeyHolder.GetInt(470572) <> 0

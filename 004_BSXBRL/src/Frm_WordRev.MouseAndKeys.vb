@@ -21,7 +21,7 @@ Partial Public Class Frm_WordRev
             ' This seeds the shared Value_frmCtrl from one of two cells, picked by the tree's
             ' element type, before any dialog opens. The branches below write the same variable
             ' back after the dialog, so this value is kept when nothing replaces it.
-            If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474700) Then
+            If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474700) Then
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474704))))
             Else
                 Value_frmCtrl = StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474708))))
@@ -47,7 +47,7 @@ Partial Public Class Frm_WordRev
                 ' editor whether or not it was changed.
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474720) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474720) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474724)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474728)), Value_frmCtrl)
@@ -61,13 +61,13 @@ Partial Public Class Frm_WordRev
                 ' This branch matches on one key but passes a different key to SetCtrl. It is the
                 ' only branch that also passes a table, read from ArchiveData, as the third
                 ' argument.
-                FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(388341), TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ArchiveData), ManifestDataHolder.GetString2(388350)))
+                FormRegistry.ShowControlForm.SetCtrl(ManifestDataHolder.GetString2(119540), ManifestDataHolder.GetString2(388341), TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ArchiveData), ManifestDataHolder.GetString2(388350)))
                 Call FormPositioner.SetStartPosition(FormRegistry.ShowControlForm, CType(EnumLookup.GetInt(474736), FormStartPosition))
                 Frm_Opacity.FormType = ManifestDataHolder.GetString2(388341)
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474740) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474740) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474744)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474748)), Value_frmCtrl)
@@ -85,7 +85,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474760) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474760) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474764)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474768)), Value_frmCtrl)
@@ -100,7 +100,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474780) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474780) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474784)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474788)), Value_frmCtrl)
@@ -117,7 +117,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474800) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474800) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474804)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474808)), Value_frmCtrl)
@@ -132,7 +132,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474820) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474820) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474824)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474828)), Value_frmCtrl)
@@ -147,7 +147,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474840) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474840) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474844)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474848)), Value_frmCtrl)
@@ -162,7 +162,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474860) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474860) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474864)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474868)), Value_frmCtrl)
@@ -177,7 +177,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474880) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474880) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474884)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474888)), Value_frmCtrl)
@@ -205,7 +205,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474912) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474912) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474916)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474920)), Value_frmCtrl)
@@ -220,7 +220,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474932) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474932) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474936)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474940)), Value_frmCtrl)
@@ -235,7 +235,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474952) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474952) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474956)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474960)), Value_frmCtrl)
@@ -250,7 +250,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474972) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474972) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474976)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474980)), Value_frmCtrl)
@@ -265,7 +265,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474992) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(474992) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(474996)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475000)), Value_frmCtrl)
@@ -280,7 +280,7 @@ Partial Public Class Frm_WordRev
 
                 Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.OpacityForm)
 
-                If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475012) Then
+                If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475012) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475016)), Value_frmCtrl)
                 Else
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475020)), Value_frmCtrl)
@@ -377,7 +377,7 @@ Partial Public Class Frm_WordRev
 
             ' The element type decides whether the Current or the Original column is cleared.
             ' UpdateNodeValue uses the same value to choose which cell to empty.
-            If RowIndexer.ToIndex(TreeGridCellReader.GetElementType(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475072) Then
+            If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475072) Then
                 Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Current))
             Else
                 Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Original))
@@ -469,7 +469,7 @@ Partial Public Class Frm_WordRev
         ' A drag starts only when the current node reports children. The payload comes from
         ' CurrentNode, not from the row under the mouse; the hit test only checks that the press
         ' landed on a row.
-        If ObjectEqualityChecker.IsEqual(StyleColorReader.HasChildren(DefaultCellStyleReader.GetNodeChildren(Me.tgv_Taxonomy.CurrentNode)), DefaultStyle.GetTrue()) Then
+        If ObjectEqualityChecker.IsEqual(StyleColorReader.HasChildren(DefaultCellStyleReader.GetDefaultCellStyle(Me.tgv_Taxonomy.CurrentNode)), DefaultStyle.GetTrue()) Then
             Dim hit As DataGridView.HitTestInfo = tgv_Taxonomy.HitTest(e.X, e.Y)
             ' HitTestInfo.RowIndex is -1 when the press is on a header or on empty grid area.
             If hit.RowIndex >= EnumLookup.GetInt(475152) Then
@@ -491,7 +491,7 @@ Partial Public Class Frm_WordRev
     ''' count. The key is concatenated directly into the DataTable.Select filter expression.
     ''' </summary>
     Private Function HasChildRecords(ByVal n As AdvancedDataGridView.TreeGridNode) As Boolean
-        Dim ldatarows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), ManifestDataHolder.GetString2(13509) & SessionState.ToText(NodeAccessor.GetCells(n)(EnumLookup.GetInt(475172))) & ManifestDataHolder.GetString2(12688))
+        Dim ldatarows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), ManifestDataHolder.GetString2(13509) & SessionState.ToText(NodeAccessor.GetCells(n)(EnumLookup.GetInt(475172))) & ManifestDataHolder.GetString2(12688))
         If ldatarows.Length > EnumLookup.GetInt(475176) Then
             Return EnumLookup.GetInt(475180) <> 0
         Else
@@ -512,9 +512,9 @@ Partial Public Class Frm_WordRev
                 ' VB's And does not short-circuit, so HasChildRecords queries the table even for
                 ' children without nodes.
                 If HasChildRecords(l) And l.HasChildren Then
-                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetNodeChildren(l), ColorPalette.GetDotIcon())
+                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetDefaultCellStyle(l), ColorPalette.GetDotIcon())
                 Else
-                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetNodeChildren(l), ColorProvider.GetBlankIcon())
+                    StyleAppearanceSetter.SetIcon(DefaultCellStyleReader.GetDefaultCellStyle(l), ColorProvider.GetBlankIcon())
                 End If
 
             Catch ex As Exception

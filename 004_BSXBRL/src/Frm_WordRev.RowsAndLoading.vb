@@ -43,7 +43,7 @@ Partial Public Class Frm_WordRev
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474032)), NewLabelText)
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474036)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(79519))))))
-                    App.NodeStyler.ApplyStyle(nod, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(nod, App.ListFactory.CreateStyle())
                     Dim ShortNmae As String
                     ' This is a late-bound call with by-reference emulation. copyBack marks which
                     ' argument may be written back, and if the callee changed it, the new value is
@@ -106,7 +106,7 @@ Partial Public Class Frm_WordRev
                     ' the cell reads empty rather than holding an earlier value.
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474220)), "")
-                        Dim dataTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19827))
+                        Dim dataTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                         Dim columnName As String = App.ManifestDataHolder.GetString2(12716)
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474224) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474228)) = App.ManifestKeyHolder.GetInt(474232)
@@ -114,7 +114,7 @@ Partial Public Class Frm_WordRev
                         ' The same query then runs a second time to take a single row out of the
                         ' result.
                         If App.RowSelector2.Select(dataTable, App.FilterBuilder2.BuildFilter(columnName, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(474236) Then
-                            Dim labelTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19827))
+                            Dim labelTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                             Dim labelColumn As String = App.ManifestDataHolder.GetString2(12716)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474240) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474244)) = App.ManifestKeyHolder.GetInt(474248)
@@ -128,14 +128,14 @@ Partial Public Class Frm_WordRev
                     End Try
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474272)), "")
-                        Dim dataTableElmnt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19827))
+                        Dim dataTableElmnt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                         Dim columnNameElmnt As String = App.ManifestDataHolder.GetString2(12716)
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474276) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474280)) = App.ManifestKeyHolder.GetInt(474284)
                         ' This is the same lookup as the block above, except that the filter is
                         ' built with the number format instead of the date format.
                         If App.RowSelector2.Select(dataTableElmnt, App.FilterBuilder2.BuildFilter(columnNameElmnt, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(474288) Then
-                            Dim elmntTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19827))
+                            Dim elmntTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                             Dim elmntColumn As String = App.ManifestDataHolder.GetString2(12716)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474292) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474296)) = App.ManifestKeyHolder.GetInt(474300)
@@ -155,9 +155,9 @@ Partial Public Class Frm_WordRev
                     Dim rows As DataRowCollection = App.RowCollectionProvider.GetRows(_resultTable)
                     Dim values As Object() = New Object(App.ManifestKeyHolder.GetInt(474328) - 1) {}
                     values(App.ManifestKeyHolder.GetInt(474332)) = RowCounter
-                    values(App.ManifestKeyHolder.GetInt(474336)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(26016))))
+                    values(App.ManifestKeyHolder.GetInt(474336)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(26016))))
                     values(App.ManifestKeyHolder.GetInt(474340)) = Level
-                    values(App.ManifestKeyHolder.GetInt(474344)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(128536))))
+                    values(App.ManifestKeyHolder.GetInt(474344)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(128536))))
                     values(App.ManifestKeyHolder.GetInt(474348)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(21130))
                     values(App.ManifestKeyHolder.GetInt(474352)) = App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nd.Cells, App.ManifestKeyHolder.GetInt(474356)))
                     values(App.ManifestKeyHolder.GetInt(474360)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(28060))
@@ -180,7 +180,7 @@ Partial Public Class Frm_WordRev
                         ' This runs after the recursive call, so HasChildren reflects the rows
                         ' just added under nod. Only nodes with children get the extra entry from
                         ' NodeStyleColorProvider.
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nod), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nod), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474404) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474408)) = App.ManifestKeyHolder.GetInt(474412)
                         ' The entry is added only when the key is absent, so on a duplicate key
@@ -261,11 +261,11 @@ Partial Public Class Frm_WordRev
             ' is removed from the current set before the add, so the add does not meet a
             ' duplicate.
             App.ColumnTagger.Apply(row, App.ManifestDataHolder.GetString2(12130))
-            If App.TableHasColumn.Check(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130)) Then
-                App.ColumnRemover.Remove(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(12130))
+            If App.TableHasColumn.Check(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)) Then
+                App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                 App.TableCleaner.Clean(_dataSet)
             End If
-            App.TableAdder.Add(App.DataSetAccessor.Current(_dataSet), row)
+            App.TableAdder.Add(App.DataSetAccessor.GetTables(_dataSet), row)
 
 
 
@@ -296,7 +296,7 @@ Partial Public Class Frm_WordRev
             LoadData()
             RefreshTree()
             Dim b As Boolean
-            b = App.ComboValueReader2.Read(tgv_Taxonomy)
+            b = App.ComboValueReader2.Focus(tgv_Taxonomy)
             ' The timer is configured and started only after the tree exists. Any exception
             ' earlier in this method skips it silently.
             App.TimerIntervalHelper.SetInterval(Timer1, App.ManifestKeyHolder.GetInt(474524))
@@ -375,7 +375,7 @@ Partial Public Class Frm_WordRev
             If Not objNodeId Is Nothing Then
                 strElmntNodeId = App.KeyConverter.ToKey(objNodeId)
             Else
-                strElmntNodeId = App.BoolTextConverter.GetDefault(App.ManifestKeyHolder.GetInt(474572) <> 0)
+                strElmntNodeId = App.BoolTextConverter.ToText(App.ManifestKeyHolder.GetInt(474572) <> 0)
             End If
         Catch ex As Exception
 

@@ -41,7 +41,7 @@ Partial Public Class Frm_WordRev
                         ' A row that passes the text tests but has no entry in the other table for
                         ' its key is skipped entirely. It gets no node, no results row and no
                         ' recursion, so its whole subtree is left out.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(26277)),
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(26277)),
                                   App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))).Length = 0 Then
                             Continue For
                         End If
@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
                     cellValues(App.ManifestKeyHolder.GetInt(471632)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
                     Dim addedNode As TreeGridNode = parentNode.Nodes.Add(cellValues)
                     Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(471636))
-                    App.NodeStyler.ApplyStyle(node, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(node, App.ListFactory.CreateStyle())
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(471640) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(471644)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))
@@ -72,9 +72,9 @@ Partial Public Class Frm_WordRev
                     Dim nodePath As String = tgv_Taxonomy.FullPath(node, "")
                     ' As above, the filter runs once for the count and once to fetch the row, and
                     ' both must stay identical.
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodePath), App.ManifestDataHolder.GetString2(12688))).
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodePath), App.ManifestDataHolder.GetString2(12688))).
                         Length > App.ManifestKeyHolder.GetInt(471672) Then
-                        Dim matchRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(218055)),
+                        Dim matchRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(218055)),
                                         App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(nodePath), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(471676))
                         ' Two fixed values of this column are shown as fixed display strings. Any
                         ' other value is passed through as is, and can be copied back into the
@@ -271,14 +271,14 @@ Partial Public Class Frm_WordRev
                             ' The lookup matches on this node's cell value together with the
                             ' Original setting. It runs once to count and again to fetch, with the
                             ' same filter both times.
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                        App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
                                                                                       App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                       App.ManifestDataHolder.GetString2(218233), App.AppSettings.Original)).Length >
                                App.ManifestKeyHolder.GetInt(472188) Then
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(472192) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(472196)) = App.ManifestKeyHolder.GetInt(472200)
-                                Dim originalRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
+                                Dim originalRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                                                      App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
                                                                                                                     App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                                                     App.ManifestDataHolder.GetString2(218233), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(472204))
@@ -302,14 +302,14 @@ Partial Public Class Frm_WordRev
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(472236)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(472240) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(472244)) = App.ManifestKeyHolder.GetInt(472248)
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                        App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
                                                                                       App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                       App.ManifestDataHolder.GetString2(218233), App.AppSettings.Current)).Length >
                                App.ManifestKeyHolder.GetInt(472252) Then
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(472256) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(472260)) = App.ManifestKeyHolder.GetInt(472264)
-                                Dim currentRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
+                                Dim currentRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                                                     App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
                                                                                                                    App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                                                    App.ManifestDataHolder.GetString2(218233), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(472268))
@@ -331,11 +331,11 @@ Partial Public Class Frm_WordRev
                     RowCounter += App.ManifestKeyHolder.GetInt(472300)
                     Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(472304) - 1) {}
                     rowValues(App.ManifestKeyHolder.GetInt(472308)) = RowCounter
-                    rowValues(App.ManifestKeyHolder.GetInt(472312)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
+                    rowValues(App.ManifestKeyHolder.GetInt(472312)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))
                     ' parentRow is the counter value the parent had when it recursed, which links
                     ' each result row to its parent's row.
                     rowValues(App.ManifestKeyHolder.GetInt(472316)) = parentRow
-                    rowValues(App.ManifestKeyHolder.GetInt(472320)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
+                    rowValues(App.ManifestKeyHolder.GetInt(472320)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128536))))
                     rowValues(App.ManifestKeyHolder.GetInt(472324)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
                     rowValues(App.ManifestKeyHolder.GetInt(472328)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(128399))
                     rowValues(App.ManifestKeyHolder.GetInt(472332)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(28060))
@@ -356,16 +356,16 @@ Partial Public Class Frm_WordRev
                     ' The results table is saved after every node and before that node's children
                     ' are built. A failure deeper in the subtree therefore leaves this row in
                     ' place.
-                    App.TableRefresher.SaveTable(Me._resultTable)
+                    App.TableRefresher.AcceptChanges(Me._resultTable)
                     ' Children are the rows whose parent column equals this row's key. Passing
                     ' Me.RowCounter after the increment gives each child this node's counter as
                     ' its parentRow.
-                    AddTaxonomyNodes(node, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, Me.RowCounter, pathPrefix, extraInfo)
+                    AddTaxonomyNodes(node, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, Me.RowCounter, pathPrefix, extraInfo)
                     ' This check runs after the recursion has returned, so any child removed
                     ' during recursion is already gone. A chain of isSpecial headings with nothing
                     ' under them therefore collapses from the bottom up.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(node), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         If isSpecial Then
                             ' Only the tree node is removed. The results row, the NodeIndex entry

@@ -14,7 +14,7 @@ Partial Public Class Frm_WordRev
     Private Sub LoadTaxonomyTree()
         Dim aryGr As ArrayList = ListFactory.CreateStyle()
 
-        Dim dvPrsnt As DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(217804)))
+        Dim dvPrsnt As DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(217804)))
 
         Dim iCnt As Integer = EnumLookup.GetInt(469100)
         Dim aryCol(0) As String
@@ -27,7 +27,7 @@ Partial Public Class Frm_WordRev
 
         ' Cleared first so that reloading does not duplicate nodes.
         tgv_Taxonomy.Nodes.Clear()
-        Dim rowL0() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(217819)), ManifestDataHolder.GetString2(560238))
+        Dim rowL0() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(217819)), ManifestDataHolder.GetString2(560238))
 
         For Each row As DataRow In rowL0
             ' The node is added before most of the writes below. A failure later in the row can
@@ -45,7 +45,7 @@ Partial Public Class Frm_WordRev
                 ' exclusion check all run for every row, so an exception in any of them skips the
                 ' row.
                 If (RowSelector2.Select(tblPrsnt, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.FormatValue(CObj(Bea)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(469124) Or NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(217957)))) = EnumLookup.GetConstant(469128)) And _
-                    If(ListContainsChecker.IsExcluded(aryGr, SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(217977)))), 1, 0) = EnumLookup.GetInt(469136) Then
+                    If(ListContainsChecker.Contains(aryGr, SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(217977)))), 1, 0) = EnumLookup.GetInt(469136) Then
 
                     Dim node As TreeGridNode = tgv_Taxonomy.Nodes.Add(StringReplacer.Replace(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(217977))), ManifestDataHolder.GetString2(218000), ""))
                     Dim i As Integer
@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
 
                     Dim nd As TreeGridNode = tgv_Taxonomy.Nodes(tgv_Taxonomy.Nodes.Count - 1)
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469144)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))
-                    NodeStyler.ApplyStyle(nd, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(nd, ListFactory.CreateStyle())
 
                     ' The member is called by name at run time. When the callee writes the
                     ' argument back, the new value is stored in the row so that the row and the
@@ -71,8 +71,8 @@ Partial Public Class Frm_WordRev
                     str = StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21113)))
                     ' The same select runs twice, once for the count and once to take a row. The
                     ' table must not change between the two calls.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(CObj(str)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(469180) Then
-                        Dim tblRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(CObj(str)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(469184))
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(CObj(str)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(469180) Then
+                        Dim tblRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(CObj(str)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(469184))
                         ' A cell is written only for a non-empty value, so a blank value leaves
                         ' the cell's earlier content in place.
                         If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(tblRow, ManifestDataHolder.GetString2(27604)))), "", EnumLookup.GetInt(469188) <> 0) <> 0 Then
@@ -142,10 +142,10 @@ Partial Public Class Frm_WordRev
                         ' The filter key is read back from the node's cells. It therefore depends
                         ' on values written earlier for this row. This lookup uses
                         ' AppSettings.Original; the next block uses AppSettings.Current.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original)).Length > EnumLookup.GetInt(469356) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original)).Length > EnumLookup.GetInt(469356) Then
                             lateArgs = New Object(EnumLookup.GetInt(469360) - 1) {}
                             lateArgs(EnumLookup.GetInt(469364)) = EnumLookup.GetInt(469368)
-                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original))(EnumLookup.GetInt(469372))
+                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original))(EnumLookup.GetInt(469372))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469376)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(19943)))))
                             lateArgs = New Object(EnumLookup.GetInt(469380) - 1) {}
                             lateArgs(EnumLookup.GetInt(469384)) = StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(218258))))
@@ -160,10 +160,10 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469392)), "")
                         lateArgs = New Object(EnumLookup.GetInt(469396) - 1) {}
                         lateArgs(EnumLookup.GetInt(469400)) = EnumLookup.GetInt(469404)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current)).Length > EnumLookup.GetInt(469408) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current)).Length > EnumLookup.GetInt(469408) Then
                             lateArgs = New Object(EnumLookup.GetInt(469412) - 1) {}
                             lateArgs(EnumLookup.GetInt(469416)) = EnumLookup.GetInt(469420)
-                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current))(EnumLookup.GetInt(469424))
+                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current))(EnumLookup.GetInt(469424))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469428)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(19943)))))
                             lateArgs = New Object(EnumLookup.GetInt(469432) - 1) {}
                             lateArgs(EnumLookup.GetInt(469436)) = StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(218258))))
@@ -209,7 +209,7 @@ Partial Public Class Frm_WordRev
         tgv_Taxonomy.Nodes.Clear()
 
         _nodePaths = HashtableFactory.Create()
-        Dim rowL0() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(26001))
+        Dim rowL0() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(26001))
 
         For Each row As DataRow In rowL0
             Try
@@ -220,7 +220,7 @@ Partial Public Class Frm_WordRev
                 TreeNodeBinder.SetText(tn, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                 NodeKeySetter.SetName(tn, NodeKeyProvider.GetText(tn))
 
-                NodeStyler.ApplyStyle(trNode, ListFactory.CreateStyle())
+                NodeStyler.SetTag(trNode, ListFactory.CreateStyle())
 
                 Dim lateArgs As Object() = New Object(EnumLookup.GetInt(469460) - 1) {}
                 lateArgs(EnumLookup.GetInt(469464)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))
@@ -252,7 +252,7 @@ Partial Public Class Frm_WordRev
                 trNode.ImageIndex = 0
                 ' Children are added under trNode from the same table. The call must follow the
                 ' writes to trNode's cells.
-                PopulateTaxonomyNodes(row, trNode, TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(387865), EnumLookup.GetInt(469532))
+                PopulateTaxonomyNodes(row, trNode, TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(387865), EnumLookup.GetInt(469532))
             Catch ex As Exception
             End Try
         Next

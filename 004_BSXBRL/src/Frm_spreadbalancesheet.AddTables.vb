@@ -30,21 +30,21 @@ Partial Public Class Frm_spreadbalancesheet
             ' _periodId keys nearly every lookup below, so it must be read before them. The row is
             ' picked by position from the rows matching tbname. An empty match throws and ends
             ' AddTables.
-            _periodId = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(28257), App.SessionState.ToStr(tbname), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(316556)), App.ManifestDataHolder.GetString2(75992))))))))
+            _periodId = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(28257), App.SessionState.ToStr(tbname), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(316556)), App.ManifestDataHolder.GetString2(75992))))))))
 
             ' YearMode is looked up by _periodId, so this line must stay after the one above.
-            YearMode = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.IndexFormatter.ToText(_periodId)), ""))(App.ManifestKeyHolder.GetInt(316560)), App.ManifestDataHolder.GetString2(19812))))))))
+            YearMode = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.IndexFormatter.ToText(_periodId)), ""))(App.ManifestKeyHolder.GetInt(316560)), App.ManifestDataHolder.GetString2(19812))))))))
 
             ' Only this branch sets PeriodYear; the other branch keeps its previous value.
             If YearMode = App.ManifestKeyHolder.GetInt(316564) Then
                 App.VisibilitySetter.SetVisible(cmb_year, App.ManifestKeyHolder.GetInt(316568) <> 0)
                 App.VisibilitySetter.SetVisible(Label3, App.ManifestKeyHolder.GetInt(316572) <> 0)
                 PeriodYear = App.ManifestKeyHolder.GetInt(316576)
-                App.ComboTextAssigner.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
+                App.ComboTextAssigner.SetText(cmb_year, App.ManifestDataHolder.GetString2(25800))
             Else
                 App.VisibilitySetter.SetVisible(cmb_year, App.ManifestKeyHolder.GetInt(316580) <> 0)
                 App.VisibilitySetter.SetVisible(Label3, App.ManifestKeyHolder.GetInt(316584) <> 0)
-                App.ComboTextAssigner.Fill(cmb_year, App.ManifestDataHolder.GetString2(25800))
+                App.ComboTextAssigner.SetText(cmb_year, App.ManifestDataHolder.GetString2(25800))
             End If
 
             Dim firstNode As TreeGridNode
@@ -55,23 +55,23 @@ Partial Public Class Frm_spreadbalancesheet
             ' If either read fails, ReportMode falls back to a constant, even when the first read
             ' had succeeded. _filterText keeps whatever it held before.
             Try
-                coEqDTRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230623), App.IndexFormatter.ToText(_periodId)))
+                coEqDTRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230623), App.IndexFormatter.ToText(_periodId)))
                 ReportMode = App.ValueTextConverter.ToDouble(App.RowFieldReader.GetColumnValue(coEqDTRow(App.ManifestKeyHolder.GetInt(316588)), App.ManifestDataHolder.GetString2(148082)))
                 _filterText = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(coEqDTRow(App.ManifestKeyHolder.GetInt(316592)), App.ManifestDataHolder.GetString2(21113)))
             Catch ex As Exception
                 ReportMode = App.ManifestKeyHolder.GetConstant(316596)
             End Try
 
-            _dataTable = App.DataTableCopier.AsTable(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)))
+            _dataTable = App.DataTableCopier.AsTable(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)))
 
             ' Appends a blank row sized from a constant. New Object(n - 1) gives n elements
             ' because VB array bounds are inclusive. The lines below then fill rows chosen by
             ' index.
             App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(_dataTable), New Object(App.ManifestKeyHolder.GetInt(316604) - 1) {})
-            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316608)), App.ManifestDataHolder.GetString2(21130), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316612)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316616)), App.ManifestDataHolder.GetString2(21130))))
+            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316608)), App.ManifestDataHolder.GetString2(21130), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316612)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316616)), App.ManifestDataHolder.GetString2(21130))))
             ' SessionKey, first set to tbname, is replaced here by the name stored for _periodId.
             ' The label and the layout choice below use this stored name, not the argument.
-            SessionKey = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316620)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316624)), App.ManifestDataHolder.GetString2(21130)))
+            SessionKey = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316620)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316624)), App.ManifestDataHolder.GetString2(21130)))
             App.LabelTextSetter.SetText(lbl_TableName, App.StringReplacer.Replace(App.TextConverter.Normalize(SessionKey), App.ManifestDataHolder.GetString2(75870), ""))
 
             'Node Creation
@@ -99,11 +99,11 @@ Partial Public Class Frm_spreadbalancesheet
 
             App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316644)), App.ManifestDataHolder.GetString2(26016), _periodId)
             App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316648)), App.ManifestDataHolder.GetString2(27666), App.ManifestKeyHolder.GetInt(316652))
-            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316656)), App.ManifestDataHolder.GetString2(440614), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316660)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316664)), App.ManifestDataHolder.GetString2(440614))))
-            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316668)), App.ManifestDataHolder.GetString2(79519), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316672)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316676)), App.ManifestDataHolder.GetString2(79519))))
+            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316656)), App.ManifestDataHolder.GetString2(440614), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316660)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316664)), App.ManifestDataHolder.GetString2(440614))))
+            App.RowValueWriter.SetRowValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316668)), App.ManifestDataHolder.GetString2(79519), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316672)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316676)), App.ManifestDataHolder.GetString2(79519))))
 
             Dim fndrows() As DataRow
-            fndrows = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(128367), App.IndexFormatter.ToText(_periodId)), App.ManifestDataHolder.GetString2(128608))
+            fndrows = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(128367), App.IndexFormatter.ToText(_periodId)), App.ManifestDataHolder.GetString2(128608))
 
             ' With UseMemberFilter, a row is kept when its name matches a fixed string. Otherwise
             ' it is kept only when more rows than the threshold match the line-114 filter built
@@ -111,15 +111,15 @@ Partial Public Class Frm_spreadbalancesheet
             For Each dr As DataRow In fndrows
                 If UseMemberFilter Then
                     If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(21130)))), App.ManifestDataHolder.GetString2(28077), App.ManifestKeyHolder.GetInt(316684) <> 0) = 0 Then
-                        App.ListIndexer.Add(_resultList, App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))))
+                        App.ListIndexer.Add(_resultList, App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))))
                     End If
-                ElseIf App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.StringConverter.ToText(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(128367), App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))), App.ManifestDataHolder.GetString2(128608)).Length > App.ManifestKeyHolder.GetInt(316688) Then
-                    App.ListIndexer.Add(_resultList, App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))))
+                ElseIf App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.StringConverter.ToText(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(128367), App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))), App.ManifestDataHolder.GetString2(128608)).Length > App.ManifestKeyHolder.GetInt(316688) Then
+                    App.ListIndexer.Add(_resultList, App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(26016)))))
                 End If
             Next
 
             ' _resultList must hold entries at both indices read here.
-            LoadTrailRows(App.IntConverter.GetParentKey(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316696))), App.IntConverter.GetParentKey(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316700))), App.ManifestKeyHolder.GetInt(316704) <> 0)
+            LoadTrailRows(App.IntConverter.ToInteger(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316696))), App.IntConverter.ToInteger(App.IndexedItemReader.GetItem(_resultList, App.ManifestKeyHolder.GetInt(316700))), App.ManifestKeyHolder.GetInt(316704) <> 0)
             ' Clearing first makes a repeat call rebuild the grid rather than add a second pair of
             ' roots.
             TreeGrid.Nodes.Clear()
@@ -129,21 +129,21 @@ Partial Public Class Frm_spreadbalancesheet
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316712)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316716)), App.ManifestDataHolder.GetString2(21130))))
             App.CellSetter.Assign(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316720)), App.ListFactory.CreateStyle())
             App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316724))), ArrayList), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316728)), App.ManifestDataHolder.GetString2(79519))))))
-            App.NodeStyler.ApplyStyle(firstNode, TreeGrid.FullPathSpecial(firstNode))
+            App.NodeStyler.SetTag(firstNode, TreeGrid.FullPathSpecial(firstNode))
             App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316732))), ArrayList), App.SessionState.Clean(App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316736)), App.ManifestDataHolder.GetString2(440614))), _filterText)))
             'ChildNodes
-            AddChildNodes(firstNode, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316740)), App.ManifestDataHolder.GetString2(26016))), _dataTable)
+            AddChildNodes(firstNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316740)), App.ManifestDataHolder.GetString2(26016))), _dataTable)
 
             'Second Node
             TreeGrid.Nodes.Add("")
             secondParentId = ComputeNodeOffset()
             secondNode = TreeGrid.Nodes(TreeGrid.Nodes.Count - App.ManifestKeyHolder.GetInt(316744))
-            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316748)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316752)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316756)), App.ManifestDataHolder.GetString2(21130))))
+            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316748)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316752)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316756)), App.ManifestDataHolder.GetString2(21130))))
             App.CellSetter.Assign(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316760)), App.ListFactory.CreateStyle())
-            App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316764))), ArrayList), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316768)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316772)), App.ManifestDataHolder.GetString2(79519))))))
-            App.NodeStyler.ApplyStyle(secondNode, TreeGrid.FullPathSpecial(secondNode))
+            App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316764))), ArrayList), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316768)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316772)), App.ManifestDataHolder.GetString2(79519))))))
+            App.NodeStyler.SetTag(secondNode, TreeGrid.FullPathSpecial(secondNode))
             'ChildNodes
-            AddChildNodes(secondNode, secondParentId, App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316776)))
+            AddChildNodes(secondNode, secondParentId, App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316776)))
 
             ' Runs after both trees are complete, so it sees every node.
             UpdateNodePaths(Nothing)
@@ -216,8 +216,8 @@ Partial Public Class Frm_spreadbalancesheet
     ''' </summary>
     Private Function ComputeNodeOffset() As Integer
         Dim ldgValue As Integer
-        Dim ldgValue1 As Integer = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316856)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316860)), App.ManifestDataHolder.GetString2(128536))))))))
-        ldgValue = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(316864)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(440745), App.IndexFormatter.ToText(ldgValue1)))(App.ManifestKeyHolder.GetInt(316868)), App.ManifestDataHolder.GetString2(96981))))))))
+        Dim ldgValue1 As Integer = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316856)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(_periodId)))(App.ManifestKeyHolder.GetInt(316860)), App.ManifestDataHolder.GetString2(128536))))))))
+        ldgValue = CInt(Fix(App.IntegerConverter.ToInteger(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316864)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(440745), App.IndexFormatter.ToText(ldgValue1)))(App.ManifestKeyHolder.GetInt(316868)), App.ManifestDataHolder.GetString2(96981))))))))
         Return ldgValue
     End Function
 
@@ -232,16 +232,16 @@ Partial Public Class Frm_spreadbalancesheet
         ' sibling, so a failure can leave a partial subtree in _dataTable.
         Try
             Dim Tnode As DataRow()
-            Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(128367), App.DoubleBoxer.ToText(e)))
+            Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(128367), App.DoubleBoxer.ToText(e)))
 
             For Each drr As DataRow In Tnode
                 Dim adNewRow As DataRow = App.DataRowFactory.NewRow(_dataTable)
-                App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(75992), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))
-                App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(128651), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))))(App.ManifestKeyHolder.GetInt(316876)), App.ManifestDataHolder.GetString2(128651))))
+                App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(75992), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))
+                App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(128651), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))))(App.ManifestKeyHolder.GetInt(316876)), App.ManifestDataHolder.GetString2(128651))))
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(28330), e)
                 App.DataRowAdder.Add(App.RowCollectionProvider.GetRows(_dataTable), adNewRow)
-                App.TableRefresher.SaveTable(_dataTable)
-                WriteValueRows(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
+                App.TableRefresher.AcceptChanges(_dataTable)
+                WriteValueRows(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
             Next
         Catch ex As Exception
         End Try
@@ -259,7 +259,7 @@ Partial Public Class Frm_spreadbalancesheet
         Tnode = App.RowSelector2.Select(_dataTable, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e)))
 
         For Each drr As DataRow In Tnode
-            CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992))))))))
+            CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992))))))))
         Next
         Return _childCount
     End Function
@@ -275,7 +275,7 @@ Partial Public Class Frm_spreadbalancesheet
         ' already written stay on the sheet.
         Try
             Dim Tnode As DataRow()
-            Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e)))
+            Tnode = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e)))
             For Each drr As DataRow In Tnode
                 Try
                     _childCount = App.ManifestKeyHolder.GetInt(316900)
@@ -286,20 +286,20 @@ Partial Public Class Frm_spreadbalancesheet
                     ElseIf flref <> App.ManifestKeyHolder.GetInt(316908) Then
                         rn = rn + flref
                     End If
-                    Dim c1 As Integer = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e))).Length
+                    Dim c1 As Integer = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.IndexBoxer.ToText(e))).Length
 
                     Dim sheet As OWC11.Worksheet = App.SheetAccessor.GetWorksheet(ExcelObj)
                     ' rn becomes the column letter. The sheet row is lev plus a fixed offset, so each
                     ' deeper level sits one step lower on the sheet.
-                    Dim columnName As String = App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToIndex(rn))
+                    Dim columnName As String = App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumnChar(rn))
                     Dim rowIndex As Integer = lev + App.ManifestKeyHolder.GetInt(316912)
                     App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(sheet, App.FilterBuilder.BuildFilter(columnName, App.IndexBoxer.ToText(rowIndex)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128651))))
-                    WriteSheetRows(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))), lev + App.ManifestKeyHolder.GetInt(316916), rn)
+                    WriteSheetRows(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))), lev + App.ManifestKeyHolder.GetInt(316916), rn)
                     ' The descendant count of this row becomes the step for the next sibling, so the
                     ' next name lands past the columns this subtree used. For example, a row whose
                     ' subtree holds 3 rows pushes its next sibling 3 columns right.
                     _childCount = App.ManifestKeyHolder.GetInt(316900)
-                    flref = CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))))
+                    flref = CountDescendants(CInt(Fix(App.IntegerConverter.ToInteger(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(96981))))))))
                 Catch rowEx As Exception
                     flref = 0
                 End Try

@@ -10,9 +10,9 @@ Partial Public Class Frm_spreadbalancesheet
             ' matches, PeriodYear keeps whatever value it already had.
             If YearMode = AppHelpers.EnumLookup.GetInt(317804) Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Original)
-            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.GetValue(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(317808) <> 0) = 0 Then
+            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(317808) <> 0) = 0 Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Original)
-            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.GetValue(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(317812) <> 0) = 0 Then
+            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(317812) <> 0) = 0 Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Current)
             End If
 
@@ -63,7 +63,7 @@ Partial Public Class Frm_spreadbalancesheet
                             ' number. The row label is read from this row entry's column at
                             ' row EndColumn. The column label is read from column StartColumn
                             ' at this column entry's row.
-                            rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
+                            rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
                             columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.ByRefReader.Read(colEntry))))
 
                             ' VB evaluates the To and Step expressions once, before the first
@@ -86,7 +86,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(rowLabel, "", AppHelpers.EnumLookup.GetInt(317860) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(labelRow))))
+                                rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(labelRow))))
                             Next
 
                             ' The member filter takes precedence; the type filters are applied
@@ -114,19 +114,19 @@ Partial Public Class Frm_spreadbalancesheet
                             ' branches below. A change to the filter has to be repeated in
                             ' every copy, or the count test and the value read will look at
                             ' different rows.
-                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(317892) Then
-                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
-                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(317896) Then
+                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(317892) Then
+                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(317896) Then
                                 ' Reached only when the match count equals the second
                                 ' constant. The value comes from one fixed row of the selected
                                 ' set rather than through the column filter used above.
-                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(317900)), AppHelpers.ManifestDataHolder.GetString2(21383)))
+                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(317900)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                             End If
 
                             ' Alignment is set only in the detail branch; the totals branch
                             ' writes the value without it.
-                            AppHelpers.HorizontalAlignmentSetter.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
-                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(cellValue))
+                            AppHelpers.HorizontalAlignmentSetter.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
+                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(cellValue))
 
                             ' Formatting errors are swallowed here so that a failure on one
                             ' cell's footnote does not skip the highlight and SavedValues
@@ -135,15 +135,15 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' Footnote underlining is only applied when the type-member
                                 ' combo is disabled.
                                 If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
-                                    footNote = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                    footNote = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     ' An empty result from LookupYearCode means no row was
                                     ' found for this footnote and year, or the lookup failed.
                                     ' Either way the underline is removed; any other result
                                     ' applies it.
                                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(LookupYearCode(footNote)), "", AppHelpers.EnumLookup.GetInt(317908) <> 0) = 0 Then
-                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     Else
-                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     End If
                                 End If
                             Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public Class Frm_spreadbalancesheet
 
                             ' The highlight lookup runs only while _hasChanges is False.
                             If Not _hasChanges Then
-                                Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
+                                Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
                                 Dim filterParts As String() = New String(AppHelpers.EnumLookup.GetInt(317944) - 1) {}
                                 filterParts(AppHelpers.EnumLookup.GetInt(317948)) = AppHelpers.ManifestDataHolder.GetString2(441670)
                                 filterParts(AppHelpers.EnumLookup.GetInt(317952)) = AppHelpers.SessionState.ToText(memberCode)
@@ -185,7 +185,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' reaches SavedValues.
                                 If AppHelpers.RowSelector2.[Select](lookupTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(317968) Then
                                     Try
-                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
                                         AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
@@ -201,7 +201,7 @@ Partial Public Class Frm_spreadbalancesheet
                             Dim totalValue As String = ""
                             Dim totalColumn As Integer = AppHelpers.EnumLookup.GetInt(317980)
                             Dim totalRow As Integer = AppHelpers.EnumLookup.GetInt(317984)
-                            Dim totalRowLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
+                            Dim totalRowLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
                             Dim totalColumnLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.ByRefReader.Read(colEntry))))
                             Dim totalKey As String
                             Dim totalMemberCode As String
@@ -223,7 +223,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(totalRowLabel, "", AppHelpers.EnumLookup.GetInt(318036) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
+                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
                             Next
 
                             ' Here the filter decoration is applied to the row label after
@@ -266,7 +266,7 @@ Partial Public Class Frm_spreadbalancesheet
                             End If
 
                             If Not _hasChanges Then
-                                Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
+                                Dim lookupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(LookupData), AppHelpers.ManifestDataHolder.GetString2(441647))
                                 Dim filterParts As String() = New String(AppHelpers.EnumLookup.GetInt(318076) - 1) {}
                                 filterParts(AppHelpers.EnumLookup.GetInt(318080)) = AppHelpers.ManifestDataHolder.GetString2(441670)
                                 filterParts(AppHelpers.EnumLookup.GetInt(318084)) = AppHelpers.SessionState.ToText(totalMemberCode)
@@ -275,7 +275,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 filterParts(AppHelpers.EnumLookup.GetInt(318096)) = AppHelpers.ManifestDataHolder.GetString2(12688)
                                 If AppHelpers.RowSelector2.[Select](lookupTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(318100) Then
                                     Try
-                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
                                         AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
@@ -283,23 +283,23 @@ Partial Public Class Frm_spreadbalancesheet
                                 End If
                             End If
 
-                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(318104) Then
-                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.LookupValue(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
-                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(318108) Then
-                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(318112)), AppHelpers.ManifestDataHolder.GetString2(21383)))
+                            If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(318104) Then
+                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                            ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(318108) Then
+                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(318112)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                             End If
 
                             ' The total is written after the highlight step. A failed
                             ' highlight is caught, so the value is still written.
-                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(totalValue))
+                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(totalValue))
 
                             Try
                                 If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
-                                    Dim totalFootNote As String = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                    Dim totalFootNote As String = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(LookupYearCode(totalFootNote)), "", AppHelpers.EnumLookup.GetInt(318116) <> 0) = 0 Then
-                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     Else
-                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.GetParentKey(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
                                     End If
                                 End If
                             Catch ex As Exception

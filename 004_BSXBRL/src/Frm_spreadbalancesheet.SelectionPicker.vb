@@ -30,8 +30,8 @@ Partial Public Class Frm_spreadbalancesheet
             If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319244) Then
                 Exit Try
             End If
-            If AppHelpers.EnabledFlagReader.Exists(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(319248) <> 0)
+            If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(319248) <> 0)
             End If
 
             Dim sAddress As String
@@ -115,7 +115,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The key is cleared first so that, if the lookup on the next line throws, a key from
             ' an earlier call cannot survive into this one.
             _currentKey = ""
-            _currentKey = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(135783), _filterText2, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(319340)), AppHelpers.ManifestDataHolder.GetString2(128439)))
+            _currentKey = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(135783), _filterText2, AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(319340)), AppHelpers.ManifestDataHolder.GetString2(128439)))
 
             If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(_currentKey), AppHelpers.ManifestDataHolder.GetString2(213846)) Then
                 AppHelpers.VisibilitySetter.SetVisible(Label6, AppHelpers.EnumLookup.GetInt(319344) <> 0)
@@ -134,7 +134,7 @@ Partial Public Class Frm_spreadbalancesheet
                 If _isReadOnly Then
                     ' Only this branch passes an item from the archive data to SetCtrl; every
                     ' other branch passes Nothing.
-                    AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(119540), AppHelpers.ManifestDataHolder.GetString2(444046), AppHelpers.TableAccess.GetItem(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ArchiveData), AppHelpers.EnumLookup.GetInt(319352)))
+                    AppHelpers.FormRegistry.ShowControlForm.SetCtrl(AppHelpers.ManifestDataHolder.GetString2(119540), AppHelpers.ManifestDataHolder.GetString2(444046), AppHelpers.TableAccess.GetItem(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ArchiveData), AppHelpers.EnumLookup.GetInt(319352)))
                     AppHelpers.FormPositioner.SetStartPosition(AppHelpers.FormRegistry.ShowControlForm, CType(AppHelpers.EnumLookup.GetInt(319356), FormStartPosition))
                     ' Only this branch sets TopMost on the control form.
                     AppHelpers.TopMostSetter.SetTopMost(AppHelpers.FormRegistry.ShowControlForm, AppHelpers.EnumLookup.GetInt(319360) <> 0)

@@ -52,9 +52,9 @@ Partial Public Class Frm_spreadbalancesheet
                     ' The label is moved to the current pointer position, so it appears next to
                     ' the cell that was just selected.
                     Dim target As System.Windows.Forms.Label = Label2
-                    mousePoint = AppHelpers.PointFactory.Create()
+                    mousePoint = AppHelpers.PointFactory.GetCursorPosition()
                     Dim xPos As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
-                    mousePoint = AppHelpers.PointFactory.Create()
+                    mousePoint = AppHelpers.PointFactory.GetCursorPosition()
                     AppHelpers.LocationSetter.SetLocation(target, New Point(xPos, AppHelpers.YCoordinateReader.GetY(mousePoint)))
                 Catch ex As Exception
                 End Try
@@ -70,9 +70,9 @@ Partial Public Class Frm_spreadbalancesheet
             ' must contain that marker.
             address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319828))
             address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319832), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
-            mousePoint = AppHelpers.PointFactory.Create()
+            mousePoint = AppHelpers.PointFactory.GetCursorPosition()
             Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
-            mousePoint = AppHelpers.PointFactory.Create()
+            mousePoint = AppHelpers.PointFactory.GetCursorPosition()
             tipPosition = New Point(tipX, AppHelpers.YCoordinateReader.GetY(mousePoint))
             tipText = BuildSelectionResult()
             ' The balloon is shown only when BuildSelectionResult returns non-empty text.
@@ -157,9 +157,9 @@ Partial Public Class Frm_spreadbalancesheet
                     Dim optional4 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
                     address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319920))
                     address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319924), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
-                    Dim mousePoint As Point = AppHelpers.PointFactory.Create()
+                    Dim mousePoint As Point = AppHelpers.PointFactory.GetCursorPosition()
                     Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
-                    mousePoint = AppHelpers.PointFactory.Create()
+                    mousePoint = AppHelpers.PointFactory.GetCursorPosition()
                     tipPosition = New Point(tipX, AppHelpers.YCoordinateReader.GetY(mousePoint))
                     tipText = BuildSelectionResult()
                     ' With no hint text, the key goes to ValidateEntryRange instead. The tooltip
@@ -180,15 +180,15 @@ Partial Public Class Frm_spreadbalancesheet
                 ' The message and log entry appear only on the first blocked key, because the flag
                 ' set here is checked first. Later keys in the same state stay silent.
                 If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319944) Then
-                    If Not AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319948)))
-                        AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(319952))
+                    If Not AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319948)))
+                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319952))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                     End If
                 Else
                     ' Any other cell type resets the flag, so the next key on a blocked cell shows
                     ' the message again.
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319956)))
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319956)))
                 End If
             End If
         Catch ex As Exception
@@ -211,35 +211,35 @@ Partial Public Class Frm_spreadbalancesheet
         ' The first block depends on the cell's fill colour alone. Cells painted with the matched
         ' colour cannot be typed into, whatever their position.
         If AppHelpers.NullChecker.Check(AppHelpers.InteriorColorReader.GetValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), address, AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))), AppHelpers.EnumLookup.GetInt(319968), CBool(AppHelpers.EnumLookup.GetInt(319972))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319976)))
-            AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(319980))
+            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319976)))
+            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319980))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
         ' The second block applies to cells past either bound. This check converts _codeText
         ' differently from the check below, so the two bounds can differ for the same value.
         If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_endColumnText) Or
-           AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.DoubleConverter.ParseInt(AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(319984)) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319992)))
-            AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(319996))
+           AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.DoubleConverter.ToDouble(AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(319984)) Then
+            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319992)))
+            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319996))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
         ' The flag is set here before the last range check, and each Exit Sub leaves it as the
         ' blocking branch set it. Only a key that passes every check reaches the final assignment.
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320000)))
+        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320000)))
         ' Same grouping as in RefreshSheetStatus: (first pair) Or (second pair), with all operands
         ' evaluated.
         If If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_endColumnText), 1, 0) = AppHelpers.EnumLookup.GetInt(320004) And
            If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(StartColumn) - AppHelpers.EnumLookup.GetConstant(320008), 1, 0) = AppHelpers.EnumLookup.GetInt(320016) Or
            If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(EndColumn), 1, 0) = AppHelpers.EnumLookup.GetInt(320020) And
            If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(320024), 1, 0) = AppHelpers.EnumLookup.GetInt(320032) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320036)))
-            AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(320040))
+            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320036)))
+            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(320040))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320044)))
+        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320044)))
     End Sub
 
     ''' <summary>
@@ -249,13 +249,13 @@ Partial Public Class Frm_spreadbalancesheet
     Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Load.Click
         Try
             RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
-            AppHelpers.ComboBinder.Bind(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
+            AppHelpers.ComboBinder.ClearItems(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
             ' The three ItemData lists are recorded together. Later lookups index ItemData1 and
             ' ItemData2 with the combo's selected index, so these lists must stay aligned with the
             ' combo items.
-            AppHelpers.ItemRecorder.Record(cmb_memb.ItemData)
-            AppHelpers.ItemRecorder.Record(cmb_memb.ItemData1)
-            AppHelpers.ItemRecorder.Record(cmb_memb.ItemData2)
+            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData)
+            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData1)
+            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData2)
             ' The cmb_EqPref selection picks which of two filter prefixes is used. Each branch
             ' walks its own fixed index range.
             If AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_EqPref) = 0 Then
@@ -264,14 +264,14 @@ Partial Public Class Frm_spreadbalancesheet
                 ' end value.
                 Do
                     Dim itemIndex As Integer = AppHelpers.CodeIndexer.IndexOf(AppHelpers.ComboItemsProvider.GetItems(cmb_memb), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(444979), AppHelpers.IndexBoxer.Box(index), AppHelpers.ManifestDataHolder.GetString2(28034)))
-                    AppHelpers.ComboRefresher.Refresh(cmb_memb, AppHelpers.EnumLookup.GetInt(320052))
+                    AppHelpers.ComboRefresher.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320052))
                     index = index + AppHelpers.EnumLookup.GetInt(320056)
                 Loop While index <= AppHelpers.EnumLookup.GetInt(320060)
             Else
                 Dim index As Integer = AppHelpers.EnumLookup.GetInt(320064)
                 Do
                     Dim itemIndex As Integer = AppHelpers.CodeIndexer.IndexOf(AppHelpers.ComboItemsProvider.GetItems(cmb_memb), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(445008), AppHelpers.IndexBoxer.Box(index), AppHelpers.ManifestDataHolder.GetString2(28034)))
-                    AppHelpers.ComboRefresher.Refresh(cmb_memb, AppHelpers.EnumLookup.GetInt(320068))
+                    AppHelpers.ComboRefresher.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320068))
                     index = index + AppHelpers.EnumLookup.GetInt(320072)
                 Loop While index <= AppHelpers.EnumLookup.GetInt(320076)
             End If
@@ -330,7 +330,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The target column number is the numeric sum of StartColumn and EndColumn; for
             ' example, 2 and 5 give column 7 before ColumnLetter. The row is the EndColumn lookup
             ' plus a fixed offset, and the value combines _currentKey2 and _endColumnText.
-            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class Frm_spreadbalancesheet
         If _hasSavedState Then
             RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
             AppHelpers.ValuesClearer.Apply(SavedValues)
-            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
@@ -349,8 +349,8 @@ Partial Public Class Frm_spreadbalancesheet
     ''' released. After that the name can no longer be read.
     ''' </summary>
     Private Sub ReleaseSheet(ByVal sender As Object, ByVal e As EventArgs) Handles Me.FormClosed
-        If AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetName(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
+        If AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
         End If
         AppHelpers.SpreadsheetActionRunner.Release(ExcelObj)
     End Sub

@@ -211,14 +211,14 @@ Partial Public Class FrmfixedassetsExcel3
 				Dim CAs() As DataRow = _assetDataSet.Tables(AppHelpers.EnumLookup.GetInt(64932)).Select(AppHelpers.ManifestDataHolder.GetString2(45226) & Parent_Account_id & AppHelpers.ManifestDataHolder.GetString2(46588) & AppHelpers.IndexBoxer.ToText(_lastPeriod) & AppHelpers.ManifestDataHolder.GetString2(46627))
 				For Each r As DataRow In CAs
 					If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-						Retarr.Add(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+						Retarr.Add(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 					End If
 				Next
 			Else
 				Dim CAs() As DataRow = _assetDataSet.Tables(AppHelpers.EnumLookup.GetInt(64968)).Select(AppHelpers.ManifestDataHolder.GetString2(45226) & Parent_Account_id & AppHelpers.ManifestDataHolder.GetString2(46588) & AppHelpers.IndexBoxer.ToText(_lastPeriod) & AppHelpers.ManifestDataHolder.GetString2(46627))
 				For Each r As DataRow In CAs
 					If Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-						Retarr.Add(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+						Retarr.Add(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 					End If
 				Next
 			End If
@@ -239,14 +239,14 @@ Partial Public Class FrmfixedassetsExcel3
 				Dim CAs() As DataRow = _assetDataSet.Tables(AppHelpers.EnumLookup.GetInt(65008)).Select(AppHelpers.ManifestDataHolder.GetString2(45226) & Parent_Account_id & AppHelpers.ManifestDataHolder.GetString2(46588) & AppHelpers.IndexBoxer.ToText(_firstPeriod) & AppHelpers.ManifestDataHolder.GetString2(46627))
 				For Each r As DataRow In CAs
 					If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-						Retarr.Add(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+						Retarr.Add(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 					End If
 				Next
 			Else
 				Dim CAs() As DataRow = _assetDataSet.Tables(AppHelpers.EnumLookup.GetInt(65044)).Select(AppHelpers.ManifestDataHolder.GetString2(45226) & Parent_Account_id & AppHelpers.ManifestDataHolder.GetString2(46588) & AppHelpers.IndexBoxer.ToText(_firstPeriod) & AppHelpers.ManifestDataHolder.GetString2(46627))
 				For Each r As DataRow In CAs
 					If Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-						Retarr.Add(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+						Retarr.Add(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 					End If
 				Next
 			End If
@@ -284,14 +284,14 @@ Partial Public Class FrmfixedassetsExcel3
 					' reaches the recursion below.
 					If AppHelpers.StringComparer.CompareString(Uploadcomment, AppHelpers.ManifestDataHolder.GetString2(45917), AppHelpers.EnumLookup.GetInt(65096) <> 0) = 0 Then
 						If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
-							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65100), AppHelpers.EnumLookup.GetInt(65104) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65108) <> 0) = AppHelpers.EnumLookup.GetInt(65112))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(65116))
 
-							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
+							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
 							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65144), AppHelpers.EnumLookup.GetInt(65148) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65152) <> 0) = AppHelpers.EnumLookup.GetInt(65156))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
@@ -305,12 +305,12 @@ Partial Public Class FrmfixedassetsExcel3
 						End If
 					ElseIf AppHelpers.StringComparer.CompareString(Uploadcomment, AppHelpers.ManifestDataHolder.GetString2(46394), AppHelpers.EnumLookup.GetInt(65164) <> 0) = AppHelpers.EnumLookup.GetInt(65168) Or AppHelpers.StringComparer.CompareString(Uploadcomment, "", AppHelpers.EnumLookup.GetInt(65172) <> 0) = AppHelpers.EnumLookup.GetInt(65176) Then
 						If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
-							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
+							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
 							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65180), AppHelpers.EnumLookup.GetInt(65184) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65188) <> 0) = AppHelpers.EnumLookup.GetInt(65192))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
-							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
+							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(65220))
 							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65224), AppHelpers.EnumLookup.GetInt(65228) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65232) <> 0) = AppHelpers.EnumLookup.GetInt(65236))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)

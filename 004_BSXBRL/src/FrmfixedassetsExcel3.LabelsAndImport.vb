@@ -96,7 +96,7 @@ Partial Public Class FrmfixedassetsExcel3
         App.BackColorSetter.SetBackColor(Label38, App.ColorFactory.FromRgb(App.ManifestKeyHolder.GetInt(69864), App.ManifestKeyHolder.GetInt(69868), App.ManifestKeyHolder.GetInt(69872)))
         App.LabelTextSetter.SetText(Label38, "")
         App.VisibilitySetter.SetVisible(Label38, App.ManifestKeyHolder.GetInt(69876) <> 0)
-        App.ExcelCleanup.Clear(Label38)
+        App.ExcelCleanup.Refresh(Label38)
 
         ' The info area is rebuilt only when the sender matches this key and the active cell is in
         ' one particular row.
@@ -137,7 +137,7 @@ Partial Public Class FrmfixedassetsExcel3
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69928) And App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
             App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(69932) <> 0)
             App.LocationSetter.SetLocation(AutoIncludeGroupBox, New Point(App.ManifestKeyHolder.GetInt(69936), App.ManifestKeyHolder.GetInt(69940)))
-            App.ExcelCleanup.Clear(ExcelObj)
+            App.ExcelCleanup.Refresh(ExcelObj)
             App.ControlRefresher2.Refresh(AutoIncludeGroupBox)
         End If
 
@@ -146,7 +146,7 @@ Partial Public Class FrmfixedassetsExcel3
         ' follow every time.
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69944) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69948) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69952) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69956) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69960) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69964) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69968) Then
             If Not App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69972) <> 0)
-            App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(69976))
+            App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(69976))
             App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
         Else
             ' In every other cell the flag is written without checking its current state.

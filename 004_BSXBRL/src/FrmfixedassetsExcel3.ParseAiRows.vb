@@ -326,7 +326,7 @@ End Function
                     ' The flag is set only when it is not already on. The message and log entry
                     ' appear on every such keystroke.
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71696) <> 0)
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71700))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71700))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
 
                 Else
@@ -344,7 +344,7 @@ End Function
                 ' checks only three plus one.
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71708) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71712) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71716) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71720) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71724) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71728) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71732) Then
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71736) <> 0)
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71740))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71740))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
                     App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71744) <> 0)
@@ -358,7 +358,7 @@ End Function
                 ' This sheet uses only resolved types, with no CellTypeReader check.
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71748) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71752) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71756) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71760) Then
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71764) <> 0)
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(71768))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71768))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
                     App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71772) <> 0)

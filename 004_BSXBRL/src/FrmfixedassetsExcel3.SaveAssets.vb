@@ -10,7 +10,7 @@ Partial Public Class FrmfixedassetsExcel3
     Private Function QueryIntValue(ByVal key As String) As Integer
         Dim value As Integer
         Try
-            value = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_assetData), App.EnumLookup.GetInt(64040)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(45226), key, App.ManifestDataHolder.GetString2(12688)))(App.EnumLookup.GetInt(64044)), App.ManifestDataHolder.GetString2(26016)))
+            value = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_assetData), App.EnumLookup.GetInt(64040)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(45226), key, App.ManifestDataHolder.GetString2(12688)))(App.EnumLookup.GetInt(64044)), App.ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             value = App.EnumLookup.GetInt(64048)
         End Try
@@ -30,7 +30,7 @@ Partial Public Class FrmfixedassetsExcel3
         _assetIndex = QueryIntValue(App.ManifestDataHolder.GetString2(45282))
         Dim fieldIndex As Integer = GetAssetField(App.ManifestDataHolder.GetString2(45365))
         Try
-            Dim assetTable As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.Current(_assetDataSet), App.EnumLookup.GetInt(64052))
+            Dim assetTable As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_assetDataSet), App.EnumLookup.GetInt(64052))
             ' The filter is joined from five parts, with fixed text alternating with _lastPeriod
             ' and _firstPeriod.
             Dim filterParts(App.EnumLookup.GetInt(64056) - 1) As String
@@ -76,7 +76,7 @@ Partial Public Class FrmfixedassetsExcel3
                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
 
-            Dim originalRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.Current(_columnMappings), App.EnumLookup.GetInt(64128)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Original), App.ManifestDataHolder.GetString2(45729))
+            Dim originalRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_columnMappings), App.EnumLookup.GetInt(64128)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Original), App.ManifestDataHolder.GetString2(45729))
 
             For Each row As DataRow In originalRows
                 For Each column As DataColumn In App.SchemaReader.GetColumns(App.Fields.GetOwnerTable(row))
@@ -93,7 +93,7 @@ Partial Public Class FrmfixedassetsExcel3
             ' Current rows go to UpdateAssetValues with the same column exclusions and argument
             ' order as the Original rows above. They run only after every Original row has been
             ' through InsertAssetRow.
-            Dim currentRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.Current(_columnMappings), App.EnumLookup.GetInt(64204)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Current), App.ManifestDataHolder.GetString2(45729))
+            Dim currentRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_columnMappings), App.EnumLookup.GetInt(64204)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Current), App.ManifestDataHolder.GetString2(45729))
             For Each row As DataRow In currentRows
                 For Each column As DataColumn In App.SchemaReader.GetColumns(App.Fields.GetOwnerTable(row))
                     If App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45762), App.EnumLookup.GetInt(64212) <> 0) <> App.EnumLookup.GetInt(64216) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45787), App.EnumLookup.GetInt(64220) <> 0) <> App.EnumLookup.GetInt(64224) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45816), App.EnumLookup.GetInt(64228) <> 0) <> App.EnumLookup.GetInt(64232) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45839), App.EnumLookup.GetInt(64236) <> 0) <> App.EnumLookup.GetInt(64240) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45848), App.EnumLookup.GetInt(64244) <> 0) <> App.EnumLookup.GetInt(64248) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45859), App.EnumLookup.GetInt(64252) <> 0) <> App.EnumLookup.GetInt(64256) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45870), App.EnumLookup.GetInt(64260) <> 0) <> App.EnumLookup.GetInt(64264) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45881), App.EnumLookup.GetInt(64268) <> 0) <> App.EnumLookup.GetInt(64272) Then
@@ -129,7 +129,7 @@ Partial Public Class FrmfixedassetsExcel3
                 ' set by BuildSelectedIds. SaveAssets sets it before any InsertAssetRow call.
                 ' Called from anywhere else, the filter uses whatever value _firstPeriod last
                 ' held, which is zero if it was never set.
-                Dim matchedRows As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_assetDataSet), App.EnumLookup.GetInt(64288)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(45226), matchKey, App.ManifestDataHolder.GetString2(45892), App.IndexFormatter.ToText(_firstPeriod)))
+                Dim matchedRows As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_assetDataSet), App.EnumLookup.GetInt(64288)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(45226), matchKey, App.ManifestDataHolder.GetString2(45892), App.IndexFormatter.ToText(_firstPeriod)))
                 For Each row As DataRow In matchedRows
                     ' The flag chooses the path. When it equals the text compared here, the row's
                     ' field decides between two statement pairs. When it equals the second value
@@ -137,14 +137,14 @@ Partial Public Class FrmfixedassetsExcel3
                     ' Any other flag runs no statement.
                     If App.StringComparer.CompareString(flag, App.ManifestDataHolder.GetString2(45917), App.EnumLookup.GetInt(64296) <> 0) = 0 Then
                         If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45964))), App.ManifestDataHolder.GetString2(45917)) Then
-                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45985), App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
+                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45985), App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
                             _backupServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetDataPath(), App.EnumLookup.GetInt(64300))
                             ' The parsed row id and the amount are formatted into the statement
                             ' text. A conversion failure on the id ends the whole method through
                             ' the catch.
                             Dim updateParts(App.EnumLookup.GetInt(64304) - 1) As String
                             updateParts(App.EnumLookup.GetInt(64308)) = App.ManifestDataHolder.GetString2(46066)
-                            updateParts(App.EnumLookup.GetInt(64312)) = App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
+                            updateParts(App.EnumLookup.GetInt(64312)) = App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
                             updateParts(App.EnumLookup.GetInt(64316)) = App.ManifestDataHolder.GetString2(43338)
                             updateParts(App.EnumLookup.GetInt(64320)) = App.DoubleFormatter.ToText(amount)
                             updateParts(App.EnumLookup.GetInt(64324)) = App.ManifestDataHolder.GetString2(46171)
@@ -163,14 +163,14 @@ Partial Public Class FrmfixedassetsExcel3
                             _backupServer.GetDataSet(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, _categoryData, App.ManifestDataHolder.GetString2(45037))
 
                         Else
-                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46176), App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
+                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46176), App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
                             If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64348), App.EnumLookup.GetInt(64352) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64356) <> 0) = App.EnumLookup.GetInt(64360))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _backupServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetDataPath(), App.EnumLookup.GetInt(64364))
                             Dim additionParts(App.EnumLookup.GetInt(64368) - 1) As String
                             additionParts(App.EnumLookup.GetInt(64372)) = App.ManifestDataHolder.GetString2(46273)
-                            additionParts(App.EnumLookup.GetInt(64376)) = App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
+                            additionParts(App.EnumLookup.GetInt(64376)) = App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
                             additionParts(App.EnumLookup.GetInt(64380)) = App.ManifestDataHolder.GetString2(43338)
                             additionParts(App.EnumLookup.GetInt(64384)) = App.DoubleFormatter.ToText(amount)
                             additionParts(App.EnumLookup.GetInt(64388)) = App.ManifestDataHolder.GetString2(46171)
@@ -190,14 +190,14 @@ Partial Public Class FrmfixedassetsExcel3
                         ' Rows whose field already contains the text get no statement here, though
                         ' ProcessRecords below still runs for them.
                         If Not App.StringMatcher.Contains(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45964))), App.ManifestDataHolder.GetString2(45917)) Then
-                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45985), App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
+                            sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45985), App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
                             If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64428), App.EnumLookup.GetInt(64432) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64436) <> 0) = App.EnumLookup.GetInt(64440))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
 
                             Dim categoryParts(App.EnumLookup.GetInt(64444) - 1) As String
                             categoryParts(App.EnumLookup.GetInt(64448)) = App.ManifestDataHolder.GetString2(46066)
-                            categoryParts(App.EnumLookup.GetInt(64452)) = App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
+                            categoryParts(App.EnumLookup.GetInt(64452)) = App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016)))))
                             categoryParts(App.EnumLookup.GetInt(64456)) = App.ManifestDataHolder.GetString2(43338)
                             categoryParts(App.EnumLookup.GetInt(64460)) = App.DoubleFormatter.ToText(amount)
                             categoryParts(App.EnumLookup.GetInt(64464)) = App.ManifestDataHolder.GetString2(46171)
@@ -237,7 +237,7 @@ Partial Public Class FrmfixedassetsExcel3
     ''' match throws to the caller.
     ''' </summary>
     Private Function LookupName(ByVal index As Integer) As String
-        Dim name As String = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_assetDataSet), App.EnumLookup.GetInt(64500)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexFormatter.ToText(index)))(App.EnumLookup.GetInt(64504)), App.ManifestDataHolder.GetString2(45964)))
+        Dim name As String = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_assetDataSet), App.EnumLookup.GetInt(64500)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexFormatter.ToText(index)))(App.EnumLookup.GetInt(64504)), App.ManifestDataHolder.GetString2(45964)))
         Return name
     End Function
 End Class

@@ -128,9 +128,9 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
 
         If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59240) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59244) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59248) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59252) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59256) <> 0)
+            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59256) <> 0)
         Else
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59260) <> 0)
+            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59260) <> 0)
         End If
 
     End Sub
@@ -175,8 +175,8 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub FillExcelData(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             ' Protection is switched off first because the loop below writes into ExcelObj.
-            If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59276) <> 0)
+            If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
+                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59276) <> 0)
             End If
 
             For row As Integer = App.ManifestKeyHolder.GetInt(59280) To App.ManifestKeyHolder.GetInt(59292) Step App.ManifestKeyHolder.GetInt(59288)
@@ -227,11 +227,11 @@ Partial Public Class FrmfixedassetsL2015
                                 Case App.ManifestKeyHolder.GetInt(59352)
                                     ' Both sheets have protection removed before clearing, because
                                     ' both are written below.
-                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = True Then
-                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59356) <> 0)
+                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI))) = True Then
+                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59356) <> 0)
                                     End If
-                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
-                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59360) <> 0)
+                                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
+                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59360) <> 0)
                                     End If
                                     ' The clearing loops take their own bounds from the keys. The
                                     ' rows cleared are not tied to the rows scanned above.
@@ -294,7 +294,7 @@ Partial Public Class FrmfixedassetsL2015
 
     Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         If e.keyCode = App.ManifestKeyHolder.GetInt(59412) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59416) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59420) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59424)) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59428) <> 0)
+            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59428) <> 0)
         End If
     End Sub
 
@@ -378,40 +378,40 @@ Partial Public Class FrmfixedassetsL2015
             ' logged. Any other cell type writes the other flag value.
             If App.ControlValidity.IsFocused(Excel_AI) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59492) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59496) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59500) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59504) Then
-                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59508) <> 0)
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI))) = False Then
+                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59508) <> 0)
                     End If
 
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(59512))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59512))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59516) <> 0)
+                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59516) <> 0)
                 End If
             End If
 
             If App.ControlValidity.IsFocused(ExcelObj) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59520) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59524) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59528) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59532) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59536) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59540) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59544) Then
-                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59548) <> 0)
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = False Then
+                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59548) <> 0)
                     End If
 
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(59552))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59552))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
 
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59556) <> 0)
+                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59556) <> 0)
                 End If
             End If
 
             If App.ControlValidity.IsFocused(AxSpreadsheet1) Then
                 If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59560) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59564) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59568) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59572) Then
-                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59576) <> 0)
+                    If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) = False Then
+                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59576) <> 0)
                     End If
-                    App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(59580))
+                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59580))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetProtection(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59584) <> 0)
+                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59584) <> 0)
                 End If
 
             End If

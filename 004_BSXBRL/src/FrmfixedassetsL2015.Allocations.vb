@@ -28,7 +28,7 @@ Partial Public Class FrmfixedassetsL2015
             Call LookupAssetValue(assetKey, periodKey, mode, assetValue, status)
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(assetValue), "", AppHelpers.EnumLookup.GetInt(52568) <> 0) <> 0 Then
 
-                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(52572)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetValue, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(AssetId)))
+                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(52572)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetValue, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(AssetId)))
 
                 For Each row As DataRow In rows
 
@@ -40,7 +40,7 @@ Partial Public Class FrmfixedassetsL2015
 
                         If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
 
-                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
 
                             If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -50,7 +50,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(52588) - 1) {}
                             parts(AppHelpers.EnumLookup.GetInt(52592)) = AppHelpers.ManifestDataHolder.GetString2(46066)
-                            parts(AppHelpers.EnumLookup.GetInt(52596)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            parts(AppHelpers.EnumLookup.GetInt(52596)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52600)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             parts(AppHelpers.EnumLookup.GetInt(52604)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52608)) = AppHelpers.ManifestDataHolder.GetString2(46171)
@@ -77,7 +77,7 @@ Partial Public Class FrmfixedassetsL2015
                             ' The id-keyed statement runs on the connection set up earlier, before
                             ' it is initialised again. It always runs before the statement that
                             ' writes amount for the same id.
-                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
 
                             ' Even if the id-keyed statement fails, the write of amount below
                             ' still runs.
@@ -92,7 +92,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(52652) - 1) {}
                             parts(AppHelpers.EnumLookup.GetInt(52656)) = AppHelpers.ManifestDataHolder.GetString2(46273)
-                            parts(AppHelpers.EnumLookup.GetInt(52660)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            parts(AppHelpers.EnumLookup.GetInt(52660)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52664)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             parts(AppHelpers.EnumLookup.GetInt(52668)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52672)) = AppHelpers.ManifestDataHolder.GetString2(46171)
@@ -122,7 +122,7 @@ Partial Public Class FrmfixedassetsL2015
                         ' contains it are left unwritten here but are still rolled up below.
                         If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
 
-                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
 
                             ' The id-keyed statement runs before the connection is initialised
                             ' again and before amount is written.
@@ -132,7 +132,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(52728) - 1) {}
                             parts(AppHelpers.EnumLookup.GetInt(52732)) = AppHelpers.ManifestDataHolder.GetString2(46066)
-                            parts(AppHelpers.EnumLookup.GetInt(52736)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            parts(AppHelpers.EnumLookup.GetInt(52736)) = AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             parts(AppHelpers.EnumLookup.GetInt(52740)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             parts(AppHelpers.EnumLookup.GetInt(52744)) = amount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             parts(AppHelpers.EnumLookup.GetInt(52748)) = AppHelpers.ManifestDataHolder.GetString2(46171)
@@ -187,7 +187,7 @@ Partial Public Class FrmfixedassetsL2015
 
         ' This throws when no row has this rowId, because indexing an empty Select result fails
         ' and there is no catch here.
-        name = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(52784)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexFormatter.ToText(rowId)))(AppHelpers.EnumLookup.GetInt(52788)), AppHelpers.ManifestDataHolder.GetString2(45964)))
+        name = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(52784)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexFormatter.ToText(rowId)))(AppHelpers.EnumLookup.GetInt(52788)), AppHelpers.ManifestDataHolder.GetString2(45964)))
 
 
         Return name
@@ -214,13 +214,13 @@ Partial Public Class FrmfixedassetsL2015
             Try
                 ' Hierarchy rows are matched by assetKey and LastAlternatePeriod. An empty match
                 ' means there is nothing to roll up and the call ends.
-                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(52796)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetKey, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(LastAlternatePeriod)))
+                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(52796)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetKey, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(LastAlternatePeriod)))
                 For Each row As DataRow In rows
                     Dim parentRow As DataRow
                     Try
                         ' Indexing the lookup throws when no parent row exists. The catch below
                         ' turns that into skipping this row, not aborting the rollup.
-                        parentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(52804)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(46484)))))(AppHelpers.EnumLookup.GetInt(52808))
+                        parentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(52804)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(46484)))))(AppHelpers.EnumLookup.GetInt(52808))
                         ' A row is skipped when its parent's own parent-link field equals either
                         ' configured constant, so no total is computed or written for that parent.
                         If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(46484)))))) = AppHelpers.EnumLookup.GetConstant(52812) Or AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(46484)))))) = AppHelpers.EnumLookup.GetConstant(52820) Then
@@ -240,7 +240,7 @@ Partial Public Class FrmfixedassetsL2015
                     Dim total As Double = AppHelpers.EnumLookup.GetConstant(52828)
                     ' Siblings are the hierarchy rows whose link field matches the parent's id
                     ' field. Their amounts make up the parent total.
-                    Dim siblingRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(52836)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46501), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                    Dim siblingRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(52836)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46501), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                     For Each siblingRow As DataRow In siblingRows
 
                         For Each childId As Integer In GetChildIds(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(25774))), mode)
@@ -250,7 +250,7 @@ Partial Public Class FrmfixedassetsL2015
                                 ' ClassDataSet lookup, so it must run only when the count test has
                                 ' not already skipped this child. A skipped child moves on to the
                                 ' next id of the same sibling.
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(52848)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length <= AppHelpers.EnumLookup.GetInt(52852) OrElse AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(52856)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52860)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) = AppHelpers.EnumLookup.GetConstant(52864) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(52848)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length <= AppHelpers.EnumLookup.GetInt(52852) OrElse AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(52856)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52860)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) = AppHelpers.EnumLookup.GetConstant(52864) Then
                                     Continue For
                                 End If
 
@@ -258,7 +258,7 @@ Partial Public Class FrmfixedassetsL2015
                                 ' For then moves on to the next sibling. The amount added is the
                                 ' class value times the sibling row's own field. For example, a
                                 ' class value of 1200 with a sibling value of -1 adds -1200.
-                                total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(52872)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52876)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
+                                total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(52872)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52876)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
                                 Exit For
                             End If
 
@@ -267,7 +267,7 @@ Partial Public Class FrmfixedassetsL2015
                             ' value, because that branch always leaves the iteration by Continue
                             ' For or Exit For. Here the amounts come from PostingSet instead of
                             ' ClassDataSet.
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(PostingSet), AppHelpers.EnumLookup.GetInt(52880)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length > AppHelpers.EnumLookup.GetInt(52884) Then
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(PostingSet), AppHelpers.EnumLookup.GetInt(52880)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length > AppHelpers.EnumLookup.GetInt(52884) Then
 
 
                                 ' The nested If guards the indexing, so the lookup below runs only
@@ -275,9 +275,9 @@ Partial Public Class FrmfixedassetsL2015
                                 ' configured constant is passed over and the next child id is
                                 ' tried. As above, only the first one that passes counts for the
                                 ' sibling.
-                                If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(PostingSet), AppHelpers.EnumLookup.GetInt(52888)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52892)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) <> AppHelpers.EnumLookup.GetConstant(52896) Then
+                                If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(PostingSet), AppHelpers.EnumLookup.GetInt(52888)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52892)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) <> AppHelpers.EnumLookup.GetConstant(52896) Then
 
-                                    total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(PostingSet), AppHelpers.EnumLookup.GetInt(52904)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52908)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
+                                    total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(PostingSet), AppHelpers.EnumLookup.GetInt(52904)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(52908)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
                                     Exit For
                                 End If
                             End If
@@ -394,12 +394,12 @@ Partial Public Class FrmfixedassetsL2015
                 ' This is the same walk as the Original branch, but it sums and writes only for
                 ' modes other than the GetString2(45917) value, and only through ClassDataSet.
                 ' With that mode this branch neither sums nor writes.
-                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(53052)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetKey, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(LastAlternatePeriod)))
+                Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(53052)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), assetKey, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(LastAlternatePeriod)))
 
                 For Each row As DataRow In rows
                     Dim parentRow As DataRow
                     Try
-                        parentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(53060)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(46484)))))(AppHelpers.EnumLookup.GetInt(53064))
+                        parentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(53060)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(46484)))))(AppHelpers.EnumLookup.GetInt(53064))
                         If AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(46484)))))) = AppHelpers.EnumLookup.GetConstant(53068) Or AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(46484)))))) = AppHelpers.EnumLookup.GetConstant(53076) Then
 
                             Continue For
@@ -416,7 +416,7 @@ Partial Public Class FrmfixedassetsL2015
 
                     Dim total As Double = AppHelpers.EnumLookup.GetConstant(53084)
 
-                    Dim siblingRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(HierarchySet), AppHelpers.EnumLookup.GetInt(53092)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46501), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                    Dim siblingRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(HierarchySet), AppHelpers.EnumLookup.GetInt(53092)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46501), AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(parentRow, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                     For Each siblingRow As DataRow In siblingRows
 
                         For Each childId As Integer In GetChildIds(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(25774))), mode)
@@ -425,10 +425,10 @@ Partial Public Class FrmfixedassetsL2015
                                 ' The count test guards the indexing on the next line. Only the
                                 ' first child id with a product different from the constant counts
                                 ' for each sibling.
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(53104)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length > AppHelpers.EnumLookup.GetInt(53108) Then
-                                    If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(53112)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(53116)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) <> AppHelpers.EnumLookup.GetConstant(53120) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(53104)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId))).Length > AppHelpers.EnumLookup.GetInt(53108) Then
+                                    If AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(53112)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(53116)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524))))) <> AppHelpers.EnumLookup.GetConstant(53120) Then
 
-                                        total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ClassDataSet), AppHelpers.EnumLookup.GetInt(53128)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(53132)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
+                                        total = total + AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ClassDataSet), AppHelpers.EnumLookup.GetInt(53128)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43199), AppHelpers.IndexBoxer.ToText(childId)))(AppHelpers.EnumLookup.GetInt(53132)), AppHelpers.ManifestDataHolder.GetString2(43218))))) * AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(siblingRow, AppHelpers.ManifestDataHolder.GetString2(46524)))))
                                         Exit For
                                     End If
                                 End If
@@ -507,7 +507,7 @@ Partial Public Class FrmfixedassetsL2015
 
                 ' The filter uses LastPeriod, while the hierarchy lookups use LastAlternatePeriod.
                 ' Changing one period does not move the other.
-                Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53216))
+                Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53216))
                 Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(53220) - 1) {}
                 parts(AppHelpers.EnumLookup.GetInt(53224)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 parts(AppHelpers.EnumLookup.GetInt(53228)) = assetKey
@@ -522,12 +522,12 @@ Partial Public Class FrmfixedassetsL2015
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
                         ' The id column is converted to a whole number before it is added. Callers
                         ' iterate the list as Integer.
-                        Dim index As Integer = AppHelpers.ListIndexer.Add(GetChildIds, AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                        Dim index As Integer = AppHelpers.ListIndexer.Add(GetChildIds, AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                     End If
 
                 Next
             Else
-                Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53252))
+                Dim table As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53252))
                 Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(53256) - 1) {}
                 parts(AppHelpers.EnumLookup.GetInt(53260)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 parts(AppHelpers.EnumLookup.GetInt(53264)) = assetKey
@@ -542,7 +542,7 @@ Partial Public Class FrmfixedassetsL2015
                     ' This is the same test as the first branch with the result inverted, so no
                     ' row is returned by both modes.
                     If Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
-                        Dim index As Integer = AppHelpers.ListIndexer.Add(GetChildIds, AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                        Dim index As Integer = AppHelpers.ListIndexer.Add(GetChildIds, AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                     End If
 
                 Next

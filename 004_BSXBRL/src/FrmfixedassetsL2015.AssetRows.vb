@@ -14,7 +14,7 @@ Partial Public Class FrmfixedassetsL2015
             ' are kept. Any other value, including the empty default, keeps only rows without it.
             ' The two groups never overlap.
             If AppHelpers.StringComparer.CompareString(closing, AppHelpers.ManifestDataHolder.GetString2(46543), AppHelpers.EnumLookup.GetInt(53288) <> 0) = 0 Then
-                Dim dtable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53292))
+                Dim dtable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53292))
                 Dim _colnames(AppHelpers.EnumLookup.GetInt(53296) - 1) As String
                 _colnames(AppHelpers.EnumLookup.GetInt(53300)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 _colnames(AppHelpers.EnumLookup.GetInt(53304)) = ComponentName
@@ -31,14 +31,14 @@ Partial Public Class FrmfixedassetsL2015
                     ' which group a row falls into.
                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
 
-                        Dim temp As Integer = AppHelpers.ListIndexer.Add(Total_DCdatarows, AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                        Dim temp As Integer = AppHelpers.ListIndexer.Add(Total_DCdatarows, AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(26016)))))
 
                     End If
                 Next
             Else
                 ' This branch uses its own lookup keys for the table and filter parts, so it is
                 ' not guaranteed to read the same table as the branch above.
-                Dim dtable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53328))
+                Dim dtable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53328))
                 Dim _colnames(AppHelpers.EnumLookup.GetInt(53332) - 1) As String
                 _colnames(AppHelpers.EnumLookup.GetInt(53336)) = AppHelpers.ManifestDataHolder.GetString2(45226)
                 _colnames(AppHelpers.EnumLookup.GetInt(53340)) = ComponentName
@@ -51,7 +51,7 @@ Partial Public Class FrmfixedassetsL2015
                     Dim dr1 As DataRow = rows(iCount)
                     If Not AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(45964)))), AppHelpers.ManifestDataHolder.GetString2(46543)) Then
 
-                        Dim temp As Integer = AppHelpers.ListIndexer.Add(Total_DCdatarows, AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                        Dim temp As Integer = AppHelpers.ListIndexer.Add(Total_DCdatarows, AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr1, AppHelpers.ManifestDataHolder.GetString2(26016)))))
 
                     End If
                 Next
@@ -82,7 +82,7 @@ Partial Public Class FrmfixedassetsL2015
             LookupAssetValue(Scheme_Component, component, closing, Search_Result, SCHEME_COMPONENT_Value)
 
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(Search_Result), "", AppHelpers.EnumLookup.GetInt(53368) <> 0) <> 0 Then
-                Dim mapRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53372)),
+                Dim mapRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53372)),
                                                                            AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), Search_Result, AppHelpers.ManifestDataHolder.GetString2(45892), AppHelpers.IndexFormatter.ToText(AssetId)))
 
                 For iCount As Integer = AppHelpers.EnumLookup.GetInt(53376) To mapRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(53532)
@@ -96,7 +96,7 @@ Partial Public Class FrmfixedassetsL2015
                         If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
                             ' The row id goes through an integer parse before formatting, so it is
                             ' inserted into the statement as a whole number.
-                            SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                             ' A failed statement only shows ConnectionStatus. The loop goes on and
                             ' the next statement still runs.
                             If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53384), AppHelpers.EnumLookup.GetInt(53388) <> 0),
@@ -108,7 +108,7 @@ Partial Public Class FrmfixedassetsL2015
                             WriteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetDbPassword(), AppHelpers.EnumLookup.GetInt(53400))
                             Dim queryParts(AppHelpers.EnumLookup.GetInt(53404) - 1) As String
                             queryParts(AppHelpers.EnumLookup.GetInt(53408)) = AppHelpers.ManifestDataHolder.GetString2(46273)
-                            queryParts(AppHelpers.EnumLookup.GetInt(53412)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            queryParts(AppHelpers.EnumLookup.GetInt(53412)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             queryParts(AppHelpers.EnumLookup.GetInt(53416)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             ' Property_name is the value written. It is formatted as a double and
                             ' placed between the fixed statement parts.
@@ -132,14 +132,14 @@ Partial Public Class FrmfixedassetsL2015
                         ' Here the test is the reverse of the marker branch, so a row is handled
                         ' by at most one branch.
                         If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
-                            SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                            SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                             If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53464), AppHelpers.EnumLookup.GetInt(53468) <> 0),
                                                                                                             AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53472) <> 0) = AppHelpers.EnumLookup.GetInt(53476))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim queryParts(AppHelpers.EnumLookup.GetInt(53480) - 1) As String
                             queryParts(AppHelpers.EnumLookup.GetInt(53484)) = AppHelpers.ManifestDataHolder.GetString2(46273)
-                            queryParts(AppHelpers.EnumLookup.GetInt(53488)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
+                            queryParts(AppHelpers.EnumLookup.GetInt(53488)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016)))))
                             queryParts(AppHelpers.EnumLookup.GetInt(53492)) = AppHelpers.ManifestDataHolder.GetString2(43338)
                             queryParts(AppHelpers.EnumLookup.GetInt(53496)) = AppHelpers.DoubleFormatter.ToText(Property_name)
                             queryParts(AppHelpers.EnumLookup.GetInt(53500)) = AppHelpers.ManifestDataHolder.GetString2(46171)

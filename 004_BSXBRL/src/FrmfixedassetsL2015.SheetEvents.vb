@@ -69,7 +69,7 @@ Partial Public Class FrmfixedassetsL2015
             If Not App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57808) <> 0)
             End If
-            App.MessageDisplay.Show(App.ManifestKeyHolder.GetInt(57812))
+            App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(57812))
             App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
         Else
             ' Any other cell sets the flag from key 57816, so moving off a listed cell changes

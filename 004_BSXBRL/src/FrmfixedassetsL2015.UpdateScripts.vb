@@ -26,13 +26,13 @@ Partial Public Class FrmfixedassetsL2015
         ApplicationExiter.Execute()
         ' The flag is set only when the spreadsheet resolves to a worksheet. Each of the three
         ' spreadsheets reads its own flag constant.
-        If EnabledFlagReader.HasValue(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj))) Then
             Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(52176) <> 0)
         End If
-        If EnabledFlagReader.HasValue(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI))) Then
             Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(52180) <> 0)
         End If
-        If EnabledFlagReader.HasValue(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+        If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
             Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(52184) <> 0)
         End If
         ' Closes the wait form before leaving, because the normal close at the end of the Try is
@@ -193,7 +193,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Function LookupMainInt(strname As String) As Integer
         Dim nno As Integer
         Try
-            nno = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetData), EnumLookup.GetInt(52312)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), strname, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(52316)), ManifestDataHolder.GetString2(26016)))
+            nno = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetData), EnumLookup.GetInt(52312)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), strname, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(52316)), ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             nno = EnumLookup.GetInt(52320)
         End Try
@@ -205,7 +205,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Function LookupSecondInt(strname As String) As Integer
         Dim nno As Integer
         Try
-            nno = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(HierarchySet), EnumLookup.GetInt(52324)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), strname, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(52328)), ManifestDataHolder.GetString2(26016)))
+            nno = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(HierarchySet), EnumLookup.GetInt(52324)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), strname, ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(52328)), ManifestDataHolder.GetString2(26016)))
         Catch ex As Exception
             nno = EnumLookup.GetInt(52332)
         End Try
@@ -226,7 +226,7 @@ Partial Public Class FrmfixedassetsL2015
         ' Rows whose marker column contains this value are left out of the list.
         Dim nnono As Integer = LookupMainInt(ManifestDataHolder.GetString2(45365))
         Try
-            Dim hierarchyTable As DataTable = TableAccess.GetTable(DataSetAccessor.Current(_assetData), EnumLookup.GetInt(52336))
+            Dim hierarchyTable As DataTable = TableAccess.GetTable(DataSetAccessor.GetTables(_assetData), EnumLookup.GetInt(52336))
             ' The filter uses LastPeriod and AssetId as just looked up. If either fell back, the
             ' filter uses the fallback number.
             For Each Trow As DataRow In RowSelector2.Select(hierarchyTable, ArrayJoiner.JoinValues(New String() {ManifestDataHolder.GetString2(45430), IndexFormatter.ToText(LastPeriod), ManifestDataHolder.GetString2(45457), IndexFormatter.ToText(AssetId), ManifestDataHolder.GetString2(45498)}))
@@ -275,7 +275,7 @@ Partial Public Class FrmfixedassetsL2015
             End If
 
             ' Selects the original-period rows, ordered by the sort column, before posting.
-            iRowdw_Json = RowSelector.SelectRows(TableAccess.GetTable(DataSetAccessor.Current(DetailDataSet), EnumLookup.GetInt(52412)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), AppSettings.Original), ManifestDataHolder.GetString2(45729))
+            iRowdw_Json = RowSelector.SelectRows(TableAccess.GetTable(DataSetAccessor.GetTables(DetailDataSet), EnumLookup.GetInt(52412)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), AppSettings.Original), ManifestDataHolder.GetString2(45729))
 
             For Each dw_Json_Row As DataRow In iRowdw_Json
                 ' Walks every column of the row's table. A column newly added to the detail query
@@ -304,7 +304,7 @@ Partial Public Class FrmfixedassetsL2015
 
             ' Same selection as above for the current period. Current values are posted after all
             ' original-period values.
-            iRowcur_Json = RowSelector.SelectRows(TableAccess.GetTable(DataSetAccessor.Current(DetailDataSet), EnumLookup.GetInt(52488)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), AppSettings.Current), ManifestDataHolder.GetString2(45729))
+            iRowcur_Json = RowSelector.SelectRows(TableAccess.GetTable(DataSetAccessor.GetTables(DetailDataSet), EnumLookup.GetInt(52488)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), AppSettings.Current), ManifestDataHolder.GetString2(45729))
 
             For Each cur_Json_Row As DataRow In iRowcur_Json
                 For Each curField As DataColumn In SchemaReader.GetColumns(Fields.GetOwnerTable(cur_Json_Row))

@@ -88,10 +88,10 @@ Partial Public Class login
                 End If
 
                 alErrorProfile = App.ListFactory.CreateStyle()
-                If App.TableCounter.Count(App.DataSetAccessor.Current(dsValue)) > App.ManifestKeyHolder.GetInt(202788) Then
-                    App.SessionState.SetProgress(App.ManifestKeyHolder.GetInt(202792), App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableAccess.GetTable(App.DataSetAccessor.Current(dsValue), App.ManifestKeyHolder.GetInt(202796)))))
+                If App.TableCounter.Count(App.DataSetAccessor.GetTables(dsValue)) > App.ManifestKeyHolder.GetInt(202788) Then
+                    App.SessionState.SetProgress(App.ManifestKeyHolder.GetInt(202792), App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(dsValue), App.ManifestKeyHolder.GetInt(202796)))))
                     bEdit = (App.ManifestKeyHolder.GetInt(202800) And &HFF) <> 0
-                    For Each envProfile As DataRow In App.RowCollectionProvider.GetRows(App.TableAccess.GetTable(App.DataSetAccessor.Current(dsValue), App.ManifestKeyHolder.GetInt(202804)))
+                    For Each envProfile As DataRow In App.RowCollectionProvider.GetRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(dsValue), App.ManifestKeyHolder.GetInt(202804)))
                         Try
                             App.SessionState.ToStr(App.ManifestDataHolder.GetString2(351361), App.ManifestKeyHolder.GetInt(202808), App.ManifestKeyHolder.GetInt(202812))
                             sPeriod = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(envProfile, App.ManifestDataHolder.GetString2(351402)))))
@@ -168,7 +168,7 @@ Partial Public Class login
                                                 sQueryParts(App.ManifestKeyHolder.GetInt(203024)) = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rowCategory, App.ManifestDataHolder.GetString2(26016)))
                                                 sQueryString = App.ArrayJoiner.JoinValues(sQueryParts)
                                             End If
-                                            Dim lMValue As Integer = App.IntConverter.GetParentKey(CObj(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, sQueryString, App.AppSettings.LastMessage, Nothing)))
+                                            Dim lMValue As Integer = App.IntConverter.ToInteger(CObj(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, sQueryString, App.AppSettings.LastMessage, Nothing)))
                                             If App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(203028) <> 0) <> 0 Then
                                                 Dim lValueRead As Integer = App.ListIndexer.Add(alErrorProfile, App.AppSettings.LastMessage)
                                             End If

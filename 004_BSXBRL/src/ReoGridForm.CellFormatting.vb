@@ -67,7 +67,7 @@ Partial Public Class ReoGridForm
                         ' Stays empty unless one of the colouring branches below picks a
                         ' column.
                         Dim targetColumn As String = ""
-                        Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
+                        Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
                         ' The five parts are joined in index order into a DataTable.Select
                         ' expression. The element value and OperatorId go between fixed
                         ' fragments, so the index constants decide the expression.
@@ -99,7 +99,7 @@ Partial Public Class ReoGridForm
                             ' Runs whenever the test above failed, whatever the _parentKey
                             ' check gave. If both offsets land on the same column, this
                             ' _autoColour replaces the _highlightColor set just before.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(CellDataAccessor.GetTag(headerCell), Nothing, ManifestDataHolder.GetString2(21113), New Object(ManifestKeyHolder.GetInt(407772) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(407776) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(CellDataAccessor.GetTag(headerCell), Nothing, ManifestDataHolder.GetString2(21113), New Object(ManifestKeyHolder.GetInt(407772) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(407776) Then
                                 targetColumn = ToColumnName(column + ManifestKeyHolder.GetInt(407740))
                                 BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _autoColour)
                             End If
@@ -133,7 +133,7 @@ Partial Public Class ReoGridForm
                         Try
                             ' The style is replaced before any colour or alignment, so nothing
                             ' from an earlier pass survives on this cell.
-                            CellTagSetter.SetStyle(dataCell, ListFactory.CreateStyle())
+                            CellTagSetter.SetTag(dataCell, ListFactory.CreateStyle())
                             nodes = NodeListFactory.Create()
                             ' The row element is read from a cell built from a fixed column
                             ' prefix and rowNumber.
@@ -157,7 +157,7 @@ Partial Public Class ReoGridForm
                                App.StringComparer.CompareString(NodeItemReader.GetItem(nodes, ManifestKeyHolder.GetInt(407880)).DataType, ManifestDataHolder.GetString2(133761), ManifestKeyHolder.GetInt(407884) <> 0) = ManifestKeyHolder.GetInt(407888) Or
                                App.StringComparer.CompareString(NodeItemReader.GetItem(nodes, ManifestKeyHolder.GetInt(407892)).DataType, ManifestDataHolder.GetString2(135336), ManifestKeyHolder.GetInt(407896) <> 0) = ManifestKeyHolder.GetInt(407900) Then
 
-                                Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
+                                Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
                                 Dim filterParts As String() = New String(ManifestKeyHolder.GetInt(407904) - 1) {}
                                 filterParts(ManifestKeyHolder.GetInt(407908)) = ManifestDataHolder.GetString2(360050)
                                 filterParts(ManifestKeyHolder.GetInt(407912)) = SessionState.ToStr(NodeItemReader.GetItem(nodes, ManifestKeyHolder.GetInt(407916)).LabelName)
@@ -188,7 +188,7 @@ Partial Public Class ReoGridForm
                                         If StringMatcher.Contains(elementPath, ManifestDataHolder.GetString2(493941)) Then
                                             elementPath = StringSlicer.Substring(elementPath, IndexFinder.IndexOf(elementPath, ManifestDataHolder.GetString2(493952)) + ManifestKeyHolder.GetInt(407968))
                                         End If
-                                        rateRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(elementPath), ManifestDataHolder.GetString2(12688)))
+                                        rateRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(elementPath), ManifestDataHolder.GetString2(12688)))
                                         If rateRows.Length > ManifestKeyHolder.GetInt(407972) Then
                                             StyleBackColorSetter.SetBackColor(CellStyleReader.GetCellStyle(dataCell), _autoColour)
                                         End If
@@ -207,7 +207,7 @@ Partial Public Class ReoGridForm
                     ' No per-cell Try in this sub-mode, so one bad tag or cast aborts the
                     ' whole method.
                     For Each dataCell As Cell In CellCollector.GetCells(_selectedRange)
-                        CellTagSetter.SetStyle(dataCell, ListFactory.CreateStyle())
+                        CellTagSetter.SetTag(dataCell, ListFactory.CreateStyle())
                         detailNodes = NodeListFactory.Create()
                         ' Column node first, then row node, the reverse of the sub-mode above.
                         ' The GetItem indices must follow this order.
@@ -224,7 +224,7 @@ Partial Public Class ReoGridForm
                            App.StringComparer.CompareString(NodeItemReader.GetItem(detailNodes, ManifestKeyHolder.GetInt(408036)).DataType, ManifestDataHolder.GetString2(133761), ManifestKeyHolder.GetInt(408040) <> 0) = ManifestKeyHolder.GetInt(408044) Or
                            App.StringComparer.CompareString(NodeItemReader.GetItem(detailNodes, ManifestKeyHolder.GetInt(408048)).DataType, ManifestDataHolder.GetString2(135336), ManifestKeyHolder.GetInt(408052) <> 0) = ManifestKeyHolder.GetInt(408056) Then
 
-                            Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
+                            Dim rateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(82950))
                             Dim filterParts As String() = New String(ManifestKeyHolder.GetInt(408060) - 1) {}
                             filterParts(ManifestKeyHolder.GetInt(408064)) = ManifestDataHolder.GetString2(360050)
                             filterParts(ManifestKeyHolder.GetInt(408068)) = SessionState.ToStr(NodeItemReader.GetItem(detailNodes, ManifestKeyHolder.GetInt(408072)).LabelName)
@@ -247,7 +247,7 @@ Partial Public Class ReoGridForm
                                 If StringMatcher.Contains(detailPath, ManifestDataHolder.GetString2(493941)) Then
                                     detailPath = StringSlicer.Substring(detailPath, IndexFinder.IndexOf(detailPath, ManifestDataHolder.GetString2(493952)) + ManifestKeyHolder.GetInt(408120))
                                 End If
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(detailPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(408124) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(detailPath), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(408124) Then
                                     StyleBackColorSetter.SetBackColor(CellStyleReader.GetCellStyle(dataCell), _autoColour)
                                 End If
                             End If
@@ -325,7 +325,7 @@ Partial Public Class ReoGridForm
 
                 ' Mapping rows are selected by _parentKey. An empty result leaves the loop
                 ' without iterations.
-                Dim mappingRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(308006)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494414), SessionState.ToStr(_parentKey), ManifestDataHolder.GetString2(12688)))
+                Dim mappingRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(308006)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494414), SessionState.ToStr(_parentKey), ManifestDataHolder.GetString2(12688)))
                 ' rowNumber is reused here as an array index.
                 For rowNumber = ManifestKeyHolder.GetInt(408196) To mappingRows.Length - 1 Step ManifestKeyHolder.GetInt(408204)
                     ' A new context per row, and ToList below runs the query at once, so each

@@ -50,7 +50,7 @@ Partial Public Class ReoGridForm
             lastRow = ManifestKeyHolder.GetInt(413080)
             ' Values in formulaTable rows, read from one named column, form the allowed set in
             ' both formula branches.
-            formulaTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540))
+            formulaTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540))
             If _viewMode = ManifestKeyHolder.GetInt(413084) Or _viewMode = ManifestKeyHolder.GetInt(413088) Then
                 position = CellPositionFactory.GetStartPosition(_selectedRange)
                 Dim startColumn As Integer = GridPositionReader.GetColumn(position) + ManifestKeyHolder.GetInt(413092)
@@ -145,7 +145,7 @@ Partial Public Class ReoGridForm
             ElseIf _viewMode = ManifestKeyHolder.GetInt(413176) Then
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 lastColumn = GridPositionReader.GetColumn(position) - ManifestKeyHolder.GetInt(413180)
-                lastColumnName = ToColumnName(RangeEndColumnReader.GetColumns(_selectedRange) + ManifestKeyHolder.GetInt(413184))
+                lastColumnName = ToColumnName(RangeEndColumnReader.GetEndColumn(_selectedRange) + ManifestKeyHolder.GetInt(413184))
                 position = CellPositionFactory.GetStartPosition(_selectedRange)
                 Dim startRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413188)
                 position = RangeCornerReader.GetEndPosition(_selectedRange)

@@ -167,7 +167,7 @@ Partial Public Class ReoGridForm
 
                     ValueMemberSetter.SetValueMember(ComboBox2, ManifestDataHolder.GetString2(75992))
 
-                    ComboRefresher.Refresh(ComboBox2, ManifestKeyHolder.GetInt(417356))
+                    ComboRefresher.SetSelectedIndex(ComboBox2, ManifestKeyHolder.GetInt(417356))
 
                     ' Lowered only after binding and refresh, so user selections fire the handler
                     ' again.
@@ -265,9 +265,9 @@ Partial Public Class ReoGridForm
                     ' With text in AmountText the combo was filled without values (see
                     ' LoadComboItems), so the section number comes from the selected index plus an
                     ' offset; otherwise it comes from the bound value column.
-                    ComboValue = CInt(DoubleConverter.ParseInt(ComboSelectedIndexReader.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(417420))
+                    ComboValue = CInt(DoubleConverter.ToDouble(ComboSelectedIndexReader.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(417420))
                 Else
-                    ComboValue = CInt(DoubleConverter.ParseInt(ComboSelectionReader.GetSelectedValue(ComboBox2)))
+                    ComboValue = CInt(DoubleConverter.ToDouble(ComboSelectionReader.GetSelectedValue(ComboBox2)))
                 End If
 
                 _remoteServer.GetDataSet(_Con, CStr(ManifestDataHolder.GetString2(494909) & ComboValue.ToString() & ManifestDataHolder.GetString2(494984) & SessionState.ToStr(ReferenceCode) & ManifestDataHolder.GetString2(230771) & IIf(ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(417452), AppSettings.ElapsedSeconds, TextConverter.Normalize(AppSettings.Current))), AppSettings.ConnectionStatus, _dataSet, ManifestDataHolder.GetString2(19943))

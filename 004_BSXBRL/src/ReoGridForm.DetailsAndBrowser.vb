@@ -129,11 +129,11 @@ Partial Public Class ReoGridForm
                         ' The range fill is cleared only when the list is longer than the
                         ' threshold.
                         If App.ListCounter.Count(App.CellDataAccessor.GetDetails(cell)) > App.ManifestKeyHolder.GetInt(420040) Then
-                            App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
+                            App.CellTagSetter.SetTag(cell, App.ListFactory.CreateStyle())
                             ClearRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(cell)))
                         End If
                     Else
-                        App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
+                        App.CellTagSetter.SetTag(cell, App.ListFactory.CreateStyle())
                     End If
                 Else
                     ' Walks backwards so each RemoveAt only shifts entries already visited. A
@@ -210,7 +210,7 @@ Partial Public Class ReoGridForm
         ' In this mode the existing detail entries are not removed, so the rows read below are
         ' appended after whatever the cell already holds.
         If _viewMode = App.ManifestKeyHolder.GetInt(420084) Then
-            App.CellTagSetter.ApplyStyle(cell, App.ListFactory.CreateStyle())
+            App.CellTagSetter.SetTag(cell, App.ListFactory.CreateStyle())
         Else
             ' Removes entries from the end down to the lower bound, backwards for the same reason
             ' as in RefreshCellRow. Entries below that bound survive.
@@ -299,7 +299,7 @@ Partial Public Class ReoGridForm
                 Dim command As OleDbCommand = App.CommandFactory.Create()
                 ' The connection must be initialised before either statement below runs on it.
                 _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.SourcePath), App.AppPaths2.GetDataPath(), App.ManifestKeyHolder.GetInt(420184))
-                Dim updatedCount As Integer = App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(140433), App.SessionState.ToStr(selectionText), App.ManifestDataHolder.GetString2(21329), instanceDate), App.AppSettings.ConnectionStatus, Nothing))
+                Dim updatedCount As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(140433), App.SessionState.ToStr(selectionText), App.ManifestDataHolder.GetString2(21329), instanceDate), App.AppSettings.ConnectionStatus, Nothing))
                 ' OleDbCommand binds parameters by position, not by name, so the seven
                 ' AddParameter calls below must stay in the same order as the placeholders in this
                 ' command text. Renaming a parameter changes nothing; reordering the calls feeds
@@ -316,7 +316,7 @@ Partial Public Class ReoGridForm
                 ' comparison matching the expected result. Only then is the range filled and the
                 ' sheet reloaded. Otherwise ConnectionStatus is shown as the error and the fill
                 ' stays as it was.
-                If App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetText(command), App.AppSettings.ConnectionStatus, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(420192) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(420196) <> 0) = App.ManifestKeyHolder.GetInt(420200) Then
+                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetText(command), App.AppSettings.ConnectionStatus, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(420192) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(420196) <> 0) = App.ManifestKeyHolder.GetInt(420200) Then
                     ApplyRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                     LoadData()
                     Exit Sub
@@ -354,7 +354,7 @@ Partial Public Class ReoGridForm
                 args(App.ManifestKeyHolder.GetInt(420232)) = index
                 If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
                     Dim detail As CellDetails = CType(App.IndexedItemReader.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails)
-                    Dim currentIndex As Integer = App.GridRowCounter2.GetCurrentIndex(App.GridAccessor2.GetRows(_dataGrid))
+                    Dim currentIndex As Integer = App.GridRowCounter2.AddRow(App.GridAccessor2.GetRows(_dataGrid))
                     ' Each entry is written into the row near the end of the grid. AccountName and
                     ' CellData each fill two columns.
                     Dim row As DataGridViewRow = App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.GridRowCounter.Count(App.GridAccessor2.GetRows(_dataGrid)) - App.ManifestKeyHolder.GetInt(420236))
@@ -436,7 +436,7 @@ Partial Public Class ReoGridForm
 
     Private Sub OnGridLoaded(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim selected As Boolean = App.ComboValueReader2.IsCellSelected(ReoGridControl1)
+            Dim selected As Boolean = App.ComboValueReader2.Focus(ReoGridControl1)
         Catch ex As Exception
         End Try
     End Sub
@@ -452,7 +452,7 @@ Partial Public Class ReoGridForm
     End Sub
 
     Private Sub OnTitleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lbl_Title.Click
-        App.TextActionHelper.Show(App.LabelTextReader.GetControl(lbl_Title))
+        App.TextActionHelper.Show(App.LabelTextReader.GetText(lbl_Title))
     End Sub
 
     Private Sub OpenCompanyPrefill()
@@ -530,7 +530,7 @@ Partial Public Class ReoGridForm
         ' discarding the split value.
         If App.StringComparer.CompareString(App.BodyTextReader.GetText(App.HtmlBodyReader.GetBody(App.BrowserDocumentReader.GetDocument(AxWebBrowser1))), App.ManifestDataHolder.GetString2(533403), App.ManifestKeyHolder.GetInt(420444) <> 0) = 0 Then
             Dim answer As MsgBoxResult = App.MessageBoxHelper.Show(App.ManifestDataHolder.GetString2(533414), App.ManifestKeyHolder.GetInt(420448), App.ManifestDataHolder.GetString2(533445))
-            result = App.BoolTextConverter.Reset(App.ManifestKeyHolder.GetInt(420452) <> 0)
+            result = App.BoolTextConverter.ToText(App.ManifestKeyHolder.GetInt(420452) <> 0)
         End If
         Return result
     End Function

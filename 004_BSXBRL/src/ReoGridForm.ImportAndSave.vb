@@ -22,7 +22,7 @@ Partial Class ReoGridForm
                     rowOffset = rowIndex - rowOffset
                     If AppHelpers.StringComparer.CompareString(AppHelpers.TextTrimmer.TrimText(AppHelpers.StringConverter.ToText(AppHelpers.GridCellDataReader.GetData(AppHelpers.AddressedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetSheet(ReoGridControl1)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexBoxer.ToText(rowIndex)))))), "", AppHelpers.EnumLookup.GetInt(420476) <> 0) <> 0 Then
                         _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(494909), AppHelpers.IndexBoxer.ToText(rowOffset), AppHelpers.ManifestDataHolder.GetString2(533462), AppHelpers.IndexBoxer.ToText(CurrentRound)), AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(19943))
-                        If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(20119)))) > AppHelpers.EnumLookup.GetInt(420480) Then
+                        If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(20119)))) > AppHelpers.EnumLookup.GetInt(420480) Then
                             AppHelpers.DataSetClearer.Clear(ds)
                         ElseIf rowIndex > AppHelpers.EnumLookup.GetInt(420484) Then
                             For col As Integer = AppHelpers.EnumLookup.GetInt(420488) To AppHelpers.EnumLookup.GetInt(420504) Step AppHelpers.EnumLookup.GetInt(420500)
@@ -44,7 +44,7 @@ Partial Class ReoGridForm
 
     Private Sub SaveReportData(reportCode As String)
         Try
-            Dim table As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402))
+            Dim table As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402))
             Dim parts As String() = New String(AppHelpers.EnumLookup.GetInt(420532) - 1) {}
             parts(AppHelpers.EnumLookup.GetInt(420536)) = AppHelpers.ManifestDataHolder.GetString2(26326)
             parts(AppHelpers.EnumLookup.GetInt(420540)) = AppHelpers.IndexBoxer.ToText(_currentRow)
@@ -73,7 +73,7 @@ Partial Class ReoGridForm
                         Return
                     End If
                 Else
-                    Dim exportTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(307736))
+                    Dim exportTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(307736))
                     Dim filter As String() = New String(AppHelpers.EnumLookup.GetInt(420624) - 1) {}
                     filter(AppHelpers.EnumLookup.GetInt(420628)) = AppHelpers.ManifestDataHolder.GetString2(533815)
                     filter(AppHelpers.EnumLookup.GetInt(420632)) = AppHelpers.SessionState.AsText(fileName)
@@ -89,16 +89,16 @@ Partial Class ReoGridForm
                     End If
                 End If
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(420676))
-                Dim deletedCount As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382008), AppHelpers.SessionState.ToStr(reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
-                If AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(533848), AppHelpers.SessionState.ToStr(reportCode), AppHelpers.ManifestDataHolder.GetString2(322526)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(420680) Then
+                Dim deletedCount As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382008), AppHelpers.SessionState.ToStr(reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                If AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(533848), AppHelpers.SessionState.ToStr(reportCode), AppHelpers.ManifestDataHolder.GetString2(322526)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(420680) Then
                     If AppHelpers.AppSettings.ExportData IsNot Nothing Then
                         Dim newTable As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(382093), AppHelpers.AppSettings.ConnectionStatus)
                         AppHelpers.ColumnTagger.Tag(newTable, AppHelpers.ManifestDataHolder.GetString2(381899))
-                        If AppHelpers.TableHasColumn.Check(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899)) Then
-                            AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899))
+                        If AppHelpers.TableHasColumn.Check(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899)) Then
+                            AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899))
                             AppHelpers.TableCleaner.Clean(AppHelpers.AppSettings.ExportData)
                         End If
-                        AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), newTable)
+                        AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), newTable)
                     End If
                     If CInt(AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(533941), AppHelpers.ManifestDataHolder.GetString2(99458), CType(AppHelpers.EnumLookup.GetInt(420684), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(420688), MessageBoxIcon))) = AppHelpers.EnumLookup.GetInt(420692) Then
                         AppHelpers.SessionState.Reset()
@@ -147,8 +147,8 @@ Partial Class ReoGridForm
                     query = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(139344), AppHelpers.IndexFormatter.ToText(AppHelpers.AppSettings.CompanyName2))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, connectionString, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(420708))
                     _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(102027))
-                    If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(102027)))) > AppHelpers.EnumLookup.GetInt(420712) Then
-                        companyKey = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(102027))), AppHelpers.EnumLookup.GetInt(420716)), AppHelpers.ManifestDataHolder.GetString2(104587)))
+                    If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(102027)))) > AppHelpers.EnumLookup.GetInt(420712) Then
+                        companyKey = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(102027))), AppHelpers.EnumLookup.GetInt(420716)), AppHelpers.ManifestDataHolder.GetString2(104587)))
                         _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(534169), AppHelpers.IndexFormatter.ToText(companyKey)), AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(534417))
                     End If
                 Else
@@ -185,8 +185,8 @@ Partial Class ReoGridForm
             AppHelpers.HashAdder.AddEntry(columnMap, AppHelpers.ManifestDataHolder.GetString2(139541), AppHelpers.ManifestDataHolder.GetString2(102182))
             ClearSelectedCells()
             Try
-                If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) > AppHelpers.EnumLookup.GetInt(420728) Then
-                    For rowIndex As Integer = AppHelpers.EnumLookup.GetInt(420736) To AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) - AppHelpers.EnumLookup.GetInt(420732) Step AppHelpers.EnumLookup.GetInt(420836)
+                If AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) > AppHelpers.EnumLookup.GetInt(420728) Then
+                    For rowIndex As Integer = AppHelpers.EnumLookup.GetInt(420736) To AppHelpers.RowCounter.Count(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(534417)))) - AppHelpers.EnumLookup.GetInt(420732) Step AppHelpers.EnumLookup.GetInt(420836)
                         For Each key As String In AppHelpers.MapKeysReader.GetKeys(columnMap)
                             address = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellMap, AppHelpers.TextNormalizer.Normalize(key)))
                             If address IsNot Nothing Then
@@ -194,16 +194,16 @@ Partial Class ReoGridForm
                                 If cell IsNot Nothing Then
                                     cell = AppHelpers.IndexedCellReader.GetCellAt(AppHelpers.CellCollector.GetCells(_selectedRange), rowIndex + AppHelpers.EnumLookup.GetInt(420740), AppHelpers.CellColumnIndexReader.GetColumn(cell))
                                     If AppHelpers.StringComparer.CompareString(key, AppHelpers.ManifestDataHolder.GetString2(522172), AppHelpers.EnumLookup.GetInt(420744) <> 0) = 0 Then
-                                        Dim rawValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
+                                        Dim rawValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
                                         If AppHelpers.TextLengthReader.GetLength(AppHelpers.SessionState.Clean(rawValue)) > AppHelpers.EnumLookup.GetInt(420776) Then
                                             Dim dateCell As Cell = cell
-                                            Dim dateValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
+                                            Dim dateValue As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
                                             Dim reportDate As DateTime = WebControlCS.UtilHelper.NumberToDate(AppHelpers.SessionState.Clean(dateValue))
                                             AppHelpers.CellDataWriter.SetData(dateCell, AppHelpers.DateTextFormatter.FormatDate(reportDate, AppHelpers.ManifestDataHolder.GetString2(124384)))
                                         End If
                                     Else
                                         Dim valueCell As Cell = cell
-                                        Dim value As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
+                                        Dim value As Object = CallByName(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(534417))), rowIndex), AppHelpers.ManifestDataHolder.GetString2(334167), CallType.Get, AppHelpers.HashLookup.GetValue(columnMap, key))
                                         AppHelpers.CellDataWriter.SetData(valueCell, AppHelpers.SessionState.Clean(value))
                                     End If
                                 End If
@@ -251,8 +251,8 @@ Partial Class ReoGridForm
 
     Private Sub OnLoadCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_promptMsg.RunWorkerCompleted
         Try
-            If AppHelpers.ListContainsChecker.IsExcluded(_filterItems, _reportCode) Then
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535402), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
+            If AppHelpers.ListContainsChecker.Contains(_filterItems, _reportCode) Then
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(13055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535402), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim reportName As String = ""
                     If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(126992)), AppHelpers.EnumLookup.GetInt(420896) <> 0) = 0 Then
                         reportName = AppHelpers.ManifestDataHolder.GetString2(8051)
@@ -314,10 +314,10 @@ Partial Class ReoGridForm
 
     Private Function HasRecord(code As String) As Boolean
         Try
-            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535662), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(421004) Then
+            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535662), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(421004) Then
                 Return AppHelpers.EnumLookup.GetInt(421008) <> 0
             End If
-            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535691), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(421012) Then
+            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535691), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(421012) Then
                 Return AppHelpers.EnumLookup.GetInt(421016) <> 0
             End If
             Return AppHelpers.EnumLookup.GetInt(421020) <> 0
@@ -332,10 +332,10 @@ Partial Class ReoGridForm
             Dim parentId As Integer = AppHelpers.EnumLookup.GetInt(421028)
             Dim useAlternate As Integer = AppHelpers.EnumLookup.GetInt(421032)
             Dim tableCode As String = ""
-            Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535662), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688)))
+            Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535662), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688)))
             If rows.Length = 0 Then
                 useAlternate = AppHelpers.EnumLookup.GetInt(421036)
-                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535691), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(359358)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(535691), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(code)), AppHelpers.ManifestDataHolder.GetString2(12688)))
             End If
             If rows.Length > AppHelpers.EnumLookup.GetInt(421040) Then
                 If useAlternate = 0 Then
@@ -344,7 +344,7 @@ Partial Class ReoGridForm
                     tableCode = AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(421048)), AppHelpers.ManifestDataHolder.GetString2(135666)))
                 End If
                 Dim formatCode As String = ""
-                Dim parents As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(267788), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(tableCode)), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                Dim parents As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(267788), AppHelpers.SessionState.ToStr(AppHelpers.StringConverter2.AsString(tableCode)), AppHelpers.ManifestDataHolder.GetString2(12688)))
                 If parents.Length > AppHelpers.EnumLookup.GetInt(421052) Then
                     parentId = CInt(Fix(AppHelpers.IntegerConverter.ToNumber(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(parents(AppHelpers.EnumLookup.GetInt(421056)), AppHelpers.ManifestDataHolder.GetString2(75992)))))))
                     formatCode = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(parents(AppHelpers.EnumLookup.GetInt(421060)), AppHelpers.ManifestDataHolder.GetString2(379576)))

@@ -48,7 +48,7 @@ Partial Public Class ReoGridForm
                         ' A column address equal to the fixed marker string is not checked.
                         If AppHelpers.StringComparer.CompareString(firstColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418384) <> 0) <> 0 Then
                             If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))))), "", EnumLookup.GetInt(418388) <> 0) <> 0 Then
-                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
+                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
                                     StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418400) <> 0
                                     ' Leaves the column loop after the first highlighted cell.
@@ -60,7 +60,7 @@ Partial Public Class ReoGridForm
                         End If
                         If AppHelpers.StringComparer.CompareString(secondColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418404) <> 0) <> 0 Then
                             If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))))), "", EnumLookup.GetInt(418408) <> 0) <> 0 Then
-                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
+                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
                                     StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418420) <> 0
                                     Exit For
@@ -117,7 +117,7 @@ Partial Public Class ReoGridForm
                                 ' Only a non-empty value shorter than the configured length is
                                 ' flagged. An empty cell passes, so a blank field is never
                                 ' highlighted by this check.
-                                If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418532) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418536) Then
+                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418532) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418536) Then
                                     Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                     Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                     Dim targetArguments(EnumLookup.GetInt(418544) - 1) As Object
@@ -171,7 +171,7 @@ Partial Public Class ReoGridForm
                             Dim lengthMember As String = ManifestDataHolder.GetString2(334167)
                             Dim lengthArguments(EnumLookup.GetInt(418664) - 1) As Object
                             lengthArguments(EnumLookup.GetInt(418668)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), IndexedItemReader.GetItem(rowNumbers, item))
-                            If CommandTypeLookup.GetLength(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418672) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418676) Then
+                            If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418672) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418676) Then
                                 Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                 Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                 Dim targetArguments(EnumLookup.GetInt(418684) - 1) As Object

@@ -349,7 +349,7 @@ Partial Public Class ReoGridForm
             If _viewMode = App.ManifestKeyHolder.GetInt(404316) Then
                 ' The range is resolved on the current worksheet from the event arguments, not
                 ' from _selectedRange.
-                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
+                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
                 Dim filledCells As List(Of Cell) = App.CellCollector.Collect(selection).Where(New Func(Of Cell, Boolean)(AddressOf IsFilledNumericCell)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 For Each filledCell As Cell In filledCells
                     ' Only cells whose background equals the highlight colour built from four
@@ -365,18 +365,18 @@ Partial Public Class ReoGridForm
                 ' to the address of the list item at a configured index. Otherwise it falls
                 ' back to the selection's position.
                 If App.ListCounter3.Count(filledCells) > App.ManifestKeyHolder.GetInt(404336) Then
-                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(filledCells, App.ManifestKeyHolder.GetInt(404340)))))
+                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(filledCells, App.ManifestKeyHolder.GetInt(404340)))))
                     Return
                 End If
                 If App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
-                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
+                    App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
                     Return
                 End If
             Else
                 ' For any view mode but the one above, each cell that passes the filter either
                 ' goes down the amount path or is handed to ProcessCell. Progress is reported
                 ' as one batch.
-                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
+                Dim selection As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(scope.RangeArgs))
                 Dim selectionCells As Worksheet.CellCollection = App.CellCollector.Collect(selection)
                 Dim cellsToUpdate As List(Of Cell) = selectionCells.Where(New Func(Of Cell, Boolean)(AddressOf CellSelectorCache.Instance.GetCellIndex)).Select(New Func(Of Cell, Cell)(AddressOf CellSelectorCache.Instance.PassThroughCell)).ToList()
                 ' The batch total is the number of cells to update. EndBatch in the Finally
@@ -463,9 +463,9 @@ Partial Public Class ReoGridForm
                     ' This display rule matches the other view mode but does not return, so
                     ' EndBatch is still reached.
                     If App.ListCounter3.Count(cellsToUpdate) > App.ManifestKeyHolder.GetInt(404556) Then
-                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
+                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetKey(App.CellListReader.ItemAt(cellsToUpdate, App.ManifestKeyHolder.GetInt(404560)))))
                     ElseIf App.CellPositionFactory.GetPosition(selection).ToString() IsNot Nothing Then
-                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
+                        App.LocatedRangeSelector.Apply(App.AddressRangeResolver.Locate(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellPositionFactory.GetPosition(selection).ToString()))
                     End If
                 Finally
                     ' The batch opened above is closed here, after all cells are handled and the

@@ -31,13 +31,13 @@ Partial Public Class ReoGridForm
 
             _remoteServer.GetDataSet(msg, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(496591), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(12688)), AppSettings.LastMessage, ds_PeriodList, ManifestDataHolder.GetString2(27673))
 
-            If RowCounter.Count(DataSetAccessor.Current(ds_PeriodList)) > ManifestKeyHolder.GetInt(410624) Then
+            If RowCounter.Count(DataSetAccessor.GetTables(ds_PeriodList)) > ManifestKeyHolder.GetInt(410624) Then
 
                 Dim Cond As Boolean = (ManifestKeyHolder.GetInt(410628) And &HFF) <> 0
 
-                Dim dr_CurrDetail As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ds_PeriodList), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(340125), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
+                Dim dr_CurrDetail As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ds_PeriodList), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(340125), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
                 Dim dt_DBDetailData As DataTable
-                Dim Drows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(340125), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
+                Dim Drows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(340125), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
 
                 For Each Row As DataRow In Drows
                     For Each dr As DataRow In dr_CurrDetail
@@ -55,7 +55,7 @@ Partial Public Class ReoGridForm
                         parts(ManifestKeyHolder.GetInt(410664)) = ManifestDataHolder.GetString2(27735)
                         parts(ManifestKeyHolder.GetInt(410668)) = StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(Row, ManifestDataHolder.GetString2(496698))))
                         parts(ManifestKeyHolder.GetInt(410672)) = ManifestDataHolder.GetString2(12688)
-                        Dim retval As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing))
+                        Dim retval As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing))
                         AppSettings.ConfirmClose = ManifestKeyHolder.GetInt(410676) <> 0
                     End If
                     Cond = (ManifestKeyHolder.GetInt(410680) And &HFF) <> 0
@@ -64,11 +64,11 @@ Partial Public Class ReoGridForm
                 dt_DBDetailData = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307892), AppSettings.LastMessage)
                 ColumnTagger.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
 
-                If TableHasColumn.HasTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
-                    ColumnRemover.RemoveTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+                If TableHasColumn.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
+                    ColumnRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
                     TableCleaner.Clean(AppSettings.ImportData)
                 End If
-                TableAdder.AddTable(DataSetAccessor.Current(AppSettings.ImportData), dt_DBDetailData)
+                TableAdder.AddTable(DataSetAccessor.GetTables(AppSettings.ImportData), dt_DBDetailData)
 
             End If
         Catch ex As Exception
@@ -92,7 +92,7 @@ Partial Public Class ReoGridForm
 
                 Dim OldSheet As Worksheet
                 OldSheet = GridSheetFinder.GetSheet(ReoGridControl1, Nothing)
-                GridRowCountSetter.DeleteRows(ReoGridControl1, RowCountLimiter.GetRowCount(CurrentWorksheetReader.GetCurrentWorksheet(ReoGridControl1), ManifestKeyHolder.GetInt(410740)))
+                GridRowCountSetter.SetRowCount(ReoGridControl1, RowCountLimiter.GetRowCount(CurrentWorksheetReader.GetCurrentWorksheet(ReoGridControl1), ManifestKeyHolder.GetInt(410740)))
                 If _viewMode = ManifestKeyHolder.GetInt(410744) Then
                     _viewMode = ManifestKeyHolder.GetInt(410748)
                 Else
@@ -121,13 +121,13 @@ Partial Public Class ReoGridForm
 
             Dim dr_ColElementNameValues As DataRow() = Nothing
 
-            Dim dr_SheetElementNameValues As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496217)))
-            Dim dr_ColElementAutoCalculation As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
+            Dim dr_SheetElementNameValues As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496217)))
+            Dim dr_ColElementAutoCalculation As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496254)))
 
             If _viewMode = ManifestKeyHolder.GetInt(410176) Then
-                dr_ColElementNameValues = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(13055)), If(FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496295), AppSettings.DefaultNumberFormat), ""))
+                dr_ColElementNameValues = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(13055)), If(FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496295), AppSettings.DefaultNumberFormat), ""))
             Else
-                dr_ColElementNameValues = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(12130)), If(FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(75898), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496295), AppSettings.DefaultNumberFormat), ""))
+                dr_ColElementNameValues = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(12130)), If(FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(75898), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(496295), AppSettings.DefaultNumberFormat), ""))
             End If
 
             For i As Integer = ManifestKeyHolder.GetInt(410184) To dr_ColElementNameValues.Length - ManifestKeyHolder.GetInt(410180) Step ManifestKeyHolder.GetInt(410316)
@@ -153,7 +153,7 @@ Partial Public Class ReoGridForm
                         parts(ManifestKeyHolder.GetInt(410232)) = ManifestDataHolder.GetString2(27735)
                         parts(ManifestKeyHolder.GetInt(410236)) = StringConverter2.AsString(ArrColumns(j))
                         parts(ManifestKeyHolder.GetInt(410240)) = ManifestDataHolder.GetString2(12688)
-                        If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(410244) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410248) <> 0) = ManifestKeyHolder.GetInt(410252) Then
+                        If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(410244) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410248) <> 0) = ManifestKeyHolder.GetInt(410252) Then
                             IsExecuted = (ManifestKeyHolder.GetInt(410256) And &HFF) <> 0
                         End If
 
@@ -170,7 +170,7 @@ Partial Public Class ReoGridForm
                             parts(ManifestKeyHolder.GetInt(410284)) = ManifestDataHolder.GetString2(27772)
                             parts(ManifestKeyHolder.GetInt(410288)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dr_SheetElementNameValues(cnt), ManifestDataHolder.GetString2(81691)))
                             parts(ManifestKeyHolder.GetInt(410292)) = ManifestDataHolder.GetString2(12688)
-                            If IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(410296) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410300) <> 0) = ManifestKeyHolder.GetInt(410304) Then
+                            If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, Nothing)) > ManifestKeyHolder.GetInt(410296) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410300) <> 0) = ManifestKeyHolder.GetInt(410304) Then
                                 IsExecuted = (ManifestKeyHolder.GetInt(410308) And &HFF) <> 0
                             End If
                         End If
@@ -185,11 +185,11 @@ Partial Public Class ReoGridForm
                 Dim dt_DBDetailData As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307892), AppSettings.LastMessage)
                 ColumnTagger.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
 
-                If TableHasColumn.HasTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
-                    ColumnRemover.RemoveTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+                If TableHasColumn.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
+                    ColumnRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
                     TableCleaner.Clean(AppSettings.ImportData)
                 End If
-                TableAdder.AddTable(DataSetAccessor.Current(AppSettings.ImportData), dt_DBDetailData)
+                TableAdder.AddTable(DataSetAccessor.GetTables(AppSettings.ImportData), dt_DBDetailData)
 
             End If
 
@@ -200,7 +200,7 @@ Partial Public Class ReoGridForm
 
 
     Private Function RecordExists(ByVal ELe_Name As String) As Boolean
-        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
         Dim parts As String() = New String(ManifestKeyHolder.GetInt(410324) - 1) {}
         parts(ManifestKeyHolder.GetInt(410328)) = ManifestDataHolder.GetString2(27712)
         parts(ManifestKeyHolder.GetInt(410332)) = SessionState.ToStr(_reportCode)
@@ -216,7 +216,7 @@ Partial Public Class ReoGridForm
     End Function
 
     Private Function ScopedRecordExists(ByVal Hyp_Name As String) As Boolean
-        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
         Dim parts As String() = New String(ManifestKeyHolder.GetInt(410356) - 1) {}
         parts(ManifestKeyHolder.GetInt(410360)) = ManifestDataHolder.GetString2(27712)
         parts(ManifestKeyHolder.GetInt(410364)) = SessionState.ToStr(_reportCode)
@@ -233,7 +233,7 @@ Partial Public Class ReoGridForm
     End Function
 
     Private Function ItemRecordExists(ByVal Ref_Name As String) As Boolean
-        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+        Dim dt As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
         Dim parts As String() = New String(ManifestKeyHolder.GetInt(410396) - 1) {}
         parts(ManifestKeyHolder.GetInt(410400)) = ManifestDataHolder.GetString2(27712)
         parts(ManifestKeyHolder.GetInt(410404)) = SessionState.ToStr(_reportCode)
@@ -253,7 +253,7 @@ Partial Public Class ReoGridForm
         Dim dr_ChildNode As DataRow()
 
         While True
-            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
+            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
 
             If dr_ChildNode.Length <> ManifestKeyHolder.GetInt(410428) Then
                 Exit While
@@ -261,7 +261,7 @@ Partial Public Class ReoGridForm
             If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410432)), ManifestDataHolder.GetString2(361178))))) <> ManifestKeyHolder.GetConstant(410436) Then
                 Exit While
             End If
-            ParentId = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410444)), ManifestDataHolder.GetString2(26016)))
+            ParentId = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410444)), ManifestDataHolder.GetString2(26016)))
         End While
 
         For i As Integer = ManifestKeyHolder.GetInt(410452) To dr_ChildNode.Length - ManifestKeyHolder.GetInt(410448) Step ManifestKeyHolder.GetInt(410460)
@@ -274,7 +274,7 @@ Partial Public Class ReoGridForm
                 _ElementNode.DisplayName = StringReplacer.Replace(TextConverter.Normalize(_ElementNode.ElementName), ManifestDataHolder.GetString2(28034), "")
                 _ElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
                 _ElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
-                _ElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
+                _ElementNode.Id = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                 _ElementNode.Order = i
 
                 _ElementNode.Indent = element.Indent + ManifestKeyHolder.GetInt(410456)
@@ -282,7 +282,7 @@ Partial Public Class ReoGridForm
                 _ElementNode.FullPath = StringConverter.ToText(StringJoiner.Join(StringJoiner.Join(element.FullPath, RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(12799)))
                 _ElementNode.FullPathLabels = FilterBuilder3.BuildFilter(element.FullPathLabels, _ElementNode.LabelName, ManifestDataHolder.GetString2(12799))
                 _ElementNode.ChildNodes = IsDisplayable(_ElementNode, _ElementNode.Id, Order)
-                _ElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
+                _ElementNode.TagWeight = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                 _ElementNode.ParentNode = element
                 NodeAdder.AddNode(NodeList, _ElementNode)
                 NodeAdder.AddNode(_allNodes2, _ElementNode)
@@ -291,17 +291,17 @@ Partial Public Class ReoGridForm
 WhileCheck:
         If NodeCollectionCounter.CountOf(NodeList) = ManifestKeyHolder.GetInt(410464) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410468) Then
 
-            ParentId = IntConverter.GetParentKey(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410472)))
+            ParentId = IntConverter.ToInteger(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410472)))
 
 Check:
-            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
+            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
 
             If dr_ChildNode.Length = 0 Then
                 Order = Order + ManifestKeyHolder.GetInt(410476)
                 GoTo WhileCheck
 
             ElseIf dr_ChildNode.Length = ManifestKeyHolder.GetInt(410480) AndAlso NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410484)), ManifestDataHolder.GetString2(361178))))) = ManifestKeyHolder.GetConstant(410488) Then
-                ParentId = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410496)), ManifestDataHolder.GetString2(26016)))
+                ParentId = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410496)), ManifestDataHolder.GetString2(26016)))
                 GoTo Check
             Else
 
@@ -316,7 +316,7 @@ Check:
                         _NewElementNode.DisplayName = StringReplacer.Replace(TextConverter.Normalize(_NewElementNode.ElementName), ManifestDataHolder.GetString2(28034), "")
                         _NewElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
 
-                        _NewElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
+                        _NewElementNode.Id = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                         _NewElementNode.Order = i
 
                         _NewElementNode.Indent = element.Indent + ManifestKeyHolder.GetInt(410508)
@@ -324,7 +324,7 @@ Check:
                         _NewElementNode.FullPath = StringConverter.ToText(StringJoiner.Join(StringJoiner.Join(element.FullPath, RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(12799)))
                         _NewElementNode.FullPathLabels = FilterBuilder3.BuildFilter(element.FullPathLabels, _NewElementNode.LabelName, ManifestDataHolder.GetString2(12799))
                         _NewElementNode.ChildNodes = IsDisplayable(_NewElementNode, _NewElementNode.Id, Order + ManifestKeyHolder.GetInt(410512))
-                        _NewElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
+                        _NewElementNode.TagWeight = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                         _NewElementNode.ParentNode = element
                         NodeAdder.AddNode(NodeList, _NewElementNode)
                         NodeAdder.AddNode(_allNodes2, _NewElementNode)
@@ -341,12 +341,12 @@ Check:
         Dim dr_ChildNode As DataRow()
 
         While True
-            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
+            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
 
             If dr_ChildNode.Length <> ManifestKeyHolder.GetInt(410520) Then
                 Exit While
             End If
-            ParentId = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410524)), ManifestDataHolder.GetString2(26016)))
+            ParentId = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410524)), ManifestDataHolder.GetString2(26016)))
         End While
 
         For i As Integer = ManifestKeyHolder.GetInt(410532) To dr_ChildNode.Length - ManifestKeyHolder.GetInt(410528) Step ManifestKeyHolder.GetInt(410552)
@@ -361,7 +361,7 @@ Check:
                 _ElementNode.ElementName = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130)), Nothing, ManifestDataHolder.GetString2(76585), nameArguments, Nothing, Nothing, Nothing))
                 _ElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
                 _ElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
-                _ElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
+                _ElementNode.Id = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                 _ElementNode.Order = i
 
                 _ElementNode.Indent = element.Indent + ManifestKeyHolder.GetInt(410548)
@@ -369,7 +369,7 @@ Check:
                 _ElementNode.FullPath = StringConverter.ToText(StringJoiner.Join(StringJoiner.Join(element.FullPath, RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(12799)))
                 _ElementNode.FullPathLabels = FilterBuilder3.BuildFilter(element.FullPathLabels, _ElementNode.LabelName, ManifestDataHolder.GetString2(12799))
                 _ElementNode.ChildNodes = IsDisplayable(_ElementNode, _ElementNode.Id, Order)
-                _ElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
+                _ElementNode.TagWeight = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                 _ElementNode.ParentNode = element
                 NodeAdder.AddNode(NodeList, _ElementNode)
             End If
@@ -377,17 +377,17 @@ Check:
 WhileCheck:
         If NodeCollectionCounter.CountOf(NodeList) = ManifestKeyHolder.GetInt(410556) And Order < ListCounter.Count(_formulaItems) - ManifestKeyHolder.GetInt(410560) Then
 
-            ParentId = IntConverter.GetParentKey(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410564)))
+            ParentId = IntConverter.ToInteger(IndexedItemReader.ItemAt(_formulaItems, Order + ManifestKeyHolder.GetInt(410564)))
 
 Check:
-            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
+            dr_ChildNode = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(36402)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), IndexBoxer.Box(ParentId)), ManifestDataHolder.GetString2(26335))
 
             If dr_ChildNode.Length = 0 Then
                 Order = Order + ManifestKeyHolder.GetInt(410568)
                 GoTo WhileCheck
 
             ElseIf dr_ChildNode.Length = ManifestKeyHolder.GetInt(410572) Then
-                ParentId = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410576)), ManifestDataHolder.GetString2(26016)))
+                ParentId = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(ManifestKeyHolder.GetInt(410576)), ManifestDataHolder.GetString2(26016)))
                 GoTo Check
             Else
 
@@ -404,7 +404,7 @@ Check:
                         _NewElementNode.ElementName = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130)), Nothing, ManifestDataHolder.GetString2(76585), nameArguments, Nothing, Nothing, Nothing))
                         _NewElementNode.LabelName = StringConverter.ToText(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(27604)))
                         _NewElementNode.IsAbstract = BoolCaster.ToBoolean(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(128456)))))
-                        _NewElementNode.Id = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
+                        _NewElementNode.Id = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(26016)))
                         _NewElementNode.Order = i
 
                         _NewElementNode.Indent = element.Indent + ManifestKeyHolder.GetInt(410600)
@@ -412,7 +412,7 @@ Check:
                         _NewElementNode.FullPath = StringConverter.ToText(StringJoiner.Join(StringJoiner.Join(element.FullPath, RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(21130))), ManifestDataHolder.GetString2(12799)))
                         _NewElementNode.FullPathLabels = FilterBuilder3.BuildFilter(element.FullPathLabels, _NewElementNode.LabelName, ManifestDataHolder.GetString2(12799))
                         _NewElementNode.ChildNodes = IsDisplayable(_NewElementNode, _NewElementNode.Id, Order + ManifestKeyHolder.GetInt(410604))
-                        _NewElementNode.TagWeight = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
+                        _NewElementNode.TagWeight = IntConverter.ToInteger(RowFieldReader.GetColumnValue(dr_ChildNode(i), ManifestDataHolder.GetString2(219702)))
                         _NewElementNode.ParentNode = element
                         NodeAdder.AddNode(NodeList, _NewElementNode)
                     End If
@@ -444,14 +444,14 @@ Check:
         Dim Qur As String
         Qur = ManifestDataHolder.GetString2(496774)
 
-        Dim retvalueDateupdate As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))
+        Dim retvalueDateupdate As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))
         If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410692) <> 0) <> 0 Then
             Dim result As MsgBoxResult = MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(410696), MsgBoxStyle), Nothing)
         Else
             Dim OleYearparameter As OleDbParameter
             OleYearparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(467101), _viewMode)
             Qur = ManifestDataHolder.GetString2(497038)
-            Dim retvalueYearupdate As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))
+            Dim retvalueYearupdate As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))
             If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410700) <> 0) <> 0 Then
                 Dim result As MsgBoxResult = MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(410704), MsgBoxStyle), Nothing)
             End If
@@ -461,7 +461,7 @@ Check:
 
     Private Function ReadStoredValue() As Integer
         Dim DrEle As DataRow()
-        DrEle = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(497320)))
+        DrEle = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(27712), SessionState.ToStr(_reportCode), ManifestDataHolder.GetString2(497320)))
         If DrEle.Length > ManifestKeyHolder.GetInt(410708) Then
             ReadStoredValue = CInt(Fix(IntegerConverter.ToNumber(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DrEle(ManifestKeyHolder.GetInt(410712)), ManifestDataHolder.GetString2(19812))))))))
         Else

@@ -25,7 +25,7 @@ Partial Public Class ReoGridForm
 
             ' Only the first table of the result is counted, so rows in any further tables do not
             ' affect the menu colour.
-            If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableAccess.GetItem(App.DataSetAccessor.Current(_dataSet), App.ManifestKeyHolder.GetInt(408240)))) > App.ManifestKeyHolder.GetInt(408244) Then
+            If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableAccess.GetItem(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(408240)))) > App.ManifestKeyHolder.GetInt(408244) Then
                 ' Whether TableMenu or ExTables is updated depends on _viewMode alone, not on the
                 ' row-count branch.
                 Dim menuUpdated As Boolean = App.FormRegistry.LicenseConfig.SetMenuColr1(App.IndexFormatter.ToText(EntityId), App.ManifestKeyHolder.GetInt(408248) <> 0, CType(App.ConditionalText.Choose(_viewMode = App.ManifestKeyHolder.GetInt(408252), App.FormRegistry.LicenseConfig.TableMenu, App.FormRegistry.LicenseConfig.ExTables), ToolStripMenuItem))
@@ -74,10 +74,10 @@ Partial Public Class ReoGridForm
 
                 ' Nothing is written unless the dataset has more tables than the threshold, so an
                 ' empty result leaves _hasData at the reset value.
-                If App.TableCounter.Count(App.DataSetAccessor.Current(_dataSet)) > App.ManifestKeyHolder.GetInt(408288) Then
+                If App.TableCounter.Count(App.DataSetAccessor.GetTables(_dataSet)) > App.ManifestKeyHolder.GetInt(408288) Then
                     ' Rows are limited to the current OperatorId and sorted, and cells accumulate
                     ' in that order.
-                    Dim rows As DataRow() = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(494840), App.SessionState.ToStr(OperatorId), App.ManifestDataHolder.GetString2(12688)), App.ManifestDataHolder.GetString2(27591))
+                    Dim rows As DataRow() = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19943)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(494840), App.SessionState.ToStr(OperatorId), App.ManifestDataHolder.GetString2(12688)), App.ManifestDataHolder.GetString2(27591))
                     For Each row As DataRow In rows
                         _hasData = App.ManifestKeyHolder.GetInt(408296) <> 0
                         ' The requirement string carries both coordinates. The text after one
@@ -152,9 +152,9 @@ Partial Public Class ReoGridForm
                 ' FillSummaryCells repeats this calculation, so both methods filter on the same
                 ' value.
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(AmountText), "", App.ManifestKeyHolder.GetInt(408352) <> 0) <> 0 Then
-                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408356)))
+                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408356)))
                 Else
-                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
+                    ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
                 End If
 
                 If Not (_isDesignMode) Then
@@ -162,7 +162,7 @@ Partial Public Class ReoGridForm
                     ' OperatorId is applied afterwards as a row filter.
                     _remoteServer.GetDataSet(App.AppSettings.Connection, App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(494909), App.IndexBoxer.ToText(ComboValue), App.ManifestDataHolder.GetString2(494984), ReferenceCode, App.ManifestDataHolder.GetString2(230771), App.IndexBoxer.ToText(CurrentRound)}), App.AppSettings.ConnectionStatus, _dataSet, App.ManifestDataHolder.GetString2(19943))
                 End If
-                Dim detailRows As DataRow() = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(19943)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(494995), App.SessionState.ToStr(OperatorId), App.ManifestDataHolder.GetString2(12688)), App.ManifestDataHolder.GetString2(27591))
+                Dim detailRows As DataRow() = App.RowSelector.SelectRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19943)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(494995), App.SessionState.ToStr(OperatorId), App.ManifestDataHolder.GetString2(12688)), App.ManifestDataHolder.GetString2(27591))
                 For Each detailRow As DataRow In detailRows
                     ' Here the row's key is looked up as stored, with no normalisation or row
                     ' parsing. The value goes to the mapped cell itself.
@@ -285,9 +285,9 @@ Partial Public Class ReoGridForm
                     ' FillReportCells, so the prefix filter below matches the detail data loaded
                     ' there.
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(AmountText), "", App.ManifestKeyHolder.GetInt(408600) <> 0) <> 0 Then
-                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408604)))
+                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ComboSelectedIndexReader.GetText(ComboBox2)) + App.ManifestKeyHolder.GetConstant(408604)))
                     Else
-                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
+                        ComboValue = CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))))
                     End If
 
                     Dim key As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))
@@ -352,7 +352,7 @@ Partial Public Class ReoGridForm
 
             ' Row headers are indexed by position while addresses are built from _currentRow2,
             ' hence the ManifestKeyHolder offset when addressing the header.
-            App.RowHeaderFlagSetter.SetExpanded(App.HeaderItemReader.GetRow(App.SheetRowHeadersReader.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentRow2 - App.ManifestKeyHolder.GetInt(408648)), App.ManifestKeyHolder.GetInt(408652) <> 0)
+            App.RowHeaderFlagSetter.SetVisible(App.HeaderItemReader.GetRow(App.SheetRowHeadersReader.GetRowHeaders(App.GridAccessor.GetWorksheet(ReoGridControl1)), _currentRow2 - App.ManifestKeyHolder.GetInt(408648)), App.ManifestKeyHolder.GetInt(408652) <> 0)
             ' headerRow keeps this node's row, because the recursive call moves _currentRow2 past
             ' the children.
             headerRow = _currentRow2

@@ -97,7 +97,7 @@ Partial Public Class ReoGridForm
         ' with the roll-up at 490.
         If _viewMode = AppHelpers.EnumLookup.GetInt(405732) Then
             Dim w As ElementNode = ResolveElementNode(g.Cell)
-            Dim labelTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
+            Dim labelTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
             ' The filter is the fixed fragments joined with the element's LabelName and
             ' OperatorId, which appears twice. It is evaluated against the table taken at 70 from
             ' the current import data set.
@@ -145,7 +145,7 @@ Partial Public Class ReoGridForm
                     ' Only one element of the matched list, picked by a fixed index, receives the
                     ' total; any further matches are left alone.
                     If AppHelpers.ListCounter3.Count(totalCells) > AppHelpers.EnumLookup.GetInt(405780) Then
-                        Dim childTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
+                        Dim childTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
                         Dim childParts As String() = New String(AppHelpers.EnumLookup.GetInt(405784) - 1) {}
                         childParts(AppHelpers.EnumLookup.GetInt(405788)) = AppHelpers.ManifestDataHolder.GetString2(360050)
                         childParts(AppHelpers.EnumLookup.GetInt(405792)) = AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(ar.Row, AppHelpers.ManifestDataHolder.GetString2(128399))))
@@ -214,7 +214,7 @@ Partial Public Class ReoGridForm
                 Return
             End If
             ' Path fallback: rows whose field matches the element's FullPath.
-            x = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(w.FullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))
+            x = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(w.FullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))
             If x.Length > AppHelpers.EnumLookup.GetInt(405868) Then
                 ' detailRows holds the path result set. x is overwritten at 168 with linked rows,
                 ' which leaves this loop's rows and bound untouched.
@@ -238,7 +238,7 @@ Partial Public Class ReoGridForm
                     If AppHelpers.ListCounter3.Count(detailTotalCells) > AppHelpers.EnumLookup.GetInt(405880) Then
                         ' Linked rows are those whose field equals this detail row's value from
                         ' the other named column.
-                        x = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lv.Row, AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                        x = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lv.Row, AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         _isDirty = AppHelpers.EnumLookup.GetInt(405884) <> 0
                         AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(detailTotalCells, AppHelpers.EnumLookup.GetInt(405888)), "")
                         Dim detailTotal As Decimal = 0D
@@ -317,7 +317,7 @@ Partial Public Class ReoGridForm
             ' groupScope and byt are the same object, so the Rows assigned at 254 are what 255 and
             ' 257 read.
             Dim groupScope As GroupContext = byt
-            Dim groupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
+            Dim groupTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
             Dim groupParts As String() = New String(AppHelpers.EnumLookup.GetInt(406028) - 1) {}
             groupParts(AppHelpers.EnumLookup.GetInt(406032)) = AppHelpers.ManifestDataHolder.GetString2(491816)
             Dim labelTarget As String() = groupParts
@@ -369,7 +369,7 @@ Partial Public Class ReoGridForm
                     Dim groupTotalCells As List(Of unvell.ReoGrid.Cell) = Enumerable.ToList(Enumerable.Select(groupCandidates, groupSelector))
                     If AppHelpers.ListCounter3.Count(groupTotalCells) > AppHelpers.EnumLookup.GetInt(406100) Then
                         hasGroupTotals = (AppHelpers.EnumLookup.GetInt(406104) And &HFF) <> 0
-                        Dim memberTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
+                        Dim memberTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(28284))
                         Dim memberParts As String() = New String(AppHelpers.EnumLookup.GetInt(406108) - 1) {}
                         memberParts(AppHelpers.EnumLookup.GetInt(406112)) = AppHelpers.ManifestDataHolder.GetString2(360050)
                         memberParts(AppHelpers.EnumLookup.GetInt(406116)) = AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(cmb.Row, AppHelpers.ManifestDataHolder.GetString2(128399))))
@@ -431,7 +431,7 @@ Partial Public Class ReoGridForm
                     Dim fmt As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.MethodInvoker.InvokeGet(innerPath, argsPathNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
                     ' Replacing byt.Rows here does not affect the group loop above, which has
                     ' finished and iterated its own groupRows reference.
-                    byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(fmt), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(fmt), AppHelpers.ManifestDataHolder.GetString2(12688)))
                     If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406216) Then
                         Dim pathStart As unvell.ReoGrid.Cell
                         Dim pathEnd As unvell.ReoGrid.Cell
@@ -459,7 +459,7 @@ Partial Public Class ReoGridForm
                             ' assignment replaces it. The linked rows therefore come from one
                             ' fixed-index row of that result. Splitting this into two statements
                             ' in the other order would index the new set instead.
-                            byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406236)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                            byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406236)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                             If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406240) Then
                                 _isDirty = AppHelpers.EnumLookup.GetInt(406244) <> 0
                                 AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(pathTotalCells, AppHelpers.EnumLookup.GetInt(406248)), "")
@@ -515,7 +515,7 @@ Partial Public Class ReoGridForm
                 argsListNode(AppHelpers.EnumLookup.GetInt(406316)) = AppHelpers.EnumLookup.GetInt(406320)
                 ' Same selVal replacement in FullPath as at 337.
                 Dim lst As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.MethodInvoker.InvokeGet(innerList, argsListNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
-                byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(lst), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(lst), AppHelpers.ManifestDataHolder.GetString2(12688)))
                 If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406324) Then
                     Dim listStart As unvell.ReoGrid.Cell
                     Dim listEnd As unvell.ReoGrid.Cell
@@ -539,7 +539,7 @@ Partial Public Class ReoGridForm
                     If AppHelpers.ListCounter3.Count(listTotalCells) > AppHelpers.EnumLookup.GetInt(406340) Then
                         ' As at 360, byt.Rows is read from the lookup at 411 before the assignment
                         ' replaces it.
-                        byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406344)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                        byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(byt.Rows(AppHelpers.EnumLookup.GetInt(406344)), AppHelpers.ManifestDataHolder.GetString2(157765)))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406348) Then
                             _isDirty = AppHelpers.EnumLookup.GetInt(406352) <> 0
                             AppHelpers.CellDataWriter.SetData(AppHelpers.CellListReader.ItemAt(listTotalCells, AppHelpers.EnumLookup.GetInt(406356)), "")

@@ -24,28 +24,28 @@ Partial Public Class ReoGridForm
                 If (_viewMode = App.ManifestKeyHolder.GetInt(411936)) Then
                     ' In this view mode the start and end rows are shifted by configured
                     ' constants. In the other mode the selection rows are used as they are.
-                    Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeStartReader.GetStartRow(_selectedRange))) - App.ManifestKeyHolder.GetConstant(411940))))
-                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeRowReader.GetEndRow(_selectedRange))) + App.ManifestKeyHolder.GetConstant(411948))))
+                    Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(CObj(App.RangeStartReader.GetStartRow(_selectedRange))) - App.ManifestKeyHolder.GetConstant(411940))))
+                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(CObj(App.RangeRowReader.GetEndRow(_selectedRange))) + App.ManifestKeyHolder.GetConstant(411948))))
 
                     ' The end column letter is a character code plus startRow, so a later start
                     ' row gives a later letter.
                     letterChar = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(411956) + startRow)
                     endLetter = App.CharToString.Convert(letterChar)
-                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(endRow)))))
-                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(startLetter, App.IndexFormatter.ToText(endRow)))
-                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
+                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(endRow)))))
+                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(startLetter, App.IndexFormatter.ToText(endRow)))
+                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
                 Else
-                    Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeStartReader.GetStartRow(_selectedRange))))))
-                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(CObj(App.RangeRowReader.GetEndRow(_selectedRange))))))
+                    Dim startRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(CObj(App.RangeStartReader.GetStartRow(_selectedRange))))))
+                    Dim endRow As Integer = CInt(Fix(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(CObj(App.RangeRowReader.GetEndRow(_selectedRange))))))
 
                     letterChar = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(411960) + startRow)
                     endLetter = App.CharToString.Convert(letterChar)
-                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(12221)))))
-                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(77933)))
-                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
+                    headerText = App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(12221)))))
+                    firstCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.ManifestDataHolder.GetString2(77933)))
+                    lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
                 End If
 
-                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetSheet(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
+                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
 
                 ' Only header cells whose display text is not blank after trimming are counted.
                 ' This count is the divisor for the average below.
@@ -58,7 +58,7 @@ Partial Public Class ReoGridForm
                 ' minimum.
                 If (App.ListCounter3.Count(valueCells) > App.ManifestKeyHolder.GetInt(411964)) Then
 
-                    Dim lastValue As Double = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.CellListReader.GetItem(valueCells, App.ListCounter3.Count(valueCells) - App.ManifestKeyHolder.GetInt(411968)))))
+                    Dim lastValue As Double = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.CellListReader.GetItem(valueCells, App.ListCounter3.Count(valueCells) - App.ManifestKeyHolder.GetInt(411968)))))
                     If (App.StringComparer.CompareString(App.TextNormalizer.Normalize(headerText), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(499194)), App.ManifestKeyHolder.GetInt(411972) <> 0) = 0) Then
 
                         ' For example, a lastValue of 1200 with 4 filled header cells gives 300
@@ -125,7 +125,7 @@ Partial Public Class ReoGridForm
                     parts(App.ManifestKeyHolder.GetInt(412044)) = App.SessionState.ToStr(CObj(App.ManifestDataHolder.GetString2(500402)))
                     parts(App.ManifestKeyHolder.GetInt(412048)) = App.ManifestDataHolder.GetString2(501286)
                     parts(App.ManifestKeyHolder.GetInt(412052)) = App.IndexFormatter.ToText(CurrentRound)
-                    Dim result As Integer = App.IntConverter.GetParentKey(CObj(server.ExecuteNonQueryNew(connection, App.ArrayJoiner.JoinValues(parts), App.AppSettings.LastMessage, Nothing)))
+                    Dim result As Integer = App.IntConverter.ToInteger(CObj(server.ExecuteNonQueryNew(connection, App.ArrayJoiner.JoinValues(parts), App.AppSettings.LastMessage, Nothing)))
                 Else
                     Dim server As RemoteClass.RemoteServer = _remoteServer
                     Dim connection As String = App.AppSettings.ReportSubtitle
@@ -136,7 +136,7 @@ Partial Public Class ReoGridForm
                     parts(App.ManifestKeyHolder.GetInt(412072)) = App.SessionState.ToStr(CObj(App.ManifestDataHolder.GetString2(500794)))
                     parts(App.ManifestKeyHolder.GetInt(412076)) = App.ManifestDataHolder.GetString2(501286)
                     parts(App.ManifestKeyHolder.GetInt(412080)) = App.IndexFormatter.ToText(CurrentRound)
-                    Dim result As Integer = App.IntConverter.GetParentKey(CObj(server.ExecuteNonQueryNew(connection, App.ArrayJoiner.JoinValues(parts), App.AppSettings.LastMessage, Nothing)))
+                    Dim result As Integer = App.IntConverter.ToInteger(CObj(server.ExecuteNonQueryNew(connection, App.ArrayJoiner.JoinValues(parts), App.AppSettings.LastMessage, Nothing)))
                 End If
             End If
         Catch ex As Exception

@@ -227,7 +227,7 @@ Partial Public Class ReoGridForm
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 Dim lastRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411508)
                 For rowIndex As Integer = firstRow To lastRow
-                    If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(
+                    If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(
                                     GridCellDataReader.GetData(
                                         AddressedCellReader.GetCellByAddress(
                                             SheetAccessor2.GetCells(

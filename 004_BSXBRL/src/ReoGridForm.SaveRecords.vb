@@ -31,7 +31,7 @@ Partial Public Class ReoGridForm
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330705)).Value = CStr(row(App.ManifestDataHolder.GetString2(219197)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(28440)).Value = CStr(row(App.ManifestDataHolder.GetString2(28060)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(131109)).Value = row(App.ManifestDataHolder.GetString2(21383))
-                    cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(45848)))
+                    cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(45848)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330742)).Value = OperatorId
                     cmd.CommandText = App.ManifestDataHolder.GetString2(484979)
                     If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))) > App.EnumLookup.GetInt(413556) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413560) <> 0) = App.EnumLookup.GetInt(413564)) Then
@@ -55,10 +55,10 @@ Partial Public Class ReoGridForm
                     For Each row As DataRow In DetailTable.Rows
                         cmd.Parameters(App.ManifestDataHolder.GetString2(37901)).Value = CStr(row(App.ManifestDataHolder.GetString2(135666)))
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140516)).Value = CStr(row(App.ManifestDataHolder.GetString2(42269)))
-                        cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(45848)))
+                        cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(45848)))
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140556)).Value = App.EnumLookup.GetInt(413608)
-                        cmd.Parameters(App.ManifestDataHolder.GetString2(140573)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(140600)))
-                        cmd.Parameters(App.ManifestDataHolder.GetString2(140625)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(140650)))
+                        cmd.Parameters(App.ManifestDataHolder.GetString2(140573)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(140600)))
+                        cmd.Parameters(App.ManifestDataHolder.GetString2(140625)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(140650)))
                         cmd.Parameters(App.ManifestDataHolder.GetString2(140673)).Value = CStr(row(App.ManifestDataHolder.GetString2(42294)))
                         cmd.CommandText = App.ManifestDataHolder.GetString2(505041)
                         If Not (CInt(_remoteServer.ExecuteNonQuery2017(App.AppSettings.Connection, cmd.CommandText, App.AppSettings.ConnectionStatus, App.SessionState.ParametersToStringArray(cmd))) > App.EnumLookup.GetInt(413612) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413616) <> 0) = App.EnumLookup.GetInt(413620)) Then
@@ -77,15 +77,15 @@ Partial Public Class ReoGridForm
                     End If
                     If App.AppSettings.EmptyText = "" Then
                         Dim r As MsgBoxResult = MsgBox(App.ManifestDataHolder.GetString2(265497), CType(App.EnumLookup.GetInt(413644), MsgBoxStyle), App.ManifestDataHolder.GetString2(99458))
-                        App.ItemRecorder.Record(SelectedKeys)
+                        App.ItemRecorder.Clear(SelectedKeys)
                     End If
                 End If
             End If
         Else
             If App.StringConverter2.AsString(AmountText) <> "" Then
-                ComboValue = CInt(App.DoubleConverter.ParseInt(App.ComboSelectedIndexReader.GetComboText(ComboBox2)) + App.EnumLookup.GetConstant(413652))
+                ComboValue = CInt(App.DoubleConverter.ToDouble(App.ComboSelectedIndexReader.GetComboText(ComboBox2)) + App.EnumLookup.GetConstant(413652))
             Else
-                ComboValue = CInt(App.DoubleConverter.ParseInt(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))
+                ComboValue = CInt(App.DoubleConverter.ToDouble(App.ComboSelectionReader.GetSelectedValue(ComboBox2)))
             End If
             If CInt(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.ManifestDataHolder.GetString2(505443) & App.SessionState.ToStr(App.SessionState.Clean(ReferenceCode)) & App.ManifestDataHolder.GetString2(505498) & App.SessionState.ToStr(OperatorId) & App.ManifestDataHolder.GetString2(505535) & CurrentRound & App.ManifestDataHolder.GetString2(505606) & ComboValue & App.ManifestDataHolder.GetString2(505635) & App.SessionState.ToStr(App.SessionState.Clean(ReferenceCode)) & App.ManifestDataHolder.GetString2(505712) & App.SessionState.ToStr(OperatorId) & App.ManifestDataHolder.GetString2(322526), App.AppSettings.ConnectionStatus, Nothing)) > App.EnumLookup.GetInt(413716) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(413720) <> 0) = App.EnumLookup.GetInt(413724) Then
                 If App.AppSettings.EmptyText = "" Then
@@ -133,8 +133,8 @@ Partial Public Class ReoGridForm
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330230)).Value = CStr(row(App.ManifestDataHolder.GetString2(351251)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(28440)).Value = IIf(App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(cmb_Round), App.ManifestDataHolder.GetString2(78515), App.EnumLookup.GetInt(413796) <> 0) = App.EnumLookup.GetInt(413800), App.ManifestDataHolder.GetString2(505805), CStr(row(App.ManifestDataHolder.GetString2(28060))))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(131109)).Value = row(App.ManifestDataHolder.GetString2(21383))
-                    cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(45848)))
-                    cmd.Parameters(App.ManifestDataHolder.GetString2(331940)).Value = App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(362086)))
+                    cmd.Parameters(App.ManifestDataHolder.GetString2(37937)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(45848)))
+                    cmd.Parameters(App.ManifestDataHolder.GetString2(331940)).Value = App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(362086)))
                     cmd.Parameters(App.ManifestDataHolder.GetString2(331346)).Value = ComboValue
                     cmd.Parameters(App.ManifestDataHolder.GetString2(330742)).Value = OperatorId
                     cmd.CommandText = App.ManifestDataHolder.GetString2(331957)
@@ -171,7 +171,7 @@ Partial Public Class ReoGridForm
                     cmd = App.CommandFactory.CreateCommand()
                     comboTable = CType(App.DataSourceReader.GetDataSource(ComboBox2), DataTable)
                     For Each row As DataRow In comboTable.Rows
-                        Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), App.ManifestDataHolder.GetString2(12799) & App.DoubleConverter.ParseInt(row(App.ManifestDataHolder.GetString2(96981))) & App.ManifestDataHolder.GetString2(126228) & CurrentRemark)
+                        Dim details As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(37901), App.ManifestDataHolder.GetString2(12799) & App.DoubleConverter.ToDouble(row(App.ManifestDataHolder.GetString2(96981))) & App.ManifestDataHolder.GetString2(126228) & CurrentRemark)
                         Dim element As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330678), "")
                         Dim defid As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(329971), App.ManifestDataHolder.GetString2(345221))
                         Dim scale As OleDbParameter = cmd.Parameters.AddWithValue(App.ManifestDataHolder.GetString2(330705), "")

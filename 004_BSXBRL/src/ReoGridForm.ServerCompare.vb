@@ -43,9 +43,9 @@ Partial Public Class ReoGridForm
             ' constant. Otherwise it comes from the selected item itself. The value is sent in
             ' the query parts below.
             If App.StringComparer.CompareString(StringConverter2.AsString(AmountText), "", ManifestKeyHolder.GetInt(412088) <> 0) <> 0 Then
-                ComboValue = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ComboSelectedIndexReader.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(412092)))
+                ComboValue = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ComboSelectedIndexReader.GetSelectedIndex(ComboBox2)) + ManifestKeyHolder.GetConstant(412092)))
             Else
-                ComboValue = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(ComboSelectionReader.GetSelectedItem(ComboBox2)))))
+                ComboValue = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(ComboSelectionReader.GetSelectedItem(ComboBox2)))))
             End If
 
             Dim mapKeys As ICollection
@@ -95,7 +95,7 @@ Partial Public Class ReoGridForm
                     For itemIndex As Integer = ManifestKeyHolder.GetInt(412156) To KeyListCounter.Count(editedKeys) - ManifestKeyHolder.GetInt(412152) Step ManifestKeyHolder.GetInt(412196)
                         ' Only rows whose filtered column matches the current OperatorId are
                         ' taken.
-                        rows = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
+                        rows = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                         For Each reportRow As DataRow In rows
                             ' A report row whose code has no entry in _cellMap gives no key
                             ' and is skipped by the check below.
@@ -143,7 +143,7 @@ Partial Public Class ReoGridForm
                     _remoteServer.GetDataSet(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, ds, ManifestDataHolder.GetString2(19943))
 
                     For itemIndex As Integer = ManifestKeyHolder.GetInt(412236) To KeyListCounter.Count(highlightedKeys) - ManifestKeyHolder.GetInt(412232) Step ManifestKeyHolder.GetInt(412276)
-                        Dim yearRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
+                        Dim yearRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                         For Each reportRow As DataRow In yearRows
                             Dim key As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))))
                             position = CellPositionFactory.GetStart(_selectedRange)
@@ -341,8 +341,8 @@ Partial Public Class ReoGridForm
                         For debitIndex As Integer = ManifestKeyHolder.GetInt(412608) To LedgerRowCounter.Count(debitRows) - ManifestKeyHolder.GetInt(412604) Step ManifestKeyHolder.GetInt(412640)
                             ' The server rows are read only when the dataset's count is above
                             ' the threshold. Otherwise this column adds nothing to the map.
-                            If RowCounter.Count(DataSetAccessor.Current(ds)) > ManifestKeyHolder.GetInt(412612) Then
-                                Dim matchRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
+                            If RowCounter.Count(DataSetAccessor.GetTables(ds)) > ManifestKeyHolder.GetInt(412612) Then
+                                Dim matchRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                                 For Each reportRow As DataRow In matchRows
                                     Dim key As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))))
                                     If key IsNot Nothing Then
@@ -359,8 +359,8 @@ Partial Public Class ReoGridForm
                         Next
                     ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(412644) Then
                         For creditIndex As Integer = ManifestKeyHolder.GetInt(412652) To LedgerRowCounter.Count(creditRows) - ManifestKeyHolder.GetInt(412648) Step ManifestKeyHolder.GetInt(412684)
-                            If RowCounter.Count(DataSetAccessor.Current(ds)) > ManifestKeyHolder.GetInt(412656) Then
-                                Dim matchRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
+                            If RowCounter.Count(DataSetAccessor.GetTables(ds)) > ManifestKeyHolder.GetInt(412656) Then
+                                Dim matchRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                                 For Each reportRow As DataRow In matchRows
                                     Dim key As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))))
                                     If key IsNot Nothing Then
@@ -381,7 +381,7 @@ Partial Public Class ReoGridForm
                 offset = ManifestKeyHolder.GetInt(412692)
                 ' The number of trailing columns left out of the balance pass depends on
                 ' whether the range ends at a configured column.
-                If DoubleConverter.ParseInt(RangeEndColumnReader.GetEndColumn(_selectedRange)) = ManifestKeyHolder.GetConstant(412696) Then
+                If DoubleConverter.ToDouble(RangeEndColumnReader.GetEndColumn(_selectedRange)) = ManifestKeyHolder.GetConstant(412696) Then
                     offset = ManifestKeyHolder.GetInt(412704)
                 Else
                     offset = ManifestKeyHolder.GetInt(412708)
@@ -469,8 +469,8 @@ Partial Public Class ReoGridForm
 
                 ' With the dataset count at or below the threshold, no amounts are stored and
                 ' the loop below finds no keys.
-                If RowCounter.Count(DataSetAccessor.Current(ds)) > ManifestKeyHolder.GetInt(412788) Then
-                    Dim addressRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494840), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
+                If RowCounter.Count(DataSetAccessor.GetTables(ds)) > ManifestKeyHolder.GetInt(412788) Then
+                    Dim addressRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494840), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                     For Each reportRow As DataRow In addressRows
                         Dim address As String = StringConverter.ToText(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))
                         ' The suffix after the separator looks up the mapped key, and the

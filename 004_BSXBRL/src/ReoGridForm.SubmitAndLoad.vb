@@ -20,18 +20,18 @@ Partial Public Class ReoGridForm
         If _viewMode = AppHelpers.EnumLookup.GetInt(416424) Then
             ' VB's Or evaluates both sides, left to right. The lookup query always runs first, and
             ' ConnectionStatus is read after it returns.
-            If AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416428) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416432) <> 0) = AppHelpers.EnumLookup.GetInt(416436) Then
+            If AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416428) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416432) <> 0) = AppHelpers.EnumLookup.GetInt(416436) Then
                 ' The report code is written with one substring removed, paired with the chosen
                 ' year index.
-                Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512632), AppHelpers.SessionState.ToStr(AppHelpers.StringReplacer.Replace(_reportCode, AppHelpers.ManifestDataHolder.GetString2(75870), "")), AppHelpers.ManifestDataHolder.GetString2(512729), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512632), AppHelpers.SessionState.ToStr(AppHelpers.StringReplacer.Replace(_reportCode, AppHelpers.ManifestDataHolder.GetString2(75870), "")), AppHelpers.ManifestDataHolder.GetString2(512729), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
             Else
                 Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416440), MsgBoxStyle), Nothing)
             End If
-        ElseIf AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, If(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode), ""), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416444) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416448) <> 0) = AppHelpers.EnumLookup.GetInt(416452) Then
+        ElseIf AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, If(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode), ""), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416444) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416448) <> 0) = AppHelpers.EnumLookup.GetInt(416452) Then
             ' The selection text spans the worksheet from its start position to its end position,
             ' not the user's current selection.
             Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
-            Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+            Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416456), MsgBoxStyle), Nothing)
         End If
@@ -61,18 +61,18 @@ Partial Public Class ReoGridForm
             ' With a year selected, the existence check includes the year; without one, it uses
             ' the three-part filter with no year.
             If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) Then
-                found = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                found = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
             Else
-                found = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                found = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512553), AppHelpers.SessionState.ToStr(_reportCode), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
             End If
             If found > AppHelpers.EnumLookup.GetInt(416480) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416484) <> 0) = AppHelpers.EnumLookup.GetInt(416488) Then
-                Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512632), AppHelpers.SessionState.ToStr(AppHelpers.StringReplacer.Replace(_reportCode, AppHelpers.ManifestDataHolder.GetString2(75870), "")), AppHelpers.ManifestDataHolder.GetString2(512729), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512632), AppHelpers.SessionState.ToStr(AppHelpers.StringReplacer.Replace(_reportCode, AppHelpers.ManifestDataHolder.GetString2(75870), "")), AppHelpers.ManifestDataHolder.GetString2(512729), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
             Else
                 Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416492), MsgBoxStyle), Nothing)
             End If
-        ElseIf AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode, AppHelpers.ManifestDataHolder.GetString2(512809), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416496) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416500) <> 0) = AppHelpers.EnumLookup.GetInt(416504) Then
+        ElseIf AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode, AppHelpers.ManifestDataHolder.GetString2(512809), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416496) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416500) <> 0) = AppHelpers.EnumLookup.GetInt(416504) Then
             Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
-            Dim ret As Integer = AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+            Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416508), MsgBoxStyle), Nothing)
         End If
@@ -159,7 +159,7 @@ Partial Public Class ReoGridForm
                     AppHelpers.ButtonTextSetter.SetText(Button5, AppHelpers.ManifestDataHolder.GetString2(513274))
                     AppHelpers.VisibilitySetter.SetVisible(Button5, AppHelpers.EnumLookup.GetInt(416616) <> 0)
                 ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(127061)), AppHelpers.EnumLookup.GetInt(416620) <> 0) = 0 Then
-                    AppHelpers.ExcelCleanup.Clean(Button5)
+                    AppHelpers.ExcelCleanup.Refresh(Button5)
                     AppHelpers.VisibilitySetter.SetVisible(Button5, AppHelpers.EnumLookup.GetInt(416624) <> 0)
                 Else
                     AppHelpers.ControlRefresher2.Refresh(Button5)
@@ -185,7 +185,7 @@ Partial Public Class ReoGridForm
 
             ' _filterItems was filled at the top of this method, so the set of codes tested here
             ' is fixed by that list.
-            If AppHelpers.ListContainsChecker.IsExcluded(_filterItems, _reportCode) Then
+            If AppHelpers.ListContainsChecker.Contains(_filterItems, _reportCode) Then
                 AppHelpers.VisibilitySetter.SetVisible(btn_FillDetails, AppHelpers.EnumLookup.GetInt(416656) <> 0)
                 AppHelpers.VisibilitySetter.SetVisible(Btn_listsofdoc, AppHelpers.EnumLookup.GetInt(416660) <> 0)
                 AppHelpers.LocationSetter.SetLocation(Btn_listsofdoc, New Point(AppHelpers.EnumLookup.GetInt(416664), AppHelpers.EnumLookup.GetInt(416668)))
@@ -233,7 +233,7 @@ Partial Public Class ReoGridForm
             If AppHelpers.ListCounter3.Count(cells) > AppHelpers.EnumLookup.GetInt(416728) Then
                 ' The column is passed through a double parse and rounded before use, so
                 ' lastColumn is always a whole number.
-                Dim lastColumn As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellColumnIndexReader.GetColumn(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(416732))))))
+                Dim lastColumn As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellColumnIndexReader.GetColumn(AppHelpers.CellListReader.GetItem(cells, AppHelpers.EnumLookup.GetInt(416732))))))
                 Dim lastLabel As String = ToColumnLabel(lastColumn)
                 ' The masked constant decides the starting state. The scan only ever sets found
                 ' from another masked constant and stops at the first hit.
@@ -413,7 +413,7 @@ Partial Public Class ReoGridForm
                     End If
                 ElseIf AppHelpers.AppSettings.DecimalPlaces <> EntityId Then
                     If AppHelpers.StringComparer.CompareString(_reportCode, AppHelpers.ManifestDataHolder.GetString2(498653), AppHelpers.EnumLookup.GetInt(417176) <> 0) = 0 Then
-                        Dim rowCount As Integer = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(513930), AppHelpers.IndexFormatter.ToText(AppHelpers.AppSettings.DecimalPlaces), AppHelpers.ManifestDataHolder.GetString2(513939))).Length
+                        Dim rowCount As Integer = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(513930), AppHelpers.IndexFormatter.ToText(AppHelpers.AppSettings.DecimalPlaces), AppHelpers.ManifestDataHolder.GetString2(513939))).Length
                         AppHelpers.EnumLookup.GetInt(417180)
                     End If
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(513998), AppHelpers.ManifestDataHolder.GetString2(499049), CType(AppHelpers.EnumLookup.GetInt(417184), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(417188), MessageBoxIcon))

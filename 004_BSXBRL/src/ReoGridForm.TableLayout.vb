@@ -25,7 +25,7 @@ Partial Public Class ReoGridForm
                 WindowStateSetter.Apply(FormRegistry.MdiForm, CType(GetInt(403356), FormWindowState))
                 FormDisplayer.Apply(FormRegistry.MdiForm)
             Else
-                Dim lv As Boolean = ComboValueReader2.Read(FormRegistry.MdiForm)
+                Dim lv As Boolean = ComboValueReader2.Focus(FormRegistry.MdiForm)
             End If
         End If
         _isDirty2 = GetInt(403360) <> 0
@@ -80,7 +80,7 @@ Partial Public Class ReoGridForm
             End If
             ' Every read below indexes into this selection. If no row matches id, the indexing
             ' throws, the outer Catch reports it, and the rest of the layout is skipped.
-            Dim xbrl_table() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(28053), IndexFormatter.ToText(id)))
+            Dim xbrl_table() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(28053), IndexFormatter.ToText(id)))
             EntityId = CInt(Fix(IntegerConverter.Convert(NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(xbrl_table(GetInt(403424)), GetString2(75992)))))))
             _currentRow = CInt(Fix(IntegerConverter.Convert(NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(xbrl_table(GetInt(403428)), GetString2(265573)))))))
             _reportCode = SessionState.Clean(RowFieldReader.GetColumnValue(xbrl_table(GetInt(403432)), GetString2(21130)))
@@ -88,7 +88,7 @@ Partial Public Class ReoGridForm
             OperatorId = SessionState.Clean(RowFieldReader.GetColumnValue(xbrl_table(GetInt(403440)), GetString2(28060)))
             ' This lookup depends on OperatorId, which is read on the line above. Keep this
             ' order.
-            _filterText = SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), FilterBuilder3.BuildFilter(GetString2(28307), OperatorId, GetString2(12688)))(GetInt(403444)), GetString2(21130)))
+            _filterText = SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), FilterBuilder3.BuildFilter(GetString2(28307), OperatorId, GetString2(12688)))(GetInt(403444)), GetString2(21130)))
             ' Only two report codes get a rounding choice. Or evaluates both comparisons, and
             ' that does no harm here.
             If CompareString(_reportCode, GetString2(29792), GetInt(403448) <> 0) = GetInt(403452) Or CompareString(_reportCode, GetString2(30039), GetInt(403456) <> 0) = GetInt(403460) Then
@@ -101,7 +101,7 @@ Partial Public Class ReoGridForm
                     ComboBinder.Clear(ComboItemsProvider.GetItems(cmb_Round))
                     Dim def_round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), GetString2(78515))
                     Dim round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), unit)
-                    Dim templateTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(12130))
+                    Dim templateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(12130))
                     ' The array length must match the five parts filled below. The joined
                     ' result is a filter on operator id and report code.
                     Dim filterParts As String() = New String(GetInt(403472) - 1) {}
@@ -171,21 +171,21 @@ Partial Public Class ReoGridForm
             If CompareString(SessionState.Clean(RowFieldReader.GetColumnValue(xbrl_table(GetInt(403564)), GetString2(158391))), GetString2(312059), GetInt(403568) <> 0) = 0 Then
                 VisibilitySetter.Apply(GroupBox1, GetInt(403572) <> 0)
                 IsAutoFill = GetInt(403576) <> 0
-                Dim childRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(490789), IndexFormatter.ToText(id)))
+                Dim childRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(490789), IndexFormatter.ToText(id)))
                 ' Every Exit For inside this block leaves this For loop, not the inner While.
                 ' The While therefore runs at most once, and the first child row that reaches
                 ' it ends the scan.
                 For x As Integer = GetInt(403580) To childRows.Length - 1 Step GetInt(403604)
                     Dim xrow As DataRow = childRows(x)
-                    Dim xbrl_chield() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(490789), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrow, GetString2(26016)))))
+                    Dim xbrl_chield() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), FilterBuilder.BuildFilter(GetString2(490789), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrow, GetString2(26016)))))
                     ' Child rows that already have direct children are skipped.
                     If xbrl_chield.Length = 0 Then
-                        xbrl_chield = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(GetString2(28307), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrow, GetString2(27604))), GetString2(143191)), RowFieldReader.GetColumnValue(xrow, GetString2(26016)))))
+                        xbrl_chield = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(GetString2(28307), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrow, GetString2(27604))), GetString2(143191)), RowFieldReader.GetColumnValue(xrow, GetString2(26016)))))
                         If xbrl_chield.Length > GetInt(403584) Then
                             Dim idx As Integer = GetInt(403588)
                             While idx < xbrl_chield.Length
                                 Dim xrowchld As DataRow = xbrl_chield(idx)
-                                Dim xbrl_chield_chld() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ImportData), GetString2(36402)), FilterBuilder3.BuildFilter(GetString2(28053), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrowchld, GetString2(27666))), GetString2(490798)))
+                                Dim xbrl_chield_chld() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(36402)), FilterBuilder3.BuildFilter(GetString2(28053), KeyConverter.ToKey(RowFieldReader.GetColumnValue(xrowchld, GetString2(27666))), GetString2(490798)))
                                 ' When a grandchild row matches, AmountText, _fieldIndex and
                                 ' the button text are taken from it. Otherwise only
                                 ' CurrentRemark is set.

@@ -7,7 +7,7 @@ Partial Public Class ReoGridForm
     Inherits WeifenLuo.WinFormsUI.Docking.DockContent
 
     ''' <summary>
-    ''' Builds three empty working tables and hands each to SaveTable only after all its columns are
+    ''' Builds three empty working tables and hands each to AcceptChanges only after all its columns are
     ''' added, so each table is registered with its full column set.
     ''' </summary>
     Private Sub LoadTables()
@@ -30,7 +30,7 @@ Partial Public Class ReoGridForm
 
 
 
-        App.TableRefresher.SaveTable(ResultTable)
+        App.TableRefresher.AcceptChanges(ResultTable)
 
         SourceTable = App.ConnectionFactory.CreateTable()
 
@@ -43,7 +43,7 @@ Partial Public Class ReoGridForm
         Dim dcRoleDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(28060), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim dcSCDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim dcaddDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(45848), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.SaveTable(SourceTable)
+        App.TableRefresher.AcceptChanges(SourceTable)
 
 
         DetailTable = App.ConnectionFactory.CreateTable()
@@ -55,7 +55,7 @@ Partial Public Class ReoGridForm
         Dim dcDetD As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(140600), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
         Dim dcDetE As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(140650), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
         Dim dcDetF As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(42294), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
-        App.TableRefresher.SaveTable(DetailTable)
+        App.TableRefresher.AcceptChanges(DetailTable)
     End Sub
     ''' <summary>
     ''' Closes the form, first asking what to do when HasChanges is set.
@@ -96,7 +96,7 @@ Partial Public Class ReoGridForm
 
         ' Starts from the collapse count of e's direct children; each child's own subtree count is
         ' added by the loop below.
-        Dim iChild As Integer = App.NodeCollectionCounter.GetCollapseCount(e.ChildNodes)
+        Dim iChild As Integer = App.NodeCollectionCounter.GetCount(e.ChildNodes)
 
         For Each c As ElementNode In e.ChildNodes
             iChild += CountDescendants(c)
@@ -121,7 +121,7 @@ Partial Public Class ReoGridForm
 
                 ' co minus a constant gives the span width. It is also the column offset for the
                 ' end address and the cut-off for how many selected cells may be merged.
-                intNumberColumn = CInt(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(co) - App.ManifestKeyHolder.GetConstant(413956)))
+                intNumberColumn = CInt(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(co) - App.ManifestKeyHolder.GetConstant(413956)))
 
 
                 ' The column is one character, so this addressing only reaches columns whose names
@@ -187,7 +187,7 @@ Partial Public Class ReoGridForm
                 ' mode.
                 Exit Sub
             End If
-            intNumberColumn = CInt(App.IntegerConverter.ToWhole(App.DoubleConverter.ParseInt(co) - App.ManifestKeyHolder.GetConstant(414044)))
+            intNumberColumn = CInt(App.IntegerConverter.ToWhole(App.DoubleConverter.ToDouble(co) - App.ManifestKeyHolder.GetConstant(414044)))
 
             Dim sRow As Char = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(414052) + intNumberColumn)
             Dim sRowText As String = App.CharToString.FromChar(sRow)

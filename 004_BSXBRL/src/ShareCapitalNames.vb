@@ -36,11 +36,11 @@ Public Module ShareCapitalNames
 
     ''' <summary>At load: the boxes of the group take numbers only, as frm_Reconcillation's load does.</summary>
     Public Sub LockUnLockGroupBox(ByVal box As GroupBox, ByVal numericOnly As Boolean)
-        App.EnabledStateSetter.TextboxNumericOnly(box, numericOnly)
+        App.EnabledStateSetter.SetEnabled(box, numericOnly)
     End Sub
 
     Public Sub FillRadCombo(ByVal combo As ComboBox, ByVal firstEntry As String)
-        App.ComboTextAssigner.FillCombobox(combo, firstEntry)
+        App.ComboTextAssigner.SetText(combo, firstEntry)
     End Sub
 
     ' frm_Reconcillation_2015.4.vb

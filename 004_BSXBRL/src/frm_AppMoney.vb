@@ -194,7 +194,7 @@ Public Class frm_AppMoney
     Private Sub UpdateData()
         Dim DLYS As OleDbCommand = New OleDbCommand()
         Dim UpdateQuery As String = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(235112), _
-            AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(cmb_Type.ItemData(cmb_Type.SelectedIndex))), _
+            AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(cmb_Type.ItemData(cmb_Type.SelectedIndex))), _
             AppHelpers.ManifestDataHolder.GetString2(235902))
         DLYS.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(234822), cmb_Type.ItemData(cmb_Type.SelectedIndex))
         DLYS.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(234839), AppHelpers.NumberConverter.Format(txt_AppMoneyPrincipal.Text))
@@ -344,7 +344,7 @@ Public Class frm_AppMoney
                         txt_OverDuePeriod.Text = AppHelpers.SessionState.Clean(MoneyRow(AppHelpers.ManifestDataHolder.GetString2(235072)))
                         txt_Reason.Text = AppHelpers.SessionState.Clean(MoneyRow(AppHelpers.ManifestDataHolder.GetString2(235099)))
 
-                        If AppHelpers.DoubleConverter.ParseInt(MoneyRow(AppHelpers.ManifestDataHolder.GetString2(235022))) = AppHelpers.EnumLookup.GetConstant(143476) Then
+                        If AppHelpers.DoubleConverter.ToDouble(MoneyRow(AppHelpers.ManifestDataHolder.GetString2(235022))) = AppHelpers.EnumLookup.GetConstant(143476) Then
                             dte_BeforePeriod.Checked = AppHelpers.EnumLookup.GetInt(143484) <> 0
                         Else
                             ' This pairs with UtilHelper.DateTimeToNumber, which is used when

@@ -307,7 +307,7 @@ Partial Public Class Frm_CompanyMas
                     If TextNormalizer.Normalize(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country))) = "Standard Textboxes" Then
                         objComp.Country = "Standard Textboxes"
                     Else
-                        objComp.Country = ComboValueReader.GetCountryList(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country)))
+                        objComp.Country = ComboValueReader.ToUpper(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country)))
                     End If
                     objComp.Pan = ""
                     objComp.PinCode = CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.postalCode))

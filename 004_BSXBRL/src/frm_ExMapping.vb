@@ -448,7 +448,7 @@ Partial Public Class frm_ExMapping
                         Dim drwCur() As DataRow = ConsolData.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(mdl_childnodes.Tag(EnumLookup.GetInt(135512))) & ManifestDataHolder.GetString2(21329) & AppSettings.Original)
                         Dim drwRow As DataRow
                         For Each drwRow In drwCur
-                            mdl_childnodes.Cells(EnumLookup.GetInt(135520)).Value = DoubleConverter.ParseInt(mdl_childnodes.Cells(EnumLookup.GetInt(135524)).Value) + DoubleConverter.ParseInt(drwRow(ManifestDataHolder.GetString2(21383)))
+                            mdl_childnodes.Cells(EnumLookup.GetInt(135520)).Value = DoubleConverter.ToDouble(mdl_childnodes.Cells(EnumLookup.GetInt(135524)).Value) + DoubleConverter.ToDouble(drwRow(ManifestDataHolder.GetString2(21383)))
                         Next
                         ' Rounding is applied only when this second filter finds rows; otherwise
                         ' the raw sum stays in the cell.
@@ -458,7 +458,7 @@ Partial Public Class frm_ExMapping
 
                         Dim drwPrev() As DataRow = ConsolData.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(mdl_childnodes.Tag(EnumLookup.GetInt(135564))) & ManifestDataHolder.GetString2(21329) & AppSettings.Current)
                         For Each drwPrevRow As DataRow In drwPrev
-                            mdl_childnodes.Cells(EnumLookup.GetInt(135572)).Value = DoubleConverter.ParseInt(mdl_childnodes.Cells(EnumLookup.GetInt(135576)).Value) + DoubleConverter.ParseInt(drwPrevRow(ManifestDataHolder.GetString2(21383)))
+                            mdl_childnodes.Cells(EnumLookup.GetInt(135572)).Value = DoubleConverter.ToDouble(mdl_childnodes.Cells(EnumLookup.GetInt(135576)).Value) + DoubleConverter.ToDouble(drwPrevRow(ManifestDataHolder.GetString2(21383)))
                         Next
                         If ConsolData.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(mdl_childnodes.Tag(EnumLookup.GetInt(135592))) & ManifestDataHolder.GetString2(219721) & AppSettings.Current).Length > EnumLookup.GetInt(135596) Then
                             mdl_childnodes.Cells(EnumLookup.GetInt(135600)).Value = ConvertValue(StringConverter.ToText(mdl_childnodes.Cells(EnumLookup.GetInt(135604)).Value))
@@ -493,9 +493,9 @@ Partial Public Class frm_ExMapping
                     ' Values are positional and must follow the thirteen columns created in
                     ' FillTextInDropdowns.
                     dt_Excel.Rows.Add(New Object() {RowIndex, _
-                        DoubleConverter.ParseInt(rowlbl(ManifestDataHolder.GetString2(26016))), _
+                        DoubleConverter.ToDouble(rowlbl(ManifestDataHolder.GetString2(26016))), _
                         ParentRowIndex, _
-                        DoubleConverter.ParseInt(rowlbl(ManifestDataHolder.GetString2(128536))), _
+                        DoubleConverter.ToDouble(rowlbl(ManifestDataHolder.GetString2(128536))), _
                         rowlbl(ManifestDataHolder.GetString2(21130)), _
                         mdl_childnode.Cells(EnumLookup.GetInt(135688)).Value, _
                         rowlbl(ManifestDataHolder.GetString2(28060)), _
@@ -579,7 +579,7 @@ Partial Public Class frm_ExMapping
             Next
         ElseIf WebCombo1.SelectedIndex = EnumLookup.GetInt(135780) Then
             For Each node In tgv_Taxonomy.Nodes(EnumLookup.GetInt(135784)).Nodes
-                If restrictedit(CInt(DoubleConverter.ParseInt(node.Tag(EnumLookup.GetInt(135796))))) = True Then
+                If restrictedit(CInt(DoubleConverter.ToDouble(node.Tag(EnumLookup.GetInt(135796))))) = True Then
                     node.Visible = EnumLookup.GetInt(135800) <> 0
                 Else
                     Dim bl As Boolean = node.Collapse()
@@ -588,7 +588,7 @@ Partial Public Class frm_ExMapping
             Next
         ElseIf WebCombo1.SelectedIndex = 0 Then
             For Each nodeRestrict As TreeGridNode In tgv_Taxonomy.Nodes(EnumLookup.GetInt(135808)).Nodes
-                If restrictedit1(CInt(DoubleConverter.ParseInt(nodeRestrict.Tag(EnumLookup.GetInt(135820))))) = True Then
+                If restrictedit1(CInt(DoubleConverter.ToDouble(nodeRestrict.Tag(EnumLookup.GetInt(135820))))) = True Then
                     nodeRestrict.Visible = EnumLookup.GetInt(135824) <> 0
                 Else
                     Dim bl As Boolean = nodeRestrict.Collapse()
@@ -685,7 +685,7 @@ Partial Public Class frm_ExMapping
                 Dim drw() As DataRow = Dt_sheet1.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(monetaryval) & ManifestDataHolder.GetString2(12688))
                 If drw.Length > EnumLookup.GetInt(136132) Then
                     For Each dr As DataRow In drw
-                        Dim mappedRow As Double = DoubleConverter.ParseInt(dr(ManifestDataHolder.GetString2(219247)))
+                        Dim mappedRow As Double = DoubleConverter.ToDouble(dr(ManifestDataHolder.GetString2(219247)))
                         Dim RangeFinder As Excel.Range = CType(acebook.Sheets(sheetno), Excel.Worksheet).Range(ManifestDataHolder.GetString2(43469) + mappedRow.ToString())
                         ' Sheet name and cell address are cut out of the stored formula around the
                         ' separator written by the double-click handler.
@@ -697,7 +697,7 @@ Partial Public Class frm_ExMapping
                             Application.DoEvents()
                             ' Deletes the mapping row from the hidden sheet. Rows below it move
                             ' up, which is why GridViewFillValue rereads the sheet right after.
-                            CallByName(CType(acebook.Sheets(sheetno), Excel.Worksheet).Rows(DoubleConverter.ParseInt(dr(ManifestDataHolder.GetString2(219247)))), ManifestDataHolder.GetString2(122216), CallType.Method)
+                            CallByName(CType(acebook.Sheets(sheetno), Excel.Worksheet).Rows(DoubleConverter.ToDouble(dr(ManifestDataHolder.GetString2(219247)))), ManifestDataHolder.GetString2(122216), CallType.Method)
                             Dt_sheet1.Rows.Remove(dr)
                             GridViewFillValue()
                         End If

@@ -55,7 +55,7 @@ Partial Public Class Frm_Excel
                     End If
                     ' The row is skipped only when the footer text matches and its key is in
                     ' _columnHeaders; both must hold.
-                    If App.StringComparer.CompareString(TextNormalizer.Normalize(AppSettings.FooterText), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(221316) <> 0) = ManifestKeyHolder.GetInt(221320) And ListContainsChecker.IsExcluded(_columnHeaders, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))) Then
+                    If App.StringComparer.CompareString(TextNormalizer.Normalize(AppSettings.FooterText), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(221316) <> 0) = ManifestKeyHolder.GetInt(221320) And ListContainsChecker.Contains(_columnHeaders, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))) Then
                         Continue For
                     End If
 
@@ -74,11 +74,11 @@ Partial Public Class Frm_Excel
                         ' so a "less than" result ranks above every non-negative threshold. All
                         ' four terms are joined with And, so every lookup here runs even when an
                         ' earlier term is already false.
-                        If (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(221360), 1, 0) = ManifestKeyHolder.GetInt(221364)) And (If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(221368), 1, 0) = ManifestKeyHolder.GetInt(221376)) And ((CLng(App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(219576)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(221380) <> 0)) And &HFFFFFFFFL) > (CLng(ManifestKeyHolder.GetInt(221384)) And &HFFFFFFFFL)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(221388)) Then
+                        If (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(221360), 1, 0) = ManifestKeyHolder.GetInt(221364)) And (If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(221368), 1, 0) = ManifestKeyHolder.GetInt(221376)) And ((CLng(App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(219576)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(221380) <> 0)) And &HFFFFFFFFL) > (CLng(ManifestKeyHolder.GetInt(221384)) And &HFFFFFFFFL)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(221388)) Then
                             ' This is reached only by rows that passed every test above. A row
                             ' with no matching record is dropped before any node exists, so it
                             ' leaves no grid node, no working-table row and no counter step.
-                            If Not HasMatchingRecord(StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21113))), IntConverter.GetParentKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))) Then
+                            If Not HasMatchingRecord(StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21113))), IntConverter.ToInteger(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))) Then
                                 Continue For
                             End If
                         End If
@@ -163,7 +163,7 @@ Partial Public Class Frm_Excel
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(221520)), nodeText)
 
-                    NodeStyler.ApplyStyle(node, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
 
                     Dim sourceRow As DataRow
                     Dim callArgs() As Object
@@ -199,8 +199,8 @@ Partial Public Class Frm_Excel
                             ' The detail table is filtered twice with the same filter, and only
                             ' one element of the second result is used. Both filters use sourceKey
                             ' as read from the row, before any copy-back can change it.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(sourceKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(221576) Then
-                                Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(sourceKey), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(221580))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(sourceKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(221576) Then
+                                Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(sourceKey), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(221580))
 
                                 ' Two specific values map to fixed replacement text. Any other
                                 ' value is passed by reference and may be written back to the row.
@@ -383,7 +383,7 @@ Partial Public Class Frm_Excel
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222016)), "")
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222020)), "")
 
-                            Dim totalsTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                            Dim totalsTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                             Dim totalsFilter As String = ManifestDataHolder.GetString2(12716)
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222024) - 1) {}
@@ -394,11 +394,11 @@ Partial Public Class Frm_Excel
                             Dim firstTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                             For totalIndex As Integer = ManifestKeyHolder.GetInt(222036) To firstTotals.Length - 1 Step ManifestKeyHolder.GetInt(222048)
                                 Dim totalRow As DataRow = firstTotals(totalIndex)
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222040)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222044))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222040)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222044))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
                             Next totalIndex
 
 
-                            totalsTable = TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                            totalsTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                             totalsFilter = ManifestDataHolder.GetString2(12716)
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222052) - 1) {}
@@ -409,7 +409,7 @@ Partial Public Class Frm_Excel
                             Dim secondTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
                             For totalIndex As Integer = ManifestKeyHolder.GetInt(222064) To secondTotals.Length - 1 Step ManifestKeyHolder.GetInt(222076)
                                 Dim totalRow As DataRow = secondTotals(totalIndex)
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222068)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222072))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222068)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222072))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
                             Next totalIndex
 
 
@@ -428,11 +428,11 @@ Partial Public Class Frm_Excel
                         ' are placed by position, and slots not assigned below stay Nothing.
                         Dim rowValues() As Object = New Object(ManifestKeyHolder.GetInt(222084) - 1) {}
                         rowValues(ManifestKeyHolder.GetInt(222088)) = _rowCounter
-                        rowValues(ManifestKeyHolder.GetInt(222092)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
+                        rowValues(ManifestKeyHolder.GetInt(222092)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))
                         ' parentId is the id of the enclosing node's working-table row, or the
                         ' caller's value at the top level.
                         rowValues(ManifestKeyHolder.GetInt(222096)) = parentId
-                        rowValues(ManifestKeyHolder.GetInt(222100)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
+                        rowValues(ManifestKeyHolder.GetInt(222100)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536))))
                         rowValues(ManifestKeyHolder.GetInt(222104)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))
                         ' This value is taken from the parent grid node, so the record carries a
                         ' value from its parent's cells.
@@ -459,7 +459,7 @@ Partial Public Class Frm_Excel
                         BuildTreeNodes(row, node, source, "", _rowCounter)
                         If node.HasChildren Then
 
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
 
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222160) - 1) {}

@@ -17,7 +17,7 @@ Partial Public Class frm_FillTouple
             AppHelpers.BackColorSetter.SetBackColor(Label2, AppHelpers.ColorFactory.FromRgb(AppHelpers.EnumLookup.GetInt(282160), AppHelpers.EnumLookup.GetInt(282164), AppHelpers.EnumLookup.GetInt(282168)))
             AppHelpers.LabelTextSetter.SetText(Label2, "")
             AppHelpers.VisibilitySetter.SetVisible(Label2, AppHelpers.EnumLookup.GetInt(282172) <> 0)
-            AppHelpers.ExcelCleanup.Clear(Label2)
+            AppHelpers.ExcelCleanup.Refresh(Label2)
 
             ' Only a sender whose key matches this stored string gets the list, mode checks and
             ' tooltip. ProcessRangeAddress runs for every sender.
@@ -66,12 +66,12 @@ Partial Public Class frm_FillTouple
                         (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282236)) Then
                         ' The sheet flag is set before the message is shown and the handler
                         ' returns. The non-blocked path sets it again from its own lookup value.
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282240) <> 0)
-                        AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(282244))
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282240) <> 0)
+                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282244))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282248) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282248) <> 0)
 
                 ElseIf _hasSummaryRows Then
 
@@ -79,12 +79,12 @@ Partial Public Class frm_FillTouple
 
                     If (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282252)) Or
                         (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282256)) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282260) <> 0)
-                        AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(282264))
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282260) <> 0)
+                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282264))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282268) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282268) <> 0)
 
                 ElseIf _hasTotalRows Then
 
@@ -92,23 +92,23 @@ Partial Public Class frm_FillTouple
 
                     If (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282272)) Or
                         (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282276)) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282280) <> 0)
-                        AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(282284))
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282280) <> 0)
+                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282284))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282288) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282288) <> 0)
                 End If
 
                 ' This row check runs whichever mode branch ran, including when none of the three
                 ' flags is set.
                 If AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282292) Then
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282296) <> 0)
-                    AppHelpers.MessageDisplay.Show(AppHelpers.EnumLookup.GetInt(282300))
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282296) <> 0)
+                    AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282300))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                     Return
                 End If
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetApplication(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282304) <> 0)
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282304) <> 0)
 
                 Dim activeCell As OWC11.Range = CType(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj), OWC11.Range)
                 ' Missing.Value leaves these optional COM arguments to their defaults, so only the
@@ -215,7 +215,7 @@ Partial Public Class frm_FillTouple
                         Dim arguments As Object() = New Object(AppHelpers.EnumLookup.GetInt(282392) - 1) {}
                         ' The table is read again here rather than reusing the value tested above.
                         ' ComboValueReader turns that text into the value written.
-                        arguments(AppHelpers.EnumLookup.GetInt(282396)) = AppHelpers.ComboValueReader.Read(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))))
+                        arguments(AppHelpers.EnumLookup.GetInt(282396)) = AppHelpers.ComboValueReader.ToUpper(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))))
                         AppHelpers.ComMethodInvoker.Invoke(targetCell, Nothing, memberName, arguments, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(282400) <> 0, AppHelpers.EnumLookup.GetInt(282404) <> 0)
                         ' Exit For stops at the first matching column, so a duplicate header
                         ' further right is never written.

@@ -369,10 +369,10 @@ Partial Public Class frm_FillTouple
             ' throws, and the catch then skips the rest of this node, including the counter
             ' updates.
             App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(128674)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), GetColumnText(CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), codeArgs, Nothing)))))))
-            App.FontStyleSetter.SetStyle(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.EnumLookup.GetConstant(279912))
+            App.FontStyleSetter.SetSize(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.EnumLookup.GetConstant(279912))
             App.FontColorSetter.SetColor(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(25327))
             ' Labels found in _columnList get one font name and all others get the other.
-            If App.ListContainsChecker.IsExcluded(_columnList, App.FilterPart.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279920)))), CType(App.EnumLookup.GetInt(279924), VbStrConv), App.EnumLookup.GetInt(279928))) Then
+            If App.ListContainsChecker.Contains(_columnList, App.FilterPart.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279920)))), CType(App.EnumLookup.GetInt(279924), VbStrConv), App.EnumLookup.GetInt(279928))) Then
                 App.FontApplier.SetName(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(128697))
             Else
                 App.FontApplier.SetName(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(128682))
@@ -405,7 +405,7 @@ Partial Public Class frm_FillTouple
     ''' </summary>
     Private Function GetColumnText(e As Integer) As String
         Try
-            Return App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(_dataSet), App.EnumLookup.GetInt(279972)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.Box(e)))(App.EnumLookup.GetInt(279976)), App.ManifestDataHolder.GetString2(79519)))))
+            Return App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.EnumLookup.GetInt(279972)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.Box(e)))(App.EnumLookup.GetInt(279976)), App.ManifestDataHolder.GetString2(79519)))))
         Catch ex As Exception
             Return ""
         End Try
@@ -474,7 +474,7 @@ Partial Public Class frm_FillTouple
         ' A result not above the threshold leaves _fillIndex as it was, so the previously accepted
         ' value is returned.
         If (result > App.EnumLookup.GetInt(280020)) Then
-            _fillIndex = CInt(App.IntegerConverter.Round(App.DoubleConverter.ParseInt(result)))
+            _fillIndex = CInt(App.IntegerConverter.Round(App.DoubleConverter.ToDouble(result)))
         End If
 
         Return _fillIndex

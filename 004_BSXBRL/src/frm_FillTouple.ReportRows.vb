@@ -161,7 +161,7 @@ Partial Public Class frm_FillTouple
         LabelTextSetter.SetText(IdLabel, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing)))
         ' The year combo is built only for codes not excluded by _allowedCodes. For excluded
         ' codes, the year group's visibility is set from a key instead.
-        If Not ListContainsChecker.IsExcluded(_allowedCodes, ComboValueReader.ReadValue(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Node.Cells, ManifestKeyHolder.GetInt(279436)))))) Then
+        If Not ListContainsChecker.Contains(_allowedCodes, ComboValueReader.ReadValue(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Node.Cells, ManifestKeyHolder.GetInt(279436)))))) Then
             InitializeYearCombo()
         Else
             VisibilitySetter.SetState(grp_year, ManifestKeyHolder.GetInt(279440) <> 0)
@@ -199,7 +199,7 @@ Partial Public Class frm_FillTouple
             labelWidth = ControlWidth.Measure(lbl_Name)
             ' GroupBox1 is placed horizontally from the measured label width, so it sits clear of
             ' the name text. Its Y position comes from a fixed key.
-            LocationSetter.SetLocation(GroupBox1, New Point(IntConverter.GetParentKey(StringJoiner.Join(labelWidth, ManifestKeyHolder.GetInt(279492))), ManifestKeyHolder.GetInt(279496)))
+            LocationSetter.SetLocation(GroupBox1, New Point(IntConverter.ToInteger(StringJoiner.Join(labelWidth, ManifestKeyHolder.GetInt(279492))), ManifestKeyHolder.GetInt(279496)))
             yearLocation = ControlLocationReader.GetLocation(grp_year)
             ' grp_year keeps its current X and only gets a new Y.
             LocationSetter.SetLocation(grp_year, New Point(XCoordinateReader.GetX(yearLocation), ManifestKeyHolder.GetInt(279500)))
@@ -219,28 +219,28 @@ Partial Public Class frm_FillTouple
             Dim methodName As String = ManifestDataHolder.GetString2(43724)
             Dim callArgs As Object() = New Object(ManifestKeyHolder.GetInt(279524) - 1) {}
             callArgs(ManifestKeyHolder.GetInt(279528)) = ManifestKeyHolder.GetInt(279532)
-            ComMethodInvoker.InvokeMethod(columnsItem, Nothing, methodName, callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(279536) <> 0, ManifestKeyHolder.GetInt(279540) <> 0)
+            ComMethodInvoker.InvokeSet(columnsItem, Nothing, methodName, callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(279536) <> 0, ManifestKeyHolder.GetInt(279540) <> 0)
             ' The header cells all sit in headerColumn. The row of each header cell comes from its
             ' own key, so the text, font, colour, fill, height, borders and alignment may target
             ' different rows.
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279544))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(128631))
-            FontStyleSetter.SetStyle(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279548))), ValueUnwrapper.GetObject(Missing.Value))), ManifestKeyHolder.GetConstant(279552))
-            FontColorSetter.SetColor(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279560))), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(25327))
-            Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279564))), ValueUnwrapper.GetObject(Missing.Value)))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279544))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(128631))
+            FontStyleSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279548))), ValueUnwrapper.GetObject(Missing.Value))), ManifestKeyHolder.GetConstant(279552))
+            FontColorSetter.SetColor(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279560))), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(25327))
+            Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279564))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ManifestDataHolder.GetString2(43772)
             FontApplier.Apply(headerFont, styleValue)
-            Dim headerInterior As OWC11.Interior = InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279568))), ValueUnwrapper.GetObject(Missing.Value)))
+            Dim headerInterior As OWC11.Interior = InteriorGetter.GetInterior(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279568))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ManifestDataHolder.GetString2(43757)
             InteriorStyleSetter.Apply(headerInterior, styleValue)
-            RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279572))), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetConstant(279576))
-            Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279584))), ValueUnwrapper.GetObject(Missing.Value)))
+            RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279572))), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetConstant(279576))
+            Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279584))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(279588), ManifestKeyHolder.GetInt(279592), ManifestKeyHolder.GetInt(279596))
             BorderStyleSetter2.Apply(headerBorders, styleValue)
-            VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279600))), ValueUnwrapper.GetObject(Missing.Value))), CType(ManifestKeyHolder.GetInt(279604), OWC11.XlVAlign))
+            VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279600))), ValueUnwrapper.GetObject(Missing.Value))), CType(ManifestKeyHolder.GetInt(279604), OWC11.XlVAlign))
             ' The same text is written into three header rows.
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279608))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279612))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279616))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279608))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279612))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279616))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
             ' The column and row counters are reset before the child export so the export begins
             ' from fixed positions. _rowIndex is read back right after the loop.
             _columnIndex = ManifestKeyHolder.GetInt(279620)
@@ -275,21 +275,21 @@ Partial Public Class frm_FillTouple
                 ' For example, if currentRow is 15 and the subtracted key yields 3, lastDataRow is
                 ' 12 before its own offset is added.
                 Dim lastDataRow As Integer = currentRow - ManifestKeyHolder.GetInt(279640)
-                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(lastDataRow + ManifestKeyHolder.GetInt(279644))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279648) <> 0)
+                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(lastDataRow + ManifestKeyHolder.GetInt(279644))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279648) <> 0)
             Else
-                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279652))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279656) <> 0)
+                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279652))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279656) <> 0)
             End If
-            ComReleaser.Release(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             ' Gridlines, headers and the freeze pane are set on the sheet's window, so they apply
             ' to the whole view, not a range.
-            GridlinesToggle.SetValue(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279660) <> 0)
-            HeadersToggle.SetValue(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279664) <> 0)
-            FreezePaneToggle.SetValue(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279668) <> 0)
+            GridlinesToggle.SetValue(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279660) <> 0)
+            HeadersToggle.SetValue(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279664) <> 0)
+            FreezePaneToggle.SetValue(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279668) <> 0)
             ' These three ranges end at a column offset from _columnCount, so their width follows
             ' the number of exported children.
-            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(57809), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279672))), ManifestDataHolder.GetString2(77933)))), ManifestKeyHolder.GetInt(279676) <> 0)
-            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(400362), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279680))), ManifestDataHolder.GetString2(80673)))), ManifestKeyHolder.GetInt(279684) <> 0)
-            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(128677), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(_columnCount + ManifestKeyHolder.GetInt(279688))), ManifestDataHolder.GetString2(128674)))), ManifestKeyHolder.GetInt(279692) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(57809), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279672))), ManifestDataHolder.GetString2(77933)))), ManifestKeyHolder.GetInt(279676) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(400362), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279680))), ManifestDataHolder.GetString2(80673)))), ManifestKeyHolder.GetInt(279684) <> 0)
+            RangeWrapAction.Apply(EntireColumnReader.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(128677), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279688))), ManifestDataHolder.GetString2(128674)))), ManifestKeyHolder.GetInt(279692) <> 0)
             ' Saved values are loaded and reset only when _isDirty is False. The id comes from
             ' IdLabel, so the label must already be set.
             If Not _isDirty Then

@@ -27,7 +27,7 @@ Partial Public Class frm_FillTouple
             ' _errorCount is read from one fixed table, row and column of the second data set, not
             ' counted. It picks the unit label here, the parse mode in ParseTimeValue, and the
             ' number format in ResetSheetValues and OnSheetEndEdit.
-            _errorCount = CInt(IntegerConverter.RoundValue(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(layerData), ManifestKeyHolder.GetInt(282672))), ManifestKeyHolder.GetInt(282676)), ManifestDataHolder.GetString2(58238))))))
+            _errorCount = CInt(IntegerConverter.RoundValue(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(layerData), ManifestKeyHolder.GetInt(282672))), ManifestKeyHolder.GetInt(282676)), ManifestDataHolder.GetString2(58238))))))
 
             ' WriteReportRows runs when there are no detail rows, or when there are summary rows;
             ' otherwise nothing is written at load.
@@ -458,12 +458,12 @@ Partial Public Class frm_FillTouple
 
                 ' With no rows in the first table the sheet is not cleared again, but rows are
                 ' still written and reformatted below.
-                If RowCounter.GetCount(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283300)))) > ManifestKeyHolder.GetInt(283304) Then
+                If RowCounter.GetCount(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_cachedDataSet), ManifestKeyHolder.GetInt(283300)))) > ManifestKeyHolder.GetInt(283304) Then
                     ClearWorksheets()
                     For Y As Integer = ManifestKeyHolder.GetInt(283308) To _fillIndex Step ManifestKeyHolder.GetInt(283376)
                         ' Each period Y selects its rows by both the period and _scaleFactor, so a
                         ' stale factor can select rows from another scale.
-                        Dim Rowse() As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_cachedDataSet), ManifestKeyHolder.GetInt(283312)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(411406), IndexFormatter.ToText(Y), ManifestDataHolder.GetString2(410717), DoubleFormatter.ToText(_scaleFactor)))
+                        Dim Rowse() As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_cachedDataSet), ManifestKeyHolder.GetInt(283312)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(411406), IndexFormatter.ToText(Y), ManifestDataHolder.GetString2(410717), DoubleFormatter.ToText(_scaleFactor)))
                         For X As Integer = ManifestKeyHolder.GetInt(283316) To _columnCount Step ManifestKeyHolder.GetInt(283372)
                             Dim colid As String
                             If X >= ManifestKeyHolder.GetInt(283320) Then

@@ -18,7 +18,7 @@ Partial Public Class frm_FillTouple
         LoadFilterIndexes()
         ' The year combo is built only when the code read for TupleName is not excluded by
         ' _allowedCodes. Otherwise grp_year only gets its visibility set.
-        If Not AppHelpers.ListContainsChecker.IsExcluded(_allowedCodes, AppHelpers.ComboValueReader.ReadValue(TupleName)) Then
+        If Not AppHelpers.ListContainsChecker.Contains(_allowedCodes, AppHelpers.ComboValueReader.ReadValue(TupleName)) Then
             InitializeYearCombo()
         Else
             AppHelpers.VisibilitySetter.SetVisible(grp_year, AppHelpers.EnumLookup.GetInt(278632) <> 0)
@@ -88,7 +88,7 @@ Partial Public Class frm_FillTouple
             ' Takes the columns of one result table and then empties its rows. _fillTable
             ' therefore starts with that table's columns and no rows, and rows imported into
             ' it keep the same columns.
-            dtr_ele = AppHelpers.ColumnCollector.Copy(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.EnumLookup.GetInt(278704)))
+            dtr_ele = AppHelpers.ColumnCollector.Copy(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.EnumLookup.GetInt(278704)))
             AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(dtr_ele))
 
             'Riempio la tabella degli elementi
@@ -98,21 +98,21 @@ Partial Public Class frm_FillTouple
             ' Read from a fixed row of one result table. If that access throws, the outer
             ' Catch takes over and no columns are written. The wait form is still closed after
             ' the Try.
-            parentId = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.EnumLookup.GetInt(278708))), AppHelpers.EnumLookup.GetInt(278712)), AppHelpers.ManifestDataHolder.GetString2(76156))))
+            parentId = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.EnumLookup.GetInt(278708))), AppHelpers.EnumLookup.GetInt(278712)), AppHelpers.ManifestDataHolder.GetString2(76156))))
             _pendingValue = parentId
 
             'devo scorrere l'elenco degli elementi
             Dim curRow As DataRow
-            For Each curRow In AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(399989)))
+            For Each curRow In AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(399989)))
 
                 ' Each start item has its own Try, so one bad row is logged and the rest still
                 ' load.
                 Try
-                    d = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(75992))))
+                    d = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(75992))))
                     If ExistsInDatabase(d) Then
                         Continue For
                     End If
-                    CopyRowTree(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.ManifestDataHolder.GetString2(44861)), curRow)
+                    CopyRowTree(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.ManifestDataHolder.GetString2(44861)), curRow)
 
                 Catch ex As Exception
                     AppHelpers.ErrorLogger.LogException(ex)
@@ -128,7 +128,7 @@ Partial Public Class frm_FillTouple
             ' The ID is read back from this label's text when saved values are loaded, so the
             ' label must keep this formatted ID.
             AppHelpers.LabelTextSetter.SetText(IdLabel, AppHelpers.DoubleFormatter.Format(ID))
-            AppHelpers.LabelTextSetter.SetText(lbl_Name, AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds), AppHelpers.EnumLookup.GetInt(278716))), AppHelpers.EnumLookup.GetInt(278720)), AppHelpers.ManifestDataHolder.GetString2(45964))))
+            AppHelpers.LabelTextSetter.SetText(lbl_Name, AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.EnumLookup.GetInt(278716))), AppHelpers.EnumLookup.GetInt(278720)), AppHelpers.ManifestDataHolder.GetString2(45964))))
 
             ' _isDirty decides further down whether saved values are loaded into the sheet.
             If ExistsInDatabase(parentId) Then
@@ -146,7 +146,7 @@ Partial Public Class frm_FillTouple
                 labelWidth = AppHelpers.ControlWidth.GetWidth(lbl_Name)
                 ' The X position is derived from the width of lbl_Name, so it depends on the
                 ' name text set just above. grp_year keeps its X and only its Y changes.
-                AppHelpers.LocationSetter.SetLocation(GroupBox1, New System.Drawing.Point(AppHelpers.IntConverter.GetParentKey(AppHelpers.StringJoiner.Join(labelWidth, AppHelpers.EnumLookup.GetInt(278756))), AppHelpers.EnumLookup.GetInt(278760)))
+                AppHelpers.LocationSetter.SetLocation(GroupBox1, New System.Drawing.Point(AppHelpers.IntConverter.ToInteger(AppHelpers.StringJoiner.Join(labelWidth, AppHelpers.EnumLookup.GetInt(278756))), AppHelpers.EnumLookup.GetInt(278760)))
                 yearLocation = AppHelpers.ControlLocationReader.GetLocation(grp_year)
                 AppHelpers.LocationSetter.SetLocation(grp_year, New System.Drawing.Point(AppHelpers.XCoordinateReader.GetX(yearLocation), AppHelpers.EnumLookup.GetInt(278764)))
                 AppHelpers.ComboStyleSetter.SetStyle(CategoryCombo, CType(AppHelpers.EnumLookup.GetInt(278768), ComboBoxStyle))
@@ -194,7 +194,7 @@ Partial Public Class frm_FillTouple
 
                     ' Skipped items leave before the counters advance at the end of the body,
                     ' so they leave no empty column behind.
-                    If ExistsInDatabase(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(75992))))) Then
+                    If ExistsInDatabase(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(75992))))) Then
                         Continue For
                     End If
                     Dim colDoubleDecimals As Integer = AppHelpers.EnumLookup.GetInt(278892)
@@ -222,7 +222,7 @@ Partial Public Class frm_FillTouple
                     ' Label, id, type and one more field go to fixed rows of this item's
                     ' column. Only the label is case-converted.
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.FilterPart.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278924), VbStrConv), AppHelpers.EnumLookup.GetInt(278928)))
-                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(77933)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(75992)))))
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(77933)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(75992)))))
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(80673)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(25774))))
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(79519))))
 
@@ -231,7 +231,7 @@ Partial Public Class frm_FillTouple
 
                     ' Membership of the case-converted label in _columnList picks one of two
                     ' fonts for the label cell.
-                    If AppHelpers.ListContainsChecker.IsExcluded(_columnList, AppHelpers.FilterPart.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278940), VbStrConv), AppHelpers.EnumLookup.GetInt(278944))) Then
+                    If AppHelpers.ListContainsChecker.Contains(_columnList, AppHelpers.FilterPart.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278940), VbStrConv), AppHelpers.EnumLookup.GetInt(278944))) Then
                         AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(128697))
                     Else
                         AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(128682))
@@ -281,13 +281,13 @@ Partial Public Class frm_FillTouple
                 AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(_columnCount + AppHelpers.EnumLookup.GetInt(279016))), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.ScrollOffsetY)))), AppHelpers.EnumLookup.GetInt(279020) <> 0)
             End If
 
-            AppHelpers.ComReleaser.Release(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+            AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
 
             ' Window settings for every tuple. The detail-row branch below sets the same three
             ' again, and because it runs later its values win.
-            AppHelpers.GridlinesToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279024) <> 0)
-            AppHelpers.HeadersToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279028) <> 0)
-            AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279032) <> 0)
+            AppHelpers.GridlinesToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279024) <> 0)
+            AppHelpers.HeadersToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279028) <> 0)
+            AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279032) <> 0)
 
             AppHelpers.RangeWrapAction.Apply(AppHelpers.EntireColumnReader.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(57809), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279036) <> 0)
             AppHelpers.RangeWrapAction.Apply(AppHelpers.EntireColumnReader.GetColumns(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(400362), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetInt(279040) <> 0)
@@ -309,9 +309,9 @@ Partial Public Class frm_FillTouple
             ' At most one branch runs, and _hasDetailRows takes precedence over the other two.
             ' Each branch formats rows from its own start row down to ScrollOffsetY.
             If _hasDetailRows Then
-                AppHelpers.GridlinesToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279072) <> 0)
-                AppHelpers.HeadersToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279076) <> 0)
-                AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetWindow(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279080) <> 0)
+                AppHelpers.GridlinesToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279072) <> 0)
+                AppHelpers.HeadersToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279076) <> 0)
+                AppHelpers.FreezePaneToggle.SetValue(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(279080) <> 0)
                 For i = AppHelpers.EnumLookup.GetInt(279084) To AppHelpers.AppSettings.ScrollOffsetY Step AppHelpers.EnumLookup.GetInt(279104)
                     AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43682), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43797))
                     AppHelpers.HorizontalAlignmentSetter.SetHorizontalAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43682), AppHelpers.IndexFormatter.ToText(i)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), CType(AppHelpers.EnumLookup.GetInt(279088), OWC11.XlHAlign))
@@ -355,7 +355,7 @@ Partial Public Class frm_FillTouple
     Private Sub CopyRowTree(dt As DataTable, curRow As DataRow)
         Try
             Dim dIDPart As Double
-            dIDPart = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(75992))))
+            dIDPart = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(curRow, AppHelpers.ManifestDataHolder.GetString2(75992))))
             If AppHelpers.RowSelector2.Select(dt, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(400367), AppHelpers.DoubleFormatter.Format(dIDPart))).Length > AppHelpers.EnumLookup.GetInt(279132) Then
 
                 ' Uses the same filter as the count test above, and the two must stay

@@ -94,7 +94,7 @@ Partial Public Class frm_FixedAssetsExcel
             If Not App.PathExistenceChecker.Check(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328))) Then
                 Dim dirInfo As DirectoryInfo = App.DirectoryLocator.GetDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)))
             Else
-                App.DirectoryDeleter.SetFlag(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(292640) <> 0)
+                App.DirectoryDeleter.DeleteDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)), App.ManifestKeyHolder.GetInt(292640) <> 0)
                 Dim dirInfo As DirectoryInfo = App.DirectoryLocator.GetDirectory(App.FilterBuilder.BuildFilter(App.AppPaths2.GetServerPath(), App.ManifestDataHolder.GetString2(74328)))
             End If
             ' This write happens only after both queries succeed. An exception anywhere above ends

@@ -30,7 +30,7 @@ Partial Public Class frm_FixedAssetsExcel
                 Dim dtsearch() As DataRow
                 ' Only rows for this key and StartRow are written. With no match the loop body
                 ' never runs.
-                dtsearch = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(FixedAssetData), ManifestKeyHolder.GetInt(286832)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(45226), sAccountKey, ManifestDataHolder.GetString2(45892), IndexFormatter.ToText(StartRow)))
+                dtsearch = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(FixedAssetData), ManifestKeyHolder.GetInt(286832)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(45226), sAccountKey, ManifestDataHolder.GetString2(45892), IndexFormatter.ToText(StartRow)))
                 For iRowsCount As Integer = ManifestKeyHolder.GetInt(286836) To dtsearch.Length - 1 Step ManifestKeyHolder.GetInt(287088)
                     Dim dRow_Loop As DataRow = dtsearch(iRowsCount)
                     ' sCellsInfo picks the path. When it equals the marker, rows whose key
@@ -38,12 +38,12 @@ Partial Public Class frm_FixedAssetsExcel
                     ' TemplateData path.
                     If App.StringComparer.CompareString(sCellsInfo, ManifestDataHolder.GetString2(45917), ManifestKeyHolder.GetInt(286840) <> 0) = 0 Then
                         If StringMatcher.Contains(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(45964))), ManifestDataHolder.GetString2(45917)) Then
-                            If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(286844) Then
+                            If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(286844) Then
                                 Err_No = ManifestKeyHolder.GetInt(286852)
                             End If
                             ' First statement, keyed by the row id. Its outcome does not stop the
                             ' second one.
-                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
+                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286856), ManifestKeyHolder.GetInt(286860) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286864) <> 0) = ManifestKeyHolder.GetInt(286868))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
@@ -53,7 +53,7 @@ Partial Public Class frm_FixedAssetsExcel
                             ' the order of these lines.
                             Dim sParts(ManifestKeyHolder.GetInt(286876) - 1) As String
                             sParts(ManifestKeyHolder.GetInt(286880)) = ManifestDataHolder.GetString2(46066)
-                            sParts(ManifestKeyHolder.GetInt(286884)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
+                            sParts(ManifestKeyHolder.GetInt(286884)) = DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(286888)) = ManifestDataHolder.GetString2(43338)
                             sParts(ManifestKeyHolder.GetInt(286892)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286896)) = ManifestDataHolder.GetString2(46171)
@@ -67,17 +67,17 @@ Partial Public Class frm_FixedAssetsExcel
                             sSql = ManifestDataHolder.GetString2(44984)
                             BackupServer.GetDataSet(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, ReportData, ManifestDataHolder.GetString2(45037))
                         Else
-                            If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(286916) Then
+                            If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(286916) Then
                                 Err_No = ManifestKeyHolder.GetInt(286924)
                             End If
-                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46176), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
+                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46176), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286928), ManifestKeyHolder.GetInt(286932) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286936) <> 0) = ManifestKeyHolder.GetInt(286940))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(286944))
                             Dim sParts(ManifestKeyHolder.GetInt(286948) - 1) As String
                             sParts(ManifestKeyHolder.GetInt(286952)) = ManifestDataHolder.GetString2(46273)
-                            sParts(ManifestKeyHolder.GetInt(286956)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
+                            sParts(ManifestKeyHolder.GetInt(286956)) = DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(286960)) = ManifestDataHolder.GetString2(43338)
                             sParts(ManifestKeyHolder.GetInt(286964)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286968)) = ManifestDataHolder.GetString2(46171)
@@ -93,17 +93,17 @@ Partial Public Class frm_FixedAssetsExcel
                         End If
                     ElseIf App.StringComparer.CompareString(sCellsInfo, ManifestDataHolder.GetString2(46394), ManifestKeyHolder.GetInt(286992) <> 0) = ManifestKeyHolder.GetInt(286996) Or App.StringComparer.CompareString(sCellsInfo, "", ManifestKeyHolder.GetInt(287000) <> 0) = ManifestKeyHolder.GetInt(287004) Then
                         If Not StringMatcher.Contains(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(45964))), ManifestDataHolder.GetString2(45917)) Then
-                            If DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(287008) Then
+                            If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))) = ManifestKeyHolder.GetConstant(287008) Then
                                 Err_No = ManifestKeyHolder.GetInt(287016)
                             End If
-                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
+                            sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
                             If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287020), ManifestKeyHolder.GetInt(287024) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287028) <> 0) = ManifestKeyHolder.GetInt(287032))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287036))
                             Dim sParts(ManifestKeyHolder.GetInt(287040) - 1) As String
                             sParts(ManifestKeyHolder.GetInt(287044)) = ManifestDataHolder.GetString2(46066)
-                            sParts(ManifestKeyHolder.GetInt(287048)) = DoubleFormatter.ToText(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
+                            sParts(ManifestKeyHolder.GetInt(287048)) = DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                             sParts(ManifestKeyHolder.GetInt(287052)) = ManifestDataHolder.GetString2(43338)
                             sParts(ManifestKeyHolder.GetInt(287056)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(287060)) = ManifestDataHolder.GetString2(46171)
@@ -138,7 +138,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' length check, so a key with no row throws to the caller, and nothing here catches it.
     ''' </summary>
     Private Function GetAssetValue(ByVal iDecimal As Integer) As String
-        Dim sValue As String = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(FixedAssetData), ManifestKeyHolder.GetInt(287092)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), IndexFormatter.ToText(iDecimal)))(ManifestKeyHolder.GetInt(287096)), ManifestDataHolder.GetString2(45964)))
+        Dim sValue As String = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(FixedAssetData), ManifestKeyHolder.GetInt(287092)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), IndexFormatter.ToText(iDecimal)))(ManifestKeyHolder.GetInt(287096)), ManifestDataHolder.GetString2(45964)))
         Return sValue
     End Function
 
@@ -156,7 +156,7 @@ Partial Public Class frm_FixedAssetsExcel
             Try
                 Dim drAccounts() As DataRow
                 ' In closing mode, links are selected by sl and EndColumn.
-                drAccounts = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287100)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(45226), sl, ManifestDataHolder.GetString2(45892), IndexFormatter.ToText(EndColumn)))
+                drAccounts = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287100)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(45226), sl, ManifestDataHolder.GetString2(45892), IndexFormatter.ToText(EndColumn)))
                 For iRowsCount As Integer = ManifestKeyHolder.GetInt(287104) To drAccounts.Length - 1 Step ManifestKeyHolder.GetInt(287356)
                     Dim rOw As DataRow = drAccounts(iRowsCount)
                     Dim rst As DataRow
@@ -164,7 +164,7 @@ Partial Public Class frm_FixedAssetsExcel
                     Try
                         ' rst is the row whose key equals this link's field. When none matches,
                         ' the indexing throws, the error is logged, and only this link is skipped.
-                        rst = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287108)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rOw, ManifestDataHolder.GetString2(46484)))))(ManifestKeyHolder.GetInt(287112))
+                        rst = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287108)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rOw, ManifestDataHolder.GetString2(46484)))))(ManifestKeyHolder.GetInt(287112))
                         ' Rows whose value equals either checked constant are skipped and get no
                         ' total.
                         If NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(46484)))))) = ManifestKeyHolder.GetConstant(287116) Or NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(46484)))))) = ManifestKeyHolder.GetConstant(287124) Then
@@ -183,7 +183,7 @@ Partial Public Class frm_FixedAssetsExcel
                     dClosingSum = ManifestKeyHolder.GetConstant(287132)
                     Dim drST() As DataRow
                     ' Children of rst are selected by its id. Each child adds at most one term.
-                    drST = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287140)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46501), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(26016)))))
+                    drST = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287140)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46501), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(26016)))))
                     For iSubCount As Integer = ManifestKeyHolder.GetInt(287144) To drST.Length - 1 Step ManifestKeyHolder.GetInt(287216)
                         Dim mRow As DataRow = drST(iSubCount)
                         Try
@@ -191,24 +191,24 @@ Partial Public Class frm_FixedAssetsExcel
                             ' time.
                             sumEnumerator = EnumeratorFactory3.GetEnumerator(LoadAssetNames(StringConverter.ToText(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(25774))), sReportingDate))
                             While EnumeratorMoveNext.MoveNext(sumEnumerator)
-                                Dim iPeriod As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(sumEnumerator))
+                                Dim iPeriod As Integer = IntConverter.ToInteger(EnumeratorCurrent.GetCurrent(sumEnumerator))
                                 ' In marker mode only TemplateData is read. Periods with no row or
                                 ' a zero product are passed over, and the first nonzero product is
                                 ' added.
                                 If App.StringComparer.CompareString(sReportingDate, ManifestDataHolder.GetString2(45917), ManifestKeyHolder.GetInt(287148) <> 0) = 0 Then
-                                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287152)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length <= ManifestKeyHolder.GetInt(287156) OrElse NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287160)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287164)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) = ManifestKeyHolder.GetConstant(287168) Then
+                                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287152)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length <= ManifestKeyHolder.GetInt(287156) OrElse NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287160)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287164)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) = ManifestKeyHolder.GetConstant(287168) Then
                                         Continue While
                                     End If
                                     ' The period value times the child's factor. For example, 150
                                     ' with a factor of 2 adds 300.
-                                    dClosingSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287176)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287180)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
+                                    dClosingSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287176)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287180)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
                                     Exit While
                                 End If
                                 ' Outside marker mode, ReportData is read the same way: the first
                                 ' period with a row and a nonzero product is added.
-                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287184)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287188) Then
-                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287192)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287196)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287200) Then
-                                        dClosingSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportData), ManifestKeyHolder.GetInt(287208)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287212)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
+                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportData), ManifestKeyHolder.GetInt(287184)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287188) Then
+                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportData), ManifestKeyHolder.GetInt(287192)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287196)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287200) Then
+                                        dClosingSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportData), ManifestKeyHolder.GetInt(287208)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287212)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
                                         Exit While
                                     End If
                                 End If
@@ -224,7 +224,7 @@ Partial Public Class frm_FixedAssetsExcel
                         ' The same dClosingSum is stored for every period returned for rst itself.
                         saveEnumerator = EnumeratorFactory3.GetEnumerator(LoadAssetNames(StringConverter.ToText(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(25774))), sReportingDate))
                         While EnumeratorMoveNext.MoveNext(saveEnumerator)
-                            Dim iPeriod As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(saveEnumerator))
+                            Dim iPeriod As Integer = IntConverter.ToInteger(EnumeratorCurrent.GetCurrent(saveEnumerator))
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287220))
                             Dim sSql As String = ""
                             ' Marker mode writes and reloads TemplateData; otherwise ReportData.
@@ -290,13 +290,13 @@ Partial Public Class frm_FixedAssetsExcel
             Try
                 Dim drAccounts() As DataRow
                 ' In opening mode, links are selected by sl and fixed text instead of EndColumn.
-                drAccounts = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287360)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), sl, ManifestDataHolder.GetString2(12688)))
+                drAccounts = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287360)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45226), sl, ManifestDataHolder.GetString2(12688)))
                 For iRowsCount As Integer = ManifestKeyHolder.GetInt(287364) To drAccounts.Length - 1 Step ManifestKeyHolder.GetInt(287512)
                     Dim rOw As DataRow = drAccounts(iRowsCount)
                     Dim rst As DataRow
 
                     Try
-                        rst = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287368)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rOw, ManifestDataHolder.GetString2(46484)))))(ManifestKeyHolder.GetInt(287372))
+                        rst = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287368)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rOw, ManifestDataHolder.GetString2(46484)))))(ManifestKeyHolder.GetInt(287372))
                         If NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(46484)))))) = ManifestKeyHolder.GetConstant(287376) Or NumberConverter.Format(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(46484)))))) = ManifestKeyHolder.GetConstant(287384) Then
                             Continue For
                         End If
@@ -311,18 +311,18 @@ Partial Public Class frm_FixedAssetsExcel
                     Dim dOpeningSum As Double
                     dOpeningSum = ManifestKeyHolder.GetConstant(287392)
                     Dim drST() As DataRow
-                    drST = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LoadedData), ManifestKeyHolder.GetInt(287400)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46501), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(26016)))))
+                    drST = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LoadedData), ManifestKeyHolder.GetInt(287400)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46501), KeyConverter.ToKey(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(26016)))))
                     For iSubCount As Integer = ManifestKeyHolder.GetInt(287404) To drST.Length - 1 Step ManifestKeyHolder.GetInt(287440)
                         Dim mRow As DataRow = drST(iSubCount)
                         Try
                             sumEnumerator = EnumeratorFactory3.GetEnumerator(LoadAssetNames(StringConverter.ToText(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(25774))), sReportingDate))
                             While EnumeratorMoveNext.MoveNext(sumEnumerator)
-                                Dim iPeriod As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(sumEnumerator))
+                                Dim iPeriod As Integer = IntConverter.ToInteger(EnumeratorCurrent.GetCurrent(sumEnumerator))
                                 ' The first period with a row and a nonzero product is added; the
                                 ' rest are ignored.
-                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287408)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287412) Then
-                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287416)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287420)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287424) Then
-                                        dOpeningSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TemplateData), ManifestKeyHolder.GetInt(287432)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287436)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
+                                If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287408)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod))).Length > ManifestKeyHolder.GetInt(287412) Then
+                                    If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287416)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287420)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524))))) <> ManifestKeyHolder.GetConstant(287424) Then
+                                        dOpeningSum += NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TemplateData), ManifestKeyHolder.GetInt(287432)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexBoxer.ToText(iPeriod)))(ManifestKeyHolder.GetInt(287436)), ManifestDataHolder.GetString2(43218))))) * NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mRow, ManifestDataHolder.GetString2(46524)))))
                                         Exit While
                                     End If
                                 End If
@@ -337,7 +337,7 @@ Partial Public Class frm_FixedAssetsExcel
                     Try
                         saveEnumerator = EnumeratorFactory3.GetEnumerator(LoadAssetNames(StringConverter.ToText(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(25774))), sReportingDate))
                         While EnumeratorMoveNext.MoveNext(saveEnumerator)
-                            Dim iPeriod As Integer = IntConverter.GetParentKey(EnumeratorCurrent.GetCurrent(saveEnumerator))
+                            Dim iPeriod As Integer = IntConverter.ToInteger(EnumeratorCurrent.GetCurrent(saveEnumerator))
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287444))
                             Dim sSql As String = ""
                             ' Opening totals always go through the TemplateData path and reload
@@ -389,7 +389,7 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             arAssets = ListFactory.CreateStyle()
             If App.StringComparer.CompareString(sReportingDate, ManifestDataHolder.GetString2(46543), ManifestKeyHolder.GetInt(287516) <> 0) = 0 Then
-                Dim dtAssets As DataTable = TableAccess.GetTable(DataSetAccessor.Current(FixedAssetData), ManifestKeyHolder.GetInt(287520))
+                Dim dtAssets As DataTable = TableAccess.GetTable(DataSetAccessor.GetTables(FixedAssetData), ManifestKeyHolder.GetInt(287520))
                 Dim sParts(ManifestKeyHolder.GetInt(287524) - 1) As String
                 sParts(ManifestKeyHolder.GetInt(287528)) = ManifestDataHolder.GetString2(45226)
                 sParts(ManifestKeyHolder.GetInt(287532)) = sAccountNo
@@ -403,12 +403,12 @@ Partial Public Class frm_FixedAssetsExcel
                     ' the key without normalizing it.
                     If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
                         ' Ids are stored as parsed numbers, and callers read them back through
-                        ' IntConverter.GetParentKey.
-                        ListIndexer.AddItem(arAssets, DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
+                        ' IntConverter.ToInteger.
+                        ListIndexer.AddItem(arAssets, DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                     End If
                 Next
             Else
-                Dim dtAssets As DataTable = TableAccess.GetTable(DataSetAccessor.Current(FixedAssetData), ManifestKeyHolder.GetInt(287556))
+                Dim dtAssets As DataTable = TableAccess.GetTable(DataSetAccessor.GetTables(FixedAssetData), ManifestKeyHolder.GetInt(287556))
                 Dim sParts(ManifestKeyHolder.GetInt(287560) - 1) As String
                 sParts(ManifestKeyHolder.GetInt(287564)) = ManifestDataHolder.GetString2(45226)
                 sParts(ManifestKeyHolder.GetInt(287568)) = sAccountNo
@@ -419,7 +419,7 @@ Partial Public Class frm_FixedAssetsExcel
                 For iRowsCount As Integer = ManifestKeyHolder.GetInt(287584) To dtsearch.Length - 1 Step ManifestKeyHolder.GetInt(287588)
                     Dim dRow_Loop As DataRow = dtsearch(iRowsCount)
                     If Not StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(45964)))), ManifestDataHolder.GetString2(46543)) Then
-                        ListIndexer.AddItem(arAssets, DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
+                        ListIndexer.AddItem(arAssets, DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016)))))
                     End If
                 Next
             End If

@@ -9,8 +9,8 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' The protection flag is written only when it is currently set. All the cell writes
             ' below go to this same worksheet.
-            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291640) <> 0)
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291640) <> 0)
             End If
             Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(291644)
             Do
@@ -286,7 +286,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' One key in either of two columns writes the protection flag regardless of its
             ' current state.
             If e.keyCode = AppHelpers.EnumLookup.GetInt(292176) And (AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292180) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292184)) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292188) <> 0)
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292188) <> 0)
             End If
         End If
     End Sub
@@ -321,8 +321,8 @@ Partial Public Class frm_FixedAssetsExcel
             Loop While rowIndex <= AppHelpers.EnumLookup.GetInt(292224)
             ' The protection flag is changed before the active cell is written, and only when it
             ' is currently set.
-            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292228) <> 0)
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292228) <> 0)
             End If
             ' SelectedName is cleared after the write, so the next import starts empty.
             AppHelpers.RangeWriter.SetCellValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.AppSettings.SelectedName)
@@ -370,14 +370,14 @@ Partial Public Class frm_FixedAssetsExcel
     End Sub
 
     ''' <summary>
-    ''' Returns True when IntConverter.GetParentKey accepts the value and False when it throws. The
+    ''' Returns True when IntConverter.ToInteger accepts the value and False when it throws. The
     ''' False path goes through the logger, so scanning an address records one logged exception for
     ''' every character that is rejected.
     ''' </summary>
     Private Function IsNumericCell(ByVal value As Object) As Boolean
         Dim result As Boolean
         Try
-            Dim parsed As Integer = AppHelpers.IntConverter.GetParentKey(value)
+            Dim parsed As Integer = AppHelpers.IntConverter.ToInteger(value)
             result = AppHelpers.EnumLookup.GetInt(292256) <> 0
         Catch ex As Exception
             AppHelpers.ErrorLogger.LogException(ex)
@@ -407,39 +407,39 @@ Partial Public Class frm_FixedAssetsExcel
             If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292268) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292272) Then
                 Exit Sub
             End If
-            If AppHelpers.ControlValidity.IsValid(Excel_AI) Then
+            If AppHelpers.ControlValidity.IsFocused(Excel_AI) Then
                 ' Excel_AI checks three columns plus one row. ExcelObj below checks six columns
                 ' plus one row, and AxSpreadsheet1 checks four columns with no row.
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292276) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292280) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292284) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292288) Then
-                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292292) <> 0)
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292292) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292296))
+                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292296))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292300) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292300) <> 0)
                 End If
             End If
-            If AppHelpers.ControlValidity.IsValid(ExcelObj) Then
+            If AppHelpers.ControlValidity.IsFocused(ExcelObj) Then
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292304) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292308) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292312) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292316) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292320) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292324) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292328) Then
-                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292332) <> 0)
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292332) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292336))
+                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292336))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292340) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292340) <> 0)
                 End If
             End If
-            If AppHelpers.ControlValidity.IsValid(AxSpreadsheet1) Then
+            If AppHelpers.ControlValidity.IsFocused(AxSpreadsheet1) Then
                 If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292344) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292348) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292352) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292356) Then
-                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292360) <> 0)
+                    If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292360) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.SetState(AppHelpers.EnumLookup.GetInt(292364))
+                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292364))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292368) <> 0)
+                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292368) <> 0)
                 End If
             End If
         Catch ex As Exception
@@ -461,8 +461,8 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub OnSaveRequested(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The flag change comes before Save, so the saved workbook carries the changed protection
         ' state.
-        If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292372) <> 0)
+        If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
+            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292372) <> 0)
         End If
         AppHelpers.SpreadsheetActionRunner.Save(ExcelObj)
     End Sub
@@ -479,8 +479,8 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' The protection flag is written only when it is currently set, before any cell in the
             ' row is changed.
-            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292380) <> 0)
+            If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
+                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292380) <> 0)
             End If
             Dim loopIndex As Integer
             Dim cellIndex As Integer = AppHelpers.EnumLookup.GetInt(292384)

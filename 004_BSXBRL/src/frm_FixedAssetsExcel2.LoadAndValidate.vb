@@ -25,14 +25,14 @@ Partial Public Class frm_FixedAssetsExcel2
                 Try
                     ' The table is renamed first because the lookup on the next line finds it by
                     ' that same name. Reversing the two calls would make the lookup miss.
-                    ColumnTagger.SetTableName(TableAccess.TableAt(DataSetAccessor.Current(RSYBINFO), ManifestKeyHolder.GetInt(301592)), ManifestDataHolder.GetString2(58431))
-                    TableAdder.AddTable(DataSetAccessor.Current(_cacheDataSet), ColumnCollector.CopyTable(TableLookup.GetTable(DataSetAccessor.Current(RSYBINFO), ManifestDataHolder.GetString2(58431))))
+                    ColumnTagger.SetTableName(TableAccess.TableAt(DataSetAccessor.GetTables(RSYBINFO), ManifestKeyHolder.GetInt(301592)), ManifestDataHolder.GetString2(58431))
+                    TableAdder.AddTable(DataSetAccessor.GetTables(_cacheDataSet), ColumnCollector.CopyTable(TableLookup.GetTable(DataSetAccessor.GetTables(RSYBINFO), ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                 End Try
 
                 ' Takes one fixed row from one fixed table. If that table or row is absent, the
                 ' exception reaches the outer Catch and no cells are written.
-                xRow = DataRowAccessor.RowAt(RowCollectionProvider.GetRows(TableAccess.TableAt(DataSetAccessor.Current(RSYBINFO), ManifestKeyHolder.GetInt(301596))), ManifestKeyHolder.GetInt(301600))
+                xRow = DataRowAccessor.RowAt(RowCollectionProvider.GetRows(TableAccess.TableAt(DataSetAccessor.GetTables(RSYBINFO), ManifestKeyHolder.GetInt(301596))), ManifestKeyHolder.GetInt(301600))
 
                 ' This column is the one every row loop checks for text to decide whether a row is
                 ' in use. The other eleven writes fill the columns that OnValidateClick checks, in
@@ -419,7 +419,7 @@ Partial Public Class frm_FixedAssetsExcel2
             If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(302192) Then
                 ' The cell text is converted with a fixed VbStrConv mode and passed through
                 ' FILTER_Part before being parsed.
-                Dim x1 As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToIndex(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
+                Dim x1 As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
                 ' Depending on the comparison of x1 with an empty string, either a fixed integer
                 ' or x1 itself is converted to Double.
                 Dim s1 As Double = DoubleValueConverter.ToDouble(ValueUnwrapper.GetObject(ConditionalText.Choose(App.StringComparer.CompareString(x1, "", ManifestKeyHolder.GetInt(302204) <> 0) = ManifestKeyHolder.GetInt(302208), ManifestKeyHolder.GetInt(302212), x1)))

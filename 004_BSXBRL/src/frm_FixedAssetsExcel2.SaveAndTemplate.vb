@@ -17,12 +17,12 @@ Partial Public Class frm_FixedAssetsExcel2
             ' All six ids and keys come from the same column name, each from a row selected
             ' out of a different table and filter. The text is parsed, rounded and then passed
             ' to CInt, which throws if the result is outside the Integer range.
-            Dim firstId As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295104)), ManifestDataHolder.GetString2(42329))(ManifestKeyHolder.GetInt(295108)), ManifestDataHolder.GetString2(26016)))))
-            Dim firstKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295112)), ManifestDataHolder.GetString2(42505))(ManifestKeyHolder.GetInt(295116)), ManifestDataHolder.GetString2(26016)))))
-            Dim secondKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295120)), ManifestDataHolder.GetString2(42628))(ManifestKeyHolder.GetInt(295124)), ManifestDataHolder.GetString2(26016)))))
-            Dim secondId As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295128)), ManifestDataHolder.GetString2(42782))(ManifestKeyHolder.GetInt(295132)), ManifestDataHolder.GetString2(26016)))))
-            Dim thirdKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295136)), ManifestDataHolder.GetString2(42946))(ManifestKeyHolder.GetInt(295140)), ManifestDataHolder.GetString2(26016)))))
-            Dim fourthKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_assetDataSet), ManifestKeyHolder.GetInt(295144)), ManifestDataHolder.GetString2(43057))(ManifestKeyHolder.GetInt(295148)), ManifestDataHolder.GetString2(26016)))))
+            Dim firstId As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295104)), ManifestDataHolder.GetString2(42329))(ManifestKeyHolder.GetInt(295108)), ManifestDataHolder.GetString2(26016)))))
+            Dim firstKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295112)), ManifestDataHolder.GetString2(42505))(ManifestKeyHolder.GetInt(295116)), ManifestDataHolder.GetString2(26016)))))
+            Dim secondKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295120)), ManifestDataHolder.GetString2(42628))(ManifestKeyHolder.GetInt(295124)), ManifestDataHolder.GetString2(26016)))))
+            Dim secondId As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295128)), ManifestDataHolder.GetString2(42782))(ManifestKeyHolder.GetInt(295132)), ManifestDataHolder.GetString2(26016)))))
+            Dim thirdKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295136)), ManifestDataHolder.GetString2(42946))(ManifestKeyHolder.GetInt(295140)), ManifestDataHolder.GetString2(26016)))))
+            Dim fourthKey As Integer = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_assetDataSet), ManifestKeyHolder.GetInt(295144)), ManifestDataHolder.GetString2(43057))(ManifestKeyHolder.GetInt(295148)), ManifestDataHolder.GetString2(26016)))))
 
             Dim amount1 As Double = ManifestKeyHolder.GetConstant(295152)
             Dim amount2 As Double = ManifestKeyHolder.GetConstant(295160)
@@ -35,42 +35,42 @@ Partial Public Class frm_FixedAssetsExcel2
             ' more rows than the threshold, the amount is taken from the value column of a
             ' selected row, cleaned and passed through ComputeAdjustedValue. Otherwise a fixed
             ' constant is used.
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295200)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295204) Then
-                amount1 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295208)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295212)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295200)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295204) Then
+                amount1 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295208)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295212)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount1 = ManifestKeyHolder.GetConstant(295216)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295224)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295228) Then
-                amount2 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295232)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295236)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295224)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295228) Then
+                amount2 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295232)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295236)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount2 = ManifestKeyHolder.GetConstant(295240)
             End If
 
             ' thirdKey and fourthKey feed amount5 and amount6, not amount3 and amount4. Those
             ' two are filled from ExtraData below.
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295248)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295252) Then
-                amount5 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295256)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey)))(ManifestKeyHolder.GetInt(295260)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295248)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295252) Then
+                amount5 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295256)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey)))(ManifestKeyHolder.GetInt(295260)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount5 = ManifestKeyHolder.GetConstant(295264)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295272)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295276) Then
-                amount6 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(LookupData), ManifestKeyHolder.GetInt(295280)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey)))(ManifestKeyHolder.GetInt(295284)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295272)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295276) Then
+                amount6 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(LookupData), ManifestKeyHolder.GetInt(295280)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey)))(ManifestKeyHolder.GetInt(295284)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount6 = ManifestKeyHolder.GetConstant(295288)
             End If
 
             ' ExtraData is filtered by secondKey into amount4 and by firstKey into amount3,
             ' using the same key and value column names as LookupData.
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295296)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295300) Then
-                amount4 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295304)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295308)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295296)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295300) Then
+                amount4 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295304)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295308)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount4 = ManifestKeyHolder.GetConstant(295312)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295320)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295324) Then
-                amount3 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295328)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295332)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295320)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295324) Then
+                amount3 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295328)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295332)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount3 = ManifestKeyHolder.GetConstant(295336)
             End If
@@ -135,26 +135,26 @@ Partial Public Class frm_FixedAssetsExcel2
             ' the first-pass ones. Moving the recomputation or those queries changes which
             ' figures reach the server. Here both the row-count test and the value read use
             ' ExtraData.
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295504)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295508) Then
-                amount1 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295512)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295516)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295504)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey))).Length > ManifestKeyHolder.GetInt(295508) Then
+                amount1 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295512)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(firstKey)))(ManifestKeyHolder.GetInt(295516)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount1 = ManifestKeyHolder.GetConstant(295520)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295528)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295532) Then
-                amount2 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295536)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295540)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295528)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey))).Length > ManifestKeyHolder.GetInt(295532) Then
+                amount2 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295536)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(secondKey)))(ManifestKeyHolder.GetInt(295540)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount2 = ManifestKeyHolder.GetConstant(295544)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295552)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295556) Then
-                amount5 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295560)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey)))(ManifestKeyHolder.GetInt(295564)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295552)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey))).Length > ManifestKeyHolder.GetInt(295556) Then
+                amount5 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295560)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(thirdKey)))(ManifestKeyHolder.GetInt(295564)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount5 = ManifestKeyHolder.GetConstant(295568)
             End If
 
-            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295576)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295580) Then
-                amount6 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ExtraData), ManifestKeyHolder.GetInt(295584)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey)))(ManifestKeyHolder.GetInt(295588)), ManifestDataHolder.GetString2(43218))))
+            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295576)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey))).Length > ManifestKeyHolder.GetInt(295580) Then
+                amount6 = ComputeAdjustedValue(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ExtraData), ManifestKeyHolder.GetInt(295584)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), IndexFormatter.ToText(fourthKey)))(ManifestKeyHolder.GetInt(295588)), ManifestDataHolder.GetString2(43218))))
             Else
                 amount6 = ManifestKeyHolder.GetConstant(295592)
             End If
@@ -243,9 +243,9 @@ Partial Public Class frm_FixedAssetsExcel2
             VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752))), CType(ManifestKeyHolder.GetInt(295748), OWC11.XlVAlign))
             ' The gridline, header and freeze settings apply to the window of Excel_AI's
             ' worksheet, not to a cell range.
-            GridlinesToggle.SetVisible(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295752) <> 0)
-            HeadersToggle.SetVisible(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295756) <> 0)
-            FreezePaneToggle.SetFrozen(ComObjectAccess.GetWindow(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295760) <> 0)
+            GridlinesToggle.SetVisible(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295752) <> 0)
+            HeadersToggle.SetVisible(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295756) <> 0)
+            FreezePaneToggle.SetFrozen(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(295760) <> 0)
 
             ' Called inside this Try, so a formula or font failure on any data row is shown
             ' with this method's message, and the rows after it are left unformatted.

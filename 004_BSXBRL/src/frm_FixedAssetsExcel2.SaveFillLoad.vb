@@ -25,17 +25,17 @@ Partial Public Class frm_FixedAssetsExcel2
                 notesDataSet = DataSetFactory.Create()
                 remoteObject.GetDataSet(AppSettings.Connection, query, AppSettings.ConnectionStatus, notesDataSet, ReportType)
 
-                rowNumber = NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300912)), StringConverter.ToText(StringJoiner2.Join(ManifestDataHolder.GetString2(55172), IndexedItemReader.GetItem(ResultList, rowIndex))))(ManifestKeyHolder.GetInt(300916)), ManifestDataHolder.GetString2(55183))))
+                rowNumber = NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ImportData), ManifestKeyHolder.GetInt(300912)), StringConverter.ToText(StringJoiner2.Join(ManifestDataHolder.GetString2(55172), IndexedItemReader.GetItem(ResultList, rowIndex))))(ManifestKeyHolder.GetInt(300916)), ManifestDataHolder.GetString2(55183))))
 
                 If rowNumber > ManifestKeyHolder.GetConstant(300920) Then
-                    alphaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300928)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300932)), ManifestKeyHolder.GetInt(300936)))
-                    betaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ImportData), ManifestKeyHolder.GetInt(300940)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300944)), ManifestKeyHolder.GetInt(300948)))
+                    alphaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ImportData), ManifestKeyHolder.GetInt(300928)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300932)), ManifestKeyHolder.GetInt(300936)))
+                    betaReference = KeyConverter.ToKey(ColumnReader.GetValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ImportData), ManifestKeyHolder.GetInt(300940)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(55172), DoubleFormatter.ToText(rowNumber)))(ManifestKeyHolder.GetInt(300944)), ManifestKeyHolder.GetInt(300948)))
 
-                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300952)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType))).Length > ManifestKeyHolder.GetInt(300956) Then
+                    If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(notesDataSet), ManifestKeyHolder.GetInt(300952)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType))).Length > ManifestKeyHolder.GetInt(300956) Then
                         Try
-                            Dim sourceRow As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300960)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType)))(ManifestKeyHolder.GetInt(300964))
+                            Dim sourceRow As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(notesDataSet), ManifestKeyHolder.GetInt(300960)), StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(55200), IndexedItemReader.GetItem(ResultList, rowIndex)), ManifestDataHolder.GetString2(55229)), companyType)))(ManifestKeyHolder.GetInt(300964))
 
-                            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(300968)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(55200), DoubleFormatter.ToText(rowNumber), ManifestDataHolder.GetString2(55229), IndexFormatter.ToText(companyType))).Length > ManifestKeyHolder.GetInt(300972) Then
+                            If RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(notesDataSet), ManifestKeyHolder.GetInt(300968)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(55200), DoubleFormatter.ToText(rowNumber), ManifestDataHolder.GetString2(55229), IndexFormatter.ToText(companyType))).Length > ManifestKeyHolder.GetInt(300972) Then
                                 Dim queryParts(ManifestKeyHolder.GetInt(300976) - 1) As String
                                 queryParts(ManifestKeyHolder.GetInt(300980)) = ManifestDataHolder.GetString2(55258)
                                 queryParts(ManifestKeyHolder.GetInt(300984)) = ReportType
@@ -136,8 +136,8 @@ Partial Public Class frm_FixedAssetsExcel2
                 remoteObject.GetDataSet(AppSettings.Connection, query, AppSettings.ConnectionStatus, notesDataSet, ReportType)
                 ResultList = ListFactory.CreateStyle()
 
-                For rowIndex = ManifestKeyHolder.GetInt(301420) To RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(301412)))) - ManifestKeyHolder.GetInt(301416) Step ManifestKeyHolder.GetInt(301432)
-                    Dim foundIndex As Integer = ListIndexer.IndexOf(ResultList, KeyConverter.ToKey(ColumnReader.GetValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(notesDataSet), ManifestKeyHolder.GetInt(301424))), rowIndex), ManifestKeyHolder.GetInt(301428))))
+                For rowIndex = ManifestKeyHolder.GetInt(301420) To RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(notesDataSet), ManifestKeyHolder.GetInt(301412)))) - ManifestKeyHolder.GetInt(301416) Step ManifestKeyHolder.GetInt(301432)
+                    Dim foundIndex As Integer = ListIndexer.IndexOf(ResultList, KeyConverter.ToKey(ColumnReader.GetValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(notesDataSet), ManifestKeyHolder.GetInt(301424))), rowIndex), ManifestKeyHolder.GetInt(301428))))
                 Next
 
                 StartRow = StartRow + ManifestKeyHolder.GetInt(301436)
@@ -170,7 +170,7 @@ Partial Public Class frm_FixedAssetsExcel2
             companyType = CodeConverter.ToNumber(AppSettings.Original)
         End If
 
-        Dim assetRows() As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(_activeDataSet), ManifestKeyHolder.GetInt(301472)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), IndexFormatter.ToText(companyType)))
+        Dim assetRows() As DataRow = RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(_activeDataSet), ManifestKeyHolder.GetInt(301472)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), IndexFormatter.ToText(companyType)))
         For Each assetRow As DataRow In assetRows
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(sheetRow)), Missing.Value), Missing.Value, KeyConverter.ToKey(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(45816))))
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(sheetRow)), Missing.Value), Missing.Value, KeyConverter.ToKey(RowFieldReader.GetColumnValue(assetRow, ManifestDataHolder.GetString2(45839))))
@@ -229,8 +229,8 @@ Partial Public Class frm_FixedAssetsExcel2
                 _sourceDataSet = DataSetFactory.Create()
             End Try
 
-            If RowCounter.CountTables(DataSetAccessor.Current(_sourceDataSet)) > ManifestKeyHolder.GetInt(301528) Then
-                If RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(_sourceDataSet), ManifestKeyHolder.GetInt(301532)))) > ManifestKeyHolder.GetInt(301536) Then
+            If RowCounter.CountTables(DataSetAccessor.GetTables(_sourceDataSet)) > ManifestKeyHolder.GetInt(301528) Then
+                If RowCounter.CountRows(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_sourceDataSet), ManifestKeyHolder.GetInt(301532)))) > ManifestKeyHolder.GetInt(301536) Then
                     VisibilitySetter.SetVisible(Button2, ManifestKeyHolder.GetInt(301540) <> 0)
                 Else
                     VisibilitySetter.SetVisible(Button2, ManifestKeyHolder.GetInt(301544) <> 0)
@@ -269,17 +269,17 @@ Partial Public Class frm_FixedAssetsExcel2
             _remoteServer.GetDataSet(AppSettings.Connection, query, AppSettings.ConnectionStatus, settingsDataSet, ManifestDataHolder.GetString2(58217))
 
             If App.StringComparer.CompareString(AppSettings.Original, ManifestDataHolder.GetString2(42025), ManifestKeyHolder.GetInt(301564) <> 0) = 0 Then
-                ExportMode = CInt(Fix(IntegerConverter.ToInteger(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(settingsDataSet), ManifestKeyHolder.GetInt(301568))), ManifestKeyHolder.GetInt(301572)), ManifestDataHolder.GetString2(58238)))))))
+                ExportMode = CInt(Fix(IntegerConverter.ToInteger(NumberConverter.Format(KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(settingsDataSet), ManifestKeyHolder.GetInt(301568))), ManifestKeyHolder.GetInt(301572)), ManifestDataHolder.GetString2(58238)))))))
             Else
                 ExportMode = ManifestKeyHolder.GetInt(301576)
             End If
 
             If ExportMode = ManifestKeyHolder.GetInt(301580) Or ExportMode = ManifestKeyHolder.GetInt(301584) Then
-                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
             Else
-                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                NumberFormatSetter.Apply(ControlHandleGetter.GetHandle(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
             End If
 
             If _activeDataSet IsNot Nothing Then

@@ -11,7 +11,7 @@ Partial Public Class frm_FixedAssetsExcel2
         If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302244) And CheckBoxStateReader.IsChecked(AiCheckBox) Then
             VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(302248) <> 0)
             LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(302252), ManifestKeyHolder.GetInt(302256)))
-            ExcelCleanup.Cleanup(ExcelObj)
+            ExcelCleanup.Refresh(ExcelObj)
             ControlRefresher2.Refresh(AiGroupBox)
         End If
         ' Four rows and one column take this branch, and every other cell takes the Else branch,
@@ -19,13 +19,13 @@ Partial Public Class frm_FixedAssetsExcel2
         ' protection is not enabled, but the message and the log entry follow on every such
         ' selection.
         If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302260) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302264) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302268) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302272) Or CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302276) Then
-            If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302280) <> 0)
+            If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302280) <> 0)
             End If
-            MessageDisplay.Show(ManifestKeyHolder.GetInt(302284))
+            MessageDisplay.Sleep(ManifestKeyHolder.GetInt(302284))
             App.EventLog.Write(ManifestDataHolder.GetString2(58770))
         Else
-            Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302288) <> 0)
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302288) <> 0)
         End If
         ' For these five rows the headers are rewritten and the handler returns, so the import
         ' check below never runs for them.
@@ -45,8 +45,8 @@ Partial Public Class frm_FixedAssetsExcel2
         Try
             ' Protection is switched only while it is enabled, and only before any cell is
             ' written. Nothing in this method switches it back, on success or on failure.
-            If EnabledFlagReader.IsEnabled(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302328) <> 0)
+            If EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
+                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302328) <> 0)
             End If
             Dim row As Integer = ManifestKeyHolder.GetInt(302332)
             ' Do...Loop While tests at the bottom, so the body runs once for the starting row even
@@ -350,7 +350,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 ' This key on either of two rows sets the protection flag without first checking
                 ' its current state, unlike the selection handler.
                 If e.keyCode = ManifestKeyHolder.GetInt(302948) And (CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302952) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302956)) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetProtection(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302960) <> 0)
+                    Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302960) <> 0)
                 End If
             Catch ex As Exception
                 ErrorLogger.LogException(ex)

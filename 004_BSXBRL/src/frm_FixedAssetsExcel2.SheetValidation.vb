@@ -27,7 +27,7 @@ Partial Public Class frm_FixedAssetsExcel2
                     ' The head's serial number is one element of the list LoadFilterList
                     ' builds from the cell text, parsed as an integer. It keys the head's rows
                     ' in the table.
-                    SerialNo = CInt(AppHelpers.DoubleConverter.ParseInt(HeadList(AppHelpers.EnumLookup.GetInt(298192))))
+                    SerialNo = CInt(AppHelpers.DoubleConverter.ToDouble(HeadList(AppHelpers.EnumLookup.GetInt(298192))))
                     ' The inner scan starts a looked-up offset past the head row and runs to
                     ' its own looked-up end.
                     For NextRow = RowNo + AppHelpers.EnumLookup.GetInt(298196) To AppHelpers.EnumLookup.GetInt(298380) Step AppHelpers.EnumLookup.GetInt(298376)
@@ -40,17 +40,17 @@ Partial Public Class frm_FixedAssetsExcel2
                                 ' least one matching row. With none, the empty array throws,
                                 ' the outer Catch swallows it, and validation returns False
                                 ' with no message.
-                                LinkedNo = CInt(AppHelpers.NumberConverter.Format(CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298208))))(AppHelpers.EnumLookup.GetInt(298212))(AppHelpers.ManifestDataHolder.GetString2(49073)))))
+                                LinkedNo = CInt(AppHelpers.NumberConverter.Format(CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298208))))(AppHelpers.EnumLookup.GetInt(298212))(AppHelpers.ManifestDataHolder.GetString2(49073)))))
                                 ' MainHead and ItemHead are display labels built from two
                                 ' fields of a record joined by a looked-up separator. They
                                 ' only feed the message text.
                                 MainHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & SerialNo)(AppHelpers.EnumLookup.GetInt(298216))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & SerialNo)(AppHelpers.EnumLookup.GetInt(298220))(AppHelpers.ManifestDataHolder.GetString2(45859)))
-                                ItemHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298224))))(AppHelpers.EnumLookup.GetInt(298228))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298232))))(AppHelpers.EnumLookup.GetInt(298236))(AppHelpers.ManifestDataHolder.GetString2(45859)))
+                                ItemHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298224))))(AppHelpers.EnumLookup.GetInt(298228))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298232))))(AppHelpers.EnumLookup.GetInt(298236))(AppHelpers.ManifestDataHolder.GetString2(45859)))
                                 ' Both the item's own id and the id it links to are compared
                                 ' with the field of the head's row, so a direct or one-step
                                 ' indirect match stops validation. Or evaluates both sides, so
                                 ' LinkedNo must already be set for this item.
-                                If AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298240))) = AppHelpers.NumberConverter.Format(CStr(MatchRow(AppHelpers.ManifestDataHolder.GetString2(49090)))) Or LinkedNo = AppHelpers.NumberConverter.Format(CStr(MatchRow(AppHelpers.ManifestDataHolder.GetString2(49090)))) Then
+                                If AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298240))) = AppHelpers.NumberConverter.Format(CStr(MatchRow(AppHelpers.ManifestDataHolder.GetString2(49090)))) Or LinkedNo = AppHelpers.NumberConverter.Format(CStr(MatchRow(AppHelpers.ManifestDataHolder.GetString2(49090)))) Then
                                     ' The message names the item first and the head second;
                                     ' the second loop below reverses that order.
                                     MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(49099) & ItemHead & AppHelpers.ManifestDataHolder.GetString2(49180) & MainHead & AppHelpers.ManifestDataHolder.GetString2(43345))
@@ -64,12 +64,12 @@ Partial Public Class frm_FixedAssetsExcel2
                             ' row's link field.
                             For Each LinkRow As DataRow In ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & SerialNo)
                                 ItemList = LoadFilterList(CStr(ExcelObj.ActiveSheet.Range(AppHelpers.ManifestDataHolder.GetString2(43469) & NextRow).Text))
-                                LinkedNo = CInt(AppHelpers.NumberConverter.Format(CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298276))))(AppHelpers.EnumLookup.GetInt(298280))(AppHelpers.ManifestDataHolder.GetString2(49073)))))
+                                LinkedNo = CInt(AppHelpers.NumberConverter.Format(CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298276))))(AppHelpers.EnumLookup.GetInt(298280))(AppHelpers.ManifestDataHolder.GetString2(49073)))))
                                 ' The labels swap roles here: ItemHead is built from the head
                                 ' record, so the message below reads in the reverse order of
                                 ' the first loop.
                                 ItemHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & SerialNo)(AppHelpers.EnumLookup.GetInt(298284))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & SerialNo)(AppHelpers.EnumLookup.GetInt(298288))(AppHelpers.ManifestDataHolder.GetString2(45859)))
-                                MainHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298292))))(AppHelpers.EnumLookup.GetInt(298296))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298300))))(AppHelpers.EnumLookup.GetInt(298304))(AppHelpers.ManifestDataHolder.GetString2(45859)))
+                                MainHead = CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298292))))(AppHelpers.EnumLookup.GetInt(298296))(AppHelpers.ManifestDataHolder.GetString2(45964))) & AppHelpers.ManifestDataHolder.GetString2(4552) & CStr(ImportData.Tables(AppHelpers.ManifestDataHolder.GetString2(45816)).Select(AppHelpers.ManifestDataHolder.GetString2(49062) & AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298300))))(AppHelpers.EnumLookup.GetInt(298304))(AppHelpers.ManifestDataHolder.GetString2(45859)))
                                 ' A zero LinkedNo means the item links to nothing. Only a
                                 ' non-zero link replaces MainHead with the label of the linked
                                 ' record.
@@ -78,7 +78,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 End If
                                 ' Same early exit as the first loop: the first offending pair
                                 ' ends validation with False.
-                                If AppHelpers.DoubleConverter.ParseInt(ItemList(AppHelpers.EnumLookup.GetInt(298332))) = AppHelpers.NumberConverter.Format(CStr(LinkRow(AppHelpers.ManifestDataHolder.GetString2(49073)))) Then
+                                If AppHelpers.DoubleConverter.ToDouble(ItemList(AppHelpers.EnumLookup.GetInt(298332))) = AppHelpers.NumberConverter.Format(CStr(LinkRow(AppHelpers.ManifestDataHolder.GetString2(49073)))) Then
                                     MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(49332) & MainHead & AppHelpers.ManifestDataHolder.GetString2(49415) & ItemHead & AppHelpers.ManifestDataHolder.GetString2(43345))
                                     Exit Function
                                 End If

@@ -61,10 +61,10 @@ Partial Public Class frm_FixedAssetsExcel2
                 CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296168) * ScaleFactor)
             Next
 
-            ComReleaser.Release(ExcelObj.ActiveSheet.Range(GetString2(43747)))
-            GridlinesToggle.SetValue(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet), GetInt(296192) <> 0)
-            HeadersToggle.SetValue(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet), GetInt(296196) <> 0)
-            FreezePaneToggle.SetValue(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet), GetInt(296200) <> 0)
+            ComReleaser.SelectRange(ExcelObj.ActiveSheet.Range(GetString2(43747)))
+            GridlinesToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296192) <> 0)
+            HeadersToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296196) <> 0)
+            FreezePaneToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296200) <> 0)
 
             ' The same font goes on nine columns of each row. These columns should match those
             ' used in WriteHeaders and in the export loop in HandleFormLoad.
@@ -112,14 +112,14 @@ Partial Public Class frm_FixedAssetsExcel2
         ApplicationExiter.Run()
         ' The flag is only set on sheets whose options report as set, so sheets without them are
         ' left alone.
-        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetOptions(ExcelObj.ActiveSheet), GetInt(296356) <> 0)
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet)) Then
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296356) <> 0)
         End If
-        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(Excel_AI.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetOptions(Excel_AI.ActiveSheet), GetInt(296360) <> 0)
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(Excel_AI.ActiveSheet)) Then
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(Excel_AI.ActiveSheet), GetInt(296360) <> 0)
         End If
-        If EnabledFlagReader.IsSet(ComObjectAccess.GetOptions(AxSpreadsheet1.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetOptions(AxSpreadsheet1.ActiveSheet), GetInt(296364) <> 0)
+        If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(AxSpreadsheet1.ActiveSheet)) Then
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(AxSpreadsheet1.ActiveSheet), GetInt(296364) <> 0)
         End If
 
         ' If validation fails, the wait form is closed before returning. ResultList stays as it

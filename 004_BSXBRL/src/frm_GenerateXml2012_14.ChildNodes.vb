@@ -49,7 +49,7 @@ Partial Public Class frm_GenerateXml2012_14
                     Try
                         ' This uses the same table-link filter as the table query in the second
                         ' mode.
-                        _defaultLevel = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector.SelectRows(ts, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))(AppHelpers.EnumLookup.GetInt(587020)), AppHelpers.ManifestDataHolder.GetString2(26016)))
+                        _defaultLevel = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector.SelectRows(ts, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))(AppHelpers.EnumLookup.GetInt(587020)), AppHelpers.ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
 
@@ -63,7 +63,7 @@ Partial Public Class frm_GenerateXml2012_14
                         Next
 
                         For Each item As Object In _errorList
-                            Dim memberId As Integer = AppHelpers.IntConverter.GetParentKey(item)
+                            Dim memberId As Integer = AppHelpers.IntConverter.ToInteger(item)
                             ' Argument array for reading a cell of tn by index through a
                             ' late-bound get. Its size and slot come from EnumLookup.
                             Dim levelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(587036) - 1) {}
@@ -77,7 +77,7 @@ Partial Public Class frm_GenerateXml2012_14
                         ' This runs after each axis, so with several axes it is applied to tn's
                         ' children once per axis.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try. No element rows are added for this row, and _isLoading
@@ -91,7 +91,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' Every table row found contributes its members to tn, under the same parent
                     ' node.
                     For Each tableRow As DataRow In AppHelpers.RowSelector.SelectRows(ts, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))
-                        Dim tableLevel As Integer = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
+                        Dim tableLevel As Integer = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
 
                         ' The members of one table come from the axis link of the table row. The
                         ' shared sort argument keeps their order the same as in the other queries.
@@ -104,7 +104,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' The node just added is fetched back by counting from the end of
                             ' tn.Nodes. Nothing may add to tn.Nodes between the Add and this read.
                             Dim childNode As AdvancedDataGridView.TreeGridNode = tn.Nodes(tn.Nodes.Count - AppHelpers.EnumLookup.GetInt(587080))
-                            AppHelpers.NodeStyler.ApplyStyle(childNode, AppHelpers.ListFactory.CreateStyle())
+                            AppHelpers.NodeStyler.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
                             ' This is set from _rowCounter before the increment further down, so
                             ' it is computed from the count as it stood before this member was
                             ' recorded.
@@ -134,8 +134,8 @@ Partial Public Class frm_GenerateXml2012_14
                             ' Saved labels are keyed by node path. When none match, the Else
                             ' branch fills the same cells with fixed values from EnumLookup. The
                             ' same query runs again on the next line to fetch the row.
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(587128) Then
-                                Dim labelRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(587132))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(587128) Then
+                                Dim labelRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(587132))
 
                                 ' The member's field is mapped. Two recognised values are replaced
                                 ' by fixed strings and passed by value. Any other value is passed
@@ -319,7 +319,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' the field is read and normalised three times. All three must give
                             ' the expected result for the call below to run.
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(587628)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(587632)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(587636)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isHidden As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587640))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -355,10 +355,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 callArgs(AppHelpers.EnumLookup.GetInt(587680)) = AppHelpers.EnumLookup.GetInt(587684)
                                 ' Only the row picked by index from the matches is shown, and any
                                 ' further matches are ignored.
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(587688) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(587688) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(587692) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(587696)) = AppHelpers.EnumLookup.GetInt(587700)
-                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(587704))
+                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(587704))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587708)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(prevRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -368,10 +368,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587712)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(587716) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(587720)) = AppHelpers.EnumLookup.GetInt(587724)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(587728) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(587728) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(587732) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(587736)) = AppHelpers.EnumLookup.GetInt(587740)
-                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(587744))
+                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(587744))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587748)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -386,16 +386,16 @@ Partial Public Class frm_GenerateXml2012_14
                             ' have no Try of their own, unlike the two lookups above. An exception
                             ' here leaves through the outer Catch and stops the whole method, not
                             ' just this member.
-                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587768)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587772))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587768)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587772))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(587780) - 1) {}
                             callArgs(AppHelpers.EnumLookup.GetInt(587784)) = AppHelpers.EnumLookup.GetInt(587788)
                             ' Same accumulation for the current period, with the same
                             ' starting-value rule.
-                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587796)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587800))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587796)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587800))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             ' The counter is advanced before the row is built. The row's first
@@ -407,13 +407,13 @@ Partial Public Class frm_GenerateXml2012_14
                             ' positional array.
                             Dim newRowValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(587812) - 1) {}
                             newRowValues(AppHelpers.EnumLookup.GetInt(587816)) = _rowCounter
-                            newRowValues(AppHelpers.EnumLookup.GetInt(587820)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                            newRowValues(AppHelpers.EnumLookup.GetInt(587820)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(587828) - 1) {}
                             callArgs(AppHelpers.EnumLookup.GetInt(587832)) = AppHelpers.EnumLookup.GetInt(587836)
                             ' Taken from the parent node's cells, that is tn, not from the member
                             ' itself.
                             newRowValues(AppHelpers.EnumLookup.GetInt(587824)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), callArgs, Nothing)
-                            newRowValues(AppHelpers.EnumLookup.GetInt(587840)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
+                            newRowValues(AppHelpers.EnumLookup.GetInt(587840)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587844)) = AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587848)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(587852)))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587856)) = AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -433,14 +433,14 @@ Partial Public Class frm_GenerateXml2012_14
                             ' children are built, so a parent always precedes its children in
                             ' dt_taxonomy.
                             AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), newRowValues)
-                            AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                            AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                             ' Recurses with the member key and the table row's level.
                             ' BuildTaxonomyTree receives the counter value after this member was
                             ' recorded.
-                            BuildTaxonomyTree(childNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))), ts, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyTree(childNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))), ts, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
                             If childNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -460,7 +460,7 @@ Partial Public Class frm_GenerateXml2012_14
                 Try
                     ' This reads _isLoading, which a dimension branch can leave set, as well as
                     ' NatureOfReport and the selection in WebCombo1.
-                    Dim isVisible As Boolean = AppHelpers.BoolConverter2.Combine(AppHelpers.BoolConverter.FromObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isLoading, 1, 0) = AppHelpers.EnumLookup.GetInt(587924))) Or ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(587928) <> 0) = AppHelpers.EnumLookup.GetInt(587932)) And AppHelpers.ListContainsChecker.IsExcluded(_columnIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))), AppHelpers.BoolPairOperator.Evaluate(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(587936), AppHelpers.ValueEqualityChecker.Matches(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(587940) <> 0)))
+                    Dim isVisible As Boolean = AppHelpers.BoolConverter2.Combine(AppHelpers.BoolConverter.FromObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isLoading, 1, 0) = AppHelpers.EnumLookup.GetInt(587924))) Or ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(587928) <> 0) = AppHelpers.EnumLookup.GetInt(587932)) And AppHelpers.ListContainsChecker.Contains(_columnIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))), AppHelpers.BoolPairOperator.Evaluate(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(587936), AppHelpers.ValueEqualityChecker.Matches(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(587940) <> 0)))
 
                     tn.Nodes.Add("")
                     ' Fetched back by position from the end of tn.Nodes, as for dimension members.
@@ -476,7 +476,7 @@ Partial Public Class frm_GenerateXml2012_14
                         nodeText = AppHelpers.StringConverter2.AsString(AppHelpers.StringSlicer.Substring(nodeText, AppHelpers.IndexFinder.IndexOf(nodeText, AppHelpers.ManifestDataHolder.GetString2(26361)) + AppHelpers.EnumLookup.GetInt(587952)))
                     End If
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(587956)), nodeText)
-                    AppHelpers.NodeStyler.ApplyStyle(newNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeStyler.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
                     ' Computed from _rowCounter before this row's increment, as for dimension
                     ' members.
                     AppHelpers.CellSetter.SetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(587960)), _rowCounter + AppHelpers.EnumLookup.GetInt(587964))
@@ -501,8 +501,8 @@ Partial Public Class frm_GenerateXml2012_14
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588000)), nodeText)
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588004)), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(27604))))))
 
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(588008) Then
-                            Dim labelRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(588012))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(588008) Then
+                            Dim labelRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(588012))
 
                             ' Same field mapping as for dimension members: two recognised values
                             ' become fixed strings, and anything else goes by reference.
@@ -691,7 +691,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' EnumLookup. The filter is then rebuilt with the same parts and the
                             ' query runs a second time to fetch it. Any other count falls back to
                             ' the node name.
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length = AppHelpers.EnumLookup.GetInt(588524) Then
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length = AppHelpers.EnumLookup.GetInt(588524) Then
                                 filterParts = New String(AppHelpers.EnumLookup.GetInt(588528) - 1) {}
                                 filterParts(AppHelpers.EnumLookup.GetInt(588532)) = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 filterParts(AppHelpers.EnumLookup.GetInt(588536)) = AppHelpers.SessionState.ToStr(nodeText)
@@ -699,7 +699,7 @@ Partial Public Class frm_GenerateXml2012_14
                                 filterParts(AppHelpers.EnumLookup.GetInt(588544)) = AppHelpers.SessionState.ToStr(_lastSearchText)
                                 filterParts(AppHelpers.EnumLookup.GetInt(588548)) = AppHelpers.ManifestDataHolder.GetString2(21329)
                                 filterParts(AppHelpers.EnumLookup.GetInt(588552)) = AppHelpers.AppSettings.Original
-                                mappedRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(filterParts))(AppHelpers.EnumLookup.GetInt(588556))
+                                mappedRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(filterParts))(AppHelpers.EnumLookup.GetInt(588556))
                                 ' An empty mapped value also falls back to the node name.
                                 If AppHelpers.StringComparer.CompareString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(218258)))), "", AppHelpers.EnumLookup.GetInt(588560) <> 0) <> 0 Then
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588564)), AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(218258)))))
@@ -722,10 +722,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588588)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(588592) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(588596)) = AppHelpers.EnumLookup.GetInt(588600)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(588604) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(588604) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588608) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(588612)) = AppHelpers.EnumLookup.GetInt(588616)
-                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(588620))
+                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(588620))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588624)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(prevRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -735,18 +735,18 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588628)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(588632) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(588636)) = AppHelpers.EnumLookup.GetInt(588640)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(588644) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(588644) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588648) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(588652)) = AppHelpers.EnumLookup.GetInt(588656)
-                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(588660))
+                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(588660))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588664)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.ForeColorProvider.GetColor())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.ForeColorProvider.GetColor())
                         End If
 
                         ' Accumulates onto the cell's existing content, as for dimension members.
@@ -754,14 +754,14 @@ Partial Public Class frm_GenerateXml2012_14
                         ' this node's setup.
                         callArgs = New Object(AppHelpers.EnumLookup.GetInt(588668) - 1) {}
                         callArgs(AppHelpers.EnumLookup.GetInt(588672)) = AppHelpers.EnumLookup.GetInt(588676)
-                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588684)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588688))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588684)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588688))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                         Next
 
                         callArgs = New Object(AppHelpers.EnumLookup.GetInt(588696) - 1) {}
                         callArgs(AppHelpers.EnumLookup.GetInt(588700)) = AppHelpers.EnumLookup.GetInt(588704)
-                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588712)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588716))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588712)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588716))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
                     End Try
@@ -773,11 +773,11 @@ Partial Public Class frm_GenerateXml2012_14
                     ' dt_taxonomy expects.
                     Dim newRowValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(588728) - 1) {}
                     newRowValues(AppHelpers.EnumLookup.GetInt(588732)) = _rowCounter
-                    newRowValues(AppHelpers.EnumLookup.GetInt(588736)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                    newRowValues(AppHelpers.EnumLookup.GetInt(588736)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588744) - 1) {}
                     callArgs(AppHelpers.EnumLookup.GetInt(588748)) = AppHelpers.EnumLookup.GetInt(588752)
                     newRowValues(AppHelpers.EnumLookup.GetInt(588740)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode.Parent), callArgs, Nothing)
-                    newRowValues(AppHelpers.EnumLookup.GetInt(588756)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
+                    newRowValues(AppHelpers.EnumLookup.GetInt(588756)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588760)) = AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588764)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(588768)))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588772)) = AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -795,7 +795,7 @@ Partial Public Class frm_GenerateXml2012_14
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), newRowValues)
                     ' Saved before the recursion, so the parent's row precedes its children's
                     ' rows.
-                    AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' level receives _rowCounter, the number just given to this node. A cycle in
                     ' the parent links of ts would recurse without end, and the resulting stack
@@ -803,7 +803,7 @@ Partial Public Class frm_GenerateXml2012_14
                     LoadTaxonomyTree(sourceRow, newNode, ts, "", _rowCounter)
                     ' Checked after the recursion, so it sees the children that call added.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

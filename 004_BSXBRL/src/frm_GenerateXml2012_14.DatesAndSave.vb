@@ -17,52 +17,52 @@ Partial Public Class frm_GenerateXml2012_14
         Try
             ' The table and the first filter are held here. Each later block builds the same table
             ' lookup and its own filter again, once for the count and once for the row read.
-            Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827))
+            Dim dt As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827))
             Dim mdt As String = App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & ""
 
             ' The value is read from a row of the same selection that was counted, so the count
             ' test must stay in front of the read.
             If App.RowSelector2.Select(dt, mdt).Length > App.ManifestKeyHolder.GetInt(592876) Then
                 App.ControlEnabler.SetEnabled(dte_CStart, App.ManifestKeyHolder.GetInt(592880) <> 0)
-                App.PickerValueSetter.SetValue(dte_CStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592884)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_CStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592884)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592888) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592888) Then
                 App.ControlEnabler.SetEnabled(dte_CMeetng, App.ManifestKeyHolder.GetInt(592892) <> 0)
-                App.PickerValueSetter.SetValue(dte_CMeetng, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592896)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_CMeetng, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592896)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
             ' The three previous-period pickers build their filter with DefaultNumberFormat. The
             ' current-period pickers and text boxes use DefaultDateFormat.
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592900) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592900) Then
                 App.ControlEnabler.SetEnabled(dte_PStart, App.ManifestKeyHolder.GetInt(592904) <> 0)
-                App.PickerValueSetter.SetValue(dte_PStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592908)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_PStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592908)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592912) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592912) Then
                 App.ControlEnabler.SetEnabled(dte_PEnd, App.ManifestKeyHolder.GetInt(592916) <> 0)
-                App.PickerValueSetter.SetValue(dte_PEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592920)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_PEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592920)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592924) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "").Length > App.ManifestKeyHolder.GetInt(592924) Then
                 App.ControlEnabler.SetEnabled(dte_PMeetng, App.ManifestKeyHolder.GetInt(592928) <> 0)
-                App.PickerValueSetter.SetValue(dte_PMeetng, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592932)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_PMeetng, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_PMeetng))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultNumberFormat) & "")(App.ManifestKeyHolder.GetInt(592932)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592936) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592936) Then
                 App.ControlEnabler.SetEnabled(dte_CEnd, App.ManifestKeyHolder.GetInt(592940) <> 0)
-                App.PickerValueSetter.SetValue(dte_CEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592944)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_CEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592944)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_period))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592948) Then
-                App.ControlTextWriter.SetText(txt_period, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_period))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592952)), App.ManifestDataHolder.GetString2(19943)))))
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_period))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592948) Then
+                App.ControlTextWriter.SetText(txt_period, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_period))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592952)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
             ' The registration number is the one field with an else branch. When no saved context
             ' matches, the text is cleared and the checkbox and box state are reset, so a number
             ' from an earlier load does not carry over.
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_Srn1))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592956) Then
-                App.ControlTextWriter.SetText(txt_Srn1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_Srn1))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592960)), App.ManifestDataHolder.GetString2(19943)))))
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_Srn1))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592956) Then
+                App.ControlTextWriter.SetText(txt_Srn1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(txt_Srn1))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592960)), App.ManifestDataHolder.GetString2(19943)))))
                 App.CheckBoxStateSetter.SetChecked(SrnCheckBox, App.ManifestKeyHolder.GetInt(592964) <> 0)
                 App.EnabledStateSetter.SetEnabled(txt_Srn1, App.ManifestKeyHolder.GetInt(592968) <> 0)
             Else
@@ -71,14 +71,14 @@ Partial Public Class frm_GenerateXml2012_14
                 App.EnabledStateSetter.SetEnabled(txt_Srn1, App.ManifestKeyHolder.GetInt(592976) <> 0)
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592980) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592980) Then
                 App.ControlEnabler.SetEnabled(dte_CClosureStart, App.ManifestKeyHolder.GetInt(592984) <> 0)
-                App.PickerValueSetter.SetValue(dte_CClosureStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592988)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_CClosureStart, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureStart))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(592988)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592992) Then
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "").Length > App.ManifestKeyHolder.GetInt(592992) Then
                 App.ControlEnabler.SetEnabled(dte_CClosureEnd, App.ManifestKeyHolder.GetInt(592996) <> 0)
-                App.PickerValueSetter.SetValue(dte_CClosureEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(593000)), App.ManifestDataHolder.GetString2(19943)))))
+                App.PickerValueSetter.SetValue(dte_CClosureEnd, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(618984), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ControlTagReader2.GetTag(dte_CClosureEnd))), App.ManifestDataHolder.GetString2(42244), App.AppSettings.DefaultDateFormat) & "")(App.ManifestKeyHolder.GetInt(593000)), App.ManifestDataHolder.GetString2(19943)))))
             End If
 
         Catch ex As Exception
@@ -113,9 +113,9 @@ Partial Public Class frm_GenerateXml2012_14
                     ' The first non-empty part indexes the top-level nodes. Each part after that
                     ' indexes the children of the node reached so far.
                     If Not (node Is Nothing) Then
-                        node = node.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
+                        node = node.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
                     Else
-                        node = tgv_Taxonomy.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
+                        node = tgv_Taxonomy.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
                     End If
                 End If
             Next
@@ -152,14 +152,14 @@ Partial Public Class frm_GenerateXml2012_14
             If App.NullChecker.IsEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593064))), App.ManifestDataHolder.GetString2(76340), App.ManifestKeyHolder.GetInt(593068) <> 0) Then
                 Exit Do
             End If
-            Dim table As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277))
+            Dim table As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277))
             Dim filterColumn As String = App.ManifestDataHolder.GetString2(26326)
             Dim parentCells As Object = App.NodeAccessor.GetCells(node.Parent)
             Dim args(App.ManifestKeyHolder.GetInt(593072) - 1) As Object
             args(App.ManifestKeyHolder.GetInt(593076)) = App.ManifestKeyHolder.GetInt(593080)
             ' A node adds its cell value to the path only when its parent's key has at least one
             ' row in the table. Other nodes are passed over, but the climb continues.
-            If App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(filterColumn, App.DoubleFormatter.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(parentCells, args, Nothing)))))).Length > App.ManifestKeyHolder.GetInt(593084) Then
+            If App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(filterColumn, App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(parentCells, args, Nothing)))))).Length > App.ManifestKeyHolder.GetInt(593084) Then
                 path = App.StringConverter.ToText(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(path, App.ManifestDataHolder.GetString2(12799)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593088)))))
             End If
             node = node.Parent
@@ -173,43 +173,43 @@ Partial Public Class frm_GenerateXml2012_14
     ''' result throws, and nothing here catches it.
     ''' </summary>
     Private Function ReadRowValue1(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593092)), App.ManifestDataHolder.GetString2(395355))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593092)), App.ManifestDataHolder.GetString2(395355))))
     End Function
 
     Private Function ReadRowValue2(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593096)), App.ManifestDataHolder.GetString2(395374))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593096)), App.ManifestDataHolder.GetString2(395374))))
     End Function
 
     Private Function ReadRowValue3(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593100)), App.ManifestDataHolder.GetString2(218176))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593100)), App.ManifestDataHolder.GetString2(218176))))
     End Function
 
     Private Function ReadRowValue4(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593104)), App.ManifestDataHolder.GetString2(79519))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593104)), App.ManifestDataHolder.GetString2(79519))))
     End Function
 
     Private Function ReadRowValue5(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593108)), App.ManifestDataHolder.GetString2(79502))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593108)), App.ManifestDataHolder.GetString2(79502))))
     End Function
 
     Private Function ReadRowValue6(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593112)), App.ManifestDataHolder.GetString2(219576))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593112)), App.ManifestDataHolder.GetString2(219576))))
     End Function
 
     Private Function ReadRowValue7(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593116)), App.ManifestDataHolder.GetString2(128456))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593116)), App.ManifestDataHolder.GetString2(128456))))
     End Function
 
     Private Function ReadRowValue8(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593120)), App.ManifestDataHolder.GetString2(28060))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593120)), App.ManifestDataHolder.GetString2(28060))))
     End Function
 
     Private Function ReadRowValue9(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593124)), App.ManifestDataHolder.GetString2(395395))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593124)), App.ManifestDataHolder.GetString2(395395))))
     End Function
 
     Private Function ReadRowValue10(ByVal serialNo As Integer) As String
-        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593128)), App.ManifestDataHolder.GetString2(219702))))
+        Return App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46450), App.IndexBoxer.ToText(serialNo)))(App.ManifestKeyHolder.GetInt(593128)), App.ManifestDataHolder.GetString2(219702))))
     End Function
 
     ''' <summary>
@@ -258,7 +258,7 @@ Partial Public Class frm_GenerateXml2012_14
 
                 ' When this result check fails, LastMessage is shown to the user, but the loop
                 ' goes on to the next entry. One failed write does not stop the others.
-                If Not (App.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(oconn), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn))) > App.ManifestKeyHolder.GetInt(593148) Or
+                If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(oconn), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn))) > App.ManifestKeyHolder.GetInt(593148) Or
                     App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(593152) <> 0) = App.ManifestKeyHolder.GetInt(593156)) Then
                     Dim msgResult As DialogResult = App.MessageDisplayer.ShowMessage(App.AppSettings.LastMessage)
                 End If
@@ -288,22 +288,22 @@ Partial Public Class frm_GenerateXml2012_14
             ' the first pair. A level matching none of the branches leaves both settings as they
             ' were.
             LvlOfRounding = App.AppSettings.ItemCount
-            If App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593216) Or App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593224) Then
+            If App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593216) Or App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593224) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593232)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593236)
-            ElseIf App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593240) Then
+            ElseIf App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593240) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593248)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593252)
-            ElseIf App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593256) Then
+            ElseIf App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593256) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593264)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593268)
-            ElseIf App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593272) Then
+            ElseIf App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593272) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593280)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593284)
-            ElseIf App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593288) Then
+            ElseIf App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593288) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593296)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593300)
-            ElseIf App.DoubleConverter.ParseInt(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593304) Then
+            ElseIf App.DoubleConverter.ToDouble(LvlOfRounding) = App.ManifestKeyHolder.GetConstant(593304) Then
                 App.AppSettings.IndentLevel = App.ManifestKeyHolder.GetInt(593312)
                 App.AppSettings.TabWidth = App.ManifestKeyHolder.GetInt(593316)
             End If
@@ -385,9 +385,9 @@ Partial Public Class frm_GenerateXml2012_14
             If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))), "", App.ManifestKeyHolder.GetInt(593368) <> 0) <> 0 Then
                 If Not (node Is Nothing) Then
                     Dim expanded As Boolean = node.Expand()
-                    node = node.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
+                    node = node.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
                 Else
-                    node = tgv_Taxonomy.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
+                    node = tgv_Taxonomy.Nodes(CInt(Fix(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.ArrayAccess.GetItem(pathParts, index)))))))
                 End If
             End If
         Next

@@ -36,7 +36,7 @@ Partial Public Class frm_GenerateXml2012_14
           ' so its descendants are dropped too. VB's And and Or do not short-circuit, so every
           ' operand runs, including every column read, even when the result is already decided.
           ' And binds tighter than Or, which splits the test into two And-groups joined by Or.
-          If App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isLoading, 1, 0) = App.ManifestKeyHolder.GetInt(586028) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(586032) <> 0) = App.ManifestKeyHolder.GetInt(586036) And App.ListContainsChecker.IsExcluded(_columnIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.BoolPairOperator.Combine(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(586040)), App.ValueEqualityChecker.CompareValues(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(586044) <> 0)))) Then Continue For
+          If App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isLoading, 1, 0) = App.ManifestKeyHolder.GetInt(586028) Or App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(586032) <> 0) = App.ManifestKeyHolder.GetInt(586036) And App.ListContainsChecker.Contains(_columnIndexes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))))), App.BoolPairOperator.Combine(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(586040)), App.ValueEqualityChecker.CompareValues(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(586044) <> 0)))) Then Continue For
           ' The new node is found by counting back from the end, which assumes Add appends at the
           ' end and that nothing else adds to grnode in between.
           grnode.Nodes.Add("")
@@ -47,7 +47,7 @@ Partial Public Class frm_GenerateXml2012_14
             coaid = App.StringConverter2.AsString(App.StringSlicer.Substring(coaid, App.IndexFinder.IndexOf(coaid, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(586056)))
           End If
           App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586060)), coaid)
-          App.NodeStyler.ApplyStyle(nodex, App.ListFactory.CreateStyle())
+          App.NodeStyler.SetTag(nodex, App.ListFactory.CreateStyle())
           ' This is a late-bound call with one by-reference argument. When the flag in copyBack
           ' comes back true, the possibly changed argument is written into drr, so this loop can
           ' change rows of dt_taxonomylist as it reads them.
@@ -63,8 +63,8 @@ Partial Public Class frm_GenerateXml2012_14
           Try
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586096)), coaid)
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586100)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(27604))))))
-            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(linkValue)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(586104) Then
-              Dim ds As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(linkValue)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(586108))
+            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(linkValue)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(586104) Then
+              Dim ds As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(linkValue)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(586108))
               If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(218176)))))), App.ManifestDataHolder.GetString2(218199), App.ManifestKeyHolder.GetInt(586112) <> 0) = 0 Then
                 args = New Object(App.ManifestKeyHolder.GetInt(586116) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(586120)) = App.ManifestDataHolder.GetString2(218210)
@@ -206,7 +206,7 @@ Partial Public Class frm_GenerateXml2012_14
               filterParts(App.ManifestKeyHolder.GetInt(586600)) = App.SessionState.ToStr(CObj(_lastSearchText))
               filterParts(App.ManifestKeyHolder.GetInt(586604)) = App.ManifestDataHolder.GetString2(21329)
               filterParts(App.ManifestKeyHolder.GetInt(586608)) = App.AppSettings.Original
-              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(586612) Then
+              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(586612) Then
                 filterParts = New String(App.ManifestKeyHolder.GetInt(586616) - 1) {}
                 filterParts(App.ManifestKeyHolder.GetInt(586620)) = App.ManifestDataHolder.GetString2(12716)
                 filterParts(App.ManifestKeyHolder.GetInt(586624)) = App.SessionState.ToStr(CObj(coaid))
@@ -214,7 +214,7 @@ Partial Public Class frm_GenerateXml2012_14
                 filterParts(App.ManifestKeyHolder.GetInt(586632)) = App.SessionState.ToStr(CObj(_lastSearchText))
                 filterParts(App.ManifestKeyHolder.GetInt(586636)) = App.ManifestDataHolder.GetString2(21329)
                 filterParts(App.ManifestKeyHolder.GetInt(586640)) = App.AppSettings.Original
-                Dim ff As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts))(App.ManifestKeyHolder.GetInt(586644))
+                Dim ff As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts))(App.ManifestKeyHolder.GetInt(586644))
                 If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(ff, App.ManifestDataHolder.GetString2(218258)))), "", App.ManifestKeyHolder.GetInt(586648) <> 0) <> 0 Then
                   App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586652)), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(ff, App.ManifestDataHolder.GetString2(218258)))))
                 Else
@@ -229,18 +229,18 @@ Partial Public Class frm_GenerateXml2012_14
             ' test is turned into 1 or 0 and compared with its own manifest value. The combined
             ' result chooses which value is added under the node.
             If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(586668) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(586672) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(586676) Then
-              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.NodeStyleColorProvider.CreateDefault())
+              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
             Else
-              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.ForeColorProvider.GetColor())
+              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.ForeColorProvider.GetColor())
             End If
             Try
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586680)), "")
               args = New Object(App.ManifestKeyHolder.GetInt(586684) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586688)) = CObj(App.ManifestKeyHolder.GetInt(586692))
-              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(586696) Then
+              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(586696) Then
                 args = New Object(App.ManifestKeyHolder.GetInt(586700) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(586704)) = CObj(App.ManifestKeyHolder.GetInt(586708))
-                Dim ht As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(586712))
+                Dim ht As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(586712))
                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586716)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(ht, App.ManifestDataHolder.GetString2(19943))))))
               End If
             Catch ex As Exception
@@ -249,10 +249,10 @@ Partial Public Class frm_GenerateXml2012_14
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586720)), "")
               args = New Object(App.ManifestKeyHolder.GetInt(586724) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586728)) = CObj(App.ManifestKeyHolder.GetInt(586732))
-              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(586736) Then
+              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(586736) Then
                 args = New Object(App.ManifestKeyHolder.GetInt(586740) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(586744)) = CObj(App.ManifestKeyHolder.GetInt(586748))
-                Dim prevRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(586752))
+                Dim prevRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(586752))
                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586756)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(prevRow, App.ManifestDataHolder.GetString2(19943))))))
               End If
             Catch ex As Exception
@@ -262,15 +262,15 @@ Partial Public Class frm_GenerateXml2012_14
             ' Each matching row's amount is added onto whatever the cell already holds. For
             ' example, a cell at 0 with rows of 100 and 250 ends at 350. No matching rows leaves
             ' the cell unchanged.
-            Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+            Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
             For Each nd As DataRow In currentRows
-              App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586776)), CObj(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586780))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21383))))))
+              App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586776)), CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586780))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21383))))))
             Next
             args = New Object(App.ManifestKeyHolder.GetInt(586788) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586792)) = CObj(App.ManifestKeyHolder.GetInt(586796))
-            Dim previousRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+            Dim previousRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
             For Each prev As DataRow In previousRows
-              App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586804)), CObj(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586808))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(prev, App.ManifestDataHolder.GetString2(21383))))))
+              App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586804)), CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586808))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(prev, App.ManifestDataHolder.GetString2(21383))))))
             Next
           Catch ex As Exception
           End Try
@@ -287,9 +287,9 @@ Partial Public Class frm_GenerateXml2012_14
           ' and the array length must match its column count.
           Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(586824) - 1) {}
           rowValues(App.ManifestKeyHolder.GetInt(586828)) = CObj(_rowCounter)
-          rowValues(App.ManifestKeyHolder.GetInt(586832)) = CObj(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
+          rowValues(App.ManifestKeyHolder.GetInt(586832)) = CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
           rowValues(App.ManifestKeyHolder.GetInt(586836)) = CObj(level)
-          rowValues(App.ManifestKeyHolder.GetInt(586840)) = CObj(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128536)))))
+          rowValues(App.ManifestKeyHolder.GetInt(586840)) = CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(128536)))))
           rowValues(App.ManifestKeyHolder.GetInt(586844)) = App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(21130))
           ' This stores the parent node's cell value, linking the row to its parent.
           rowValues(App.ManifestKeyHolder.GetInt(586848)) = App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(grnode.Cells, App.ManifestKeyHolder.GetInt(586852)))
@@ -314,7 +314,7 @@ Partial Public Class frm_GenerateXml2012_14
           ' third node added get level 3, whatever their depth.
           AddTaxonomyNodes(drr, nodex, dt_taxonomylist, "", _rowCounter)
           If nodex.HasChildren Then
-            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(nodex), App.NodeStyleColorProvider.CreateDefault())
+            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
             args = New Object(App.ManifestKeyHolder.GetInt(586904) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586908)) = CObj(App.ManifestKeyHolder.GetInt(586912))
             ' Only the first node with a given key is registered. A later node with the same key

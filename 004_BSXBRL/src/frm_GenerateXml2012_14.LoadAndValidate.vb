@@ -190,9 +190,9 @@ Partial Public Class frm_GenerateXml2012_14
         Dim meframeCol As DataColumn = dt_SaveData.Columns.Add(ManifestDataHolder.GetString2(21383), Type.GetType(ManifestDataHolder.GetString2(76066)))
         Dim SegmentCol As DataColumn = dt_SaveData.Columns.Add(ManifestDataHolder.GetString2(45848), Type.GetType(ManifestDataHolder.GetString2(76066)))
 
-        ' The schema must be complete before SaveTable is called. Columns added afterwards are not
+        ' The schema must be complete before AcceptChanges is called. Columns added afterwards are not
         ' part of that call.
-        TableRefresher.SaveTable(dt_SaveData)
+        TableRefresher.AcceptChanges(dt_SaveData)
 
         _reportTable = CreateDTWithDefaultColumns()
         Dim CodeCol2 As DataColumn = _reportTable.Columns.Add(ManifestDataHolder.GetString2(218258), Type.GetType("System.String"))
@@ -219,7 +219,7 @@ Partial Public Class frm_GenerateXml2012_14
         Dim IndexName_Three As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(27604), Type.GetType("System.String"))
         Dim rnt_Col As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(615736), Type.GetType(ManifestDataHolder.GetString2(76066)))
 
-        TableRefresher.SaveTable(dt_taxonomy)
+        TableRefresher.AcceptChanges(dt_taxonomy)
     End Sub
 
     Private Sub SetDefaultDates()
@@ -281,9 +281,9 @@ Partial Public Class frm_GenerateXml2012_14
                 Dim tn_RplcCtxtNde As New TreeNode
                 tn = tgv_Taxonomy.Nodes.Item(0)
 
-                NodeStyler.ApplyStyle(tn, New ArrayList)
+                NodeStyler.SetTag(tn, New ArrayList)
                 CallByName(NodeAccessor.GetCells(tn), ManifestDataHolder.GetString2(32923), CallType.Method, lDR_Row(DataDictionaryName.DisplayName))
-                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tn), NodeStyleColorProvider.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tn), NodeStyleColorProvider.CreateDefault())
 
                 ' The code cell is optional. A missing Code value leaves the cell empty instead of
                 ' skipping the row.

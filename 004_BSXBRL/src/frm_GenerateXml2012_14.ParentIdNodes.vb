@@ -29,7 +29,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' inserting, so nothing may be added to parentNode.Nodes between these two
                     ' lines.
                     Dim node As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - AppHelpers.ManifestKeyHolder.GetInt(589784))
-                    AppHelpers.NodeStyler.ApplyStyle(node, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeStyler.SetTag(node, AppHelpers.ListFactory.CreateStyle())
                     ' This number uses the counter value before this node's increment.
                     AppHelpers.CellSetter.SetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(589788)), _rowCounter + AppHelpers.ManifestKeyHolder.GetInt(589792))
 
@@ -60,8 +60,8 @@ Partial Public Class frm_GenerateXml2012_14
                     ' The mapping table is filtered by the node's path. When a match exists,
                     ' only the row at the configured index is used. Without a match, the Else
                     ' branch fills the same cells with fixed defaults.
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.ManifestKeyHolder.GetInt(589832) Then
-                        mappingRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.ManifestKeyHolder.GetInt(589836))
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.ManifestKeyHolder.GetInt(589832) Then
+                        mappingRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(nodePath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.ManifestKeyHolder.GetInt(589836))
 
                         ' The same column is compared to two fixed values, and each match
                         ' writes a fixed replacement. Any other value is passed through with
@@ -227,7 +227,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' or 0, compared to its own configured value. VB And evaluates all three
                     ' tests, and only when all match is a default child added to the node.
                     If If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590332) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590336) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590340) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                     Dim cellMatches As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590344))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
 
@@ -264,10 +264,10 @@ Partial Public Class frm_GenerateXml2012_14
                         ' Labels are looked up by the node's key cell under the Original
                         ' setting. The block below repeats the lookup under the Current
                         ' setting for a second cell.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.ManifestKeyHolder.GetInt(590392) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.ManifestKeyHolder.GetInt(590392) Then
                             indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590396) - 1) {}
                             indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590400)) = AppHelpers.ManifestKeyHolder.GetInt(590404)
-                            labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.ManifestKeyHolder.GetInt(590408))
+                            labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.ManifestKeyHolder.GetInt(590408))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590412)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -280,10 +280,10 @@ Partial Public Class frm_GenerateXml2012_14
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590416)), "")
                         indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590420) - 1) {}
                         indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590424)) = AppHelpers.ManifestKeyHolder.GetInt(590428)
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.ManifestKeyHolder.GetInt(590432) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.ManifestKeyHolder.GetInt(590432) Then
                             indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590436) - 1) {}
                             indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590440)) = AppHelpers.ManifestKeyHolder.GetInt(590444)
-                            currentLabelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.ManifestKeyHolder.GetInt(590448))
+                            currentLabelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.ManifestKeyHolder.GetInt(590448))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590452)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentLabelRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -295,7 +295,7 @@ Partial Public Class frm_GenerateXml2012_14
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590460)) = AppHelpers.ManifestKeyHolder.GetInt(590464)
                     ' Totals for the Original setting. The filter matches every row for this
                     ' node's key cell and that setting.
-                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                     Dim originalRow As DataRow
                     For k As Integer = AppHelpers.ManifestKeyHolder.GetInt(590468) To originalRows.Length - 1 Step AppHelpers.ManifestKeyHolder.GetInt(590480)
                         originalRow = originalRows(k)
@@ -303,17 +303,17 @@ Partial Public Class frm_GenerateXml2012_14
                         ' current value. The cell is not reset first, so it ends with its
                         ' starting value plus the total. Example: matching amounts 100 and 250
                         ' raise the cell by 350.
-                        AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590472)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590476))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(originalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                        AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590472)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590476))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(originalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590484) - 1) {}
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590488)) = AppHelpers.ManifestKeyHolder.GetInt(590492)
                     ' The same accumulation runs for the Current setting into its own cell.
                     ' With no matching rows, the cell is left unchanged.
-                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                     For k As Integer = AppHelpers.ManifestKeyHolder.GetInt(590496) To currentRows.Length - 1 Step AppHelpers.ManifestKeyHolder.GetInt(590508)
                         Dim currentRow As DataRow = currentRows(k)
-                        AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590500)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590504))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                        AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590500)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590504))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     ' _rowCounter is shared across all recursion levels and grows once per
@@ -326,13 +326,13 @@ Partial Public Class frm_GenerateXml2012_14
                     ' these positions must match dt_taxonomy's column order.
                     Dim rowValues As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(590516) - 1) {}
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590520)) = _rowCounter
-                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590524)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))
+                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590524)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))
                     indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590532) - 1) {}
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590536)) = AppHelpers.ManifestKeyHolder.GetInt(590540)
                     ' The parent's cell value is stored so that each taxonomy row can be
                     ' linked to the row written for its parent.
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590528)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node.Parent), indexArgs, Nothing)
-                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590544)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128536))))
+                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590544)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590548)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590552)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128399))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590556)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -349,16 +349,16 @@ Partial Public Class frm_GenerateXml2012_14
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590600)) = AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Parent.Cells, AppHelpers.ManifestKeyHolder.GetInt(590604)))
                     AppHelpers.RowAdder.AddRow(taxonomyRows, rowValues)
                     ' Runs after every added row, not once per build.
-                    AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' The child level is keyed by this row's id column, not by parentId. It
                     ' runs after this node's taxonomy row is added, so a parent always
                     ' precedes its descendants in dt_taxonomy.
-                    AddTaxonomyNodes(node, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))), sourceTable, _rowCounter, firstTag, secondTag) 'add recursively to children
+                    AddTaxonomyNodes(node, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))), sourceTable, _rowCounter, firstTag, secondTag) 'add recursively to children
                     ' Checked after the recursive call, so it sees the children just added as
                     ' well as any default child added earlier for this node.
                     If node.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     ' Failures inside the recursive call are caught at the child's own level.

@@ -33,7 +33,7 @@ Partial Public Class frm_GenerateXml2012_14
 
             ' Only link rows that match the chosen context are visited. The loop start and step
             ' both come from configured values.
-            Dim linkRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12650)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), companyCommercialName, ManifestDataHolder.GetString2(12688)))
+            Dim linkRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12650)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), companyCommercialName, ManifestDataHolder.GetString2(12688)))
             For rowIndex As Integer = ManifestKeyHolder.GetInt(592348) To linkRows.Length - 1 Step ManifestKeyHolder.GetInt(592744)
                 Dim row As DataRow = linkRows(rowIndex)
 
@@ -44,9 +44,9 @@ Partial Public Class frm_GenerateXml2012_14
                     ' This condition and the next one run the same query. Together they admit the
                     ' row only when the match count is above one configured bound and at most
                     ' another.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length > ManifestKeyHolder.GetInt(592356) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length > ManifestKeyHolder.GetInt(592356) Then
 
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <= ManifestKeyHolder.GetInt(592360) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <= ManifestKeyHolder.GetInt(592360) Then
 
                             ' This assumes the key contains the marker searched for on the next
                             ' line, because the removed range ends at that marker's position.
@@ -69,7 +69,7 @@ Partial Public Class frm_GenerateXml2012_14
 
                     End If
 
-                ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
+                ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
 
                     Dim clink As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(592400))
                     clink = StringReplacer2.RemoveRange(clink, ManifestKeyHolder.GetInt(592404), IndexFinder.IndexOf(clink, ManifestDataHolder.GetString2(12799)))
@@ -79,7 +79,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' so two link rows with the same clink each add their own row.
                     If App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(12913), ManifestKeyHolder.GetInt(592408) <> 0) = 0 Then
                         ' Adds the row only when that model table has no rows at all.
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12940)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12940)))) = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592412) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592416)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -91,7 +91,7 @@ Partial Public Class frm_GenerateXml2012_14
                         End If
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(13008), ManifestKeyHolder.GetInt(592440) <> 0) = 0 Then
                         ' Adds the row only when no row in that table has the tested value.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13095)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13095)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592444) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592448)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -102,7 +102,7 @@ Partial Public Class frm_GenerateXml2012_14
                             Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                         End If
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(13191), ManifestKeyHolder.GetInt(592472) <> 0) = 0 Then
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13230)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13230)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592476) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592480)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -115,7 +115,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(13307), ManifestKeyHolder.GetInt(592504) <> 0) = 0 Then
                         ' Adds the row only when the table has no rows. The name column below
                         ' reuses the same text as this table name.
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13338)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13338)))) = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592508) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592512)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -126,7 +126,7 @@ Partial Public Class frm_GenerateXml2012_14
                             Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                         End If
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(13367), ManifestKeyHolder.GetInt(592536) <> 0) = 0 Then
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13402)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13402)))) = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592540) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592544)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -139,7 +139,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(13468), ManifestKeyHolder.GetInt(592568) <> 0) = 0 Then
                         ' This guard builds its value with ToLiteral where the earlier branches
                         ' use ToStr, so the filter value is formed differently here.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13548)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13548)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592572) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592576)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -153,7 +153,7 @@ Partial Public Class frm_GenerateXml2012_14
                         ' This branch and the next one use the same guard but match different
                         ' clink texts. Both fill the third column from the link row, as the
                         ' non-empty path does.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592604) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592608)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -164,7 +164,7 @@ Partial Public Class frm_GenerateXml2012_14
                             Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                         End If
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(14670), ManifestKeyHolder.GetInt(592632) <> 0) = 0 Then
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592636) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592640)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -177,7 +177,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(14705), ManifestKeyHolder.GetInt(592664) <> 0) = 0 Then
                         ' VB And does not short-circuit, so both Select calls always run. The row
                         ' is added only when both match counts equal their configured values.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592668) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592672) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592668) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592672) Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592676) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592680)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -190,7 +190,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ElseIf App.StringComparer.CompareString(clink, ManifestDataHolder.GetString2(15786), ManifestKeyHolder.GetInt(592704) <> 0) = 0 Then
                         ' Same two-count guard as the branch above, applied to a different clink
                         ' text.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592708) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592712) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592708) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToLiteral(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(592712) Then
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592716) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(592720)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), clink, ManifestDataHolder.GetString2(12841))
@@ -212,7 +212,7 @@ Partial Public Class frm_GenerateXml2012_14
 
                 ' Each fixed row is skipped when the table searched here already has a row with
                 ' its value. This is the only thing that stops repeat calls from adding it again.
-                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126669)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126669)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592752) - 1) {}
                     ' The element code here is fixed text, not built from clink.
@@ -223,7 +223,7 @@ Partial Public Class frm_GenerateXml2012_14
                     rowValues(ManifestKeyHolder.GetInt(592776)) = ComboSelection.GetSelectedValue(WebCombo1)
                     Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                 End If
-                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126768)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126768)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592780) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(592784)) = ManifestDataHolder.GetString2(633435)
@@ -233,7 +233,7 @@ Partial Public Class frm_GenerateXml2012_14
                     rowValues(ManifestKeyHolder.GetInt(592804)) = ComboSelection.GetSelectedValue(WebCombo1)
                     Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                 End If
-                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126992)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126992)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592808) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(592812)) = ManifestDataHolder.GetString2(633571)
@@ -243,7 +243,7 @@ Partial Public Class frm_GenerateXml2012_14
                     rowValues(ManifestKeyHolder.GetInt(592832)) = ComboSelection.GetSelectedValue(WebCombo1)
                     Dim eleNewRow As DataRow = RowAdder.AddRow(targetRows, rowValues)
                 End If
-            ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126869)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+            ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(126869)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                 Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                 Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592836) - 1) {}
                 rowValues(ManifestKeyHolder.GetInt(592840)) = ManifestDataHolder.GetString2(633674)

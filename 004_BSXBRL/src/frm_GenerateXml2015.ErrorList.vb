@@ -20,12 +20,12 @@ Partial Public Class frm_GenerateXml2015
             Dim elementColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12574), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
             ' severityColumn gets its type from a different type name than the other four
             ' columns. Every values array puts an Integer into one slot, either from
-            ' ManifestKeyHolder.GetInt or from DoubleConverter.ParseInt. That slot has to stay
+            ' ManifestKeyHolder.GetInt or from DoubleConverter.ToDouble. That slot has to stay
             ' compatible with this column's type, or AddRow may fail on the first error.
             Dim severityColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12589), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12600)))
             Dim selectionColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12625), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
             Dim filterValue As String = ""
-            Dim formRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12650)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), filterValue, ManifestDataHolder.GetString2(12688)))
+            Dim formRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12650)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), filterValue, ManifestDataHolder.GetString2(12688)))
 
             ' Each form row is checked inside its own Try. A row that throws is logged, and
             ' the loop carries on with the next row. The error rows added before the
@@ -41,8 +41,8 @@ Partial Public Class frm_GenerateXml2015
                     ' row is flagged only when the match count is above the first bound and at
                     ' or below the second. Changing the filter in one place and not in the
                     ' other breaks that range check.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length > ManifestKeyHolder.GetInt(580968) Then
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <= ManifestKeyHolder.GetInt(580972) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length > ManifestKeyHolder.GetInt(580968) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <= ManifestKeyHolder.GetInt(580972) Then
                             ' elementCode is the column-12743 key with a fixed number of
                             ' leading characters dropped. The next line then cuts it at the
                             ' first position of the 12799 marker. If the key is shorter than
@@ -66,7 +66,7 @@ Partial Public Class frm_GenerateXml2015
                             RowAdder.AddRow(errorRows, values)
                         End If
                     End If
-                ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
+                ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
                     Dim elementCode As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(581012))
                     elementCode = StringReplacer2.Cut(elementCode, ManifestKeyHolder.GetInt(581016), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
                     ' Each ElseIf compares elementCode against one fixed code. The order
@@ -76,7 +76,7 @@ Partial Public Class frm_GenerateXml2015
                         ' The rule for this code needs no filter: table 12940 must contain at
                         ' least one row. An empty table adds a single error, whatever the
                         ' other rows hold.
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12940)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12940)))) = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581024) - 1) {}
                             values(ManifestKeyHolder.GetInt(581028)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -95,7 +95,7 @@ Partial Public Class frm_GenerateXml2015
                         ' fixed 13095 value, converted with SessionState.ToStr. The error row
                         ' records that same fixed value as its element, not a field of the
                         ' form row.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13095)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13095)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581056) - 1) {}
                             values(ManifestKeyHolder.GetInt(581060)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -110,7 +110,7 @@ Partial Public Class frm_GenerateXml2015
                         ' but tests the fixed 13230 value. Its error row still writes 13095
                         ' into the element slot, so the two codes show the same element text
                         ' in the list.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13230)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13074), SessionState.ToStr(ManifestDataHolder.GetString2(13230)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581088) - 1) {}
                             values(ManifestKeyHolder.GetInt(581092)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -124,7 +124,7 @@ Partial Public Class frm_GenerateXml2015
                         ' This is a table-level rule: table 13338 must not be empty. The error
                         ' row reuses that table's name string as its category and puts the
                         ' fixed 4552 string in the element slot.
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13338)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13338)))) = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581120) - 1) {}
                             values(ManifestKeyHolder.GetInt(581124)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -138,7 +138,7 @@ Partial Public Class frm_GenerateXml2015
                         ' This is the same kind of table-level rule for table 13402. It uses
                         ' its own category, 13435, and the same 4552 element text as the rule
                         ' above.
-                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13402)))) = 0 Then
+                        If RowCounter.Count(RowCollectionProvider.GetRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13402)))) = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581152) - 1) {}
                             values(ManifestKeyHolder.GetInt(581156)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -152,7 +152,7 @@ Partial Public Class frm_GenerateXml2015
                         ' This filter converts its fixed value with SessionState.ToText,
                         ' whereas the form-row checks above use SessionState.ToStr. Swapping
                         ' one for the other can change which rows in table 12130 match.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13548)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13548)), ManifestDataHolder.GetString2(12688))).Length = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581184) - 1) {}
                             values(ManifestKeyHolder.GetInt(581188)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -167,7 +167,7 @@ Partial Public Class frm_GenerateXml2015
                         ' 12130 for the 13935 value under the 14665 filter suffix. Either code
                         ' produces an identical error shape, apart from the message text built
                         ' from elementCode.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581216) - 1) {}
                             values(ManifestKeyHolder.GetInt(581220)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -178,7 +178,7 @@ Partial Public Class frm_GenerateXml2015
                             RowAdder.AddRow(errorRows, values)
                         End If
                     ElseIf App.StringComparer.CompareString(elementCode, ManifestDataHolder.GetString2(14670), ManifestKeyHolder.GetInt(581244) <> 0) = 0 Then
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(13935)), ManifestDataHolder.GetString2(14665))).Length = 0 Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581248) - 1) {}
                             values(ManifestKeyHolder.GetInt(581252)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -193,7 +193,7 @@ Partial Public Class frm_GenerateXml2015
                         ' queries always run. The error is added only when both counts equal
                         ' their bounds at the same time. The 14705 and 15786 codes use exactly
                         ' this same pair of tests.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581280) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581284) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581280) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581284) Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581288) - 1) {}
                             values(ManifestKeyHolder.GetInt(581292)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -204,7 +204,7 @@ Partial Public Class frm_GenerateXml2015
                             RowAdder.AddRow(errorRows, values)
                         End If
                     ElseIf App.StringComparer.CompareString(elementCode, ManifestDataHolder.GetString2(15786), ManifestKeyHolder.GetInt(581316) <> 0) = 0 Then
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581320) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581324) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(14766)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581320) And RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(13509), SessionState.ToText(ManifestDataHolder.GetString2(15286)), ManifestDataHolder.GetString2(12688))).Length = ManifestKeyHolder.GetInt(581324) Then
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581328) - 1) {}
                             values(ManifestKeyHolder.GetInt(581332)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -444,7 +444,7 @@ Partial Public Class frm_GenerateXml2015
 
             ' Data rows come from table 19681 with no filter, sorted by 19700. Error rows are
             ' therefore added in that sort order, not in the table's stored order.
-            Dim dataRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19681)), "", ManifestDataHolder.GetString2(19700))
+            Dim dataRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19681)), "", ManifestDataHolder.GetString2(19700))
             For rowIndex As Integer = ManifestKeyHolder.GetInt(581708) To dataRows.Length - 1 Step ManifestKeyHolder.GetInt(582328)
                 Dim dataRow As DataRow = dataRows(rowIndex)
                 ' When the normalized FooterText differs from 12435, rows whose 19725 field
@@ -481,12 +481,12 @@ Partial Public Class frm_GenerateXml2015
                                 ' flag equals 19952, is presence in table 12130 required. If
                                 ' there is no match or the flag differs, the row is never
                                 ' flagged.
-                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 ' AndAlso stops the indexer from running on an empty result.
                                 ' Only the one matched row chosen by the fixed index is
                                 ' inspected, whatever the other matches hold.
                                 If matchRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(matchRows(ManifestKeyHolder.GetInt(581748)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581752) <> 0) = 0 Then
-                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                     If matchRows.Length = 0 Then
                                         Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                         Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581756) - 1) {}
@@ -499,11 +499,11 @@ Partial Public Class frm_GenerateXml2015
                                         values(ManifestKeyHolder.GetInt(581764)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                         values(ManifestKeyHolder.GetInt(581768)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
                                         ' Severity in this group is read per row from field
-                                        ' 20106 through DoubleConverter.ParseInt. The form-row
+                                        ' 20106 through DoubleConverter.ToDouble. The form-row
                                         ' and total checks use fixed values instead. A 20106
                                         ' value that does not parse fails this row in the
                                         ' per-row Catch.
-                                        values(ManifestKeyHolder.GetInt(581772)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                        values(ManifestKeyHolder.GetInt(581772)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                         values(ManifestKeyHolder.GetInt(581776)) = ComboSelection.GetText(WebCombo1)
                                         RowAdder.AddRow(errorRows, values)
                                     End If
@@ -513,40 +513,40 @@ Partial Public Class frm_GenerateXml2015
                                 ' the DefaultDateFormat lookup runs first. The
                                 ' DefaultNumberFormat lookup follows, whatever the first
                                 ' result was, so a row can produce two errors.
-                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If firstRows.Length <> 0 Then
                                     If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstRows(ManifestKeyHolder.GetInt(581780)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581784) <> 0) = 0 Then
-                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                         If firstRows.Length = 0 Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581788) - 1) {}
                                             values(ManifestKeyHolder.GetInt(581792)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20041))
                                             values(ManifestKeyHolder.GetInt(581796)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                             values(ManifestKeyHolder.GetInt(581800)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                            values(ManifestKeyHolder.GetInt(581804)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                            values(ManifestKeyHolder.GetInt(581804)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                             values(ManifestKeyHolder.GetInt(581808)) = ComboSelection.GetText(WebCombo1)
                                             RowAdder.AddRow(errorRows, values)
                                         End If
                                     End If
                                 End If
-                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
+                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
                                 ' The DefaultNumberFormat step reads the matched row's 20119
                                 ' flag. The DefaultDateFormat step reads 19943, so the two
                                 ' passes can decide differently for the same data row.
                                 If secondRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondRows(ManifestKeyHolder.GetInt(581812)), ManifestDataHolder.GetString2(20119)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581816) <> 0) = 0 Then
-                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
+                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
                                     If secondRows.Length = 0 Then
                                         ' A missing DefaultNumberFormat entry is suppressed
                                         ' when the row's normalized 21130 key is excluded by
                                         ' SessionState.ResultList. The DefaultDateFormat error
                                         ' above has no such exclusion and is always reported.
-                                        If Not ListContainsChecker.IsExcluded(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
+                                        If Not ListContainsChecker.Contains(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581820) - 1) {}
                                             values(ManifestKeyHolder.GetInt(581824)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20128))
                                             values(ManifestKeyHolder.GetInt(581828)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                             values(ManifestKeyHolder.GetInt(581832)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                            values(ManifestKeyHolder.GetInt(581836)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                            values(ManifestKeyHolder.GetInt(581836)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                             values(ManifestKeyHolder.GetInt(581840)) = ComboSelection.GetText(WebCombo1)
                                             RowAdder.AddRow(errorRows, values)
                                         End If
@@ -555,13 +555,13 @@ Partial Public Class frm_GenerateXml2015
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(20197)), ManifestKeyHolder.GetInt(581844) <> 0) = 0 Then
                             If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581848) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
-                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If matchRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(matchRows(ManifestKeyHolder.GetInt(581856)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581860) <> 0) = 0 Then
                                     ' For the 20197 category, the second step looks up table
                                     ' 19827 again rather than 12130. It uses the row's 20214
                                     ' value, converted with ToText, and the 20239 suffix. Its
                                     ' error row records the 20214 value as the element.
-                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToText(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat))
+                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToText(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat))
                                     If matchRows.Length = 0 Then
                                         Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                         Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581864) - 1) {}
@@ -577,14 +577,14 @@ Partial Public Class frm_GenerateXml2015
                                     End If
                                 End If
                             Else
-                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If firstRows.Length <> 0 Then
                                     If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstRows(ManifestKeyHolder.GetInt(581892)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581896) <> 0) = 0 Then
                                         ' This DefaultDateFormat lookup filters on 20266 with
                                         ' ToStr. The checked-box path at 411 filters on 13509
                                         ' with ToText. Changing one lookup does not change the
                                         ' other.
-                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20266), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat))
+                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20266), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat))
                                         If firstRows.Length = 0 Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581900) - 1) {}
@@ -597,15 +597,15 @@ Partial Public Class frm_GenerateXml2015
                                         End If
                                     End If
                                 End If
-                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
+                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
                                 If secondRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondRows(ManifestKeyHolder.GetInt(581928)), ManifestDataHolder.GetString2(20119)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581932) <> 0) = 0 Then
                                     ' The DefaultNumberFormat lookup for this category uses
                                     ' 13509, like the checked-box path at 411, but converts
                                     ' with ToStr. It also keeps the SessionState.ResultList
                                     ' exclusion.
-                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultNumberFormat))
+                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20214)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultNumberFormat))
                                     If secondRows.Length = 0 Then
-                                        If Not ListContainsChecker.IsExcluded(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
+                                        If Not ListContainsChecker.Contains(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581936) - 1) {}
                                             values(ManifestKeyHolder.GetInt(581940)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20313))
@@ -620,52 +620,52 @@ Partial Public Class frm_GenerateXml2015
                             End If
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(13180)), ManifestKeyHolder.GetInt(581964) <> 0) = 0 Then
                             If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(581968) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
-                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim matchRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If matchRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(matchRows(ManifestKeyHolder.GetInt(581976)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(581980) <> 0) = 0 Then
                                     ' For the 13180 category, the second step requires a row
                                     ' in table 13055 that matches the row's 19982 value on
                                     ' 20380. Date and number use the same filter and differ
                                     ' only in the format argument.
-                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                    matchRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                     If matchRows.Length = 0 Then
                                         Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                         Dim values As Object() = New Object(ManifestKeyHolder.GetInt(581984) - 1) {}
                                         values(ManifestKeyHolder.GetInt(581988)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20041))
                                         values(ManifestKeyHolder.GetInt(581992)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                         values(ManifestKeyHolder.GetInt(581996)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                        values(ManifestKeyHolder.GetInt(582000)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                        values(ManifestKeyHolder.GetInt(582000)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                         values(ManifestKeyHolder.GetInt(582004)) = ComboSelection.GetText(WebCombo1)
                                         RowAdder.AddRow(errorRows, values)
                                     End If
                                 End If
                             Else
-                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                Dim firstRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                 If firstRows.Length <> 0 Then
                                     If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstRows(ManifestKeyHolder.GetInt(582008)), ManifestDataHolder.GetString2(19943)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(582012) <> 0) = 0 Then
-                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
+                                        firstRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat))
                                         If firstRows.Length = 0 Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582016) - 1) {}
                                             values(ManifestKeyHolder.GetInt(582020)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20041))
                                             values(ManifestKeyHolder.GetInt(582024)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                             values(ManifestKeyHolder.GetInt(582028)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                            values(ManifestKeyHolder.GetInt(582032)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                            values(ManifestKeyHolder.GetInt(582032)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                             values(ManifestKeyHolder.GetInt(582036)) = ComboSelection.GetText(WebCombo1)
                                             RowAdder.AddRow(errorRows, values)
                                         End If
                                     End If
                                 End If
-                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
+                                Dim secondRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19889))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
                                 If secondRows.Length <> 0 AndAlso App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondRows(ManifestKeyHolder.GetInt(582040)), ManifestDataHolder.GetString2(20119)))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(582044) <> 0) = 0 Then
-                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
+                                    secondRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat))
                                     If secondRows.Length = 0 Then
-                                        If Not ListContainsChecker.IsExcluded(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
+                                        If Not ListContainsChecker.Contains(SessionState.ResultList, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21130))))) Then
                                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582048) - 1) {}
                                             values(ManifestKeyHolder.GetInt(582052)) = StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(19999), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19758))), ManifestDataHolder.GetString2(20006)), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20313))
                                             values(ManifestKeyHolder.GetInt(582056)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                             values(ManifestKeyHolder.GetInt(582060)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                            values(ManifestKeyHolder.GetInt(582064)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                            values(ManifestKeyHolder.GetInt(582064)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                             values(ManifestKeyHolder.GetInt(582068)) = ComboSelection.GetText(WebCombo1)
                                             RowAdder.AddRow(errorRows, values)
                                         End If
@@ -678,7 +678,7 @@ Partial Public Class frm_GenerateXml2015
                             If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19812))))) = ManifestKeyHolder.GetConstant(582080) Or CheckBoxStateReader.IsChecked(FormRegistry.GenerateXml2015Form.YearOfOperationCheckBox) Then
                                 ' The checked-box or constant path requires only the
                                 ' DefaultDateFormat entry in table 12130.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582088) - 1) {}
                                     ' The message wraps the row's 19982 value in the 20405
@@ -687,31 +687,31 @@ Partial Public Class frm_GenerateXml2015
                                     values(ManifestKeyHolder.GetInt(582092)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582096)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582100)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582104)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582104)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582108)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
                             Else
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582112) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582116)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582120)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582124)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582128)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582128)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582132)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
                                 ' Unlike the two-step group above, this DefaultNumberFormat
                                 ' check has no exclusion list. Every missing entry is
                                 ' reported.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19961), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582136) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582140)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20479))
                                     values(ManifestKeyHolder.GetInt(582144)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582148)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582152)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582152)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582156)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
@@ -721,34 +721,34 @@ Partial Public Class frm_GenerateXml2015
                                 ' When the box is checked, the 20197 category looks up table
                                 ' 19827 on 20520. The other path uses 20266 for
                                 ' DefaultDateFormat and 13509 for DefaultNumberFormat.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20520), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20520), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582172) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582176)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582180)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582184)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582188)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582188)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582192)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
                             Else
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20266), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20266), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582196) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582200)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582204)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582208)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582212)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582212)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582216)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultNumberFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(13509), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(20239), AppSettings.DefaultNumberFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582220) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582224)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20479))
                                     values(ManifestKeyHolder.GetInt(582228)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582232)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582236)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582236)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582240)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
@@ -758,34 +758,34 @@ Partial Public Class frm_GenerateXml2015
                                 ' The 13180 category always looks up table 13055 on 20380,
                                 ' both for the checked-box path and for the separate
                                 ' DefaultDateFormat and DefaultNumberFormat checks.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582256) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582260)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582264)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582268)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582272)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582272)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582276)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
                             Else
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582280) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582284)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20440))
                                     values(ManifestKeyHolder.GetInt(582288)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582292)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582296)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582296)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582300)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(13055)), FilterBuilder2.Build(ManifestDataHolder.GetString2(20380), StringConverter2.AsString(SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982)))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
                                     Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582304) - 1) {}
                                     values(ManifestKeyHolder.GetInt(582308)) = StringJoiner.Join(StringJoiner.Join(ManifestDataHolder.GetString2(20405), RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))), ManifestDataHolder.GetString2(20479))
                                     values(ManifestKeyHolder.GetInt(582312)) = KeyConverter.ToKey(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(12557)))
                                     values(ManifestKeyHolder.GetInt(582316)) = RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(19982))
-                                    values(ManifestKeyHolder.GetInt(582320)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
+                                    values(ManifestKeyHolder.GetInt(582320)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(20106))))
                                     values(ManifestKeyHolder.GetInt(582324)) = ComboSelection.GetText(WebCombo1)
                                     RowAdder.AddRow(errorRows, values)
                                 End If
@@ -802,7 +802,7 @@ Partial Public Class frm_GenerateXml2015
 
             ' Node rows come from table 20559 filtered by 20584. There is no explicit sort,
             ' unlike the data rows.
-            Dim nodeRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(20584))
+            Dim nodeRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(20584))
             ' Like the form-row loop, each node row is checked inside its own Try. A node
             ' row that throws is logged, and the loop carries on with the remaining nodes.
             For nodeIndex As Integer = ManifestKeyHolder.GetInt(582332) To nodeRows.Length - 1 Step ManifestKeyHolder.GetInt(582448)
@@ -824,8 +824,8 @@ Partial Public Class frm_GenerateXml2015
                         ' A node counts as present if either table 12130 or table 19827 has
                         ' its 21113 value for the format. An error is added only when both
                         ' lookups come back empty.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                 Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                 Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582364) - 1) {}
                                 ' The message is the node's 21130 value followed by the 21153
@@ -844,8 +844,8 @@ Partial Public Class frm_GenerateXml2015
                             End If
                         End If
                     Else
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultDateFormat)).Length = 0 Then
                                 Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                 Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582392) - 1) {}
                                 values(ManifestKeyHolder.GetInt(582396)) = StringJoiner.Join(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(21153))
@@ -860,12 +860,12 @@ Partial Public Class frm_GenerateXml2015
                         ' 21216 field contains the normalized 21233 text. Other nodes are
                         ' checked for DefaultDateFormat only.
                         If StringMatcher.Contains(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21216)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(21233))) Then
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(19858), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21113))))), ManifestDataHolder.GetString2(19918), AppSettings.DefaultNumberFormat)).Length = 0 Then
                                     ' Node errors are filtered by the _errorNodes list, not by
                                     ' SessionState.ResultList as the data rows are. Excluding
                                     ' a key in one list does not silence it in the other loop.
-                                    If Not ListContainsChecker.IsExcluded(_errorNodes, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130))))) Then
+                                    If Not ListContainsChecker.Contains(_errorNodes, TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130))))) Then
                                         Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                                         Dim values As Object() = New Object(ManifestKeyHolder.GetInt(582420) - 1) {}
                                         ' The 21264 suffix separates this DefaultNumberFormat

@@ -54,7 +54,7 @@ Partial Public Class frm_GenerateXml2015
                 Dim prmComp2 As OleDbParameter = cmd_RmsComp.Parameters.AddWithValue(ManifestDataHolder.GetString2(131124), CStr(rms_rh(ManifestKeyHolder.GetInt(582756))))
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(582760))
                 ' A failed result only shows LastMessage; the loop still goes on to the next row.
-                If Not (IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_RmsComp.CommandText, AppSettings.LastMessage, SessionState.vOneTime(cmd_RmsComp))) > ManifestKeyHolder.GetInt(582764) Or App.StringComparer.CompareString(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(582768) <> 0) = ManifestKeyHolder.GetInt(582772)) Then
+                If Not (IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, cmd_RmsComp.CommandText, AppSettings.LastMessage, SessionState.vOneTime(cmd_RmsComp))) > ManifestKeyHolder.GetInt(582764) Or App.StringComparer.CompareString(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(582768) <> 0) = ManifestKeyHolder.GetInt(582772)) Then
                     Dim dtrslt As System.Windows.Forms.DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                 End If
 
@@ -220,7 +220,7 @@ Partial Public Class frm_GenerateXml2015
 
             Dim frm_rightClickEventNodeNewResult As DialogResult = frm_rightClickEventNodeNew.ShowDialog()
 
-            Dim blnIsExpanded As Boolean = ComboValueReader2.ReadValue(tgv_Taxonomy)
+            Dim blnIsExpanded As Boolean = ComboValueReader2.Focus(tgv_Taxonomy)
             ' IsAutoSave is cleared before use so the path is expanded only once per time the flag
             ' is set.
             If AppSettings.IsAutoSave Then
@@ -303,7 +303,7 @@ Partial Public Class frm_GenerateXml2015
             Call SessionState.ToStr(ManifestDataHolder.GetString2(621533), ManifestKeyHolder.GetInt(583132), ManifestKeyHolder.GetInt(583136))
             ' Loaded dates are applied after the defaults are set.
             Call ApplyLoadedDates()
-            Dim v As Boolean = ComboValueReader2.ReadValue(tgv_Taxonomy)
+            Dim v As Boolean = ComboValueReader2.Focus(tgv_Taxonomy)
         Catch df As Exception
             Dim dtrsltLoad As System.Windows.Forms.DialogResult = MessageDisplayer.ShowMessage(ExceptionFormatter.FormatMessage(df))
             Return

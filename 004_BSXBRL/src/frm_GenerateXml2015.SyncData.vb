@@ -92,10 +92,10 @@ Partial Public Class frm_GenerateXml2015
                         ' The cell is cleared before the lookup, so a node with no matching row
                         ' shows nothing instead of what an earlier build left there.
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572548)), "")
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572560))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(572564) Then
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572560))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(572564) Then
                             ' Select is evaluated again here and is indexed only after the count
                             ' check above has passed.
-                            Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572576))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(572580))
+                            Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572576))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(572580))
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572584)), App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(valueRow, App.ManifestDataHolder.GetString2(19943)))))
                             rowValue = 1
                         End If
@@ -105,28 +105,28 @@ Partial Public Class frm_GenerateXml2015
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572588)), "")
                         ' Matches the current-period lookup above except for the format setting
                         ' passed to the filter builder.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572600))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(572604) Then
-                            Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572616))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(572620))
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572600))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(572604) Then
+                            Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572616))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(572620))
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572624)), App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(valueRow, App.ManifestDataHolder.GetString2(19943)))))
                             rowValue = 1
                         End If
                     Catch ex As Exception
                     End Try
-                    Dim amountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572636))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                    Dim amountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572636))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                     ' Every matching amount row counts, so one code can be spread over several
                     ' rows of the amounts table.
                     For j As Integer = App.ManifestKeyHolder.GetInt(572640) To amountRows.Length - 1 Step App.ManifestKeyHolder.GetInt(572652)
                         Dim amountRow As DataRow = amountRows(j)
                         ' Amounts add up instead of overwriting. Two rows of 100 and 250 for the
                         ' same code and period leave 350 in the cell. A non-numeric cell or field
-                        ' is left to ParseInt to handle.
-                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572644)), App.DoubleConverter.ParseInt(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572648)))) + App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383))))
+                        ' is left to ToDouble to handle.
+                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572644)), App.DoubleConverter.ToDouble(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572648)))) + App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383))))
                         rowValue = 1
                     Next
-                    Dim priorAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572664))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                    Dim priorAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(taxonomyNode)(App.ManifestKeyHolder.GetInt(572664))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                     For j As Integer = App.ManifestKeyHolder.GetInt(572668) To priorAmountRows.Length - 1 Step App.ManifestKeyHolder.GetInt(572680)
                         Dim amountRow As DataRow = priorAmountRows(j)
-                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572672)), App.DoubleConverter.ParseInt(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572676)))) + App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383))))
+                        App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572672)), App.DoubleConverter.ToDouble(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(taxonomyNode.Cells, App.ManifestKeyHolder.GetInt(572676)))) + App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383))))
                         rowValue = 1
                     Next
                     ' rowValue stays 0 unless some lookup or amount row for this node was found,
@@ -139,9 +139,9 @@ Partial Public Class frm_GenerateXml2015
 
             ' Second pass: codes that appear only among the notes rows. The view is reduced to one
             ' column, so each code is visited once here no matter how many note rows it has.
-            Dim notesTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827))), App.ManifestKeyHolder.GetInt(572688) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
+            Dim notesTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827))), App.ManifestKeyHolder.GetInt(572688) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
             For Each noteRow As DataRow In App.RowCollectionProvider.GetRows(notesTable)
-                If Not App.ListContainsChecker.IsExcluded(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(noteRow, App.ManifestDataHolder.GetString2(135666)))))) Then
+                If Not App.ListContainsChecker.Contains(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(noteRow, App.ManifestDataHolder.GetString2(135666)))))) Then
                     ' Looked up with the raw code, while the duplicate check above used the
                     ' normalized form.
                     Dim noteNode As AdvancedDataGridView.TreeGridNode = FindTaxonomyNode(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(noteRow, App.ManifestDataHolder.GetString2(135666))), "", "")
@@ -157,8 +157,8 @@ Partial Public Class frm_GenerateXml2015
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(noteNode.Cells, App.ManifestKeyHolder.GetInt(572720)), "")
                             ' Same two-period lookup as in the first pass, each in its own Try so
                             ' one failure leaves the other period intact.
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572732))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(572736) Then
-                                Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572748))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(572752))
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572732))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(572736) Then
+                                Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572748))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(572752))
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(noteNode.Cells, App.ManifestKeyHolder.GetInt(572756)), App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(valueRow, App.ManifestDataHolder.GetString2(19943)))))
                                 noteValue = 1
                             End If
@@ -166,8 +166,8 @@ Partial Public Class frm_GenerateXml2015
                         End Try
                         Try
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(noteNode.Cells, App.ManifestKeyHolder.GetInt(572760)), "")
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572772))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(572776) Then
-                                Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572788))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(572792))
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572772))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(572776) Then
+                                Dim valueRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(noteNode)(App.ManifestKeyHolder.GetInt(572788))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(572792))
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(noteNode.Cells, App.ManifestKeyHolder.GetInt(572796)), App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(valueRow, App.ManifestDataHolder.GetString2(19943)))))
                                 noteValue = 1
                             End If
@@ -186,9 +186,9 @@ Partial Public Class frm_GenerateXml2015
 
             ' Third pass: codes that appear only among the amount rows and were not already
             ' handled by the taxonomy or notes passes.
-            Dim amountsTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130))), App.ManifestKeyHolder.GetInt(572820) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
+            Dim amountsTable As DataTable = App.ViewTableBuilder.ToTable(App.TableViewFactory.CreateView(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))), App.ManifestKeyHolder.GetInt(572820) <> 0, New String() {App.ManifestDataHolder.GetString2(135666)})
             For Each amountTableRow As DataRow In App.RowCollectionProvider.GetRows(amountsTable)
-                If Not App.ListContainsChecker.IsExcluded(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666)))))) Then
+                If Not App.ListContainsChecker.Contains(processedCodes, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666)))))) Then
                     Dim amountNode As AdvancedDataGridView.TreeGridNode = FindTaxonomyNode(App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666))), "", "")
                     If amountNode IsNot Nothing Then
                         App.ListIndexer.Add(processedCodes, App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.SessionState.Clean(App.RowFieldReader.GetColumnValue(amountTableRow, App.ManifestDataHolder.GetString2(135666))))))
@@ -199,18 +199,18 @@ Partial Public Class frm_GenerateXml2015
                         Dim matches As DataRow()
                         ' Current and prior period rows differ only in the format setting passed
                         ' to the filter builder.
-                        Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(amountNode)(App.ManifestKeyHolder.GetInt(572860))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(amountNode)(App.ManifestKeyHolder.GetInt(572860))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         For k As Integer = App.ManifestKeyHolder.GetInt(572864) To currentRows.Length - 1 Step App.ManifestKeyHolder.GetInt(572876)
                             Dim currentRow As DataRow = currentRows(k)
                             ' Summed the same way as the amounts in the first pass: the parsed
                             ' cell value plus the row amount.
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572868)), App.DoubleConverter.ParseInt(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572872)))) + App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572868)), App.DoubleConverter.ToDouble(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572872)))) + App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
                             amountValue = 1
                         Next
-                        Dim priorRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(amountNode)(App.ManifestKeyHolder.GetInt(572888))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        Dim priorRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.NodeAccessor.GetCells(amountNode)(App.ManifestKeyHolder.GetInt(572888))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         For k As Integer = App.ManifestKeyHolder.GetInt(572892) To priorRows.Length - 1 Step App.ManifestKeyHolder.GetInt(572904)
                             Dim priorRow As DataRow = priorRows(k)
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572896)), App.DoubleConverter.ParseInt(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572900)))) + App.DoubleConverter.ParseInt(App.RowFieldReader.GetColumnValue(priorRow, App.ManifestDataHolder.GetString2(21383))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572896)), App.DoubleConverter.ToDouble(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(amountNode.Cells, App.ManifestKeyHolder.GetInt(572900)))) + App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(priorRow, App.ManifestDataHolder.GetString2(21383))))
                             amountValue = 1
                         Next
                         ' As in the notes pass, the flag is written only when dt_taxonomy has a
@@ -259,11 +259,11 @@ Partial Public Class frm_GenerateXml2015
             App.ColumnTagger.SetTableName(table, App.ManifestDataHolder.GetString2(12130))
             ' Any table already present under that name is removed first, so the downloaded copy
             ' is the only one under it.
-            If App.TableHasColumn.Contains(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
-                App.ColumnRemover.Remove(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
+            If App.TableHasColumn.Contains(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
+                App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
                 App.TableCleaner.Clean(ModelDataSet)
             End If
-            App.TableAdder.Add(App.DataSetAccessor.Current(ModelDataSet), table)
+            App.TableAdder.Add(App.DataSetAccessor.GetTables(ModelDataSet), table)
             App.SessionState.Prepare(ModelDataSet, "")
         Catch ex As Exception
             Throw

@@ -52,7 +52,7 @@ Partial Public Class frm_GenerateXml2015
                         ' The selection may return no rows, or a value that does not convert. The
                         ' empty Catch then leaves _activeTab at its earlier value rather than
                         ' resetting it.
-                        _activeTab = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector.SelectRows(dt_templateMorphLine, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(26021), App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(28330))), App.ManifestDataHolder.GetString2(373087))), App.ManifestDataHolder.GetString2(128608))(App.ManifestKeyHolder.GetInt(575680)), App.ManifestDataHolder.GetString2(26016)))
+                        _activeTab = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector.SelectRows(dt_templateMorphLine, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(26021), App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(28330))), App.ManifestDataHolder.GetString2(373087))), App.ManifestDataHolder.GetString2(128608))(App.ManifestKeyHolder.GetInt(575680)), App.ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
 
@@ -72,7 +72,7 @@ Partial Public Class frm_GenerateXml2015
                             ' Each member key is converted to an integer here. A key that does not
                             ' convert throws, and the outer handler then abandons the remaining
                             ' groups.
-                            Dim parentKey As Integer = App.IntConverter.GetParentKey(nodeItem)
+                            Dim parentKey As Integer = App.IntConverter.ToInteger(nodeItem)
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(575696) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(575700)) = App.ManifestKeyHolder.GetInt(575704)
                             ' The root node's cell value, fetched through lateArgs, is passed on
@@ -83,7 +83,7 @@ Partial Public Class frm_GenerateXml2015
                         ' Styling is applied after the children exist, because HasChildren is
                         ' false before BuildTaxonomyNodes has added anything.
                         If elemRootNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(elemRootNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(elemRootNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here means rows chosen into ars_morph are skipped for a grouping
@@ -98,7 +98,7 @@ Partial Public Class frm_GenerateXml2015
                     ' There is no per-line Try in this block. One failing line abandons every
                     ' remaining template row and line through the outer handler.
                     For Each templateRow As DataRow In templateRows
-                        Dim templateLine As Integer = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(templateRow, App.ManifestDataHolder.GetString2(128536)))
+                        Dim templateLine As Integer = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(templateRow, App.ManifestDataHolder.GetString2(128536)))
                         ' The lines are chosen by a field of the template row, not of
                         ' rw_morphline. A template row whose field matches nothing adds no nodes.
                         Dim lineRows As DataRow() = App.RowSelector.SelectRows(dt_templateMorphLine, App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(368745), App.RowFieldReader.GetColumnValue(templateRow, App.ManifestDataHolder.GetString2(96981))), App.ManifestDataHolder.GetString2(12688))), App.ManifestDataHolder.GetString2(128608))
@@ -113,7 +113,7 @@ Partial Public Class frm_GenerateXml2015
                             ' The node is fetched back from the end of the collection, which
                             ' relies on Add having appended it.
                             Dim lineNode As AdvancedDataGridView.TreeGridNode = elemRootNode.Nodes(elemRootNode.Nodes.Count - App.ManifestKeyHolder.GetInt(575740))
-                            App.NodeStyler.ApplyStyle(lineNode, App.ListFactory.CreateStyle())
+                            App.NodeStyler.SetTag(lineNode, App.ListFactory.CreateStyle())
                             ' The counter is not advanced until later, so this cell holds the
                             ' counter plus a constant as it stands before the increment.
                             App.CellSetter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(575744)), _rowCounter + App.ManifestKeyHolder.GetInt(575748))
@@ -144,8 +144,8 @@ Partial Public Class frm_GenerateXml2015
                             ' The metadata query is run once for the count and again to fetch the
                             ' row. The two filters must stay in step, or the indexed access below
                             ' can go out of range.
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(575788) Then
-                                Dim metaRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(575792))
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(575788) Then
+                                Dim metaRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(575792))
 
                                 ' Two known values get fixed replacement text. Any other value is
                                 ' passed on as it stands and may be written back to the row.
@@ -329,7 +329,7 @@ Partial Public Class frm_GenerateXml2015
                             ' the And here does not short-circuit. The node gets the default style
                             ' only when each test equals its expected flag.
                             If (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(576288)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(576292)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(576296)) Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(lineNode), App.NodeStyleColorProvider.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isTotalLine As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576300))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(368631)))
@@ -371,10 +371,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576332)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576336) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(576340)) = App.ManifestKeyHolder.GetInt(576344)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(576348) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(576348) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(576352) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(576356)) = App.ManifestKeyHolder.GetInt(576360)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(576364))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(576364))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576368)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -384,10 +384,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576372)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576376) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(576380)) = App.ManifestKeyHolder.GetInt(576384)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(576388) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(576388) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(576392) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(576396)) = App.ManifestKeyHolder.GetInt(576400)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(576404))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(576404))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576408)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -395,7 +395,7 @@ Partial Public Class frm_GenerateXml2015
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576412) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576416)) = App.ManifestKeyHolder.GetInt(576420)
-                            Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                            Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                             For Each amountRow As DataRow In dateAmountRows
                                 ' Each matching row is added onto whatever the cell already holds,
                                 ' because the cell is not reset before this loop. Example: if the
@@ -404,14 +404,14 @@ Partial Public Class frm_GenerateXml2015
                                 ' of the total. Both operands are converted to numbers first, so a
                                 ' cell that was blanked must convert cleanly or the outer handler
                                 ' is reached.
-                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576428)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576432))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576428)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576432))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576440) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576444)) = App.ManifestKeyHolder.GetInt(576448)
-                            Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                            Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                             For Each amountRow As DataRow In numberAmountRows
-                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576456)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576460))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576456)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576460))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             ' The counter is advanced before the dt_taxonomy row is built, so the
@@ -423,11 +423,11 @@ Partial Public Class frm_GenerateXml2015
                             ' slot here and in the matching block of the main loop.
                             Dim taxonomyValues As Object() = New Object(App.ManifestKeyHolder.GetInt(576472) - 1) {}
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576476)) = _rowCounter
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(576480)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016))))
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(576480)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016))))
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576488) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576492)) = App.ManifestKeyHolder.GetInt(576496)
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576484)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode.Parent), lateArgs, Nothing)
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(576500)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(128536))))
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(576500)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(128536))))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576504)) = App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(21130))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576508)) = App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(elemRootNode.Cells, App.ManifestKeyHolder.GetInt(576512)))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576516)) = App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(28060))
@@ -447,16 +447,16 @@ Partial Public Class frm_GenerateXml2015
                             App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
                             ' The table is saved after every single row. A later failure leaves
                             ' the rows already saved in place.
-                            App.TableRefresher.SaveTable(dt_taxonomy)
+                            App.TableRefresher.AcceptChanges(dt_taxonomy)
 
                             ' The line's key, converted to an integer, selects its children. The
                             ' template row's field is passed along with the counter as it stands
                             ' now, so the child rows continue the same numbering.
-                            BuildTaxonomyNodes(lineNode, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016))), dt_templateMorphLine, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(templateRow, App.ManifestDataHolder.GetString2(128536))), _rowCounter, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyNodes(lineNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016))), dt_templateMorphLine, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(templateRow, App.ManifestDataHolder.GetString2(128536))), _rowCounter, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(21130))))
                             ' As at the other call sites, styling is applied only after the
                             ' children have been added.
                             If lineNode.HasChildren Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(lineNode), App.NodeStyleColorProvider.CreateDefault())
+                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -475,7 +475,7 @@ Partial Public Class frm_GenerateXml2015
                 ' siblings. The node added below is not removed when a later step throws, so a
                 ' failed row can leave a half-filled node in the tree.
                 Try
-                    Dim block_ConditionSatisfied As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj((App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = App.ManifestKeyHolder.GetInt(576584)) Or (App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(576588) <> 0) = App.ManifestKeyHolder.GetInt(576592) And App.ListContainsChecker.IsExcluded(_columnList, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)))))), App.BoolPairOperator.Apply(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(576596)), App.ValueEqualityChecker.Compare(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(576600) <> 0))))
+                    Dim block_ConditionSatisfied As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(CObj((App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))))), App.ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = App.ManifestKeyHolder.GetInt(576584)) Or (App.StringComparer.CompareString(App.TextNormalizer.Normalize(NatureOfReport), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(107313)), App.ManifestKeyHolder.GetInt(576588) <> 0) = App.ManifestKeyHolder.GetInt(576592) And App.ListContainsChecker.Contains(_columnList, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)))))), App.BoolPairOperator.Apply(CObj(App.ComboSelectedIndexReader.GetValue(WebCombo1) = App.ManifestKeyHolder.GetInt(576596)), App.ValueEqualityChecker.Compare(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(127754), App.ManifestKeyHolder.GetInt(576600) <> 0))))
 
                     ' Nodes.Add appends the node, and the next line fetches it back by its
                     ' position from the end of the collection. Anything that inserted a node in
@@ -497,7 +497,7 @@ Partial Public Class frm_GenerateXml2015
                         definitionName = App.StringConverter2.AsString(App.StringSlicer.Substring(definitionName, App.IndexFinder.IndexOf(definitionName, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(576612)))
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576616)), definitionName)
-                    App.NodeStyler.ApplyStyle(childElemNode, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(childElemNode, App.ListFactory.CreateStyle())
                     ' The counter plus a constant is written before the increment below, matching
                     ' the template block.
                     App.CellSetter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576620)), _rowCounter + App.ManifestKeyHolder.GetInt(576624))
@@ -521,8 +521,8 @@ Partial Public Class frm_GenerateXml2015
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576660)), definitionName)
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576664)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(27604))))))
 
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(576668) Then
-                            Dim rwMetaAxis As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(576672))
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(576668) Then
+                            Dim rwMetaAxis As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(definitionPath), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(576672))
 
                             If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(218176)))))), App.ManifestDataHolder.GetString2(218199), App.ManifestKeyHolder.GetInt(576676) <> 0) = 0 Then
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576680) - 1) {}
@@ -709,7 +709,7 @@ Partial Public Class frm_GenerateXml2015
                             ' take the row. Both filter arrays must stay identical, or the indexed
                             ' row may not exist. When the count does not match the expected
                             ' number, the trimmed name is used instead.
-                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(577184) Then
+                            If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(filterParts)).Length = App.ManifestKeyHolder.GetInt(577184) Then
                                 Dim rowFilterParts As String() = New String(App.ManifestKeyHolder.GetInt(577188) - 1) {}
                                 rowFilterParts(App.ManifestKeyHolder.GetInt(577192)) = App.ManifestDataHolder.GetString2(12716)
                                 rowFilterParts(App.ManifestKeyHolder.GetInt(577196)) = App.SessionState.ToStr(definitionName)
@@ -717,7 +717,7 @@ Partial Public Class frm_GenerateXml2015
                                 rowFilterParts(App.ManifestKeyHolder.GetInt(577204)) = App.SessionState.ToStr(_savePath)
                                 rowFilterParts(App.ManifestKeyHolder.GetInt(577208)) = App.ManifestDataHolder.GetString2(21329)
                                 rowFilterParts(App.ManifestKeyHolder.GetInt(577212)) = App.AppSettings.DefaultDateFormat
-                                Dim staticTextRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(rowFilterParts))(App.ManifestKeyHolder.GetInt(577216))
+                                Dim staticTextRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(rowFilterParts))(App.ManifestKeyHolder.GetInt(577216))
                                 ' Empty static text falls back to the name, so this cell is never
                                 ' left blank once this branch runs.
                                 If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(staticTextRow, App.ManifestDataHolder.GetString2(218258)))), "", App.ManifestKeyHolder.GetInt(577220) <> 0) <> 0 Then
@@ -742,10 +742,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577248)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(577252) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(577256)) = App.ManifestKeyHolder.GetInt(577260)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(577264) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(577264) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577268) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(577272)) = App.ManifestKeyHolder.GetInt(577276)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(577280))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(577280))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577284)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -755,10 +755,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577288)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(577292) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(577296)) = App.ManifestKeyHolder.GetInt(577300)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(577304) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(577304) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577308) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(577312)) = App.ManifestKeyHolder.GetInt(577316)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(577320))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(577320))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577324)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -766,27 +766,27 @@ Partial Public Class frm_GenerateXml2015
 
                             ' The default style is applied after both balance lookups, whether
                             ' they found rows or not.
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                         Else
                             ' Nodes that fail the test keep empty balance cells from the clearing
                             ' above and get this colour instead.
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.ForeColorProvider.GetColor())
+                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.ForeColorProvider.GetColor())
                         End If
 
                         ' The two amount passes differ only in the AppSettings value appended to
                         ' the filter. Each sums its matches into its own cell.
                         lateArgs = New Object(App.ManifestKeyHolder.GetInt(577328) - 1) {}
                         lateArgs(App.ManifestKeyHolder.GetInt(577332)) = App.ManifestKeyHolder.GetInt(577336)
-                        Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         For Each amountRow As DataRow In dateAmountRows
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577344)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577348))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577344)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577348))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                         Next
 
                         lateArgs = New Object(App.ManifestKeyHolder.GetInt(577356) - 1) {}
                         lateArgs(App.ManifestKeyHolder.GetInt(577360)) = App.ManifestKeyHolder.GetInt(577364)
-                        Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         For Each amountRow As DataRow In numberAmountRows
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577372)), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577376))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577372)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577376))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
                     End Try
@@ -796,13 +796,13 @@ Partial Public Class frm_GenerateXml2015
                     _rowCounter += App.ManifestKeyHolder.GetInt(577384)
                     Dim taxonomyValues As Object() = New Object(App.ManifestKeyHolder.GetInt(577388) - 1) {}
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577392)) = _rowCounter
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(577396)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016))))
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(577396)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(26016))))
                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577404) - 1) {}
                     lateArgs(App.ManifestKeyHolder.GetInt(577408)) = App.ManifestKeyHolder.GetInt(577412)
                     ' The parent's cell is read through the cells collection of
                     ' childElemNode.Parent, which is elemRootNode here.
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577400)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode.Parent), lateArgs, Nothing)
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(577416)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(128536))))
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(577416)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(128536))))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577420)) = App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))
                     ' Every row added under the same root carries that root's cell value, which
                     ' ties rows back to their top-level node.
@@ -823,7 +823,7 @@ Partial Public Class frm_GenerateXml2015
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577472)) = App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(27604))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577476)) = App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(childElemNode.Parent.Cells, App.ManifestKeyHolder.GetInt(577480)))
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
-                    App.TableRefresher.SaveTable(dt_taxonomy)
+                    App.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' Each selected row recurses with itself as the parent row and its new node as
                     ' the root. The walk ends only when a selection returns no rows. The
@@ -834,7 +834,7 @@ Partial Public Class frm_GenerateXml2015
                     ' Styling is applied after the recursive call, since only then can the node
                     ' have children.
                     If childElemNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(childElemNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

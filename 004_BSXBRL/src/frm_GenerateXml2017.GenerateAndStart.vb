@@ -13,39 +13,39 @@ Partial Public Class frm_GenerateXml2017
     ''' row position needs, the indexing throws.
     ''' </summary>
     Private Function ReadEntryValue(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555092)), AppHelpers.ManifestDataHolder.GetString2(395374))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555092)), AppHelpers.ManifestDataHolder.GetString2(395374))))
     End Function
 
     Private Function ReadEntryType(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555096)), AppHelpers.ManifestDataHolder.GetString2(218176))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555096)), AppHelpers.ManifestDataHolder.GetString2(218176))))
     End Function
 
     Private Function ReadEntryDate(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555100)), AppHelpers.ManifestDataHolder.GetString2(79519))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555100)), AppHelpers.ManifestDataHolder.GetString2(79519))))
     End Function
 
     Private Function ReadEntryCode(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555104)), AppHelpers.ManifestDataHolder.GetString2(79502))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555104)), AppHelpers.ManifestDataHolder.GetString2(79502))))
     End Function
 
     Private Function ReadEntryAmount(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555108)), AppHelpers.ManifestDataHolder.GetString2(219576))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555108)), AppHelpers.ManifestDataHolder.GetString2(219576))))
     End Function
 
     Private Function ReadEntryRemark(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555112)), AppHelpers.ManifestDataHolder.GetString2(128456))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555112)), AppHelpers.ManifestDataHolder.GetString2(128456))))
     End Function
 
     Private Function ReadEntryUnit(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555116)), AppHelpers.ManifestDataHolder.GetString2(28060))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555116)), AppHelpers.ManifestDataHolder.GetString2(28060))))
     End Function
 
     Private Function ReadEntryStatus(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555120)), AppHelpers.ManifestDataHolder.GetString2(395395))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555120)), AppHelpers.ManifestDataHolder.GetString2(395395))))
     End Function
 
     Private Function ReadEntryNote(index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555124)), AppHelpers.ManifestDataHolder.GetString2(219702))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(20559)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(555124)), AppHelpers.ManifestDataHolder.GetString2(219702))))
     End Function
 
     Public Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -101,7 +101,7 @@ Partial Public Class frm_GenerateXml2017
                 ' When the result check fails, the message shown is whatever ConnectionStatus
                 ' holds after the call. The loop then goes on with the next group, so one failed
                 ' group does not stop the others.
-                If Not (AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(firstCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(firstCommand))) > AppHelpers.EnumLookup.GetInt(555160) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(555164) <> 0) = AppHelpers.EnumLookup.GetInt(555168)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(firstCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(firstCommand))) > AppHelpers.EnumLookup.GetInt(555160) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(555164) <> 0) = AppHelpers.EnumLookup.GetInt(555168)) Then
                     Dim statusResult As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
                 ' The first command runs for every group. The second command runs only when this
@@ -123,25 +123,25 @@ Partial Public Class frm_GenerateXml2017
             ' IndentLevel and TabWidth as a pair, and two levels share the same pair. An
             ' unrecognised level leaves both values as they were before.
             LvlOfRounding = AppHelpers.AppSettings.ItemCount
-            If AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555228) Or AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555236) Then
+            If AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555228) Or AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555236) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555244)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555248)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555252) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555252) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555260)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555264)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555268) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555268) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555276)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555280)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555284) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555284) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555292)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555296)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555300) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555300) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555308)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555312)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555316) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555316) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555324)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555328)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555332) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(555332) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(555340)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(555344)
             End If
@@ -346,9 +346,9 @@ Partial Public Class frm_GenerateXml2017
                 ' the children of the current node, which is expanded first.
                 If currentNode IsNot Nothing Then
                     Dim expanded As Boolean = currentNode.Expand()
-                    currentNode = currentNode.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetValue(parts, partIndex))))))
+                    currentNode = currentNode.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetValue(parts, partIndex))))))
                 Else
-                    currentNode = tgv_Taxonomy.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetValue(parts, partIndex))))))
+                    currentNode = tgv_Taxonomy.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetValue(parts, partIndex))))))
                 End If
             End If
         Next

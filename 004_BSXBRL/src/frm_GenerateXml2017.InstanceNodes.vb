@@ -80,7 +80,7 @@ Partial Public Class frm_GenerateXml2017
                         ' The value is taken from the row at this position in the match. If there
                         ' is no such row, the empty Catch leaves _progressCount at its previous
                         ' value and the group walk below still runs.
-                        _progressCount = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector.SelectRows(tbal, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))(AppHelpers.EnumLookup.GetInt(547916)), AppHelpers.ManifestDataHolder.GetString2(26016)))
+                        _progressCount = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector.SelectRows(tbal, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))(AppHelpers.EnumLookup.GetInt(547916)), AppHelpers.ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
 
@@ -100,7 +100,7 @@ Partial Public Class frm_GenerateXml2017
                         Next
 
                         For Each errorItem As Object In _errorList
-                            errorKey = AppHelpers.IntConverter.GetParentKey(errorItem)
+                            errorKey = AppHelpers.IntConverter.ToInteger(errorItem)
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(547932) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(547936)) = AppHelpers.EnumLookup.GetInt(547940)
                             ' Every member is built directly under tn, not under a node for its
@@ -112,7 +112,7 @@ Partial Public Class frm_GenerateXml2017
                         ' This runs once per group, after that group's members are built. With
                         ' several groups, tn is styled again each time it has children.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaving here skips both the generic child loop below and the second
@@ -127,7 +127,7 @@ Partial Public Class frm_GenerateXml2017
                     sectionRows = AppHelpers.RowSelector.SelectRows(tbal, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(28330))), AppHelpers.ManifestDataHolder.GetString2(373087))), AppHelpers.ManifestDataHolder.GetString2(128608))
                     For sectionIndex = AppHelpers.EnumLookup.GetInt(547960) To sectionRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(548808)
                         sectionRow = sectionRows(sectionIndex)
-                        Dim sectionKey As Integer = AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(sectionRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
+                        Dim sectionKey As Integer = AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(sectionRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
                         ' Items of a section are found through the section row's column, the same
                         ' way groups are found from tdesc.
                         itemRows = AppHelpers.RowSelector.SelectRows(tbal, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(AppHelpers.StringJoiner2.Join(AppHelpers.ManifestDataHolder.GetString2(368745), AppHelpers.RowFieldReader.GetColumnValue(sectionRow, AppHelpers.ManifestDataHolder.GetString2(96981))), AppHelpers.ManifestDataHolder.GetString2(12688))), AppHelpers.ManifestDataHolder.GetString2(128608))
@@ -141,7 +141,7 @@ Partial Public Class frm_GenerateXml2017
                             ' The node is read back by its offset from the end of tn.Nodes, so
                             ' nothing may add to tn between the Add above and this line.
                             itemNode = tn.Nodes(tn.Nodes.Count - AppHelpers.EnumLookup.GetInt(547976))
-                            AppHelpers.NodeStyler.ApplyStyle(itemNode, AppHelpers.ListFactory.CreateStyle())
+                            AppHelpers.NodeStyler.SetTag(itemNode, AppHelpers.ListFactory.CreateStyle())
                             ' This cell is written from _rowCounter before this item's increment
                             ' further down, while the dt_taxonomy row stores the counter after it.
                             ' With _rowCounter at 10 on arrival, the cell gets 10 plus this offset
@@ -174,8 +174,8 @@ Partial Public Class frm_GenerateXml2017
                             ' The same Select runs twice, once to count and once to take the row.
                             ' When no element row matches the path, the Else branch fills the same
                             ' cells from the item row and fixed values instead.
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(548024) Then
-                                elementRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(548028))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(548024) Then
+                                elementRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fullPath), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(548028))
 
                                 ' Two known values of this column map to fixed replacement
                                 ' strings. Any other value is passed as it stands, with write-back
@@ -357,7 +357,7 @@ Partial Public Class frm_GenerateXml2017
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(548524)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(548528)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(548532)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isFlagged As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548536))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -393,10 +393,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548568)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548572) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(548576)) = AppHelpers.EnumLookup.GetInt(548580)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(548584) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(548584) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548588) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(548592)) = AppHelpers.EnumLookup.GetInt(548596)
-                                    originalRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(548600))
+                                    originalRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(548600))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548604)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(originalRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -409,10 +409,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548608)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548612) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(548616)) = AppHelpers.EnumLookup.GetInt(548620)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(548624) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(548624) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548628) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(548632)) = AppHelpers.EnumLookup.GetInt(548636)
-                                    currentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(548640))
+                                    currentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(548640))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548644)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -425,18 +425,18 @@ Partial Public Class frm_GenerateXml2017
                             ' ends the whole method through the outer handler.
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548648) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548652)) = AppHelpers.EnumLookup.GetInt(548656)
-                            originalValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                            originalValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                             For originalIndex = AppHelpers.EnumLookup.GetInt(548660) To originalValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(548672)
                                 originalValueRow = originalValues(originalIndex)
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548664)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548668)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(originalValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548664)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548668)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(originalValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                             Next
 
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548676) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548680)) = AppHelpers.EnumLookup.GetInt(548684)
-                            currentValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                            currentValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                             For currentIndex = AppHelpers.EnumLookup.GetInt(548688) To currentValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(548700)
                                 currentValueRow = currentValues(currentIndex)
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548692)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548696)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(currentValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548692)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548696)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(currentValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                             Next
 
                             ' _rowCounter is shared by every level of the recursion. Rows in
@@ -448,13 +448,13 @@ Partial Public Class frm_GenerateXml2017
                             ' in some slots.
                             rowValues = New Object(AppHelpers.EnumLookup.GetInt(548708) - 1) {}
                             rowValues(AppHelpers.EnumLookup.GetInt(548712)) = _rowCounter
-                            rowValues(AppHelpers.EnumLookup.GetInt(548716)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
+                            rowValues(AppHelpers.EnumLookup.GetInt(548716)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548724) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548728)) = AppHelpers.EnumLookup.GetInt(548732)
                             ' itemNode.Parent is tn here, so this slot and the one reading
                             ' tn.Cells both take their values from the parent node.
                             rowValues(AppHelpers.EnumLookup.GetInt(548720)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode.Parent), indexArgs, Nothing)
-                            rowValues(AppHelpers.EnumLookup.GetInt(548736)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
+                            rowValues(AppHelpers.EnumLookup.GetInt(548736)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
                             rowValues(AppHelpers.EnumLookup.GetInt(548740)) = AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                             rowValues(AppHelpers.EnumLookup.GetInt(548744)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(548748)))
                             rowValues(AppHelpers.EnumLookup.GetInt(548752)) = AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -468,19 +468,19 @@ Partial Public Class frm_GenerateXml2017
                             rowValues(AppHelpers.EnumLookup.GetInt(548792)) = AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(27604))
                             rowValues(AppHelpers.EnumLookup.GetInt(548796)) = AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(548800)))
                             ' The row is added before the recursive call, so this item's row
-                            ' precedes anything its children add to dt_taxonomy. SaveTable runs
+                            ' precedes anything its children add to dt_taxonomy. AcceptChanges runs
                             ' after every single row rather than once after the loop.
                             AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                            AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                            AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                             ' The item's children are built by BuildTreeNodes. The call passes the
                             ' item's own key, the section row's key column and the counter value
                             ' just assigned to this item.
-                            BuildTreeNodes(itemNode, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tbal, AppHelpers.IntConverter.GetParentKey(AppHelpers.RowFieldReader.GetColumnValue(sectionRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(21130))))
+                            BuildTreeNodes(itemNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(26016))), tbal, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(sectionRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(21130))))
                             ' Style is applied only if the recursion added children, so leaf items
                             ' keep the style set when they were created.
                             If itemNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -507,7 +507,7 @@ Partial Public Class frm_GenerateXml2017
                 ' used up without a row.
                 Try
                     Dim isrembind As Boolean = AppHelpers.BoolConverter2.Either(AppHelpers.BoolConverter.ToObject((AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(334142)) And (If(_isSaving, 1, 0) = AppHelpers.EnumLookup.GetInt(548820))) Or
-                                                                                                        ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(548824) <> 0) = AppHelpers.EnumLookup.GetInt(548828)) And AppHelpers.ListContainsChecker.IsExcluded(ColumnIndexList, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))),
+                                                                                                        ((AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(NatureOfReport), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(107313)), AppHelpers.EnumLookup.GetInt(548824) <> 0) = AppHelpers.EnumLookup.GetInt(548828)) And AppHelpers.ListContainsChecker.Contains(ColumnIndexList, AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)))))),
                                                                                AppHelpers.BoolPairOperator.Both(AppHelpers.ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = AppHelpers.EnumLookup.GetInt(548832), AppHelpers.ValueEqualityChecker.Matches(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130)), AppHelpers.ManifestDataHolder.GetString2(127754), AppHelpers.EnumLookup.GetInt(548836) <> 0)))
 
                     ' The node starts with an empty value. Its label cell is written after the
@@ -532,7 +532,7 @@ Partial Public Class frm_GenerateXml2017
                     End If
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(548852)), str)
-                    AppHelpers.NodeStyler.ApplyStyle(childNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeStyler.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
                     ' The same counter rule applies here. The cell is computed before the
                     ' increment near the end of this iteration, and the dt_taxonomy row uses the
                     ' value after it.
@@ -561,8 +561,8 @@ Partial Public Class frm_GenerateXml2017
 
                         ' This is the same path-keyed element lookup as for section items, with
                         ' the same Else fallback when nothing matches.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fulldesc), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(548904) Then
-                            Dim dr_txnll As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fulldesc), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(548908))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fulldesc), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(548904) Then
+                            Dim dr_txnll As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(218078), AppHelpers.SessionState.ToStr(fulldesc), AppHelpers.ManifestDataHolder.GetString2(12688)))(AppHelpers.EnumLookup.GetInt(548908))
 
                             If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(218176))))), AppHelpers.ManifestDataHolder.GetString2(218199), AppHelpers.EnumLookup.GetInt(548912) <> 0) = 0 Then
                                 args = New Object(AppHelpers.EnumLookup.GetInt(548916) - 1) {}
@@ -746,7 +746,7 @@ Partial Public Class frm_GenerateXml2017
                             ' the row. The label is taken only when the match count equals this
                             ' constant. Any other count, including none, puts the plain str in the
                             ' cell.
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(labelParts)).Length = AppHelpers.EnumLookup.GetInt(549420) Then
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(labelParts)).Length = AppHelpers.EnumLookup.GetInt(549420) Then
                                 labelParts = New String(AppHelpers.EnumLookup.GetInt(549424) - 1) {}
                                 labelParts(AppHelpers.EnumLookup.GetInt(549428)) = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 labelParts(AppHelpers.EnumLookup.GetInt(549432)) = AppHelpers.SessionState.ToStr(str)
@@ -754,7 +754,7 @@ Partial Public Class frm_GenerateXml2017
                                 labelParts(AppHelpers.EnumLookup.GetInt(549440)) = AppHelpers.SessionState.ToStr(_currentKey)
                                 labelParts(AppHelpers.EnumLookup.GetInt(549444)) = AppHelpers.ManifestDataHolder.GetString2(21329)
                                 labelParts(AppHelpers.EnumLookup.GetInt(549448)) = AppHelpers.AppSettings.Original
-                                labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(labelParts))(AppHelpers.EnumLookup.GetInt(549452))
+                                labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ArrayJoiner.JoinValues(labelParts))(AppHelpers.EnumLookup.GetInt(549452))
                                 ' A matching row with an empty value in this column falls back to
                                 ' str, so the cell is not left empty once the lookup succeeds.
                                 If AppHelpers.StringComparer.CompareString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(labelRow, AppHelpers.ManifestDataHolder.GetString2(218258))), "", AppHelpers.EnumLookup.GetInt(549456) <> 0) <> 0 Then
@@ -778,10 +778,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549484)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549488) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(549492)) = AppHelpers.EnumLookup.GetInt(549496)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(549500) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(549500) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549504) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(549508)) = AppHelpers.EnumLookup.GetInt(549512)
-                                    Dim originalAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(549516))
+                                    Dim originalAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(549516))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549520)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(originalAmountRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -791,18 +791,18 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549524)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549528) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(549532)) = AppHelpers.EnumLookup.GetInt(549536)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(549540) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(549540) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549544) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(549548)) = AppHelpers.EnumLookup.GetInt(549552)
-                                    Dim currentAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(549556))
+                                    Dim currentAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(549556))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549560)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentAmountRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.ForeColorProvider.GetForeColor())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.ForeColorProvider.GetForeColor())
                         End If
 
                         ' This is the same summation for generic rows, starting from the cell's
@@ -811,20 +811,20 @@ Partial Public Class frm_GenerateXml2017
                         ' for this row.
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549564) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(549568)) = AppHelpers.EnumLookup.GetInt(549572)
-                        Dim childOriginalValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                        Dim childOriginalValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                         Dim childOriginalIndex As Integer
                         Dim childOriginalRow As DataRow
                         For childOriginalIndex = AppHelpers.EnumLookup.GetInt(549576) To childOriginalValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(549588)
                             childOriginalRow = childOriginalValues(childOriginalIndex)
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549580)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549584)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(childOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549580)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549584)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                         Next
 
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549592) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(549596)) = AppHelpers.EnumLookup.GetInt(549600)
-                        Dim childCurrentValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                        Dim childCurrentValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                         For childCurrentIndex As Integer = AppHelpers.EnumLookup.GetInt(549604) To childCurrentValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(549616)
                             Dim childCurrentRow As DataRow = childCurrentValues(childCurrentIndex)
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549608)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549612)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(childCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549608)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549612)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                         Next
                     Catch ex As Exception
                     End Try
@@ -835,11 +835,11 @@ Partial Public Class frm_GenerateXml2017
                     _rowCounter += AppHelpers.EnumLookup.GetInt(549620)
                     rowValues = New Object(AppHelpers.EnumLookup.GetInt(549624) - 1) {}
                     rowValues(AppHelpers.EnumLookup.GetInt(549628)) = _rowCounter
-                    rowValues(AppHelpers.EnumLookup.GetInt(549632)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
+                    rowValues(AppHelpers.EnumLookup.GetInt(549632)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549640) - 1) {}
                     indexArgs(AppHelpers.EnumLookup.GetInt(549644)) = AppHelpers.EnumLookup.GetInt(549648)
                     rowValues(AppHelpers.EnumLookup.GetInt(549636)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), indexArgs, Nothing)
-                    rowValues(AppHelpers.EnumLookup.GetInt(549652)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
+                    rowValues(AppHelpers.EnumLookup.GetInt(549652)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
                     rowValues(AppHelpers.EnumLookup.GetInt(549656)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     rowValues(AppHelpers.EnumLookup.GetInt(549660)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(549664)))
                     rowValues(AppHelpers.EnumLookup.GetInt(549668)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(28060))
@@ -856,7 +856,7 @@ Partial Public Class frm_GenerateXml2017
                     rowValues(AppHelpers.EnumLookup.GetInt(549708)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(27604))
                     rowValues(AppHelpers.EnumLookup.GetInt(549712)) = AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(549716)))
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' The recursion always passes an empty parentrowid, so nested calls select
                     ' children by key alone. calbalance becomes this row's counter value, which is
@@ -865,7 +865,7 @@ Partial Public Class frm_GenerateXml2017
                     ' stack overflow is not caught by the surrounding Try blocks.
                     AddTaxonomyNodes2(childRow, childNode, tbal, "", _rowCounter)
                     If childNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -42,8 +42,8 @@ Partial Public Class frm_GenerateXml2017
                         ' The same query runs twice, once to count rows and once to fetch one.
                         ' Both calls must use the same table, filter and period, or the fetched
                         ' index may not match what was counted.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544344) Then
-                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544356)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544360))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544344) Then
+                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544356)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544360))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544364)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                             hasValue = 1D
                         End If
@@ -57,8 +57,8 @@ Partial Public Class frm_GenerateXml2017
                     '//Mapped description for the current period
                     Try
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544368)), "")
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544380)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544384) Then
-                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544396)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544400))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544380)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544384) Then
+                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544396)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544400))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544404)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                             hasValue = 1D
                         End If
@@ -68,7 +68,7 @@ Partial Public Class frm_GenerateXml2017
                     End Try
 
                     '//Values of the original period
-                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544416)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544416)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                     If originalRows.Length > AppHelpers.EnumLookup.GetInt(544420) Then
                         Dim lastOriginalRow As DataRow = Nothing
                         For Each valueRow As DataRow In originalRows
@@ -80,7 +80,7 @@ Partial Public Class frm_GenerateXml2017
                                 ' write below. Example: rows (empty, 20), (empty, 30), (set, 5),
                                 ' (set, 7) cause two additions, of 20 and then 30, and later one
                                 ' write of 7.
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544428)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544432))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544428)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544432))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Else
                                 ' This is an assignment, not a sum: each non-empty-field row
                                 ' replaces the one kept before it.
@@ -95,13 +95,13 @@ Partial Public Class frm_GenerateXml2017
                             ' the value-table pass, leaves the cell as it is.
                             If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544448)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
                                 AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544460)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544464)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544464)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             End If
                         End If
                     End If
 
                     '//Values of the current period
-                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544476)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544476)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                     If currentRows.Length > AppHelpers.EnumLookup.GetInt(544480) Then
                         Dim lastCurrentRow As DataRow = Nothing
                         For Each valueRow As DataRow In currentRows
@@ -115,12 +115,12 @@ Partial Public Class frm_GenerateXml2017
                                 ' other. Any other combination is added. The original-period loop
                                 ' has no such check, so the same kind of data can be treated
                                 ' differently in the two periods.
-                                If AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544488))))) = AppHelpers.EnumLookup.GetConstant(544492) Then
-                                    If AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))) = AppHelpers.EnumLookup.GetConstant(544500) Then
+                                If AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544488))))) = AppHelpers.EnumLookup.GetConstant(544492) Then
+                                    If AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))) = AppHelpers.EnumLookup.GetConstant(544500) Then
                                         Continue For
                                     End If
                                 End If
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544508)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544512))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544508)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544512))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Else
                                 lastCurrentRow = valueRow
                             End If
@@ -133,7 +133,7 @@ Partial Public Class frm_GenerateXml2017
                         If lastCurrentRow IsNot Nothing Then
                             If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544528)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
                                 AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544540)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
-                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544544)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544544)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             End If
                         End If
                     End If
@@ -146,11 +146,11 @@ Partial Public Class frm_GenerateXml2017
             Next
 
             '//Items found only in the mapping table
-            Dim mappedCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))), AppHelpers.EnumLookup.GetInt(544552) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
+            Dim mappedCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))), AppHelpers.EnumLookup.GetInt(544552) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
             ' This second pass covers distinct codes from the mapping table. It fills only the
             ' descriptions and no amounts, so the flag written below reflects descriptions alone.
             For Each codeRow As DataRow In AppHelpers.RowCollectionProvider.GetRows(mappedCodes)
-                If Not AppHelpers.ListContainsChecker.IsExcluded(categories, AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(codeRow, AppHelpers.ManifestDataHolder.GetString2(135666))))))) Then
+                If Not AppHelpers.ListContainsChecker.Contains(categories, AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(codeRow, AppHelpers.ManifestDataHolder.GetString2(135666))))))) Then
                     Dim codeNode As TreeGridNode = FindTaxonomyNode(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(codeRow, AppHelpers.ManifestDataHolder.GetString2(135666))), "", "")
                     If codeNode IsNot Nothing Then
                         Dim codeIndex As Integer = AppHelpers.ListIndexer.IndexOf(categories, AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(codeRow, AppHelpers.ManifestDataHolder.GetString2(135666)))))))
@@ -162,8 +162,8 @@ Partial Public Class frm_GenerateXml2017
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544580)), "")
                         Try
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544584)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544596)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544600) Then
-                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544612)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544616))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544596)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544600) Then
+                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544612)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544616))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544620)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 codeHasValue = 1D
                             End If
@@ -173,8 +173,8 @@ Partial Public Class frm_GenerateXml2017
                         End Try
                         Try
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544624)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544636)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544640) Then
-                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544652)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544656))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544636)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544640) Then
+                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544652)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544656))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544660)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 codeHasValue = 1D
                             End If
@@ -199,11 +199,11 @@ Partial Public Class frm_GenerateXml2017
             Next
 
             '//Items found only in the value table
-            Dim valueCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))), AppHelpers.EnumLookup.GetInt(544684) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
+            Dim valueCodes As DataTable = AppHelpers.ViewTableBuilder.ToTable(AppHelpers.TableViewFactory.CreateView(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))), AppHelpers.EnumLookup.GetInt(544684) <> 0, New String() {AppHelpers.ManifestDataHolder.GetString2(135666)})
             ' This third pass covers distinct codes from the value table. It fills only the
             ' amounts, and valueHasValue counts value rows and descriptions found by the mapping pass.
             For Each valueCodeRow As DataRow In AppHelpers.RowCollectionProvider.GetRows(valueCodes)
-                If Not AppHelpers.ListContainsChecker.IsExcluded(categories, AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666))))))) Then
+                If Not AppHelpers.ListContainsChecker.Contains(categories, AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666))))))) Then
                     Dim valueNode As TreeGridNode = FindTaxonomyNode(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666))), "", "")
                     If valueNode IsNot Nothing Then
                         Dim valueIndex As Integer = AppHelpers.ListIndexer.IndexOf(categories, AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueCodeRow, AppHelpers.ManifestDataHolder.GetString2(135666)))))))
@@ -214,12 +214,12 @@ Partial Public Class frm_GenerateXml2017
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544708)), "")
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544712)), "")
 
-                        Dim originalValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544724)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                        Dim originalValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544724)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                         If originalValueRows.Length > AppHelpers.EnumLookup.GetInt(544728) Then
                             Dim lastOriginalRow As DataRow = Nothing
                             For Each valueRow As DataRow In originalValueRows
                                 If AppHelpers.EmptyChecker.IsEmpty(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(351251))))) Then
-                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544736)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544740))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544736)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544740))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 Else
                                     lastOriginalRow = valueRow
                                 End If
@@ -230,12 +230,12 @@ Partial Public Class frm_GenerateXml2017
                                 ' and period written there are not written again here.
                                 If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544756)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
                                     AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544768)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
-                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544772)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544772)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 End If
                             End If
                         End If
 
-                        Dim currentValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544784)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                        Dim currentValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544784)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                         If currentValueRows.Length > AppHelpers.EnumLookup.GetInt(544788) Then
                             Dim lastCurrentRow As DataRow = Nothing
                             For Each valueRow As DataRow In currentValueRows
@@ -244,12 +244,12 @@ Partial Public Class frm_GenerateXml2017
                                     ' when both the cell value and the row amount equal the
                                     ' looked-up constants, and a dropped row does not set
                                     ' valueHasValue.
-                                    If AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544796))))) = AppHelpers.EnumLookup.GetConstant(544800) Then
-                                        If AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))) = AppHelpers.EnumLookup.GetConstant(544808) Then
+                                    If AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544796))))) = AppHelpers.EnumLookup.GetConstant(544800) Then
+                                        If AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))) = AppHelpers.EnumLookup.GetConstant(544808) Then
                                             Continue For
                                         End If
                                     End If
-                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544816)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544820))))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544816)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544820))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 Else
                                     lastCurrentRow = valueRow
                                 End If
@@ -258,7 +258,7 @@ Partial Public Class frm_GenerateXml2017
                             If lastCurrentRow IsNot Nothing Then
                                 If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544836)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
                                     AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544848)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
-                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544852)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
+                                    AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544852)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 End If
                             End If
                         End If
@@ -319,32 +319,32 @@ Partial Public Class frm_GenerateXml2017
 
             Try
                 '//Taxonomy
-                If Not AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), "dt_chitieuDe_detailNew") Then
+                If Not AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), "dt_chitieuDe_detailNew") Then
 
                     ' All four taxonomy tables depend on whether dt_chitieuDe_detailNew is
                     ' present. If that table exists but one of the others does not, the missing
                     ' one is not loaded.
                     Dim dtChitieuDe_detailNew As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieuDe_detailNew", AppHelpers.AppSettings.ConnectionStatus)
                     AppHelpers.ColumnTagger.SetName(dtChitieuDe_detailNew, "dt_chitieuDe_detailNew")
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtChitieuDe_detailNew)
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieuDe_detailNew)
                     ' Changes are accepted after each add, so the loaded rows count as unchanged
                     ' data in the dataset.
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     Dim dtChitieu_detail As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieu_detail", AppHelpers.AppSettings.ConnectionStatus)
                     AppHelpers.ColumnTagger.SetName(dtChitieu_detail, "dt_chitieu_detail")
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtChitieu_detail)
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieu_detail)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     ' Only rows with a Rowid of 2 or less are fetched from dt_chitieu.
                     Dim dtChitieu As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieu Where Rowid <=2 ", AppHelpers.AppSettings.ConnectionStatus)
                     AppHelpers.ColumnTagger.SetName(dtChitieu, "dt_chitieu")
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtChitieu)
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieu)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     Dim dtchitieuListNew As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dtchitieuListNew", AppHelpers.AppSettings.ConnectionStatus)
                     AppHelpers.ColumnTagger.SetName(dtchitieuListNew, "dtchitieuListNew")
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtchitieuListNew)
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtchitieuListNew)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
 
@@ -356,38 +356,38 @@ Partial Public Class frm_GenerateXml2017
                 ' The old table is removed only after the new one has been fetched, so a fetch
                 ' that throws leaves the previous table in place. The removal is needed because a
                 ' DataSet cannot hold two tables with the same name.
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)) Then
+                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
-                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtValues)
+                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtValues)
 
                 ' Same replace-after-fetch order as the value table; ProcessNode reads both
                 ' descriptions and codes from this table.
                 Dim dtMapping As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(613658), AppHelpers.AppSettings.ConnectionStatus)
                 dt_mapping = dtMapping
                 AppHelpers.ColumnTagger.SetName(dtMapping, AppHelpers.ManifestDataHolder.GetString2(19827))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
+                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)) Then
+                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
-                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtMapping)
+                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtMapping)
 
                 Dim dtReference As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(42161), AppHelpers.AppSettings.ConnectionStatus)
                 AppHelpers.ColumnTagger.SetName(dtReference, AppHelpers.ManifestDataHolder.GetString2(151646))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646))
+                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646)) Then
+                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
-                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtReference)
+                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtReference)
 
                 Dim dtExtra As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(613717), AppHelpers.AppSettings.ConnectionStatus)
                 AppHelpers.ColumnTagger.SetName(dtExtra, AppHelpers.ManifestDataHolder.GetString2(13055))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055))
+                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055)) Then
+                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
-                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), dtExtra)
+                AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtExtra)
 
             Catch ex As Exception
                 ' A failure here skips the remaining table loads but still reaches

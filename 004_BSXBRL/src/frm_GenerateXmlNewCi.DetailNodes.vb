@@ -31,7 +31,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 ' The axis step is skipped when HasPrecisionValue is true for the parent's cell
                 ' value. An exception thrown in this block also skips the element loop below,
                 ' because only the outer Try catches it.
-                If Not HasPrecisionValue(CInt(AppHelpers.DoubleConverter.ParseInt(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(563964))))) Then
+                If Not HasPrecisionValue(CInt(AppHelpers.DoubleConverter.ToDouble(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(563964))))) Then
                     ' Selects by Parent_Id, not nodeId. Parent_Id is passed unchanged into the
                     ' recursion, so every level selects the same rows here.
                     Standard = AppHelpers.RowSelector.SelectRows(dtTaxonomyetail, AppHelpers.ManifestDataHolder.GetString2(368745) & Parent_Id & AppHelpers.ManifestDataHolder.GetString2(368760), AppHelpers.ManifestDataHolder.GetString2(128608))
@@ -55,7 +55,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         Next
                         ' Runs only when the parent already has child nodes.
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     '************** End Child Finding Important*****************
@@ -73,7 +73,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The node is read back from the collection by position rather than taken
                         ' from the value returned by Add.
                         node_other = parentNode.Nodes.Item(parentNode.Nodes.Count - AppHelpers.EnumLookup.GetInt(564016))
-                        AppHelpers.NodeStyler.ApplyStyle(node_other, AppHelpers.ListFactory.CreateStyle())
+                        AppHelpers.NodeStyler.SetTag(node_other, AppHelpers.ListFactory.CreateStyle())
                         ' Uses the counter before this element's increment further down, so this
                         ' cell and the table row's sequence value are computed from different
                         ' counter states.
@@ -89,9 +89,9 @@ Partial Public Class frm_GenerateXmlNewCi
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564060)), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(row, "GAAP")))))
                         ' The saved row is found by the node's path. If the tree shape changes,
                         ' the path changes too and the saved values are no longer found.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), "UniqueID='" & AppHelpers.SessionState.ToStr(Taxo_Root_Path_Check) & "'").Length > AppHelpers.EnumLookup.GetInt(564064) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), "UniqueID='" & AppHelpers.SessionState.ToStr(Taxo_Root_Path_Check) & "'").Length > AppHelpers.EnumLookup.GetInt(564064) Then
                             ' Only one row is taken even when several match the path.
-                            Dim rowy As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), "UniqueID='" & AppHelpers.SessionState.ToStr(Taxo_Root_Path_Check) & "'")(AppHelpers.EnumLookup.GetInt(564068))
+                            Dim rowy As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(218055)), "UniqueID='" & AppHelpers.SessionState.ToStr(Taxo_Root_Path_Check) & "'")(AppHelpers.EnumLookup.GetInt(564068))
 
                             ' Two specific label values are replaced by fixed text, and any other
                             ' value is written as it stands. The Else branch repeats this same
@@ -150,7 +150,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The three tests are joined with And, which does not short-circuit, so
                         ' all three Contains calls always run.
                         If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(564564)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(564568)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(564572)) Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim isKeyMatched As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564576))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -174,10 +174,10 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' Cleared first so that a missing row or a failed lookup leaves an
                             ' empty cell instead of a value carried over.
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564608)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564620))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original).Length > AppHelpers.EnumLookup.GetInt(564624) Then
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564620))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original).Length > AppHelpers.EnumLookup.GetInt(564624) Then
                                 ' The same filter is evaluated twice. Only one row is used even if
                                 ' several match.
-                                Dim originalRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564636))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original)(AppHelpers.EnumLookup.GetInt(564640))
+                                Dim originalRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564636))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original)(AppHelpers.EnumLookup.GetInt(564640))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564644)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(originalRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                             End If
                         Catch ex As Exception
@@ -185,8 +185,8 @@ Partial Public Class frm_GenerateXmlNewCi
                         Try
                             ' Cleared first for the same reason as the original cell above.
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564648)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564660))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current).Length > AppHelpers.EnumLookup.GetInt(564664) Then
-                                Dim currentRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564676))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current)(AppHelpers.EnumLookup.GetInt(564680))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564660))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current).Length > AppHelpers.EnumLookup.GetInt(564664) Then
+                                Dim currentRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564676))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current)(AppHelpers.EnumLookup.GetInt(564680))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564684)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                             End If
                         Catch ex As Exception
@@ -195,15 +195,15 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' Unlike the blocks above, these loops have no Try of their own. A failure
                         ' here skips this element's table row and its recursion, while the node
                         ' stays in the tree.
-                        For Each originalSumRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564696))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original)
+                        For Each originalSumRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564696))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Original)
                             ' Each matching row's amount is added to the value read from the cell
                             ' at that moment. If the read and written cell are the same, a start
                             ' of 100 with rows of 40 and 25 gives 165. The values go through
-                            ' ParseInt, so they are summed as whole numbers.
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564704)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564708)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(originalSumRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                            ' ToDouble, so they are summed as whole numbers.
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564704)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564708)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(originalSumRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                         Next
-                        For Each currentSumRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564724))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current)
-                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564732)), AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564736)))) + AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(currentSumRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
+                        For Each currentSumRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(12716) & AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node_other)(AppHelpers.EnumLookup.GetInt(564724))) & AppHelpers.ManifestDataHolder.GetString2(21329) & AppHelpers.AppSettings.Current)
+                            AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564732)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564736)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(currentSumRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
                         Next
 
                         ' Incremented before the row is added, so the row carries the new sequence
@@ -214,9 +214,9 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' derived from this node.
                         AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), New Object() {
                             _rowSequence,
-                            AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")),
+                            AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")),
                             AppHelpers.NodeAccessor.GetCells(node_other.Parent)(AppHelpers.EnumLookup.GetInt(564772)),
-                            AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128536))),
+                            AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128536))),
                             AppHelpers.RowFieldReader.GetColumnValue(row, "tag"),
                             AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128399)),
                             AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28060)),
@@ -228,7 +228,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             AppHelpers.RowFieldReader.GetColumnValue(row, "GAAP"),
                             AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Parent.Cells, AppHelpers.EnumLookup.GetInt(564836)))})
                         ' Saved after every row, not once at the end.
-                        AppHelpers.TableRefresher.SaveTable(dt_taxonomy)
+                        AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
 
                         ' Recursion depth follows the Id hierarchy, so the ParentID links must not
                         ' form a cycle. The updated counter is passed as l_cnt, while Parent_Id,
@@ -236,7 +236,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         BuildTaxonomyNodes(node_other, CInt(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")), dtTaxonomyetail, Parent_Id, _rowSequence, Taxo_Root_Path, UniqueID_Parent)
                         ' Runs only after the recursion has added this node's children.
                         If node_other.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Catch ex As Exception
                     End Try
@@ -244,7 +244,7 @@ Partial Public Class frm_GenerateXmlNewCi
             Else
                 ' Leaf case: only the axis children are added, with the same Parent_Id selection
                 ' and HasPrecisionValue guard as above.
-                If Not HasPrecisionValue(CInt(AppHelpers.DoubleConverter.ParseInt(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(564852))))) Then
+                If Not HasPrecisionValue(CInt(AppHelpers.DoubleConverter.ToDouble(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(564852))))) Then
                     Standard = AppHelpers.RowSelector.SelectRows(dtTaxonomyetail, AppHelpers.ManifestDataHolder.GetString2(368745) & Parent_Id & AppHelpers.ManifestDataHolder.GetString2(368760), AppHelpers.ManifestDataHolder.GetString2(128608))
 
                     '************** Child Finding Important*****************
@@ -262,7 +262,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             AddTaxonomyNodes(parentNode, childId, dtTaxonomyetail, AppHelpers.SessionState.Clean(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(564876))), AppHelpers.EnumLookup.GetInt(564880), l_cnt, CStr(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(564884)))), UniqueID_Parent)
                         Next
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetNodeChildren(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

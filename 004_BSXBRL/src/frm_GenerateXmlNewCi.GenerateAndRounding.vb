@@ -19,39 +19,39 @@ Partial Public Class frm_GenerateXmlNewCi
     ''' each. The filter must match enough rows for that position, or indexing the result throws.
     ''' </summary>
     Private Function ReadDescription(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569328)), AppHelpers.ManifestDataHolder.GetString2(395374))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569328)), AppHelpers.ManifestDataHolder.GetString2(395374))))
     End Function
 
     Private Function ReadUnit(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569332)), AppHelpers.ManifestDataHolder.GetString2(218176))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569332)), AppHelpers.ManifestDataHolder.GetString2(218176))))
     End Function
 
     Private Function ReadCurrency(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569336)), AppHelpers.ManifestDataHolder.GetString2(79519))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569336)), AppHelpers.ManifestDataHolder.GetString2(79519))))
     End Function
 
     Private Function ReadSource(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569340)), AppHelpers.ManifestDataHolder.GetString2(79502))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569340)), AppHelpers.ManifestDataHolder.GetString2(79502))))
     End Function
 
     Private Function ReadRemarks(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569344)), AppHelpers.ManifestDataHolder.GetString2(219576))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569344)), AppHelpers.ManifestDataHolder.GetString2(219576))))
     End Function
 
     Private Function ReadReference(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569348)), AppHelpers.ManifestDataHolder.GetString2(128456))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569348)), AppHelpers.ManifestDataHolder.GetString2(128456))))
     End Function
 
     Private Function ReadNote(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569352)), AppHelpers.ManifestDataHolder.GetString2(28060))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569352)), AppHelpers.ManifestDataHolder.GetString2(28060))))
     End Function
 
     Private Function ReadAmount(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569356)), AppHelpers.ManifestDataHolder.GetString2(395395))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569356)), AppHelpers.ManifestDataHolder.GetString2(395395))))
     End Function
 
     Private Function ReadStatus(ByVal index As Integer) As String
-        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569360)), AppHelpers.ManifestDataHolder.GetString2(219702))))
+        Return AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(26277)), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46450), AppHelpers.IndexBoxer.Box(index)))(AppHelpers.EnumLookup.GetInt(569360)), AppHelpers.ManifestDataHolder.GetString2(219702))))
     End Function
 
     Public Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -103,7 +103,7 @@ Partial Public Class frm_GenerateXmlNewCi
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSetting(), AppHelpers.EnumLookup.GetInt(569400))
                 ' A failure only shows the status text. The loop carries on, so later sections are
                 ' still written.
-                If Not (AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(sql1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql1))) > AppHelpers.EnumLookup.GetInt(569404) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(569408) <> 0) = AppHelpers.EnumLookup.GetInt(569412)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(sql1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql1))) > AppHelpers.EnumLookup.GetInt(569404) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(569408) <> 0) = AppHelpers.EnumLookup.GetInt(569412)) Then
                     Dim msg3 As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
                 ' When this item is empty, no second statement runs for the section.
@@ -129,25 +129,25 @@ Partial Public Class frm_GenerateXmlNewCi
             ' exponent in the tolerance scaling, and TabWidth decides whether the tolerance check
             ' runs.
             LvlOfRounding = AppHelpers.AppSettings.ItemCount
-            If AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569472) Or AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569480) Then
+            If AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569472) Or AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569480) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569488)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569492)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569496) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569496) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569504)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569508)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569512) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569512) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569520)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569524)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569528) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569528) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569536)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569540)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569544) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569544) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569552)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569556)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569560) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569560) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569568)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569572)
-            ElseIf AppHelpers.DoubleConverter.ParseInt(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569576) Then
+            ElseIf AppHelpers.DoubleConverter.ToDouble(LvlOfRounding) = AppHelpers.EnumLookup.GetConstant(569576) Then
                 AppHelpers.AppSettings.IndentLevel = AppHelpers.EnumLookup.GetInt(569584)
                 AppHelpers.AppSettings.TabWidth = AppHelpers.EnumLookup.GetInt(569588)
             End If
@@ -332,11 +332,11 @@ Partial Public Class frm_GenerateXmlNewCi
             Call AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569800) <> 0)
             ' Unchecking also empties the box, so a stale number is not kept once the field is
             ' disabled.
-            Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.ColorProvider.GetValue())
+            Call AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.ColorProvider.GetValue())
         Else
             Call AppHelpers.ControlTextWriter.WriteText(txt_Srn1, "")
             Call AppHelpers.EnabledStateSetter.SetEnabled(txt_Srn1, AppHelpers.EnumLookup.GetInt(569804) <> 0)
-            Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
+            Call AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
         End If
     End Sub
 
@@ -354,7 +354,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
     Private Sub ClearTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Click
         Call AppHelpers.ControlTextWriter.WriteText(WebTextBox1, "")
-        Call AppHelpers.ForeColorSetter.SetFocus(WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
+        Call AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.ForeColorProvider.GetValue())
     End Sub
 
     ''' <summary>
@@ -373,9 +373,9 @@ Partial Public Class frm_GenerateXmlNewCi
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i)))), "", AppHelpers.EnumLookup.GetInt(569840) <> 0) <> 0 Then
                 If Not bm_node Is Nothing Then
                     Call bm_node.Expand()
-                    bm_node = bm_node.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i))))))
+                    bm_node = bm_node.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i))))))
                 Else
-                    bm_node = tgv_Taxonomy.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i))))))
+                    bm_node = tgv_Taxonomy.Nodes(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ArrayAccess.GetItem(_Val, i))))))
                 End If
             End If
         Next
@@ -403,9 +403,9 @@ Partial Public Class frm_GenerateXmlNewCi
             ' The key code is converted straight to a character. Pressing A seeds the search with
             ' "A" whether or not Shift is held.
             frm.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.CharToString.Convert(AppHelpers.CharConverter.ToChar(CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)))), dt_taxonomy)
-            Call AppHelpers.ControlLocationSetter.SetLocation(frm, New Point(AppHelpers.PointX.GetX(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
+            Call AppHelpers.ControlLocationSetter.SetLocation(frm, New Point(AppHelpers.PointX.GetPoint(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
             Dim rsel_rf As DialogResult = AppHelpers.DialogRunner.ShowDialog(frm)
-            Dim icntr As Boolean = AppHelpers.ComboValueReader2.GetFocused(tgv_Taxonomy)
+            Dim icntr As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
             If AppHelpers.AppSettings.IsAutoSave Then
                 ' The flag is cleared before expanding, so an exception during expansion cannot
                 ' leave it set for the next keypress.
@@ -426,7 +426,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
     Private Sub ResetTextBox_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WebTextBox1.Leave
         Call AppHelpers.ControlTextWriter.WriteText(WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217678))
-        Call AppHelpers.ForeColorSetter.SetFocus(WebTextBox1, AppHelpers.BlankColorProvider.GetValue())
+        Call AppHelpers.ForeColorSetter.SetForeColor(WebTextBox1, AppHelpers.BlankColorProvider.GetValue())
     End Sub
 
     Private Sub OnWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_FillTree.RunWorkerCompleted
@@ -453,7 +453,7 @@ Partial Public Class frm_GenerateXmlNewCi
     End Sub
 
     Private Sub RunFillTree()
-        Call AppHelpers.ControlBackColorSetter.SetText(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
+        Call AppHelpers.ControlBackColorSetter.SetBackColor(txt_Srn1, AppHelpers.BlankColorProvider.GetValue())
         Call AppHelpers.VisibilitySetter.SetVisible(Chk_YrOfOp, AppHelpers.EnumLookup.GetInt(569896) <> 0)
         Call AppHelpers.WindowStateSetter.SetWindowState(Me, CType(AppHelpers.EnumLookup.GetInt(569900), FormWindowState))
         Call AppHelpers.GridRefresher.Refresh(Me)
@@ -479,7 +479,7 @@ Partial Public Class frm_GenerateXmlNewCi
             ' overwrite any value that both of them set.
             Call ApplyStoredDates()
 
-            Dim rb As Boolean = AppHelpers.ComboValueReader2.GetFocused(tgv_Taxonomy)
+            Dim rb As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
         Catch ex As Exception
             ' A failing step skips every later step in the Try block. The lines after it still
             ' run.

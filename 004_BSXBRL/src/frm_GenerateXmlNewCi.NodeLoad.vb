@@ -47,9 +47,9 @@ Partial Public Class frm_GenerateXmlNewCi
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558360)), "")
                     ' The filter runs twice: once for the count check and once to take the row
                     ' at the fixed index. With several matches, only that row's value is used.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558372))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(558376) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558372))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(558376) Then
                         Dim drChild As DataRow
-                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558388))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(558392))
+                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558388))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(558392))
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558396)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(drChild, ManifestDataHolder.GetString2(19943)))))
                         viechule = 1
                     End If
@@ -59,9 +59,9 @@ Partial Public Class frm_GenerateXmlNewCi
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558400)), "")
                     ' This is the same lookup as above with the other format argument, and it
                     ' writes the second cell.
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558412))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(558416) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558412))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(558416) Then
                         Dim drChild As DataRow
-                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558428))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(558432))
+                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558428))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(558432))
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558436)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(drChild, ManifestDataHolder.GetString2(19943)))))
                         viechule = 1
                     End If
@@ -69,13 +69,13 @@ Partial Public Class frm_GenerateXmlNewCi
                 End Try
                 '------------------
 
-                Dim valueCheck As Boolean = Checks.Compare(TextConverter.Normalize(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558448)))), ManifestDataHolder.GetString2(626482))
+                Dim valueCheck As Boolean = Checks.ContainsText(TextConverter.Normalize(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558448)))), ManifestDataHolder.GetString2(626482))
 
                 'Find Dimenstion
                 Dim drsDimention() As DataRow
                 ' Dimension and element rows come from the same table and the same key cell.
                 ' Only the last filter argument tells them apart.
-                drsDimention = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558460))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                drsDimention = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558460))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                 If drsDimention.Length > ManifestKeyHolder.GetInt(558464) Then
                     Dim drChildSelect As DataRow = Nothing
                     For j As Integer = ManifestKeyHolder.GetInt(558468) To drsDimention.Length - 1 Step ManifestKeyHolder.GetInt(558480)
@@ -85,7 +85,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' sum of this node's rows only if the cell starts out blank or
                             ' zero. Rows with the field set are summed; the others are
                             ' candidates for the single selected value.
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558472)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558476)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drDimetion, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558472)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558476)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drDimetion, ManifestDataHolder.GetString2(21383))))
                         Else
                             ' When several rows have the field unset, the last one in
                             ' selection order wins.
@@ -105,7 +105,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                             HashAdder.AddEntry(htIds, FilterBuilder3.BuildFilter(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558504))), ManifestDataHolder.GetString2(59025), AppSettings.DefaultDateFormat), "")
 
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558508)), DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drChildSelect, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558508)), DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drChildSelect, ManifestDataHolder.GetString2(21383))))
 
                         End If
                     End If
@@ -115,7 +115,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 'Find Elements
                 Dim drsElement() As DataRow
-                drsElement = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558520))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                drsElement = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558520))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                 If drsElement.Length > ManifestKeyHolder.GetInt(558524) Then
                     Dim drElementSelect As DataRow = Nothing
                     For j As Integer = ManifestKeyHolder.GetInt(558528) To drsElement.Length - 1 Step ManifestKeyHolder.GetInt(558560)
@@ -124,12 +124,12 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' Continue For also skips the flag assignment below. An element
                             ' row that meets both constant checks adds nothing to the total
                             ' and does not by itself mark the node as shown.
-                            If DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558532)))) = ManifestKeyHolder.GetConstant(558536) Then
-                                If DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))) = ManifestKeyHolder.GetConstant(558544) Then
+                            If DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558532)))) = ManifestKeyHolder.GetConstant(558536) Then
+                                If DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))) = ManifestKeyHolder.GetConstant(558544) Then
                                     Continue For
                                 End If
                             End If
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558552)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558556)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558552)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558556)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))))
                         Else
                             drElementSelect = drElement
                         End If
@@ -141,7 +141,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                             HashAdder.AddEntry(htIds, FilterBuilder3.BuildFilter(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558584))), ManifestDataHolder.GetString2(59025), AppSettings.DefaultNumberFormat), "")
 
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558588)), DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElementSelect, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558588)), DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElementSelect, ManifestDataHolder.GetString2(21383))))
 
                         End If
                     End If
@@ -152,12 +152,12 @@ Partial Public Class frm_GenerateXmlNewCi
             Next
 
 
-            Dim dd As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)))
+            Dim dd As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)))
             ' SelectDistinct yields one row per distinct key, so each node is handled at most
             ' once in this pass, even when many rows share its key.
             Dim child_Null As DataTable = ViewTableBuilder.SelectDistinct(dd, ManifestKeyHolder.GetInt(558596) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
             For Each dr As DataRow In RowCollectionProvider.GetRows(child_Null)
-                If ListContainsChecker.IsExcluded(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then
+                If ListContainsChecker.Contains(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then
                     Continue For
                 End If
 
@@ -178,9 +178,9 @@ Partial Public Class frm_GenerateXmlNewCi
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558624)), "")
                 Try
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558628)), "")
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558640))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(558644) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558640))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(558644) Then
                         Dim drChild As DataRow
-                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558656))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(558660))
+                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558656))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(558660))
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558664)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(drChild, ManifestDataHolder.GetString2(19943)))))
                         viechule = 1
                     End If
@@ -188,9 +188,9 @@ Partial Public Class frm_GenerateXmlNewCi
                 End Try
                 Try
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558668)), "")
-                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558680))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(558684) Then
+                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558680))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(558684) Then
                         Dim drChild As DataRow
-                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558696))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(558700))
+                        drChild = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558696))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(558700))
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558704)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(drChild, ManifestDataHolder.GetString2(19943)))))
                         viechule = 1
                     End If
@@ -207,14 +207,14 @@ Partial Public Class frm_GenerateXmlNewCi
                 End If
             Next
 
-            Dim dvChild As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)))
+            Dim dvChild As System.Data.DataView = TableViewFactory.CreateView(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)))
             Dim dt As DataTable
             ' This works like the second pass, but over the table used for dimensions and
             ' elements. It fills only those cells, not the cells from the guarded lookups.
             dt = ViewTableBuilder.SelectDistinct(dvChild, ManifestKeyHolder.GetInt(558728) <> 0, New String() {ManifestDataHolder.GetString2(135666)})
 
             For Each dr As DataRow In RowCollectionProvider.GetRows(dt)
-                If ListContainsChecker.IsExcluded(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then
+                If ListContainsChecker.Contains(alItemp, TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(135666)))))) Then
                     Continue For
                 End If
 
@@ -235,7 +235,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 'Add attach
                 Dim drsDimention() As DataRow
-                drsDimention = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558768))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                drsDimention = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558768))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                 Dim drsElement() As DataRow
                 Dim drs_child() As DataRow
                 If drsDimention.Length > ManifestKeyHolder.GetInt(558772) Then
@@ -243,7 +243,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     For j As Integer = ManifestKeyHolder.GetInt(558776) To drsDimention.Length - 1 Step ManifestKeyHolder.GetInt(558788)
                         Dim drDimetion As DataRow = drsDimention(j)
                         If EmptyChecker.IsSet(SessionState.Clean(RowFieldReader.GetColumnValue(drDimetion, ManifestDataHolder.GetString2(351251)))) Then
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558780)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558784)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drDimetion, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558780)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558784)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drDimetion, ManifestDataHolder.GetString2(21383))))
                         Else
                             drChildSelect = drDimetion
                         End If
@@ -255,24 +255,24 @@ Partial Public Class frm_GenerateXmlNewCi
 
                             HashAdder.AddEntry(htIds, FilterBuilder3.BuildFilter(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558812))), ManifestDataHolder.GetString2(59025), AppSettings.DefaultDateFormat), "")
 
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558816)), DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drChildSelect, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558816)), DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drChildSelect, ManifestDataHolder.GetString2(21383))))
 
                         End If
                     End If
                 End If
 
-                drsElement = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558828))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                drsElement = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558828))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                 If drsElement.Length > ManifestKeyHolder.GetInt(558832) Then
                     Dim drElementSelect As DataRow = Nothing
                     For j As Integer = ManifestKeyHolder.GetInt(558836) To drsElement.Length - 1 Step ManifestKeyHolder.GetInt(558868)
                         Dim drElement As DataRow = drsElement(j)
                         If EmptyChecker.IsSet(SessionState.Clean(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(351251)))) Then
-                            If DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558840)))) = ManifestKeyHolder.GetConstant(558844) Then
-                                If DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))) = ManifestKeyHolder.GetConstant(558852) Then
+                            If DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558840)))) = ManifestKeyHolder.GetConstant(558844) Then
+                                If DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))) = ManifestKeyHolder.GetConstant(558852) Then
                                     Continue For
                                 End If
                             End If
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558860)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558864)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558860)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558864)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElement, ManifestDataHolder.GetString2(21383))))
                         Else
                             drElementSelect = drElement
                         End If
@@ -284,7 +284,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                             HashAdder.AddEntry(htIds, FilterBuilder3.BuildFilter(SessionState.ToStr(NodeAccessor.GetCells(nodeChild)(ManifestKeyHolder.GetInt(558892))), ManifestDataHolder.GetString2(59025), AppSettings.DefaultNumberFormat), "")
 
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558896)), DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(drElementSelect, ManifestDataHolder.GetString2(21383))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(nodeChild.Cells, ManifestKeyHolder.GetInt(558896)), DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(drElementSelect, ManifestDataHolder.GetString2(21383))))
 
                         End If
                     End If
@@ -344,11 +344,11 @@ Partial Public Class frm_GenerateXmlNewCi
             Try
                 ' The four base tables are fetched only when the dataset lacks this name, so
                 ' they load once per dataset rather than on every call.
-                If Not TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(26277)) Then
+                If Not TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(26277)) Then
                     Dim dtds_taxonomy As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(393716), AppSettings.LastMessage)
 
                     ColumnTagger.SetName(dtds_taxonomy, ManifestDataHolder.GetString2(26277))
-                    TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtds_taxonomy)
+                    TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_taxonomy)
                     TableCleaner.Apply(AppSettings.ExportData)
 
 
@@ -356,7 +356,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     Dim dtds_reference As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(360989), AppSettings.LastMessage)
 
                     ColumnTagger.SetName(dtds_reference, ManifestDataHolder.GetString2(613567))
-                    TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtds_reference)
+                    TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_reference)
                     TableCleaner.Apply(AppSettings.ExportData)
 
 
@@ -364,13 +364,13 @@ Partial Public Class frm_GenerateXmlNewCi
                     Dim dtds_label As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(613592), AppSettings.LastMessage)
 
                     ColumnTagger.SetName(dtds_label, ManifestDataHolder.GetString2(19681))
-                    TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtds_label)
+                    TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_label)
                     TableCleaner.Apply(AppSettings.ExportData)
 
                     'update statement
                     Dim dtds_statement As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307959), AppSettings.LastMessage)
                     ColumnTagger.SetName(dtds_statement, ManifestDataHolder.GetString2(613639))
-                    TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtds_statement)
+                    TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_statement)
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
@@ -382,15 +382,15 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)) Then
+                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)) Then
                     ' The old copy is dropped before the new one is added, so the dataset
                     ' never holds two tables under one name.
-                    ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
 
-                TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dtReference)
+                TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtReference)
                 Dim dt_dimension As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(613658), AppSettings.LastMessage)
 
 
@@ -400,12 +400,12 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)) Then
-                    ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827))
+                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)) Then
+                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
-                TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dt_dimension)
+                TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dt_dimension)
 
                 ' This follows the same fetch-then-replace order as above, so a failed fetch
                 ' leaves the previous table in place.
@@ -415,24 +415,24 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(151646)) Then
-                    ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(151646))
+                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646)) Then
+                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
-                TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dt_element)
+                TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dt_element)
 
                 ' This follows the same fetch-then-replace order, and it is the last refresh,
                 ' so a failure in an earlier one skips it.
                 Dim dt_Variables As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(613717), AppSettings.LastMessage)
                 ColumnTagger.SetName(dt_Variables, ManifestDataHolder.GetString2(13055))
 
-                If TableHasColumn.Contains(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)) Then
-                    ColumnRemover.Remove(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(13055))
+                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)) Then
+                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
-                TableAdder.Add(DataSetAccessor.Current(AppSettings.ExportData), dt_Variables)
+                TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dt_Variables)
 
             Catch ex As Exception
                 ' A failure in this block is reported, but the empty-table cleanup and

@@ -44,7 +44,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' VB's Or and And do not short-circuit, so all three checks run for every
                     ' row, and an exception from any of them drops the row through the catch
                     ' below.
-                    If StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))), ManifestDataHolder.GetString2(372148)) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(559732) <> 0) = ManifestKeyHolder.GetInt(559736) And ListContainsChecker.IsExcluded(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))) Then
+                    If StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))), ManifestDataHolder.GetString2(372148)) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(559732) <> 0) = ManifestKeyHolder.GetInt(559736) And ListContainsChecker.Contains(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130)))) Then
                         Continue For
                     End If
                     ' The node written to is fetched by an offset from the end of
@@ -64,7 +64,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         nodeKey = StringConverter2.AsString(StringSlicer.Substring(nodeKey, IndexFinder.IndexOf(nodeKey, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(559748)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(559752)), nodeKey)
-                    NodeStyler.ApplyStyle(node, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
 
                     ' This is a late-bound call on the node's cells. When the callee reports
                     ' the argument as changed, the new value is written back into the same
@@ -86,8 +86,8 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The same query runs twice. The second call indexes into its result
                         ' relying on the length check of the first, so both filters must stay
                         ' identical.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(559800) Then
-                            Dim mappingRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(559804))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(559800) Then
+                            Dim mappingRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementName), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(559804))
                             ' A fixed value in this column maps to a fixed label. Any other
                             ' value is passed through with copy-back, so a change made by the
                             ' callee reaches row, and later reads of the same column below see
@@ -259,7 +259,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 ' count, including more matches, falls back to nodeKey. The
                                 ' query is then repeated with an identical filter to fetch the
                                 ' row.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts)).Length = ManifestKeyHolder.GetInt(560324) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts)).Length = ManifestKeyHolder.GetInt(560324) Then
                                     parts = New String(ManifestKeyHolder.GetInt(560328) - 1) {}
                                     parts(ManifestKeyHolder.GetInt(560332)) = ManifestDataHolder.GetString2(12716)
                                     parts(ManifestKeyHolder.GetInt(560336)) = SessionState.ToStr(nodeKey)
@@ -267,7 +267,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                     parts(ManifestKeyHolder.GetInt(560344)) = SessionState.ToStr(_sourcePath)
                                     parts(ManifestKeyHolder.GetInt(560348)) = ManifestDataHolder.GetString2(21329)
                                     parts(ManifestKeyHolder.GetInt(560352)) = AppSettings.DefaultDateFormat
-                                    Dim valueRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))(ManifestKeyHolder.GetInt(560356))
+                                    Dim valueRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))(ManifestKeyHolder.GetInt(560356))
                                     If App.StringComparer.CompareString(SessionState.Clean(RowFieldReader.GetColumnValue(valueRow, ManifestDataHolder.GetString2(218258))), "", ManifestKeyHolder.GetInt(560360) <> 0) <> 0 Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560364)), SessionState.Clean(RowFieldReader.GetColumnValue(valueRow, ManifestDataHolder.GetString2(218258))))
                                     Else
@@ -282,9 +282,9 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' into 0 or 1 to compare with its key value. The outcome only
                             ' decides which item is added under node.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(560376)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(560380)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(560384)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                             Else
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.Create())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.Create())
                             End If
                             ' The date, number and currency lookups each have their own Try,
                             ' so one failing does not stop the others. Each clears its cell
@@ -297,7 +297,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 args(ManifestKeyHolder.GetInt(560396)) = ManifestKeyHolder.GetInt(560400)
                                 ' _selectedRows is a form field that each lookup overwrites;
                                 ' after the three lookups it holds only the last result.
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560404) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560408)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560412)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -308,7 +308,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560416)), "")
                                 args = New Object(ManifestKeyHolder.GetInt(560420) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560424)) = ManifestKeyHolder.GetInt(560428)
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560432) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560436)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560440)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -319,7 +319,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560444)), "")
                                 args = New Object(ManifestKeyHolder.GetInt(560448) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560452)) = ManifestKeyHolder.GetInt(560456)
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultCurrencyFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultCurrencyFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560460) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560464)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560468)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -350,7 +350,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560540)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560544)) = AppSettings.DefaultDateFormat
                                 parts(ManifestKeyHolder.GetInt(560548)) = filterSuffix
-                                Dim dateRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim dateRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 Dim dateIndex As Integer = ManifestKeyHolder.GetInt(560552)
                                 ' On an empty or too-short result nothing is written, and
                                 ' hasValue keeps its current value.
@@ -367,7 +367,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560584)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560588)) = AppSettings.DefaultNumberFormat
                                 parts(ManifestKeyHolder.GetInt(560592)) = filterSuffix
-                                Dim numberRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim numberRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 Dim numberIndex As Integer = ManifestKeyHolder.GetInt(560596)
                                 If numberIndex < numberRows.Length Then
                                     Dim numberRow As DataRow = numberRows(numberIndex)
@@ -382,7 +382,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560628)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560632)) = AppSettings.DefaultCurrencyFormat
                                 parts(ManifestKeyHolder.GetInt(560636)) = filterSuffix
-                                Dim currencyRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim currencyRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 Dim currencyIndex As Integer = ManifestKeyHolder.GetInt(560640)
                                 If currencyIndex < currencyRows.Length Then
                                     Dim currencyRow As DataRow = currencyRows(currencyIndex)
@@ -398,14 +398,14 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560672)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560676)) = AppSettings.DefaultDateFormat
                                 parts(ManifestKeyHolder.GetInt(560680)) = filterSuffix
-                                Dim dateRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim dateRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 ' Each matching row's amount is added to what the cell already
                                 ' holds, with both sides parsed as numbers. Example: a cell at
                                 ' 100 with matches of 40 and 60 ends at 200. The total
                                 ' therefore depends on what the cell held before the loop.
                                 For dateIndex As Integer = ManifestKeyHolder.GetInt(560684) To dateRows.Length - 1 Step ManifestKeyHolder.GetInt(560696)
                                     Dim dateRow As DataRow = dateRows(dateIndex)
-                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560688)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560692)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(dateRow, ManifestDataHolder.GetString2(21383))))
+                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560688)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560692)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(dateRow, ManifestDataHolder.GetString2(21383))))
                                     hasValue = 1D
                                 Next
                                 parts = New String(ManifestKeyHolder.GetInt(560700) - 1) {}
@@ -416,10 +416,10 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560724)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560728)) = AppSettings.DefaultNumberFormat
                                 parts(ManifestKeyHolder.GetInt(560732)) = filterSuffix
-                                Dim numberRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim numberRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 For numberIndex As Integer = ManifestKeyHolder.GetInt(560736) To numberRows.Length - 1 Step ManifestKeyHolder.GetInt(560748)
                                     Dim numberRow As DataRow = numberRows(numberIndex)
-                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560740)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560744)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(numberRow, ManifestDataHolder.GetString2(21383))))
+                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560740)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560744)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(numberRow, ManifestDataHolder.GetString2(21383))))
                                     hasValue = 1D
                                 Next
                                 parts = New String(ManifestKeyHolder.GetInt(560752) - 1) {}
@@ -430,16 +430,16 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560776)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560780)) = AppSettings.DefaultCurrencyFormat
                                 parts(ManifestKeyHolder.GetInt(560784)) = filterSuffix
-                                Dim currencyRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
+                                Dim currencyRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(parts))
                                 For currencyIndex As Integer = ManifestKeyHolder.GetInt(560788) To currencyRows.Length - 1 Step ManifestKeyHolder.GetInt(560800)
                                     Dim currencyRow As DataRow = currencyRows(currencyIndex)
-                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560792)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560796)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(currencyRow, ManifestDataHolder.GetString2(21383))))
+                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560792)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560796)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(currencyRow, ManifestDataHolder.GetString2(21383))))
                                     hasValue = 1D
                                 Next
                             End If
                             args = New Object(ManifestKeyHolder.GetInt(560804) - 1) {}
                             args(ManifestKeyHolder.GetInt(560808)) = ManifestKeyHolder.GetInt(560812)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(616059), filterSuffix)).Length > ManifestKeyHolder.GetInt(560816) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(616059), filterSuffix)).Length > ManifestKeyHolder.GetInt(560816) Then
                                 args = New Object(ManifestKeyHolder.GetInt(560820) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560824)) = ManifestKeyHolder.GetInt(560828)
                                 ListIndexer.IndexOf(ExportBuffers.VisibleColumns, MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
@@ -475,9 +475,9 @@ Partial Public Class frm_GenerateXmlNewCi
                     Dim taxonomyRows As DataRowCollection = RowCollectionProvider.GetRows(dt_taxonomy)
                     Dim values As Object() = New Object(ManifestKeyHolder.GetInt(560892) - 1) {}
                     values(ManifestKeyHolder.GetInt(560896)) = _rowSequence
-                    values(ManifestKeyHolder.GetInt(560900)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
+                    values(ManifestKeyHolder.GetInt(560900)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
                     values(ManifestKeyHolder.GetInt(560904)) = parentSequence
-                    values(ManifestKeyHolder.GetInt(560908)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536)))
+                    values(ManifestKeyHolder.GetInt(560908)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536)))
                     values(ManifestKeyHolder.GetInt(560912)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))
                     ' The parent's cell value is copied in, so the summary row links to its
                     ' parent by that value as well as by parentSequence.
@@ -503,7 +503,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' added under node up to this point. removeIfEmpty only applies to nodes
                     ' that end up with no children.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         args = New Object(ManifestKeyHolder.GetInt(560980) - 1) {}
                         args(ManifestKeyHolder.GetInt(560984)) = ManifestKeyHolder.GetInt(560988)
                         ' An entry is added only when the key is absent. When two nodes share

@@ -42,7 +42,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' short-circuit, so every operand is evaluated, and if any of these lookups
                     ' throws, the catch below skips the row. A skipped row gets no node and no
                     ' taxonomy row, and its descendants are never visited.
-                    If BoolConverter2.ToBoolean(BoolConverter.Merge(BoolConverter.Merge(CObj(StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = ManifestKeyHolder.GetInt(561136) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(561140) <> 0) = ManifestKeyHolder.GetInt(561144) And ListContainsChecker.IsExcluded(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), BoolPairOperator.Apply(CObj(ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(561148)), ValueEqualityChecker.CompareValue(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(127754), ManifestKeyHolder.GetInt(561152) <> 0))), CObj(App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(306243)), ManifestKeyHolder.GetInt(561156) <> 0) = ManifestKeyHolder.GetInt(561160)))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.Merge(BoolConverter.Merge(CObj(StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), ManifestDataHolder.GetString2(334142)) And If(_isDirty, 1, 0) = ManifestKeyHolder.GetInt(561136) Or App.StringComparer.CompareString(TextNormalizer.Normalize(NatureOfReport), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(107313)), ManifestKeyHolder.GetInt(561140) <> 0) = ManifestKeyHolder.GetInt(561144) And ListContainsChecker.Contains(_columnList, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))), BoolPairOperator.Apply(CObj(ComboSelectedIndexReader.GetSelectedIndex(WebCombo1) = ManifestKeyHolder.GetInt(561148)), ValueEqualityChecker.CompareValue(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(127754), ManifestKeyHolder.GetInt(561152) <> 0))), CObj(App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(306243)), ManifestKeyHolder.GetInt(561156) <> 0) = ManifestKeyHolder.GetInt(561160)))) Then
                         Continue For
                     End If
 
@@ -62,7 +62,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' This is set before the styling and the late-bound calls, so a node that
                     ' fails later still shows its code.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561176)), nodeCode)
-                    NodeStyler.ApplyStyle(node, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
 
                     Dim balanceType As String
                     Dim copyRow As DataRow
@@ -99,8 +99,8 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The same filter runs twice, once to count and once to take the row, so
                         ' the table must not change between the two calls. When the count test
                         ' fails, the node gets fixed values instead of summary values.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(balanceType), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(561220) Then
-                            Dim summaryRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(balanceType), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(561224))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(balanceType), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(561220) Then
+                            Dim summaryRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(balanceType), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(561224))
                             ' Two known values of this column map to fixed cell values. Any other
                             ' value is passed on as it stands, with copy-back into the row.
                             If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(218176)))))), ManifestDataHolder.GetString2(218199), ManifestKeyHolder.GetInt(561228) <> 0) = 0 Then
@@ -288,7 +288,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' The mapped row is used only when the match count equals this
                             ' expected count. Any other count, including zero, falls back to
                             ' nodeCode.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = ManifestKeyHolder.GetInt(561728) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = ManifestKeyHolder.GetInt(561728) Then
                                 Dim lookupParts() As String = New String(ManifestKeyHolder.GetInt(561732) - 1) {}
                                 lookupParts(ManifestKeyHolder.GetInt(561736)) = ManifestDataHolder.GetString2(12716)
                                 lookupParts(ManifestKeyHolder.GetInt(561740)) = SessionState.ToStr(nodeCode)
@@ -296,7 +296,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 lookupParts(ManifestKeyHolder.GetInt(561748)) = SessionState.ToStr(_sourcePath)
                                 lookupParts(ManifestKeyHolder.GetInt(561752)) = ManifestDataHolder.GetString2(21329)
                                 lookupParts(ManifestKeyHolder.GetInt(561756)) = AppSettings.DefaultDateFormat
-                                Dim mappedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(lookupParts))(ManifestKeyHolder.GetInt(561760))
+                                Dim mappedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(lookupParts))(ManifestKeyHolder.GetInt(561760))
                                 ' An empty mapped value also falls back to nodeCode.
                                 If App.StringComparer.CompareString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mappedRow, ManifestDataHolder.GetString2(218258)))), "", ManifestKeyHolder.GetInt(561764) <> 0) <> 0 Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561768)), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mappedRow, ManifestDataHolder.GetString2(218258)))))
@@ -313,9 +313,9 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' to the node's children. And does not short-circuit, so all three tests
                         ' run every time.
                         If If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(561784) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(561788) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(561792) Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), ForeColorProvider.GetColor())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
                         End If
 
                         ' Each period has its own Try, so a failed first-period lookup does not
@@ -328,12 +328,12 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' AppSettings.DefaultDateFormat here and
                             ' AppSettings.DefaultNumberFormat for the second. Keep them in step
                             ' when changing either.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(561812) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(561812) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(561816) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(561820)) = ManifestKeyHolder.GetInt(561824)
                                 ' This repeats the filter used for the count above, this time to
                                 ' take the row.
-                                Dim firstYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(561828))
+                                Dim firstYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(561828))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561832)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstYearRow, ManifestDataHolder.GetString2(19943))))))
                                 hasValue = 1D
                             End If
@@ -345,10 +345,10 @@ Partial Public Class frm_GenerateXmlNewCi
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561836)), "")
                             Dim indexArgs() As Object = New Object(ManifestKeyHolder.GetInt(561840) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(561844)) = ManifestKeyHolder.GetInt(561848)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(561852) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(561852) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(561856) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(561860)) = ManifestKeyHolder.GetInt(561864)
-                                Dim secondYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(561868))
+                                Dim secondYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(561868))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561872)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondYearRow, ManifestDataHolder.GetString2(19943))))))
                                 hasValue = 1D
                             End If
@@ -360,20 +360,20 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' an exception in the first loop skips the second.
                         Dim firstYearArgs() As Object = New Object(ManifestKeyHolder.GetInt(561876) - 1) {}
                         firstYearArgs(ManifestKeyHolder.GetInt(561880)) = ManifestKeyHolder.GetInt(561884)
-                        Dim firstYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), firstYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        Dim firstYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), firstYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each firstYearItem As DataRow In firstYearRows
                             ' Each pass writes the read cell's value plus this row's amount, both
-                            ' parsed by DoubleConverter.ParseInt. For example, a cell holding 100
+                            ' parsed by DoubleConverter.ToDouble. For example, a cell holding 100
                             ' and a row amount of 40 write 140.
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561892)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561896))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstYearItem, ManifestDataHolder.GetString2(21383)))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561892)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561896))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstYearItem, ManifestDataHolder.GetString2(21383)))))
                             hasValue = 1D
                         Next
 
                         Dim secondYearArgs() As Object = New Object(ManifestKeyHolder.GetInt(561904) - 1) {}
                         secondYearArgs(ManifestKeyHolder.GetInt(561908)) = ManifestKeyHolder.GetInt(561912)
-                        Dim secondYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), secondYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                        Dim secondYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), secondYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                         For Each secondYearItem As DataRow In secondYearRows
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561920)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561924))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondYearItem, ManifestDataHolder.GetString2(21383)))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561920)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561924))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondYearItem, ManifestDataHolder.GetString2(21383)))))
                             hasValue = 1D
                         Next
                     Catch valueError As Exception
@@ -389,10 +389,10 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' dt_taxonomy.
                     taxonomyValues(ManifestKeyHolder.GetInt(561940)) = _rowSequence
                     ' This reads the column after any write-back into it above.
-                    taxonomyValues(ManifestKeyHolder.GetInt(561944)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
+                    taxonomyValues(ManifestKeyHolder.GetInt(561944)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
                     ' parentSequence ties this row to the parent's taxonomy row.
                     taxonomyValues(ManifestKeyHolder.GetInt(561948)) = parentSequence
-                    taxonomyValues(ManifestKeyHolder.GetInt(561952)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
+                    taxonomyValues(ManifestKeyHolder.GetInt(561952)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
                     taxonomyValues(ManifestKeyHolder.GetInt(561956)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))
                     taxonomyValues(ManifestKeyHolder.GetInt(561960)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(561964)))
                     taxonomyValues(ManifestKeyHolder.GetInt(561968)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
@@ -424,7 +424,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' This is tested after the recursion, so it reflects only the children that
                     ' survived it.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562024) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562028)) = ManifestKeyHolder.GetInt(562032)
                         ' An entry is added only when the lookup yields Nothing. The first node

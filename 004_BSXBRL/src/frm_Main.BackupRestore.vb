@@ -152,7 +152,7 @@ Partial Public Class frm_Main
                 Dim zip32 = New ClsZip32
                 Dim currentDate As Date
                 Dim ExctFileName As String = ""
-                If DoubleConverter.ParseInt(AppSettings.RowPadding) = ManifestKeyHolder.GetConstant(187784) Then
+                If DoubleConverter.ToDouble(AppSettings.RowPadding) = ManifestKeyHolder.GetConstant(187784) Then
 
                     If App.StringComparer.CompareString(procesfolder, "", ManifestKeyHolder.GetInt(187792) <> 0) = 0 Then
                         Dim nameParts As String() = New String(ManifestKeyHolder.GetInt(187796) - 1) {}
@@ -380,9 +380,9 @@ Partial Public Class frm_Main
             mydata = DataSetFactory.Create()
             _remoteServer.GetDataSet(AppSettings.ReportSubtitle, strSqlexct, AppSettings.LastMessage, mydata, ManifestDataHolder.GetString2(115760))
 
-            If RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188160)))) > ManifestKeyHolder.GetInt(188164) Then
+            If RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(mydata), ManifestKeyHolder.GetInt(188160)))) > ManifestKeyHolder.GetInt(188164) Then
                 Dim myDBFileNameW As StreamWriter = StreamWriterFactory.CreateWriter(FilterBuilder.BuildFilter(pasExtfname, ManifestDataHolder.GetString2(327958)), ManifestKeyHolder.GetInt(188168) <> 0)
-                Dim DirectoryNames As String = StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188172))), ManifestKeyHolder.GetInt(188176)), ManifestDataHolder.GetString2(75992)), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188180))), ManifestKeyHolder.GetInt(188184)), ManifestDataHolder.GetString2(122374))), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(mydata), ManifestKeyHolder.GetInt(188188))), ManifestKeyHolder.GetInt(188192)), ManifestDataHolder.GetString2(115968))), ManifestDataHolder.GetString2(285665)))
+                Dim DirectoryNames As String = StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(mydata), ManifestKeyHolder.GetInt(188172))), ManifestKeyHolder.GetInt(188176)), ManifestDataHolder.GetString2(75992)), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(mydata), ManifestKeyHolder.GetInt(188180))), ManifestKeyHolder.GetInt(188184)), ManifestDataHolder.GetString2(122374))), ManifestDataHolder.GetString2(285665)), RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(mydata), ManifestKeyHolder.GetInt(188188))), ManifestKeyHolder.GetInt(188192)), ManifestDataHolder.GetString2(115968))), ManifestDataHolder.GetString2(285665)))
 
                 SessionState.ShowError(DirectoryNames)
                 TextWriterHelper.WriteLine(myDBFileNameW, FilterBuilder.BuildFilter(DirectoryNames, ManifestDataHolder.GetString2(58765)))
@@ -401,7 +401,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323141)
 
-            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188196)), ManifestDataHolder.GetString2(328020))(ManifestKeyHolder.GetInt(188200)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportDataSet), ManifestKeyHolder.GetInt(188196)), ManifestDataHolder.GetString2(328020))(ManifestKeyHolder.GetInt(188200)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -418,7 +418,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323208)
 
-            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188204)), ManifestDataHolder.GetString2(328101))(ManifestKeyHolder.GetInt(188208)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportDataSet), ManifestKeyHolder.GetInt(188204)), ManifestDataHolder.GetString2(328101))(ManifestKeyHolder.GetInt(188208)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -435,7 +435,7 @@ Partial Public Class frm_Main
         Try
             Dim strMsgheadingNEW2 As String = ManifestDataHolder.GetString2(323269)
 
-            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188212)), ManifestDataHolder.GetString2(328176))(ManifestKeyHolder.GetInt(188216)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportDataSet), ManifestKeyHolder.GetInt(188212)), ManifestDataHolder.GetString2(328176))(ManifestKeyHolder.GetInt(188216)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
@@ -450,7 +450,7 @@ Partial Public Class frm_Main
 
         Try
             Dim Rbisyltt As String = TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(328227))
-            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188220)), ManifestDataHolder.GetString2(328276))(ManifestKeyHolder.GetInt(188224)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportDataSet), ManifestKeyHolder.GetInt(188220)), ManifestDataHolder.GetString2(328276))(ManifestKeyHolder.GetInt(188224)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)
@@ -465,7 +465,7 @@ Partial Public Class frm_Main
     Private Sub OpenFillTupleFromFifthRow(sender As Object, e As EventArgs)
         Try
             Dim Rbisyltt As String = TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(328339))
-            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(ReportDataSet), ManifestKeyHolder.GetInt(188228)), ManifestDataHolder.GetString2(328414))(ManifestKeyHolder.GetInt(188232)), ManifestDataHolder.GetString2(75992)))
+            Dim Paramstring2112 As Double = ValueTextConverter.ToDouble(RowFieldReader.GetColumnValue(RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(ReportDataSet), ManifestKeyHolder.GetInt(188228)), ManifestDataHolder.GetString2(328414))(ManifestKeyHolder.GetInt(188232)), ManifestDataHolder.GetString2(75992)))
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)

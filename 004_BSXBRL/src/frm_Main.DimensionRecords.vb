@@ -15,14 +15,14 @@ Partial Public Class frm_Main
         If memlist Is Nothing Then
             Dim COnrow() As DataRow
             If Periodtyp = "" Then
-                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
+                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
                 ' Parent rows are processed only when more rows than this threshold are found.
                 ' Otherwise the list comes back empty.
                 If COnrow.Length > ManifestKeyHolder.GetInt(192552) Then
                     For Each cnroi As DataRow In COnrow
-                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(340193) & SessionState.ToText(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(21130))) & ManifestDataHolder.GetString2(340228) & SessionState.ToText(ManifestDataHolder.GetString2(75870)) & ManifestDataHolder.GetString2(14665))
+                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(340193) & SessionState.ToText(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(21130))) & ManifestDataHolder.GetString2(340228) & SessionState.ToText(ManifestDataHolder.GetString2(75870)) & ManifestDataHolder.GetString2(14665))
                         For Each recoRow As DataRow In reco
-                            If Not ListContainsChecker.IsExcluded(finalarray, RowFieldReader.GetColumnValue(recoRow, ManifestDataHolder.GetString2(21113))) Then
+                            If Not ListContainsChecker.Contains(finalarray, RowFieldReader.GetColumnValue(recoRow, ManifestDataHolder.GetString2(21113))) Then
                                 ListIndexer.AddItem(finalarray, recoRow)
                             End If
                             Dim state As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(recoRow, ManifestDataHolder.GetString2(21113)))), ManifestDataHolder.GetString2(340287))
@@ -31,28 +31,28 @@ Partial Public Class frm_Main
                     Next
                 End If
             ElseIf AppSettings.ReportKind = ManifestDataHolder.GetString2(21567) Then
-                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28257) & SessionState.ToStr(Periodtyp) & ManifestDataHolder.GetString2(12688))
+                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28257) & SessionState.ToStr(Periodtyp) & ManifestDataHolder.GetString2(12688))
                 For Each cnroi As DataRow In COnrow
                     ' An empty PEriodDAtetyp takes its value from each parent row. A supplied
                     ' one is used for every parent, so the same query runs on each pass.
                     If PEriodDAtetyp = "" Then
-                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(340302) & SessionState.ToStr(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(81672))) & ManifestDataHolder.GetString2(12688))
+                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(340302) & SessionState.ToStr(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(81672))) & ManifestDataHolder.GetString2(12688))
                         For Each recoRow As DataRow In reco
-                            If Not ListContainsChecker.IsExcluded(finalarray, recoRow) Then
+                            If Not ListContainsChecker.Contains(finalarray, recoRow) Then
                                 ListIndexer.AddItem(finalarray, recoRow)
                             End If
                         Next
                     Else
-                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(340302) & SessionState.ToStr(PEriodDAtetyp) & ManifestDataHolder.GetString2(12688))
+                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(20559)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(340302) & SessionState.ToStr(PEriodDAtetyp) & ManifestDataHolder.GetString2(12688))
                         For Each recoRow As DataRow In reco
-                            If Not ListContainsChecker.IsExcluded(finalarray, recoRow) Then
+                            If Not ListContainsChecker.Contains(finalarray, recoRow) Then
                                 ListIndexer.AddItem(finalarray, recoRow)
                             End If
                         Next
                     End If
                 Next
             Else
-                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
+                COnrow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
 ' After a GoTo these replacements run again on empty strings and change nothing. COnrow is not
 ' selected again on a retry.
 RetryPeriods:
@@ -60,9 +60,9 @@ RetryPeriods:
                 PEriodDAtetyp = StringReplacer.Replace(PEriodDAtetyp, ManifestDataHolder.GetString2(75870), ManifestDataHolder.GetString2(218134))
                 If COnrow.Length > ManifestKeyHolder.GetInt(192676) Then
                     For Each cnroi As DataRow In COnrow
-                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(340193) & SessionState.ToText(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(340350))) & ManifestDataHolder.GetString2(340373) & SessionState.ToText(Periodtyp) & ManifestDataHolder.GetString2(340045) & SessionState.ToText(PEriodDAtetyp) & ManifestDataHolder.GetString2(46627))
+                        Dim reco() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(340193) & SessionState.ToText(RowFieldReader.GetColumnValue(cnroi, ManifestDataHolder.GetString2(340350))) & ManifestDataHolder.GetString2(340373) & SessionState.ToText(Periodtyp) & ManifestDataHolder.GetString2(340045) & SessionState.ToText(PEriodDAtetyp) & ManifestDataHolder.GetString2(46627))
                         For Each recoRow As DataRow In reco
-                            If Not ListContainsChecker.IsExcluded(finalarray, RowFieldReader.GetColumnValue(recoRow, ManifestDataHolder.GetString2(21113))) Then
+                            If Not ListContainsChecker.Contains(finalarray, RowFieldReader.GetColumnValue(recoRow, ManifestDataHolder.GetString2(21113))) Then
                                 ListIndexer.AddItem(finalarray, recoRow)
                             End If
                         Next
@@ -83,10 +83,10 @@ RetryPeriods:
             Dim daaclass As String = ""
             ' Each memlist entry must be a String, because For Each casts every item.
             For Each uthm As String In memlist
-                Dim dareclass() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(uthm) & ManifestDataHolder.GetString2(12688))
+                Dim dareclass() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(uthm) & ManifestDataHolder.GetString2(12688))
                 daaclass = daaclass & ManifestDataHolder.GetString2(340441) & SessionState.ToText(RowFieldReader.GetColumnValue(dareclass(ManifestKeyHolder.GetInt(192728)), ManifestDataHolder.GetString2(21130))) & ManifestDataHolder.GetString2(340478)
             Next
-            Dim hh As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
+            Dim hh As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
         End If
         Return finalarray
     End Function
@@ -225,7 +225,7 @@ RetryLoad:
             fdat = ResolveNestedValue(irdet)
             Dim xrbreldtyp As String = LookupValueByName(AxisTyp)
             ' Nothing is saved unless fdat passes this check against _fieldIndexes.
-            If ListContainsChecker.IsExcluded(_fieldIndexes, fdat) Then
+            If ListContainsChecker.Contains(_fieldIndexes, fdat) Then
                 ' CollectRecords returns an ArrayList typed as Object, and this cast relies on
                 ' that.
                 Memlist = CType(CollectRecords(AxisTyp, Nothing, irdet, fdat), ArrayList)
@@ -294,7 +294,7 @@ RetryLoad:
             WindowStateSetter.SetState(FormRegistry.TaxTagForm, CType(ManifestKeyHolder.GetInt(194844), FormWindowState))
             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(194848), ManifestKeyHolder.GetInt(194852))
             FormShower.ShowForm(FormRegistry.TaxTagForm)
-            FormRegistry.TaxTagForm.sendoption(decoded, CInt(IntegerConverter.ToNumber(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))
+            FormRegistry.TaxTagForm.sendoption(decoded, CInt(IntegerConverter.ToNumber(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))
             SessionState.EndWait()
             Return
         End If
@@ -368,7 +368,7 @@ RetryLoad:
             FormRegistry.CustomTaggingForm.SendOption1()
             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(194916), ManifestKeyHolder.GetInt(194920))
             FormShower.ShowForm(FormRegistry.CustomTaggingForm)
-            FormRegistry.CustomTaggingForm.sendoption(decoded, CInt(IntegerConverter.ToNumber(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))
+            FormRegistry.CustomTaggingForm.sendoption(decoded, CInt(IntegerConverter.ToNumber(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))))))
             SessionState.EndWait()
             Return
         End If

@@ -44,11 +44,11 @@ Partial Public Class frm_Main
                 Dim sourceData As ResourceLocation = ResourceLocationFactory.CreateLocation()
                 ResourceLocationHelper.SetUrl(sourceData, filenames)
                 Dim dlManager As Downloader = DownloaderFactory.GetDownloader(DownloadFolderProvider.GetDownloadFolder(), sourceData, Nothing, pathname, ManifestKeyHolder.GetInt(187060), ManifestKeyHolder.GetInt(187064) <> 0)
-                MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187068))
+                MessageDisplay.Wait(ManifestKeyHolder.GetInt(187068))
 
                 Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
                 Do
-                    MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187072))
+                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(187072))
                     If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187076) Or
                         CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187080) Then
                         Exit Do
@@ -435,7 +435,7 @@ Partial Public Class frm_Main
                     Dim openForms As System.Windows.Forms.Form() = MdiChildrenReader.GetForms(Me)
                     For Each openForm As System.Windows.Forms.Form In openForms
                         Try
-                            If TaggingGuard.IsClosable(openForm) Then
+                            If TaggingGuard.IsVisible(openForm) Then
                                 Try
                                     FormCloser.Close(openForm)
                                 Catch closeEx As Exception
@@ -455,7 +455,7 @@ Partial Public Class frm_Main
                     AppSettings.IsEnabled = ManifestKeyHolder.GetInt(187416) <> 0
                     FormCloser.Hide(Me)
 
-                    If DoubleConverter.ParseInt(AppSettings.RowHeight) = ManifestKeyHolder.GetConstant(187420) Then
+                    If DoubleConverter.ToDouble(AppSettings.RowHeight) = ManifestKeyHolder.GetConstant(187420) Then
                         If CInt(MessageBoxPresenter.Show(ManifestDataHolder.GetString2(312708), ManifestDataHolder.GetString2(5520), CType(ManifestKeyHolder.GetInt(187428), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(187432), MessageBoxIcon))) = ManifestKeyHolder.GetInt(187436) Then
                             ProcessBackup("")
                         End If
@@ -567,7 +567,7 @@ Partial Public Class frm_Main
 
             Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
             Do
-                MessageDisplay.ShowWait(ManifestKeyHolder.GetInt(187516))
+                MessageDisplay.Wait(ManifestKeyHolder.GetInt(187516))
                 If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187520) Or
                     CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187524) Then
                     Exit Do

@@ -78,7 +78,7 @@ Partial Public Class frm_Main
                 Else
                     msg = ManifestDataHolder.GetString2(322368) & cdksg & ManifestDataHolder.GetString2(322526)
                 End If
-                Dim msgst As Integer = IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, msg, AppSettings.LastMessage, Nothing))
+                Dim msgst As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, msg, AppSettings.LastMessage, Nothing))
                 ' A non-empty LastMessage after the write means the server reported a problem. The
                 ' user sees it and the outcome is decided by the final return.
                 If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(186456) <> 0) <> 0 Then

@@ -99,7 +99,7 @@ Partial Public Class frm_Main
                     LoadArgs(App.ManifestKeyHolder.GetInt(195044)) = Srcpth
                     ' The second load argument is a column of the same row whose bytes were
                     ' written, parsed to an integer.
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195048)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195048)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     ' CallArgs and LoadArgs refer to the same array. A value the invoked member
                     ' writes back into LoadArgs is therefore what the copy-back read below sees
                     ' through CallArgs.
@@ -138,7 +138,7 @@ Partial Public Class frm_Main
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(156918), New Object(App.ManifestKeyHolder.GetInt(195148) - 1) {}, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195152) <> 0)
                     Dim LoadArgs(App.ManifestKeyHolder.GetInt(195156) - 1) As Object
                     LoadArgs(App.ManifestKeyHolder.GetInt(195160)) = DocPth
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195164)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195164)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     CallArgs = LoadArgs
                     Dim LoadCopyBack(App.ManifestKeyHolder.GetInt(195168) - 1) As Boolean
                     LoadCopyBack(App.ManifestKeyHolder.GetInt(195172)) = App.ManifestKeyHolder.GetInt(195176) <> 0
@@ -279,7 +279,7 @@ Partial Public Class frm_Main
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(156918), New Object(App.ManifestKeyHolder.GetInt(195356) - 1) {}, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195360) <> 0)
                     Dim LoadArgs(App.ManifestKeyHolder.GetInt(195364) - 1) As Object
                     LoadArgs(App.ManifestKeyHolder.GetInt(195368)) = Srcpth
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195372)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195372)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     CallArgs = LoadArgs
                     Dim LoadCopyBack(App.ManifestKeyHolder.GetInt(195376) - 1) As Boolean
                     LoadCopyBack(App.ManifestKeyHolder.GetInt(195380)) = App.ManifestKeyHolder.GetInt(195384) <> 0
@@ -310,7 +310,7 @@ Partial Public Class frm_Main
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(156918), New Object(App.ManifestKeyHolder.GetInt(195480) - 1) {}, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195484) <> 0)
                     Dim LoadArgs(App.ManifestKeyHolder.GetInt(195488) - 1) As Object
                     LoadArgs(App.ManifestKeyHolder.GetInt(195492)) = DocPth
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195496)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195496)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     CallArgs = LoadArgs
                     Dim LoadCopyBack(App.ManifestKeyHolder.GetInt(195500) - 1) As Boolean
                     LoadCopyBack(App.ManifestKeyHolder.GetInt(195504)) = App.ManifestKeyHolder.GetInt(195508) <> 0
@@ -396,7 +396,7 @@ Partial Public Class frm_Main
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(156918), New Object(App.ManifestKeyHolder.GetInt(195640) - 1) {}, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195644) <> 0)
                     Dim LoadArgs(App.ManifestKeyHolder.GetInt(195648) - 1) As Object
                     LoadArgs(App.ManifestKeyHolder.GetInt(195652)) = Srcpth
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195656)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195656)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     CallArgs = LoadArgs
                     Dim LoadCopyBack(App.ManifestKeyHolder.GetInt(195660) - 1) As Boolean
                     LoadCopyBack(App.ManifestKeyHolder.GetInt(195664)) = App.ManifestKeyHolder.GetInt(195668) <> 0
@@ -427,7 +427,7 @@ Partial Public Class frm_Main
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(156918), New Object(App.ManifestKeyHolder.GetInt(195764) - 1) {}, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195768) <> 0)
                     Dim LoadArgs(App.ManifestKeyHolder.GetInt(195772) - 1) As Object
                     LoadArgs(App.ManifestKeyHolder.GetInt(195776)) = DocPth
-                    LoadArgs(App.ManifestKeyHolder.GetInt(195780)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
+                    LoadArgs(App.ManifestKeyHolder.GetInt(195780)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(DtRow, App.ManifestDataHolder.GetString2(26016))))
                     CallArgs = LoadArgs
                     Dim LoadCopyBack(App.ManifestKeyHolder.GetInt(195784) - 1) As Boolean
                     LoadCopyBack(App.ManifestKeyHolder.GetInt(195788)) = App.ManifestKeyHolder.GetInt(195792) <> 0

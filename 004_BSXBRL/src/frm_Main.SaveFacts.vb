@@ -378,7 +378,7 @@ Partial Public Class frm_Main
     Private Function QueryReportRows(ByVal elm As String) As Object
 
         Dim lst As ArrayList = AppHelpers.ListFactory.CreateStyle()
-        Dim dtFilterRows As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(26277))
+        Dim dtFilterRows As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(26277))
 
         Dim filterParts(AppHelpers.EnumLookup.GetInt(192344) - 1) As String
         filterParts(AppHelpers.EnumLookup.GetInt(192348)) = AppHelpers.ManifestDataHolder.GetString2(28307)
@@ -403,7 +403,7 @@ Partial Public Class frm_Main
     Private Function QueryFactRows(ByVal elm As String) As Object
 
         Dim lst As ArrayList = AppHelpers.ListFactory.CreateStyle()
-        Dim dtFilterRows As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
+        Dim dtFilterRows As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
 
         Dim filterParts(AppHelpers.EnumLookup.GetInt(192380) - 1) As String
         filterParts(AppHelpers.EnumLookup.GetInt(192384)) = AppHelpers.ManifestDataHolder.GetString2(28307)
@@ -429,7 +429,7 @@ Partial Public Class frm_Main
 
         Dim i6 As ArrayList = AppHelpers.ListFactory.CreateStyle()
         Dim j6 As ArrayList = AppHelpers.ListFactory.CreateStyle()
-        Dim dtFilterRowsSur As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
+        Dim dtFilterRowsSur As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
         Dim str(AppHelpers.EnumLookup.GetInt(192416) - 1) As String
         str(AppHelpers.EnumLookup.GetInt(192420)) = AppHelpers.ManifestDataHolder.GetString2(28307)
         str(AppHelpers.EnumLookup.GetInt(192424)) = AppHelpers.SessionState.ToStr(elm)
@@ -444,7 +444,7 @@ Partial Public Class frm_Main
         If drFilterRows.Length > AppHelpers.EnumLookup.GetInt(192448) Then
 
             For Each dr As DataRow In drFilterRows
-                Dim dtSurrogates As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
+                Dim dtSurrogates As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
                 Dim str1(AppHelpers.EnumLookup.GetInt(192456) - 1) As String
                 str1(AppHelpers.EnumLookup.GetInt(192460)) = AppHelpers.ManifestDataHolder.GetString2(28257)
                 str1(AppHelpers.EnumLookup.GetInt(192464)) = AppHelpers.SessionState.ToStr(AppHelpers.RowFieldReader.GetColumnValue(dr, AppHelpers.ManifestDataHolder.GetString2(81672)))
@@ -463,7 +463,7 @@ Partial Public Class frm_Main
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(iSection), "", AppHelpers.EnumLookup.GetInt(192492) <> 0) <> 0 Then
 
                 For idx As Integer = AppHelpers.EnumLookup.GetInt(192500) To AppHelpers.ListCounter.GetCount(i6) - AppHelpers.EnumLookup.GetInt(192496) Step AppHelpers.EnumLookup.GetInt(192540)
-                    Dim dtSections As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
+                    Dim dtSections As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(20559))
                     Dim str2(AppHelpers.EnumLookup.GetInt(192504) - 1) As String
                     str2(AppHelpers.EnumLookup.GetInt(192508)) = AppHelpers.ManifestDataHolder.GetString2(340125)
                     Dim nameIndex As Integer = AppHelpers.EnumLookup.GetInt(192512)

@@ -557,7 +557,7 @@ Partial Public Class frm_Main
                 For rowIndex As Integer = App.ManifestKeyHolder.GetInt(189328) To App.RowCounter.Count(App.RowCollectionProvider.GetRows(table)) - App.ManifestKeyHolder.GetInt(189324)
                     Dim tableName As String = App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetItem(App.RowCollectionProvider.GetRows(table), rowIndex), App.ManifestDataHolder.GetString2(329593))))
                     If App.StringMatcher.Contains(tableName, App.ManifestDataHolder.GetString2(75870)) Then
-                        Dim rows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(28257) & tableName & App.ManifestDataHolder.GetString2(12688))
+                        Dim rows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(28257) & tableName & App.ManifestDataHolder.GetString2(12688))
                         ' With no matching dataset row the table is skipped silently. It gets no
                         ' progress message and no form.
                         If rows.Length > App.ManifestKeyHolder.GetInt(189332) Then
@@ -572,7 +572,7 @@ Partial Public Class frm_Main
                             If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetItem(App.RowCollectionProvider.GetRows(table), rowIndex), App.ManifestDataHolder.GetString2(329593)))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(329645)), App.ManifestKeyHolder.GetInt(189356) <> 0) = 0 Then
                                 tableName = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetItem(App.RowCollectionProvider.GetRows(table), rowIndex), App.ManifestDataHolder.GetString2(329593)))
                             End If
-                            reoForm.AddTables(CInt(App.IntegerConverter.ToWholeNumber(App.DoubleConverter.ParseInt(tableId))), tableName, App.ManifestKeyHolder.GetInt(189360), "")
+                            reoForm.AddTables(CInt(App.IntegerConverter.ToWholeNumber(App.DoubleConverter.ToDouble(tableId))), tableName, App.ManifestKeyHolder.GetInt(189360), "")
                             ' The form is never shown, so its Load event would not fire. Calling
                             ' the handler here fills its combos before they are read below.
                             reoForm.frm_reo_Load(Nothing, Nothing)

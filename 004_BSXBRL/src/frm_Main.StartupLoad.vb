@@ -21,7 +21,7 @@ Partial Public Class frm_Main
             ' The saved file under the base path records the chosen folder. When it is absent, the
             ' folder is worked out afresh and the file is written at the end of this branch.
             If Not FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345575))) Then
-                server = StringReplacer2.Replace(AppPaths2.BasePath(), ManifestKeyHolder.GetInt(195824), CharIndexFinder.Find(AppPaths2.BasePath(), ManifestDataHolder.GetString2(3019)))
+                server = StringReplacer2.Substring(AppPaths2.BasePath(), ManifestKeyHolder.GetInt(195824), CharIndexFinder.Find(AppPaths2.BasePath(), ManifestDataHolder.GetString2(3019)))
                 Dim script As StringBuilder
                 ' The folder derived from the base path is kept only if it holds the expected
                 ' entry. Otherwise the user is asked to pick one.
@@ -49,7 +49,7 @@ Partial Public Class frm_Main
                             Dim stamp As DateTime = CurrentTimeProvider.GetNow()
                             ' The stamp is written before the copy, so a copy that fails still
                             ' leaves the stamp file behind.
-                            FileTextAppender.WriteText(logPath, DateTextFormatter.FormatDate(stamp, ManifestDataHolder.GetString2(345762)))
+                            FileTextAppender.AppendText(logPath, DateTextFormatter.FormatDate(stamp, ManifestDataHolder.GetString2(345762)))
                             FileCopier.CopyFile(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345779)), FilterBuilder.BuildFilter(server, ManifestDataHolder.GetString2(345818)), ManifestKeyHolder.GetInt(195840) <> 0)
                         Catch ex As Exception
                             ' A failure while stamping or copying restarts the loop from the top
@@ -370,9 +370,9 @@ Partial Public Class frm_Main
     Private Sub OnWindowEvent(ByVal e As System.Object, ByVal f As String)
         Try
             If StringMatcher.Contains(f, ManifestDataHolder.GetString2(346406)) And StringMatcher.Contains(f, ManifestDataHolder.GetString2(346449)) Then
-                MessageDisplay.Send(ManifestKeyHolder.GetInt(196344))
+                MessageDisplay.Wait(ManifestKeyHolder.GetInt(196344))
                 App.EventLog.Write(ManifestDataHolder.GetString2(346496))
-                MessageDisplay.Send(ManifestKeyHolder.GetInt(196348))
+                MessageDisplay.Wait(ManifestKeyHolder.GetInt(196348))
                 Dim clipText As String = ClipboardReader.ReadText()
                 Dim separators(ManifestKeyHolder.GetInt(196352) - 1) As Char
                 separators(ManifestKeyHolder.GetInt(196356)) = ChrW(ManifestKeyHolder.GetInt(196360))
@@ -474,8 +474,8 @@ Partial Public Class frm_Main
                     FormStartPositionSetter.SetPosition(per, CType(ManifestKeyHolder.GetInt(196436), FormStartPosition))
                     TopMostSetter.SetFlag(per, ManifestKeyHolder.GetInt(196440) <> 0)
                     FormShower.ShowForm(per)
-                    FormRaiser.InitializeForm(per)
-                    Dim fact As Boolean = ComboValueReader2.Read(per)
+                    FormRaiser.BringToFront(per)
+                    Dim fact As Boolean = ComboValueReader2.Focus(per)
                 Else
                     ' Encoding comes from the row at the manifest index, and only above the
                     ' threshold. With no matching row, or below the threshold, the fixed default
@@ -511,7 +511,7 @@ Partial Public Class frm_Main
                 ' Only when every check matches its manifest flag is the message shown and
                 ' Encoding and ColumnCount forced back to defaults. The button the user picks is
                 ' never read, so the reset happens whatever the answer.
-                If (If(IsIndasApplicable(), 1, 0) = ManifestKeyHolder.GetInt(196484)) And (If(ListContainsChecker.IsExcluded(ar_Cd, XBRL.CDKey), 1, 0) = ManifestKeyHolder.GetInt(196488)) And (If(XBRL.IsDemo, 1, 0) = ManifestKeyHolder.GetInt(196492)) Then
+                If (If(IsIndasApplicable(), 1, 0) = ManifestKeyHolder.GetInt(196484)) And (If(ListContainsChecker.Contains(ar_Cd, XBRL.CDKey), 1, 0) = ManifestKeyHolder.GetInt(196488)) And (If(XBRL.IsDemo, 1, 0) = ManifestKeyHolder.GetInt(196492)) Then
                     Dim result As System.Windows.Forms.DialogResult = MessageBoxPresenter.Show(ManifestDataHolder.GetString2(348066), ManifestDataHolder.GetString2(5520), CType(ManifestKeyHolder.GetInt(196496), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(196500), MessageBoxIcon))
                     AppSettings.Encoding = ManifestDataHolder.GetString2(75928)
                     AppSettings.ColumnCount = ManifestKeyHolder.GetInt(196504)

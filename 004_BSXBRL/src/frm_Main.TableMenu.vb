@@ -51,7 +51,7 @@ Partial Public Class frm_Main
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.Build(AppHelpers.AppSettings.ConnectionString, AppHelpers.ManifestDataHolder.GetString2(90135), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.CompanyName2), AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(184876))
             ' The search dataset is fetched only when this count is zero. Otherwise the dataset
             ' created at the top of the method is kept.
-            If AppHelpers.RowCounter.Count(AppHelpers.DataSetAccessor.Current(ds_AllTables)) = 0 Then
+            If AppHelpers.RowCounter.Count(AppHelpers.DataSetAccessor.GetTables(ds_AllTables)) = 0 Then
                 ds_AllTables = _remoteServer.GetSearchDataset(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionStatus)
             End If
             ' LoadRoleTables runs after ds_AllTables has taken its final instance, whether that is
@@ -69,13 +69,13 @@ Partial Public Class frm_Main
             ' The name tagged here is the same key AddTableItems uses to look up this table when
             ' it colours entries that hold data. The two strings must stay equal.
             AppHelpers.ColumnTagger.Tag(dt, AppHelpers.ManifestDataHolder.GetString2(75915))
-            AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.ColumnCollector.Collect(dt))
+            AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.ColumnCollector.Collect(dt))
             AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(309339), AppHelpers.EnumLookup.GetInt(184892), AppHelpers.EnumLookup.GetInt(184896))
             AppHelpers.SessionState.ShowError(AppHelpers.ManifestDataHolder.GetString2(311273))
             Dim selectedroles As ArrayList = AppHelpers.ListFactory.CreateStyle()
             ' The role rows are filtered with the same filter string that the DataView uses
             ' further down.
-            Dim rows_roles() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184900)), AppHelpers.ManifestDataHolder.GetString2(311312))
+            Dim rows_roles() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.EnumLookup.GetInt(184900)), AppHelpers.ManifestDataHolder.GetString2(311312))
 
             ' Each role row is tested at most once and added at most once, because the two
             ' branches exclude each other.
@@ -112,10 +112,10 @@ Partial Public Class frm_Main
             ' The selected role rows are handed to the importer for another table in the same
             ' DataSet. The view built next reads from the DataSet, not from selectedroles.
             For Each crRow As DataRow In selectedroles
-                AppHelpers.DataRowImporter.Import(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184916))), crRow)
+                AppHelpers.DataRowImporter.Import(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.EnumLookup.GetInt(184916))), crRow)
             Next
             ' The view uses the same filter string as the role selection above, plus a sort key.
-            Dim view As DataView = AppHelpers.DataViewFactory.CreateView(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(ds_AllTables), AppHelpers.EnumLookup.GetInt(184920)), AppHelpers.ManifestDataHolder.GetString2(311312), AppHelpers.ManifestDataHolder.GetString2(149393), AppHelpers.EnumLookup.GetInt(184924))
+            Dim view As DataView = AppHelpers.DataViewFactory.CreateView(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.EnumLookup.GetInt(184920)), AppHelpers.ManifestDataHolder.GetString2(311312), AppHelpers.ManifestDataHolder.GetString2(149393), AppHelpers.EnumLookup.GetInt(184924))
             Dim distinctFlag As Integer = AppHelpers.EnumLookup.GetInt(184928)
             ' The array's upper bound comes from a lookup. It must leave room for the two indices
             ' written on the next lines, or the assignments will throw.
@@ -241,7 +241,7 @@ Partial Public Class frm_Main
         ' ItemAt(i) is used to reach the entry created for the current row. It relies on that
         ' entry sitting at position i in e's drop-down, and i advances once per row.
         Dim i As Integer = AppHelpers.EnumLookup.GetInt(185024)
-        Dim o() As DataRow = AppHelpers.RowSelector.SelectRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), f, AppHelpers.ManifestDataHolder.GetString2(311982)), AppHelpers.ManifestDataHolder.GetString2(247760))
+        Dim o() As DataRow = AppHelpers.RowSelector.SelectRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), f, AppHelpers.ManifestDataHolder.GetString2(311982)), AppHelpers.ManifestDataHolder.GetString2(247760))
         For Each row As DataRow In o
             Dim op As String = ""
             ' op is appended to the entry text only. The entry name is built without it, so name
@@ -269,10 +269,10 @@ Partial Public Class frm_Main
                 ' An entry is highlighted when the data table holds at least one row for this
                 ' table. Its parent e is highlighted too, and so is e's owner, unless the owner's
                 ' tag matches either fixed value.
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(75885)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75898), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185056) Then
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(75885)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75898), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185056) Then
                     AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185060) <> 0) <> AppHelpers.EnumLookup.GetInt(185064) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185068) <> 0) <> AppHelpers.EnumLookup.GetInt(185072) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(e), AppHelpers.ColorPalette.Highlight())
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185060) <> 0) <> AppHelpers.EnumLookup.GetInt(185064) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185068) <> 0) <> AppHelpers.EnumLookup.GetInt(185072) Then
+                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
                     End If
                     AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
@@ -289,7 +289,7 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Sub AddTableItems(ByVal e As ToolStripMenuItem, ByVal f As String, ByVal g As DataSet)
         Dim i As Integer = AppHelpers.EnumLookup.GetInt(185084)
-        Dim o() As DataRow = AppHelpers.RowSelector.SelectRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), f, AppHelpers.ManifestDataHolder.GetString2(312310)), AppHelpers.ManifestDataHolder.GetString2(247760))
+        Dim o() As DataRow = AppHelpers.RowSelector.SelectRows(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(36402)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), f, AppHelpers.ManifestDataHolder.GetString2(312310)), AppHelpers.ManifestDataHolder.GetString2(247760))
         For Each row As DataRow In o
             Dim menuitem As ToolStripItem = AppHelpers.MenuItemAdder.AddItem(AppHelpers.DropDownItemsAccessor.GetItems(e), AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))), Nothing, New EventHandler(AddressOf Table_Click))
             AppHelpers.ItemNameSetter.SetName(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(75992))))
@@ -299,10 +299,10 @@ Partial Public Class frm_Main
             Try
                 ' This reads the table tagged in FillTablemenu. If that table has not been added,
                 ' the lookup fails, the empty Catch swallows it and nothing is coloured.
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.Current(g), AppHelpers.ManifestDataHolder.GetString2(75915)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185092) Then
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(75915)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185092) Then
                     AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185096) <> 0) <> AppHelpers.EnumLookup.GetInt(185100) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185104) <> 0) <> AppHelpers.EnumLookup.GetInt(185108) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(e), AppHelpers.ColorPalette.Highlight())
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185096) <> 0) <> AppHelpers.EnumLookup.GetInt(185100) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185104) <> 0) <> AppHelpers.EnumLookup.GetInt(185108) Then
+                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
                     End If
                     AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
@@ -410,8 +410,8 @@ Partial Public Class frm_Main
                     If hasData Then
                         AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185252) <> 0) <> AppHelpers.EnumLookup.GetInt(185256) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185260) <> 0) <> AppHelpers.EnumLookup.GetInt(185264) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185252) <> 0) <> AppHelpers.EnumLookup.GetInt(185256) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185260) <> 0) <> AppHelpers.EnumLookup.GetInt(185264) Then
+                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         ' Exit Sub on the first match with data leaves all later groups untouched.
                         Exit Sub
@@ -425,8 +425,8 @@ Partial Public Class frm_Main
                             AppHelpers.MenuItemAddUtil.SetBackColor(bm, AppHelpers.ColorPalette.Highlight())
                             AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                             AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                            If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185276) <> 0) <> AppHelpers.EnumLookup.GetInt(185280) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185284) <> 0) <> AppHelpers.EnumLookup.GetInt(185288) Then
-                                AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                            If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185276) <> 0) <> AppHelpers.EnumLookup.GetInt(185280) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185284) <> 0) <> AppHelpers.EnumLookup.GetInt(185288) Then
+                                AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                             End If
                             Exit Sub
                         Else
@@ -454,8 +454,8 @@ Partial Public Class frm_Main
                     If hasData Then
                         AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
                         AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
-                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185304) <> 0) <> AppHelpers.EnumLookup.GetInt(185308) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetOwner(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185312) <> 0) <> AppHelpers.EnumLookup.GetInt(185316) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetOwner(t), AppHelpers.ColorPalette.Highlight())
+                        If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185304) <> 0) <> AppHelpers.EnumLookup.GetInt(185308) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185312) <> 0) <> AppHelpers.EnumLookup.GetInt(185316) Then
+                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         Exit Sub
                     Else
@@ -513,7 +513,7 @@ Partial Public Class frm_Main
             ' fixed offset. After creation, only the anchor keeps it in step with resizes.
             AppHelpers.SizeSetter.SetSize(DockManager, New Size(AppHelpers.ControlWidth.GetWidth(Me), AppHelpers.ControlHeight.GetHeight(Me) - AppHelpers.EnumLookup.GetInt(185340)))
             AppHelpers.LocationSetter.SetLocation(DockManager, New Point(AppHelpers.EnumLookup.GetInt(185344), AppHelpers.EnumLookup.GetInt(185348)))
-            AppHelpers.TextSetter.SetText(DockManager, AppHelpers.ManifestDataHolder.GetString2(75577))
+            AppHelpers.TextSetter.SetName(DockManager, AppHelpers.ManifestDataHolder.GetString2(75577))
             ' The panel is added to the controls of FormRegistry.LicenseConfig, not to this form,
             ' even though its size is taken from this form.
             AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.FormRegistry.LicenseConfig), DockManager)

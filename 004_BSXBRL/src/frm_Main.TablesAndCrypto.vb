@@ -258,7 +258,7 @@ Partial Public Class frm_Main
         AppHelpers.SessionState.ShowError("tmr_Registration_Tick()")
         tmr_Registration.Enabled = AppHelpers.EnumLookup.GetInt(184440) <> 0
         _isRegistered = AppHelpers.EnumLookup.GetInt(184444) <> 0
-        If AppHelpers.ListContainsChecker.IsExcluded(ar_Cd, AppHelpers.TextNormalizer.Normalize(XBRL.CDKey)) = (AppHelpers.EnumLookup.GetInt(184448) <> 0) And XBRL.IsDemo = (AppHelpers.EnumLookup.GetInt(184452) <> 0) Then
+        If AppHelpers.ListContainsChecker.Contains(ar_Cd, AppHelpers.TextNormalizer.Normalize(XBRL.CDKey)) = (AppHelpers.EnumLookup.GetInt(184448) <> 0) And XBRL.IsDemo = (AppHelpers.EnumLookup.GetInt(184452) <> 0) Then
             AppHelpers.SessionState.ShowError(XBRL.CDKey & "Already Registered...")
             bkw_Registration.RunWorkerAsync()
         End If

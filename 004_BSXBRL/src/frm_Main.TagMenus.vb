@@ -20,7 +20,7 @@ Partial Public Class frm_Main
         dir = FilterBuilder.BuildFilter(dir, ManifestDataHolder.GetString2(101799))
         Try
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, dir, AppPaths2.GetPath(), ManifestKeyHolder.GetInt(185896))
-            validationInfo = IntConverter.GetParentKey(_remoteServer.executeScalarNew(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(108730), AppSettings.LastMessage, Nothing))
+            validationInfo = IntConverter.ToInteger(_remoteServer.executeScalarNew(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(108730), AppSettings.LastMessage, Nothing))
 
 
         Catch ex As Exception
@@ -60,7 +60,7 @@ Partial Public Class frm_Main
                             FormDataBinder.Bind(FormRegistry.TagNotesForm, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.TagNotesForm)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.TagNotesForm)
+                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagNotesForm)
 
                         End If
                     End If
@@ -72,7 +72,7 @@ Partial Public Class frm_Main
                 If FormRegistry.ExcelForm IsNot Nothing Then
                     If TaggingGuard.IsOpen(FormRegistry.ExcelForm) = True Then
 
-                        Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.ExcelForm)
+                        Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.ExcelForm)
                         FormRegistry.ExcelForm.LocateNode()
                         ControlRefresher2.Refresh(FormRegistry.ExcelForm)
                         Exit Sub
@@ -89,7 +89,7 @@ Partial Public Class frm_Main
                             FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.TagTrialForm)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.TagTrialForm)
+                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagTrialForm)
 
                         End If
                     End If
@@ -129,7 +129,7 @@ Partial Public Class frm_Main
                         FormRegistry.ExcelForm.SendOption1()
                         SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(185964), ManifestKeyHolder.GetInt(185968))
                         FormShower.Show(FormRegistry.ExcelForm)
-                        FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
+                        FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                         SessionState.EndWork()
                         workBegun = False
                     Else
@@ -150,7 +150,7 @@ Partial Public Class frm_Main
                                 Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
 
                             Else
-                                Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.WorddocForm)
+                                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
                             End If
                         End If
 
@@ -203,7 +203,7 @@ Partial Public Class frm_Main
                                 FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                                 FormShower.Show(FormRegistry.TagTrialForm)
                             Else
-                                Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.TagTrialForm)
+                                Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagTrialForm)
                             End If
                         End If
                     ElseIf validation = ManifestKeyHolder.GetInt(186032) Then
@@ -235,7 +235,7 @@ Partial Public Class frm_Main
                             FormRegistry.ExcelForm.SendOption1()
                             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186080), ManifestKeyHolder.GetInt(186084))
                             FormShower.Show(FormRegistry.ExcelForm)
-                            FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
+                            FormRegistry.ExcelForm.sendoption(filePath2, CInt(IntegerConverter.ToInteger(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             SessionState.EndWork()
                             workBegun = False
                         Else
@@ -254,7 +254,7 @@ Partial Public Class frm_Main
                                     Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
 
                                 Else
-                                    Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.WorddocForm)
+                                    Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
                                 End If
                             End If
 
@@ -340,12 +340,12 @@ Partial Public Class frm_Main
             ' The three settings change only when the table has more rows than the keyed
             ' threshold. Otherwise they keep their earlier values. All three come from the same
             ' row.
-            If RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), ManifestKeyHolder.GetInt(186132)))) > ManifestKeyHolder.GetInt(186136) Then
-                AppSettings.CaptionText = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), ManifestKeyHolder.GetInt(186140))), ManifestKeyHolder.GetInt(186144)), ManifestDataHolder.GetString2(3846)))
+            If RowCounter.Count(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), ManifestKeyHolder.GetInt(186132)))) > ManifestKeyHolder.GetInt(186136) Then
+                AppSettings.CaptionText = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), ManifestKeyHolder.GetInt(186140))), ManifestKeyHolder.GetInt(186144)), ManifestDataHolder.GetString2(3846)))
 
-                AppSettings.ImageUrl = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), ManifestKeyHolder.GetInt(186148))), ManifestKeyHolder.GetInt(186152)), ManifestDataHolder.GetString2(108536)))
+                AppSettings.ImageUrl = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), ManifestKeyHolder.GetInt(186148))), ManifestKeyHolder.GetInt(186152)), ManifestDataHolder.GetString2(108536)))
 
-                AppSettings.IconName = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.Current(AppSettings.CacheData), ManifestKeyHolder.GetInt(186156))), ManifestKeyHolder.GetInt(186160)), ManifestDataHolder.GetString2(108551)))
+                AppSettings.IconName = KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(AppSettings.CacheData), ManifestKeyHolder.GetInt(186156))), ManifestKeyHolder.GetInt(186160)), ManifestDataHolder.GetString2(108551)))
             End If
         Catch ex As Exception
             ErrorLogger.LogException(ex)
@@ -374,7 +374,7 @@ Partial Public Class frm_Main
                             FormDataBinder.Bind(FormRegistry.NewTagging1Form, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.NewTagging1Form)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.NewTagging1Form)
+                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.NewTagging1Form)
 
                         End If
                     End If
@@ -385,7 +385,7 @@ Partial Public Class frm_Main
                 If FormRegistry.WordForm IsNot Nothing Then
                     If TaggingGuard.IsOpen(FormRegistry.WordForm) = True Then
 
-                        Dim formOpen As Boolean = ComboValueReader2.Read(FormRegistry.WordForm)
+                        Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.WordForm)
                         FormRegistry.WordForm.LocateNode()
                         ControlRefresher2.Refresh(FormRegistry.WordForm)
 
@@ -520,7 +520,7 @@ Partial Public Class frm_Main
                                 SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186284), ManifestKeyHolder.GetInt(186288))
 
                                 FormShower.Show(FormRegistry.WordForm)
-                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
+                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             End If
                             SessionState.EndWork()
                         ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275026), ManifestKeyHolder.GetInt(186292) <> 0) = ManifestKeyHolder.GetInt(186296) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(275017), ManifestKeyHolder.GetInt(186300) <> 0) = ManifestKeyHolder.GetInt(186304) Or App.StringComparer.CompareString(TextNormalizer.Normalize(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321913)))), ManifestDataHolder.GetString2(38302), ManifestKeyHolder.GetInt(186308) <> 0) = ManifestKeyHolder.GetInt(186312) Then
@@ -590,7 +590,7 @@ Partial Public Class frm_Main
                                 SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186364), ManifestKeyHolder.GetInt(186368))
 
                                 FormShower.Show(FormRegistry.WordForm)
-                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
+                                FormRegistry.WordForm.sendoption(filePath, CInt(IntegerConverter.ToInteger(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))))
                             End If
                             SessionState.EndWork()
 
@@ -614,7 +614,7 @@ Partial Public Class frm_Main
 
                                 Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
                             Else
-                                Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.WorddocForm)
+                                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
                             End If
                         End If
                     End If
@@ -656,7 +656,7 @@ Partial Public Class frm_Main
                 FormDataBinder.Bind(FormRegistry.AuditMasterForm, FormRegistry.MainForm)
                 FormShower.Show(FormRegistry.AuditMasterForm)
             Else
-                Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.AuditMasterForm)
+                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.AuditMasterForm)
             End If
 
         End If
@@ -674,7 +674,7 @@ Partial Public Class frm_Main
                 FormDataBinder.Bind(FormRegistry.DirectorMasterForm, FormRegistry.MainForm)
                 FormShower.Show(FormRegistry.DirectorMasterForm)
             Else
-                Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.DirectorMasterForm)
+                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.DirectorMasterForm)
             End If
         End If
     End Sub
@@ -702,7 +702,7 @@ Partial Public Class frm_Main
                         FormShower.Show(FormRegistry.FixedAssetsExcelForm)
                     Else
 
-                        Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.FixedAssetsExcelForm)
+                        Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.FixedAssetsExcelForm)
 
                     End If
                 End If
@@ -718,7 +718,7 @@ Partial Public Class frm_Main
                         FormShower.Show(FormRegistry.FixedAssetsExcel2Form)
                     Else
 
-                        Dim rt As Boolean = ComboValueReader2.Read(FormRegistry.FixedAssetsExcel2Form)
+                        Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.FixedAssetsExcel2Form)
 
                     End If
 

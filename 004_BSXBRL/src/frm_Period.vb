@@ -343,7 +343,7 @@ Public Class frm_Period
 
             ' Setting RadBtn_CI here unchecks RadBtn_Indas in the same group box. That raises this
             ' handler again, so every branch below must be safe to re-enter.
-            If AppSettings.IsPrinting = False And ListContainsChecker.IsExcluded(FormRegistry.LicenseConfig.ar_Cd, XBRL.CDKey) = False And XBRL.IsDemo = False Then
+            If AppSettings.IsPrinting = False And ListContainsChecker.Contains(FormRegistry.LicenseConfig.ar_Cd, XBRL.CDKey) = False And XBRL.IsDemo = False Then
                 Dim licenseResult As DialogResult = MessageBox.Show("Schema non abilitato dalla licenza in uso.", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 RadBtn_CI.Checked = True
             End If

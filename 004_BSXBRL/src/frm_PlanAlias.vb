@@ -76,7 +76,7 @@ Public Class frm_PlanAlias
             Typ = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
             ' Success here is either an affected count above the threshold or an empty
             ' ConnectionStatus, so an empty status alone is enough to reload and reset.
-            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Sql0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310552) Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
+            If DoubleConverter.ToDouble(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Sql0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310552) Or StringConverter2.AsString(AppSettings.ConnectionStatus) = "" Then
                 GetData()
                 ShowData()
                 txt_Name.Text = ""
@@ -105,7 +105,7 @@ Public Class frm_PlanAlias
             Dim Rdd0 As OleDbParameter = Sqlcmd.Parameters.AddWithValue(ManifestDataHolder.GetString2(21383), cmb_Type.SelectedIndex)
             ' This branch reloads only on the affected count and leaves isAdd and idAdd unchanged,
             ' unlike the other branch.
-            If DoubleConverter.ParseInt(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Stag0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310584) Then
+            If DoubleConverter.ToDouble(Objschema.ExecuteNonQueryNew(AppSettings.Connection, Stag0, AppSettings.ConnectionStatus, SessionState.SerializeCommand(Sqlcmd))) > EnumLookup.GetConstant(310584) Then
                 GetData()
                 ShowData()
                 txt_Name.Text = ""

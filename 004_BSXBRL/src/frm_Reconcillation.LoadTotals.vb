@@ -66,12 +66,12 @@ Partial Public Class frm_Reconcillation
     Private Sub OnYearSelected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Year.SelectedIndexChanged
         ' The type list is rebound and recorded on every year change, before the year checks, so
         ' this runs even when handling exits early.
-        App.ComboBinder.Bind(App.ComboItemsProvider.GetItems(cmb_Type))
-        App.ItemRecorder.Record(cmb_Type.ItemData)
+        App.ComboBinder.ClearItems(App.ComboItemsProvider.GetItems(cmb_Type))
+        App.ItemRecorder.Clear(cmb_Type.ItemData)
         ' The entry InitialiseForm preselects ends handling here after the year list is refreshed,
         ' so _selectedRow keeps its previous value.
         If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(223249), App.ManifestKeyHolder.GetInt(155020) <> 0) = 0 Then
-            App.ComboRefresher.Refresh(cmb_Year, App.ManifestKeyHolder.GetInt(155024))
+            App.ComboRefresher.SetSelectedIndex(cmb_Year, App.ManifestKeyHolder.GetInt(155024))
             Exit Sub
         End If
         ' Each of the two recognised year texts maps _selectedRow to a code taken from a different
@@ -84,9 +84,9 @@ Partial Public Class frm_Reconcillation
             End If
             Dim OK1 As Integer = App.ManifestKeyHolder.GetInt(155036)
             Dim ShareType As String = App.ManifestDataHolder.GetString2(81708)
-            If App.DataSetCounter.Count(App.DataSetAccessor.Current(_reconcileData)) > App.ManifestKeyHolder.GetInt(155040) Then
-                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)))) > App.ManifestKeyHolder.GetInt(155044) Then
-                    For Each rowReconcillation As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230533), App.IndexFormatter.ToText(_selectedRow)), ""))
+            If App.DataSetCounter.Count(App.DataSetAccessor.GetTables(_reconcileData)) > App.ManifestKeyHolder.GetInt(155040) Then
+                If App.RowCounter.Count(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_reconcileData), App.ManifestDataHolder.GetString2(12940)))) > App.ManifestKeyHolder.GetInt(155044) Then
+                    For Each rowReconcillation As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_reconcileData), App.ManifestDataHolder.GetString2(12940)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230533), App.IndexFormatter.ToText(_selectedRow)), ""))
                         Dim typeIndex As Integer = cmb_Type.Items.Add(App.StringJoiner.Concat(App.StringJoiner.Concat(App.FilterBuilder3.BuildFilter(ShareType, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(rowReconcillation, App.ManifestDataHolder.GetString2(230546))), App.ManifestDataHolder.GetString2(6934)), App.RowFieldReader.GetColumnValue(rowReconcillation, App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230592)))
                         cmb_Type.ItemData.Add(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowReconcillation, App.ManifestDataHolder.GetString2(96981))))
                         OK1 = OK1 + App.ManifestKeyHolder.GetInt(155052)
@@ -148,8 +148,8 @@ Partial Public Class frm_Reconcillation
                 ' Label26 and strHeader read the same column from the reconciliation row for the
                 ' selected type item, with row indices from separate constants. strHeader then
                 ' narrows both the opening and closing row filters below.
-                App.LabelTextSetter.SetText(Label26, App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155128)), App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230630)))
-                Dim strHeader As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155132)), App.ManifestDataHolder.GetString2(230567)))
+                App.LabelTextSetter.SetText(Label26, App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155128)), App.ManifestDataHolder.GetString2(230567))), App.ManifestDataHolder.GetString2(230630)))
+                Dim strHeader As String = App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_reconcileData), App.ManifestDataHolder.GetString2(12940)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230623), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155132)), App.ManifestDataHolder.GetString2(230567)))
                 Dim objDataSet As DataSet = App.DataSetFactory.CreateDataSet()
                 ' These start from stored constants and each loop adds every matching row to them.
                 ' For example, two rows of 4,000 and 6,000 shares give an opening of 10,000 plus
@@ -167,14 +167,14 @@ Partial Public Class frm_Reconcillation
 
                 ' GEYear comes from the objDataSet row for the selected type item and keys both
                 ' the opening and closing filters.
-                Dim GEYear As Integer = App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230741), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155172)), App.ManifestDataHolder.GetString2(230546)))
+                Dim GEYear As Integer = App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.StringConverter.ToText(App.StringJoiner2.Join(App.StringJoiner2.Join(App.ManifestDataHolder.GetString2(230741), App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))), "")))(App.ManifestKeyHolder.GetInt(155172)), App.ManifestDataHolder.GetString2(230546)))
 
                 If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(25800), App.ManifestKeyHolder.GetInt(155176) <> 0) = 0 Then
                     ' Opening rows are filtered on DefaultNumberFormat as text. That is the same
                     ' setting the other year option maps to in OnYearSelected, so for this year
                     ' the opening is the sum of that other year's rows for the same GEYear and
                     ' header.
-                    For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(230748), App.IndexFormatter.ToText(GEYear), App.ManifestDataHolder.GetString2(230771), App.AppSettings.DefaultNumberFormat, App.ManifestDataHolder.GetString2(230794), strHeader, App.ManifestDataHolder.GetString2(12688)}))
+                    For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(230748), App.IndexFormatter.ToText(GEYear), App.ManifestDataHolder.GetString2(230771), App.AppSettings.DefaultNumberFormat, App.ManifestDataHolder.GetString2(230794), strHeader, App.ManifestDataHolder.GetString2(12688)}))
                         NumOpening += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230833)))))
                         ValOpening += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230874)))))
                     Next
@@ -192,7 +192,7 @@ Partial Public Class frm_Reconcillation
 
                 ' Closing rows are filtered on _selectedRow. It is 0 until OnYearSelected sets it,
                 ' and it keeps its last value when the year text matches neither option there.
-                For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(230748), App.IndexFormatter.ToText(GEYear), App.ManifestDataHolder.GetString2(230771), App.IndexFormatter.ToText(_selectedRow), App.ManifestDataHolder.GetString2(230794), strHeader, App.ManifestDataHolder.GetString2(12688)}))
+                For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(objDataSet), App.ManifestDataHolder.GetString2(230712)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(230748), App.IndexFormatter.ToText(GEYear), App.ManifestDataHolder.GetString2(230771), App.IndexFormatter.ToText(_selectedRow), App.ManifestDataHolder.GetString2(230794), strHeader, App.ManifestDataHolder.GetString2(12688)}))
                     NumClosing += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230833)))))
                     ValClosing += App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230874)))))
                 Next
@@ -201,14 +201,14 @@ Partial Public Class frm_Reconcillation
 
                 ' When the offering data fails this count check nothing here is cleared, so the
                 ' increase, decrease and ending boxes keep whatever they showed before.
-                If App.DataSetCounter.Count(App.DataSetAccessor.Current(_offeringData)) > App.ManifestKeyHolder.GetInt(155268) Then
+                If App.DataSetCounter.Count(App.DataSetAccessor.GetTables(_offeringData)) > App.ManifestKeyHolder.GetInt(155268) Then
 
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(155272) Then
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(155272) Then
 
                         ' Every matching offering row overwrites these fields rather than adding
                         ' to them, so when one type has several rows the last one wins. The
                         ' opening and closing loops above sum instead.
-                        For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688)))
+                        For Each dr_fetch As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_offeringData), App.ManifestDataHolder.GetString2(223501)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(230915), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type))))), App.ManifestDataHolder.GetString2(12688)))
                             App.ControlTextWriter.SetText(txt_IncNumPublicOffering, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230936)))))))
                             App.ControlTextWriter.SetText(txt_IncNumBonusShares, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(230977)))))))
                             App.ControlTextWriter.SetText(txt_IncNumRights, App.DoubleFormatter.Format(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr_fetch, App.ManifestDataHolder.GetString2(231012)))))))

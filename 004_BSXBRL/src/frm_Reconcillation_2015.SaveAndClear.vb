@@ -36,7 +36,7 @@ Partial Public Class frm_Reconcillation_2015
 
             ' The type is the ItemData entry at the combo's selected index, the item's stored
             ' value rather than its displayed text.
-            Dim p_para1 As OleDbParameter = App.ParameterFactory2.Add(App.CommandAccessor.GetParameters(p_command), App.ManifestDataHolder.GetString2(227570), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type)))))
+            Dim p_para1 As OleDbParameter = App.ParameterFactory2.Add(App.CommandAccessor.GetParameters(p_command), App.ManifestDataHolder.GetString2(227570), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(cmb_Type.ItemData, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Type)))))
             ' Each box's text goes through AsString and NumberConverter.Format before binding, so
             ' the bound value is Format's result, not the raw input.
             Dim p_para2 As OleDbParameter = App.ParameterFactory2.Add(App.CommandAccessor.GetParameters(p_command), App.ManifestDataHolder.GetString2(226270), App.NumberConverter.Format(App.StringConverter2.AsString(App.TextBoxReader.GetText(txt_IncNumPublicOffering))))
@@ -119,49 +119,49 @@ Partial Public Class frm_Reconcillation_2015
     ''' SaveReconciliation to be handled like the rest.
     ''' </summary>
     Private Sub AddRequiredValidators()
-        App.ControlBackColorSetter.Add(txt_IncNumPublicOffering, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumBonusShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumRights, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumPlacement, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumAllotment, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumOthPlacement, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumOthAllotment, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumEmployee, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValEmployee, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumCash, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumAmalgamation, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumOtherShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumSecurities, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncNumTotal, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumPublicOffering, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumBonusShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumRights, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumPlacement, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumAllotment, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumOthPlacement, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumOthAllotment, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumEmployee, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValEmployee, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumCash, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumAmalgamation, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumOtherShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumSecurities, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncNumTotal, App.ColorProvider.GetColor())
 
-        App.ControlBackColorSetter.Add(txt_IncValPublicOffering, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValBonusShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValRights, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValPlacement, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValAllotment, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValOthPlacement, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValOthAllotment, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValCash, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValAmalgamation, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValOtherShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValSecurities, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_IncValTotal, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValPublicOffering, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValBonusShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValRights, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValPlacement, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValAllotment, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValOthPlacement, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValOthAllotment, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValCash, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValAmalgamation, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValOtherShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValSecurities, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_IncValTotal, App.ColorProvider.GetColor())
 
 
-        App.ControlBackColorSetter.Add(txt_DecNumRedeemed, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecNumBoughtBack, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecNumOtherShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecNumTotal, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecNumRedeemed, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecNumBoughtBack, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecNumOtherShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecNumTotal, App.ColorProvider.GetColor())
 
-        App.ControlBackColorSetter.Add(txt_DecValRedeemed, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecValBoughtBack, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecValOtherShares, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_DecValTotal, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecValRedeemed, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecValBoughtBack, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecValOtherShares, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_DecValTotal, App.ColorProvider.GetColor())
 
-        App.ControlBackColorSetter.Add(txt_NumOpening, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_NumEnding, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_ValOpening, App.ColorProvider.GetColor())
-        App.ControlBackColorSetter.Add(txt_ValEnding, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_NumOpening, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_NumEnding, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_ValOpening, App.ColorProvider.GetColor())
+        App.ControlBackColorSetter.SetBackColor(txt_ValEnding, App.ColorProvider.GetColor())
 
     End Sub
 
@@ -247,12 +247,12 @@ Partial Public Class frm_Reconcillation_2015
     ''' even when the method returns early.
     ''' </summary>
     Private Sub RefreshDetails(sender As Object, e As EventArgs) Handles cmb_Year.SelectedIndexChanged
-        App.ComboBinder.Bind(App.ComboItemsProvider.GetItems(cmb_Type))
-        App.ItemRecorder.Record(cmb_Type.ItemData)
+        App.ComboBinder.ClearItems(App.ComboItemsProvider.GetItems(cmb_Type))
+        App.ItemRecorder.Clear(cmb_Type.ItemData)
         ' When the year combo shows this entry, only the year combo is refreshed and no rows are
         ' read.
         If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(223249), App.ManifestKeyHolder.GetInt(141420) <> 0) = 0 Then
-            App.ComboRefresher.Refresh(cmb_Year, App.ManifestKeyHolder.GetInt(141424))
+            App.ComboRefresher.SetSelectedIndex(cmb_Year, App.ManifestKeyHolder.GetInt(141424))
             Return
         End If
         ' Nothing below runs unless CountChecker gives a non-zero result for the year text.
@@ -270,11 +270,11 @@ Partial Public Class frm_Reconcillation_2015
             Dim p_strSQL As String = App.ManifestDataHolder.GetString2(81708)
             ' The table-count and row-count checks come before the lookup by name and the Select.
             ' The row loop runs only when the DataSet holds tables and the named table holds rows.
-            If App.RowCounter.CountTables(App.DataSetAccessor.Current(ReconciliationData)) > App.ManifestKeyHolder.GetInt(141440) Then
-                If App.RowCounter.CountRows(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.Current(ReconciliationData), App.ManifestDataHolder.GetString2(12940)))) > App.ManifestKeyHolder.GetInt(141444) Then
+            If App.RowCounter.CountTables(App.DataSetAccessor.GetTables(ReconciliationData)) > App.ManifestKeyHolder.GetInt(141440) Then
+                If App.RowCounter.CountRows(App.RowCollectionProvider.GetRows(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ReconciliationData), App.ManifestDataHolder.GetString2(12940)))) > App.ManifestKeyHolder.GetInt(141444) Then
                     ' A Nothing filter from BuildFilter is replaced with an empty string before
                     ' Select.
-                    Dim p_rows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ReconciliationData), App.ManifestDataHolder.GetString2(12940)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230533), App.IndexFormatter.ToText(SelectedYear)), ""))
+                    Dim p_rows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ReconciliationData), App.ManifestDataHolder.GetString2(12940)), If(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230533), App.IndexFormatter.ToText(SelectedYear)), ""))
                     For Each dtsRow As DataRow In p_rows
                         ' Adds to cmb_Type the text built from two of the row's columns and fixed
                         ' strings. The next line adds another column's value to ItemData, so each

@@ -6,7 +6,7 @@ Public Class frm_SoftwareType
         XBRL.Type = XBRL.XBRLType.Normal
         App.AppSettings.IsCompact = False
 
-        App.FormCloser.IsInstalling(Me)
+        App.FormCloser.CloseForm(Me)
 
     End Sub
 
@@ -115,14 +115,14 @@ Public Class frm_SoftwareType
         XBRL.Type = XBRL.XBRLType.Multi
         ' Both install choices clear IsCompact, so only XBRL.Type tells them apart.
         App.AppSettings.IsCompact = 0
-        App.FormCloser.IsInstalling(Me)
+        App.FormCloser.CloseForm(Me)
 
     End Sub
 
     Private Sub frm_SoftwareType_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Enter continues with whatever XBRL.Type is already set.
         If e.KeyCode = Keys.Enter Then
-            App.FormCloser.IsInstalling(Me)
+            App.FormCloser.CloseForm(Me)
         End If
     End Sub
 

@@ -40,7 +40,7 @@ Partial Public Class frm_TagNotes
                 Dim keyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                 Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326460) - 1) {}
                 keyArgs(AppHelpers.EnumLookup.GetInt(326464)) = AppHelpers.EnumLookup.GetInt(326468)
-                If Not (AppHelpers.IntConverter.GetParentKey(server.ExecuteNonQueryNew(connection, AppHelpers.FilterBuilder2.Build(sqlStart, cellText, sqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326472) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326476) <> 0) = AppHelpers.EnumLookup.GetInt(326480)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(server.ExecuteNonQueryNew(connection, AppHelpers.FilterBuilder2.Build(sqlStart, cellText, sqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326472) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326476) <> 0) = AppHelpers.EnumLookup.GetInt(326480)) Then
                     Dim result As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                 End If
             Else
@@ -54,7 +54,7 @@ Partial Public Class frm_TagNotes
                         Dim deleteCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim deleteArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326504) - 1) {}
                         deleteArgs(AppHelpers.EnumLookup.GetInt(326508)) = AppHelpers.EnumLookup.GetInt(326512)
-                        Dim deletedCount As Integer = AppHelpers.IntConverter.GetParentKey(deleteServer.ExecuteNonQueryNew(deleteConnection, AppHelpers.FilterBuilder.BuildFilter(deleteSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(deleteCells, deleteArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                        Dim deletedCount As Integer = AppHelpers.IntConverter.ToInteger(deleteServer.ExecuteNonQueryNew(deleteConnection, AppHelpers.FilterBuilder.BuildFilter(deleteSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(deleteCells, deleteArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                         If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326516) <> 0) <> 0 Then
                             Dim deleteResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                         End If
@@ -71,7 +71,7 @@ Partial Public Class frm_TagNotes
                         insertParts(AppHelpers.EnumLookup.GetInt(326556)) = AppHelpers.ManifestDataHolder.GetString2(95323)
                         insertParts(AppHelpers.EnumLookup.GetInt(326560)) = AppHelpers.AppSettings.Original
                         insertParts(AppHelpers.EnumLookup.GetInt(326564)) = AppHelpers.ManifestDataHolder.GetString2(43345)
-                        If Not (AppHelpers.IntConverter.GetParentKey(insertServer.ExecuteNonQueryNew(insertConnection, AppHelpers.ArrayJoiner.JoinValues(insertParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326568) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326572) <> 0) = AppHelpers.EnumLookup.GetInt(326576)) Then
+                        If Not (AppHelpers.IntConverter.ToInteger(insertServer.ExecuteNonQueryNew(insertConnection, AppHelpers.ArrayJoiner.JoinValues(insertParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326568) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326572) <> 0) = AppHelpers.EnumLookup.GetInt(326576)) Then
                             Dim insertResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                     Else
@@ -95,7 +95,7 @@ Partial Public Class frm_TagNotes
                         Else
                             _roundingDigits = AppHelpers.EnumLookup.GetInt(326584)
                         End If
-                        Dim noteDataTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(326588))
+                        Dim noteDataTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(326588))
                         Dim filterStart As String = AppHelpers.ManifestDataHolder.GetString2(43199)
                         Dim filterCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim filterArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326592) - 1) {}
@@ -107,13 +107,13 @@ Partial Public Class frm_TagNotes
                             Dim clearCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim clearArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326608) - 1) {}
                             clearArgs(AppHelpers.EnumLookup.GetInt(326612)) = AppHelpers.EnumLookup.GetInt(326616)
-                            Dim clearedCount As Integer = AppHelpers.IntConverter.GetParentKey(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326620) <> 0) <> 0 Then
                                 Dim clearResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326624) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326628)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326636)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326644) - 1) {}
@@ -124,7 +124,7 @@ Partial Public Class frm_TagNotes
                             sqlParts(AppHelpers.EnumLookup.GetInt(326668)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
-                            Dim checkTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(326672))
+                            Dim checkTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(326672))
                             Dim checkFilterStart As String = AppHelpers.ManifestDataHolder.GetString2(43199)
                             Dim checkCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim checkArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326676) - 1) {}
@@ -143,13 +143,13 @@ Partial Public Class frm_TagNotes
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326724)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326736)) = AppHelpers.ManifestDataHolder.GetString2(322526)
-                                If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326740) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326744) <> 0) = AppHelpers.EnumLookup.GetInt(326748)) Then
+                                If Not (AppHelpers.IntConverter.ToInteger(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326740) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326744) <> 0) = AppHelpers.EnumLookup.GetInt(326748)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                                 End If
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326752) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326756)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326764)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326772) - 1) {}
@@ -160,7 +160,7 @@ Partial Public Class frm_TagNotes
                             sqlParts(AppHelpers.EnumLookup.GetInt(326796)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
-                        If Not (AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sqlText, AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326800) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326804) <> 0) = AppHelpers.EnumLookup.GetInt(326808)) Then
+                        If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sqlText, AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326800) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326804) <> 0) = AppHelpers.EnumLookup.GetInt(326808)) Then
                             Dim saveResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                         saveSelectedNode()
@@ -189,26 +189,26 @@ Partial Public Class frm_TagNotes
                             Dim parentCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent)
                             Dim parentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326944) - 1) {}
                             parentArgs(AppHelpers.EnumLookup.GetInt(326948)) = AppHelpers.EnumLookup.GetInt(326952)
-                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
+                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
                         Else
                             Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326956) - 1) {}
                             nodeArgs(AppHelpers.EnumLookup.GetInt(326960)) = AppHelpers.EnumLookup.GetInt(326964)
-                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
+                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
                             Dim totalCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(326968)))
                             Dim isSumRow As Boolean = AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(totalCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(326972) <> 0) = AppHelpers.EnumLookup.GetInt(326976)
                             Dim typeCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(326980)))
                             If isSumRow Or AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(typeCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447257)), AppHelpers.EnumLookup.GetInt(326984) <> 0) = AppHelpers.EnumLookup.GetInt(326988) Then
-                                detailRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(326992)), AppHelpers.ManifestDataHolder.GetString2(447326))
+                                detailRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(326992)), AppHelpers.ManifestDataHolder.GetString2(447326))
                                 For detailIndex = AppHelpers.EnumLookup.GetInt(326996) To detailRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(327344)
                                     detailRow = detailRows(detailIndex)
-                                    Dim rowId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(detailRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                                    Dim rowId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(detailRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                                     targetNode = GetNode(rowId, ResolveTargetNode(CalendarTree.CurrentNode))
                                     If targetNode IsNot Nothing Then
-                                        amountRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(327000)), AppHelpers.ManifestDataHolder.GetString2(447445))
+                                        amountRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(327000)), AppHelpers.ManifestDataHolder.GetString2(447445))
                                         For amountIndex = AppHelpers.EnumLookup.GetInt(327004) To amountRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(327008)
                                             amountRow = amountRows(amountIndex)
-                                            Dim amountId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(amountRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                                            Dim amountId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(amountRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                                             amountNode = GetNode(amountId, ResolveTargetNode(CalendarTree.CurrentNode))
                                             If amountNode IsNot Nothing Then
                                                 Exit For
@@ -272,7 +272,7 @@ Partial Public Class frm_TagNotes
                                         Dim prevDelCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim prevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327200) - 1) {}
                                         prevDelArgs(AppHelpers.EnumLookup.GetInt(327204)) = AppHelpers.EnumLookup.GetInt(327208)
-                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327196)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
+                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327196)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
                                         prevDelValues(AppHelpers.EnumLookup.GetInt(327212)) = ""
                                         Dim prevDelNewRow As DataRow = AppHelpers.RowAdder.AddRow(prevDelRows, prevDelValues)
                                         Dim delRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(DtDel)
@@ -280,7 +280,7 @@ Partial Public Class frm_TagNotes
                                         Dim delCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim delArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327224) - 1) {}
                                         delArgs(AppHelpers.EnumLookup.GetInt(327228)) = AppHelpers.EnumLookup.GetInt(327232)
-                                        delValues(AppHelpers.EnumLookup.GetInt(327220)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
+                                        delValues(AppHelpers.EnumLookup.GetInt(327220)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
                                         delValues(AppHelpers.EnumLookup.GetInt(327236)) = ""
                                         Dim delNewRow As DataRow = AppHelpers.RowAdder.AddRow(delRows, delValues)
                                         Dim prevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(Prevdt)
@@ -317,7 +317,7 @@ Partial Public Class frm_TagNotes
                         Dim highlightCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim highlightArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327348) - 1) {}
                         highlightArgs(AppHelpers.EnumLookup.GetInt(327352)) = AppHelpers.EnumLookup.GetInt(327356)
-                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
+                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
                         saveSelectedNode()
                     End If
                 Else
@@ -343,7 +343,7 @@ Partial Public Class frm_TagNotes
                         Else
                             _roundingDigits = AppHelpers.EnumLookup.GetInt(327376)
                         End If
-                        Dim labelDataTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(327380))
+                        Dim labelDataTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(327380))
                         Dim filterStart As String = AppHelpers.ManifestDataHolder.GetString2(43199)
                         Dim filterCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim filterArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327384) - 1) {}
@@ -355,13 +355,13 @@ Partial Public Class frm_TagNotes
                             Dim clearCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim clearArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327400) - 1) {}
                             clearArgs(AppHelpers.EnumLookup.GetInt(327404)) = AppHelpers.EnumLookup.GetInt(327408)
-                            Dim clearedCount As Integer = AppHelpers.IntConverter.GetParentKey(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327412) <> 0) <> 0 Then
                                 Dim clearResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327416) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327420)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327428)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327436) - 1) {}
@@ -372,7 +372,7 @@ Partial Public Class frm_TagNotes
                             sqlParts(AppHelpers.EnumLookup.GetInt(327460)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         Else
-                            Dim checkTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(327464))
+                            Dim checkTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(327464))
                             Dim checkFilterStart As String = AppHelpers.ManifestDataHolder.GetString2(43199)
                             Dim checkCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim checkArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327468) - 1) {}
@@ -391,13 +391,13 @@ Partial Public Class frm_TagNotes
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327516)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327528)) = AppHelpers.ManifestDataHolder.GetString2(322526)
-                                If Not (AppHelpers.IntConverter.GetParentKey(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327532) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327536) <> 0) = AppHelpers.EnumLookup.GetInt(327540)) Then
+                                If Not (AppHelpers.IntConverter.ToInteger(newRowServer.ExecuteNonQueryNew(newRowConnection, AppHelpers.ArrayJoiner.JoinValues(newRowParts), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327532) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327536) <> 0) = AppHelpers.EnumLookup.GetInt(327540)) Then
                                     Dim newRowResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                                 End If
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327544) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327548)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327556)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327564) - 1) {}
@@ -408,7 +408,7 @@ Partial Public Class frm_TagNotes
                             sqlParts(AppHelpers.EnumLookup.GetInt(327588)) = AppHelpers.ManifestDataHolder.GetString2(322526)
                             sqlText = AppHelpers.ArrayJoiner.JoinValues(sqlParts)
                         End If
-                        If Not (AppHelpers.IntConverter.GetParentKey(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sqlText, AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327592) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327596) <> 0) = AppHelpers.EnumLookup.GetInt(327600)) Then
+                        If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sqlText, AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(327592) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327596) <> 0) = AppHelpers.EnumLookup.GetInt(327600)) Then
                             Dim saveResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                         End If
                         saveSelectedNode()
@@ -437,26 +437,26 @@ Partial Public Class frm_TagNotes
                             Dim parentCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent)
                             Dim parentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327736) - 1) {}
                             parentArgs(AppHelpers.EnumLookup.GetInt(327740)) = AppHelpers.EnumLookup.GetInt(327744)
-                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
+                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
                         Else
                             Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327748) - 1) {}
                             nodeArgs(AppHelpers.EnumLookup.GetInt(327752)) = AppHelpers.EnumLookup.GetInt(327756)
-                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
+                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
                             Dim totalCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(327760)))
                             Dim isSumRow As Boolean = AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(totalCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(327764) <> 0) = AppHelpers.EnumLookup.GetInt(327768)
                             Dim typeCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(327772)))
                             If isSumRow Or AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(typeCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447257)), AppHelpers.EnumLookup.GetInt(327776) <> 0) = AppHelpers.EnumLookup.GetInt(327780) Then
-                                labelDetailRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(327784)), AppHelpers.ManifestDataHolder.GetString2(447326))
+                                labelDetailRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(327784)), AppHelpers.ManifestDataHolder.GetString2(447326))
                                 For labelDetailIndex = AppHelpers.EnumLookup.GetInt(327788) To labelDetailRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(328136)
                                     labelDetailRow = labelDetailRows(labelDetailIndex)
-                                    Dim rowId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelDetailRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                                    Dim rowId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelDetailRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                                     labelTargetNode = GetNode(rowId, ResolveTargetNode(CalendarTree.CurrentNode))
                                     If labelTargetNode IsNot Nothing Then
-                                        labelAmountRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(327792)), AppHelpers.ManifestDataHolder.GetString2(447445))
+                                        labelAmountRows = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(327792)), AppHelpers.ManifestDataHolder.GetString2(447445))
                                         For labelAmountIndex = AppHelpers.EnumLookup.GetInt(327796) To labelAmountRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(327800)
                                             labelAmountRow = labelAmountRows(labelAmountIndex)
-                                            Dim amountId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelAmountRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
+                                            Dim amountId As Integer = CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelAmountRow, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                                             labelAmountNode = GetNode(amountId, ResolveTargetNode(CalendarTree.CurrentNode))
                                             If labelAmountNode IsNot Nothing Then
                                                 Exit For
@@ -520,7 +520,7 @@ Partial Public Class frm_TagNotes
                                         Dim prevDelCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim prevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327992) - 1) {}
                                         prevDelArgs(AppHelpers.EnumLookup.GetInt(327996)) = AppHelpers.EnumLookup.GetInt(328000)
-                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327988)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
+                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327988)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
                                         prevDelValues(AppHelpers.EnumLookup.GetInt(328004)) = ""
                                         Dim prevDelNewRow As DataRow = AppHelpers.RowAdder.AddRow(prevDelRows, prevDelValues)
                                         Dim delRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(DtDel)
@@ -528,7 +528,7 @@ Partial Public Class frm_TagNotes
                                         Dim delCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim delArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328016) - 1) {}
                                         delArgs(AppHelpers.EnumLookup.GetInt(328020)) = AppHelpers.EnumLookup.GetInt(328024)
-                                        delValues(AppHelpers.EnumLookup.GetInt(328012)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
+                                        delValues(AppHelpers.EnumLookup.GetInt(328012)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
                                         delValues(AppHelpers.EnumLookup.GetInt(328028)) = ""
                                         Dim delNewRow As DataRow = AppHelpers.RowAdder.AddRow(delRows, delValues)
                                         Dim prevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(Prevdt)
@@ -565,7 +565,7 @@ Partial Public Class frm_TagNotes
                         Dim highlightCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim highlightArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328140) - 1) {}
                         highlightArgs(AppHelpers.EnumLookup.GetInt(328144)) = AppHelpers.EnumLookup.GetInt(328148)
-                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
+                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
                         saveSelectedNode()
                     Else
                         Dim isFootNoteColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(328152)
@@ -578,7 +578,7 @@ Partial Public Class frm_TagNotes
                             Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim firstKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328164) - 1) {}
                             firstKeyArgs(AppHelpers.EnumLookup.GetInt(328168)) = AppHelpers.EnumLookup.GetInt(328172)
-                            If Not (AppHelpers.IntConverter.GetParentKey(firstServer.ExecuteNonQueryNew(firstConnection, AppHelpers.FilterBuilder2.Build(firstSqlStart, firstCellText, firstSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(firstKeyCells, firstKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328176) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328180) <> 0) = AppHelpers.EnumLookup.GetInt(328184)) Then
+                            If Not (AppHelpers.IntConverter.ToInteger(firstServer.ExecuteNonQueryNew(firstConnection, AppHelpers.FilterBuilder2.Build(firstSqlStart, firstCellText, firstSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(firstKeyCells, firstKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328176) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328180) <> 0) = AppHelpers.EnumLookup.GetInt(328184)) Then
                                 Dim firstResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim secondServer As RemoteClass.RemoteServer = _remoteServer
@@ -589,7 +589,7 @@ Partial Public Class frm_TagNotes
                             Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim secondKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328188) - 1) {}
                             secondKeyArgs(AppHelpers.EnumLookup.GetInt(328192)) = AppHelpers.EnumLookup.GetInt(328196)
-                            If Not (AppHelpers.IntConverter.GetParentKey(secondServer.ExecuteNonQueryNew(secondConnection, AppHelpers.FilterBuilder2.Build(secondSqlStart, secondCellText, secondSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(secondKeyCells, secondKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328200) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328204) <> 0) = AppHelpers.EnumLookup.GetInt(328208)) Then
+                            If Not (AppHelpers.IntConverter.ToInteger(secondServer.ExecuteNonQueryNew(secondConnection, AppHelpers.FilterBuilder2.Build(secondSqlStart, secondCellText, secondSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(secondKeyCells, secondKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328200) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328204) <> 0) = AppHelpers.EnumLookup.GetInt(328208)) Then
                                 Dim secondResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                         End If
@@ -608,10 +608,10 @@ Partial Public Class frm_TagNotes
                 addNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(296251), statementNode, AppHelpers.EnumLookup.GetInt(328224) <> 0)
                 Dim messageLabel As Label = lbl_Message
                 Dim formulaPrefix As String = AppHelpers.ManifestDataHolder.GetString2(448505)
-                amount = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(328228))))) - AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(addNode.Cells, AppHelpers.EnumLookup.GetInt(328232)))))
+                amount = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(328228))))) - AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(addNode.Cells, AppHelpers.EnumLookup.GetInt(328232)))))
                 Dim formulaAmount As String = AppHelpers.DoubleBoxer.FormatAmount(amount)
                 Dim subFormulaPrefix As String = AppHelpers.ManifestDataHolder.GetString2(296379)
-                amount = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(328236))))) - AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(addNode.Cells, AppHelpers.EnumLookup.GetInt(328240)))))
+                amount = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(328236))))) - AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(addNode.Cells, AppHelpers.EnumLookup.GetInt(328240)))))
                 AppHelpers.LabelTextSetter.SetText(messageLabel, AppHelpers.FilterBuilder2.Build(formulaPrefix, formulaAmount, subFormulaPrefix, AppHelpers.DoubleBoxer.FormatAmount(amount)))
             Catch ex As Exception
                 AppHelpers.LabelTextSetter.SetText(lbl_Message, "")
@@ -623,10 +623,10 @@ Partial Public Class frm_TagNotes
                 Dim componentsNode As TreeGridNode = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(296507), equityNode, AppHelpers.EnumLookup.GetInt(328252) <> 0)
                 Dim messageLabel As Label = lbl_Message
                 Dim formulaPrefix As String = AppHelpers.ManifestDataHolder.GetString2(296534)
-                amount = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(componentsNode.Cells, AppHelpers.EnumLookup.GetInt(328256)))))
+                amount = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(componentsNode.Cells, AppHelpers.EnumLookup.GetInt(328256)))))
                 Dim formulaAmount As String = AppHelpers.DoubleBoxer.FormatAmount(amount)
                 Dim subFormulaPrefix As String = AppHelpers.ManifestDataHolder.GetString2(296379)
-                amount = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(componentsNode.Cells, AppHelpers.EnumLookup.GetInt(328260)))))
+                amount = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(componentsNode.Cells, AppHelpers.EnumLookup.GetInt(328260)))))
                 AppHelpers.LabelTextSetter.SetText(messageLabel, AppHelpers.FilterBuilder2.Build(formulaPrefix, formulaAmount, subFormulaPrefix, AppHelpers.DoubleBoxer.FormatAmount(amount)))
             Catch ex As Exception
                 AppHelpers.LabelTextSetter.SetText(lbl_Message, "")

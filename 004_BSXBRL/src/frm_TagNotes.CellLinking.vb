@@ -59,10 +59,10 @@ Partial Public Class frm_TagNotes
             Dim drPrevDel As DataRowCollection = App.RowCollectionProvider.GetRows(PrevDtDel)
             ' The delete-tracking tables get only the node's id and an empty string, with no
             ' amount or address.
-            Dim DatDel As DataRow = App.RowAdder.AddRow(drPrevDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328456)}, Nothing))), ""})
+            Dim DatDel As DataRow = App.RowAdder.AddRow(drPrevDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328456)}, Nothing))), ""})
 
             Dim drDel As DataRowCollection = App.RowCollectionProvider.GetRows(DtDel)
-            Dim RowDelOne As DataRow = App.RowAdder.AddRow(drDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328480)}, Nothing))), ""})
+            Dim RowDelOne As DataRow = App.RowAdder.AddRow(drDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328480)}, Nothing))), ""})
 
             Dim drPrev As DataRowCollection = App.RowCollectionProvider.GetRows(Prevdt)
             Dim insertDOne As DataRow = App.RowAdder.AddRow(drPrev, New Object() {App.EnumLookup.GetInt(328496), App.NumberConverter.Format(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), Nothing, App.ManifestDataHolder.GetString2(446219), New Object() {App.EnumLookup.GetInt(328512)}, Nothing, Nothing, Nothing))), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, App.EnumLookup.GetInt(328520))), "", App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, App.EnumLookup.GetInt(328532)))), ""})
@@ -80,7 +80,7 @@ Partial Public Class frm_TagNotes
             App.FormDataBinder.Attach(App.FormRegistry.FillTupleForm, App.FormRegistry.MainForm)
             ' The id comes from a node found by name from the whole tree. That same name string is
             ' passed as the form's first argument.
-            App.FormRegistry.FillTupleForm.SetFormFromID(App.ManifestDataHolder.GetString2(422588), App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(GetNodeByName(App.ManifestDataHolder.GetString2(422588), Nothing, App.EnumLookup.GetInt(328596) <> 0)), New Object() {App.EnumLookup.GetInt(328608)}, Nothing))))
+            App.FormRegistry.FillTupleForm.SetFormFromID(App.ManifestDataHolder.GetString2(422588), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(GetNodeByName(App.ManifestDataHolder.GetString2(422588), Nothing, App.EnumLookup.GetInt(328596) <> 0)), New Object() {App.EnumLookup.GetInt(328608)}, Nothing))))
             App.FormShower.ShowForm(App.FormRegistry.FillTupleForm)
 
         ElseIf CalendarTree.CurrentNode.HasChildren = False Then
@@ -99,15 +99,15 @@ Partial Public Class frm_TagNotes
                 App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(SelNode.Cells, App.EnumLookup.GetInt(328648)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(111879)), App.EnumLookup.GetInt(328652) <> 0) <> App.EnumLookup.GetInt(328656) And
                 App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(SelNode.Cells, App.EnumLookup.GetInt(328660)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(448738)), App.EnumLookup.GetInt(328664) <> 0) <> App.EnumLookup.GetInt(328668) Then
                 If IsLinkedNode(CalendarTree.CurrentNode) Then
-                    Dim hcuNode As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(328672))
+                    Dim hcuNode As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(328672))
                     Dim strConcpt As String = App.ManifestDataHolder.GetString2(46450)
                     ' Select returns an array that is indexed straight away. If no row in hcuNode
                     ' matches the node's id, the empty array throws here before any warning is
                     ' shown.
-                    Dim li_Cell As Integer = CInt(App.IntegerConverter.RoundValue(App.NumberConverter.Format(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(hcuNode, App.FilterBuilder.BuildFilter(strConcpt, App.DoubleBoxer.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328684)}, Nothing))))))(App.EnumLookup.GetInt(328688)), App.ManifestDataHolder.GetString2(446139))))))
+                    Dim li_Cell As Integer = CInt(App.IntegerConverter.RoundValue(App.NumberConverter.Format(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(hcuNode, App.FilterBuilder.BuildFilter(strConcpt, App.DoubleBoxer.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(328684)}, Nothing))))))(App.EnumLookup.GetInt(328688)), App.ManifestDataHolder.GetString2(446139))))))
                     ' The warning applies only when both tables give the expected row counts for
                     ' li_Cell. Otherwise the click goes on to store the link with no message.
-                    If App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(328692)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43199), App.IndexBoxer.ToText(li_Cell))).Length = App.EnumLookup.GetInt(328696) And App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(328700)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43199), App.IndexBoxer.ToText(li_Cell))).Length = App.EnumLookup.GetInt(328704) Then
+                    If App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(328692)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43199), App.IndexBoxer.ToText(li_Cell))).Length = App.EnumLookup.GetInt(328696) And App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(328700)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43199), App.IndexBoxer.ToText(li_Cell))).Length = App.EnumLookup.GetInt(328704) Then
                         ' Only the two combo selections also used for the balance display block
                         ' the click. Any other selection falls through and stores the link.
                         If App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.EnumLookup.GetInt(328708) <> 0) = 0 Then
@@ -180,7 +180,7 @@ Partial Public Class frm_TagNotes
                 ' not on the active cell itself. The colour change on the line above applies to
                 ' the active range.
                 Dim targetCell As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.ControlHandleGetter.GetCells(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.CellTypeReader.GetRowIndex(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) + AfterRow, App.CellTypeResolver.GetColumnIndex(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) + AfterColumn), Nothing, App.ManifestDataHolder.GetString2(297320), New Object() {}, Nothing, Nothing, Nothing)
-                App.ComMethodInvoker.InvokeMethod(targetCell, Nothing, App.ManifestDataHolder.GetString2(297337), New Object() {App.EnumLookup.GetInt(328856)}, Nothing, Nothing, App.EnumLookup.GetInt(328860) <> 0, App.EnumLookup.GetInt(328864) <> 0)
+                App.ComMethodInvoker.InvokeSet(targetCell, Nothing, App.ManifestDataHolder.GetString2(297337), New Object() {App.EnumLookup.GetInt(328856)}, Nothing, Nothing, App.EnumLookup.GetInt(328860) <> 0, App.EnumLookup.GetInt(328864) <> 0)
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheetObject(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.EnumLookup.GetInt(328868) <> 0)
 
                 ' These four rows are built after the sheet edits, so they read the values the
@@ -230,27 +230,27 @@ Partial Public Class frm_TagNotes
                 ' the parent's id. All other nodes write their own amounts.
                 If blnIsParentGroup Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Parent.Cells, App.EnumLookup.GetInt(329332)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447111)), App.EnumLookup.GetInt(329336) <> 0) = App.EnumLookup.GetInt(329340) Then
                     ' The parent's id is passed here, not the clicked node's.
-                    AppendNodeRows(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), New Object() {App.EnumLookup.GetInt(329352)}, Nothing))))))
+                    AppendNodeRows(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), New Object() {App.EnumLookup.GetInt(329352)}, Nothing))))))
                 Else
                     ' The clicked node's own id and node are passed. The schedule step below runs
                     ' only in this branch.
-                    WriteNodeAmounts(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(329364)}, Nothing))))), CalendarTree.CurrentNode)
+                    WriteNodeAmounts(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(329364)}, Nothing))))), CalendarTree.CurrentNode)
                     ' Schedule propagation happens only when the resolved node matches one of
                     ' these two keys.
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, App.EnumLookup.GetInt(329368)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447192)), App.EnumLookup.GetInt(329372) <> 0) = App.EnumLookup.GetInt(329376) Or
                         App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, App.EnumLookup.GetInt(329380)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447257)), App.EnumLookup.GetInt(329384) <> 0) = App.EnumLookup.GetInt(329388) Then
-                        Dim drSchedule As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(329392)), App.ManifestDataHolder.GetString2(447326))
+                        Dim drSchedule As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(329392)), App.ManifestDataHolder.GetString2(447326))
                         For Each drRow As DataRow In drSchedule
                             ' A schedule row whose id resolves to no node is skipped.
-                            Dim targetNode As TreeGridNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                            Dim targetNode As TreeGridNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                             If targetNode IsNot Nothing Then
                                 Dim totalNode As TreeGridNode
-                                Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(329400)), App.ManifestDataHolder.GetString2(447445))
+                                Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(329400)), App.ManifestDataHolder.GetString2(447445))
                                 ' The first source row that resolves to a node decides matchNode.
                                 ' When none resolves, or the total node is missing, the target is
                                 ' left unchanged.
                                 For Each drSrc As DataRow In drSource
-                                    matchNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                                    matchNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                                     If matchNode IsNot Nothing Then
                                         Exit For
                                     End If
@@ -281,10 +281,10 @@ Partial Public Class frm_TagNotes
                                 Dim RowTargetSecond As DataRow = App.RowAdder.AddRow(drTargetSecond, New Object() {App.EnumLookup.GetInt(329548), App.NumberConverter.Format(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(App.NodeAccessor.GetCells(targetNode), Nothing, App.ManifestDataHolder.GetString2(446219), New Object() {App.EnumLookup.GetInt(329564)}, Nothing, Nothing, Nothing))), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(329572)))))), "", App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(329584)))))), ""})
 
                                 Dim drTargetPrevDel As DataRowCollection = App.RowCollectionProvider.GetRows(PrevDtDel)
-                                Dim RowTargetPrevDel As DataRow = App.RowAdder.AddRow(drTargetPrevDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(329608)}, Nothing))), ""})
+                                Dim RowTargetPrevDel As DataRow = App.RowAdder.AddRow(drTargetPrevDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(329608)}, Nothing))), ""})
 
                                 Dim drTargetDel As DataRowCollection = App.RowCollectionProvider.GetRows(DtDel)
-                                Dim RowTargetDel As DataRow = App.RowAdder.AddRow(drTargetDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(329632)}, Nothing))), ""})
+                                Dim RowTargetDel As DataRow = App.RowAdder.AddRow(drTargetDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(329632)}, Nothing))), ""})
 
                                 Dim drTargetPrev As DataRowCollection = App.RowCollectionProvider.GetRows(Prevdt)
                                 Dim RowTargetPrev As DataRow = App.RowAdder.AddRow(drTargetPrev, New Object() {App.EnumLookup.GetInt(329648), App.NumberConverter.Format(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(App.NodeAccessor.GetCells(targetNode), Nothing, App.ManifestDataHolder.GetString2(446219), New Object() {App.EnumLookup.GetInt(329664)}, Nothing, Nothing, Nothing))), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(329672)))))), "", App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(329684)))))), ""})
@@ -325,7 +325,7 @@ Partial Public Class frm_TagNotes
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheetObject(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.EnumLookup.GetInt(329792) <> 0)
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheetObject(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.EnumLookup.GetInt(329796) <> 0)
                 Dim targetCell As Object = App.MemberInvoker2.InvokeSheetMember(App.ComInvoker.GetItem(App.ControlHandleGetter.GetCells(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.CellTypeReader.GetRowIndex(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) + AfterRow, App.CellTypeResolver.GetColumnIndex(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) + AfterColumn), Nothing, App.ManifestDataHolder.GetString2(297320), New Object() {}, Nothing, Nothing, Nothing)
-                App.ComMethodInvoker.InvokeMethod(targetCell, Nothing, App.ManifestDataHolder.GetString2(297337), New Object() {App.EnumLookup.GetInt(329812)}, Nothing, Nothing, App.EnumLookup.GetInt(329816) <> 0, App.EnumLookup.GetInt(329820) <> 0)
+                App.ComMethodInvoker.InvokeSet(targetCell, Nothing, App.ManifestDataHolder.GetString2(297337), New Object() {App.EnumLookup.GetInt(329812)}, Nothing, Nothing, App.EnumLookup.GetInt(329816) <> 0, App.EnumLookup.GetInt(329820) <> 0)
                 App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheetObject(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.EnumLookup.GetInt(329824) <> 0)
 
                 Dim drRowCurrent As DataRowCollection = App.RowCollectionProvider.GetRows(CType(App.IndexedItemReader.GetItem(CType(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), ArrayList), App.EnumLookup.GetInt(329828)), DataTable))
@@ -359,23 +359,23 @@ Partial Public Class frm_TagNotes
                     App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Parent.Cells, App.EnumLookup.GetInt(330276)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447034)), App.EnumLookup.GetInt(330280) <> 0) = App.EnumLookup.GetInt(330284)
                 If blnIsParentGroup Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Parent.Cells, App.EnumLookup.GetInt(330288)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447111)), App.EnumLookup.GetInt(330292) <> 0) = App.EnumLookup.GetInt(330296) Then
                     ' The parent's id is passed, as in the unlinked path.
-                    AppendNodeRows(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), New Object() {App.EnumLookup.GetInt(330308)}, Nothing))))))
+                    AppendNodeRows(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), New Object() {App.EnumLookup.GetInt(330308)}, Nothing))))))
                 Else
                     ' The clicked node's own id is used, and only this branch goes on to the
                     ' schedule update.
-                    WriteNodeAmounts(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(330320)}, Nothing))))), CalendarTree.CurrentNode)
+                    WriteNodeAmounts(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(330320)}, Nothing))))), CalendarTree.CurrentNode)
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, App.EnumLookup.GetInt(330324)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447192)), App.EnumLookup.GetInt(330328) <> 0) = App.EnumLookup.GetInt(330332) Or
                         App.StringComparer.CompareString(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, App.EnumLookup.GetInt(330336)))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(447257)), App.EnumLookup.GetInt(330340) <> 0) = App.EnumLookup.GetInt(330344) Then
-                        Dim drSchedule As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(330348)), App.ManifestDataHolder.GetString2(447326))
+                        Dim drSchedule As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(330348)), App.ManifestDataHolder.GetString2(447326))
                         For Each drRow As DataRow In drSchedule
-                            Dim targetNode As TreeGridNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                            Dim targetNode As TreeGridNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                             If targetNode IsNot Nothing Then
                                 Dim totalNode As TreeGridNode
-                                Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(330356)), App.ManifestDataHolder.GetString2(447445))
+                                Dim drSource As DataRow() = App.RowSelector2.Select(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(330356)), App.ManifestDataHolder.GetString2(447445))
                                 ' The first source row that resolves wins. When none resolves, or
                                 ' the total node is missing, the target is left unchanged.
                                 For Each drSrc As DataRow In drSource
-                                    pairNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                                    pairNode = GetNode(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drSrc, App.ManifestDataHolder.GetString2(26016)))))), ResolveTargetNode(CalendarTree.CurrentNode))
                                     If pairNode IsNot Nothing Then
                                         Exit For
                                     End If
@@ -400,10 +400,10 @@ Partial Public Class frm_TagNotes
                                 Dim RowTargetSecond As DataRow = App.RowAdder.AddRow(drTargetSecond, New Object() {App.EnumLookup.GetInt(330504), App.NumberConverter.Format(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(App.NodeAccessor.GetCells(targetNode), Nothing, App.ManifestDataHolder.GetString2(446219), New Object() {App.EnumLookup.GetInt(330520)}, Nothing, Nothing, Nothing))), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(330528)))))), "", App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(330540)))))), ""})
 
                                 Dim drTargetPrevDel As DataRowCollection = App.RowCollectionProvider.GetRows(PrevDtDel)
-                                Dim RowTargetPrevDel As DataRow = App.RowAdder.AddRow(drTargetPrevDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(330564)}, Nothing))), ""})
+                                Dim RowTargetPrevDel As DataRow = App.RowAdder.AddRow(drTargetPrevDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(330564)}, Nothing))), ""})
 
                                 Dim drTargetDel As DataRowCollection = App.RowCollectionProvider.GetRows(DtDel)
-                                Dim RowTargetDel As DataRow = App.RowAdder.AddRow(drTargetDel, New Object() {App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(330588)}, Nothing))), ""})
+                                Dim RowTargetDel As DataRow = App.RowAdder.AddRow(drTargetDel, New Object() {App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(targetNode), New Object() {App.EnumLookup.GetInt(330588)}, Nothing))), ""})
 
                                 Dim drTargetPrev As DataRowCollection = App.RowCollectionProvider.GetRows(Prevdt)
                                 Dim RowTargetPrev As DataRow = App.RowAdder.AddRow(drTargetPrev, New Object() {App.EnumLookup.GetInt(330604), App.NumberConverter.Format(App.KeyConverter.ToKey(App.MemberInvoker2.InvokeSheetMember(App.NodeAccessor.GetCells(targetNode), Nothing, App.ManifestDataHolder.GetString2(446219), New Object() {App.EnumLookup.GetInt(330620)}, Nothing, Nothing, Nothing))), App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(330628)))))), "", App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(targetNode.Cells, App.EnumLookup.GetInt(330640)))))), ""})
@@ -435,7 +435,7 @@ Partial Public Class frm_TagNotes
                     Dim secondNode As TreeGridNode = GetNodeByName(App.ManifestDataHolder.GetString2(296251), rootNode, App.EnumLookup.GetInt(330716) <> 0)
                     ' Each figure is firstNode's value minus secondNode's value in the same
                     ' column. For example, 1000 and 900 against 1000 and 950 show 0 and -50.
-                    App.LabelTextSetter.SetText(lbl_Message, App.FilterBuilder2.JoinParts(App.ManifestDataHolder.GetString2(448505), App.DoubleBoxer.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.EnumLookup.GetInt(330720))))) - App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.EnumLookup.GetInt(330724)))))), App.ManifestDataHolder.GetString2(296379), App.DoubleBoxer.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.EnumLookup.GetInt(330728))))) - App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.EnumLookup.GetInt(330732))))))))
+                    App.LabelTextSetter.SetText(lbl_Message, App.FilterBuilder2.JoinParts(App.ManifestDataHolder.GetString2(448505), App.DoubleBoxer.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.EnumLookup.GetInt(330720))))) - App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.EnumLookup.GetInt(330724)))))), App.ManifestDataHolder.GetString2(296379), App.DoubleBoxer.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.EnumLookup.GetInt(330728))))) - App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.EnumLookup.GetInt(330732))))))))
                 Catch ss As Exception
                     ' Any exception while finding the nodes, parsing their cells or building the
                     ' text lands here. The label is cleared so an old total is not left on screen,
@@ -452,7 +452,7 @@ Partial Public Class frm_TagNotes
                     Dim resultNode As TreeGridNode = GetNodeByName(App.ManifestDataHolder.GetString2(296507), rootNode, App.EnumLookup.GetInt(330744) <> 0)
                     ' Unlike the other selection, no difference is computed here. Both numbers
                     ' come from resultNode alone.
-                    App.LabelTextSetter.SetText(lbl_Message, App.FilterBuilder2.JoinParts(App.ManifestDataHolder.GetString2(296534), App.DoubleBoxer.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(resultNode.Cells, App.EnumLookup.GetInt(330748)))))), App.ManifestDataHolder.GetString2(296379), App.DoubleBoxer.ToText(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(resultNode.Cells, App.EnumLookup.GetInt(330752))))))))
+                    App.LabelTextSetter.SetText(lbl_Message, App.FilterBuilder2.JoinParts(App.ManifestDataHolder.GetString2(296534), App.DoubleBoxer.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(resultNode.Cells, App.EnumLookup.GetInt(330748)))))), App.ManifestDataHolder.GetString2(296379), App.DoubleBoxer.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(resultNode.Cells, App.EnumLookup.GetInt(330752))))))))
                 Catch yy As Exception
                     ' As with the other selection, failures clear the label and show a message
                     ' instead of propagating out of the handler.
@@ -463,7 +463,7 @@ Partial Public Class frm_TagNotes
             ' Highlighting applies only to sub-schedule or linked nodes. It also runs when the
             ' user declined the overwrite prompt above.
             If IsSubScheduleNode(CalendarTree.CurrentNode) Or IsLinkedNode(CalendarTree.CurrentNode) Then
-                Dim blnHighlighted As Boolean = ApplyNodeHighlight(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(330764)}, Nothing))))))
+                Dim blnHighlighted As Boolean = ApplyNodeHighlight(CInt(App.IntegerConverter.RoundValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), New Object() {App.EnumLookup.GetInt(330764)}, Nothing))))))
             End If
         End If
     End Sub

@@ -17,7 +17,7 @@ Partial Class frm_TagNotes
             cellArgs(AppHelpers.EnumLookup.GetInt(336368)) = AppHelpers.EnumLookup.GetInt(336372)
             ' The cell value is parsed as a number, rounded and then truncated by Fix, so a
             ' value like 2.6 becomes 3 before it reaches ApplyNodeHighlight.
-            ApplyNodeHighlight(CInt(Fix(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, cellArgs, Nothing)))))))
+            ApplyNodeHighlight(CInt(Fix(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, cellArgs, Nothing)))))))
         End If
     End Sub
 
@@ -45,7 +45,7 @@ Partial Class frm_TagNotes
                     ' exported file carries this state.
                     sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336380) <> 0)
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336380) <> 0)
                     End While
                 Finally
                     ' The enumerator is disposed even when a protection call throws part way
@@ -103,7 +103,7 @@ Partial Class frm_TagNotes
                     ' carries this state. The same loop appears in ExportSpreadsheet.
                     sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetProtection(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336396) <> 0)
+                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336396) <> 0)
                     End While
                 Finally
                     ' The enumerator is disposed even if setting protection throws part way
@@ -123,7 +123,7 @@ Partial Class frm_TagNotes
                     ' First pass over the tagged rows. It has no per-row Try, so one bad row
                     ' ends this pass and jumps to the outer Catch. That skips the later
                     ' passes, the save and showing Excel.
-                    rowEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336408))))
+                    rowEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336408))))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(rowEnumerator)
                         row = CType(AppHelpers.EnumeratorCurrent.GetCurrent(rowEnumerator), DataRow)
                         cellRef = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(296119)))))
@@ -167,11 +167,11 @@ Partial Class frm_TagNotes
                             ' The notes table and filter field are fetched again for every
                             ' row. A change to the DataSet during the loop is picked up on the
                             ' next row.
-                            Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336484))
+                            Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336484))
                             Dim filterField As String = AppHelpers.ManifestDataHolder.GetString2(46450)
                             ' The note id is read as a Double and boxed into the filter text,
                             ' so the filter compares against its numeric form.
-                            noteId = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(295252))))
+                            noteId = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(295252))))
                             ' The filter result is indexed directly. If fewer notes match than
                             ' that position needs, this throws, and the whole first pass
                             ' stops.
@@ -188,7 +188,7 @@ Partial Class frm_TagNotes
                 Try
                     ' Second pass. Each row has its own Try, so a failing row is logged and
                     ' the loop moves on to the next row.
-                    copyEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336496))))
+                    copyEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336496))))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(copyEnumerator)
                         copyRow = CType(AppHelpers.EnumeratorCurrent.GetCurrent(copyEnumerator), DataRow)
                         copyCellRef = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(copyRow, AppHelpers.ManifestDataHolder.GetString2(296138)))))
@@ -268,11 +268,11 @@ Partial Class frm_TagNotes
                                 Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(454395)
                                 Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336680) - 1) {}
                                 Dim valueSlot As Integer = AppHelpers.EnumLookup.GetInt(336684)
-                                Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336688))
+                                Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336688))
                                 Dim filterField As String = AppHelpers.ManifestDataHolder.GetString2(46450)
                                 ' noteId is shared across all passes and is overwritten for
                                 ' every row before its lookup.
-                                noteId = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(copyRow, AppHelpers.ManifestDataHolder.GetString2(295252))))
+                                noteId = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(copyRow, AppHelpers.ManifestDataHolder.GetString2(295252))))
                                 valueArgs(valueSlot) = AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](notesTable, AppHelpers.FilterBuilder.BuildFilter(filterField, AppHelpers.DoubleBoxer.Box(noteId)))(AppHelpers.EnumLookup.GetInt(336692)), AppHelpers.ManifestDataHolder.GetString2(45964)))
                                 AppHelpers.MemberInvoker.CallMember(valueCell, Nothing, valueMember, valueArgs, Nothing, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(336696) <> 0)
                             Catch ex As Exception
@@ -290,7 +290,7 @@ Partial Class frm_TagNotes
                 Try
                     ' Third pass. It reads the same reference column as the first pass, so
                     ' those cells are written again, this time with per-row error handling.
-                    valueEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336700))))
+                    valueEnumerator = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336700))))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(valueEnumerator)
                         Dim valueRow As DataRow = CType(AppHelpers.EnumeratorCurrent.GetCurrent(valueEnumerator), DataRow)
                         Dim valueCellRef As String = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(296119)))))
@@ -322,9 +322,9 @@ Partial Class frm_TagNotes
                                 Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(454395)
                                 Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336768) - 1) {}
                                 Dim valueSlot As Integer = AppHelpers.EnumLookup.GetInt(336772)
-                                Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336776))
+                                Dim notesTable As DataTable = AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336776))
                                 Dim filterField As String = AppHelpers.ManifestDataHolder.GetString2(46450)
-                                noteId = AppHelpers.DoubleConverter.ParseInt(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(295252))))
+                                noteId = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(295252))))
                                 valueArgs(valueSlot) = AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](notesTable, AppHelpers.FilterBuilder.BuildFilter(filterField, AppHelpers.DoubleBoxer.Box(noteId)))(AppHelpers.EnumLookup.GetInt(336780)), AppHelpers.ManifestDataHolder.GetString2(45964)))
                                 AppHelpers.MemberInvoker.CallMember(cell, Nothing, valueMember, valueArgs, Nothing, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(336784) <> 0)
                             Catch ex As Exception
@@ -397,10 +397,10 @@ Partial Class frm_TagNotes
         Dim nodeKey As String = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336824)))), AppHelpers.ManifestDataHolder.GetString2(396755))
         ' The first table is checked first. A name present in both tables always takes this
         ' branch and shows its message.
-        If AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336828)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), nodeKey, AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(336832) Then
+        If AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336828)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), nodeKey, AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(336832) Then
             AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(454666))
             result = AppHelpers.EnumLookup.GetInt(336836) <> 0
-        ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(336840)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), nodeKey, AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(336844) Then
+        ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(336840)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), nodeKey, AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(336844) Then
             result = AppHelpers.EnumLookup.GetInt(336848) <> 0
         Else
             AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(454713))

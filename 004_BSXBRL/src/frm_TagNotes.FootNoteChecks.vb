@@ -77,7 +77,7 @@ Partial Public Class frm_TagNotes
             Dim sheet As Object = AxSpreadsheet1.Sheets(sheetIndex)
             Dim cell As Object = CallByName(sheet, ManifestDataHolder.GetString2(295701), CallType.Get, rowIndex, columnIndex)
             Dim cellText As String = StringConverter2.AsString(SessionState.Clean(CallByName(cell, ManifestDataHolder.GetString2(33016), CallType.Get)))
-            Return DoubleConverter.ParseInt(RoundAmountByLevel(cellText))
+            Return DoubleConverter.ToDouble(RoundAmountByLevel(cellText))
         Catch ex As Exception
             Return ManifestKeyHolder.GetConstant(339704)
         End Try
@@ -103,8 +103,8 @@ Partial Public Class frm_TagNotes
                     ' value negated, so a sign flip between database and sheet still counts as a
                     ' match. Because Or evaluates both sides, EvaluateCellValue runs twice per
                     ' row.
-                    If CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(row(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119))))))).ToString(ManifestDataHolder.GetString2(58274))) Or
-                        CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(row(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(-DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))))))).ToString(ManifestDataHolder.GetString2(58274))) Then
+                    If CLng(DoubleConverter.ToDouble(CDbl(RoundAmountByLevel(SessionState.Clean(row(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ToDouble(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119))))))).ToString(ManifestDataHolder.GetString2(58274))) Or
+                        CLng(DoubleConverter.ToDouble(CDbl(RoundAmountByLevel(SessionState.Clean(row(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ToDouble(-DoubleConverter.ToDouble(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))))))).ToString(ManifestDataHolder.GetString2(58274))) Then
                         WriteNoteCells(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))))
                     Else
                         WriteNoteCellsFormatted(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(296119)))))
@@ -121,8 +121,8 @@ Partial Public Class frm_TagNotes
             For Each prevRow As DataRow In prevRows
                 Try
                 If StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))) <> "" Then
-                    If CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119))))))).ToString(ManifestDataHolder.GetString2(58274))) Or
-                        CLng(DoubleConverter.ParseInt(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ParseInt(-DoubleConverter.ParseInt(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))))).ToString(ManifestDataHolder.GetString2(58274))) Then
+                    If CLng(DoubleConverter.ToDouble(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ToDouble(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119))))))).ToString(ManifestDataHolder.GetString2(58274))) Or
+                        CLng(DoubleConverter.ToDouble(CDbl(RoundAmountByLevel(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(43218)))).ToString(ManifestDataHolder.GetString2(58274))) = DoubleConverter.ToDouble(-DoubleConverter.ToDouble(EvaluateCellValue(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))))).ToString(ManifestDataHolder.GetString2(58274))) Then
                         WriteNoteCells(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))
                     Else
                         WriteNoteCellsFormatted(StringConverter2.AsString(SessionState.Clean(prevRow(ManifestDataHolder.GetString2(296119)))))
@@ -144,7 +144,7 @@ Partial Public Class frm_TagNotes
 
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
             FormRegistry.AddFootNoteForm.TextBox1.Text = SessionState.Clean(CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339752)), DataTable).Rows(ManifestKeyHolder.GetInt(339756))(ManifestDataHolder.GetString2(131184)))
-            TopMostSetter.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
+            TopMostSetter.SetTopMost(FormRegistry.AddFootNoteForm, True)
             FormRegistry.OpacityForm = New Frm_Opacity()
             Frm_Opacity.FormType = ManifestDataHolder.GetString2(131184)
             ' Everything below uses footnte as it stands once ShowDialog returns; the dialog
@@ -154,12 +154,12 @@ Partial Public Class frm_TagNotes
             ' DtDel gets one row per call (the node's id and an empty string), while TagTable gets
             ' one row per record. Both tables need columns matching these arrays in count and
             ' order, or Rows.Add throws and the handler exits with an error message.
-            Dim deletedRow As DataRow = DtDel.Rows.Add(New Object() {DoubleConverter.ParseInt(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339780))), ""})
+            Dim deletedRow As DataRow = DtDel.Rows.Add(New Object() {DoubleConverter.ToDouble(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339780))), ""})
             For Each rw As DataRow In CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339796)), DataTable).Rows
                 rw(ManifestDataHolder.GetString2(131184)) = footnte
 
                 Dim dr As DataRow = TagTable.Rows.Add(New Object() {ManifestKeyHolder.GetInt(339808),
-                    DoubleConverter.ParseInt(rw(ManifestDataHolder.GetString2(295252))),
+                    DoubleConverter.ToDouble(rw(ManifestDataHolder.GetString2(295252))),
                     NumberConverter.Format(SessionState.Clean(rw(ManifestDataHolder.GetString2(21383)))),
                     SessionState.Clean(rw(ManifestDataHolder.GetString2(297277))),
                     SessionState.Clean(rw(ManifestDataHolder.GetString2(27604))),
@@ -187,18 +187,18 @@ Partial Public Class frm_TagNotes
         Try
             FormRegistry.AddFootNoteForm = New frm_AddFootNote()
             FormRegistry.AddFootNoteForm.TextBox1.Text = SessionState.Clean(CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339856)), DataTable).Rows(ManifestKeyHolder.GetInt(339860))(ManifestDataHolder.GetString2(131184)))
-            TopMostSetter.SetNavigationBar(FormRegistry.AddFootNoteForm, True)
+            TopMostSetter.SetTopMost(FormRegistry.AddFootNoteForm, True)
             FormRegistry.OpacityForm = New Frm_Opacity()
             Frm_Opacity.FormType = ManifestDataHolder.GetString2(131184)
             Dim res As Windows.Forms.DialogResult = FormRegistry.OpacityForm.ShowDialog()
 
-            Dim deletedRow As DataRow = PrevDtDel.Rows.Add(New Object() {DoubleConverter.ParseInt(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339884))), ""})
+            Dim deletedRow As DataRow = PrevDtDel.Rows.Add(New Object() {DoubleConverter.ToDouble(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339884))), ""})
             For Each rw As DataRow In CType(CalendarTree.CurrentNode.Tag(ManifestKeyHolder.GetInt(339900)), DataTable).Rows
                 rw(ManifestDataHolder.GetString2(131184)) = footnte
 
 
                 Dim dr As DataRow = Prevdt.Rows.Add(New Object() {ManifestKeyHolder.GetInt(339912),
-                    DoubleConverter.ParseInt(rw(ManifestDataHolder.GetString2(295252))),
+                    DoubleConverter.ToDouble(rw(ManifestDataHolder.GetString2(295252))),
                     NumberConverter.Format(SessionState.Clean(rw(ManifestDataHolder.GetString2(21383)))),
                     SessionState.Clean(rw(ManifestDataHolder.GetString2(297277))),
                     SessionState.Clean(rw(ManifestDataHolder.GetString2(27604))),

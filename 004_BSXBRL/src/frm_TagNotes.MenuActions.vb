@@ -16,7 +16,7 @@ Partial Public Class frm_TagNotes
                 Dim cnt As OleDbConnection = New OleDbConnection(App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)))
                 Try
 
-                    App.AdapterFactory.Initialize()
+                    App.AdapterFactory.ClearProjectError()
                     Dim cmd As OleDbCommand = New OleDbCommand("", cnt)
                     If IsSubScheduleNode(Me.CalendarTree.CurrentNode) Then
                         Dim vid = Me.CalendarTree.CurrentNode.Tag
@@ -82,7 +82,7 @@ Partial Public Class frm_TagNotes
     Private Sub OpenPropertyForm(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem.Click
         App.FormRegistry.PropertyForm = New Frm_Property()
         App.FormFlagSetter.SetFlag(App.FormRegistry.PropertyForm, True)
-        App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
+        App.FormRegistry.PropertyForm.SendOption(App.IntConverter.ToInteger(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
         App.FormRegistry.OpacityForm = New Frm_Opacity
         ' FormType is shared by the class, so it is set here, as in ShowPropertyDialog, before the form is shown.
         Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(378477)
@@ -92,7 +92,7 @@ Partial Public Class frm_TagNotes
     Private Sub ShowPropertyDialog(sender As Object, e As EventArgs) Handles PropertiesToolStripMenuItem1.Click
         App.FormRegistry.PropertyForm = New Frm_Property()
         App.TopMostSetter.SetFlag(App.FormRegistry.PropertyForm, False)
-        App.FormRegistry.PropertyForm.SendOption(App.IntConverter.GetParentKey(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
+        App.FormRegistry.PropertyForm.SendOption(App.IntConverter.ToInteger(Me.CalendarTree.CurrentNode.Tag(0)), "Concept")
         App.FormRegistry.OpacityForm = New Frm_Opacity
         ' FormType is shared by the class, so it must be set before the dialog is shown.
         Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(378477)

@@ -13,7 +13,7 @@ Partial Public Class frm_TagNotes
         ' The list is recreated on every call, so it only ever holds the values from the latest
         ' load.
         _itemList = App.ListFactory.CreateStyle()
-        Dim dti As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(333036))
+        Dim dti As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(333036))
         Dim filterColumn As String = App.ManifestDataHolder.GetString2(43199)
         Dim filterCells As Object = App.NodeAccessor.GetCells(CalendarTree.CurrentNode)
         Dim filterArgs As Object() = New Object(App.EnumLookup.GetInt(333040) - 1) {}
@@ -44,7 +44,7 @@ Partial Public Class frm_TagNotes
 
         ' This second table comes from the same DataSet as dti. The only difference is the lookup
         ' index used to select it.
-        Dim tfxgh As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.Current(TagData), App.EnumLookup.GetInt(333072))
+        Dim tfxgh As DataTable = App.TableAccess.GetTable(App.DataSetAccessor.GetTables(TagData), App.EnumLookup.GetInt(333072))
         Dim filterColumn2 As String = App.ManifestDataHolder.GetString2(43199)
         Dim filterCells2 As Object = App.NodeAccessor.GetCells(CalendarTree.CurrentNode)
         Dim filterArgs2 As Object() = New Object(App.EnumLookup.GetInt(333076) - 1) {}
@@ -67,7 +67,7 @@ Partial Public Class frm_TagNotes
             Next
         End If
 
-        Dim result As Boolean = App.ComboValueReader2.ReadValue(AxSpreadsheet1)
+        Dim result As Boolean = App.ComboValueReader2.Focus(AxSpreadsheet1)
     End Sub
 
     ''' <summary>

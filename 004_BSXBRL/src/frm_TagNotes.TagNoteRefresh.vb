@@ -97,10 +97,10 @@ Partial Public Class frm_TagNotes
             ' The sheet flag is set around the change to the active cell's colour and to the
             ' offset cell. It is set again at the end of the change, so the two calls must stay
             ' paired around it.
-            Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325512) <> 0)
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325512) <> 0)
             InteriorColorSetter.SetColorIndex(InteriorGetter.GetInterior(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325516))
-            Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325520) <> 0)
-            Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325524) <> 0)
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325520) <> 0)
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325524) <> 0)
             ' The target cell is the active cell moved by AfterRow rows and AfterColumn columns.
             ' With the active cell at row 5, column 3 and AfterRow = 1, AfterColumn = 2, it is row
             ' 6, column 5. The rows stored below use the same offset, so the two must stay in
@@ -108,8 +108,8 @@ Partial Public Class frm_TagNotes
             Dim targetCell As Object = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(297320), New Object(ManifestKeyHolder.GetInt(325528) - 1) {}, Nothing, Nothing, Nothing)
             Dim callArgs As Object() = New Object(ManifestKeyHolder.GetInt(325532) - 1) {}
             callArgs(ManifestKeyHolder.GetInt(325536)) = ManifestKeyHolder.GetInt(325540)
-            ComMethodInvoker.InvokeCall(targetCell, Nothing, ManifestDataHolder.GetString2(297337), callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(325544) <> 0, ManifestKeyHolder.GetInt(325548) <> 0)
-            Handler.SetSheetFlag(ComObjectAccess.GetApplication(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325552) <> 0)
+            ComMethodInvoker.InvokeSet(targetCell, Nothing, ManifestDataHolder.GetString2(297337), callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(325544) <> 0, ManifestKeyHolder.GetInt(325548) <> 0)
+            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325552) <> 0)
 
             ' Four rows are built next. The first two take their value and address from the offset
             ' cell and go to the node's table and Prevdt. The last two take them from the active
@@ -224,7 +224,7 @@ Partial Public Class frm_TagNotes
                 ' For a matching node, the parent's number goes to AppendNodeRows, and the method
                 ' returns. It skips WriteNodeAmounts and the linked-total carry below. CInt throws
                 ' if the parsed value falls outside the Int32 range.
-                AppendNodeRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), keyArgs, Nothing)))))
+                AppendNodeRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), keyArgs, Nothing)))))
                 Return
             End If
 
@@ -232,7 +232,7 @@ Partial Public Class frm_TagNotes
             keyArgs(ManifestKeyHolder.GetInt(326044)) = ManifestKeyHolder.GetInt(326048)
             ' Nodes that did not match above have their amounts written through WriteNodeAmounts,
             ' using the node's own number.
-            WriteNodeAmounts(CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))), CalendarTree.CurrentNode)
+            WriteNodeAmounts(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))), CalendarTree.CurrentNode)
 
             ' Linked totals are carried only when the resolved target node matches one of these
             ' two names.
@@ -240,14 +240,14 @@ Partial Public Class frm_TagNotes
                 Or App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, ManifestKeyHolder.GetInt(326064)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(447257)), ManifestKeyHolder.GetInt(326068) <> 0) = ManifestKeyHolder.GetInt(326072) Then
                 ' Note rows whose number does not resolve to a node are skipped. Only the first
                 ' one that resolves is updated, because the block ends with Return.
-                For Each noteRow In RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TagData), ManifestKeyHolder.GetInt(326076)), ManifestDataHolder.GetString2(447326))
-                    targetNode = GetNode(CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(noteRow, ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                For Each noteRow In RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TagData), ManifestKeyHolder.GetInt(326076)), ManifestDataHolder.GetString2(447326))
+                    targetNode = GetNode(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(noteRow, ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(CalendarTree.CurrentNode))
                     If targetNode IsNot Nothing Then
                         Dim totalNode As TreeGridNode
                         ' The first source row that resolves to a node is used. Later matches are
                         ' ignored.
-                        For Each sourceRow As DataRow In RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.Current(TagData), ManifestKeyHolder.GetInt(326084)), ManifestDataHolder.GetString2(447445))
-                            sourceNode = GetNode(CInt(IntegerConverter.ToWhole(DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(CalendarTree.CurrentNode))
+                        For Each sourceRow As DataRow In RowSelector2.Select(TableAccess.GetTable(DataSetAccessor.GetTables(TagData), ManifestKeyHolder.GetInt(326084)), ManifestDataHolder.GetString2(447445))
+                            sourceNode = GetNode(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(CalendarTree.CurrentNode))
                             If sourceNode IsNot Nothing Then
                                 Exit For
                             End If
@@ -307,14 +307,14 @@ Partial Public Class frm_TagNotes
                         rowValues = New Object(ManifestKeyHolder.GetInt(326276) - 1) {}
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326284) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326288)) = ManifestKeyHolder.GetInt(326292)
-                        rowValues(ManifestKeyHolder.GetInt(326280)) = DoubleConverter.ParseInt(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        rowValues(ManifestKeyHolder.GetInt(326280)) = DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues(ManifestKeyHolder.GetInt(326296)) = ""
                         RowAdder.AddRow(RowCollectionProvider.GetRows(PrevDtDel), rowValues)
 
                         rowValues = New Object(ManifestKeyHolder.GetInt(326300) - 1) {}
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326308) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326312)) = ManifestKeyHolder.GetInt(326316)
-                        rowValues(ManifestKeyHolder.GetInt(326304)) = DoubleConverter.ParseInt(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        rowValues(ManifestKeyHolder.GetInt(326304)) = DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues(ManifestKeyHolder.GetInt(326320)) = ""
                         RowAdder.AddRow(RowCollectionProvider.GetRows(DtDel), rowValues)
 

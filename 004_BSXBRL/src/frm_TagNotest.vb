@@ -34,7 +34,7 @@ Partial Public Class frm_TagNotes
         Dim ConceptMember As String = AppHelpers.ManifestDataHolder.GetString2(297337)
         Dim ConceptArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340096) - 1) {}
         ConceptArgs(AppHelpers.EnumLookup.GetInt(340100)) = AppHelpers.EnumLookup.GetInt(340104)
-        AppHelpers.ComMethodInvoker.InvokeCall(ConceptCell, Nothing, ConceptMember, ConceptArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(340108) <> 0, AppHelpers.EnumLookup.GetInt(340112) <> 0)
+        AppHelpers.ComMethodInvoker.InvokeSet(ConceptCell, Nothing, ConceptMember, ConceptArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(340108) <> 0, AppHelpers.EnumLookup.GetInt(340112) <> 0)
         AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340116) <> 0)
 
         ' Four rows are written for each tag. The first two go into a table from this node's cells
@@ -127,7 +127,7 @@ Partial Public Class frm_TagNotes
         Dim NodeIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340440) - 1) {}
         NodeIndexArgs(AppHelpers.EnumLookup.GetInt(340444)) = AppHelpers.EnumLookup.GetInt(340448)
         ' This runs before the branch below on every call, whichever way the branch goes.
-        FillNodeCells(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), NodeIndexArgs, Nothing)))), e)
+        FillNodeCells(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), NodeIndexArgs, Nothing)))), e)
 
         ' VB's Or and And do not short-circuit, so every comparison here runs even after one has
         ' matched. e.Parent must therefore be set for any node passed in, and ResolveTargetNode(e)
@@ -148,28 +148,28 @@ Partial Public Class frm_TagNotes
             Dim ParentIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340584) - 1) {}
             ParentIndexArgs(AppHelpers.EnumLookup.GetInt(340588)) = AppHelpers.EnumLookup.GetInt(340592)
             ' In this branch, rows are appended under the parent's index, not this node's.
-            AppendNodeRows(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e.Parent), ParentIndexArgs, Nothing)))))
+            AppendNodeRows(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e.Parent), ParentIndexArgs, Nothing)))))
         Else
             Dim AmountIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340596) - 1) {}
             AmountIndexArgs(AppHelpers.EnumLookup.GetInt(340600)) = AppHelpers.EnumLookup.GetInt(340604)
             ' Here this node's amounts are written before the check that decides whether
             ' prior-year values are combined into it.
-            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), AmountIndexArgs, Nothing)))), e)
+            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), AmountIndexArgs, Nothing)))), e)
             ' Combining happens only when the target node's cell matches one of these two keys.
             If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(e).Cells, AppHelpers.EnumLookup.GetInt(340608)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(340612) <> 0) = AppHelpers.EnumLookup.GetInt(340616) Or
                 AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(e).Cells, AppHelpers.EnumLookup.GetInt(340620)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447257)), AppHelpers.EnumLookup.GetInt(340624) <> 0) = AppHelpers.EnumLookup.GetInt(340628) Then
                 ' Rows come from the current view of a table in TagData, filtered by a fixed
                 ' select expression. Each row's id is looked up under the target node, and rows
                 ' with no node there are passed over.
-                For Each dr As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(340632)), AppHelpers.ManifestDataHolder.GetString2(447326))
-                    Dim PrevYearNode As TreeGridNode = GetNode(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(dr, AppHelpers.ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(e))
+                For Each dr As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(340632)), AppHelpers.ManifestDataHolder.GetString2(447326))
+                    Dim PrevYearNode As TreeGridNode = GetNode(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(dr, AppHelpers.ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(e))
                     If PrevYearNode IsNot Nothing Then
                         Dim PrevYearGrNode As TreeGridNode
                         ' Only the first row whose id resolves to a node under the target is kept.
                         ' The writes below read PrevYearGrNode and DaysNode with no Nothing check,
                         ' so both must exist whenever PrevYearNode does.
-                        For Each Prevdr As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(TagData), AppHelpers.EnumLookup.GetInt(340640)), AppHelpers.ManifestDataHolder.GetString2(447445))
-                            PrevYearGrNode = GetNode(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.RowFieldReader.GetColumnValue(Prevdr, AppHelpers.ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(e))
+                        For Each Prevdr As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(TagData), AppHelpers.EnumLookup.GetInt(340640)), AppHelpers.ManifestDataHolder.GetString2(447445))
+                            PrevYearGrNode = GetNode(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(Prevdr, AppHelpers.ManifestDataHolder.GetString2(26016))))), ResolveTargetNode(e))
                             If PrevYearGrNode IsNot Nothing Then
                                 Exit For
                             End If
@@ -231,7 +231,7 @@ Partial Public Class frm_TagNotes
                         Dim PrevDelValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340832) - 1) {}
                         Dim PrevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340840) - 1) {}
                         PrevDelArgs(AppHelpers.EnumLookup.GetInt(340844)) = AppHelpers.EnumLookup.GetInt(340848)
-                        PrevDelValues(AppHelpers.EnumLookup.GetInt(340836)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), PrevDelArgs, Nothing))
+                        PrevDelValues(AppHelpers.EnumLookup.GetInt(340836)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), PrevDelArgs, Nothing))
                         PrevDelValues(AppHelpers.EnumLookup.GetInt(340852)) = ""
                         Dim PrevDelnewrow As DataRow = AppHelpers.RowAdder.AddRow(PrevDelRows, PrevDelValues)
 
@@ -239,7 +239,7 @@ Partial Public Class frm_TagNotes
                         Dim DelValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340856) - 1) {}
                         Dim DelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340864) - 1) {}
                         DelArgs(AppHelpers.EnumLookup.GetInt(340868)) = AppHelpers.EnumLookup.GetInt(340872)
-                        DelValues(AppHelpers.EnumLookup.GetInt(340860)) = AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), DelArgs, Nothing))
+                        DelValues(AppHelpers.EnumLookup.GetInt(340860)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), DelArgs, Nothing))
                         DelValues(AppHelpers.EnumLookup.GetInt(340876)) = ""
                         Dim Delnewrow As DataRow = AppHelpers.RowAdder.AddRow(DelRows, DelValues)
 
@@ -292,7 +292,7 @@ Partial Public Class frm_TagNotes
                 Current_Liab = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(296251), Test, AppHelpers.EnumLookup.GetInt(341000) <> 0)
                 ' For each of two column pairs, the message shows the Liabilities value minus the
                 ' Current_Liab value. For example, 500 and 200 show as 300.
-                AppHelpers.LabelTextSetter.SetText(lbl_Message, AppHelpers.FilterBuilder2.Concat(AppHelpers.ManifestDataHolder.GetString2(448505), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Liabilities.Cells, AppHelpers.EnumLookup.GetInt(341004)))) - AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Current_Liab.Cells, AppHelpers.EnumLookup.GetInt(341008))))), AppHelpers.ManifestDataHolder.GetString2(296379), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Liabilities.Cells, AppHelpers.EnumLookup.GetInt(341012)))) - AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Current_Liab.Cells, AppHelpers.EnumLookup.GetInt(341016)))))))
+                AppHelpers.LabelTextSetter.SetText(lbl_Message, AppHelpers.FilterBuilder2.Concat(AppHelpers.ManifestDataHolder.GetString2(448505), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Liabilities.Cells, AppHelpers.EnumLookup.GetInt(341004)))) - AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Current_Liab.Cells, AppHelpers.EnumLookup.GetInt(341008))))), AppHelpers.ManifestDataHolder.GetString2(296379), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Liabilities.Cells, AppHelpers.EnumLookup.GetInt(341012)))) - AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(Current_Liab.Cells, AppHelpers.EnumLookup.GetInt(341016)))))))
             Catch ex As Exception
                 ' A missing node or an unreadable value ends up here: the label is cleared and a
                 ' message box is shown. The tag rows added above are already in their tables and
@@ -308,7 +308,7 @@ Partial Public Class frm_TagNotes
                 Dim EQL As TreeGridNode
                 EQL = GetNodeByName(AppHelpers.ManifestDataHolder.GetString2(296507), bs, AppHelpers.EnumLookup.GetInt(341028) <> 0)
                 ' EQL's two values are shown as they are, with no subtraction.
-                AppHelpers.LabelTextSetter.SetText(lbl_Message, AppHelpers.FilterBuilder2.Concat(AppHelpers.ManifestDataHolder.GetString2(296534), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(EQL.Cells, AppHelpers.EnumLookup.GetInt(341032))))), AppHelpers.ManifestDataHolder.GetString2(296379), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ParseInt(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(EQL.Cells, AppHelpers.EnumLookup.GetInt(341036)))))))
+                AppHelpers.LabelTextSetter.SetText(lbl_Message, AppHelpers.FilterBuilder2.Concat(AppHelpers.ManifestDataHolder.GetString2(296534), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(EQL.Cells, AppHelpers.EnumLookup.GetInt(341032))))), AppHelpers.ManifestDataHolder.GetString2(296379), AppHelpers.DoubleBoxer.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(EQL.Cells, AppHelpers.EnumLookup.GetInt(341036)))))))
             Catch ex As Exception
                 ' As in the other branch, a failure clears the label and leaves the rows written
                 ' above in place.
@@ -323,7 +323,7 @@ Partial Public Class frm_TagNotes
         If IsSubScheduleNode(CalendarTree.CurrentNode) Or IsLinkedNode(CalendarTree.CurrentNode) Then
             Dim CurrentIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(341040) - 1) {}
             CurrentIndexArgs(AppHelpers.EnumLookup.GetInt(341044)) = AppHelpers.EnumLookup.GetInt(341048)
-            Dim Highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ParseInt(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), CurrentIndexArgs, Nothing)))))
+            Dim Highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), CurrentIndexArgs, Nothing)))))
         End If
 
     End Sub

@@ -147,7 +147,7 @@ Partial Public Class frm_TagTrial
                 Exit Try
             End If
 
-            Dim cpyentrow As DataTable = ColumnCollector.GetSelectTable(MainDataSet.Tables("tbl_savedentitymaster"))
+            Dim cpyentrow As DataTable = ColumnCollector.CopyTable(MainDataSet.Tables("tbl_savedentitymaster"))
             ' Exits before any delete or clear when the year has no saved rows, so an empty year
             ' keeps its previous figures.
             If cpyentrow.Select("pk_CompanyEntityNameID=" & sy).Length > 0 Then
@@ -353,9 +353,9 @@ Partial Public Class frm_TagTrial
                             End If
                         Else
                             If MainDataSet.Tables("tbl_savedentitymaster").Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(nd.Cells(ManifestKeyHolder.GetInt(358744)).Value) & ManifestDataHolder.GetString2(458980) & sy).Length > 0 Then
-                                TreeNodeExpander.ValText(nd, True)
+                                TreeNodeExpander.SetExpanded(nd, True)
                             Else
-                                TreeNodeExpander.ValText(nd, False)
+                                TreeNodeExpander.SetExpanded(nd, False)
                                 m = False
                             End If
                         End If
@@ -365,10 +365,10 @@ Partial Public Class frm_TagTrial
                 ' New-row placeholders are skipped above, so a node whose only child is the new
                 ' row counts as complete.
                 If m Then
-                    TreeNodeExpander.ValText(e, True)
+                    TreeNodeExpander.SetExpanded(e, True)
                     mresult = True
                 Else
-                    TreeNodeExpander.ValText(e, False)
+                    TreeNodeExpander.SetExpanded(e, False)
                     mresult = False
                 End If
             Else
@@ -380,9 +380,9 @@ Partial Public Class frm_TagTrial
                             End If
                         Else
                             If MainDataSet.Tables("tbl_savedentitymaster").Select(ManifestDataHolder.GetString2(458949) & SessionState.ToStr(nd.Cells(ManifestKeyHolder.GetInt(358784)).Value) & ManifestDataHolder.GetString2(458980) & sy).Length > 0 Then
-                                TreeNodeExpander.ValText(nd, True)
+                                TreeNodeExpander.SetExpanded(nd, True)
                             Else
-                                TreeNodeExpander.ValText(nd, False)
+                                TreeNodeExpander.SetExpanded(nd, False)
                                 m = False
                             End If
                         End If
@@ -402,17 +402,17 @@ Partial Public Class frm_TagTrial
         Try
             If e IsNot Nothing Then
                 For Each nd As AdvancedDataGridView.TreeGridNode In e.Nodes
-                    TreeNodeExpander.ValText(nd, True)
+                    TreeNodeExpander.SetExpanded(nd, True)
                     ClearCheckStates(nd)
                 Next
             Else
                 For Each s As AdvancedDataGridView.TreeGridNode In tgv_Tally.Nodes
-                    TreeNodeExpander.ValText(s, True)
+                    TreeNodeExpander.SetExpanded(s, True)
                     ClearCheckStates(s)
                 Next
             End If
             ' Runs inside the recursion, after this call's subtree has been reset.
-            ComboRefresher.RefreshDesign(WebCombo1, ComboSelectedIndexReader.GetWebComboHeader(WebCombo1))
+            ComboRefresher.SetSelectedIndex(WebCombo1, ComboSelectedIndexReader.GetWebComboHeader(WebCombo1))
         Catch myerror As Exception
             Dim ERR As Exception = myerror
         End Try

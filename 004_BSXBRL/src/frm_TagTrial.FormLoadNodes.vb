@@ -21,7 +21,7 @@ Partial Public Class frm_TagTrial
             ' The credit side comes from the included state of this node's parent row, looked up
             ' through IsRowIncluded.
             Dim nodeCells As Object = tgv_Taxonomy.CurrentNode.Cells
-            If IsRowIncluded(IntConverter.GetParentKey(nodeCells(EnumLookup.GetInt(354692)))) Then
+            If IsRowIncluded(IntConverter.ToInteger(nodeCells(EnumLookup.GetInt(354692)))) Then
                 IsCredit = EnumLookup.GetInt(354696) <> 0
             Else
                 IsCredit = EnumLookup.GetInt(354700) <> 0
@@ -48,10 +48,10 @@ Partial Public Class frm_TagTrial
                 Return
             End If
 
-            ' VB's Or and And evaluate both operands, so GetNodeChildren and GetStyle run even
+            ' VB's Or and And evaluate both operands, so GetDefaultCellStyle and GetStyle run even
             ' when the first colour test already decides. Nodes that fail the colour or child test
             ' go to RefreshNodeMapping instead.
-            If (DefaultColorMatcher.AreEqual(StyleColorReader.GetColor(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Or
+            If (DefaultColorMatcher.AreEqual(StyleColorReader.GetColor(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Or
                 ObjectEqualityChecker.AreEqual(StyleColorReader.GetColor(CellStyleGetter.GetStyle(tgv_Taxonomy.CurrentNode.Cells(EnumLookup.GetInt(354720)))), ForeColorProvider.GetColor())) And
                 If(tgv_Taxonomy.CurrentNode.HasChildren, 1, 0) = EnumLookup.GetInt(354724) Then
                 If ValidateNodeMove(tgv_Tally.CurrentNode, tgv_Taxonomy.CurrentNode) Then
@@ -171,7 +171,7 @@ Partial Public Class frm_TagTrial
 
     Private Function GetNodeAmount(ByVal Node As TreeGridNode) As Double
         Try
-            Return DoubleConverter.ParseInt(Node.Cells(EnumLookup.GetInt(354840)).Value)
+            Return DoubleConverter.ToDouble(Node.Cells(EnumLookup.GetInt(354840)).Value)
         Catch ex As Exception
             Return EnumLookup.GetConstant(354844)
         End Try
@@ -283,7 +283,7 @@ Partial Public Class frm_TagTrial
     ''' </summary>
     Private Sub LoadTallyRows()
         Try
-            ComboRefresher.LoadCombo(WebCombo1, EnumLookup.GetInt(354936))
+            ComboRefresher.SetSelectedIndex(WebCombo1, EnumLookup.GetInt(354936))
             Dim tw As DataView = New DataView(MainDataSet.Tables(ManifestDataHolder.GetString2(307736)))
             Dim FinalTable As DataTable = tw.ToTable(EnumLookup.GetInt(354940) <> 0, ManifestDataHolder.GetString2(157765), ManifestDataHolder.GetString2(219702))
             Dim ARR As ArrayList = New ArrayList
@@ -324,7 +324,7 @@ Partial Public Class frm_TagTrial
     ''' and ancestors shared by several nodes are coloured again each time.
     ''' </summary>
     Private Sub ExpandNodePath(ByVal Node As TreeGridNode)
-        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(Node), AlertStyle.GetColor())
+        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(Node), AlertStyle.GetColor())
         If Node.Parent IsNot Nothing Then
             ExpandNodePath(Node.Parent)
         End If
@@ -403,7 +403,7 @@ Partial Public Class frm_TagTrial
         ' The flag is set before and after the combo load so that handlers raised while the combo
         ' fills see the first value.
         _isScheduleLinked = EnumLookup.GetInt(355248) <> 0
-        ComboRefresher.LoadCombo(cmb_LvlOfRounding, AppSettings.DayFilter)
+        ComboRefresher.SetSelectedIndex(cmb_LvlOfRounding, AppSettings.DayFilter)
         _isScheduleLinked = EnumLookup.GetInt(355252) <> 0
         SessionState.ToStr(ManifestDataHolder.GetString2(321362), EnumLookup.GetInt(355256), EnumLookup.GetInt(355260))
 
@@ -413,7 +413,7 @@ Partial Public Class frm_TagTrial
         End Try
         Call PopulateProductCombo()
         _isDirty = EnumLookup.GetInt(355264) <> 0
-        ComboRefresher.LoadCombo(cmb_Year, EnumLookup.GetInt(355268))
+        ComboRefresher.SetSelectedIndex(cmb_Year, EnumLookup.GetInt(355268))
         _isDirty = EnumLookup.GetInt(355272) <> 0
         tgv_Taxonomy.Nodes.Clear()
 

@@ -15,15 +15,15 @@ Partial Public Class frm_TagTrial
                 ' parent.
                 PopulateNodes(child, parentOrdinate, sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
                 If child.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(child), NodeStyleColorProvider.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345792) Then
             ' Re-enters on the same node with the key read from the matching row, so no node is
             ' added for that row itself.
-            PopulateNodes(node, IntConverter.GetParentKey(sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate)(ManifestKeyHolder.GetInt(345796))(ManifestDataHolder.GetString2(26016))), sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
+            PopulateNodes(node, IntConverter.ToInteger(sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate)(ManifestKeyHolder.GetInt(345796))(ManifestDataHolder.GetString2(26016))), sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
             If node.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345800) And mode = ManifestKeyHolder.GetInt(345804) Then
             ' In this mode the work goes to BuildTaxonomyTree, which gets the node's cell text as
@@ -101,7 +101,7 @@ Partial Public Class frm_TagTrial
                     ' The expander placeholder is added only when the row's column contains
                     ' neither marker.
                     If Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(129509)) And Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(158472)) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     ' The Hashtable indexer returns Nothing for a missing key. Checking it first
@@ -114,26 +114,26 @@ Partial Public Class frm_TagTrial
                     ' cell keeps its value.
                     Dim originalRows As DataRow() = MainDataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(newNode.Tag(ManifestKeyHolder.GetInt(346496))) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultDateFormat)
                     For Each amountRow As DataRow In originalRows
-                        newNode.Cells(ManifestKeyHolder.GetInt(346504)).Value = DoubleConverter.ParseInt(newNode.Cells(ManifestKeyHolder.GetInt(346508)).Value) + DoubleConverter.ParseInt(amountRow(ManifestDataHolder.GetString2(21383)))
+                        newNode.Cells(ManifestKeyHolder.GetInt(346504)).Value = DoubleConverter.ToDouble(newNode.Cells(ManifestKeyHolder.GetInt(346508)).Value) + DoubleConverter.ToDouble(amountRow(ManifestDataHolder.GetString2(21383)))
                     Next
 
                     Dim currentRows As DataRow() = MainDataSet.Tables(ManifestDataHolder.GetString2(12130)).Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(newNode.Tag(ManifestKeyHolder.GetInt(346524))) & ManifestDataHolder.GetString2(21329) & AppSettings.DefaultNumberFormat)
                     For Each amountRow As DataRow In currentRows
-                        newNode.Cells(ManifestKeyHolder.GetInt(346532)).Value = DoubleConverter.ParseInt(newNode.Cells(ManifestKeyHolder.GetInt(346536)).Value) + DoubleConverter.ParseInt(amountRow(ManifestDataHolder.GetString2(21383)))
+                        newNode.Cells(ManifestKeyHolder.GetInt(346532)).Value = DoubleConverter.ToDouble(newNode.Cells(ManifestKeyHolder.GetInt(346536)).Value) + DoubleConverter.ToDouble(amountRow(ManifestDataHolder.GetString2(21383)))
                     Next
 
                     ' Incremented before the row is added. The same value goes to the recursive
                     ' call as parentId, so child rows point at this row's id.
                     _nodeCounter += 1
-                    dt_taxonomy.Rows.Add(_nodeCounter, DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(26016))), parentId, DoubleConverter.ParseInt(row(ManifestDataHolder.GetString2(128536))), row(ManifestDataHolder.GetString2(21130)), row(ManifestDataHolder.GetString2(128399)), row(ManifestDataHolder.GetString2(28060)), newNode.Tag(ManifestKeyHolder.GetInt(346592)), "", groupValue, sourceValue, NumberConverter.Format(SessionState.Clean(newNode.Cells(ManifestKeyHolder.GetInt(346612)).Value)), row(ManifestDataHolder.GetString2(27604)))
+                    dt_taxonomy.Rows.Add(_nodeCounter, DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016))), parentId, DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(128536))), row(ManifestDataHolder.GetString2(21130)), row(ManifestDataHolder.GetString2(128399)), row(ManifestDataHolder.GetString2(28060)), newNode.Tag(ManifestKeyHolder.GetInt(346592)), "", groupValue, sourceValue, NumberConverter.Format(SessionState.Clean(newNode.Cells(ManifestKeyHolder.GetInt(346612)).Value)), row(ManifestDataHolder.GetString2(27604)))
                     ' The table is saved after every row, so rows already added are kept if a
                     ' later row fails.
-                    TableRefresher.SaveTable(dt_taxonomy)
+                    TableRefresher.AcceptChanges(dt_taxonomy)
                     ' Children are looked up by this row's key, and they inherit a keyTag taken
                     ' from this node's Tag.
-                    PopulateNodes(newNode, IntConverter.GetParentKey(row(ManifestDataHolder.GetString2(26016))), sourceTable, SessionState.Clean(newNode.Tag(ManifestKeyHolder.GetInt(346628))), mode, _nodeCounter, groupValue, sourceValue)
+                    PopulateNodes(newNode, IntConverter.ToInteger(row(ManifestDataHolder.GetString2(26016))), sourceTable, SessionState.Clean(newNode.Tag(ManifestKeyHolder.GetInt(346628))), mode, _nodeCounter, groupValue, sourceValue)
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

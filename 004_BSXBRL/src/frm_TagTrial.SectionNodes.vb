@@ -42,7 +42,7 @@ Partial Public Class frm_TagTrial
                     Try
                         ' Indexing the selection fails when nothing matches. That exception is
                         ' ignored, and _currentDepth keeps its previous value.
-                        _currentDepth = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(348940)), ManifestDataHolder.GetString2(26016)))
+                        _currentDepth = IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))(ManifestKeyHolder.GetInt(348940)), ManifestDataHolder.GetString2(26016)))
                     Catch ex As Exception
                     End Try
                     For Each groupRow As DataRow In RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
@@ -53,7 +53,7 @@ Partial Public Class frm_TagTrial
                             ListIndexer.AddItem(_childKeys, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(memberRow, ManifestDataHolder.GetString2(26016))))
                         Next
                         For Each childKeyValue As Object In _childKeys
-                            Dim childKey As Integer = IntConverter.GetParentKey(childKeyValue)
+                            Dim childKey As Integer = IntConverter.ToInteger(childKeyValue)
                             ' The Cells indexer is read through a named get. indexArgs carries
                             ' the index argument and is rebuilt before each read.
                             indexArgs = New Object(ManifestKeyHolder.GetInt(348956) - 1) {}
@@ -65,7 +65,7 @@ Partial Public Class frm_TagTrial
                         ' This check runs once per group. A parent that has children gets one
                         ' more default entry for each group processed.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here skips the ordinary child loop, so childRows goes unused
@@ -79,7 +79,7 @@ Partial Public Class frm_TagTrial
                 ' recursion through LoadTaxonomyNodes.
                 If NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(148082))))) = ManifestKeyHolder.GetConstant(348976) Then
                     For Each sectionRow As DataRow In RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(26021), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(28330))), ManifestDataHolder.GetString2(373087))), ManifestDataHolder.GetString2(128608))
-                        Dim sectionOrder As Integer = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536)))
+                        Dim sectionOrder As Integer = IntConverter.ToInteger(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536)))
                         ' There is no Try inside this loop. An exception on any tag row ends
                         ' the whole call, leaving later tags and sections unloaded.
                         For Each tagRow As DataRow In RowSelector.SelectRows(table, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(368745), RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(96981))), ManifestDataHolder.GetString2(12688))), ManifestDataHolder.GetString2(128608))
@@ -90,7 +90,7 @@ Partial Public Class frm_TagTrial
                             ' than taken from the Add call. Nothing may add to
                             ' parentNode.Nodes between these two lines.
                             Dim tagNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(349000))
-                            NodeStyler.ApplyStyle(tagNode, ListFactory.CreateStyle())
+                            NodeStyler.SetTag(tagNode, ListFactory.CreateStyle())
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(349004) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(349008)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))
@@ -114,8 +114,8 @@ Partial Public Class frm_TagTrial
                             ' and once for the row, so keep both filters the same. When no
                             ' element row matches, the else branch writes fixed values in
                             ' place of the element's fields.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(349052) Then
-                                Dim elementRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(349056))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(349052) Then
+                                Dim elementRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(349056))
                                 If Global.App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(218176)))))), ManifestDataHolder.GetString2(218199), ManifestKeyHolder.GetInt(349060) <> 0) = 0 Then
                                     callArgs = New Object(ManifestKeyHolder.GetInt(349064) - 1) {}
                                     callArgs(ManifestKeyHolder.GetInt(349068)) = ManifestDataHolder.GetString2(218210)
@@ -276,7 +276,7 @@ Partial Public Class frm_TagTrial
                             ' stored flags, and And evaluates both sides. The node gets an
                             ' extra default child entry only when both comparisons match.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(349552)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(349556)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tagNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349560) - 1) {}
@@ -306,15 +306,15 @@ Partial Public Class frm_TagTrial
                             ' holds. With a start of 0 and matching amounts 150 and -40, the
                             ' cell ends at 110. When nothing matches, the cell is left as it
                             ' was.
-                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349604)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349608))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
+                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349604)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349608))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                             Next
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349616) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(349620)) = ManifestKeyHolder.GetInt(349624)
                             ' The same accumulation is done for the Current setting, into its
                             ' own cell.
-                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
-                                CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349632)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349636))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
+                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                                CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349632)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349636))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                             Next
 
                             ' The counter is a field shared by all recursive calls and both
@@ -323,9 +323,9 @@ Partial Public Class frm_TagTrial
                             _nodeCounter += ManifestKeyHolder.GetInt(349644)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(349648) - 1) {}
                             rowValues(ManifestKeyHolder.GetInt(349652)) = _nodeCounter
-                            rowValues(ManifestKeyHolder.GetInt(349656)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))))
+                            rowValues(ManifestKeyHolder.GetInt(349656)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))))
                             rowValues(ManifestKeyHolder.GetInt(349660)) = parentId
-                            rowValues(ManifestKeyHolder.GetInt(349664)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(128536))))
+                            rowValues(ManifestKeyHolder.GetInt(349664)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(128536))))
                             rowValues(ManifestKeyHolder.GetInt(349668)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(21130))
                             rowValues(ManifestKeyHolder.GetInt(349672)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(349676)))
                             rowValues(ManifestKeyHolder.GetInt(349680)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(28060))
@@ -340,13 +340,13 @@ Partial Public Class frm_TagTrial
                             rowValues(ManifestKeyHolder.GetInt(349712)) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349716))))))
                             rowValues(ManifestKeyHolder.GetInt(349720)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(27604))
                             RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                            TableRefresher.SaveTable(dt_taxonomy)
+                            TableRefresher.AcceptChanges(dt_taxonomy)
                             ' The recursion passes the section's order value and uses the
                             ' counter just assigned as the parent id, so nested rows point at
                             ' this tag row.
-                            LoadTaxonomyNodes(tagNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), _nodeCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
+                            LoadTaxonomyNodes(tagNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.ToInteger(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), _nodeCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
                             If tagNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tagNode), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -387,7 +387,7 @@ Partial Public Class frm_TagTrial
                         nodeText = StringConverter2.AsString(StringSlicer.Substring(nodeText, IndexFinder.IndexOf(nodeText, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(349752)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(349756)), nodeText)
-                    NodeStyler.ApplyStyle(childNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
 
                     callArgs = New Object(ManifestKeyHolder.GetInt(349760) - 1) {}
                     callArgs(ManifestKeyHolder.GetInt(349764)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
@@ -406,8 +406,8 @@ Partial Public Class frm_TagTrial
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(349804)), nodeText)
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(349808)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(27604))))
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(349812) Then
-                            Dim elementRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(349816))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(349812) Then
+                            Dim elementRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(elementId), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(349816))
                             If Global.App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(218176)))))), ManifestDataHolder.GetString2(218199), ManifestKeyHolder.GetInt(349820) <> 0) = 0 Then
                                 callArgs = New Object(ManifestKeyHolder.GetInt(349824) - 1) {}
                                 callArgs(ManifestKeyHolder.GetInt(349828)) = ManifestDataHolder.GetString2(218210)
@@ -569,7 +569,7 @@ Partial Public Class frm_TagTrial
                             ' The same filter is built twice, once to count and once to take
                             ' the row. Both sets of filterParts must stay identical, or the
                             ' row taken can differ from the one counted.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = ManifestKeyHolder.GetInt(350324) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts)).Length = ManifestKeyHolder.GetInt(350324) Then
                                 filterParts = New String(ManifestKeyHolder.GetInt(350328) - 1) {}
                                 filterParts(ManifestKeyHolder.GetInt(350332)) = ManifestDataHolder.GetString2(12716)
                                 filterParts(ManifestKeyHolder.GetInt(350336)) = SessionState.ToStr(nodeText)
@@ -577,7 +577,7 @@ Partial Public Class frm_TagTrial
                                 filterParts(ManifestKeyHolder.GetInt(350344)) = SessionState.ToStr(_lastNodeCode)
                                 filterParts(ManifestKeyHolder.GetInt(350348)) = ManifestDataHolder.GetString2(21329)
                                 filterParts(ManifestKeyHolder.GetInt(350352)) = AppSettings.Original
-                                Dim mappedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(350356))
+                                Dim mappedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))(ManifestKeyHolder.GetInt(350356))
                                 ' An empty mapped value falls back to the node's own label.
                                 ' The same fallback applies when the count check fails.
                                 If Global.App.StringComparer.CompareString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(mappedRow, ManifestDataHolder.GetString2(218258)))), "", ManifestKeyHolder.GetInt(350360) <> 0) <> 0 Then
@@ -597,26 +597,26 @@ Partial Public Class frm_TagTrial
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350384)), "")
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(350388) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(350392)) = ManifestKeyHolder.GetInt(350396)
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(350400) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(350400) Then
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(350404) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(350408)) = ManifestKeyHolder.GetInt(350412)
-                                    Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(350416))
+                                    Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(350416))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350420)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(detailRow, ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
                             End Try
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350424) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(350428)) = ManifestKeyHolder.GetInt(350432)
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350440)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350444))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350440)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350444))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                         Next
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350452) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(350456)) = ManifestKeyHolder.GetInt(350460)
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350468)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350472))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350468)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350472))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
                     End Try
@@ -628,9 +628,9 @@ Partial Public Class frm_TagTrial
                     _nodeCounter += ManifestKeyHolder.GetInt(350480)
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(350484) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(350488)) = _nodeCounter
-                    rowValues(ManifestKeyHolder.GetInt(350492)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
+                    rowValues(ManifestKeyHolder.GetInt(350492)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))))
                     rowValues(ManifestKeyHolder.GetInt(350496)) = parentId
-                    rowValues(ManifestKeyHolder.GetInt(350500)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
+                    rowValues(ManifestKeyHolder.GetInt(350500)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(128536))))
                     rowValues(ManifestKeyHolder.GetInt(350504)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))
                     rowValues(ManifestKeyHolder.GetInt(350508)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(350512)))
                     rowValues(ManifestKeyHolder.GetInt(350516)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
@@ -643,7 +643,7 @@ Partial Public Class frm_TagTrial
                     rowValues(ManifestKeyHolder.GetInt(350548)) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350552))))))
                     rowValues(ManifestKeyHolder.GetInt(350556)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(27604))
                     RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    TableRefresher.SaveTable(dt_taxonomy)
+                    TableRefresher.AcceptChanges(dt_taxonomy)
                     ' Recursion for the ordinary mode. The counter value just stored as this
                     ' row's id becomes parentId for the next level. With the counter at 12
                     ' after the increment, every row added below this node carries 12 as its
@@ -652,7 +652,7 @@ Partial Public Class frm_TagTrial
                     If childNode.HasChildren Then
                         ' This runs after the recursion, so only a node that received children
                         ' from the deeper call gets the extra default entry.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

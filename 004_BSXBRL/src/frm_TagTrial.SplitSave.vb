@@ -122,7 +122,7 @@ Partial Public Class frm_TagTrial
             Dim factValue As String = CStr(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(359596)))
 
             Dim cm As OleDbCommand
-            cm = CommandFactory.CollectCommand()
+            cm = CommandFactory.CreateCommand()
             cm.CommandText = ManifestDataHolder.GetString2(378494)
             cm.Parameters.AddWithValue(ManifestDataHolder.GetString2(37901), factValue)
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.DTyp_Corp, EnumLookup.GetInt(359600))
@@ -163,7 +163,7 @@ Partial Public Class frm_TagTrial
             FormRegistry.SplitEntryForm = New Frm_SplitEntry
             FormRegistry.SplitEntryForm.SendOption(CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359640)).Value), Static_Peri,
                 CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359644)).Value), CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359648)).Value),
-                MainDataSet, DoubleConverter.ParseInt(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359652)).Value), tgv_Taxonomy, tgv_Tally.CurrentNode, Nothing, Nothing, EnumLookup.GetInt(359656) <> 0)
+                MainDataSet, DoubleConverter.ToDouble(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359652)).Value), tgv_Taxonomy, tgv_Tally.CurrentNode, Nothing, Nothing, EnumLookup.GetInt(359656) <> 0)
 
             Dim msg2 As System.Windows.Forms.DialogResult
             msg2 = FormRegistry.SplitEntryForm.ShowDialog()
@@ -324,7 +324,7 @@ Partial Public Class frm_TagTrial
 
     Private Sub SaveTaxonomyRecord()
         Try
-            _accessCommand = CommandFactory.CollectCommand()
+            _accessCommand = CommandFactory.CreateCommand()
             With _accessCommand
                 .CommandText = ManifestDataHolder.GetString2(465615) & SessionState.ToStr(_currentNodeKey) & ManifestDataHolder.GetString2(465716) & SessionState.ToStr(_currentNodeKey) & "'"
             End With
@@ -346,7 +346,7 @@ Partial Public Class frm_TagTrial
 
     Private Sub SaveTallyRecord()
         Try
-            _accessCommand = CommandFactory.CollectCommand()
+            _accessCommand = CommandFactory.CreateCommand()
             With _accessCommand
                 .CommandText = ManifestDataHolder.GetString2(359233) & SessionState.ToStr(_currentNodeKey) & ManifestDataHolder.GetString2(57649) & SessionState.ToStr(_lastErrorMessage) & ManifestDataHolder.GetString2(286016)
             End With
@@ -408,7 +408,7 @@ Partial Public Class frm_TagTrial
 
         FormRegistry.SplitEntryForm.SendOption(CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359972)).Value), Static_Peri,
             CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359976)).Value), CStr(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359980)).Value),
-            MainDataSet, DoubleConverter.ParseInt(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359984)).Value), tgv_Taxonomy, tgv_Tally.CurrentNode, tallyNodes, taxonomyNodes, EnumLookup.GetInt(359988) <> 0)
+            MainDataSet, DoubleConverter.ToDouble(tgv_Tally.CurrentNode.Cells(EnumLookup.GetInt(359984)).Value), tgv_Taxonomy, tgv_Tally.CurrentNode, tallyNodes, taxonomyNodes, EnumLookup.GetInt(359988) <> 0)
 
         Dim msg As System.Windows.Forms.DialogResult
         msg = FormRegistry.SplitEntryForm.ShowDialog()

@@ -32,7 +32,7 @@ Partial Public Class frm_TagTrial
 
                         ' The node just added is the last child of e.
                         n = e.Nodes(e.Nodes.Count - EnumLookup.GetInt(351576))
-                        NodeStyler.ApplyStyle(n, ListFactory.CreateStyle())
+                        NodeStyler.SetTag(n, ListFactory.CreateStyle())
 
                         CallByName(NodeAccessor.GetCells(n), ManifestDataHolder.GetString2(218048), CallType.Method, dRow(ManifestDataHolder.GetString2(26016)))
                         CallByName(NodeAccessor.GetCells(n), ManifestDataHolder.GetString2(218048), CallType.Method, dRow(ManifestDataHolder.GetString2(390365)))
@@ -80,11 +80,11 @@ Partial Public Class frm_TagTrial
                             If bw > by Then
                                 _hasMismatch = EnumLookup.GetInt(351728) <> 0
                                 n.Cells(EnumLookup.GetInt(351732)).Value = ManifestDataHolder.GetString2(218210)
-                                n.Cells(EnumLookup.GetInt(351736)).Value = DoubleConverter.ParseInt(bw - by).ToString(ManifestDataHolder.GetString2(58274))
+                                n.Cells(EnumLookup.GetInt(351736)).Value = DoubleConverter.ToDouble(bw - by).ToString(ManifestDataHolder.GetString2(58274))
                             ElseIf bw < by Then
                                 _hasMismatch = EnumLookup.GetInt(351740) <> 0
                                 n.Cells(EnumLookup.GetInt(351744)).Value = ManifestDataHolder.GetString2(218228)
-                                n.Cells(EnumLookup.GetInt(351748)).Value = DoubleConverter.ParseInt(-bw + by).ToString(ManifestDataHolder.GetString2(58274))
+                                n.Cells(EnumLookup.GetInt(351748)).Value = DoubleConverter.ToDouble(-bw + by).ToString(ManifestDataHolder.GetString2(58274))
                             Else
                                 n.Cells(EnumLookup.GetInt(351752)).Value = n.Cells(EnumLookup.GetInt(351756)).Value
                                 n.Cells(EnumLookup.GetInt(351760)).Value = ManifestDataHolder.GetString2(134339)
@@ -219,8 +219,8 @@ Partial Public Class frm_TagTrial
                         If childNode IsNot Nothing Then
                             ' A child code is counted once, even if several relationship rows
                             ' point at it.
-                            If Not lstCodes.Contains(DoubleConverter.ParseInt(NodeAccessor.GetCells(childNode)(EnumLookup.GetInt(351892)))) Then
-                                lstCodes.Add(DoubleConverter.ParseInt(NodeAccessor.GetCells(childNode)(EnumLookup.GetInt(351904))))
+                            If Not lstCodes.Contains(DoubleConverter.ToDouble(NodeAccessor.GetCells(childNode)(EnumLookup.GetInt(351892)))) Then
+                                lstCodes.Add(DoubleConverter.ToDouble(NodeAccessor.GetCells(childNode)(EnumLookup.GetInt(351904))))
                                 ' Each child adds its factor times its value in the year column.
                                 ' For example, factors 1 and -1 on values 500 and 200 give a total
                                 ' of 300.
@@ -250,7 +250,7 @@ Partial Public Class frm_TagTrial
                             For Each oldRow As DataRow In _tallyTable.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(EnumLookup.GetInt(352060))) & ManifestDataHolder.GetString2(12688))
                                 RowDeleter.DeleteRow(oldRow)
                             Next
-                            TableRefresher.SaveTable(_tallyTable)
+                            TableRefresher.AcceptChanges(_tallyTable)
                             _tallyTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(352092)), "", "", dblTotal, intYear)
                         Else
                             node.Cells(intCol).Value = ""

@@ -47,7 +47,7 @@ Partial Public Class frm_TagTrial
                         ' ruleMatch needs two things: fewer matching rows for this id in the
                         ' element table than the threshold, and the numeric field formatted to the
                         ' given constant. Each part is turned into 1 or 0 before it is compared.
-                        Dim ruleMatch As Object = (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(348232), 1, 0) = ManifestKeyHolder.GetInt(348236)) And (If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(348240), 1, 0) = ManifestKeyHolder.GetInt(348248))
+                        Dim ruleMatch As Object = (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(26016))))))).Length < ManifestKeyHolder.GetInt(348232), 1, 0) = ManifestKeyHolder.GetInt(348236)) And (If(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(128456))))) = ManifestKeyHolder.GetConstant(348240), 1, 0) = ManifestKeyHolder.GetInt(348248))
                         Dim ruleCells As Object = NodeAccessor.GetCells(i_ParentNode)
                         Dim ruleArgs As Object() = New Object(ManifestKeyHolder.GetInt(348252) - 1) {}
                         ruleArgs(ManifestKeyHolder.GetInt(348256)) = ManifestKeyHolder.GetInt(348260)
@@ -90,7 +90,7 @@ Partial Public Class frm_TagTrial
                         End If
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348308)), str_Name)
-                    NodeStyler.ApplyStyle(tgnNew, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(tgnNew, ListFactory.CreateStyle())
 
                     Dim nodeCells As Object = NodeAccessor.GetCells(tgnNew)
                     Dim str_Member As String = ManifestDataHolder.GetString2(218048)
@@ -122,8 +122,8 @@ Partial Public Class frm_TagTrial
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348348)), TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(27604))))))
                         ' The detail table is queried once to count matches and again to take the
                         ' first match. When there are several matches, only the first row is used.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(348352) Then
-                            Dim drDetail As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(348356))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(348352) Then
+                            Dim drDetail As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(348356))
                             Dim detailCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim detailMember As String = ManifestDataHolder.GetString2(218048)
                             Dim detailArgs As Object() = New Object(ManifestKeyHolder.GetInt(348360) - 1) {}
@@ -227,7 +227,7 @@ Partial Public Class frm_TagTrial
                         ' 100 and 250 leave 350 in the cell.
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348556)), "")
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348560)), "")
-                        Dim tblAmounts As DataTable = TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(12130))
+                        Dim tblAmounts As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(12130))
                         Dim str_KeyColumn As String = ManifestDataHolder.GetString2(12716)
                         Dim amtCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim amtArgs As Object() = New Object(ManifestKeyHolder.GetInt(348564) - 1) {}
@@ -236,9 +236,9 @@ Partial Public Class frm_TagTrial
                         ' This pass uses the date format in its filter.
                         Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each dr_Amount As DataRow In dr_Original
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348580)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348584))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348580)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348584))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
                         Next
-                        Dim tblCurrent As DataTable = TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(12130))
+                        Dim tblCurrent As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(12130))
                         Dim str_CurrentKey As String = ManifestDataHolder.GetString2(12716)
                         Dim curCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim curArgs As Object() = New Object(ManifestKeyHolder.GetInt(348592) - 1) {}
@@ -247,7 +247,7 @@ Partial Public Class frm_TagTrial
                         ' filter part and the number format, and sums into its own cell.
                         Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
                         For Each dr_CurAmount As DataRow In dr_Current
-                            CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348608)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348612))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
+                            CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348608)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348612))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
                         ErrorLogger.LogException(ex)
@@ -269,9 +269,9 @@ Partial Public Class frm_TagTrial
                     ' keeping these indexes and dt_taxonomy's column order in step.
                     Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(348632) - 1) {}
                     rowValues(ManifestKeyHolder.GetInt(348636)) = _nodeCounter
-                    rowValues(ManifestKeyHolder.GetInt(348640)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(26016))))
+                    rowValues(ManifestKeyHolder.GetInt(348640)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(26016))))
                     rowValues(ManifestKeyHolder.GetInt(348644)) = int_Order
-                    rowValues(ManifestKeyHolder.GetInt(348648)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(128536))))
+                    rowValues(ManifestKeyHolder.GetInt(348648)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(128536))))
                     rowValues(ManifestKeyHolder.GetInt(348652)) = RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21130))
                     rowValues(ManifestKeyHolder.GetInt(348656)) = CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(i_ParentNode.Cells, ManifestKeyHolder.GetInt(348660)))
                     rowValues(ManifestKeyHolder.GetInt(348664)) = RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(28060))
@@ -297,7 +297,7 @@ Partial Public Class frm_TagTrial
 
                     ''' avoid to add child empty node in parent node
                     If tgnNew.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(tgnNew), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tgnNew), NodeStyleColorProvider.CreateDefault())
                         Dim indexTable As Hashtable = _nodeIndexPaths
                         Dim indexCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(348708) - 1) {}
@@ -379,16 +379,16 @@ Partial Public Class frm_TagTrial
                 ' built. Otherwise each refresh would add onto the old totals.
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348820)), "")
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348824)), "")
-                Dim tblAmounts As DataTable = TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(12130))
+                Dim tblAmounts As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(12130))
                 Dim str_KeyColumn As String = ManifestDataHolder.GetString2(12716)
                 Dim amtCells As Object = NodeAccessor.GetCells(tgn_Child)
                 Dim amtArgs As Object() = New Object(ManifestKeyHolder.GetInt(348828) - 1) {}
                 amtArgs(ManifestKeyHolder.GetInt(348832)) = ManifestKeyHolder.GetInt(348836)
                 Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                 For Each dr_Amount As DataRow In dr_Original
-                    CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348844)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348848))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
+                    CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348844)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348848))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
                 Next
-                Dim tblCurrent As DataTable = TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(12130))
+                Dim tblCurrent As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(12130))
                 Dim str_CurrentKey As String = ManifestDataHolder.GetString2(12716)
                 Dim curCells As Object = NodeAccessor.GetCells(tgn_Child)
                 Dim curArgs As Object() = New Object(ManifestKeyHolder.GetInt(348856) - 1) {}
@@ -397,7 +397,7 @@ Partial Public Class frm_TagTrial
                 ' combined with the number format.
                 Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                 For Each dr_CurAmount As DataRow In dr_Current
-                    CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348872)), DoubleConverter.ParseInt(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348876))))) + DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
+                    CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348872)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348876))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
                 Next
             Catch ex As Exception
                 ErrorLogger.LogException(ex)
@@ -416,7 +416,7 @@ Partial Public Class frm_TagTrial
     ''' <param name="str_Code">Element code</param>
     Private Function FindOrdinalByCode(ByVal str_Code As String) As Integer
         Dim int_Result As Integer
-        Dim dr_Match As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688)))
+        Dim dr_Match As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(str_Code), ManifestDataHolder.GetString2(12688)))
         ' With more than the threshold number of matches, the first row's id is returned. For
         ' duplicate codes, the first row wins.
         If dr_Match.Length > ManifestKeyHolder.GetInt(348884) Then
@@ -436,17 +436,17 @@ Partial Public Class frm_TagTrial
         Dim str_Nature As String
         ' The sign is read once, from the starting element. The walk below does not change it,
         ' even when the nature comes from an ancestor.
-        Dim int_Sign As Integer = CInt(IntegerConverter.ToNumber(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348896)), ManifestDataHolder.GetString2(219702)))))))
+        Dim int_Sign As Integer = CInt(IntegerConverter.ToNumber(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348896)), ManifestDataHolder.GetString2(219702)))))))
         ' Each step needs a row for the current id, because the first row of the result is indexed
         ' directly. The loop ends only when it reaches an element whose nature differs from the
         ' placeholder value.
         Do
-            str_Nature = SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348900)), ManifestDataHolder.GetString2(218176))))
+            str_Nature = SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348900)), ManifestDataHolder.GetString2(218176))))
             If App.StringComparer.CompareString(str_Nature, ManifestDataHolder.GetString2(459387), ManifestKeyHolder.GetInt(348904) <> 0) <> 0 Then
                 Exit Do
             End If
             ' The id moves to the parent field of the current element.
-            int_ID = CInt(IntegerConverter.ToNumber(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348908)), ManifestDataHolder.GetString2(128536)))))))
+            int_ID = CInt(IntegerConverter.ToNumber(NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(mdl_ds), ManifestDataHolder.GetString2(26277)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(28053), IndexBoxer.Box(int_ID)))(ManifestKeyHolder.GetInt(348908)), ManifestDataHolder.GetString2(128536)))))))
         Loop
         ' When the sign equals the given value, the result is the opposite of the usual mapping in
         ' PopulateTreeNodes, where the first nature gives the first text. Natures that contain

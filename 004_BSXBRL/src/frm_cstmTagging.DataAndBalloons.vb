@@ -85,7 +85,7 @@ Partial Public Class frm_cstmTagging
         If e.Button = MouseButtons.Left And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
             If cmb_Name.SelectedIndex >= 0 Then
                 If NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(NodeNo.AccountCode_CustumTagging) <> NodeAccessor.GetCells(tgv_Taxonomy.Nodes(0))(0) Then
-                    If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+                    If isTotalValue(FormatString(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                         ChangeSignToolStripMenuItem.Visible = True
                     Else
                         ChangeSignToolStripMenuItem.Visible = False
@@ -214,7 +214,7 @@ Partial Public Class frm_cstmTagging
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(1), True)
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(4), True)
                 End If
-                If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+                If isTotalValue(FormatString(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(0), True)
                     SetDataGridViewCellStyle(tgv_Taxonomy.CurrentNode.Cells(2), True)
                 Else
@@ -235,12 +235,12 @@ Partial Public Class frm_cstmTagging
         ElseIf e.KeyCode = Keys.F2 Then
             HandleTaggingCommand(True)
         ElseIf e.Control And e.KeyCode = Keys.G And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
-            If isTotalValue(FormatString(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+            If isTotalValue(FormatString(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                 SaveCurrentNode()
             End If
         ElseIf e.Shift And e.KeyCode = Keys.Delete And (tgv_Taxonomy.CurrentNode Is Nothing) = False Then
             ' Cleared first so the text set next is the only content.
-            AlertBeeper.Clear()
+            AlertBeeper.Beep()
             TextActionHelper.SetText(CStr(NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(EnumLookup.GetInt(262900))))
         End If
 

@@ -23,7 +23,7 @@ Partial Public Class frm_cstmTagging
                 ' Each existing child is expanded after its own recursive fill, when it has
                 ' children by then.
                 If childNode.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(childNode), NodeStyleColorProvider.CreateDefault())
+                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                 End If
 
             Next
@@ -31,9 +31,9 @@ Partial Public Class frm_cstmTagging
         ElseIf RowSelector2.[Select](taxonomyTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(levelNumber))).Length = ManifestKeyHolder.GetInt(263808) Then
             ' The parent node stays the same and only the level changes. The level comes from one
             ' selected row at this level, read from the same column used as the child key at 347.
-            PopulateNodes(parentNode, IntConverter.GetParentKey(RowFieldReader.GetColumnValue(RowSelector2.[Select](taxonomyTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(levelNumber)))(ManifestKeyHolder.GetInt(263812)), ManifestDataHolder.GetString2(26016))), taxonomyTable, nodeType, mode, parentId, groupName, roleName)
+            PopulateNodes(parentNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.[Select](taxonomyTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(levelNumber)))(ManifestKeyHolder.GetInt(263812)), ManifestDataHolder.GetString2(26016))), taxonomyTable, nodeType, mode, parentId, groupName, roleName)
             If parentNode.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(parentNode), NodeStyleColorProvider.CreateDefault())
+                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                 Exit Sub
             End If
 
@@ -60,7 +60,7 @@ Partial Public Class frm_cstmTagging
                     nodeValues(ManifestKeyHolder.GetInt(263844)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))
                     Dim addedNode As TreeGridNode = childNodes.Add(nodeValues)
                     Dim newNode As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(263848))
-                    NodeStyler.ApplyStyle(newNode, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(newNode, ListFactory.CreateStyle())
 
                     Dim callTarget As Object
                     Dim callArgs As Object()
@@ -93,8 +93,8 @@ Partial Public Class frm_cstmTagging
                     Dim detailRow As DataRow
                     ' If no detail row matches conceptCode, the Else branch fills the same cells
                     ' from configured constants instead of detail columns.
-                    If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(conceptCode), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(263900) Then
-                        detailRow = RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(conceptCode), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(263904))
+                    If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(conceptCode), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(263900) Then
+                        detailRow = RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(conceptCode), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(263904))
 
                         ' This check on taxonomyRow comes before the two nodeType comparisons.
                         ' When it matches, nodeType is not compared at all.
@@ -303,7 +303,7 @@ Partial Public Class frm_cstmTagging
                     ' new node is expanded here only when each result, taken as 1 or 0, equals its
                     ' configured value.
                     If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(264480)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(264484)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(264488)) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim isTagged As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264492))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -325,7 +325,7 @@ Partial Public Class frm_cstmTagging
 
                     ' The amount table is looked up by name in the current DataSet view on each
                     ' row.
-                    Dim amountTable As DataTable = TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130))
+                    Dim amountTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130))
                     Dim filterParts(ManifestKeyHolder.GetInt(264520) - 1) As String
                     filterParts(ManifestKeyHolder.GetInt(264524)) = ManifestDataHolder.GetString2(12716)
                     Dim partIndex As Integer = ManifestKeyHolder.GetInt(264528)
@@ -344,12 +344,12 @@ Partial Public Class frm_cstmTagging
                         ' The cell is read back and added to on every pass, so it ends up as its
                         ' starting value plus the sum of all matching rows. For example, starting
                         ' at 0 with rows of 100 and 250, it ends at 350.
-                        CellWriter.SetValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264564)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264568)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383))))
+                        CellWriter.SetValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264564)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264568)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383))))
                     Next
 
                     ' The table is fetched again and filterParts rebuilt from scratch, so no part
                     ' from the first pass is reused.
-                    amountTable = TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130))
+                    amountTable = TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130))
                     filterParts = New String(ManifestKeyHolder.GetInt(264576) - 1) {}
                     filterParts(ManifestKeyHolder.GetInt(264580)) = ManifestDataHolder.GetString2(12716)
                     partIndex = ManifestKeyHolder.GetInt(264584)
@@ -365,7 +365,7 @@ Partial Public Class frm_cstmTagging
                     ' AppSettings.Current term, and it accumulates on top of what the first pass
                     ' left.
                     For Each currentRow As DataRow In RowSelector2.[Select](amountTable, ArrayJoiner.JoinValues(filterParts))
-                        CellWriter.SetValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264620)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264624)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
+                        CellWriter.SetValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264620)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264624)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
                     Next
 
                     ' RowSequence is shared across the whole recursion and grows before use, so
@@ -377,11 +377,11 @@ Partial Public Class frm_cstmTagging
                     rowValues(ManifestKeyHolder.GetInt(264640)) = RowSequence
                     ' The same column gives the child level at 347, so this stored value also
                     ' identifies the row's children.
-                    rowValues(ManifestKeyHolder.GetInt(264644)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(26016)))
+                    rowValues(ManifestKeyHolder.GetInt(264644)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(26016)))
                     ' parentId is the RowSequence of the row that created the parent node. It is 0
                     ' unless a caller passes one.
                     rowValues(ManifestKeyHolder.GetInt(264648)) = parentId
-                    rowValues(ManifestKeyHolder.GetInt(264652)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(128536)))
+                    rowValues(ManifestKeyHolder.GetInt(264652)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(128536)))
                     rowValues(ManifestKeyHolder.GetInt(264656)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))
                     rowValues(ManifestKeyHolder.GetInt(264660)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(128399))
                     rowValues(ManifestKeyHolder.GetInt(264664)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(28060))
@@ -399,13 +399,13 @@ Partial Public Class frm_cstmTagging
                     rowValues(ManifestKeyHolder.GetInt(264696)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264700)))))
                     rowValues(ManifestKeyHolder.GetInt(264704)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(27604))
                     Dim addedRow As DataRow = RowAdder.AddRow(taxonomyRows, rowValues)
-                    TableRefresher.SaveTable(dt_taxonomy)
+                    TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' The child level is this row's value from the same column stored at 328 (read
-                    ' with GetParentKey here and ParseInt there). Child rows are those whose
+                    ' with ToInteger here and ToDouble there). Child rows are those whose
                     ' level-filter column equals that value, so this key is what links a row to
                     ' its children.
-                    Dim childKey As Integer = IntConverter.GetParentKey(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(26016)))
+                    Dim childKey As Integer = IntConverter.ToInteger(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(26016)))
                     callTarget = NodeAccessor.GetCells(newNode)
                     indexArgs = New Object(ManifestKeyHolder.GetInt(264708) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(264712)) = ManifestKeyHolder.GetInt(264716)
@@ -416,7 +416,7 @@ Partial Public Class frm_cstmTagging
                     ' Expansion comes after the recursive fill, so it only applies once children
                     ' exist.
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(newNode), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

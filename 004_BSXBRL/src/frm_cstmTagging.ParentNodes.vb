@@ -36,7 +36,7 @@ Partial Public Class frm_cstmTagging
                         ' applied at the end.
                         dont_import_cal_details = (App.ManifestKeyHolder.GetInt(265720) And &HFF) <> 0
                         Dim existingRows As DataRow()
-                        existingRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016)))))))
+                        existingRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(20559)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26326), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016)))))))
                         ' Continue For here skips the node, its taxonomy row and the recursion.
                         ' The row's whole subtree is therefore absent from the tree, not just the
                         ' row.
@@ -50,7 +50,7 @@ Partial Public Class frm_cstmTagging
                     ' The node used from here on is read back by its position counted from the end
                     ' of parentNode.Nodes. This depends on the Add above having appended it last.
                     Dim a_CurrentChild As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(265732))
-                    App.NodeStyler.ApplyStyle(a_CurrentChild, App.ListFactory.CreateStyle())
+                    App.NodeStyler.SetTag(a_CurrentChild, App.ListFactory.CreateStyle())
                     Dim callArgs As Object()
                     Dim copyBack As Boolean()
 
@@ -79,9 +79,9 @@ Partial Public Class frm_cstmTagging
                     ' first match. Any change to the filter has to be made in both places. When
                     ' there is no match, the Else branch fills the cells from the source row
                     ' alone.
-                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(rnd)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(265784) Then
+                    If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(rnd)), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(265784) Then
                         Dim row11 As DataRow
-                        row11 = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(rnd)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(265788))
+                        row11 = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(218055)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(218078), App.SessionState.ToStr(CObj(rnd)), App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(265788))
                         ' Two fixed values of this column are replaced by fixed texts. Any other
                         ' value is passed through with copy-back. The same three-way choice is
                         ' repeated in the Else branch, so edits must be made in both.
@@ -248,19 +248,19 @@ Partial Public Class frm_cstmTagging
                         callArgs(App.ManifestKeyHolder.GetInt(266320)) = App.ManifestKeyHolder.GetInt(266324)
                         ' The two selects use the same table and filter column and differ only in
                         ' the format argument passed last. Each one accumulates into its own cell.
-                        valueRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        valueRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         For i11 As Integer = App.ManifestKeyHolder.GetInt(266328) To valueRows.Length - 1 Step App.ManifestKeyHolder.GetInt(266340)
                             ' This is a running sum kept in the cell itself: read the cell, parse
                             ' it, add the row's amount, write it back. If the cell holds 100 and
                             ' the rows carry 120 and 30, it ends at 250.
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266332)), (App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266336))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(valueRows(i11), App.ManifestDataHolder.GetString2(21383))))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266332)), (App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266336))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(valueRows(i11), App.ManifestDataHolder.GetString2(21383))))))
                         Next
                         Dim validateRows As DataRow()
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(266344) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(266348)) = App.ManifestKeyHolder.GetInt(266352)
-                        validateRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.Current(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        validateRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         For i10 As Integer = App.ManifestKeyHolder.GetInt(266356) To validateRows.Length - 1 Step App.ManifestKeyHolder.GetInt(266368)
-                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266360)), (App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266364))))) + App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(validateRows(i10), App.ManifestDataHolder.GetString2(21383))))))
+                            App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266360)), (App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266364))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(validateRows(i10), App.ManifestDataHolder.GetString2(21383))))))
                         Next
                     End If
                     ' RowSequence is a form field shared by every level of the recursion. It is
@@ -271,9 +271,9 @@ Partial Public Class frm_cstmTagging
                     RowSequence += App.ManifestKeyHolder.GetInt(266372)
                     Dim rowValues As Object() = New Object(App.ManifestKeyHolder.GetInt(266376) - 1) {}
                     rowValues(App.ManifestKeyHolder.GetInt(266380)) = RowSequence
-                    rowValues(App.ManifestKeyHolder.GetInt(266384)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016))))
+                    rowValues(App.ManifestKeyHolder.GetInt(266384)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016))))
                     rowValues(App.ManifestKeyHolder.GetInt(266388)) = parentSequence
-                    rowValues(App.ManifestKeyHolder.GetInt(266392)) = App.DoubleConverter.ParseInt(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(128536))))
+                    rowValues(App.ManifestKeyHolder.GetInt(266392)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(128536))))
                     rowValues(App.ManifestKeyHolder.GetInt(266396)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(21130))
                     rowValues(App.ManifestKeyHolder.GetInt(266400)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(128399))
                     rowValues(App.ManifestKeyHolder.GetInt(266404)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(28060))
@@ -285,20 +285,20 @@ Partial Public Class frm_cstmTagging
                     rowValues(App.ManifestKeyHolder.GetInt(266432)) = sectionText
                     rowValues(App.ManifestKeyHolder.GetInt(266436)) = App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266440))))))
                     rowValues(App.ManifestKeyHolder.GetInt(266444)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(27604))
-                    ' One taxonomy row is written per node that reaches this point. SaveTable runs
+                    ' One taxonomy row is written per node that reaches this point. AcceptChanges runs
                     ' after every row, not once at the end.
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    App.TableRefresher.SaveTable(dt_taxonomy)
+                    App.TableRefresher.AcceptChanges(dt_taxonomy)
 
                     ' Recursing here, after this node's table row exists and RowSequence holds its
                     ' number, gives each child that number as its parent sequence. The next level
-                    ' is keyed by this row's code column converted through GetParentKey, so the
+                    ' is keyed by this row's code column converted through ToInteger, so the
                     ' tree's depth equals the recursion depth.
-                    PopulateTaxonomyNodes(a_CurrentChild, App.IntConverter.GetParentKey(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016))), taxonomyTable, RowSequence, groupText, sectionText)
+                    PopulateTaxonomyNodes(a_CurrentChild, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(26016))), taxonomyTable, RowSequence, groupText, sectionText)
                     ' This check runs after the recursive call, so HasChildren reflects the
                     ' children just added one level down.
                     If a_CurrentChild.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetNodeChildren(a_CurrentChild), App.NodeStyleColorProvider.CreateDefault())
+                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(a_CurrentChild), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' Only leaves reach here. The state is applied only when the flag was left
                         ' set for this row.

@@ -53,7 +53,7 @@ Partial Public Class frm_cstmTagging
                         ' Also a non-short-circuit `And`, so the Select on the model table
                         ' runs for each row that reaches this test. The row, and therefore its
                         ' whole subtree, is skipped only when all four parts match.
-                        If (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))).Length < ManifestKeyHolder.GetInt(266840), 1, 0) = ManifestKeyHolder.GetInt(266844)) And
+                        If (If(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(20559)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26326), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))))).Length < ManifestKeyHolder.GetInt(266840), 1, 0) = ManifestKeyHolder.GetInt(266844)) And
                            (If(NumberConverter.Format(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128456)))) = ManifestKeyHolder.GetConstant(266848), 1, 0) = ManifestKeyHolder.GetInt(266856)) And
                            ((CLng(App.StringComparer.CompareString(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(219576))))), ManifestDataHolder.GetString2(19952), ManifestKeyHolder.GetInt(266860) <> 0)) And &HFFFFFFFFL) > (CLng(ManifestKeyHolder.GetInt(266864)) And &HFFFFFFFFL)) And
                            (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(266868)) Then
@@ -85,7 +85,7 @@ Partial Public Class frm_cstmTagging
                         label = StringConverter2.AsString(StringSlicer.Substring(label, IndexFinder.IndexOf(label, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(266884)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(266888)), label)
-                    NodeStyler.ApplyStyle(node, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
                     Dim args As Object() = New Object(ManifestKeyHolder.GetInt(266892) - 1) {}
                     args(ManifestKeyHolder.GetInt(266896)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))
                     ' The copy-back flags go with the late-bound call. When the callee reports
@@ -111,8 +111,8 @@ Partial Public Class frm_cstmTagging
                             ' The same Select runs twice: once to check the match count and
                             ' once to take a row. Nothing in this method changes the table
                             ' between the two calls.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(linkCode), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(266940) Then
-                                Dim linkedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(linkCode), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(266944))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(linkCode), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(266940) Then
+                                Dim linkedRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(218055)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(218078), SessionState.ToStr(linkCode), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(266944))
                                 If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(218176))))), ManifestDataHolder.GetString2(218199), ManifestKeyHolder.GetInt(266948) <> 0) = 0 Then
                                     args = New Object(ManifestKeyHolder.GetInt(266952) - 1) {}
                                     args(ManifestKeyHolder.GetInt(266956)) = ManifestDataHolder.GetString2(218210)
@@ -262,9 +262,9 @@ Partial Public Class frm_cstmTagging
                                 ' uses AppSettings.Current. Apart from that, both filters are
                                 ' built from the same node cell and the same selected item
                                 ' data.
-                                Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))
+                                Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))
                                 For Each originalRow As DataRow In originalRows
-                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267436)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267440)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(21383))))
+                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267436)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267440)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(21383))))
                                 Next
                                 filterParts = New String(ManifestKeyHolder.GetInt(267448) - 1) {}
                                 filterParts(ManifestKeyHolder.GetInt(267452)) = ManifestDataHolder.GetString2(12716)
@@ -275,9 +275,9 @@ Partial Public Class frm_cstmTagging
                                 filterParts(ManifestKeyHolder.GetInt(267476)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(267480)) = ManifestDataHolder.GetString2(372121)
                                 filterParts(ManifestKeyHolder.GetInt(267484)) = AppSettings.Current
-                                Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))
+                                Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), ArrayJoiner.JoinValues(filterParts))
                                 For Each currentRow As DataRow In currentRows
-                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267492)), DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267496)))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
+                                    CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267492)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(267496)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(21383))))
                                 Next
                             End If
                         Catch ex2 As Exception
@@ -291,10 +291,10 @@ Partial Public Class frm_cstmTagging
                         ' of dt_taxonomy, or the fields land in the wrong columns.
                         Dim values As Object() = New Object(ManifestKeyHolder.GetInt(267508) - 1) {}
                         values(ManifestKeyHolder.GetInt(267512)) = RowSequence
-                        values(ManifestKeyHolder.GetInt(267516)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
+                        values(ManifestKeyHolder.GetInt(267516)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))
                         ' Zero for top-level rows; otherwise the caller's RowSequence.
                         values(ManifestKeyHolder.GetInt(267520)) = parentSequence
-                        values(ManifestKeyHolder.GetInt(267524)) = DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536)))
+                        values(ManifestKeyHolder.GetInt(267524)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(128536)))
                         values(ManifestKeyHolder.GetInt(267528)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))
                         ' Stores a cell value of the parent node, so each taxonomy row also
                         ' carries its parent's text.
@@ -323,7 +323,7 @@ Partial Public Class frm_cstmTagging
                         ' rows to this one.
                         AddTaxonomyNodes(row, node, sourceTable, "", RowSequence)
                         If node.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(node), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267584) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267588)) = ManifestKeyHolder.GetInt(267592)
                             ' Both indices keep the first entry for a key, and later nodes

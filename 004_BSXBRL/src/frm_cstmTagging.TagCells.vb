@@ -96,7 +96,7 @@ Partial Public Class frm_cstmTagging
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), NumberConverter.Format(GetCellTag(cell)))
             ' The node value accumulates. The new row's value is added to what the node cell
             ' already holds, so tagging the same cell twice counts it twice.
-            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261232)), NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261236))))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383))))
+            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261232)), NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261236))))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383))))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(135666), NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261248)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(53881), AppSettings.DefaultDateFormat)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(219197), BuildCellAddress(cell))
@@ -112,7 +112,7 @@ Partial Public Class frm_cstmTagging
             dr = DataRowFactory.NewRow(dt_SaveData)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(21383), NumberConverter.Format(ReadCellValue(cell)))
             ' As above, this adds to the node value that the first row has just updated.
-            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261268)), NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261272))))) + DoubleConverter.ParseInt(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383))))
+            CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261268)), NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(261272))))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(21383))))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(135666), NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(261284)))
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(53881), AppSettings.DefaultNumberFormat)
             RowValueWriter.SetRowValue(dr, ManifestDataHolder.GetString2(219197), BuildOffsetCellAddress(cell))
@@ -195,7 +195,7 @@ Partial Public Class frm_cstmTagging
 
             Dim rtn As String = ""
             rtn = DoubleFormatter.FormatValue(RoundValue(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace( _
-                  StringConverter2.AsString(SessionState.Clean(CellDisplayTextReader.ValueOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
+                  StringConverter2.AsString(SessionState.Clean(CellDisplayTextReader.ValueOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ToDouble(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
             Return rtn
         Catch ex As Exception
             Return ""
@@ -211,7 +211,7 @@ Partial Public Class frm_cstmTagging
             Dim rtn As String = ""
 
             rtn = DoubleFormatter.FormatValue(RoundValue(StringReplacer.Replace(StringReplacer.Replace(StringReplacer.Replace( _
-                  StringConverter2.AsString(SessionState.Clean(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ParseInt(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
+                  StringConverter2.AsString(SessionState.Clean(CellContentReader.DisplayTextOf(RowColumnCellReader.CellAt(SheetCellsAccessor.CellsOf(SpreadsheetPartReader.ActiveSheetOf(Spreadsheet)), CellRowReader.RowIndexOf(CType(cell, DevExpress.Spreadsheet.Cell)), CInt(DoubleConverter.ToDouble(CellColumnReader.ColumnIndexOf(CType(cell, DevExpress.Spreadsheet.Cell))) + ColumnOffset))))), ManifestDataHolder.GetString2(4555), ""), ManifestDataHolder.GetString2(80682), ManifestDataHolder.GetString2(6934)), ManifestDataHolder.GetString2(43345), ""), ""))
             Return rtn
         Catch ex As Exception
             Return ""
@@ -291,10 +291,10 @@ Partial Public Class frm_cstmTagging
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(28060), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(21383), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(45848), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
-        TableRefresher.SaveTable(dt_SaveData)
+        TableRefresher.AcceptChanges(dt_SaveData)
 
         ' The work table has the same columns as dt_SaveData except the tag value column, and
-        ' unlike the other two it is not passed to TableRefresher.SaveTable.
+        ' unlike the other two it is not passed to TableRefresher.AcceptChanges.
         _workTable = ConnectionFactory.CreateTable()
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(_workTable), ManifestDataHolder.GetString2(218258), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(_workTable), ManifestDataHolder.GetString2(135666), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
@@ -319,6 +319,6 @@ Partial Public Class frm_cstmTagging
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(36402), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(21383), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(27604), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
-        TableRefresher.SaveTable(dt_taxonomy)
+        TableRefresher.AcceptChanges(dt_taxonomy)
     End Sub
 End Class

@@ -200,7 +200,7 @@ Partial Public Class frm_cstmTagging
                 lbl.Text = ManifestDataHolder.GetString2(361337)
                 Return
             End If
-            If ObjectEqualityChecker.Matches(StyleBackColorReader.ToValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue()) Then
+            If ObjectEqualityChecker.Matches(StyleBackColorReader.ToValue(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), BlankColorProvider.GetValue()) Then
                 Return
             End If
             If isDirect Then
@@ -212,7 +212,7 @@ Partial Public Class frm_cstmTagging
                 End If
                 Return
             End If
-            If DefaultColorMatcher.Matches(StyleColorReader.ToValue(DefaultCellStyleReader.GetNodeChildren(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
+            If DefaultColorMatcher.Matches(StyleColorReader.ToValue(DefaultCellStyleReader.GetDefaultCellStyle(tgv_Taxonomy.CurrentNode)), NodeStyleColorProvider.CreateDefault()) Then
                 Dim status As Integer = GetSaveStatus()
                 If status = 0 Then
                     WriteTagNode(tgv_Taxonomy.CurrentNode, exlnew.ActiveCell, "", "")

@@ -38,7 +38,7 @@ Partial Public Class frm_cstmTagging
                     Try
                         ' Takes the first matching row. When nothing matches, the index throws and
                         ' the empty Catch leaves _rootIndex unchanged from any earlier call.
-                        _rootIndex = IntConverter.GetParentKey(GetColumnValue(RowSelector.SelectRows(dt, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(GetString2(26021), GetColumnValue(row, GetString2(28330))), GetString2(373087))), GetString2(128608))(GetInt(267704)), GetString2(26016)))
+                        _rootIndex = IntConverter.ToInteger(GetColumnValue(RowSelector.SelectRows(dt, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(GetString2(26021), GetColumnValue(row, GetString2(28330))), GetString2(373087))), GetString2(128608))(GetInt(267704)), GetString2(26016)))
                     Catch ex As Exception
                     End Try
                     Dim dt_phs As DataRow() = RowSelector.SelectRows(dt, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(GetString2(368745), GetColumnValue(row, GetString2(96981))), GetString2(12688))), GetString2(128608))
@@ -52,7 +52,7 @@ Partial Public Class frm_cstmTagging
                             ListIndexer.Add(_changeList, GetColumnValue(clm, GetString2(26016)))
                         Next
                         For Each item As Object In _changeList
-                            Dim periodId As Integer = IntConverter.GetParentKey(item)
+                            Dim periodId As Integer = IntConverter.ToInteger(item)
                             ' PopulateNodes runs once per column code in _changeList, each with
                             ' that code's parent key. The same nodeRow cell value and parent label
                             ' are passed every time.
@@ -62,7 +62,7 @@ Partial Public Class frm_cstmTagging
                         ' This check sits inside the row_ph loop. When there are several period
                         ' rows, it can add to the same nodeRow's children more than once.
                         If nodeRow.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nodeRow), NodeStyleColorProvider.CreateDefault())
+                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nodeRow), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try, so the general row loop below never runs for this row.
@@ -75,7 +75,7 @@ Partial Public Class frm_cstmTagging
                     ' comes from the first of these statements.
                     Dim dcStatements As DataRow() = RowSelector.SelectRows(dt, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(GetString2(26021), GetColumnValue(row, GetString2(28330))), GetString2(373087))), GetString2(128608))
                     For Each row_stm As DataRow In dcStatements
-                        Dim intaspsr As Integer = IntConverter.GetParentKey(GetColumnValue(row_stm, GetString2(128536)))
+                        Dim intaspsr As Integer = IntConverter.ToInteger(GetColumnValue(row_stm, GetString2(128536)))
                         Dim dtPeriod As DataRow() = RowSelector.SelectRows(dt, StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(GetString2(368745), GetColumnValue(row_stm, GetString2(96981))), GetString2(12688))), GetString2(128608))
                         For Each dt_child As DataRow In dtPeriod
                             ' The starting value comes from a GetInt flag and is replaced only
@@ -96,7 +96,7 @@ Partial Public Class frm_cstmTagging
                                 ' A restricted row with no match in the looked-up table is skipped
                                 ' completely. It gets no node, no index entry, no taxonomy row and
                                 ' no children.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(20559)), FilterBuilder.BuildFilter(GetString2(26326), StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(26016)))))).Length = 0 Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(20559)), FilterBuilder.BuildFilter(GetString2(26326), StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(26016)))))).Length = 0 Then
                                     Continue For
                                 End If
                             End If
@@ -104,7 +104,7 @@ Partial Public Class frm_cstmTagging
                             ' Nodes.Add appends, so the last node is the one just added. Inserting
                             ' anywhere else would style and fill the wrong node.
                             Dim nrow As AdvancedDataGridView.TreeGridNode = nodeRow.Nodes(nodeRow.Nodes.Count - GetInt(267800))
-                            NodeStyler.ApplyStyle(nrow, ListFactory.CreateStyle())
+                            NodeStyler.SetTag(nrow, ListFactory.CreateStyle())
                             rowRef = dt_child
                             ' The member is called late-bound with its argument passed by
                             ' reference. When copyBack(0) comes back true, the callee's value is
@@ -123,8 +123,8 @@ Partial Public Class frm_cstmTagging
                             ' The filter is evaluated once for the count test and again to fetch
                             ' the row. Both filters must stay identical or the index may point
                             ' past the result.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688))).Length > GetInt(267840) Then
-                                Dim tagRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688)))(GetInt(267844))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688))).Length > GetInt(267840) Then
+                                Dim tagRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688)))(GetInt(267844))
                                 ' Two known values of this column map to fixed display values. Any
                                 ' other value is passed through with copy-back, so the callee may
                                 ' rewrite the column in dt_child.
@@ -254,20 +254,20 @@ Partial Public Class frm_cstmTagging
                                 ' Both selects use the same name filter. They differ only in the
                                 ' last value passed, which is AppSettings.DefaultDateFormat here
                                 ' and AppSettings.DefaultNumberFormat for the second.
-                                Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                                                   FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268380)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
                                 For Each row_org As DataRow In dcOriginal
                                     ' Running total: each matching row's amount is parsed with
-                                    ' DoubleConverter.ParseInt and added to the cell. For example,
+                                    ' DoubleConverter.ToDouble and added to the cell. For example,
                                     ' a cell at 100 with matching rows of 20 and 5 ends at 125.
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268388)),
-                                                        DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268392)))) + DoubleConverter.ParseInt(GetColumnValue(row_org, GetString2(21383))))
+                                                        DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268392)))) + DoubleConverter.ToDouble(GetColumnValue(row_org, GetString2(21383))))
                                 Next
-                                Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268408)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
                                 For Each row_cur As DataRow In dcCurrent
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268416)),
-                                                        DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268420)))) + DoubleConverter.ParseInt(GetColumnValue(row_cur, GetString2(21383))))
+                                                        DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268420)))) + DoubleConverter.ToDouble(GetColumnValue(row_cur, GetString2(21383))))
                                 Next
                             End If
                             ' RowSequence is a shared counter, advanced before the row is written,
@@ -279,9 +279,9 @@ Partial Public Class frm_cstmTagging
                             ' general loop writes an empty string.
                             RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), New Object() {
                                 RowSequence,
-                                DoubleConverter.ParseInt(GetColumnValue(dt_child, GetString2(26016))),
+                                DoubleConverter.ToDouble(GetColumnValue(dt_child, GetString2(26016))),
                                 intVal,
-                                DoubleConverter.ParseInt(GetColumnValue(dt_child, GetString2(128536))),
+                                DoubleConverter.ToDouble(GetColumnValue(dt_child, GetString2(128536))),
                                 GetColumnValue(dt_child, GetString2(21130)),
                                 CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeRow.Cells, GetInt(268460))),
                                 GetColumnValue(dt_child, GetString2(28060)),
@@ -293,17 +293,17 @@ Partial Public Class frm_cstmTagging
                                 GetColumnValue(dt_child, GetString2(27604))})
                             ' Saved after every node, so a failure later in the walk still leaves
                             ' earlier rows in dt_taxonomy.
-                            TableRefresher.SaveTable(dt_taxonomy)
+                            TableRefresher.AcceptChanges(dt_taxonomy)
                             ' Statement children are expanded by BuildTaxonomyTree rather than by
                             ' recursing into this method. It receives the statement's parent key
                             ' and the current RowSequence.
-                            BuildTaxonomyTree(nrow, IntConverter.GetParentKey(GetColumnValue(dt_child, GetString2(26016))), dt,
-                                              IntConverter.GetParentKey(GetColumnValue(row_stm, GetString2(128536))), RowSequence, "",
+                            BuildTaxonomyTree(nrow, IntConverter.ToInteger(GetColumnValue(dt_child, GetString2(26016))), dt,
+                                              IntConverter.ToInteger(GetColumnValue(row_stm, GetString2(128536))), RowSequence, "",
                                               StringConverter.ToText(GetColumnValue(row, GetString2(21130))))
                             ' A node that got children is given the default child. A restricted
                             ' node left without children is set expanded instead.
                             If nrow.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nrow), NodeStyleColorProvider.CreateDefault())
+                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
                             ElseIf isRestricted Then
                                 TreeNodeExpander.SetExpanded(nrow, GetInt(268508) <> 0)
                             End If
@@ -340,7 +340,7 @@ Partial Public Class frm_cstmTagging
                        If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(79519))))), TextNormalizer.NormalizeKey(GetString2(158534))), 1, 0) = GetInt(268556) And
                        If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(79519))))), TextNormalizer.NormalizeKey(GetString2(158565))), 1, 0) = GetInt(268560) Then
                         isRestricted = GetInt(268564) <> 0
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(20559)), FilterBuilder.BuildFilter(GetString2(26326), StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(26016)))))).Length = 0 Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(20559)), FilterBuilder.BuildFilter(GetString2(26326), StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(26016)))))).Length = 0 Then
                             Continue For
                         End If
                     End If
@@ -358,7 +358,7 @@ Partial Public Class frm_cstmTagging
                         row_lbl = StringConverter2.AsString(StringSlicer.Substring(row_lbl, IndexFinder.IndexOf(row_lbl, GetString2(26361)) + GetInt(268576)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268580)), row_lbl)
-                    NodeStyler.ApplyStyle(nrow, ListFactory.CreateStyle())
+                    NodeStyler.SetTag(nrow, ListFactory.CreateStyle())
                     rowRef = dt_child
                     args = New Object() {GetColumnValue(rowRef, GetString2(26016))}
                     copyBack = New Boolean() {GetInt(268600) <> 0}
@@ -373,8 +373,8 @@ Partial Public Class frm_cstmTagging
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268620)), row_lbl)
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268624)), TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(GetColumnValue(dt_child, GetString2(27604))))))
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688))).Length > GetInt(268628) Then
-                            Dim tagRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688)))(GetInt(268632))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688))).Length > GetInt(268628) Then
+                            Dim tagRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(218055)), FilterBuilder3.BuildFilter(GetString2(218078), SessionState.ToStr(strNodePath), GetString2(12688)))(GetInt(268632))
                             If App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(218176))))), GetString2(218199), GetInt(268636) <> 0) = 0 Then
                                 MemberInvoker.CallMember(NodeAccessor.GetCells(nrow), Nothing, GetString2(32923), New Object() {GetString2(218210)}, Nothing, Nothing, Nothing, GetInt(268648) <> 0)
                             ElseIf App.StringComparer.CompareString(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(GetColumnValue(dt_child, GetString2(218176))))), GetString2(218215), GetInt(268652) <> 0) = 0 Then
@@ -489,9 +489,9 @@ Partial Public Class frm_cstmTagging
                                     ' The filter combines row_lbl with _currentFilter. A stale
                                     ' _currentFilter left by an earlier sibling therefore changes
                                     ' which rows match.
-                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                            ArrayJoiner.JoinValues(New String() {GetString2(12716), SessionState.ToStr(row_lbl), GetString2(360075), SessionState.ToStr(_currentFilter), GetString2(21329), AppSettings.DefaultDateFormat})).Length = GetInt(269136) Then
-                                        cmd = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                        cmd = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                                   ArrayJoiner.JoinValues(New String() {GetString2(12716), SessionState.ToStr(row_lbl), GetString2(360075), SessionState.ToStr(_currentFilter), GetString2(21329), AppSettings.DefaultDateFormat}))(GetInt(269168))
                                         If App.StringComparer.CompareString(SessionState.Clean(GetColumnValue(cmd, GetString2(218258))), "", GetInt(269172) <> 0) <> 0 Then
                                             CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269176)), SessionState.Clean(GetColumnValue(cmd, GetString2(218258))))
@@ -503,19 +503,19 @@ Partial Public Class frm_cstmTagging
                                     End If
                                 End If
                                 ' Original and current totals accumulate onto whatever the cleared
-                                ' cells hold, parsed with DoubleConverter.ParseInt. For example,
+                                ' cells hold, parsed with DoubleConverter.ToDouble. For example,
                                 ' rows of 40 and 60 give 100.
-                                Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                                                   FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269196)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
                                 For Each row_org As DataRow In dcOriginal
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269204)),
-                                                        DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269208)))) + DoubleConverter.ParseInt(GetColumnValue(row_org, GetString2(21383))))
+                                                        DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269208)))) + DoubleConverter.ToDouble(GetColumnValue(row_org, GetString2(21383))))
                                 Next
-                                Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.Current(ModelDataSet), GetString2(12130)),
+                                Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269224)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
                                 For Each row_cur As DataRow In dcCurrent
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269232)),
-                                                        DoubleConverter.ParseInt(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269236)))) + DoubleConverter.ParseInt(GetColumnValue(row_cur, GetString2(21383))))
+                                                        DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269236)))) + DoubleConverter.ToDouble(GetColumnValue(row_cur, GetString2(21383))))
                                 Next
                             Catch ex As Exception
                             End Try
@@ -530,9 +530,9 @@ Partial Public Class frm_cstmTagging
                     ' here, whereas the statement branch fills it with the parent label.
                     RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), New Object() {
                         RowSequence,
-                        DoubleConverter.ParseInt(GetColumnValue(dt_child, GetString2(26016))),
+                        DoubleConverter.ToDouble(GetColumnValue(dt_child, GetString2(26016))),
                         intVal,
-                        DoubleConverter.ParseInt(GetColumnValue(dt_child, GetString2(128536))),
+                        DoubleConverter.ToDouble(GetColumnValue(dt_child, GetString2(128536))),
                         GetColumnValue(dt_child, GetString2(21130)),
                         CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeRow.Cells, GetInt(269276))),
                         GetColumnValue(dt_child, GetString2(28060)),
@@ -544,7 +544,7 @@ Partial Public Class frm_cstmTagging
                         GetColumnValue(dt_child, GetString2(27604))})
                     ' Saved once per node before its children are built, so the rows are written
                     ' in parent-before-child order.
-                    TableRefresher.SaveTable(dt_taxonomy)
+                    TableRefresher.AcceptChanges(dt_taxonomy)
                     ' Passes this row's RowSequence as intVal, so each child's taxonomy row
                     ' records its parent's sequence number. strPath is always empty here, so every
                     ' deeper level selects its rows with the filter on the empty-path branch. A
@@ -553,7 +553,7 @@ Partial Public Class frm_cstmTagging
                     ' Same rule as in the statement branch: a node with children gets the default
                     ' child, and a restricted node with none is set expanded.
                     If nrow.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetNodeChildren(nrow), NodeStyleColorProvider.CreateDefault())
+                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
                     ElseIf isRestricted Then
                         TreeNodeExpander.SetExpanded(nrow, GetInt(269324) <> 0)
                     End If

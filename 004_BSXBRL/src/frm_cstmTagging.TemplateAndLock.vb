@@ -15,7 +15,7 @@ Partial Public Class frm_cstmTagging
         If CType(FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
             If TaggingGuard.IsOpen(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim activated As Boolean = ComboValueReader2.Activate(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
-                ControlRefresher2.Restore(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
+                ControlRefresher2.Refresh(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 Exit Sub
             End If
         End If
@@ -73,7 +73,7 @@ Partial Public Class frm_cstmTagging
                     ' The second load argument is a row column parsed to an integer. A failure
                     ' here, like any other in this handler, ends up in the message box at the
                     ' Catch.
-                    loadArgs(ManifestKeyHolder.GetInt(273628)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(26016))))
+                    loadArgs(ManifestKeyHolder.GetInt(273628)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(26016))))
                     callArgs = loadArgs
                     Dim loadCopyBack As Boolean() = New Boolean(ManifestKeyHolder.GetInt(273632) - 1) {}
                     loadCopyBack(ManifestKeyHolder.GetInt(273636)) = ManifestKeyHolder.GetInt(273640) <> 0
@@ -110,7 +110,7 @@ Partial Public Class frm_cstmTagging
                     Dim loadMember As String = ManifestDataHolder.GetString2(345350)
                     Dim loadArgs As Object() = New Object(ManifestKeyHolder.GetInt(273736) - 1) {}
                     loadArgs(ManifestKeyHolder.GetInt(273740)) = docPath
-                    loadArgs(ManifestKeyHolder.GetInt(273744)) = DoubleConverter.ParseInt(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(26016))))
+                    loadArgs(ManifestKeyHolder.GetInt(273744)) = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(drpcurr, ManifestDataHolder.GetString2(26016))))
                     callArgs = loadArgs
                     Dim loadCopyBack As Boolean() = New Boolean(ManifestKeyHolder.GetInt(273748) - 1) {}
                     loadCopyBack(ManifestKeyHolder.GetInt(273752)) = ManifestKeyHolder.GetInt(273756) <> 0

@@ -15,7 +15,7 @@ Partial Public Class FrmfixedassetsL2015
             Try
                 Dim kind As String = sourceType
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46634), AppHelpers.EnumLookup.GetInt(53540) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53544)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53544)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53548)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -28,7 +28,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46671), AppHelpers.EnumLookup.GetInt(53552) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53556)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46690), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53556)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46690), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53560)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -41,7 +41,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46756), AppHelpers.EnumLookup.GetInt(53564) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53568)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46777), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53568)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46777), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53572)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -54,7 +54,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46818), AppHelpers.EnumLookup.GetInt(53576) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53580)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53580)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53584)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -67,7 +67,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46857), AppHelpers.EnumLookup.GetInt(53588) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53592)), AppHelpers.ManifestDataHolder.GetString2(46888))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53592)), AppHelpers.ManifestDataHolder.GetString2(46888))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53596)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -80,7 +80,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46977), AppHelpers.EnumLookup.GetInt(53600) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53604)), AppHelpers.ManifestDataHolder.GetString2(47012))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53604)), AppHelpers.ManifestDataHolder.GetString2(47012))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53608)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -93,7 +93,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47103), AppHelpers.EnumLookup.GetInt(53612) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53616)), AppHelpers.ManifestDataHolder.GetString2(47124))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53616)), AppHelpers.ManifestDataHolder.GetString2(47124))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53620)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -106,7 +106,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47251), AppHelpers.EnumLookup.GetInt(53624) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53628)), AppHelpers.ManifestDataHolder.GetString2(47270))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53628)), AppHelpers.ManifestDataHolder.GetString2(47270))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53632)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -119,7 +119,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47385), AppHelpers.EnumLookup.GetInt(53636) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53640)), AppHelpers.ManifestDataHolder.GetString2(47396))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53640)), AppHelpers.ManifestDataHolder.GetString2(47396))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53644)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -132,7 +132,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47457), AppHelpers.EnumLookup.GetInt(53648) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53652)), AppHelpers.ManifestDataHolder.GetString2(47468))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53652)), AppHelpers.ManifestDataHolder.GetString2(47468))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53656)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -145,7 +145,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47531), AppHelpers.EnumLookup.GetInt(53660) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53664)), AppHelpers.ManifestDataHolder.GetString2(47542))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53664)), AppHelpers.ManifestDataHolder.GetString2(47542))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53668)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -158,7 +158,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47625), AppHelpers.EnumLookup.GetInt(53672) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53676)), AppHelpers.ManifestDataHolder.GetString2(47396))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53676)), AppHelpers.ManifestDataHolder.GetString2(47396))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53680)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -171,7 +171,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47652), AppHelpers.EnumLookup.GetInt(53684) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53688)), AppHelpers.ManifestDataHolder.GetString2(46888))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53688)), AppHelpers.ManifestDataHolder.GetString2(46888))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53692)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -184,7 +184,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47685), AppHelpers.EnumLookup.GetInt(53696) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53700)), AppHelpers.ManifestDataHolder.GetString2(47728))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53700)), AppHelpers.ManifestDataHolder.GetString2(47728))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53704)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -202,7 +202,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47778), AppHelpers.EnumLookup.GetInt(53712) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53716)), AppHelpers.ManifestDataHolder.GetString2(47728))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53716)), AppHelpers.ManifestDataHolder.GetString2(47728))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53720)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -229,7 +229,7 @@ Partial Public Class FrmfixedassetsL2015
             Try
                 Dim kind As String = sourceType
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46634), AppHelpers.EnumLookup.GetInt(53728) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53732)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(47821)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53732)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(47821)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53736)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -242,7 +242,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46671), AppHelpers.EnumLookup.GetInt(53740) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53744)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46690), itemName, AppHelpers.ManifestDataHolder.GetString2(47834)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53744)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46690), itemName, AppHelpers.ManifestDataHolder.GetString2(47834)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53748)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -255,7 +255,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46756), AppHelpers.EnumLookup.GetInt(53752) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53756)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46777), itemName, AppHelpers.ManifestDataHolder.GetString2(47834)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53756)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46777), itemName, AppHelpers.ManifestDataHolder.GetString2(47834)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53760)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -268,7 +268,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46818), AppHelpers.EnumLookup.GetInt(53764) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53768)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(47821)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53768)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(47821)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53772)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -281,7 +281,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46857), AppHelpers.EnumLookup.GetInt(53776) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53780)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47871), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53780)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47871), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53784)
                     Dim row As DataRow
                     While index < rows.Length
@@ -290,7 +290,7 @@ Partial Public Class FrmfixedassetsL2015
                         flag = AppHelpers.ManifestDataHolder.GetString2(45917)
                         Return
                     End While
-                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53788)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47934), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53788)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47934), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim otherIndex As Integer = AppHelpers.EnumLookup.GetInt(53792)
                     While otherIndex < otherRows.Length
                         Dim otherRow As DataRow = otherRows(otherIndex)
@@ -303,7 +303,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(46977), AppHelpers.EnumLookup.GetInt(53796) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53800)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47997), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53800)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47997), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53804)
                     Dim row As DataRow
                     While index < rows.Length
@@ -312,7 +312,7 @@ Partial Public Class FrmfixedassetsL2015
                         flag = ""
                         Return
                     End While
-                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53808)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48038), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53808)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48038), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim otherIndex As Integer = AppHelpers.EnumLookup.GetInt(53812)
                     While otherIndex < otherRows.Length
                         Dim otherRow As DataRow = otherRows(otherIndex)
@@ -325,7 +325,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47103), AppHelpers.EnumLookup.GetInt(53816) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53820)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48079), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53820)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48079), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53824)
                     Dim row As DataRow
                     While index < rows.Length
@@ -334,7 +334,7 @@ Partial Public Class FrmfixedassetsL2015
                         flag = ""
                         Return
                     End While
-                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53828)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48156), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53828)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48156), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim otherIndex As Integer = AppHelpers.EnumLookup.GetInt(53832)
                     While otherIndex < otherRows.Length
                         Dim otherRow As DataRow = otherRows(otherIndex)
@@ -347,7 +347,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47251), AppHelpers.EnumLookup.GetInt(53836) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53840)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48233), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53840)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48233), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53844)
                     Dim row As DataRow
                     While index < rows.Length
@@ -356,7 +356,7 @@ Partial Public Class FrmfixedassetsL2015
                         flag = ""
                         Return
                     End While
-                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53848)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48298), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53848)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48298), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim otherIndex As Integer = AppHelpers.EnumLookup.GetInt(53852)
                     While otherIndex < otherRows.Length
                         Dim otherRow As DataRow = otherRows(otherIndex)
@@ -369,7 +369,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47385), AppHelpers.EnumLookup.GetInt(53856) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53860)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48363), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53860)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48363), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53864)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -382,7 +382,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47457), AppHelpers.EnumLookup.GetInt(53868) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53872)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48422), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53872)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48422), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53876)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -395,7 +395,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47531), AppHelpers.EnumLookup.GetInt(53880) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53884)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48459), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53884)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48459), itemName, AppHelpers.ManifestDataHolder.GetString2(46729)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53888)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -408,7 +408,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47625), AppHelpers.EnumLookup.GetInt(53892) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53896)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48363), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53896)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(48363), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53900)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -421,7 +421,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47652), AppHelpers.EnumLookup.GetInt(53904) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53908)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47871), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53908)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47871), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53912)
                     Dim row As DataRow
                     While index < rows.Length
@@ -430,7 +430,7 @@ Partial Public Class FrmfixedassetsL2015
                         flag = AppHelpers.ManifestDataHolder.GetString2(46394)
                         Return
                     End While
-                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53916)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47934), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
+                    Dim otherRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53916)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(47934), itemName, AppHelpers.ManifestDataHolder.GetString2(12688)))
                     Dim otherIndex As Integer = AppHelpers.EnumLookup.GetInt(53920)
                     While otherIndex < otherRows.Length
                         Dim otherRow As DataRow = otherRows(otherIndex)
@@ -443,7 +443,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47685), AppHelpers.EnumLookup.GetInt(53924) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53928)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(48516)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53928)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(48516)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53932)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)
@@ -461,7 +461,7 @@ Partial Public Class FrmfixedassetsL2015
                     Return
                 End If
                 If AppHelpers.StringComparer.CompareString(kind, AppHelpers.ManifestDataHolder.GetString2(47778), AppHelpers.EnumLookup.GetInt(53940) <> 0) = 0 Then
-                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.Current(_assetData), AppHelpers.EnumLookup.GetInt(53944)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(48516)))
+                    Dim rows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_assetData), AppHelpers.EnumLookup.GetInt(53944)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45226), itemName, AppHelpers.ManifestDataHolder.GetString2(48516)))
                     Dim index As Integer = AppHelpers.EnumLookup.GetInt(53948)
                     While index < rows.Length
                         Dim row As DataRow = rows(index)

@@ -62,7 +62,7 @@ Partial Public Class login
             ' keeps that order.
             Dim oSW As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198344) <> 0)
             StreamValueWriter.WriteValue(oSW, cmbObj)
-            WriterFlusher.WriteSetup(oSW)
+            WriterFlusher.Flush(oSW)
             WriterCloser.CloseWriter(oSW)
 
             ' Execution continues past this call into the currency-format step and the Try block
@@ -123,7 +123,7 @@ Partial Public Class login
 
             Dim oSW2 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198400) <> 0)
             StreamValueWriter.WriteValue(oSW2, cmbObj)
-            WriterFlusher.WriteSetup(oSW2)
+            WriterFlusher.Flush(oSW2)
             WriterCloser.CloseWriter(oSW2)
 
             FormCloser.CloseForm(Me)
@@ -203,7 +203,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW2 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198696) <> 0)
             StreamValueWriter.WriteValue(oSW2, cmbObj)
-            WriterFlusher.WriteSetup(oSW2)
+            WriterFlusher.Flush(oSW2)
             WriterCloser.CloseWriter(oSW2)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(198700) Then
@@ -271,7 +271,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW3 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(198992) <> 0)
             StreamValueWriter.WriteValue(oSW3, cmbObj)
-            WriterFlusher.WriteSetup(oSW3)
+            WriterFlusher.Flush(oSW3)
             WriterCloser.CloseWriter(oSW3)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(198996) Then
@@ -361,7 +361,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW4 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199316) <> 0)
             StreamValueWriter.WriteValue(oSW4, cmbObj)
-            WriterFlusher.WriteSetup(oSW4)
+            WriterFlusher.Flush(oSW4)
             WriterCloser.CloseWriter(oSW4)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(199320) Then
@@ -442,7 +442,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW5 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199640) <> 0)
             StreamValueWriter.WriteValue(oSW5, cmbObj)
-            WriterFlusher.WriteSetup(oSW5)
+            WriterFlusher.Flush(oSW5)
             WriterCloser.CloseWriter(oSW5)
             FormCloser.CloseForm(Me)
 
@@ -523,7 +523,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW5 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(199948) <> 0)
             StreamValueWriter.WriteValue(oSW5, cmbObj)
-            WriterFlusher.WriteSetup(oSW5)
+            WriterFlusher.Flush(oSW5)
             WriterCloser.CloseWriter(oSW5)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(199952) Then
@@ -598,7 +598,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW6 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200256) <> 0)
             StreamValueWriter.WriteValue(oSW6, cmbObj)
-            WriterFlusher.WriteSetup(oSW6)
+            WriterFlusher.Flush(oSW6)
             WriterCloser.CloseWriter(oSW6)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(200260) Then
@@ -673,7 +673,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200564) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
 
@@ -749,7 +749,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(200872) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(200876) Then
@@ -824,7 +824,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201180) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201184) Then
@@ -899,7 +899,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201488) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201492) Then
@@ -974,7 +974,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(201796) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(201800) Then
@@ -1049,7 +1049,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202104) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(202108) Then
@@ -1124,7 +1124,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202412) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         ElseIf cmbYr = ManifestKeyHolder.GetInt(202416) Then
@@ -1202,7 +1202,7 @@ Partial Public Class login
             FormRegistry.MainForm.ShowMenuFor2012(Nothing)
             Dim oSW7 As StreamWriter = StreamWriterFactory.OpenWriter(AppPaths2.GetPath() & ManifestDataHolder.GetString2(350238), ManifestKeyHolder.GetInt(202720) <> 0)
             StreamValueWriter.WriteValue(oSW7, cmbObj)
-            WriterFlusher.WriteSetup(oSW7)
+            WriterFlusher.Flush(oSW7)
             WriterCloser.CloseWriter(oSW7)
             FormCloser.CloseForm(Me)
         Else

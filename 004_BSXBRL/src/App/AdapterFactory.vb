@@ -1,10 +1,10 @@
 Namespace Global.App
     Public NotInheritable Class AdapterFactory
-        Public Shared Sub Initialize()
+        Public Shared Sub ClearProjectError()
             Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError()
         End Sub
         Public Shared Sub ClearError()
-            Initialize()
+            ClearProjectError()
         End Sub
     End Class
 End Namespace

@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Sub Run()
             Interaction.Beep()
         End Sub
-        Public Shared Sub Clear()
+        Public Shared Sub Beep()
             Interaction.Beep()
         End Sub
         Public Shared Sub ShowAlert()

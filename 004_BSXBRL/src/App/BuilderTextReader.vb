@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetText(builder As Object) As String
             Return builder.ToString()
         End Function
-        Public Shared Function GetLength(builder As Object) As String
-            Return builder.ToString()
-        End Function
     End Class
 End Namespace

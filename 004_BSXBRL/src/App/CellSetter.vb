@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub Assign(cell, value)
             cell.Value = value
         End Sub
-        Public Shared Sub SetStyle(cell, value)
-            cell.Value = value
-        End Sub
         Public Shared Sub SetCell(cell, value)
             cell.Value = value
         End Sub

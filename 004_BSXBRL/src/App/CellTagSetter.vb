@@ -3,12 +3,6 @@ Namespace Global.App
         Public Shared Sub SetTag(cell As Object, value As Object)
             cell.Tag = value
         End Sub
-        Public Shared Sub ApplyStyle(cell As Object, value As Object)
-            cell.Tag = value
-        End Sub
-        Public Shared Sub SetStyle(cell As Object, value As Object)
-            cell.Tag = value
-        End Sub
         Public Shared Sub Apply(cell As Object, value As Object)
             cell.Tag = value
         End Sub

@@ -12,14 +12,8 @@ Namespace Global.App
         Public Shared Function GetColumn(range) As Integer
             Return range.Column
         End Function
-        Public Shared Function ReadType(range) As Integer
-            Return range.Row
-        End Function
         Public Shared Function GetRowCount(range) As Integer
             Return range.Rows.Count
-        End Function
-        Public Shared Function GetCellType(range) As Integer
-            Return range.Row
         End Function
     End Class
 End Namespace

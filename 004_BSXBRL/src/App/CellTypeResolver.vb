@@ -6,19 +6,10 @@ Namespace Global.App
         Public Shared Function GetColumn(range) As Integer
             Return range.Column
         End Function
-        Public Shared Function GetIntValue(range) As Integer
-            Return range.Column
-        End Function
         Public Shared Function GetRow(range) As Integer
             Return range.Row
         End Function
         Public Shared Function GetColumnIndex(range) As Integer
-            Return range.Column
-        End Function
-        Public Shared Function GetCellType(range) As Integer
-            Return range.Column
-        End Function
-        Public Shared Function ResolveType(range) As Integer
             Return range.Column
         End Function
         Public Shared Function GetColumnCount(range) As Integer

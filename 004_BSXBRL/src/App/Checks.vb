@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function Contains(text, part) As Boolean
             Return IsMatch(text, part)
         End Function
-        Public Shared Function Compare(text, part) As Boolean
-            Return IsMatch(text, part)
-        End Function
         Public Shared Function ContainsText(text, part) As Boolean
             Return IsMatch(text, part)
         End Function

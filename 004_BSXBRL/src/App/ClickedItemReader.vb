@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class ClickedItemReader
-        Public Shared Function GetOwner(e As Object) As Object
+        Public Shared Function GetClickedItem(e As Object) As Object
             Return e.ClickedItem
         End Function
     End Class

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function CopyTable(table) As DataTable
             Return table.Copy()
         End Function
-        Public Shared Function GetSelectTable(table) As DataTable
-            Return table.Copy()
-        End Function
     End Class
 End Namespace

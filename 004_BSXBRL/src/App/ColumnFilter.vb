@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class ColumnFilter
-        Public Shared Function LookupValue(table, column, filter)
+        Public Shared Function ComputeSum(table, column, filter)
             Return table.Compute("Sum(" & column & ")", filter)
         End Function
     End Class

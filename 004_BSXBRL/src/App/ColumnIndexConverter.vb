@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function FromIndex(code) As Char
             Return ChrW(CInt(code))
         End Function
-        Public Shared Function ToIndex(code) As Char
-            Return ChrW(CInt(code))
-        End Function
         Public Shared Function ToChar(code) As Char
             Return ChrW(CInt(code))
         End Function

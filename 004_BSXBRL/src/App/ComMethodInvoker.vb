@@ -9,13 +9,7 @@ Namespace Global.App
         Public Shared Sub InvokeMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
             SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
         End Sub
-        Public Shared Sub InvokeMethod(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-        End Sub
         Public Shared Sub InvokeSet(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-            SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
-        End Sub
-        Public Shared Sub InvokeCall(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
             SetMember(target, type, name, args, names, typeArgs, optimisticSet, rValueBase)
         End Sub
     End Class

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub SelectRange(range)
             range.Select()
         End Sub
-        Public Shared Sub Release(range)
-            range.Select()
-        End Sub
         Public Shared Sub Invoke(range)
             range.Select()
         End Sub

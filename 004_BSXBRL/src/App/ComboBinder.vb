@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class ComboBinder
-        Public Shared Sub Bind(items)
-            items.Clear()
-        End Sub
         Public Shared Sub ClearItems(items)
             items.Clear()
         End Sub

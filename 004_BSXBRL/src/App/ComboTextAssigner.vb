@@ -6,12 +6,6 @@ Namespace Global.App
         Public Shared Sub Apply(combo As Object, text As Object)
             combo.Text = text
         End Sub
-        Public Shared Sub Fill(combo As Object, text As Object)
-            combo.Text = text
-        End Sub
-        Public Shared Sub FillCombobox(combo As Object, text As Object)
-            combo.Text = text
-        End Sub
         Public Shared Sub SelectText(combo As Object, text As Object)
             combo.Text = text
         End Sub

@@ -6,21 +6,6 @@ Namespace Global.App
         Public Shared Function ToUpper(s) As String
             Return UCase(CStr(s))
         End Function
-        Public Shared Function GetValue(s) As String
-            Return UCase(CStr(s))
-        End Function
-        Public Shared Function GetText(s) As String
-            Return UCase(CStr(s))
-        End Function
-        Public Shared Function Read(s) As String
-            Return UCase(CStr(s))
-        End Function
-        Public Shared Function ReadText(s) As String
-            Return UCase(CStr(s))
-        End Function
-        Public Shared Function GetCountryList(s) As String
-            Return UCase(CStr(s))
-        End Function
         Public Shared Function ISOCodeToName(code) As String
             Try
                 Return New System.Globalization.RegionInfo(CStr(code)).EnglishName

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetParameters(cmd)
             Return cmd.Parameters
         End Function
-        Public Shared Function GetCommand(cmd)
-            Return cmd.Parameters
-        End Function
     End Class
 End Namespace

@@ -21,9 +21,6 @@ Namespace Global.App
         Public Shared Function GetQuery(cmd) As String
             Return cmd.CommandText
         End Function
-        Public Shared Function GblMStartSqlexcute(cmd) As String
-            Return cmd.CommandText
-        End Function
         Public Shared Function Serialize(cmd) As String
             Return cmd.CommandText
         End Function

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetCommand() As Global.OleDbCommand
             Return New Global.OleDbCommand()
         End Function
-        Public Shared Function CollectCommand() As Global.OleDbCommand
-            Return New Global.OleDbCommand()
-        End Function
         Public Shared Function NewCommand() As Global.OleDbCommand
             Return New Global.OleDbCommand()
         End Function

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function GetValue(o) As Double
             Return Val(o)
         End Function
-        Public Shared Function GetLength(o) As Double
-            Return Val(o)
-        End Function
         Public Shared Function ToDouble(o) As Double
             Return Val(o)
         End Function

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function GetCells(sheet)
             Return sheet.Cells
         End Function
-        Public Shared Function GetHandle(sheet)
-            Return sheet.Cells
-        End Function
         Public Shared Function Invoke(sheet)
             Return sheet.Cells
         End Function

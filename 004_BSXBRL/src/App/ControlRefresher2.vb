@@ -12,13 +12,7 @@ Namespace Global.App
         Public Shared Sub Activate(form)
             form.Activate()
         End Sub
-        Public Shared Sub Reset(control)
-            control.Refresh()
-        End Sub
         Public Shared Sub Apply(control)
-            control.Refresh()
-        End Sub
-        Public Shared Sub Restore(control)
             control.Refresh()
         End Sub
     End Class

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function HasFocus(control) As Boolean
             Return control.Focused
         End Function
-        Public Shared Function IsValid(control) As Boolean
-            Return control.Focused
-        End Function
         Public Shared Function IsVisible(control) As Boolean
             Return control.Visible
         End Function

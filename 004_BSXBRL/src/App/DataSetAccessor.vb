@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class DataSetAccessor
-        Public Shared Function Current(ds)
+        Public Shared Function GetTables(ds)
             Return ds.Tables
         End Function
     End Class

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class DefaultCellStyleReader
-        Public Shared Function GetNodeChildren(node As Object) As Object
+        Public Shared Function GetDefaultCellStyle(node As Object) As Object
             Return node.DefaultCellStyle
         End Function
     End Class

@@ -9,12 +9,6 @@ Namespace Global.App
         Public Shared Function Create() As Color
             Return Color.White
         End Function
-        Public Shared Function GetStyle() As Boolean
-            Return True
-        End Function
-        Public Shared Function GetImage() As Boolean
-            Return True
-        End Function
         Public Shared Function GetTrue() As Boolean
             Return True
         End Function

@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Sub DeleteDirectory(path As Object, recursive As Boolean)
             IO.Directory.Delete(CStr(path), recursive)
         End Sub
-        Public Shared Sub SetFlag(path As Object, recursive As Boolean)
-            IO.Directory.Delete(CStr(path), recursive)
-        End Sub
     End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class DoubleConverter
-        Public Shared Function ParseInt(o) As Double
+        Public Shared Function ToDouble(o) As Double
             Return CDbl(o)
         End Function
     End Class

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetValue() As Color
             Return Color.Empty
         End Function
-        Public Shared Function GetEmptyArgs() As Color
-            Return Color.Empty
-        End Function
     End Class
 End Namespace

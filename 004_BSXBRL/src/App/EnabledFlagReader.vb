@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Function IsSet(target As Object) As Boolean
             Return target.Enabled
         End Function
-        Public Shared Function HasValue(target As Object) As Boolean
-            Return target.Enabled
-        End Function
         Public Shared Function IsProtected(target As Object) As Boolean
             Return target.Enabled
         End Function
@@ -22,12 +19,6 @@ Namespace Global.App
             Return target.Enabled
         End Function
         Public Shared Function isWorkSheetProtect(target As Object) As Boolean
-            Return target.Enabled
-        End Function
-        Public Shared Function IsAssigned(target As Object) As Boolean
-            Return target.Enabled
-        End Function
-        Public Shared Function Exists(target As Object) As Boolean
             Return target.Enabled
         End Function
         Public Shared Function IsFlagged(target As Object) As Boolean

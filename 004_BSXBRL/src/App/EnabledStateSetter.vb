@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub SetEnabled(control As Object, enabled As Boolean)
             control.Enabled = enabled
         End Sub
-        Public Shared Sub TextboxNumericOnly(control As Object, enabled As Boolean)
-            control.Enabled = enabled
-        End Sub
         Public Shared Sub SetPanel1Collapsed(splitContainer As Object, collapsed As Boolean)
             splitContainer.Panel1Collapsed = collapsed
         End Sub

@@ -12,17 +12,11 @@ Namespace Global.App
         Public Shared Sub Update(control)
             control.Update()
         End Sub
-        Public Shared Sub Clear(control)
+        Public Shared Sub Refresh(control)
             control.Refresh()
         End Sub
         Public Shared Sub Hide(control)
             control.Hide()
-        End Sub
-        Public Shared Sub Clean(control)
-            control.Refresh()
-        End Sub
-        Public Shared Sub Cleanup(control)
-            control.Refresh()
         End Sub
     End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class FileTextAppender
-        Public Shared Sub WriteText(path As Object, text As Object)
+        Public Shared Sub AppendText(path As Object, text As Object)
             IO.File.AppendAllText(CStr(path), CStr(text))
         End Sub
     End Class

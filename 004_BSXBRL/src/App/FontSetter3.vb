@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class FontSetter3
-        Public Shared Sub SetFont(control, width)
-            control.Width = width
-        End Sub
         Public Shared Sub SetSize(control, width)
             control.Width = width
         End Sub

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Sub Invoke(font, size)
             font.Size = size
         End Sub
-        Public Shared Sub SetStyle(font, size)
-            font.Size = size
-        End Sub
         Public Shared Sub Apply(font, size)
             font.Size = size
         End Sub

@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Sub Apply(control As Object, color As Object)
             control.ForeColor = color
         End Sub
-        Public Shared Sub SetFocus(control As Object, color As Object)
-            control.ForeColor = color
-        End Sub
         Public Shared Sub SetColor(control As Object, color As Object)
             control.ForeColor = color
         End Sub

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub FormClose(form)
             form.Close()
         End Sub
-        Public Shared Sub IsInstalling(form)
-            form.Close()
-        End Sub
         Public Shared Sub CloseFrm(form)
             form.Close()
         End Sub

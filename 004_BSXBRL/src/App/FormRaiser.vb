@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Sub Arrange(form As Object)
             form.BringToFront()
         End Sub
-        Public Shared Sub InitializeForm(form As Object)
+        Public Shared Sub BringToFront(form As Object)
             form.BringToFront()
         End Sub
     End Class

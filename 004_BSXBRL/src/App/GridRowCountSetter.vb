@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class GridRowCountSetter
-        Public Shared Sub DeleteRows(grid As Object, rowCount As Object)
+        Public Shared Sub SetRowCount(grid As Object, rowCount As Object)
             grid.CurrentWorksheet.RowCount = rowCount
         End Sub
     End Class

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class GridRowCounter2
-        Public Shared Function GetCurrentIndex(rows) As Integer
+        Public Shared Function AddRow(rows) As Integer
             Return rows.Add()
         End Function
     End Class

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function GetHtml(editor) As String
             Return editor.BodyHtml
         End Function
-        Public Shared Function GetText(editor) As String
-            Return editor.BodyHtml
-        End Function
         Public Shared Function ReadHtml(editor) As String
             Return editor.BodyHtml
         End Function

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class IntConverter
-        Public Shared Function GetParentKey(o) As Integer
+        Public Shared Function ToInteger(o) As Integer
             Return CInt(o)
         End Function
     End Class

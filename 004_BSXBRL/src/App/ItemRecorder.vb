@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Sub Clear(list)
             list.Clear()
         End Sub
-        Public Shared Sub Record(list)
-            list.Clear()
-        End Sub
         Public Shared Sub ClearItems(list)
             list.Clear()
         End Sub

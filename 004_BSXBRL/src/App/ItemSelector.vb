@@ -1,7 +1,7 @@
 Namespace Global.App
     ''' <summary>The sub-items of a list item.</summary>
     Public NotInheritable Class ItemSelector
-        Public Shared Function [Select](item)
+        Public Shared Function GetSubItems(item)
             Return item.SubItems
         End Function
     End Class

@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetText(label As Object) As String
             Return label.Text
         End Function
-        Public Shared Function GetControl(label As Object) As String
-            Return label.Text
-        End Function
     End Class
 End Namespace

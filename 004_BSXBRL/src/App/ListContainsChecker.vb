@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class ListContainsChecker
-        Public Shared Function IsExcluded(list, item) As Boolean
+        Public Shared Function Contains(list, item) As Boolean
             Return list.Contains(item)
         End Function
     End Class

@@ -3,11 +3,5 @@ Namespace Global.App
         Public Shared Function GetCells(worksheet As Object) As Object
             Return worksheet.Cells
         End Function
-        Public Shared Function GetWorksheet(worksheet As Object) As Object
-            Return worksheet.Cells
-        End Function
-        Public Shared Function GetSheetView(worksheet As Object) As Object
-            Return worksheet.Cells
-        End Function
     End Class
 End Namespace

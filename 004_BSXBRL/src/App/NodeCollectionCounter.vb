@@ -6,9 +6,6 @@ Namespace Global.App
         Public Shared Function CountOf(list As Object) As Integer
             Return list.Count
         End Function
-        Public Shared Function GetCollapseCount(list As Object) As Integer
-            Return list.Count
-        End Function
         Public Shared Function GetCount(list As Object) As Integer
             Return list.Count
         End Function

@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class NodeStyler
-        Public Shared Sub ApplyStyle(node, value)
+        Public Shared Sub SetTag(node, value)
             node.Tag = value
         End Sub
     End Class

@@ -9,16 +9,7 @@ Namespace Global.App
         Public Shared Sub SetFormat(range As Object, format As Object)
             range.NumberFormat = format
         End Sub
-        Public Shared Sub SetValue(range As Object, format As Object)
-            range.NumberFormat = format
-        End Sub
-        Public Shared Sub SetLocked(range As Object, format As Object)
-            range.NumberFormat = format
-        End Sub
         Public Shared Sub Apply(range As Object, format As Object)
-            range.NumberFormat = format
-        End Sub
-        Public Shared Sub ClearCell(range As Object, format As Object)
             range.NumberFormat = format
         End Sub
         Public Shared Sub SetText(range As Object, text As Object)

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function ToText(value, style) As String
             Return Strings.Format(value, CStr(style))
         End Function
-        Public Shared Function RoundupDecimalValues(value, style) As String
-            Return Strings.Format(value, CStr(style))
-        End Function
     End Class
 End Namespace

@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class PointFactory
-        Public Shared Function Create() As Point
-            Return Cursor.Position
-        End Function
         Public Shared Function GetCursorPosition() As Point
             Return Cursor.Position
         End Function

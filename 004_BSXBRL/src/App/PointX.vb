@@ -3,13 +3,7 @@ Namespace Global.App
         Public Shared Function GetPoint(point) As Point
             Return point
         End Function
-        Public Shared Function ToInt(point) As Point
-            Return point
-        End Function
         Public Shared Function Compute(point) As Point
-            Return point
-        End Function
-        Public Shared Function GetX(point) As Point
             Return point
         End Function
     End Class

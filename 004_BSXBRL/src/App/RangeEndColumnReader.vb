@@ -6,8 +6,5 @@ Namespace Global.App
         Public Shared Function GetColumn(range As Object) As Integer
             Return range.EndCol
         End Function
-        Public Shared Function GetColumns(range As Object) As Integer
-            Return range.EndCol
-        End Function
     End Class
 End Namespace

@@ -3,9 +3,6 @@ Namespace Global.App
         Public Shared Function GetRanges(sheet)
             Return sheet.Ranges
         End Function
-        Public Shared Function GetSheet(sheet)
-            Return sheet.Ranges
-        End Function
         Public Shared Function GetRangeSource(sheet)
             Return sheet.Ranges
         End Function

@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class RangeTextReader
-        Public Shared Function GetText(bookmark) As String
-            Return bookmark.Name
-        End Function
         Public Shared Function GetName(bookmark) As String
             Return bookmark.Name
         End Function

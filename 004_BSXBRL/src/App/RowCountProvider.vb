@@ -3,8 +3,5 @@ Namespace Global.App
         Public Shared Function GetRows(range)
             Return range.Rows
         End Function
-        Public Shared Function GetRowCount(range)
-            Return range.Rows
-        End Function
     End Class
 End Namespace

@@ -3,7 +3,7 @@ Namespace Global.App
         Public Shared Sub SetAutoHeight(header As Object, value As Boolean)
             header.IsAutoHeight = value
         End Sub
-        Public Shared Sub SetExpanded(header As Object, value As Boolean)
+        Public Shared Sub SetVisible(header As Object, value As Boolean)
             header.IsVisible = value
         End Sub
     End Class

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Function GetSheets(spreadsheet As Object) As Object
             Return spreadsheet.Document.Worksheets
         End Function
-        Public Shared Function GetDocument(spreadsheet As Object) As Object
-            Return spreadsheet.Document.Worksheets
-        End Function
         Public Shared Function GetCell(spreadsheet As Object) As Object
             Return spreadsheet.ActiveCell
         End Function

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Function Cut(text As Object, start As Object, length As Object) As String
             Return CStr(text).Substring(start, length)
         End Function
-        Public Shared Function Replace(text As Object, start As Object, length As Object) As String
-            Return CStr(text).Substring(start, length)
-        End Function
         Public Shared Function Substring(text As Object, start As Object, length As Object) As String
             Return CStr(text).Substring(start, length)
         End Function

@@ -15,9 +15,6 @@ Namespace Global.App
         Public Shared Sub SetIcon(target As Object, image As Object)
             target.Image = image
         End Sub
-        Public Shared Sub AddNode(style As Object, color As Object)
-            style.BackColor = color
-        End Sub
         Public Shared Sub ApplyColor(style As Object, color As Object)
             style.BackColor = color
         End Sub

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Function ToValue(style As Object) As Object
             Return style.BackColor
         End Function
-        Public Shared Function GetKind(style As Object) As Object
-            Return style.BackColor
-        End Function
     End Class
 End Namespace

@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Function Transform(style As Object) As Object
             Return style.BackColor
         End Function
-        Public Shared Function CreateFrom(style As Object) As Object
-            Return style.BackColor
-        End Function
         Public Shared Function ToValue(style As Object) As Object
             Return style.BackColor
         End Function
@@ -22,9 +19,6 @@ Namespace Global.App
             Return style.BackColor
         End Function
         Public Shared Function ReadColor(style As Object) As Object
-            Return style.BackColor
-        End Function
-        Public Shared Function GetKind(style As Object) As Object
             Return style.BackColor
         End Function
         Public Shared Function HasChildren(style As Object) As Object

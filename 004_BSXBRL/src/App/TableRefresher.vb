@@ -1,6 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class TableRefresher
-        Public Shared Sub SaveTable(table)
+        Public Shared Sub AcceptChanges(table)
             table.AcceptChanges()
         End Sub
     End Class

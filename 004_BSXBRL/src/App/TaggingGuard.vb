@@ -12,9 +12,6 @@ Namespace Global.App
         Public Shared Function IsAvailable(form) As Boolean
             Return form.Visible
         End Function
-        Public Shared Function IsClosable(form) As Boolean
-            Return form.Visible
-        End Function
         Public Shared Function IsVisible(form) As Boolean
             Return form.Visible
         End Function

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Sub NameSetterForm(control, name)
             control.Name = name
         End Sub
-        Public Shared Sub SetText(control, name)
-            control.Name = name
-        End Sub
     End Class
 End Namespace

@@ -9,8 +9,5 @@ Namespace Global.App
         Public Shared Sub SetOption(form, value)
             form.TopMost = value
         End Sub
-        Public Shared Sub SetNavigationBar(form, value)
-            form.TopMost = value
-        End Sub
     End Class
 End Namespace

@@ -1,18 +1,6 @@
 Namespace Global.App
     Public NotInheritable Class TreeGridCellReader
-        Public Shared Function GetMode(grid As Object) As Object
-            Return grid.CurrentCell
-        End Function
-        Public Shared Function GetElementType(grid As Object) As Object
-            Return grid.CurrentCell
-        End Function
         Public Shared Function GetCurrentCell(grid As Object) As Object
-            Return grid.CurrentCell
-        End Function
-        Public Shared Function GetTag(grid As Object) As Object
-            Return grid.CurrentCell
-        End Function
-        Public Shared Function GetValue(grid As Object) As Object
             Return grid.CurrentCell
         End Function
         Public Shared Function GetSelection(grid As Object) As Object

@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class TreeNodeExpander
-        Public Shared Sub ValText(node As Object, expanded As Boolean)
-            If expanded Then node.Expand() Else node.Collapse()
-        End Sub
         Public Shared Sub SetState(node As Object, expanded As Boolean)
             If expanded Then node.Expand() Else node.Collapse()
         End Sub
@@ -10,9 +7,6 @@ Namespace Global.App
             If expanded Then node.Expand() Else node.Collapse()
         End Sub
         Public Shared Sub SetExpanded(node As Object, expanded As Boolean)
-            If expanded Then node.Expand() Else node.Collapse()
-        End Sub
-        Public Shared Sub MarkNode(node As Object, expanded As Boolean)
             If expanded Then node.Expand() Else node.Collapse()
         End Sub
         Public Shared Sub ApplyState(node As Object, expanded As Boolean)

@@ -9,9 +9,6 @@ Namespace Global.App
         Public Shared Sub SetValue(grid, cell)
             grid.CurrentCell = cell
         End Sub
-        Public Shared Sub SetNodeValue(grid, cell)
-            grid.CurrentCell = cell
-        End Sub
         Public Shared Sub Apply(grid, cell)
             grid.CurrentCell = cell
         End Sub

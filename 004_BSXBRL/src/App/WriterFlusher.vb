@@ -1,8 +1,5 @@
 Namespace Global.App
     Public NotInheritable Class WriterFlusher
-        Public Shared Sub WriteSetup(writer As Object)
-            writer.Flush()
-        End Sub
         Public Shared Sub Flush(writer As Object)
             writer.Flush()
         End Sub
